@@ -1,0 +1,4 @@
+namespace AxCNFGPRTSLib
+{
+	public delegate void _DLogUIEvents_KeyUpEventHandler(object sender, _DLogUIEvents_KeyUpEvent e);
+}

@@ -1,0 +1,4 @@
+Partial Class Cheque
+    Inherits System.Windows.Forms.Form
+
+End Class

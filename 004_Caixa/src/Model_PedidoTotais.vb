@@ -1,0 +1,42 @@
+''' <summary>
+''' The totals line of an order. It has the same columns as Model_PedidoItens plus FormaPagto, but
+''' número is Decimal here and Integer in the item model.
+''' </summary>
+Public Class Model_PedidoTotais
+    Public número As Decimal
+    Public lançamento As Integer
+    Public produto As String
+    Public referência As String
+    Public cliente As Integer
+    Public vendedor As Integer
+    Public qte As Decimal
+    Public valor As Decimal
+    Public desconto As Decimal
+    Public acrescimo As Decimal
+    Public custo As Decimal
+    Public data As Date
+    Public Pagto As Integer
+    Public Operação As Integer
+    Public status As String
+    Public hora As Date
+    Public nome As String
+    Public Transporte As Integer
+    Public Condição As Integer
+    Public obs As String
+    Public SeuPedido As String
+    Public flag As String
+    Public cupom As Boolean
+    Public PerIcms As Decimal
+    Public ValIcms As Decimal
+    Public PerIpi As Decimal
+    Public ValIpi As Decimal
+    Public DatadeEntrega As Date
+    Public comissao As Decimal
+    Public tabela As String
+    Public ComissRepres As Decimal
+    Public TipoPedido As String
+    Public StatusPedido As String
+    Public NumNota As String
+    Public Representante As Integer
+    Public FormaPagto As String
+End Class

@@ -1,0 +1,4 @@
+Partial Class frmConfigSAT
+    Inherits System.Windows.Forms.Form
+
+End Class

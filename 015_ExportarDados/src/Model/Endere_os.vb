@@ -1,0 +1,23 @@
+Imports Microsoft.VisualBasic
+
+Namespace Model
+    ''' <summary>
+    ''' Latitude and Longitude are Strings, so parsing them depends on the decimal separator in the
+    ''' text.
+    ''' </summary>
+    Public Class Endereços
+        Public CodCli As Integer
+        Public Codigo As Integer
+        Public Descricao As String
+        Public Rua As String
+        Public Numero As String
+        Public Complemento As String
+        Public Bairro As String
+        Public Cidade As String
+        Public CEP As String
+        Public Estado As String
+        Public CodMunicípio As String
+        Public Latitude As String
+        Public Longitude As String
+    End Class
+End Namespace

@@ -1,0 +1,24 @@
+Imports Microsoft.VisualBasic
+
+Namespace Model
+    ''' <summary>
+    ''' qte and dataentrega are Strings, unlike Orçamentos.data. número, NumPedido and Lançamento
+    ''' are Double.
+    ''' </summary>
+    Public Class Orça_itens
+        Public número As Double
+        Public produto As String
+        Public qte As String
+        Public descricao As String
+        Public valor As Decimal
+        Public descto As Decimal
+        Public pedido As String
+        Public dataentrega As String
+        Public referência As String
+        Public Original As String
+        Public BaseIcmsST As Decimal
+        Public ValIcmsST As Decimal
+        Public NumPedido As Double
+        Public Lançamento As Double
+    End Class
+End Namespace

@@ -1,0 +1,42 @@
+Namespace Model
+Public Class Empresa
+
+    Public Código As String
+    Public a As String
+    Public cgc As String
+    Public IEstadual As String
+    Public Endereço As String
+    Public Numero As String
+    Public Bairro As String
+    Public Cidade As String
+    Public Estado As String
+    Public Cep As String
+    Public Contato As String
+    Public Fone As String
+    Public Fax As String
+    Public EndCobrança As String
+    Public EndEntrega As String
+    Public Atualiza_Pedido As String
+    Public Ibge As String
+    Public Fantasia As String
+    Public CodMunicipio As String
+    Public Regime As String
+    Public BancoDeDados As String    'banco de dados do sistema que este logado
+    Public NomeDoUsuario As String    'usuário que esta logado no sistema
+    Public Servidor As String
+    Public NomeDoBanco As String
+    Public Usuario As String
+    ''' <summary>
+    ''' Passed through CripSenha before it goes into the SQL Server connection string.
+    ''' </summary>
+    Public Senha As String
+    Public TipoDataSQL As String
+    ''' <summary>
+    ''' Only "SQL" and "POSTGRESQL" are copied to the global setting. Any value other than "SQL"
+    ''' opens the Jet file named in BancoDeDados.
+    ''' </summary>
+    Public TipoBcoDados As String
+    Public Porta As String
+
+End Class
+End Namespace

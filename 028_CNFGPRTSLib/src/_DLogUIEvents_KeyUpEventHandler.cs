@@ -1,0 +1,6 @@
+namespace CNFGPRTSLib {
+    using System.Runtime.InteropServices;
+
+    [ComVisible(false)]
+    public delegate void _DLogUIEvents_KeyUpEventHandler(ref short KeyCode, short Shift);
+}

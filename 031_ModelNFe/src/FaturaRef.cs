@@ -1,0 +1,10 @@
+using System.Dynamic;
+
+namespace ModelNFe
+{
+    public class FaturaRef
+    {
+        public string refNFe;
+    }
+
+}

@@ -1,0 +1,166 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class CadOperação
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(CadOperação))
+        Me.Label3 = New System.Windows.Forms.Label
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.txtcodigo = New System.Windows.Forms.TextBox
+        Me.btSair = New System.Windows.Forms.Button
+        Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
+        Me.btSalvar = New System.Windows.Forms.Button
+        Me.btAtualizar = New System.Windows.Forms.Button
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.txtdescricao = New System.Windows.Forms.TextBox
+        Me.txtestoque = New System.Windows.Forms.ComboBox
+        Me.SuspendLayout()
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.Location = New System.Drawing.Point(8, 62)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(52, 13)
+        Me.Label3.TabIndex = 48
+        Me.Label3.Text = "Estoque :"
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(17, 10)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(43, 13)
+        Me.Label2.TabIndex = 47
+        Me.Label2.Text = "Código:"
+        '
+        'txtcodigo
+        '
+        Me.txtcodigo.Location = New System.Drawing.Point(62, 3)
+        Me.txtcodigo.Name = "txtcodigo"
+        Me.txtcodigo.Size = New System.Drawing.Size(127, 20)
+        Me.txtcodigo.TabIndex = 0
+        '
+        'btSair
+        '
+        Me.btSair.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btSair.ImageIndex = 4
+        Me.btSair.ImageList = Me.ImageList1
+        Me.btSair.Location = New System.Drawing.Point(312, 29)
+        Me.btSair.Name = "btSair"
+        Me.btSair.Size = New System.Drawing.Size(60, 53)
+        Me.btSair.TabIndex = 4
+        Me.btSair.UseVisualStyleBackColor = True
+        '
+        'ImageList1
+        '
+        Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
+        Me.ImageList1.Images.SetKeyName(0, "Gravar.ico")
+        Me.ImageList1.Images.SetKeyName(1, "Lixeira.ico")
+        Me.ImageList1.Images.SetKeyName(2, "MAPIF2L.ICO")
+        Me.ImageList1.Images.SetKeyName(3, "pcicons00235.ico")
+        Me.ImageList1.Images.SetKeyName(4, "sair.ico")
+        '
+        'btSalvar
+        '
+        Me.btSalvar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btSalvar.ImageIndex = 0
+        Me.btSalvar.ImageList = Me.ImageList1
+        Me.btSalvar.Location = New System.Drawing.Point(253, 29)
+        Me.btSalvar.Name = "btSalvar"
+        Me.btSalvar.Size = New System.Drawing.Size(60, 53)
+        Me.btSalvar.TabIndex = 3
+        Me.btSalvar.UseVisualStyleBackColor = True
+        '
+        'btAtualizar
+        '
+        Me.btAtualizar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btAtualizar.ImageIndex = 0
+        Me.btAtualizar.ImageList = Me.ImageList1
+        Me.btAtualizar.Location = New System.Drawing.Point(253, 29)
+        Me.btAtualizar.Name = "btAtualizar"
+        Me.btAtualizar.Size = New System.Drawing.Size(60, 53)
+        Me.btAtualizar.TabIndex = 1
+        Me.btAtualizar.UseVisualStyleBackColor = True
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(3, 36)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(58, 13)
+        Me.Label1.TabIndex = 51
+        Me.Label1.Text = "Descrição:"
+        '
+        'txtdescricao
+        '
+        Me.txtdescricao.Location = New System.Drawing.Point(62, 29)
+        Me.txtdescricao.Name = "txtdescricao"
+        Me.txtdescricao.Size = New System.Drawing.Size(185, 20)
+        Me.txtdescricao.TabIndex = 1
+        '
+        'txtestoque
+        '
+        Me.txtestoque.FormattingEnabled = True
+        Me.txtestoque.ItemHeight = 13
+        Me.txtestoque.Location = New System.Drawing.Point(62, 55)
+        Me.txtestoque.Name = "txtestoque"
+        Me.txtestoque.Size = New System.Drawing.Size(92, 21)
+        Me.txtestoque.TabIndex = 2
+        '
+        'CadOperação
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(384, 87)
+        Me.ControlBox = False
+        Me.Controls.Add(Me.txtestoque)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.txtdescricao)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.txtcodigo)
+        Me.Controls.Add(Me.btSair)
+        Me.Controls.Add(Me.btSalvar)
+        Me.Controls.Add(Me.btAtualizar)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
+        Me.KeyPreview = True
+        Me.Name = "CadOperação"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "CadOperação"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txtcodigo As System.Windows.Forms.TextBox
+    Friend WithEvents btSair As System.Windows.Forms.Button
+    Friend WithEvents btSalvar As System.Windows.Forms.Button
+    Friend WithEvents btAtualizar As System.Windows.Forms.Button
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txtdescricao As System.Windows.Forms.TextBox
+    Friend WithEvents txtestoque As System.Windows.Forms.ComboBox
+End Class

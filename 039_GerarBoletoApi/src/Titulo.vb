@@ -1,0 +1,4 @@
+Public Class Titulo
+    Public situacao As String
+    Public dataPagtoBaixa As Date
+End Class

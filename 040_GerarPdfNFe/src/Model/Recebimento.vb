@@ -1,0 +1,34 @@
+Namespace Model
+''' <summary>
+''' Date fields are value types. Unset, they hold Date.MinValue, so test Pagamento or
+''' ValidadeDesconto against that, not for null.
+''' </summary>
+Public Class Recebimento
+    Public NumeroTitulo As String
+    Public IdCliente As Integer
+    Public Tipo As Integer
+    Public Emissao As Date
+    Public Valor As Decimal
+    Public Vencimento As Date
+    Public Pagamento As Date
+    Public ValorPago As Decimal
+    Public Desconto As Decimal
+    Public ValidadeDesconto As Date
+    Public Acrescimo As Decimal
+    Public Obs As String
+    Public banco As String
+    Public Agencia As String
+    Public conta As String
+    Public NumBanco As String
+    Public NumOrigem As String
+    Public flag As String
+    Public CCusto As String
+    Public Contábil As String
+    Public comissRepres As Decimal
+    Public comissVend As Decimal
+    Public bordero As String
+    Public vendedor As Integer
+    Public CodRepres As Integer
+
+End Class
+End Namespace

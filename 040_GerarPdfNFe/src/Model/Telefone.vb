@@ -1,0 +1,13 @@
+Namespace Model
+''' <summary>
+''' Public fields only. Unset codes read 0 and unset strings read Nothing.
+''' </summary>
+Public Class Telefone
+    Public CodCli As Integer
+    Public Codigo As Integer
+    Public Descricao As String
+    Public a As String
+    Public Contato As String
+    Public Ramal As String
+End Class
+End Namespace

@@ -1,0 +1,43 @@
+Namespace Model
+''' <summary>
+''' Plain record with no validation; every field, even numeric ones like Cep or Porta, is a String
+''' and starts as Nothing.
+''' </summary>
+Public Class Empresa
+
+    Public Código As String
+    Public Nome As String
+    Public cgc As String
+    Public IEstadual As String
+    Public Endereço As String
+    Public Numero As String
+    Public Bairro As String
+    Public Cidade As String
+    Public Estado As String
+    Public Cep As String
+    Public Contato As String
+    Public Fone As String
+    Public Fax As String
+    Public EndCobrança As String
+    Public EndEntrega As String
+    Public Atualiza_Pedido As String
+    Public Ibge As String
+    Public Fantasia As String
+    Public CodMunicipio As String
+    Public Regime As String
+    ''' <summary>
+    ''' From here on the fields hold database connection settings, not company data.
+    ''' </summary>
+    Public BancoDeDados As String
+    Public NomeDoUsuario As String
+    Public Servidor As String
+    Public NomeDoBanco As String
+    Public Usuario As String
+    Public Senha As String
+    Public TipoDataSQL As String
+    Public TipoBcoDados As String
+    Public Porta As String
+
+
+End Class
+End Namespace

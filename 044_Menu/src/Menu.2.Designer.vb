@@ -1,0 +1,49 @@
+Partial Class Menu
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ClassificaçãoFiscalToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents FornecedoresToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents CódigoOriginalToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents AtividadesToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents AjusteDeEstoqueToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CheckOutToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ConsignaçãoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents RetiraToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents FinanceiroToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents CondiçõesDePagamentoToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents FormasDePagamentoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CentroDeCustoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents TiposDeDocumentoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SelecionarEmpresaToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents BackupToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents EstadosToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStrip1 As ToolStrip
+    Friend WithEvents BTClientes As ToolStripButton
+    Friend WithEvents BTFornecedores As ToolStripButton
+    Friend WithEvents BTPedidos As ToolStripButton
+    Friend WithEvents BTCaixa As ToolStripButton
+    Friend WithEvents BTCupom As ToolStripButton
+    Friend WithEvents BTProdutos As ToolStripButton
+    Friend WithEvents BTNFe As ToolStripButton
+    Friend WithEvents BTNFEntrada As ToolStripButton
+    Friend WithEvents BTCompras As ToolStripButton
+    Friend WithEvents BTOrçamentos As ToolStripButton
+    Friend WithEvents BTSair As ToolStripButton
+    Friend WithEvents ImageList1 As ImageList
+    Friend WithEvents ComboEmpresas As ToolStripComboBox
+    Friend WithEvents Button1 As Button
+    Friend WithEvents Button2 As Button
+    Friend WithEvents Button3 As Button
+    Friend WithEvents Button4 As Button
+    Friend WithEvents Button5 As Button
+    Friend WithEvents Button6 As Button
+    Friend WithEvents Button7 As Button
+    Friend WithEvents Button8 As Button
+    Friend WithEvents Button9 As Button
+    Friend WithEvents Button10 As Button
+    Friend WithEvents Button11 As Button
+    Friend WithEvents Button12 As Button
+    Friend WithEvents Button13 As Button
+    Friend WithEvents Button14 As Button
+    Friend WithEvents Button15 As Button
+End Class

@@ -1,0 +1,12 @@
+Namespace Model
+''' <summary>
+''' Row pairing a UF and a Munic code with their names, all as text.
+''' </summary>
+Public Class IBGE
+    Public UF As String
+    Public Estado As String
+    Public NomeUF As String
+    Public Munic As String
+    Public NomeMunic As String
+End Class
+End Namespace

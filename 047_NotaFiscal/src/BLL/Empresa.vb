@@ -1,0 +1,14 @@
+Namespace BLL
+Public Class Empresa
+    Private DAOEmpresa As NotaFiscal.DAO.Empresa = New NotaFiscal.DAO.Empresa
+    Function ConsultarEmpresaPorCódigo(ByVal CodigoDaEmpresa As String)
+        Return DAOEmpresa.ConsultarEmpresaPorCódigo(CodigoDaEmpresa)
+    End Function
+    Function ConsultarEmpresaPorFantasia(ByVal fantasia As String)
+        Return DAOEmpresa.ConsultarEmpresaPorFantasia(fantasia)
+    End Function
+    Function ConsultarListaDeEmpresas()
+        Return DAOEmpresa.ConsultarListaDeEmpresas
+    End Function
+End Class
+End Namespace

@@ -1,0 +1,11 @@
+Namespace BLL
+Public Class Estados
+    Private DAOEstados As NotaFiscal.DAO.Estados = New NotaFiscal.DAO.Estados
+    Function ConsultarEstadoPorsigla(ByVal SigladoEstado As String)
+        Return DAOEstados.ConsultarEstadoPorSigla(SigladoEstado)
+    End Function
+    Function ConsultarEstadoPorDescrição(ByVal NomedoEstado As String)
+        Return DAOEstados.ConsultarEstadoPorDescrição(NomedoEstado)
+    End Function
+End Class
+End Namespace

@@ -1,0 +1,11 @@
+Namespace BLL
+Public Class Fatura
+    Private DAOFaturas As NotaFiscal.DAO.Fatura = New NotaFiscal.DAO.Fatura
+    Function ConsultarFaturaPorNúmero(ByVal NúmeroDaFatura As String)
+        Return DAOFaturas.consultarFaturaPorNúmero(NúmeroDaFatura)
+    End Function
+    Function ConsultarFaturaPorNúmeroNFCe(ByVal NúmeroDaFatura As String)
+        Return DAOFaturas.consultarFaturaPorNúmeroNFCe(NúmeroDaFatura)
+    End Function
+End Class
+End Namespace

@@ -1,0 +1,11 @@
+Namespace BLL
+Public Class FormaPagto
+    Private DAOFormaPagto As NotaFiscal.DAO.FormaPagto = New NotaFiscal.DAO.FormaPagto
+    Function ConsultarFormaPagtoPorCódigo(ByVal código As Integer)
+        Return DAOFormaPagto.ConsultarFormaPorCódigo(código)
+    End Function
+    Function ConsultarFormaPagtoPorDescrição(ByVal Nome As String)
+        Return DAOFormaPagto.ConsultarFormaPagtoPorDescrição(Nome)
+    End Function
+End Class
+End Namespace

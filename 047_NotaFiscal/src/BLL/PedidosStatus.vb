@@ -1,0 +1,8 @@
+Namespace BLL
+Public Class Pedidosstatus
+    Private DAOPedidos As NotaFiscal.DAO.PedidosStatus = New NotaFiscal.DAO.PedidosStatus
+    Function ConsultarPedidoStatus(ByVal NúmeroDoPedido As Double, ByVal status As String)
+        Return DAOPedidos.ConsultarPedidoStatus(NúmeroDoPedido, status)
+    End Function
+End Class
+End Namespace

@@ -1,0 +1,8 @@
+Namespace BLL
+Public Class Regras
+    Private DAORegras As NotaFiscal.DAO.Regras = New NotaFiscal.DAO.Regras
+    Function ConsultarRegrasPorNatureza(ByVal Natureza As String)
+        Return DAORegras.ConsultarRegraPorNatureza(Natureza)
+    End Function
+End Class
+End Namespace

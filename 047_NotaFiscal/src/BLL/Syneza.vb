@@ -1,0 +1,11 @@
+Namespace BLL
+Public Class Syneza
+    Private DAOSyneza As NotaFiscal.DAO.Syneza = New NotaFiscal.DAO.Syneza
+    Function ConsultarSynezaPorCódigo(ByVal CódigoSyneza As String)
+        Return DAOSyneza.ConsultarSynezaPorCódigo(CódigoSyneza)
+    End Function
+    Function ConsultarSynezaPorDescrição(ByVal DescriçãoDaClassificação As String)
+        Return DAOSyneza.ConsultarSynezaPorDescrição(DescriçãoDaClassificação)
+    End Function
+End Class
+End Namespace

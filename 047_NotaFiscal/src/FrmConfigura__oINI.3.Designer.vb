@@ -1,0 +1,4 @@
+Partial Class FrmConfiguraçãoINI
+    Inherits System.Windows.Forms.Form
+
+End Class

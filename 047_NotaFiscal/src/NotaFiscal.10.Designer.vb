@@ -1,0 +1,56 @@
+Partial Class NotaFiscal
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Button12 As System.Windows.Forms.Button
+    Friend WithEvents TxtDataRef As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Button13 As System.Windows.Forms.Button
+    Friend WithEvents Label216 As System.Windows.Forms.Label
+    Friend WithEvents DataGridViewAdições As System.Windows.Forms.DataGridView
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label217 As System.Windows.Forms.Label
+    Friend WithEvents TxtAdquirenteCNPJ As System.Windows.Forms.TextBox
+    Friend WithEvents Label218 As System.Windows.Forms.Label
+    Friend WithEvents ComboAdquirenteUF As System.Windows.Forms.ComboBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label215 As System.Windows.Forms.Label
+    Friend WithEvents Label214 As System.Windows.Forms.Label
+    Friend WithEvents TxtDesembLocal As System.Windows.Forms.TextBox
+    Friend WithEvents Label213 As System.Windows.Forms.Label
+    Friend WithEvents ComboDesembUF As System.Windows.Forms.ComboBox
+    Friend WithEvents ComboTipoImportação As System.Windows.Forms.ComboBox
+    Friend WithEvents TxtTipoImportação As System.Windows.Forms.Label
+    Friend WithEvents label555 As System.Windows.Forms.Label
+    Friend WithEvents TxtValorAFRMM As System.Windows.Forms.TextBox
+    Friend WithEvents ComboViaTranspInternacional As System.Windows.Forms.ComboBox
+    Friend WithEvents Label210 As System.Windows.Forms.Label
+    Friend WithEvents Label209 As System.Windows.Forms.Label
+    Friend WithEvents TxtCódigoExportador As System.Windows.Forms.TextBox
+    Friend WithEvents Label208 As System.Windows.Forms.Label
+    Friend WithEvents Label207 As System.Windows.Forms.Label
+    Friend WithEvents TxtNumDI As System.Windows.Forms.TextBox
+    Friend WithEvents TxtDataRegistro As System.Windows.Forms.DateTimePicker
+    Friend WithEvents TxtDesembData As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Button14 As System.Windows.Forms.Button
+    Friend WithEvents Button15 As System.Windows.Forms.Button
+    Friend WithEvents ChekPermitirICMS As System.Windows.Forms.CheckBox
+    Friend WithEvents Button16 As System.Windows.Forms.Button
+    Friend WithEvents Label211 As System.Windows.Forms.Label
+    Friend WithEvents ComboModelo As System.Windows.Forms.ComboBox
+    Friend WithEvents Button17 As System.Windows.Forms.Button
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents Button18 As System.Windows.Forms.Button
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents Button19 As System.Windows.Forms.Button
+    Friend WithEvents Button20 As System.Windows.Forms.Button
+    Friend WithEvents Label212 As System.Windows.Forms.Label
+    Friend WithEvents ItemCEST As System.Windows.Forms.TextBox
+    Friend WithEvents Button21 As System.Windows.Forms.Button
+    Friend WithEvents Label220 As System.Windows.Forms.Label
+    Friend WithEvents Label219 As System.Windows.Forms.Label
+    Friend WithEvents ComboCST As System.Windows.Forms.ComboBox
+    Friend WithEvents comboOrigem As System.Windows.Forms.ComboBox
+    Friend WithEvents Label144 As System.Windows.Forms.Label
+    Friend WithEvents TxtIcms As System.Windows.Forms.TextBox
+    Friend WithEvents Label92 As System.Windows.Forms.Label
+    Friend WithEvents TxtValorIcms As System.Windows.Forms.TextBox
+End Class

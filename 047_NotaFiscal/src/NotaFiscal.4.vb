@@ -1,0 +1,653 @@
+Imports Reports.FuncoesBasicasDeEntradaESaída
+Imports System.Convert
+Imports Reports.Deletar
+
+Partial Public Class NotaFiscal
+    Inherits System.Windows.Forms.Form
+
+    Private Sub AtualizarNotaFiscal()
+        'verifica se existe o pedido de venda
+        ListaPedidos = OPedidos.ConsultarPedido(NumPedido.Text)
+        If ListaPedidos Is Nothing Then
+            MsgBox("Pedido Não Encontrado.", 16)
+            Exit Sub
+        End If
+        Me.Cursor = Cursors.WaitCursor
+        Recalcula_Totais()
+        If Despesas.Text > 0 Then
+            RatearDespesas()
+        End If
+        If Descontos.Text > 0 Then
+            RatearDesconto()
+        End If
+        If ws_erro = 1 Then Exit Sub
+        Conexao = New OleDb.OleDbConnection(ConnectionString)
+        If Conexao.State = 0 Then
+            Conexao.Open()
+        End If
+        If TipoBcoDados = "SQL" Then
+            MySql = " update fatura set baseicms='" + FormatNumber(BaseIcms.Text, 2).Replace(".", "").Replace(",", ".") + "', valoricms='" + FormatNumber(ValorIcms.Text, 2).Replace(".", "").Replace(",", ".") + "' "
+            MySql += ",basesubst='" + FormatNumber(BaseIcmsST.Text, 2).Replace(".", "").Replace(",", ".") + "',icmsubst='" + FormatNumber(ValorIcmsST.Text, 2).Replace(".", "").Replace(",", ".") + "' "
+            MySql += ",totalprodutos='" + FormatNumber(ValorProdutos.Text, 2).Replace(".", "").Replace(",", ".") + "',frete='" + FormatNumber(Frete.Text, 2).Replace(".", "").Replace(",", ".") + "' "
+            MySql += ",despesa='" + FormatNumber(Despesas.Text, 2).Replace(".", "").Replace(",", ".") + "',seguro=0,baseipi='" + FormatNumber(BaseIpi.Text, 2).Replace(".", "").Replace(",", ".") + "' "
+            MySql += ",valoripi='" + FormatNumber(ValorIpi.Text, 2).Replace(".", "").Replace(",", ".") + "',totalnota='" + FormatNumber(TotalDaNota.Text, 2).Replace(".", "").Replace(",", ".") + "' "
+            MySql += ",desconto='" + FormatNumber(Descontos.Text, 2).Replace(".", "").Replace(",", ".") + "'"
+            MySql += ",Emissão='" & ConverteDataSQL(DataEmissão.Value.ToShortDateString) & "'"
+            If Mid(TipoDocumento.Text, 1, 1) = "1" Then
+                MySql += ",tipo='S'"
+            Else
+                MySql += ",tipo='E'"
+            End If
+            If DataSaída.Checked Then
+                MySql += ",saída='" & ConverteDataSQL(DataSaída.Value.ToShortDateString) & "'"
+            Else
+                MySql += ",saída=null "
+            End If
+            If CheckComprador.Checked Then
+                MySql += ",compradorpresente=1 "
+            Else
+                MySql += ",compradorpresente=0 "
+            End If
+            If CheckConsumidorFinal.Checked Then
+                MySql += ",ConsumidorFinal=1"
+            Else
+                MySql += ",ConsumidorFinal=0"
+            End If
+            MySql += ",cliente=" + Trim(codcli.Text) + ",Transportadora=" & Val(TranspCódigo.Text) & " "
+            MySql += ",Natureza='" + Natureza.Código + "',Obs='" + Mensagem.Text.Replace("'", "''") + " '"
+            MySql += ",QteVolume='" + Trim(Quantidade.Text).Replace(".", "").Replace(",", ".") & "' "
+            MySql += ",EspécieVolume='" + Trim(ComboEmbalagem.Text) + " ',MarcaVolume='" + Trim(Marca.Text) + " ',NúmeroVolume='" + Trim(NúmeroVolume.Text) + " ' "
+            MySql += ",PesoBruto='" + PesoBruto.Text.Replace(",", ".") + " ',TipoFrete='" + Mid(ComboFrete.Text, 1, 1) + " ' "
+            MySql += ",TranspPlaca='" & EliminaPontoseBarras(TranspPlaca.Text.ToUpper) & " ',TranspUf='" + TranspUF.Text + " ' "
+            MySql += ",Condição='" & ws_condição & "'"
+            If Trim(ComboFormaPagto.Text) = "" Then
+                MySql += ",formapagto=0 "
+            Else
+                MySql += ",formapagto=" + Mid(ComboFormaPagto.Text, 1, 2)
+            End If
+            MySql += ",sinal='" + FormatNumber(TxtSinal.Text, 2).Replace(".", "").Replace(",", ".") + "' "
+            MySql += ",saldo='" + FormatNumber(TxtSaldo.Text, 2).Replace(".", "").Replace(",", ".") + "' "
+            MySql += ",dificms='" & DiferençaICMS.Text.Replace(".", "").Replace(",", ".") & "'"
+            MySql += ",vBCUFDest='" & TotalvBCUFDest & "'"
+            MySql += ",pFCPUFDest='" & Estado.FCP & "'"
+            MySql += ",pICMSInter='" & AliqInterna & "'"
+            MySql += ",pDifAliqICMS='" & ws_DifIcmsAliq & "'"
+            MySql += ",pICMSInterPart='" & pICMSInterPart & "'"
+            MySql += ",vFCPUFDest='" & TotalvFCPUFDest & "'"
+            MySql += ",vICMSTotalUFDest='" & TotalvICMSUFDest.ToString.Replace(",", ".") & "'"
+            MySql += ",vICMSUFDest='" & TotalvICMSUFDest.ToString.Replace(",", ".") & "'"
+            MySql += ",vICMSUFRemet='" & TotalvICMSUFRemet.ToString.Replace(",", ".") & "' "
+            MySql += ",vtottrib='" + FormatNumber(txtTotIBPT.Text, 2).Replace(".", "").Replace(",", ".") & "'"
+            MySql += ",PesoLiquido='" + PesoLiquido.Text.Replace(",", ".") & "' "
+            MySql += ",Finalidade='" + Mid(comboFinalidade.Text, 1, 1) & "' "
+            MySql += ",Modelo='" + Mid(ComboModelo.Text, 1, 2) & "' "
+            MySql += ",FormaDePagamento='" + Mid(ComboFormaPagto.Text, 1, 2) & "' "
+            MySql += ",vIPIDevolvido='" + txtTOTIpiDevolvido.Text.Replace(".", "").Replace(",", ".") & "' "
+            MySql += ",vBCFCPSTRet='" + FormatNumber(TotalvBCUFRet, 2).Replace(".", "").Replace(",", ".") + "' "
+            MySql += ",vFCPSTRet='" + FormatNumber(TotalvICMSUFRet, 2).Replace(".", "").Replace(",", ".") + "' "
+            MySql += ",vBCFCPST='" + FormatNumber(TotalvBCFCPST, 2).Replace(".", "").Replace(",", ".") + "' "
+            MySql += ",vFCPST='" + FormatNumber(TotalvFCPST, 2).Replace(".", "").Replace(",", ".") + "' "
+            If ComboIntermediário.Text.Trim <> "" Then
+                MySql += ",IntermediadorCNPJ='" + Intermediarios.CNPJ & "'"
+            End If
+            MySql += ",Credenciadora='" + Mid(ComboCredenciadora.Text, 1, 2) & "'"
+            MySql += ",Autorização='" + TextAutorização.Text & "'"
+            MySql += ",IBSCBS_vNFTot = '" & (ws_totalnf + vIBSCBSTotal).ToString.Replace(".", "").Replace(",", ".") & "'"
+            MySql += ",IBSCBS_ISTot_vIS ='" & 0 & "'"
+            MySql += ",IBSCBS_vBCIBSCBS ='" & ValorProdutos.Text.Replace(".", "").Replace(",", ".") & "'"
+            MySql += ",IBS_vIBS ='" & vIBSUFTotal.ToString.Replace(".", "").Replace(",", ".") & "'"
+            MySql += ",IBS_vCredPres = '" & 0 & "'"
+            MySql += ",IBS_vCredPresCondSus ='" & 0 & "'"
+            MySql += ",IBSUFTot_vDif = '" & 0 & "'"
+            MySql += ",IBSUFTot_vDevTrib ='" & 0 & "'"
+            MySql += ",IBSUFTot_vIBSUF = '" & vIBSUFTotal.ToString.Replace(".", "").Replace(",", ".") & "'"
+            MySql += ",IBSMunTot_vDif = '" & 0 & "'"
+            MySql += ",IBSMunTot_vDevTrib = '" & 0 & "'"
+            MySql += ",IBSMunTot_vIBSMun = '" & vIBSMunTotal.ToString.Replace(".", "").Replace(",", ".") & "'"
+            MySql += ",CBSTot_vDif ='" & 0 & "'"
+            MySql += ",CBSTot_vDevTrib = '" & 0 & "'"
+            MySql += ",CBSTot_vCBS ='" & vCBSTotal.ToString.Replace(".", "").Replace(",", ".") & "'"
+            MySql += ",CBSTot_vCredPres ='" & 0 & "'"
+            MySql += ",TpNFCredito ='" & Mid(ComboTipoNfCrédito.Text, 1, 2) & "'"
+            MySql += ",TpNFDebito ='" & Mid(ComboTipoNfCrédito.Text, 1, 2) & "'"
+            MySql += " where  Número ='" + Trim(NúmeroDaNota.Text) + "' and natureza <> 'NFC-e' "
+        Else
+            MySql = " update fatura set baseicms='" + FormatNumber(BaseIcms.Text, 2) + "', valoricms='" + FormatNumber(ValorIcms.Text, 2) + "' "
+            MySql += ",basesubst='" + FormatNumber(BaseIcmsST.Text, 2) + "',icmsubst='" + FormatNumber(ValorIcmsST.Text, 2) + "' "
+            MySql += ",totalprodutos='" + FormatNumber(ValorProdutos.Text, 2) + "',frete='" + FormatNumber(Frete.Text, 2) + "' "
+            MySql += ",despesa='" + FormatNumber(Despesas.Text, 2) + "',seguro=0,baseipi='" + FormatNumber(BaseIpi.Text, 2) + "' "
+            MySql += ",valoripi='" + FormatNumber(ValorIpi.Text, 2) + "',totalnota='" + FormatNumber(TotalDaNota.Text, 2) + "' "
+            MySql += ",desconto='" + FormatNumber(Descontos.Text, 2) + "'"
+            MySql += ",Emissão='" + CStr(DataEmissão.Value) + "'"
+            If Mid(TipoDocumento.Text, 1, 1) = "1" Then
+                MySql += ",tipo='S'"
+            Else
+                MySql += ",tipo='E'"
+            End If
+            If DataSaída.Checked Then
+                MySql += ",saída='" + CStr(DataSaída.Value) + "'"
+            Else
+                MySql += ",saída=null "
+            End If
+            If CheckComprador.Checked Then
+                MySql += ",compradorpresente=true "
+            Else
+                MySql += ",compradorpresente=false "
+            End If
+            If CheckConsumidorFinal.Checked Then
+                MySql += ",ConsumidorFinal=true"
+            Else
+                MySql += ",ConsumidorFinal=false"
+            End If
+            MySql += ",cliente=" + Trim(codcli.Text) + ",Transportadora=" & Val(TranspCódigo.Text) & " "
+            MySql += ",Natureza='" + Natureza.Código + "',Obs='" + Mensagem.Text.Replace("'", "''") + " '"
+            MySql += ",QteVolume='" + Trim(Quantidade.Text) & "' "
+            MySql += ",EspécieVolume='" + Trim(ComboEmbalagem.Text) + " ',MarcaVolume='" + Trim(Marca.Text) + " ',NúmeroVolume='" + Trim(NúmeroVolume.Text) + " ' "
+            MySql += ",PesoBruto='" + PesoBruto.Text & " ',TipoFrete='" + Mid(ComboFrete.Text, 1, 1) + " ' "
+            MySql += ",TranspPlaca='" & EliminaPontoseBarras(TranspPlaca.Text.ToUpper) & " ',TranspUf='" + TranspUF.Text + " ' "
+            MySql += ",Condição='" & ws_condição & "'"
+            If Trim(ComboFormaPagto.Text) = "" Then
+                MySql += ",formapagto=0 "
+            Else
+                MySql += ",formapagto=" + Mid(ComboFormaPagto.Text, 1, 2)
+            End If
+            MySql += ",sinal='" + FormatNumber(TxtSinal.Text, 2) + "' "
+            MySql += ",saldo='" + FormatNumber(TxtSaldo.Text, 2) + "' "
+            MySql += ",dificms='" + DiferençaICMS.Text & "'"
+            If TotalvICMSUFDest > 0 Then
+                MySql += ",vBCUFDest='" & TotalvBCUFDest & "'"
+                MySql += ",pFCPUFDest='" & Estado.FCP & "'"
+                MySql += ",pICMSInter='" & AliqInterna & "'"
+                MySql += ",pDifAliqICMS='" & ws_DifIcmsAliq & "'"
+                MySql += ",pICMSInterPart='" & pICMSInterPart & "'"
+                MySql += ",vFCPUFDest='" & TotalvFCPUFDest & "'"
+                MySql += ",vICMSTotalUFDest='" & TotalvICMSUFDest & "'"
+                MySql += ",vICMSUFDest='" & TotalvICMSUFDest & "'"
+                MySql += ",vICMSUFRemet='" & TotalvICMSUFRemet & "' "
+            Else
+                MySql += ",vBCUFDest='" & 0 & "'"
+                MySql += ",pFCPUFDest='" & Estado.FCP & "'"
+                MySql += ",pICMSInter='" & 0 & "'"
+                MySql += ",pDifAliqICMS='" & 0 & "'"
+                MySql += ",pICMSInterPart='" & 0 & "'"
+                MySql += ",vFCPUFDest='" & 0 & "'"
+                MySql += ",vICMSTotalUFDest='" & 0 & "'"
+                MySql += ",vICMSUFDest='" & 0 & "'"
+                MySql += ",vICMSUFRemet='" & 0 & "' "
+            End If
+            MySql += ",PesoLiquido='" + PesoLiquido.Text & "' "
+            MySql += ",vtottrib='" & txtTotIBPT.Text & "'"
+            MySql += ",Finalidade='" + Mid(comboFinalidade.Text, 1, 1) & "' "
+            MySql += ",Modelo='" + Mid(ComboModelo.Text, 1, 2) & "' "
+            MySql += ",FormaDePagamento='" + Mid(ComboFormaPagto.Text, 1, 2) & "' "
+            MySql += ",vIPIDevolvido='" + txtTOTIpiDevolvido.Text & "' "
+            MySql += ",vBCFCPSTRet='" + FormatNumber(TotalvBCUFRet, 2) + "' "
+            MySql += ",vFCPSTRet='" + FormatNumber(TotalvICMSUFRet, 2) + "' "
+            MySql += ",vBCFCPST='" + FormatNumber(TotalvBCFCPST, 2) + "' "
+            MySql += ",vFCPST='" + FormatNumber(TotalvFCPST, 2) + "' "
+            If ComboIntermediário.Text.Trim <> "" Then
+                MySql += ",IntermediadorCNPJ='" + Intermediarios.CNPJ & "' "
+            End If
+            MySql += ",Credenciadora='" + Mid(ComboCredenciadora.Text, 1, 2) & "'"
+            MySql += ",Autorização='" + TextAutorização.Text & "'"
+            MySql += ",IBSCBS_vNFTot = '" & (ws_totalnf + vIBSCBSTotal) & "'"
+            MySql += ",IBSCBS_ISTot_vIS ='" & 0 & "'"
+            MySql += ",IBSCBS_vBCIBSCBS ='" & ValorProdutos.Text & "'"
+            MySql += ",IBS_vIBS ='" & vIBSUFTotal & "'"
+            MySql += ",IBS_vCredPres = '" & 0 & "'"
+            MySql += ",IBS_vCredPresCondSus ='" & 0 & "'"
+            MySql += ",IBSUFTot_vDif = '" & 0 & "'"
+            MySql += ",IBSUFTot_vDevTrib ='" & 0 & "'"
+            MySql += ",IBSUFTot_vIBSUF = '" & vIBSUFTotal & "'"
+            MySql += ",IBSMunTot_vDif = '" & 0 & "'"
+            MySql += ",IBSMunTot_vDevTrib = '" & 0 & "'"
+            MySql += ",IBSMunTot_vIBSMun = '" & vIBSMunTotal & "'"
+            MySql += ",CBSTot_vDif ='" & 0 & "'"
+            MySql += ",CBSTot_vDevTrib = '" & 0 & "'"
+            MySql += ",CBSTot_vCBS ='" & vCBSTotal & "'"
+            MySql += ",CBSTot_vCredPres ='" & 0 & "'"
+            If ComboTipoNfCrédito.Text <> "" Then
+                If Mid(comboFinalidade.Text, 1, 1) = "5" Then
+                    MySql += ",TpNFCredito ='" & Mid(ComboTipoNfCrédito.Text, 1, 2) & "'"
+                    MySql += ",TpNFDebito =' '"
+                Else
+                    MySql += ",TpNFDebito ='" & Mid(ComboTipoNfCrédito.Text, 1, 2) & "'"
+                    MySql += ",TpNFCredito =' '"
+                End If
+            Else
+                MySql += ",TpNFCredito =' '"
+                MySql += ",TpNFDebito =' '"
+            End If
+            MySql += " where  Número ='" + Trim(NúmeroDaNota.Text) + "' and natureza <> 'NFC-e' "
+        End If
+        Try
+            cmd = New OleDb.OleDbCommand(MySql, Conexao)
+            cmd.ExecuteNonQuery()
+        Catch ex As Exception
+            MsgBox("Erro Gravando Dados em Fatura: " & Err.Description)
+        End Try
+        'deletar itens da nota
+        If TipoBcoDados = "SQL" Then
+            MySql = "  delete  from itensnota  where  NúmeroDaNota ='" + Trim(NúmeroDaNota.Text) + "' and tipo ='1' "
+        Else
+            MySql = "  delete * from itensnota  where  NúmeroDaNota ='" + Trim(NúmeroDaNota.Text) + "' and tipo ='1' "
+        End If
+        Try
+            cmd = New OleDb.OleDbCommand(MySql, Conexao)
+            cmd.ExecuteNonQuery()
+        Catch ex As Exception
+            MsgBox("Erro Limpando Itens da Nota: " & Err.Description)
+        End Try
+        'gravar itens 
+        If DataGridView1.Rows.Count <> 0 Then
+            If TipoBcoDados = "SQL" Then
+                For Each oRow In DataGridView1.Rows
+                    MySql = "INSERT INTO itensnota ("
+                    MySql += " NúmeroDaNota,Código,Descrição,Qtde,Un,Unitário,Total,BaseIcms,PercIcms,ValIcms,BaseIpi,PerIpi,ValIpi,sittrib,cfop,"
+                    MySql += "classificação,BaseIcmsSubst,PercIcmsSubst,ValorIcmsSubst,MargemIcmsSubst,ValPis,ValCofins,RateioFrete,seq,PedidoCompra,"
+                    MySql += "ItemCompra,desconto,RateioDespesas,IcmsSubstTrib,Flag,ValIcmsSubst,NumPedido,PercRedIcmsSubst,PercRedBaseIcms,syneza,"
+                    MySql += "CompoeTotal,PCredSN,vCredIcmsSN,Sittribipi,cEnqipi,dificms,CEST,vBCUFDest,vICMSUFDest,pICMSInter,vICMSUFRemet,vFCPUFDest,"
+                    If Fu_le_Meuini("NotaFiscal", "ItensNotaSequenciaAutomatica", 3).Trim.ToUpper = "S" Then
+                        MySql += "lançamento,"
+                    End If
+                    MySql += "imposto,sittributária,infadicional,cstpis,cstCofins,pIPIDevolvido,vIPIDevolvido,vBCFCPSTRet,vFCPSTRet,vBCFCPST,vFCPST,pFCPST,tipo"
+                    MySql += ",IBSCBS_vBC, IBSCBS_CST, IBSCBS_cClassTrib, IBSUF_pIBSUF, IBSUF_vIBSUF, IBSUF_pDif, IBSUF_vDif, IBSUF_vDevTrib, IBSUF_pRedAliq, "
+                    MySql += "IBSUF_pAliqEfet, IBSMun_pIBSMun, IBSMun_vIBSMun, IBSMun_pDif, IBSMun_vDif, IBSMun_vDevTrib, IBSMun_pRedAliq, IBSMun_pAliqEfet,"
+                    MySql += "CBS_pCBS, CBS_vCBS, CBS_pDif, CBS_vDif, CBS_vDevTrib, CBS_pRedAliq, CBS_pAliqEfet, IBSCredPres_cCredPres, IBSCredPres_pCredPres,"
+                    MySql += "IBSCredPres_vCredPres, CBSCredPres_cCredPres, CBSCredPres_pCredPres, CBSCredPres_vCredPres, TribRegular_CSTRe, TribRegular_cClassTribReg,"
+                    MySql += "TribRegular_pAliqEfetRegIBSUF, TribRegular_vTribRegIBSUF, TribRegular_pAliqEfetRegIBSMun, TribRegular_vTribRegIBSMun, "
+                    MySql += "TribRegular_pAliqEfetRegCBS, TribRegular_vTribRegCBS)"
+                    MySql += " VALUES('" + NúmeroDaNota.Text + "','"
+                    MySql += oRow.Cells(1).Value & "','"
+                    MySql += oRow.Cells(2).Value & "','"
+                    MySql += oRow.Cells(4).Value.ToString.Replace(",", ".") & "','"
+                    MySql += oRow.Cells(3).Value & "','"
+                    MySql += oRow.Cells(5).Value.ToString.Replace(".", "").Replace(",", ".") & "','"
+                    MySql += oRow.Cells(6).Value.ToString.Replace(".", "").Replace(",", ".") & "','"
+                    MySql += oRow.Cells(7).Value.ToString.Replace(".", "").Replace(",", ".") & "','"
+                    MySql += oRow.Cells(8).Value.ToString.Replace(",", ".") & "','"
+                    MySql += oRow.Cells(9).Value.ToString.Replace(".", "").Replace(",", ".") & "','"
+                    MySql += oRow.Cells(10).Value.ToString.Replace(".", "").Replace(",", ".") & "','"
+                    MySql += oRow.Cells(11).Value.ToString.Replace(",", ".") & "','"
+                    MySql += oRow.Cells(12).Value.ToString.Replace(".", "").Replace(",", ".") & "','"
+                    MySql += oRow.Cells(13).Value & "','"
+                    MySql += oRow.Cells(14).Value & "','"
+                    MySql += Trim(oRow.Cells(15).Value) & "','"
+                    MySql += oRow.Cells(16).Value.ToString.Replace(".", "").Replace(",", ".") & "','"
+                    MySql += oRow.Cells(17).Value.ToString.Replace(",", ".") & "','"
+                    MySql += oRow.Cells(18).Value.ToString.Replace(".", "").Replace(",", ".") & "','"
+                    MySql += oRow.Cells(19).Value.ToString.Replace(".", "").Replace(",", ".") & "','"
+                    MySql += oRow.Cells(20).Value.ToString.Replace(",", ".") & "','"
+                    MySql += oRow.Cells(21).Value.ToString.Replace(",", ".") & "','"
+                    MySql += oRow.Cells(22).Value.ToString.Replace(",", ".") & "',"
+                    MySql += oRow.Cells("seq").Value & ",'"
+                    MySql += Mid(oRow.Cells(24).Value, 1, 10) & "','"
+                    MySql += oRow.Cells(25).Value & "','"
+                    MySql += oRow.Cells(26).Value.ToString.Replace(",", ".") & "','"
+                    MySql += oRow.Cells(27).Value.ToString.Replace(",", ".") & "','"
+                    MySql += "0','"
+                    MySql += "0','"
+                    MySql += "0','"
+                    MySql += Trim(NumPedido.Text) & "','"
+                    MySql += "0','"
+                    If oRow.Cells("st").Value.ToString.Length = 3 Then
+                        If Mid(oRow.Cells("st").Value.ToString, 2, 2) = "20" Then
+                            If Cliente.Pessoa = "J" And Cliente.Rg_inscr.ToUpper.Trim <> "ISENTO" Then
+                                MySql += CDbl(100 - Trim(Fu_le_Meuini("NotaFiscal", "BaseDeCalculoReduzida", 10))) & "','"
+                            Else
+                                MySql += "0','"
+                            End If
+                        Else
+                            MySql += "0','"
+                        End If
+                    Else
+                        MySql += "0','"
+                    End If
+                    MySql += "0','"
+                    MySql += "S','"
+                    MySql += "0',"
+                    MySql += "'0',"
+                    MySql += "'" & oRow.Cells("CSTIPI").Value & "',"
+                    MySql += "' ',"
+                    MySql += "'" & oRow.Cells("dificms").Value.ToString.Replace(",", ".") & "',"
+                    MySql += "'" & oRow.Cells("CEST").Value & "','"
+                    MySql += oRow.Cells("vBCUFDest").Value.ToString.Replace(",", ".") & "','"
+                    MySql += oRow.Cells("vICMSUFDest").Value.ToString.Replace(",", ".") & "','"
+                    MySql += AliqInterna & "','"
+                    MySql += oRow.Cells("vICMSUFRemet").Value.ToString.Replace(",", ".") & "','"
+                    MySql += oRow.Cells("vFCPUFDest").Value.ToString.Replace(",", ".") & "','"
+                    If Fu_le_Meuini("NotaFiscal", "ItensNotaSequenciaAutomatica", 3).Trim.ToUpper = "S" Then
+                        MySql += oRow.Cells("seq").Value & "','"
+                    End If
+                    MySql += oRow.Cells("ibpt").Value.ToString.Replace(",", ".") & "','"
+                    MySql += oRow.Cells(13).Value & "','"
+                    MySql += oRow.Cells("infadicional").Value & "','"
+                    MySql += Mid(oRow.Cells("cstpis").Value, 1, 2) & "','"
+                    MySql += Mid(oRow.Cells("cstcofins").Value, 1, 2) & "','"
+                    MySql += oRow.Cells("pIPIDevolvido").Value.ToString.Replace(",", ".") & "','"
+                    MySql += oRow.Cells("vIPIDevolvido").Value.ToString.Replace(",", ".") & "','"
+                    MySql += oRow.Cells("vBCFCPSTRet").Value.ToString.Replace(",", ".") & "','"
+                    MySql += oRow.Cells("vFCPSTRet").Value.ToString.Replace(",", ".") & "','"
+                    MySql += oRow.Cells("vBCFCPST").Value.ToString.Replace(",", ".") & "','"
+                    MySql += oRow.Cells("vFCPST").Value.ToString.Replace(",", ".") & "','"
+                    MySql += oRow.Cells("pFCPST").Value.ToString.Replace(",", ".") & "'"
+                    MySql += ",'1' "
+                    MySql += ",'" & oRow.Cells("IBSCBS_vBc").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("IBSCBS_CST").Value.ToString & "'"
+                    MySql += ",'" & oRow.Cells("IBSCBS_cClassTrib").Value.ToString & "'"
+                    MySql += ",'" & oRow.Cells("IBSUF_pIBSUF").Value.ToString.Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("IBSUF_vIBSUF").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("IBSUF_pDif").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("IBSUF_vDif").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("IBSUF_vDevTrib").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("IBSUF_pRedAliq").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("IBSUF_pAliqEfet").Value.ToString.Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("IBSMun_pIBSMun").Value.ToString.Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("IBSMun_vIBSMun").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("IBSMun_pDif").Value.ToString.Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("IBSMun_vDif").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("IBSMun_vDevTrib").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("IBSMun_pRedAliq").Value.ToString.Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("IBSMun_pAliqEfet").Value.ToString.Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("CBS_pCBS").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("CBS_vCBS").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("CBS_pDif").Value.ToString.Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("CBS_vDif").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("CBS_vDevTrib").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("CBS_pRedAliq").Value.ToString.Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("CBS_pAliqEfet").Value.ToString.Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("IBSCredPres_cCredPres").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("IBSCredPres_pCredPres").Value.ToString.Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("IBSCredPres_vCredPres").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("CBSCredPres_cCredPres").Value.ToString.Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("CBSCredPres_pCredPres").Value.ToString.Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("CBSCredPres_vCredPres").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("TribRegular_CSTRe").Value.ToString.Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("TribRegular_cClassTribReg").Value.ToString.Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("TribRegular_pAliqEfetRegIBSUF").Value.ToString.Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("TribRegular_vTribRegIBSUF").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("TribRegular_pAliqEfetRegIBSMun").Value.ToString.Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("TribRegular_vTribRegIBSMun").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("TribRegular_pAliqEfetRegCBS").Value.ToString.Replace(",", ".") & "'"
+                    MySql += ",'" & oRow.Cells("TribRegular_vTribRegCBS").Value.ToString.Replace(".", "").Replace(",", ".") & "')"
+                    Try
+                        cmd = New OleDb.OleDbCommand(MySql, Conexao)
+                        cmd.ExecuteNonQuery()
+                    Catch ex As Exception
+                        MsgBox("Erro Inserindo Itens da Nota: " & Err.Description)
+                    End Try
+                Next
+            Else
+                For Each oRow In DataGridView1.Rows
+                    MySql = "INSERT INTO itensnota ("
+                    MySql += " NúmeroDaNota,Código,Descrição,Qtde,Un,Unitário,Total,BaseIcms,PercIcms,ValIcms,BaseIpi,PerIpi,ValIpi,sittrib,cfop,"
+                    MySql += "classificação,BaseIcmsSubst,PercIcmsSubst,ValorIcmsSubst,MargemIcmsSubst,ValPis,ValCofins,RateioFrete,seq,PedidoCompra,"
+                    MySql += "ItemCompra,desconto,RateioDespesas,IcmsSubstTrib,Flag,ValIcmsSubst,NumPedido,PercRedIcmsSubst,PercRedBaseIcms,syneza,"
+                    MySql += "CompoeTotal,PCredSN,vCredIcmsSN,Sittribipi,cEnqipi,dificms,CEST,vBCUFDest,vICMSUFDest,pICMSInter,vICMSUFRemet,vFCPUFDest,"
+                    If TipoBcoDados <> "SQL" Then
+                        MySql += "lançamento,"
+                    End If
+                    MySql += "imposto,sittributária,infadicional,cstpis,cstcofins,pIPIDevolvido,vIPIDevolvido,vBCFCPSTRet,vFCPSTRet,vBCFCPST,vFCPST,pFCPST,tipo"
+                    MySql += ",IBSCBS_vBC, IBSCBS_CST, IBSCBS_cClassTrib, IBSUF_pIBSUF, IBSUF_vIBSUF, IBSUF_pDif, IBSUF_vDif, IBSUF_vDevTrib, IBSUF_pRedAliq, "
+                    MySql += "IBSUF_pAliqEfet, IBSMun_pIBSMun, IBSMun_vIBSMun, IBSMun_pDif, IBSMun_vDif, IBSMun_vDevTrib, IBSMun_pRedAliq, IBSMun_pAliqEfet,"
+                    MySql += "CBS_pCBS, CBS_vCBS, CBS_pDif, CBS_vDif, CBS_vDevTrib, CBS_pRedAliq, CBS_pAliqEfet, IBSCredPres_cCredPres, IBSCredPres_pCredPres,"
+                    MySql += "IBSCredPres_vCredPres, CBSCredPres_cCredPres, CBSCredPres_pCredPres, CBSCredPres_vCredPres, TribRegular_CSTRe, TribRegular_cClassTribReg,"
+                    MySql += "TribRegular_pAliqEfetRegIBSUF, TribRegular_vTribRegIBSUF, TribRegular_pAliqEfetRegIBSMun, TribRegular_vTribRegIBSMun, "
+                    MySql += "TribRegular_pAliqEfetRegCBS, TribRegular_vTribRegCBS)"
+                    MySql += " VALUES('" + NúmeroDaNota.Text + "','"
+                    MySql += oRow.Cells(1).Value & "','"
+                    MySql += oRow.Cells(2).Value & "','"
+                    MySql += oRow.Cells(4).Value & "','"
+                    MySql += oRow.Cells(3).Value & "','"
+                    MySql += oRow.Cells(5).Value & "','"
+                    MySql += oRow.Cells(6).Value & "','"
+                    MySql += oRow.Cells(7).Value & "','"
+                    MySql += oRow.Cells(8).Value & "','"
+                    MySql += oRow.Cells(9).Value & "','"
+                    MySql += oRow.Cells(10).Value & "','"
+                    MySql += oRow.Cells(11).Value & "','"
+                    MySql += oRow.Cells(12).Value & "','"
+                    MySql += oRow.Cells(13).Value & "','"
+                    MySql += oRow.Cells(14).Value & "','"
+                    MySql += Trim(oRow.Cells(15).Value) & "','"
+                    MySql += oRow.Cells(16).Value & "','"
+                    MySql += oRow.Cells(17).Value & "','"
+                    MySql += oRow.Cells(18).Value & "','"
+                    MySql += oRow.Cells(19).Value & "','"
+                    MySql += oRow.Cells(20).Value & "','"
+                    MySql += oRow.Cells(21).Value & "','"
+                    MySql += oRow.Cells(22).Value & "',"
+                    MySql += oRow.Cells("seq").Value & ",'"
+                    If Not IsDBNull(oRow.Cells(24).Value) Then
+                        MySql += Mid(oRow.Cells(24).Value, 1, 10) & "','"
+                    Else
+                        MySql += " ','"
+                    End If
+                    If Not IsDBNull(oRow.Cells(25).Value) Then
+                        MySql += oRow.Cells(25).Value & "','"
+                    Else
+                        MySql += " ','"
+                    End If
+                    MySql += oRow.Cells(26).Value & "','"
+                    MySql += oRow.Cells(27).Value & "','"
+                    MySql += "0','"
+                    MySql += "0','"
+                    MySql += "0','"
+                    MySql += Trim(NumPedido.Text) & "','"
+                    MySql += "0','"
+                    If oRow.Cells("st").Value.ToString.Length = 3 Then
+                        If Mid(oRow.Cells("st").Value.ToString, 2, 2) = "20" Then
+                            If Cliente.Pessoa = "J" And Cliente.Rg_inscr.ToUpper.Trim <> "ISENTO" Then
+                                MySql += CDbl(100 - Trim(Fu_le_Meuini("NotaFiscal", "BaseDeCalculoReduzida", 10))) & "','"
+                            Else
+                                MySql += "0','"
+                            End If
+                        Else
+                            MySql += "0','"
+                        End If
+                    Else
+                        MySql += "0','"
+                    End If
+                    MySql += "0','"
+                    MySql += "S','"
+                    MySql += "0',"
+                    MySql += "'0',"
+                    MySql += "'" & oRow.Cells("CSTIPI").Value & "',"
+                    MySql += "' ',"
+                    MySql += "'" & oRow.Cells("dificms").Value & "',"
+                    MySql += "'" & oRow.Cells("CEST").Value & "','"
+                    MySql += oRow.Cells("vBCUFDest").Value & "','"
+                    MySql += oRow.Cells("vICMSUFDest").Value & "','"
+                    MySql += AliqInterna & "','"
+                    MySql += oRow.Cells("vICMSUFRemet").Value & "','"
+                    MySql += oRow.Cells("vFCPUFDest").Value & "','"
+                    If TipoBcoDados <> "SQL" Then
+                        MySql += oRow.Cells("seq").Value & "','"
+                    End If
+                    MySql += oRow.Cells("ibpt").Value & "','"
+                    MySql += oRow.Cells(13).Value & "','"
+                    MySql += oRow.Cells("infadicional").Value & "','"
+                    MySql += oRow.Cells("cstpis").Value & "','"
+                    MySql += Mid(oRow.Cells("cstcofins").Value, 1, 2) & "','"
+                    MySql += oRow.Cells("pIPIDevolvido").Value & "','"
+                    MySql += oRow.Cells("vIPIDevolvido").Value & "','"
+                    MySql += oRow.Cells("vBCFCPSTRet").Value & "','"
+                    MySql += oRow.Cells("vFCPSTRet").Value & "','"
+                    MySql += oRow.Cells("vBCFCPST").Value & "','"
+                    MySql += oRow.Cells("vFCPST").Value & "','"
+                    MySql += oRow.Cells("pFCPST").Value & "'"
+                    MySql += ",'1' "
+                    MySql += ",'" & oRow.Cells("IBSCBS_vBc").Value & "'"
+                    MySql += ",'" & oRow.Cells("IBSCBS_CST").Value & "'"
+                    MySql += ",'" & oRow.Cells("IBSCBS_cClassTrib").Value & "'"
+                    MySql += ",'" & oRow.Cells("IBSUF_pIBSUF").Value & "'"
+                    MySql += ",'" & oRow.Cells("IBSUF_vIBSUF").Value & "'"
+                    MySql += ",'" & oRow.Cells("IBSUF_pDif").Value & "'"
+                    MySql += ",'" & oRow.Cells("IBSUF_vDif").Value & "'"
+                    MySql += ",'" & oRow.Cells("IBSUF_vDevTrib").Value & "'"
+                    MySql += ",'" & oRow.Cells("IBSUF_pRedAliq").Value & "'"
+                    MySql += ",'" & oRow.Cells("IBSUF_pAliqEfet").Value & "'"
+                    MySql += ",'" & oRow.Cells("IBSMun_pIBSMun").Value & "'"
+                    MySql += ",'" & oRow.Cells("IBSMun_vIBSMun").Value & "'"
+                    MySql += ",'" & oRow.Cells("IBSMun_pDif").Value & "'"
+                    MySql += ",'" & oRow.Cells("IBSMun_vDif").Value & "'"
+                    MySql += ",'" & oRow.Cells("IBSMun_vDevTrib").Value & "'"
+                    MySql += ",'" & oRow.Cells("IBSMun_pRedAliq").Value & "'"
+                    MySql += ",'" & oRow.Cells("IBSMun_pAliqEfet").Value & "'"
+                    MySql += ",'" & oRow.Cells("CBS_pCBS").Value & "'"
+                    MySql += ",'" & oRow.Cells("CBS_vCBS").Value & "'"
+                    MySql += ",'" & oRow.Cells("CBS_pDif").Value & "'"
+                    MySql += ",'" & oRow.Cells("CBS_vDif").Value & "'"
+                    MySql += ",'" & oRow.Cells("CBS_vDevTrib").Value & "'"
+                    MySql += ",'" & oRow.Cells("CBS_pRedAliq").Value & "'"
+                    MySql += ",'" & oRow.Cells("CBS_pAliqEfet").Value & "'"
+                    MySql += ",'" & oRow.Cells("IBSCredPres_cCredPres").Value & "'"
+                    MySql += ",'" & oRow.Cells("IBSCredPres_pCredPres").Value & "'"
+                    MySql += ",'" & oRow.Cells("IBSCredPres_vCredPres").Value & "'"
+                    MySql += ",'" & oRow.Cells("CBSCredPres_cCredPres").Value & "'"
+                    MySql += ",'" & oRow.Cells("CBSCredPres_pCredPres").Value & "'"
+                    MySql += ",'" & oRow.Cells("CBSCredPres_vCredPres").Value & "'"
+                    MySql += ",'" & oRow.Cells("TribRegular_CSTRe").Value & "'"
+                    MySql += ",'" & oRow.Cells("TribRegular_cClassTribReg").Value & "'"
+                    MySql += ",'" & oRow.Cells("TribRegular_pAliqEfetRegIBSUF").Value & "'"
+                    MySql += ",'" & oRow.Cells("TribRegular_vTribRegIBSUF").Value & "'"
+                    MySql += ",'" & oRow.Cells("TribRegular_pAliqEfetRegIBSMun").Value & "'"
+                    MySql += ",'" & oRow.Cells("TribRegular_vTribRegIBSMun").Value & "'"
+                    MySql += ",'" & oRow.Cells("TribRegular_pAliqEfetRegCBS").Value & "'"
+                    MySql += ",'" & oRow.Cells("TribRegular_vTribRegCBS").Value & "'"
+                    MySql += ")"
+                    Try
+                        cmd = New OleDb.OleDbCommand(MySql, Conexao)
+                        cmd.ExecuteNonQuery()
+                    Catch ex As Exception
+                        MsgBox("Erro Inserindo Itens da Nota: " & Err.Description)
+                    End Try
+                Next
+            End If
+            'deletar recebimentos
+            Try
+                If TipoBcoDados = "SQL" Then
+                    If NotaFiscalEletronica.Fu_le_Meuini("NotaFiscal", "NumOrigemPedido", 3).Trim.ToUpper = "S" Then
+                        MySql = "  delete  from recebimento where numorigem ='" + NumPedido.Text.Trim & "' and idcliente=" & codcli.Text
+                    Else
+                        MySql = "  delete  from recebimento where numorigem ='" + Trim(NúmeroDaNota.Text) & "'"
+                    End If
+                Else
+                    If NotaFiscalEletronica.Fu_le_Meuini("NotaFiscal", "NumOrigemPedido", 3).Trim.ToUpper = "S" Then
+                        MySql = "  delete * from recebimento where numorigem ='" + NumPedido.Text.Trim & "' and idcliente=" & codcli.Text
+                    Else
+                        MySql = "  delete * from recebimento where numorigem ='" + Trim(NúmeroDaNota.Text) & "'"
+                    End If
+                End If
+                cmd = New OleDb.OleDbCommand(MySql, Conexao)
+                cmd.ExecuteNonQuery()
+            Catch ex As Exception
+                MsgBox("Erro Durante Exclusão de Recebimentos na Atualização da Nota. " & Err.Description)
+            End Try
+            Try
+                If TipoBcoDados = "SQL" Then
+                    MySql = "  delete  from Wduplicatas where Duplicata ='" + Trim(NúmeroDaNota.Text) + "S' and cliente='" & codcli.Text & "'"
+                Else
+                    MySql = "  delete * from Wduplicatas where Duplicata ='" + Trim(NúmeroDaNota.Text) + "S' and cliente='" & codcli.Text & "'"
+                End If
+                cmd = New OleDb.OleDbCommand(MySql, Conexao)
+                cmd.ExecuteNonQuery()
+            Catch ex As Exception
+                MsgBox("Erro Durante Exclusão de Entrada/Sinal em Wduplicatas na Atualização da Nota. " & Err.Description)
+            End Try
+            'gravar duplicata
+            If DataGridView2.Rows.Count > 0 Then
+                AtualizarDuplicatas()
+                If ws_erro = 1 Then Exit Sub
+                If Conexao.State = 0 Then
+                    Conexao.Open()
+                End If
+                For X = 0 To ListadeDuplicatas.Count - 1
+                    Try
+                        contador += 1
+                        MySql = " insert into recebimento(NumeroTitulo,idCliente,Tipo,Emissao,Valor,Vencimento,Desconto,"
+                        MySql += "Acrescimo,Obs,banco,Agencia,conta,Vendedor,NumBanco,numOrigem,flag,ccusto,Contábil,bordero,codrepres,comissRepres,comissVend,NotaFiscal,Parcela,pagamento,boleto )"
+                        MySql += " values ('" & ListadeDuplicatas(X).Duplicata & "'," & ListadeDuplicatas(X).cliente & ","
+                        If ComboFormaPagto.SelectedIndex = -1 Then
+                            MySql += "0,'"
+                        Else
+                            MySql += Mid(ComboFormaPagto.Text, 1, 2) & ",'"
+                        End If
+                        MySql += CStr(ListadeDuplicatas(X).Emissao) & "','"
+                        If TipoBcoDados = "SQL" Then
+                            MySql += ListadeDuplicatas(X).Valor.ToString.Replace(",", ".") & "','"
+                        Else
+                            MySql += CStr(ListadeDuplicatas(X).Valor) & "','"
+                        End If
+                        MySql += CStr(ListadeDuplicatas(X).Vencto) & "','0','0',' ',' ',' ',' '," & CStr(ListaPedidos(0).vendedor) & ",' ','"
+                        If NotaFiscalEletronica.Fu_le_Meuini("NotaFiscal", "NumOrigemPedido", 3).Trim.ToUpper = "S" Then
+                            MySql += NumPedido.Text.Trim
+                        Else
+                            MySql += Trim(NúmeroDaNota.Text)
+                        End If
+                        MySql += "','0','" & NotaFiscalEletronica.CCusto & " ','" & ListaPedidos(0).TipoPedido & "',' ','" & CStr(ListaPedidos(0).Representante) & "','"
+                        MySql += CStr(ListaPedidos(0).ComissRepres * ListadeDuplicatas(X).Valor / 100) & "','" & CStr(ListaPedidos(0).comissao * ListadeDuplicatas(X).Valor / 100) & "','" & NúmeroDaNota.Text & "','" & contador & "',"
+                        If InStr(1, UCase(Trim(ComboCondPagto.Text)), "A VISTA", CompareMethod.Text) Then
+                            MySql += "'" + CStr(Today) + "'"
+                        Else
+                            If ComboFormaPagto.SelectedValue <> Nothing Then
+                                If FormaPagto.ReceberPago = True Then
+                                    MySql += "'" + CStr(Today) + "'"
+                                Else
+                                    MySql += "null"
+                                End If
+                            Else
+                                MySql += "null"
+                            End If
+                        End If
+                        MySql += ",'0')"
+                        cmd = New OleDb.OleDbCommand(MySql, Conexao)
+                        cmd.ExecuteNonQuery()
+                    Catch ex As Exception
+                        MsgBox("Erro Durante Inclusão de Recebimentos. " & Err.Description)
+                    End Try
+                Next
+            End If
+            'atualizar sinal
+            If Val(TxtSinal.Text) > 0 Then
+                Try
+                    'gravar como sinal
+                    MySql = " insert into recebimento(NumeroTitulo,idCliente,Tipo,Emissao,Valor,Vencimento,Desconto,"
+                    MySql += "Acrescimo,Obs,banco,Agencia,conta,Vendedor,NumBanco,numOrigem,flag,ccusto,Contábil,bordero,codrepres,comissRepres,comissVend ,pagamento,notafiscal,parcela,boleto)"
+                    MySql += " values ('" & NúmeroDaNota.Text & "S'," & codcli.Text & ","
+                    If Val(Fu_le_Meuini("NotaFiscal", "CodigoSinal", 3)) = 0 Then
+                        MySql += ComboFormaPagto.SelectedValue.ToString & ",'"
+                    Else
+                        MySql += Val(Fu_le_Meuini("NotaFiscal", "CodigoSinal", 3)) & ",'"
+                    End If
+                    MySql += CStr(DataEmissão.Value) & "','"
+                    MySql += TxtSinal.Text & "','" & CStr(DataEmissão.Value) & "','0','0',' ',' ',' ',' '," & CStr(ListaPedidos(0).vendedor) & ",' ','"
+                    MySql += Trim(NúmeroDaNota.Text)
+                    MySql += "','0','" & NotaFiscalEletronica.CCusto & " ','" & ListaPedidos(0).TipoPedido & "',' ','" & CStr(ListaPedidos(0).Representante) & "','"
+                    MySql += CStr(ListaPedidos(0).ComissRepres * TxtSinal.Text / 100) & "','" & CStr(ListaPedidos(0).comissao * TxtSinal.Text / 100) & "','" & CStr(DataEmissão.Value) & "','" & NúmeroDaNota.Text & "','Entrada/Sinal','0')"
+                    cmd = New OleDb.OleDbCommand(MySql, Conexao)
+                    cmd.ExecuteNonQuery()
+                Catch ex As Exception
+                    MsgBox("Erro Durante Inclusão de Recebimento do Sinal. " & Err.Description)
+                End Try
+            End If
+
+            If Conexao.State = ConnectionState.Open Then
+                Conexao.Close()
+            End If
+            If UCase(Trim(Fu_le_Meuini("notafiscal", "RecriarMovto", 3))) = "S" Then
+                If Natureza.AtualizarEstoque Then
+                    If FaturarParcial Then
+                        AtualizarEstoque(0)
+                    Else
+                        AtualizarEstoque(1)
+                    End If
+                End If
+            End If
+            'Exportar o INI
+            ExportaSimplesINI(Trim(NúmeroDaNota.Text))
+            MsgBox("Nota Fiscal Atualizada.", 64, "Garmevio")
+            MeuLog.log(String.Format(CStr(Now) & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Atualizando Nota de Saída. " & Trim(NúmeroDaNota.Text) & " - " & MySql), App_Path() & "LogNFeXML.dat")
+        End If
+    End Sub
+End Class

@@ -1,0 +1,57 @@
+Partial Class NotaFiscal
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label163 As System.Windows.Forms.Label
+    Friend WithEvents TextBox31 As System.Windows.Forms.TextBox
+    Friend WithEvents Label164 As System.Windows.Forms.Label
+    Friend WithEvents TextBox32 As System.Windows.Forms.TextBox
+    Friend WithEvents Label165 As System.Windows.Forms.Label
+    Friend WithEvents TextBox33 As System.Windows.Forms.TextBox
+    Friend WithEvents Label166 As System.Windows.Forms.Label
+    Friend WithEvents ComboEmpresas As System.Windows.Forms.ComboBox
+    Friend WithEvents CheckComprador As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckConsumidorFinal As System.Windows.Forms.CheckBox
+    Friend WithEvents Label168 As System.Windows.Forms.Label
+    Friend WithEvents ComboFormaPagto As System.Windows.Forms.ComboBox
+    Friend WithEvents DataGridView2 As System.Windows.Forms.DataGridView
+    Friend WithEvents AbrirPedido As System.Windows.Forms.Button
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Label169 As System.Windows.Forms.Label
+    Friend WithEvents comboFinalidade As System.Windows.Forms.ComboBox
+    Friend WithEvents NotaReferência As System.Windows.Forms.TabPage
+    Friend WithEvents Label184 As System.Windows.Forms.Label
+    Friend WithEvents TxtCNPJRef As System.Windows.Forms.TextBox
+    Friend WithEvents Label183 As System.Windows.Forms.Label
+    Friend WithEvents TxtEstadoRef As System.Windows.Forms.TextBox
+    Friend WithEvents Label182 As System.Windows.Forms.Label
+    Friend WithEvents Label181 As System.Windows.Forms.Label
+    Friend WithEvents TxtChaveRef As System.Windows.Forms.TextBox
+    Friend WithEvents Label93 As System.Windows.Forms.Label
+    Friend WithEvents TxtNúmeroRef As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents cboTipoNotaRef As System.Windows.Forms.ComboBox
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents DataGridViewNFeRef As System.Windows.Forms.DataGridView
+    Friend WithEvents ComboModeloECF As System.Windows.Forms.ComboBox
+    Friend WithEvents Label186 As System.Windows.Forms.Label
+    Friend WithEvents Label185 As System.Windows.Forms.Label
+    Friend WithEvents txtNúmeroCOO As System.Windows.Forms.TextBox
+    Friend WithEvents Label178 As System.Windows.Forms.Label
+    Friend WithEvents TxtNúmeroECF As System.Windows.Forms.TextBox
+    Friend WithEvents Button5 As System.Windows.Forms.Button
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents Label188 As System.Windows.Forms.Label
+    Friend WithEvents TxtSaldo As System.Windows.Forms.TextBox
+    Friend WithEvents Label187 As System.Windows.Forms.Label
+    Friend WithEvents TxtSinal As System.Windows.Forms.TextBox
+    Friend WithEvents Dados As System.Windows.Forms.TabPage
+    Friend WithEvents Label180 As System.Windows.Forms.Label
+    Friend WithEvents ItemVrTribTotal As System.Windows.Forms.TextBox
+    Friend WithEvents Label179 As System.Windows.Forms.Label
+    Friend WithEvents ItemVrComlTotal As System.Windows.Forms.TextBox
+    Friend WithEvents BtnAtualizar As System.Windows.Forms.Button
+    Friend WithEvents txtseq As System.Windows.Forms.TextBox
+    Friend WithEvents Label95 As System.Windows.Forms.Label
+    Friend WithEvents ItemPedidoCompraSeq As System.Windows.Forms.TextBox
+End Class

@@ -1,0 +1,18 @@
+Namespace Model
+''' <summary>
+''' Kit component record; Qtde is Decimal, so fractional quantities fit.
+''' </summary>
+Public Class Kit
+    Public Codpro As String
+
+    Public Item As String
+
+    Public Qtde As Decimal
+
+    Public Valor As Decimal
+
+    Public Referência As String
+
+
+End Class
+End Namespace

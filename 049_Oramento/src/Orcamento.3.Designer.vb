@@ -1,0 +1,4 @@
+Partial Class Orcamento
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,50 @@
+Partial Class FrmTributos
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents TxtDARFCNPJ As System.Windows.Forms.TextBox
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents GroupGPS As System.Windows.Forms.GroupBox
+    Friend WithEvents comboGPSCodPagto As System.Windows.Forms.ComboBox
+    Friend WithEvents txtGPSNome As System.Windows.Forms.TextBox
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents txtGPSValorTotal As System.Windows.Forms.TextBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents txtGPSMultaJuros As System.Windows.Forms.TextBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents txtGPSValorOutros As System.Windows.Forms.TextBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents txtGPSValorPrincipal As System.Windows.Forms.TextBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents txtGPSVencimento As System.Windows.Forms.DateTimePicker
+    Friend WithEvents txtGPSCompetencia As System.Windows.Forms.TextBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents txtGPSIdentificador As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents txtFGTSSimples As System.Windows.Forms.TextBox
+    Friend WithEvents Label47 As System.Windows.Forms.Label
+    Friend WithEvents txtFGTSQtdeFunc As System.Windows.Forms.TextBox
+    Friend WithEvents Label46 As System.Windows.Forms.Label
+    Friend WithEvents txtFGTSAliqFGTS As System.Windows.Forms.TextBox
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents txtFGTSCompetência As System.Windows.Forms.TextBox
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents txtGNRECodBarras As System.Windows.Forms.GroupBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents TxtDPVATPagamento As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents ComboDPVATPagamentos As System.Windows.Forms.ComboBox
+    Friend WithEvents TxtDPVATUF As System.Windows.Forms.ComboBox
+    Friend WithEvents TxtDPVATCodMun As System.Windows.Forms.TextBox
+    Friend WithEvents TxtDPVATPlaca As System.Windows.Forms.TextBox
+    Friend WithEvents Label48 As System.Windows.Forms.Label
+    Friend WithEvents TxtDPVATExercicio As System.Windows.Forms.TextBox
+    Friend WithEvents Label49 As System.Windows.Forms.Label
+    Friend WithEvents TxtDPVATNome As System.Windows.Forms.TextBox
+    Friend WithEvents Label50 As System.Windows.Forms.Label
+    Friend WithEvents txtDPVATValorPago As System.Windows.Forms.TextBox
+    Friend WithEvents Label51 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,4 @@
+Partial Class ImprimirDocumento
+    Inherits System.Windows.Forms.Form
+
+End Class

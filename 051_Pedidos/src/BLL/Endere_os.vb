@@ -1,0 +1,24 @@
+Namespace BLL
+Public Class Endereços
+
+
+    Private DAOEndereços As DAO.Endereços
+
+    Sub New()
+
+        DAOEndereços = New DAO.Endereços
+
+    End Sub
+
+    ''' <summary>
+    ''' Client code first, then address code; this is the order the DAO call receives them.
+    ''' </summary>
+    Public Function ConsultarEndereçoPorCódigo(ByVal CódigoDoCliente As String, ByVal código As String)
+
+        Return DAOEndereços.consultarEndereçoPorCódigo(CódigoDoCliente, código)
+
+
+    End Function
+
+End Class
+End Namespace

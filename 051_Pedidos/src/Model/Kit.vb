@@ -1,0 +1,12 @@
+Namespace Model
+''' <summary>
+''' Qtde and Valor are Decimal, so they carry no binary floating-point rounding.
+''' </summary>
+Public Class Kit
+    Public Codpro As String
+    Public Item As String
+    Public Qtde As Decimal
+    Public Valor As Decimal
+    Public Referência As String
+End Class
+End Namespace

@@ -1,0 +1,49 @@
+Namespace Model
+''' <summary>
+''' Repeats the first fields of Pedidos, in the same order, but without referência. Numeric types
+''' match Pedidos, so values copy across field by field; a type change on one side must be made on
+''' the other.
+''' </summary>
+Public Class WPedidos
+    Public número As Integer
+    Public lançamento As Integer
+    Public produto As String
+    Public cliente As Integer
+    Public vendedor As Integer
+    Public qte As Decimal
+    Public valor As Decimal
+    Public desconto As Decimal
+    Public acrescimo As Decimal
+    Public custo As Decimal
+    Public data As Date
+    Public Pagto As Integer
+    Public Operação As Integer
+    Public status As String
+    Public hora As Date
+    Public nome As String
+    Public Transporte As Integer
+    Public Condição As Integer
+    Public obs As String
+    Public SeuPedido As String
+    Public flag As String
+    Public cupom As Boolean
+    Public PerIcms As Decimal
+    Public ValIcms As Decimal
+    Public PerIpi As Decimal
+    Public ValIpi As Decimal
+    Public DatadeEntrega As Date
+    Public comissao As Decimal
+    Public tabela As String
+    Public ComissRepres As Decimal
+    Public TipoPedido As String
+    Public StatusPedido As String
+    Public NumNota As String
+    Public Representante As Integer
+    Public Volume As String
+    Public Descrição As String
+    Public Descrição2 As String
+    Public Faturar As Decimal
+    Public Faturado As Decimal
+    Public Pendente As Decimal
+End Class
+End Namespace

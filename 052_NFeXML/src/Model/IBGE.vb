@@ -1,0 +1,12 @@
+Namespace Model
+''' <summary>
+''' Every field is text, so codes keep their leading zeros and compare as strings.
+''' </summary>
+Public Class IBGE
+    Public UF As String
+    Public Estado As String
+    Public NomeUF As String
+    Public Munic As String
+    Public NomeMunic As String
+End Class
+End Namespace

@@ -1,0 +1,16 @@
+Namespace Model
+Public Class OcorrenciasNfe
+
+    Public NúmeroDaNota As String
+    Public Contador As Integer
+    Public TipoEvento As String
+    Public NúmeroEvento As String
+    Public SeqEvento As String
+    ''' <summary>
+    ''' The date is text, so sorting events by it orders by characters, not by time.
+    ''' </summary>
+    Public DataOcorrencia As String
+    Public Ocorrencia As String
+
+End Class
+End Namespace

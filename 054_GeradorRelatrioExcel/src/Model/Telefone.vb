@@ -1,0 +1,18 @@
+Namespace Model
+
+
+''' <summary>
+''' Contact record. CodCli uses the Integer type of Clientes.CodigoCliente.
+''' </summary>
+Public Class Telefone
+    ' CONTATO
+    Public CodCli As Integer
+    Public Codigo As Integer
+    Public Descricao As String
+    Public c As String
+    Public Contato As String
+    Public Ramal As String
+
+End Class
+
+End Namespace

@@ -1,0 +1,4 @@
+Partial Class AlteracaoProdutos
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,52 @@
+Public Partial Class CatalogoProdutos
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents Ajustes As System.Windows.Forms.TabPage
+    Friend WithEvents Compras As System.Windows.Forms.TabPage
+    Friend WithEvents Reserva As System.Windows.Forms.TabPage
+    Friend WithEvents Impostos As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label58 As System.Windows.Forms.Label
+    Friend WithEvents Label59 As System.Windows.Forms.Label
+    Friend WithEvents txtCadastro As System.Windows.Forms.TextBox
+    Friend WithEvents txtSaldoAtual As System.Windows.Forms.TextBox
+    Friend WithEvents txtEntradas As System.Windows.Forms.TextBox
+    Friend WithEvents txtSaidas As System.Windows.Forms.TextBox
+    Friend WithEvents txtBaixarEstoque As System.Windows.Forms.TextBox
+    Friend WithEvents txtUltimaVenda As System.Windows.Forms.TextBox
+    Friend WithEvents txtMinimo As System.Windows.Forms.TextBox
+    Friend WithEvents txtReserva As System.Windows.Forms.TextBox
+    Friend WithEvents txtSaldoAnterior As System.Windows.Forms.TextBox
+    Friend WithEvents txtLinha As System.Windows.Forms.ComboBox
+    Friend WithEvents txtUnidade As System.Windows.Forms.ComboBox
+    Friend WithEvents txtPeso As System.Windows.Forms.TextBox
+    Friend WithEvents txtComissao As System.Windows.Forms.TextBox
+    Friend WithEvents txtLocalizacao As System.Windows.Forms.ComboBox
+    Friend WithEvents txtTipo As System.Windows.Forms.ComboBox
+    Friend WithEvents txtSetor As System.Windows.Forms.ComboBox
+    Friend WithEvents txtMarca As System.Windows.Forms.ComboBox
+    Friend WithEvents txtMoeda As System.Windows.Forms.ComboBox
+    Friend WithEvents txtClassFiscal As System.Windows.Forms.ComboBox
+    Friend WithEvents txtNCM As System.Windows.Forms.TextBox
+    Friend WithEvents CheckNãoComissionar As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckAtivo As System.Windows.Forms.CheckBox
+    Friend WithEvents txtPacote As System.Windows.Forms.TextBox
+    Friend WithEvents txtFigura As System.Windows.Forms.TextBox
+    Friend WithEvents txtObservacoes As System.Windows.Forms.TextBox
+    Friend WithEvents btAtualizacoes As System.Windows.Forms.Button
+    Friend WithEvents btGraficos As System.Windows.Forms.Button
+    Friend WithEvents LocalizarFigura As System.Windows.Forms.Button
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtMargemTabela As System.Windows.Forms.TextBox
+    Friend WithEvents txtMargemAVista As System.Windows.Forms.TextBox
+    Friend WithEvents txtAtacado As System.Windows.Forms.TextBox
+    Friend WithEvents txtPromocao As System.Windows.Forms.TextBox
+    Friend WithEvents txtTabela As System.Windows.Forms.TextBox
+    Friend WithEvents txtAVista As System.Windows.Forms.TextBox
+    Friend WithEvents txtCustoMedio As System.Windows.Forms.TextBox
+End Class

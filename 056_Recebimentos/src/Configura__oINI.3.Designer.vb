@@ -1,0 +1,4 @@
+Partial Class ConfiguraçãoINI
+    Inherits System.Windows.Forms.Form
+
+End Class

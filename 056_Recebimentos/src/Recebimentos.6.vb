@@ -1,0 +1,228 @@
+Imports System.Data.OleDb
+
+Partial Public Class Recebimentos
+    Inherits System.Windows.Forms.Form
+
+    Private Sub Salvar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Salvar.Click
+        If Fu_le_Meuini("Recebimentos", "BloquearAlteracao", 3).Trim.ToUpper = "S" Then
+            FrmSenhaMaster.ShowDialog()
+            If Not SenhaDesconto Then
+                MsgBox("Opção Não Permitida.")
+                FrmSenhaMaster.Close()
+                Return
+            End If
+        End If
+
+        VerificarCampos()
+        If ws_erro = 1 Then
+            Exit Sub
+        End If
+        Conexao = New OleDbConnection(ConnectionString)
+        If Conexao.State = 0 Then
+            Conexao.Open()
+        End If
+
+        MySql = "select Documento from Documentos where Descrição = ?"
+
+        cmd = New OleDbCommand(MySql, Conexao)
+        cmd.Parameters.AddWithValue("@Descricao", cbTipoDoc.Text)
+        MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+
+        If MyDR.Read Then
+            TipoDoc = MyDR.Item("Documento")
+        Else
+            TipoDoc = ""
+        End If
+
+        GravaVendedor()
+        GravaRepresentante()
+        GravaCCusto()
+        If Conexao.State = 0 Then
+            Conexao.Open()
+        End If
+        MySql = "select * from Recebimento where NumeroTitulo = ?"
+        cmd = New OleDbCommand(MySql, Conexao)
+        cmd.Parameters.AddWithValue("@NumeroTitulo", Trim(txtNumDoc.Text))
+        MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+        If MyDR.Read = True Then
+            If Novo Then
+                txtCodigo.Enabled = False
+                txtNumDoc.Enabled = False
+                If MsgBox("Atenção! Este número de documento já existe para o cliente: " & MyDR.Item("idcliente") & ", Confirma atualização? ", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = vbNo Then
+                    Exit Sub
+                End If
+            End If
+        End If
+
+        If Conexao.State = 0 Then
+            Conexao.Open()
+        End If
+        MySql = "select * from Recebimento where NumeroTitulo = ? and IdCliente = " & Trim(txtCodigo.Text) & " "
+        cmd = New OleDbCommand(MySql, Conexao)
+        cmd.Parameters.AddWithValue("@NumeroTitulo", Trim(txtNumDoc.Text))
+        MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+        If MyDR.Read = True Then
+            If Fu_le_Meuini("Recebimentos", "PermiteAlterar", 3).Trim.ToUpper = "N" Then
+                MsgBox("Operação não permitida", MsgBoxStyle.Critical)
+                Exit Sub
+            End If
+            If TipoBcoDados = "SQL" Then
+                If CheckPagamento.Checked And CheckValidadeDesconto.Checked Then
+                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = '" & ConverteDataSQL(DateEmissão.Value) & "', Valor = '" & Replace(Trim(txtValor.Text), ",", ".") & "', " & _
+                           "Vencimento = '" & ConverteDataSQL(DateVencimento.Value) & "', Pagamento = '" & ConverteDataSQL(DatePagamento.Value) & "', Desconto= '" & Trim(txtDesconto.Text) & "', " & _
+                           "ValidadeDesconto = '" & ConverteDataSQL(DateValidadeDesc.Value) & "', Acrescimo = '" & Replace(Trim(txtAcrescimo.Text), ",", ".") & "', OBS = '" & Trim(txtOBS.Text) & "', Numbanco = '" & txtNumBanco.Text & "', Banco = '" & TrimBanco & "', " & _
+                           "Agencia = '" & TrimAgencia & "', Contabil = '" & TrimConta & "', Conta = '" & TrimConta & "', CCusto = '" & CarregaCCusto & "', Vendedor = " & Trim(CarregaVendedor) & ", " & _
+                           "CodRepres = " & Trim(CarregaRepresentante) & ", ComissVend = '" & Trim(txtVendedorComiss.Text) & "', ComissRepres = '" & Trim(txtRepresComiss.Text) & "',NotaFiscal='" & Trim(txtnotafiscal.Text) & "',Parcela='" & Trim(txtparcela.Text) & "',bordero='" & TxtBordero.Text & "' where IdCliente = " & Trim(txtCodigo.Text) & " and NumeroTitulo = '" & (Trim(txtNumDoc.Text)) & "'"
+                ElseIf CheckValidadeDesconto.Checked And Not CheckPagamento.Checked Then
+                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = '" & ConverteDataSQL(DateEmissão.Value) & "', Valor = '" & Replace(txtValor.Text, ",", ".") & "', "
+                    Sql = Sql + " Vencimento = '" & ConverteDataSQL(DateVencimento.Value) & "', Desconto= '" & Replace(Trim(txtDesconto.Text), ",", ".") & "', ValidadeDesconto = '" & ConverteDataSQL(DateValidadeDesc.Value) & "', "
+                    Sql = Sql + " Acrescimo = '" & Replace(Trim(txtAcrescimo.Text), ",", ".") & "', OBS = '" & Trim(txtOBS.Text) & "', Numbanco = '" & txtNumBanco.Text & "', Banco = '" & TrimBanco & "', "
+                    Sql = Sql + " Agencia = '" & TrimAgencia & "', Contabil = '" & TrimConta & "', Conta = '" & TrimConta & "', CCusto = '" & CarregaCCusto & "', Vendedor = " & Val(CarregaVendedor) & ", "
+                    Sql = Sql + " CodRepres = " & Val(CarregaRepresentante) & ", ComissVend = '" & Trim(txtVendedorComiss.Text) & "', ComissRepres = '" & Trim(txtRepresComiss.Text) & "', "
+                    Sql = Sql + " NotaFiscal='" & Trim(txtnotafiscal.Text) & "',Parcela='" & Trim(txtparcela.Text) & "',bordero='" & TxtBordero.Text & " ' "
+                    Sql = Sql + " where IdCliente = " & Trim(txtCodigo.Text) & " And NumeroTitulo = '" & Trim(txtNumDoc.Text) & "'"
+                ElseIf CheckPagamento.Checked And Not CheckValidadeDesconto.Checked Then
+                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = '" & ConverteDataSQL(DateEmissão.Value) & "', Valor = '" & Replace(Trim(txtValor.Text), ",", ".") & "', "
+                    Sql = Sql + "Vencimento = '" & ConverteDataSQL(DateVencimento.Value) & "', Pagamento = '" & ConverteDataSQL(DatePagamento.Value) & "', "
+                    Sql = Sql + "Desconto= '" & Trim(txtDesconto.Text) & "', Acrescimo = '" & Trim(txtAcrescimo.Text) & "', OBS = '" & Trim(txtOBS.Text) & "',"
+                    Sql = Sql + " numbanco = '" & txtNumBanco.Text & "', Banco = '" & TrimBanco & "', Agencia = '" & TrimAgencia & "', Contabil = '" & TrimConta & "', "
+                    Sql = Sql + "Conta = '" & TrimConta & "', CCusto = '" & CarregaCCusto & "', Vendedor = " & Val(CarregaVendedor) & ", CodRepres = " & Val(CarregaRepresentante) & ","
+                    Sql = Sql + " ComissVend = '" & Trim(txtVendedorComiss.Text) & "', ComissRepres = '" & Trim(txtRepresComiss.Text) & "',NotaFiscal='" & Trim(txtnotafiscal.Text) & "',"
+                    Sql = Sql + "Parcela='" & Trim(txtparcela.Text) & "',bordero='" & TxtBordero.Text & " ',codbarras='" & txtCodBarras.Text.Trim & "' "
+                    Sql = Sql + " where IdCliente = " & Trim(txtCodigo.Text) & " And NumeroTitulo = '" & Trim(txtNumDoc.Text) & "'"
+                ElseIf Not CheckValidadeDesconto.Checked And Not CheckPagamento.Checked Then
+                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = '" & ConverteDataSQL(DateEmissão.Value) & "',"
+                    Sql = Sql + "Valor = '" & Replace(Trim(txtValor.Text), ",", ".") & "', Vencimento = '" & Format(DateVencimento.Value, "dd-MM-yyyy") & "',"
+                    Sql = Sql + "Desconto = '" & Trim(txtDesconto.Text) & "', Acrescimo = '" & Trim(txtAcrescimo.Text) & "', OBS = '" & Trim(txtOBS.Text) & "',"
+                    Sql = Sql + "numbanco = '" & txtNumBanco.Text & "', Banco = '" & TrimBanco & "', Agencia = '" & TrimAgencia & "', Contabil = '" & TrimConta & "',"
+                    Sql = Sql + "Conta = '" & TrimConta & "', CCusto = '" & CarregaCCusto & "', Vendedor = " & Val(CarregaVendedor) & ", "
+                    Sql = Sql + "CodRepres = " & Val(CarregaRepresentante) & ", ComissVend = '" & Trim(txtVendedorComiss.Text) & "', "
+                    Sql = Sql + " ComissRepres = '" & Trim(txtRepresComiss.Text) & "',NotaFiscal='" & Trim(txtnotafiscal.Text) & "',"
+                    Sql = Sql + " Parcela='" & Trim(txtparcela.Text) & "', Pagamento = null,bordero='" & TxtBordero.Text & " ',codbarras='" & txtCodBarras.Text.Trim & "' "
+                    Sql = Sql + " where IdCliente = " & Trim(txtCodigo.Text) & " And NumeroTitulo = '" & txtNumDoc.Text & "'"
+                End If
+            Else
+                If CheckPagamento.Checked And CheckValidadeDesconto.Checked Then
+                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = #" & Format(DateEmissão.Value, "MM-dd-yyyy") & "#, Valor = '" & Trim(txtValor.Text) & "',"
+                    Sql = Sql + "  Vencimento = #" & Format(DateVencimento.Value, "MM-dd-yyyy") & "#, Pagamento = #" & Format(DatePagamento.Value, "MM-dd-yyyy") & "#,"
+                    Sql = Sql + "  Desconto= '" & Trim(txtDesconto.Text) & "', ValidadeDesconto = #" & Format(DateValidadeDesc.Value, "MM-dd-yyyy") & "#,"
+                    Sql = Sql + "  Acrescimo = '" & Trim(txtAcrescimo.Text) & "', OBS = '" & Trim(txtOBS.Text) & "', Numbanco = '" & txtNumBanco.Text & "',"
+                    Sql = Sql + "  Banco = '" & TrimBanco & "', Agencia = '" & TrimAgencia & "', Contabil = '" & TrimConta & "', Conta = '" & TrimConta & "', "
+                    Sql = Sql + "  CCusto = '" & CarregaCCusto & "', Vendedor = " & Val(CarregaVendedor) & ", CodRepres = " & Val(CarregaRepresentante) & ","
+                    Sql = Sql + "  ComissVend = '" & Trim(txtVendedorComiss.Text) & "', ComissRepres = '" & Trim(txtRepresComiss.Text) & "',NotaFiscal='" & Trim(txtnotafiscal.Text) & "',"
+                    Sql = Sql + " Parcela='" & Trim(txtparcela.Text) & "',bordero='" & TxtBordero.Text & "',codbarras='" & txtCodBarras.Text.Trim & "'   where IdCliente = " & Trim(txtCodigo.Text) & " "
+                    Sql = Sql + " and NumeroTitulo = '" & Trim(txtNumDoc.Text) & "'"
+                ElseIf CheckValidadeDesconto.Checked And Not CheckPagamento.Checked Then
+                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = #" & Format(DateEmissão.Value, "MM-dd-yyyy") & "#, Valor = '" & Trim(txtValor.Text) & "',"
+                    Sql = Sql + " Vencimento = #" & Format(DateVencimento.Value, "MM-dd-yyyy") & "#, Desconto= '" & Trim(txtDesconto.Text) & "', ValidadeDesconto = #" & Format(DateValidadeDesc.Value, "MM-dd-yyyy") & "#,"
+                    Sql = Sql + " Acrescimo = '" & Trim(txtAcrescimo.Text) & "', OBS = '" & Trim(txtOBS.Text) & "', Numbanco = '" & txtNumBanco.Text & "', Banco = '" & TrimBanco & "', "
+                    Sql = Sql + " Agencia = '" & TrimAgencia & "', Contabil = '" & TrimConta & "', Conta = '" & TrimConta & "', CCusto = '" & CarregaCCusto & "', "
+                    Sql = Sql + " Vendedor = " & Val(CarregaVendedor) & ", CodRepres = " & Val(CarregaRepresentante) & ", ComissVend = '" & Trim(txtVendedorComiss.Text) & "', "
+                    Sql = Sql + " ComissRepres = '" & Trim(txtRepresComiss.Text) & "',NotaFiscal='" & Trim(txtnotafiscal.Text) & "',Parcela='" & Trim(txtparcela.Text) & "',"
+                    Sql = Sql + " bordero='" & TxtBordero.Text & "',codbarras='" & txtCodBarras.Text.Trim & "'  where IdCliente = " & Trim(txtCodigo.Text) & " and NumeroTitulo = '" & Trim(txtNumDoc.Text) & "'"
+                ElseIf CheckPagamento.Checked And Not CheckValidadeDesconto.Checked Then
+                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = #" & Format(DateEmissão.Value, "MM-dd-yyyy") & "#, Valor = '" & Trim(txtValor.Text) & "',"
+                    Sql = Sql + " Vencimento = #" & Format(DateVencimento.Value, "MM-dd-yyyy") & "#, Pagamento = #" & Format(DatePagamento.Value, "MM-dd-yyyy") & "#, "
+                    Sql = Sql + " Desconto= '" & Trim(txtDesconto.Text) & "', Acrescimo = '" & Trim(txtAcrescimo.Text) & "', OBS = '" & Trim(txtOBS.Text) & "',"
+                    Sql = Sql + " numbanco = '" & txtNumBanco.Text & "', Banco = '" & TrimBanco & "', Agencia = '" & TrimAgencia & "', "
+                    Sql = Sql + " Conta = '" & TrimConta & "', CCusto = '" & CarregaCCusto & "', Vendedor = " & Val(CarregaVendedor) & ", CodRepres = " & Val(CarregaRepresentante) & ","
+                    Sql = Sql + " ComissVend = '" & Trim(txtVendedorComiss.Text) & "', ComissRepres = '" & Trim(txtRepresComiss.Text) & "',NotaFiscal='" & Trim(txtnotafiscal.Text) & "',"
+                    Sql = Sql + " Parcela='" & Trim(txtparcela.Text) & "',bordero='" & TxtBordero.Text & " ',contabil='" & TrimConta & "',codbarras='" & txtCodBarras.Text.Trim & "' "
+                    Sql = Sql + " where IdCliente = " & Trim(txtCodigo.Text) & " And NumeroTitulo = '" & Trim(txtNumDoc.Text) & "'"
+                ElseIf Not CheckValidadeDesconto.Checked And Not CheckPagamento.Checked Then
+                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = #" & Format(DateEmissão.Value, "MM-dd-yyyy") & "#, Valor = '" & Trim(txtValor.Text) & "',"
+                    Sql = Sql + "  Vencimento = #" & Format(DateVencimento.Value, "MM-dd-yyyy") & "#, Desconto = '" & Trim(txtDesconto.Text) & "',"
+                    Sql = Sql + "  Acrescimo = '" & Trim(txtAcrescimo.Text) & "', OBS = '" & Trim(txtOBS.Text) & "', numbanco = '" & txtNumBanco.Text & "', "
+                    Sql = Sql + " Banco = '" & TrimBanco & "', Agencia = '" & TrimAgencia & "', Contabil = '" & TrimConta & "', Conta = '" & TrimConta & "', "
+                    Sql = Sql + " CCusto = '" & CarregaCCusto & "', Vendedor = " & Val(CarregaVendedor) & ", CodRepres = " & Val(CarregaRepresentante) & ", "
+                    Sql = Sql + " ComissVend = '" & Trim(txtVendedorComiss.Text) & "', ComissRepres = '" & Trim(txtRepresComiss.Text) & "',NotaFiscal='" & Trim(txtnotafiscal.Text) & "',"
+                    Sql = Sql + " Parcela='" & Trim(txtparcela.Text) & "', Pagamento = null,bordero='" & TxtBordero.Text & " ',codbarras='" & txtCodBarras.Text.Trim & "' "
+                    Sql = Sql + " where IdCliente = " & Trim(txtCodigo.Text) & " "
+                    Sql = Sql + " And NumeroTitulo = '" & txtNumDoc.Text & "'"
+                End If
+            End If
+            Try
+                cmd = New OleDbCommand(Sql, Conexao)
+                cmd.ExecuteNonQuery()
+                MeuLog.log(String.Format(Now & " - Recebimentos - " & Trim("NomeDoUsurio") & Space(20 - Len(Trim("NomeDoUsurio"))) & " - Alterando Recebimento. " & txtNumDoc.Text & " - " & Val(txtCodigo.Text) & " - " & Sql), App_Path() & "LOGWALLEG.dat")
+                MsgBox("Registro Atualizado Com Sucesso.", MsgBoxStyle.Information, "Garmevio")
+                txtNumDoc.Enabled = False
+            Catch ex As Exception
+                MsgBox("Erro ao Atualizar Dados na Tabela Recebimento: " & Err.Description, MsgBoxStyle.Critical, "Garmevio")
+            Finally
+                Conexao.Close()
+            End Try
+        Else
+            If CheckAutoDocumento.Checked Then
+                txtNumDoc.Text = Mid(txtNumDoc.Text, 1, 9) & "-" & EliminaPontoseBarras(Today) & GetRandom(0, 99)
+            End If
+
+            If TipoBcoDados = "SQL" Then
+                Sql = "INSERT INTO Recebimento(NumeroTitulo, IdCliente, Tipo, Emissao, Valor, Vencimento, "
+                If CheckPagamento.Checked Then
+                    Sql = Sql & "Pagamento,"
+                End If
+                Sql = Sql & " Desconto, "
+                If CheckValidadeDesconto.Checked Then
+                    Sql = Sql & "ValidadeDesconto,"
+                End If
+                Sql = Sql + "Acrescimo, OBS, NumOrigem, Banco, Agencia, Conta, Contabil, CCusto, Vendedor , CodRepres, ComissVend, ComissRepres,NotaFiscal,Parcela,boleto,codbarras)"
+                Sql = Sql + " values ('" & Trim(txtNumDoc.Text) & "'," & Trim(txtCodigo.Text) & "," & Val(TipoDoc) & ", "
+                Sql = Sql + " '" & ConverteDataSQL(DateEmissão.Value) & "','" & txtValor.Text.Replace(",", ".") & "','" & ConverteDataSQL(DateVencimento.Value) & "',"
+                If CheckPagamento.Checked Then
+                    Sql = Sql & "'" & ConverteDataSQL(DatePagamento.Value) & "', "
+                End If
+                Sql = Sql & "'" & Trim(txtDesconto.Text) & "',"
+                If CheckValidadeDesconto.Checked Then
+                    Sql = Sql & "'" & ConverteDataSQL(DateValidadeDesc.Value) & "',"
+                End If
+                Sql = Sql & "'" & Val(txtAcrescimo.Text) & "','" & Trim(txtOBS.Text) & "', "
+                Sql = Sql + " '" & TrimNumOrigem & " ','" & TrimBanco & "','" & TrimAgencia & "','" & TrimConta & "','" & TrimConta & "', "
+                Sql = Sql & " '" & CarregaCCusto & "'," & Val(CarregaVendedor) & "," & Val(CarregaRepresentante) & ",'" & txtVendedorComiss.Text & "','"
+                Sql = Sql & txtRepresComiss.Text & "','" & Trim(txtnotafiscal.Text) & "','" & Trim(txtparcela.Text) & "','0','" & txtCodBarras.Text.Trim & "')"
+            Else
+                Sql = "INSERT INTO Recebimento(NumeroTitulo, IdCliente, Tipo, Emissao, Valor, Vencimento, "
+                If CheckPagamento.Checked Then
+                    Sql = Sql & "Pagamento,"
+                End If
+                Sql = Sql & " Desconto, "
+                If CheckValidadeDesconto.Checked Then
+                    Sql = Sql & "ValidadeDesconto,"
+                End If
+                Sql = Sql + "Acrescimo, OBS, NumOrigem, Banco, Agencia, Conta, Contabil, CCusto, Vendedor , CodRepres, ComissVend, ComissRepres,NotaFiscal,Parcela,boleto,codbarras)"
+                Sql = Sql + " values ('" & Trim(txtNumDoc.Text) & "'," & Trim(txtCodigo.Text) & "," & Val(TipoDoc) & ", "
+                Sql = Sql + " #" & Format(DateEmissão.Value, "MM-dd-yyyy") & "#,'" & Trim(txtValor.Text) & "',#" & Format(DateVencimento.Value, "MM-dd-yyyy") & "#,"
+                If CheckPagamento.Checked Then
+                    Sql = Sql & "#" & Format(DatePagamento.Value, "MM-dd-yyyy") & "#, "
+                End If
+                Sql = Sql & "'" & Trim(txtDesconto.Text) & "',"
+                If CheckValidadeDesconto.Checked Then
+                    Sql = Sql & "#" & Format(DateValidadeDesc.Value, "MM-dd-yyyy") & "#,"
+                End If
+                Sql = Sql & "'" & Val(txtAcrescimo.Text) & "','" & Trim(txtOBS.Text) & "', "
+                Sql = Sql + " '" & TrimNumOrigem & " ','" & TrimBanco & "','" & TrimAgencia & "','" & TrimConta & "','" & TrimConta & "', "
+                Sql = Sql & " '" & CarregaCCusto & "'," & Val(CarregaVendedor) & "," & Val(CarregaRepresentante) & ",'" & txtVendedorComiss.Text & "','"
+                Sql = Sql & txtRepresComiss.Text & "','" & Trim(txtnotafiscal.Text) & "','" & Trim(txtparcela.Text) & "','0','" & txtCodBarras.Text.Trim & "')"
+            End If
+
+            Try
+                cmd = New OleDbCommand(Sql, Conexao)
+                cmd.ExecuteNonQuery()
+
+                MeuLog.log(String.Format(Now & " - Recebimentos - " & Trim("NomeDoUsurio") & Space(20 - Len(Trim("NomeDoUsurio"))) & " - Salvando Recebimento. " & txtNumDoc.Text & " - " & Val(txtCodigo.Text) & " - " & Sql), App_Path() & "LOGWALLEG.dat")
+                MsgBox("Registro Salvo Com Sucesso.", MsgBoxStyle.Information, "Garmevio")
+                txtNumDoc.Enabled = False
+            Catch ex As Exception
+                MsgBox("Erro ao Gravar Dados na Tabela Recebimento: " & Err.Description, MsgBoxStyle.Critical, "Garmevio")
+            Finally
+                If Conexao.State = ConnectionState.Open Then Conexao.Close()
+            End Try
+        End If
+        If UCase(Trim(Fu_le_Meuini("Boleto", "LimparTela", 3))) = "S" Then LimparTela()
+        If Parâmetro Then
+            Me.Dispose()
+            End
+        End If
+    End Sub
+
+End Class

@@ -1,0 +1,20 @@
+Imports System.IO
+Public Class MeuLogACBR
+    Const Defaultlogfile As String = "c:\log\log.dat"
+
+    Public Shared Sub log(ByVal msg As String, ByVal nomearquivo As String)
+        Dim logs As StreamWriter
+        If File.Exists(nomearquivo) Then
+            logs = File.AppendText(nomearquivo)
+        ElseIf Directory.Exists(Path.GetDirectoryName(nomearquivo)) Then
+            logs = File.CreateText(nomearquivo)
+        Else
+            logs = File.AppendText(Defaultlogfile)
+        End If
+
+        logs.WriteLine(msg)
+        logs.Flush()  ' Força gravação em arquivo
+        logs.Close()
+    End Sub
+
+End Class

@@ -1,0 +1,6 @@
+namespace ValvoDor.BuscaNota.DistribuicaoDFe
+{
+    public class RetDistribuicaoDFe
+    {
+    }
+}

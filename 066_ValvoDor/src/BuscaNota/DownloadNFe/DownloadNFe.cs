@@ -1,0 +1,33 @@
+using System.Security.Cryptography.X509Certificates;
+using System.Xml;
+
+namespace ValvoDor.BuscaNota.DownloadNFe
+{
+    public class DownloadNFe
+    {
+        public void downloadNFe(string chave, string cUF, string versaoNFe, X509Certificate2 certificado)
+        {
+            XmlNode node = null;
+
+            HomNFeDownload.nfeCabecMsg cabec = new HomNFeDownload.nfeCabecMsg();
+            HomNFeDownload.NfeDownloadNF download = new HomNFeDownload.NfeDownloadNF();
+            cabec.cUF = cUF;
+            cabec.versaoDados = versaoNFe;
+            download.nfeCabecMsgValue = cabec;
+            download.ClientCertificates.Add(certificado);
+            node = download.nfeDownloadNF(montarXml(chave, versaoNFe).DocumentElement);
+        }
+
+        private XmlDocument montarXml(string chave, string versaoNFe)
+        {
+            string xml = "<?xml version=\"1.0\" encoding=\"UTF-8\"?>";
+            xml += "<downloadNFe xmlns=\"http://www.portalfiscal.inf.br/nfe\" versao=\"" + versaoNFe + "\">";
+            xml += "<tpAmb>2</tpAmb>";
+            xml += "<xServ>DOWNLOAD NFE</xServ>";
+            xml += "<CNPJ>11222333000181</CNPJ>";
+            xml += "<chNFe>" + chave + "</chNFe>";
+            xml += "</downloadNFe>";
+            return Bll.Xml.StringToXml(xml);
+        }
+    }
+}

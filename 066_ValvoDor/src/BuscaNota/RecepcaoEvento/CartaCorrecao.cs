@@ -1,0 +1,6 @@
+namespace ValvoDor.BuscaNota.RecepcaoEvento
+{
+    public class CartaCorrecao : Evento
+    {
+    }
+}

@@ -1,0 +1,7 @@
+namespace ValvoDor.BuscaNota.RecepcaoEvento
+{
+    public class Manifestacao : Evento
+    {
+        public string tpEvento { get; set; }
+    }
+}
