@@ -2,7 +2,111 @@
 CREATE TABLE usuario (idusuario LONG PRIMARY KEY, usuario TEXT(50), senha TEXT(50));
 CREATE TABLE permissao (idusuario LONG, idfuncao LONG, consulta YESNO, inclusao YESNO, alteracao YESNO, exclusao YESNO);
 CREATE TABLE Contatos (codcli TEXT(10), data DATETIME, Detalhes MEMO);
-CREATE TABLE clientes (CodigoCliente TEXT(10) PRIMARY KEY, RazaoSocial TEXT(60));
+CREATE TABLE clientes (CodigoCliente LONG PRIMARY KEY, RazaoSocial TEXT(60), CgcCpf TEXT(20), Rg_inscr TEXT(20), Email TEXT(100),
+  anotações MEMO, cadastro DATETIME, classificação LONG, correspondência LONG, emailnfe TEXT(100), ipisuspenso YESNO, limitecredito CURRENCY,
+  nascto DATETIME, pessoa TEXT(1), profissão LONG, regiao LONG, representante LONG, seguimento LONG, sexo TEXT(1), situação LONG,
+  sobrenome TEXT(60), suframa TEXT(20), alteração DATETIME, ultcompra DATETIME, parametro1 TEXT(50), parametro2 TEXT(50),
+  BloquearFrete YESNO, GerarBoleto YESNO, ConsumidorFinal YESNO, HorarioEntregaMercadoria TEXT(100));
 CREATE TABLE pagamento (numerotitulo TEXT(20), vencimento DATETIME, pagamento DATETIME, valor CURRENCY, emissao DATETIME);
-CREATE TABLE produtos (estoque_codigo TEXT(20) PRIMARY KEY, estoque_descrição TEXT(120), estoque_anterior DOUBLE, entradas DOUBLE, saídas DOUBLE, estoque_customédio CURRENCY, estoque_cadastro DATETIME);
-CREATE TABLE pedidos (número LONG, data DATETIME);
+CREATE TABLE produtos (estoque_codigo TEXT(20) PRIMARY KEY, estoque_descrição TEXT(120), estoque_anterior DOUBLE, entradas DOUBLE, saídas DOUBLE, estoque_customédio CURRENCY, estoque_cadastro DATETIME,
+  estoque_referência TEXT(20), estoque_codbarras TEXT(20), estoque_descrição2 TEXT(120), estoque_descrReduzida TEXT(60), substmargem TEXT(10),
+  IcmsSubsttrib DOUBLE, ncm TEXT(10), cest TEXT(10), IcmsBaseCalc DOUBLE, sittributária TEXT(4), estoque_ativo TEXT(1), comissionar TEXT(1),
+  estoque_unidade TEXT(5), estoque_local TEXT(20), moeda DOUBLE, tipoproduto TEXT(2), estoque_ultdata DATETIME, tributo DOUBLE, tributoST DOUBLE,
+  descANP TEXT(95), combustível TEXT(10),
+  estoque_reserva DOUBLE, estoque_minimo DOUBLE, estoque_pedido DOUBLE, estoque_CustoReposição CURRENCY, estoque_avista CURRENCY,
+  estoque_tabela CURRENCY, estoque_promocao CURRENCY, estoque_desconto CURRENCY, estoque_syneza TEXT(10), estoque_pesoliq DOUBLE,
+  estoque_pesobru DOUBLE, estoque_codfor TEXT(20), estoque_ultqte DOUBLE, estoque_ultcusto CURRENCY, estoque_ultprazo LONG,
+  estoque_UltVenda DATETIME, pacote DOUBLE, estoque_linha LONG, estoque_setor LONG, estoque_marca LONG, estoque_figura TEXT(100),
+  estoque_memo MEMO, estoque_icms DOUBLE, estoque_margem DOUBLE, estoque_margem2 DOUBLE, estoque_margem3 DOUBLE, estoque_grade YESNO,
+  BaixaEstoque YESNO, decimais TEXT(2), SubstTributária TEXT(1), CodSubstTributária TEXT(20), ModalBCIcms TEXT(2), ModalBCIcmsSubst TEXT(2),
+  SitTribIpi TEXT(4), CodEnquadIPi TEXT(5), cfop TEXT(5), percomissao DOUBLE, cubagem DOUBLE, TipoValidade YESNO, ValidadeDias LONG,
+  TempoReposição LONG, comprar DOUBLE, Altura DOUBLE, Largura DOUBLE, Comprimento DOUBLE, DesctoMaximo DOUBLE, CodBarrasCaixa TEXT(20),
+  CodBarrasCaixaQtde DOUBLE, cstpis TEXT(2), cstCofins TEXT(2), icmsCompra DOUBLE, sku TEXT(30), códigoSite TEXT(20), Modelo TEXT(50),
+  composição TEXT(100), validade TEXT(20), cor TEXT(30), tamanho TEXT(20), PreçoSite CURRENCY);
+CREATE TABLE pedidos (número LONG, data DATETIME,
+  lançamento LONG, produto TEXT(20), referência TEXT(20), descrição TEXT(120), cliente LONG, vendedor LONG, qte DOUBLE, valor CURRENCY,
+  desconto CURRENCY, acrescimo CURRENCY, custo CURRENCY, hora DATETIME, dataalteração DATETIME, dataentrega DATETIME, pagto LONG,
+  parcelas TEXT(10), operação LONG, condição LONG, transporte LONG, status TEXT(1), situação TEXT(30), nome TEXT(60), email TEXT(100),
+  fone2 TEXT(20), obs TEXT(255), anotações MEMO, seupedido TEXT(20), requisição LONG, flag TEXT(1), cupom YESNO, lote TEXT(20),
+  percicms DOUBLE, valicms CURRENCY, peripi DOUBLE, valipi CURRENCY, estoquefalta TEXT(1), estoquewalleg TEXT(1), faltaspedidas TEXT(1),
+  etiquetacorreio TEXT(20), nomeentrega TEXT(60), endentrega MEMO, ruaentrega TEXT(60), númeroentrega TEXT(10), complementoentrega TEXT(30),
+  bairroEntrega TEXT(50), cidadeentrega TEXT(50), estadoentrega TEXT(2), cepentrega TEXT(10), cpfentrega TEXT(20), rgEntrega TEXT(20), faturado YESNO);
+CREATE TABLE Movimento (lançamento COUNTER, CodPro TEXT(20), Data DATETIME, referência TEXT(20), tipo TEXT(1), CliFor LONG, NumDoc TEXT(10),
+  qte DOUBLE, qteanterior DOUBLE, Custo CURRENCY, ValUnitário CURRENCY, desconto CURRENCY, acrescimo CURRENCY, atualizado TEXT(1),
+  vendedor LONG, Hora DATETIME, cliente TEXT(10));
+CREATE TABLE fatura (
+  número TEXT(10), controle TEXT(10), Emissão DATETIME, saída DATETIME, cliente LONG, transportadora LONG, estado TEXT(2), natureza TEXT(10),
+  quantidade DOUBLE, baseicms CURRENCY, valoricms CURRENCY, basesubst CURRENCY, icmsubst CURRENCY, totalprodutos CURRENCY, frete CURRENCY,
+  seguro CURRENCY, despesa CURRENCY, baseipi CURRENCY, valoripi CURRENCY, icmsisento CURRENCY, icmsoutras CURRENCY, ipiisento CURRENCY,
+  ipioutras CURRENCY, totalnota CURRENCY, obs MEMO, flag TEXT(1), pedido LONG, vendedor LONG, endereço TEXT(60), bairro TEXT(50),
+  cidade TEXT(50), cep TEXT(10), fone TEXT(20), finalidade TEXT(1), modelo TEXT(2), formadepagamento TEXT(2), vICMSUFDest CURRENCY,
+  vICMSUFRemet CURRENCY, vFCPUFDest CURRENCY, compradorpresente TEXT(1), consumidorfinal TEXT(1), qtevolume DOUBLE, valiss CURRENCY,
+  valir CURRENCY, serviços MEMO, valserviço CURRENCY, tipo TEXT(1), desconto CURRENCY, espécievolume TEXT(20), marcavolume TEXT(20),
+  númerovolume TEXT(20), pesobruto DOUBLE, tipofrete TEXT(1), TranspPlaca TEXT(10), TranspUf TEXT(2), totalpis CURRENCY, totalcofins CURRENCY,
+  IcmsSubstTrib CURRENCY, Condição LONG, Chave TEXT(44), Recibo TEXT(20), Status TEXT(10), Motivo TEXT(255), Protocolo TEXT(20),
+  vTotTrib CURRENCY, valIcmsAprov CURRENCY
+);
+CREATE TABLE faturaref (número TEXT(10), chave TEXT(44));
+CREATE TABLE ItensNota (
+  númerodanota TEXT(10), código TEXT(20), lançamento LONG, descrição TEXT(120), Qtde DOUBLE, Un TEXT(5), Unitário CURRENCY, Total CURRENCY,
+  PercIcms DOUBLE, PerIpi DOUBLE, Classificação TEXT(20), BaseIcms CURRENCY, BaseIpi CURRENCY, ValIcms CURRENCY, ValIpi CURRENCY, flag TEXT(1),
+  NumPedido LONG, PercIcmsSubst DOUBLE, PercRedIcmsSubst DOUBLE, BaseIcmsSubst CURRENCY, MargemIcmsSubst DOUBLE, PercRedBaseIcms DOUBLE,
+  ValIcmsSubst CURRENCY, ValPis CURRENCY, ValCofins CURRENCY, IcmsSubstTrib CURRENCY, pCredSN DOUBLE, vCredICMSSN CURRENCY, seq LONG,
+  cfop TEXT(5), ValorIcmsSubst CURRENCY, desconto CURRENCY, syneza TEXT(10), SitTrib TEXT(4), rateioFrete CURRENCY, Imposto CURRENCY,
+  pedidoCompra TEXT(20), ItemPedido TEXT(10), CSTPis TEXT(2), CSTCofins TEXT(2)
+);
+CREATE TABLE Enderecos (codcli LONG, codigo LONG, descricao TEXT(20), rua TEXT(60), numero TEXT(10), complemento TEXT(30), bairro TEXT(50), cidade TEXT(50), cep TEXT(10), estado TEXT(2), codmunicípio TEXT(10), latitude TEXT(20), longitude TEXT(20));
+CREATE TABLE Telefones (CodCli LONG, Codigo LONG, Descricao TEXT(20), Telefone TEXT(20), Contato TEXT(50), Ramal TEXT(10));
+CREATE TABLE estados (sigla TEXT(2), estado TEXT(30), icms DOUBLE, atualização DATETIME, sittributária TEXT(4), aliqinterna DOUBLE, iest TEXT(20));
+CREATE TABLE Transportadora (
+  Código LONG, Empresa TEXT(60), Fantasia TEXT(30), Endereço TEXT(60), Cidade TEXT(50), Bairro TEXT(50), Estado TEXT(2), CEP TEXT(10),
+  CGC TEXT(20), Inscrição TEXT(20), Fone1 TEXT(20), Ramal1 TEXT(10), Fone2 TEXT(20), Ramal2 TEXT(10), Fax TEXT(20), Contato TEXT(50),
+  [E-Mail] TEXT(100), Internet TEXT(100), Situação TEXT(1), Atividade LONG
+);
+CREATE TABLE Natureza (Código TEXT(10), Descrição TEXT(60), EntrSaída TEXT(1));
+CREATE TABLE Recebimento (
+  numerotitulo TEXT(20), idcliente LONG, tipo TEXT(10), emissao DATETIME, valor CURRENCY, vencimento DATETIME, pagamento DATETIME,
+  valorpago CURRENCY, desconto CURRENCY, validadedesconto DATETIME, acrescimo CURRENCY, obs MEMO, banco TEXT(10), agencia TEXT(10),
+  conta TEXT(15), numbanco TEXT(20), numorigem TEXT(20), flag TEXT(1), ccusto TEXT(10), contábil TEXT(20), comissrepres DOUBLE,
+  comissvend DOUBLE, vendedor LONG, codrepres LONG, bordero TEXT(20)
+);
+CREATE TABLE Marca (código COUNTER PRIMARY KEY, Marca TEXT(50));
+CREATE TABLE profissão (código COUNTER, descrição TEXT(50));
+CREATE TABLE linha (linha_codigo COUNTER PRIMARY KEY, linha_descricao TEXT(50));
+CREATE TABLE setor (setor_codigo COUNTER PRIMARY KEY, setor_descricao TEXT(50));
+CREATE TABLE unidade (unidade_codigo COUNTER PRIMARY KEY, unidade_descricao TEXT(20));
+CREATE TABLE localização (código COUNTER PRIMARY KEY, descrição TEXT(50));
+CREATE TABLE moedas (código COUNTER PRIMARY KEY, descrição TEXT(30));
+CREATE TABLE tipoproduto (código COUNTER PRIMARY KEY, descrição TEXT(50));
+CREATE TABLE icms (descrição TEXT(10));
+CREATE TABLE funcao (idfuncao LONG PRIMARY KEY, descricao TEXT(50));
+CREATE TABLE servicos (codpro TEXT(20), servico TEXT(100), valor1 CURRENCY, valor2 CURRENCY, valor3 CURRENCY, obs TEXT(255), UltimaAlteração DATETIME);
+CREATE TABLE tiposervicos (servico TEXT(100));
+CREATE TABLE ajuste (lançamento COUNTER PRIMARY KEY, Código TEXT(20), Data DATETIME, Anterior DOUBLE, qte DOUBLE, Usuario TEXT(50), Obs TEXT(255));
+CREATE TABLE vendedores (código LONG PRIMARY KEY, nome TEXT(50));
+CREATE TABLE armazem (código TEXT(20), qte DOUBLE);
+CREATE TABLE kit (codpro TEXT(20), item TEXT(20), qtde DOUBLE);
+CREATE TABLE produtomat (codpro TEXT(20), matprima TEXT(20), qte DOUBLE);
+CREATE TABLE grade (código TEXT(20), id LONG, referência TEXT(20), descrição TEXT(120), Variação TEXT(50), qte DOUBLE, preço CURRENCY);
+CREATE TABLE compras (Número LONG, DataPedido DATETIME, DataEntrega DATETIME, codfor LONG, comprador TEXT(50), Obs MEMO);
+CREATE TABLE compras2 (número LONG, codproduto TEXT(20), Quantidade DOUBLE, UN TEXT(5), Valor CURRENCY, ValIpi CURRENCY, IcmsSubst CURRENCY);
+CREATE TABLE Itens_in (coditem TEXT(20), codfor LONG, DataEntrada DATETIME, NFiscal TEXT(10), Qte DOUBLE, Unitário CURRENCY, Pericm DOUBLE, ValIcms CURRENCY, peripi DOUBLE, valipi CURRENCY, BaseIcmsSubst CURRENCY, ValorIcmsSubst CURRENCY, totitem CURRENCY, SitTributária TEXT(4), CFOP TEXT(5), flag TEXT(1));
+CREATE TABLE preços (produto TEXT(20), descrição TEXT(120), valor CURRENCY, alteração DATETIME, hora TEXT(10));
+CREATE TABLE syneza (codigo TEXT(10), descricao TEXT(100), ipi DOUBLE, iva DOUBLE);
+CREATE TABLE fornecedores (forn_codigo LONG PRIMARY KEY, forn_razao TEXT(60), forn_fantasia TEXT(30), forn_cgc TEXT(20), forn_inscr TEXT(20), forn_inscrM TEXT(20),
+  forn_contato TEXT(50), forn_endereço TEXT(60), forn_num TEXT(10), forn_complemento TEXT(30), forn_bairro TEXT(50), forn_cidade TEXT(50), forn_cep TEXT(10),
+  forn_estado TEXT(2), forn_tel TEXT(20), forn_tel2 TEXT(20), forn_fax TEXT(20), forn_celular TEXT(20), forn_ramal1 TEXT(10), forn_ramal2 TEXT(10),
+  forn_email TEXT(100), forn_página TEXT(100), forn_situação TEXT(1), forn_ramo TEXT(50), forn_datacadastro DATETIME, forn_usuario TEXT(50), forn_obs MEMO);
+CREATE TABLE situação (sit_codigo COUNTER PRIMARY KEY, sit_descrição TEXT(50));
+CREATE TABLE seguimento (seg_codigo COUNTER PRIMARY KEY, seg_descrição TEXT(50));
+CREATE TABLE regiao (codigo COUNTER PRIMARY KEY, descricao TEXT(50));
+CREATE TABLE condições (código COUNTER PRIMARY KEY, descrição TEXT(50));
+CREATE TABLE classificação (class_codigo COUNTER PRIMARY KEY, class_descrição TEXT(50));
+CREATE TABLE clitransp (codcli LONG, codtransp LONG);
+CREATE TABLE clicondpagto (cliente LONG, condição LONG);
+CREATE TABLE status (codcli LONG);
+CREATE TABLE orçamentos (número LONG, data DATETIME, cliente LONG, vendedor LONG, condições LONG, Frete CURRENCY);
+CREATE TABLE caixa (lançamento COUNTER, data DATETIME, DC TEXT(1), recebimento TEXT(50), documento TEXT(20), banco TEXT(20), agência TEXT(20),
+  vencto DATETIME, valor CURRENCY, pedidos TEXT(50), movto TEXT(20), valorrecebido CURRENCY, operador TEXT(20), obs TEXT(100));
+CREATE TABLE duplicatasin (codfor LONG, nfiscal TEXT(10), duplicata TEXT(12), emissão DATETIME, vencto DATETIME, valor CURRENCY);
+CREATE TABLE CodOriginal (CodCli TEXT(10), CodPro TEXT(20), CodOriginal TEXT(30));

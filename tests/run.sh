@@ -12,8 +12,9 @@ for proj in tests/*/*.vbproj tests/*/*.csproj; do
   dir=$(dirname "$proj"); name=$(basename "$proj" | sed 's/\.[a-z]*proj$//')
   [ "$name" = TestSupport ] && continue
   if ! dotnet build "$proj" -nologo -v q -clp:ErrorsOnly; then failed=$((failed+1)); echo "BUILD FAILED: $proj"; continue; fi
+  asm=$(grep -oP '(?<=<AssemblyName>)[^<]+' "$proj" || echo "$name")
   runner=${runner:-$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472)}
-  out=$(cd "$dir/bin" && timeout 1200 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner/xunit.console.exe" "$name.dll" -noshadow -parallel none -nologo 2>&1)
+  out=$(cd "$dir/bin" && timeout 1200 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner/xunit.console.exe" "$asm.dll" -noshadow -parallel none -nologo 2>&1)
   echo "$out" | grep -vE "^\s*$" | tail -n 40
   total=$(echo "$out" | grep -oE "Total: [0-9]+" | tail -1 | grep -oE "[0-9]+")
   bad=$(echo "$out" | grep -oE "Failed: [0-9]+" | tail -1 | grep -oE "[0-9]+")

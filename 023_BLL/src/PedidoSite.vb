@@ -3,7 +3,6 @@ Imports DAO
 Imports System.IO
 Imports System.Xml
 Imports System.IO.Path
-Imports System.Text.StringBuilder
 Imports System.Xml.Linq
 Public Class PedidoSite
 
@@ -230,10 +229,10 @@ Public Class PedidoSite
         ' one.
         If InStr(1, Pedido.Anotações, "Retirar na loja", CompareMethod.Text) Then
             Pedido.Transporte = CInt("2")
-        ElseIf InStr(1, Pedido.Anotações, "Sedex", CompareMethod.Text) Then
-            Pedido.Transporte = CInt("3")
         ElseIf InStr(1, Pedido.Anotações, "E-Sedex", CompareMethod.Text) Then
             Pedido.Transporte = CInt("4")
+        ElseIf InStr(1, Pedido.Anotações, "Sedex", CompareMethod.Text) Then
+            Pedido.Transporte = CInt("3")
         ElseIf InStr(1, Pedido.Anotações, "Pac", CompareMethod.Text) Then
             Pedido.Transporte = CInt("5")
         ElseIf InStr(1, Pedido.Anotações, "Frete Grátis", CompareMethod.Text) Then

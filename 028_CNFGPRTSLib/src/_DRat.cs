@@ -20,5 +20,17 @@ namespace CNFGPRTSLib {
         [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
         [DispId(3)]
         void SetUrl([MarshalAs(UnmanagedType.BStr)] string szURL);
+
+        [DispId(-518)]
+        string Caption { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+
+        [DispId(-512)]
+        stdole.StdFont Font { get; set; }
+
+        [DispId(-514)]
+        bool Enabled { get; set; }
+
+        [DispId(-504)]
+        short BorderStyle { get; set; }
     }
 }

@@ -78,21 +78,21 @@ Public Class Backup
         ProgressBar1.Value = 80
         Refresh()
         Show()
-        FileCopy(PastaSistema & "\empresa.mdb", destino & "\Empresa.bak")
+        FileCopy(App_Path() & "empresa.mdb", destino & "\Empresa.bak")
         ' The month is written before the copy, so later runs this month skip the snapshot.
         If Format(Fu_le_Meuini("Geral", "MesInventario", 5), "00") <> Format(Month(Today), "00") Then
             'GERA O ARQUIVO DE MOVIMENTACAO MENSAL PARA INVENTARIO
             'GRAVA O MES DE INVENTARIO PARA EVITAR COPIA REPETIDA
             EscreveIni("Geral", "MesInventario", Format(Month(Today), "00"))
             'COPIA ARQUIVO DE INVENTARIO
-            FileCopy(BancoDeDados, destino & "\mv" & Format((Month(Today) - 1), "00") & Year(Today) & CodEmpresa & ".inv")
+            FileCopy(BancoDeDados, destino & "\mv" & Format(Today.AddMonths(-1), "MMyyyy") & CodEmpresa & ".inv")
         End If
         If UCase(Trim(Fu_le_Meuini("Sistema", "ExcluirPedidos", 3))) = "S" Then
             ' The cutoff is today minus excluirpedidosdias; with 30, orders older than 30 days are
             ' deleted.
             MySql = "" _
              & "  delete * from pedidos " _
-             & "where data <  #" & (Date.Today.AddDays(-Val(Fu_le_Meuini("Sistema", "excluirpedidosdias", 6)))).ToShortDateString & "#"
+             & "where data <  #" & Format(Date.Today.AddDays(-Val(Fu_le_Meuini("Sistema", "excluirpedidosdias", 6))), "MM/dd/yyyy") & "#"
             ' A failure only shows a message; progress still reaches 100 and the form closes.
             Try
                 Conexao = New OleDbConnection(ConnectionString)

@@ -104,7 +104,6 @@ Partial Public Class FrmBarraProgresso
                     ' A timeout of 0 makes the command wait with no time limit.
                     cmd.CommandTimeout = 0
                     cmd.ExecuteNonQuery()
-                    incluidos += 1
                 Catch ex As Exception
                     erro = 1
                     MsgBox("Erro " & ws_opção & " documento: " & row("documento") & " " & Err.Description)
@@ -206,7 +205,6 @@ Partial Public Class FrmBarraProgresso
                 cmd = New OleDbCommand(MySql, ConexaoGarmevio)
                 cmd.CommandTimeout = 0
                 cmd.ExecuteNonQuery()
-                incluidos += 1
 
             Catch ex As Exception
                 erro = 1
@@ -299,7 +297,6 @@ Partial Public Class FrmBarraProgresso
                 cmd = New OleDbCommand(MySql, ConexaoGarmevio)
                 cmd.CommandTimeout = 0
                 cmd.ExecuteNonQuery()
-                incluidos += 1
 
             Catch ex As Exception
                 erro = 1
@@ -390,7 +387,6 @@ Partial Public Class FrmBarraProgresso
                 cmd = New OleDbCommand(MySql, ConexaoGarmevio)
                 cmd.CommandTimeout = 0
                 cmd.ExecuteNonQuery()
-                incluidos += 1
 
             Catch ex As Exception
                 erro = 1

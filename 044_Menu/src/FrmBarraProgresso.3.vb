@@ -211,7 +211,7 @@ Partial Public Class FrmBarraProgresso
 
         Next
 
-        mensagem = mensagem & "Produtos, foram incluídos " & incluidos & " registros" & vbCrLf
+        mensagem = mensagem & "Notas fiscais, foram incluídos " & incluidos & " registros" & vbCrLf
     End Sub
     ''' <summary>
     ''' Same flow, keyed on itensnota.númerodanota. A note can have several items, so all items of a
@@ -309,7 +309,7 @@ Partial Public Class FrmBarraProgresso
 
         Next
 
-        mensagem = mensagem & "Produtos, foram incluídos " & incluidos & " registros" & vbCrLf
+        mensagem = mensagem & "Itens da nota, foram incluídos " & incluidos & " registros" & vbCrLf
     End Sub
     ''' <summary>
     ''' Same flow, keyed on movimento.data.
@@ -406,7 +406,7 @@ Partial Public Class FrmBarraProgresso
 
         Next
 
-        mensagem = mensagem & "Produtos, foram incluídos " & incluidos & " registros" & vbCrLf
+        mensagem = mensagem & "Movimentos, foram incluídos " & incluidos & " registros" & vbCrLf
     End Sub
 
 End Class

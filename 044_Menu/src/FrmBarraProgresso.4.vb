@@ -106,7 +106,7 @@ Partial Public Class FrmBarraProgresso
             End Try
         Next
 
-        mensagem = mensagem + "Produtos, foram incluídos " & incluidos & " registros" & vbCrLf
+        mensagem = mensagem + "Duplicatas de entrada, foram incluídos " & incluidos & " registros" & vbCrLf
 
     End Sub
 
@@ -204,7 +204,7 @@ Partial Public Class FrmBarraProgresso
             End Try
         Next
 
-        mensagem = mensagem + "Produtos, foram incluídos " & incluidos & " registros" & vbCrLf
+        mensagem = mensagem + "Fornecedores, foram incluídos " & incluidos & " registros" & vbCrLf
 
     End Sub
 
@@ -297,7 +297,7 @@ Partial Public Class FrmBarraProgresso
             End Try
         Next
 
-        mensagem = mensagem + "Produtos, foram incluídos " & incluidos & " registros" & vbCrLf
+        mensagem = mensagem + "Ajustes, foram incluídos " & incluidos & " registros" & vbCrLf
 
 
     End Sub
@@ -399,7 +399,7 @@ Partial Public Class FrmBarraProgresso
             End Try
         Next
 
-        mensagem = mensagem + "Produtos, foram incluídos " & incluidos & " registros" & vbCrLf
+        mensagem = mensagem + "Pagamentos, foram incluídos " & incluidos & " registros" & vbCrLf
 
     End Sub
 

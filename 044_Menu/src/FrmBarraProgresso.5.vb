@@ -59,7 +59,7 @@ Partial Public Class FrmBarraProgresso
             ' checked here, so the loop stops at the next row and logs that row as cancelled.
             If erro = 2 Then
 
-                MeuLog.log(String.Format(Now & " - Sistema OFF-Line - Operação cancelada pelo operador, recebimento " & dr.Item("numerotitulo")), Menu.App_Path & "LOGBackup.dat")
+                MeuLog.log(String.Format(Now & " - Sistema OFF-Line - Operação cancelada pelo operador, recebimento " & dr.Item("numerotitulo")), App_Path() & "LOGBackup.dat")
 
                 Exit For
             End If
@@ -83,7 +83,7 @@ Partial Public Class FrmBarraProgresso
             Catch ex As Exception
                 erro = 1
                 MsgBox("Erro " & ws_opção & " " & Err.Description)
-                MeuLog.log(String.Format(Now & " - Sistema - OFF-Line - Erro incluindo recebimento: " & dr.Item("numerotitulo") & " - " & Err.Description & " - " & MySql), Menu.App_Path & "LOGBackup.dat")
+                MeuLog.log(String.Format(Now & " - Sistema - OFF-Line - Erro incluindo recebimento: " & dr.Item("numerotitulo") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
             End Try
 
             ' Runs whatever MySql holds on ConexaoGarmevio with no time limit. A failure here is
@@ -98,11 +98,11 @@ Partial Public Class FrmBarraProgresso
                 If MsgBox("Deseja cancelar esta operação?", MsgBoxStyle.Information + MsgBoxStyle.YesNo) = vbYes Then
                     erro = 2
                 End If
-                MeuLog.log(String.Format(Now & " - Sistema - OFF-Line - Erro inserindo recebimento:  - " & Err.Description & " - " & MySql), Menu.App_Path & "LOGBackup.dat")
+                MeuLog.log(String.Format(Now & " - Sistema - OFF-Line - Erro inserindo recebimento:  - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
             End Try
 
         Next
-        mensagem = mensagem & "Produtos, foram incluídos " & incluidos & " registros" & vbCrLf
+        mensagem = mensagem & "Recebimentos, foram incluídos " & incluidos & " registros" & vbCrLf
 
 End Sub
 
@@ -120,7 +120,7 @@ End Sub
         incremento = 0
         contaregistros = 0
 
-        MySql = "select max(lançamento) as lançamento from ajuste "
+        MySql = "select max(CodCli) as lançamento from CodOriginal "
         Try
             cmd = New OleDbCommand(MySql, ConexaoGarmevio)
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
@@ -129,28 +129,28 @@ End Sub
                 ws_opção = MyDR.Item("lançamento")
             End If
         Catch ex As Exception
-            MsgBox("Erro verificando último ajuste. " & Err.Description)
+            MsgBox("Erro verificando último código original. " & Err.Description)
         End Try
 
 
-        Dim _da As New OleDbDataAdapter("SELECT * from ajuste where lançamento > '" & ws_opção & "'", Conexao)
+        Dim _da As New OleDbDataAdapter("SELECT * from CodOriginal where CodCli > '" & ws_opção & "'", Conexao)
         Dim _ds As New DataSet
-        _da.Fill(_ds, "ajuste")
-        If _ds.Tables("ajuste").Rows.Count > 0 Then
+        _da.Fill(_ds, "CodOriginal")
+        If _ds.Tables("CodOriginal").Rows.Count > 0 Then
 
             ' Same equal-share step as for recebimento.
-            incremento = 100 / _ds.Tables("ajuste").Rows.Count
+            incremento = 100 / _ds.Tables("CodOriginal").Rows.Count
             Me.ProgressBar1.Maximum = 100
             Me.ProgressBar1.Minimum = 0
 
         End If
-        For Each dr As DataRow In _ds.Tables("ajuste").Rows
+        For Each dr As DataRow In _ds.Tables("CodOriginal").Rows
 
             contaregistros = contaregistros + 1
             Label2.Text = contaregistros
             If erro = 2 Then
 
-                MeuLog.log(String.Format(Now & " - Sistema OFF-Line - Operação cancelada pelo operador, ajuste " & dr.Item("lançamento")), Menu.App_Path & "LOGBackup.dat")
+                MeuLog.log(String.Format(Now & " - Sistema OFF-Line - Operação cancelada pelo operador, código original " & dr.Item("CodCli")), App_Path() & "LOGBackup.dat")
 
                 Exit For
             End If
@@ -164,31 +164,31 @@ End Sub
             Me.Show()
 
             Try
-                InserirAjuste(dr)
+                InserirCodOriginal(dr)
                 ws_opção = "Incluindo"
                 incluidos = incluidos + 1
             Catch ex As Exception
                 erro = 1
                 MsgBox("Erro " & ws_opção & " " & Err.Description)
-                MeuLog.log(String.Format(Now & " - Sistema - OFF-Line - Erro incluindo ajuste: " & dr.Item("lançamento") & " - " & Err.Description & " - " & MySql), Menu.App_Path & "LOGBackup.dat")
+                MeuLog.log(String.Format(Now & " - Sistema - OFF-Line - Erro incluindo código original: " & dr.Item("CodCli") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
             End Try
             ' Written on every row, so the log shows a running total.
-            MeuLog.log(String.Format(Now & " - Garmevio - OFF-Line - " & "Foram incluídos: " & incluidos) & " ajustes.", Menu.App_Path & "LOGBackup.dat")
+            MeuLog.log(String.Format(Now & " - Garmevio - OFF-Line - " & "Foram incluídos: " & incluidos) & " códigos originais.", App_Path() & "LOGBackup.dat")
             Try
                 cmd = New OleDbCommand(MySql, ConexaoGarmevio)
                 cmd.CommandTimeout = 0
                 cmd.ExecuteNonQuery()
             Catch ex As Exception
                 erro = 1
-                MsgBox("Erro " & ws_opção & " ajuste: " & dr.Item("lançamento") & " " & Err.Description)
+                MsgBox("Erro " & ws_opção & " código original: " & dr.Item("CodCli") & " " & Err.Description)
                 If MsgBox("Deseja cancelar esta operação?", MsgBoxStyle.Information + MsgBoxStyle.YesNo) = vbYes Then
                     erro = 2
                 End If
-                MeuLog.log(String.Format(Now & " - Sistema - OFF-Line - Erro inserindo Ajuste: " & dr.Item("lançamento") & " - " & Err.Description & " - " & MySql), Menu.App_Path & "LOGBackup.dat")
+                MeuLog.log(String.Format(Now & " - Sistema - OFF-Line - Erro inserindo código original: " & dr.Item("CodCli") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
             End Try
 
         Next
-        mensagem = mensagem & "Produtos, foram incluídos " & incluidos & " registros" & vbCrLf
+        mensagem = mensagem & "Códigos originais, foram incluídos " & incluidos & " registros" & vbCrLf
 
     End Sub
 #End Region

@@ -50,7 +50,7 @@ Partial Public Class Menu
         VerificarLicença()
         ' This must follow CarregarEmpresas, which sets TipoBcoDados and the empresas record that
         ' the SQL branch reads.
-        AbreBancoDados(1)
+        AbreBancoDados(CódigoDaEmpresa)
         If CódigoDoUsuário = "999" Then MontarMenudoUsuárioADM() Else MontarMenudoUsuário()
 
 
@@ -135,8 +135,8 @@ Partial Public Class Menu
 
     ''' <summary>
     ''' The start and end of the range are both today's date, so only contacts dated today match.
-    ''' SQL Server gets quoted dates and Access gets #-delimited dates, both in the culture's short
-    ''' format.
+    ''' SQL Server gets quoted dates in the culture's short format, and Access gets #-delimited dates,
+    ''' month first.
     ''' </summary>
     Private Sub VerificarContatosDoPeríodo()
 
@@ -147,7 +147,7 @@ Partial Public Class Menu
             " between '" & FormatDateTime(Today, 2) & "' and '" & FormatDateTime(Today, 2) & "'"
         Else
             MySql = "select codcli as [Código],Data,RazaoSocial as [Cliente],Detalhes from Contatos,clientes where data" +
-                " between #" & FormatDateTime(Today, 2) & "# and #" & FormatDateTime(Today, 2) & "#"
+                " between #" & Format(Today, "MM/dd/yyyy") & "# and #" & Format(Today, "MM/dd/yyyy") & "#"
         End If
 
         Conexao = New OleDbConnection(ConnectionString)

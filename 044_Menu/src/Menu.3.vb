@@ -410,11 +410,12 @@ Partial Public Class Menu
         For Each pName In ListaDeProcessos
             ' GetProcessesByName expects the name without the ".exe" extension. All running
             ' instances with that name are stopped.
-            Dim processlist As Process() = Process.GetProcessesByName(pName.ToString())
+            Dim Nome As String = IO.Path.GetFileNameWithoutExtension(pName.ToString())
+            Dim processlist As Process() = Process.GetProcessesByName(Nome)
             If processlist.Length > 0 Then
 
                 For Each process As Process In processlist
-                    If process.ProcessName = pName.ToString Then
+                    If process.ProcessName = Nome Then
                         Try
                             process.Kill()
                         Catch ex As Exception
@@ -466,7 +467,7 @@ Partial Public Class Menu
 
     Private Sub BTFornecedores_Click(sender As Object, e As EventArgs) Handles BTFornecedores.Click
 
-        If File.Exists(App_Path() & "\Fornecedores.ex") Then
+        If File.Exists(App_Path() & "\fornecedores.ex") Then
             Call Shell(App_Path() & "\fornecedores.ex", vbNormalFocus, False)
         Else
             Call MsgBox("Módulo Fornecedores, Não encontrado.", vbCritical)

@@ -380,7 +380,7 @@ Partial Public Class Menu
         End If
     End Sub
     Private Sub MarcasToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MarcasToolStripMenuItem.Click
-        If File.Exists(App_Path() & "\Marca.ex") Then
+        If File.Exists(App_Path() & "\marca.ex") Then
             Shell(App_Path() & "\marca.ex", AppWinStyle.NormalFocus)
         Else
             MsgBox("Módulo Produtos, Não Encontrado.", MsgBoxStyle.Critical)

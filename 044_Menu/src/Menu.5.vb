@@ -433,9 +433,9 @@ Partial Public Class Menu
                 Exit Sub
             End If
             ' SaveSetting writes to the current user's registry branch under VB and VBA Program
-            ' Settings. The value "S" in Sistema/OFFLine marks offline mode, and it persists after
+            ' Settings. The value "S" in Sistema/OffLine marks offline mode, and it persists after
             ' the program closes.
-            SaveSetting("Garmevio", "Sistema", "OFFLine", "S")
+            SaveSetting("Garmevio", "Sistema", "OffLine", "S")
             MsgBox("Sistema OFF Line ativado.", MsgBoxStyle.Information)
         Else
             MsgBox("Atenção! Conexão de internet esta em funcionamento, operação não pode ser realizada.", MsgBoxStyle.Information)

@@ -4,7 +4,7 @@
 ''' </summary>
 Public Class Empresa
     Public Código As String
-    Public a As String
+    Public Empresa As String
     Public cgc As String
     Public IEstadual As String
     Public Endereço As String

@@ -303,10 +303,11 @@ Namespace Global.System.Data.OleDb
                         ElseIf ddl AndAlso DdlTypes.ContainsKey(up) AndAlso pv >= 0 AndAlso (tokens(pv).Kind = "w"c OrElse tokens(pv).Kind = "i"c) AndAlso
                                Not {"TABLE", "ADD", "COLUMN", "ALTER", "CREATE"}.Contains(prevText.ToUpperInvariant()) Then
                             sb.Append(DdlTypes(up))
-                            If nextText = "(" AndAlso up <> "IDENTITY" Then
-                                i = tokens.FindIndex(nx, Function(x) x.Text = ")")
-                            ElseIf nextText = "(" Then
-                                i = tokens.FindIndex(nx, Function(x) x.Text = ")")
+                            If nextText = "(" Then i = tokens.FindIndex(nx, Function(x) x.Text = ")")
+                            If DdlTypes(up).Contains("PRIMARY KEY") Then
+                                ' COUNTER PRIMARY KEY: the key is already said
+                                Dim k1 As Integer = NextIndex(tokens, i), k2 As Integer = NextIndex(tokens, k1)
+                                If k2 < tokens.Count AndAlso tokens(k1).Text.ToUpperInvariant() = "PRIMARY" AndAlso tokens(k2).Text.ToUpperInvariant() = "KEY" Then i = k2
                             End If
                         ElseIf up = "TRUE" AndAlso prevText <> "." Then
                             sb.Append("-1")

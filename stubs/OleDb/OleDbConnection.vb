@@ -15,6 +15,7 @@ Namespace Global.System.Data.OleDb
         Private _file As String = ""
         Friend Inner As SqliteConnection
         Friend CurrentTransaction As OleDbTransaction
+        Friend ReadOnly Readers As New List(Of OleDbDataReader)
 
         Public Sub New()
         End Sub
@@ -121,7 +122,7 @@ Namespace Global.System.Data.OleDb
             If _file = "" OrElse Not File.Exists(_file) Then
                 Throw New OleDbException("Não foi possível localizar o arquivo '" & _file & "'.", Nothing)
             End If
-            Dim c As New SqliteConnection("Data Source=" & _file & ";Version=3;")
+            Dim c As New SqliteConnection("Data Source=" & _file & ";Version=3;Journal Mode=WAL;")
             c.Open()
             Using pragma As New SqliteCommand("PRAGMA busy_timeout=15000; PRAGMA journal_mode=WAL;", c)
                 pragma.ExecuteNonQuery()
@@ -131,6 +132,11 @@ Namespace Global.System.Data.OleDb
         End Sub
 
         Public Overrides Sub Close()
+            If Inner Is Nothing Then Return
+            ' Closing a Jet connection ends the readers still open on it.
+            For Each r As OleDbDataReader In Readers.ToArray()
+                r.Close()
+            Next
             If Inner Is Nothing Then Return
             Inner.Close()
             Inner.Dispose()

@@ -20,6 +20,7 @@ Namespace Global.System.Data.OleDb
             _inner = inner
             _connection = connection
             _behavior = behavior
+            connection.Readers.Add(Me)
             ReDim _types(inner.FieldCount - 1)
             For i As Integer = 0 To inner.FieldCount - 1
                 _types(i) = If(inner.GetDataTypeName(i), "").ToUpperInvariant()
@@ -80,6 +81,7 @@ Namespace Global.System.Data.OleDb
         Public Overrides Sub Close()
             If _closed Then Return
             _closed = True
+            _connection.Readers.Remove(Me)
             _inner.Close()
             _command.Dispose()
             If (_behavior And CommandBehavior.CloseConnection) <> 0 Then _connection.Close()

@@ -14,6 +14,7 @@ Public NotInheritable Class Caixas
     Private Shared ReadOnly Vistos As New HashSet(Of Form)
 
     Public Shared Sub Responder()
+        Dados.AjustarPasta()
         Textos.Clear()
         Respostas.Clear()
         AoAbrir = Nothing
@@ -47,9 +48,20 @@ Public NotInheritable Class Caixas
                 f.DialogResult = resposta
             ElseIf AoAbrir IsNot Nothing AndAlso f.Visible AndAlso Not Vistos.Contains(f) Then
                 Vistos.Add(f)
-                AoAbrir(f)
+                AddHandler f.VisibleChanged, AddressOf Escondido
+                ' Run after this tick returns: a box the action opens is answered by the next ticks.
+                Dim ação As Action(Of Form) = AoAbrir
+                f.BeginInvoke(ação, f)
             End If
         Next
+    End Sub
+
+    Private Shared Sub Escondido(sender As Object, e As EventArgs)
+        Dim f As Form = DirectCast(sender, Form)
+        If Not f.Visible Then
+            Vistos.Remove(f)
+            RemoveHandler f.VisibleChanged, AddressOf Escondido
+        End If
     End Sub
 
     ''' <summary>Lets the forms' messages run for a while (Load, timers, message boxes) on the test's thread.</summary>

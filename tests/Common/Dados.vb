@@ -8,7 +8,17 @@ Public NotInheritable Class Dados
         End Get
     End Property
 
+    ''' <summary>
+    ''' The parts build paths as App_Path() and a name, App_Path() being the base folder with its closing separator, as a
+    ''' program started from its folder has it. The test runner's domain has it without: give it back.
+    ''' </summary>
+    Public Shared Sub AjustarPasta()
+        Dim setup = CType(GetType(AppDomain).GetProperty("SetupInformationNoCopy", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(AppDomain.CurrentDomain), AppDomainSetup)
+        If Not setup.ApplicationBase.EndsWith("/") Then setup.ApplicationBase &= "/"
+    End Sub
+
     Public Shared Sub Criar()
+        AjustarPasta()
         For Each arquivo As String In Directory.GetFiles(Pasta)
             If arquivo.EndsWith(".mdb") OrElse arquivo.EndsWith(".mdb-wal") OrElse arquivo.EndsWith(".mdb-shm") OrElse arquivo.EndsWith(".ini") Then File.Delete(arquivo)
         Next

@@ -8,6 +8,7 @@ Imports System.Reflection
 Public Module Programa
 
     Public Sub Main(args As String())
+        Console.OutputEncoding = Text.Encoding.UTF8
         Caixas.AoResponder = Sub(texto) Console.WriteLine("MSGBOX: " & texto.Replace(vbCr, " ").Replace(vbLf, " "))
         Caixas.Responder()
         Dim programa As Assembly = Assembly.LoadFrom(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, args(0)))
@@ -20,6 +21,7 @@ Public Module Programa
     Public Function Executar(exe As String, Optional segundos As Integer = 60) As String
         Dim info As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TestSupport.exe") & """ " & exe) With {
             .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True,
+            .StandardOutputEncoding = Text.Encoding.UTF8, .StandardErrorEncoding = Text.Encoding.UTF8,
             .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory}
         info.EnvironmentVariables("MONO_IOMAP") = "all"
         Using p As Process = Process.Start(info)

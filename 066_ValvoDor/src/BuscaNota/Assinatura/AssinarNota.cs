@@ -33,11 +33,11 @@ namespace ValvoDor.BuscaNota.Assinatura
                         string DigestValue = list3[j].InnerText;
                         nota.ConteudoXml = nota.ConteudoXml.Replace("&digVal=", "&digVal=" + nota.convertToHexa(DigestValue));
 
-                        string startFlag = "(";
+                        string startFlag = "?(";
                         string endFlag = ")";
                         string strX = nota.ConteudoXml;
                         string cHashQRCode = "";
-                        int pos1 = strX.IndexOf(startFlag) + 1;
+                        int pos1 = strX.IndexOf(startFlag) + 2;
                         if (pos1 >= 0)
                         {
                             int pos2 = strX.IndexOf(endFlag, pos1);
@@ -48,7 +48,7 @@ namespace ValvoDor.BuscaNota.Assinatura
                         }
 
                         string cHashQRCodeCrip = nota.convertToSHA1(cHashQRCode);
-                        nota.ConteudoXml = nota.ConteudoXml.Replace("&cIdToken=000001SEU-CSC-AQUI", "&cIdToken=000001&cHashQRCode=" + cHashQRCodeCrip).Replace("(", "").Replace(")", "");
+                        nota.ConteudoXml = nota.ConteudoXml.Replace("&cIdToken=000001SEU-CSC-AQUI", "&cIdToken=000001&cHashQRCode=" + cHashQRCodeCrip).Replace("?(", "?").Replace(")]]>", "]]>");
                         break;
                     }
                 }
@@ -83,11 +83,11 @@ namespace ValvoDor.BuscaNota.Assinatura
                         string DigestValue = list3[j].InnerText;
                         nota.ConteudoXml = nota.ConteudoXml.Replace("&digVal=", "&digVal=" + nota.convertToHexa(DigestValue));
 
-                        string startFlag = "(";
+                        string startFlag = "?(";
                         string endFlag = ")";
                         string strX = nota.ConteudoXml;
                         string cHashQRCode = "";
-                        int pos1 = strX.IndexOf(startFlag) + 1;
+                        int pos1 = strX.IndexOf(startFlag) + 2;
                         if (pos1 >= 0)
                         {
                             int pos2 = strX.IndexOf(endFlag, pos1);
@@ -98,7 +98,7 @@ namespace ValvoDor.BuscaNota.Assinatura
                         }
 
                         string cHashQRCodeCrip = nota.convertToSHA1(cHashQRCode);
-                        nota.ConteudoXml = nota.ConteudoXml.Replace("&cIdToken=" + idCsc + csc, "&cIdToken=" + idCsc + "&cHashQRCode=" + cHashQRCodeCrip).Replace("(", "").Replace(")", "");
+                        nota.ConteudoXml = nota.ConteudoXml.Replace("&cIdToken=" + idCsc + csc, "&cIdToken=" + idCsc + "&cHashQRCode=" + cHashQRCodeCrip).Replace("?(", "?").Replace(")]]>", "]]>");
                         break;
                     }
                 }

@@ -18,7 +18,7 @@ namespace ValvoDor.BuscaNota.AutorizacaoNFe
         public ValvoDor.Retorno.RetRecepcao Enviar(string numeroRecibo,
                                     string versaoNFe, X509Certificate2 certificado,
                                     Ambiente.TipoAmbiente ambiente,
-                                    ValvoDor.BuscaNota.Nota nota)
+                                    Nota nota)
         {
 
             validacoes(numeroRecibo, versaoNFe, certificado, ambiente);

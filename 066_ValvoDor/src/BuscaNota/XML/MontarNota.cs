@@ -1,5 +1,4 @@
 using ValvoDor.Versao;
-using ValvoDor.ProdNFe;
 
 namespace ValvoDor.BuscaNota.XML
 {
@@ -8,7 +7,7 @@ namespace ValvoDor.BuscaNota.XML
         private string pastaSistema;
         public Nota nfeNota = new Nota(_valvoDor);
 
-        public static NFeContexto _valvoDor = new NFeContexto(false, NFeVersao.VERSAO_3_1_0);
+        public static NFeContexto _valvoDor = new NFeContexto(false, NFeVersao.Versao310);
 
         public MontarNota(string pastaSistema)
         {

@@ -1,0 +1,2 @@
+-- personal.mdb (in the program's folder): the template that the Menu copies to personal<user>.mdb for each user's
+-- personal reports (Personal.ex); it holds no table of its own here.

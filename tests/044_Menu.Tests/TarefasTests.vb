@@ -1,0 +1,113 @@
+Imports System.IO
+Imports Xunit
+
+''' <summary>The Menu's jobs behind the licence check, on a Menu that is built but never shown (showing runs the check).</summary>
+<Collection("Serial")>
+Public Class TarefasTests
+
+    ''' <summary>Before Mono sets Modulo's globals from App_Path() (Modulo.vb:22), on compiling the first test that uses them.</summary>
+    Shared Sub New()
+        Dados.AjustarPasta()
+    End Sub
+
+    ''' <summary>The state Menu_Load sets before the check: estoque.ini, company 1, the user (Menu.2.vb:19-45).</summary>
+    Private Shared Function NovoMenu(usuário As String, Optional ini As String = "") As Global.Menu.Menu
+        Dados.Criar()
+        Caixas.Responder()
+        File.WriteAllText(Dados.Pasta & "estoque.ini", ini)
+        Modulo.ArquivoIni = Dados.Pasta & "estoque.ini"
+        Modulo.CódigoDaEmpresa = "1"
+        Modulo.CódigoDoUsuário = usuário
+        Modulo.NomeDoUsuário = Nothing
+        Modulo.TipoBcoDados = ""
+        Return New Global.Menu.Menu()
+    End Function
+
+    <Fact>
+    Public Sub TrocarDeEmpresaAbreSeuBancoEMontaOMenuDasPermissões()
+        Dim f = NovoMenu("1")
+        Dados.Consultar("emp01.mdb", "insert into permissao (idusuario, idfuncao, consulta) values (1, 7, True)")
+        f.ComboEmpresas.Items.Add("DEMONSTRAÇÃO")
+        f.ComboEmpresas.SelectedIndex = 0
+        Assert.Contains("emp01.mdb", Modulo.ConnectionString)
+        Assert.True(f.BTClientes.Available)
+        Assert.False(f.BTCaixa.Available)
+        Assert.Contains("Empresa: 1 - DEMONSTRAÇÃO | Usuário: MASTER", f.Status.Items(0).Text)
+        Assert.Equal("1", GetSetting("Garmevio", "Usuário", "CódigoDoUsuário"))
+    End Sub
+
+    <Fact>
+    Public Sub ProgramasSãoIniciadosPeloNomeDoArquivo()
+        Dim f = NovoMenu("999")
+        f.MontarMenudoUsuárioADM()
+        File.WriteAllText(Dados.Pasta & "fornecedores.ex", "#!/bin/sh" & vbLf & "touch ""$0.iniciado""" & vbLf)
+        Process.Start("chmod", "+x """ & Dados.Pasta & "fornecedores.ex""").WaitForExit()
+        File.Delete(Dados.Pasta & "fornecedores.ex.iniciado")
+        f.BTFornecedores.PerformClick()
+        f.BTCaixa.PerformClick()
+        Caixas.Esperar(1000)
+        Assert.True(File.Exists(Dados.Pasta & "fornecedores.ex.iniciado"))
+        Assert.Equal({"Módulo Caixa, Não encontrado."}, Caixas.Textos)
+    End Sub
+
+    <Fact>
+    Public Sub KardexGravaOEstoqueDoDiaDeCadaProduto()
+        Dim f = NovoMenu("1")
+        Dados.Consultar("emp01.mdb", "insert into produtos (estoque_codigo, estoque_anterior, entradas, saídas, estoque_customédio) values ('P1', 10, 5, 3, 2.5)")
+        f.AbreBancoDados("1")
+        Call New Global.Menu.Kardex().ShowDialog()
+        Assert.Equal(12.0, CDbl(Dados.Consultar("estoque01.mdb", "select atual from estoque where produto='P1' and data=?", Today)))
+        Assert.Contains("Kardex Finalizado.", Caixas.Textos)
+        Assert.Equal(CStr(Today), Modulo.Fu_le_Meuini("Geral", "DataEstoque", 12))
+    End Sub
+
+    <Fact>
+    Public Sub AbrirEmpresaAccessFazACópiaDeSegurança()
+        Dim f = NovoMenu("1", "[Ferramentas]" & vbLf & "Backup=S" & vbLf)
+        f.AbreBancoDados("1")
+        Dim pasta As String = Dados.Pasta & "backup/" & WeekdayName(Weekday(Today)) & "/"
+        Assert.True(File.Exists(pasta & "emp01.bak"))
+        Assert.True(File.Exists(pasta & "Empresa.bak"))
+        Assert.True(File.Exists(pasta & "mv" & Format(Today.AddMonths(-1), "MMyyyy") & "01.inv"))
+    End Sub
+
+    <Fact>
+    Public Sub CópiaOffLineTrazOsRegistrosNovosDoBancoSql()
+        Dim f = NovoMenu("999")
+        Dados.Consultar("empresa.mdb", "update empresa set TipoBcoDados='SQL', NomeDoBanco='origem', Servidor='servidor', Usuario='sa', Senha=''")
+        Dados.Consultar("emp01.mdb", "insert into pedidos (número, data) values (1, #01/02/2024#)")
+        Dados.Consultar("emp01.mdb", "insert into clientes (CodigoCliente, RazaoSocial) values ('000001', 'ANTIGO')")
+        File.Copy(Dados.Pasta & "emp01.mdb", Dados.Pasta & "origem.mdb", True)
+        Dados.Consultar("origem.mdb", "insert into clientes (CodigoCliente, RazaoSocial) values ('000002', 'NOVO')")
+        Dados.Consultar("origem.mdb", "insert into caixa (data, DC, recebimento, documento, valor) values (#01/02/2024#, 'C', 'Dinheiro', '1', 10.5)")
+        Modulo.TipoBcoDados = "SQL"
+        Modulo.PastaSistema = Dados.Pasta
+        Modulo.NomeDoBancoDados = "emp01.mdb"
+        f.ComboEmpresas.Items.Add("DEMONSTRAÇÃO")
+        f.ComboEmpresas.SelectedIndex = 0
+        f.BackupToolStripMenuItem.PerformClick()
+        Assert.Equal("NOVO", Dados.Consultar("emp01.mdb", "select RazaoSocial from clientes where CodigoCliente='000002'"))
+        Assert.Equal(10.5, CDbl(Dados.Consultar("emp01.mdb", "select valor from caixa where documento='1'")))
+        Assert.Contains(Caixas.Textos, Function(t) t.Contains("Clientes, foram incluídos 1 registros") AndAlso t.Contains("Caixa, foram incluídos 1 registros"))
+        Assert.Equal(CStr(Today), Modulo.Fu_le_Meuini("Sistema", "DataOffLine", 12))
+    End Sub
+
+    <Fact>
+    Public Sub SemInternetOSistemaPassaAOffLine()
+        Dim f = NovoMenu("999")
+        f.MontarMenudoUsuárioADM()
+        f.UtilizarSistemaOFFLineToolStripMenuItem.PerformClick()
+        Assert.Equal("S", GetSetting("Garmevio", "Sistema", "OffLine"))
+        Assert.Contains("Sistema OFF Line ativado.", Caixas.Textos)
+        DeleteSetting("Garmevio", "Sistema")
+    End Sub
+
+    <Fact>
+    Public Sub SóADMOuMASTERAtualizamOsProgramas()
+        Dim f = NovoMenu("2")
+        Modulo.NomeDoUsuário = "VENDEDOR"
+        f.AtualizarSistemaToolStripMenuItem1.PerformClick()
+        Assert.Equal({"Usuário não permite atualização."}, Caixas.Textos)
+    End Sub
+
+End Class
