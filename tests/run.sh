@@ -14,14 +14,18 @@ for proj in tests/*/*.vbproj tests/*/*.csproj; do
   if ! dotnet build "$proj" -nologo -v q -clp:ErrorsOnly; then failed=$((failed+1)); echo "BUILD FAILED: $proj"; continue; fi
   asm=$(grep -oP '(?<=<AssemblyName>)[^<]+' "$proj" || echo "$name")
   runner=${runner:-$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472)}
-  out=$(cd "$dir/bin" && timeout 1200 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner/xunit.console.exe" "$asm.dll" -noshadow -parallel none -nologo 2>&1)
-  echo "$out" | grep -vE "^\s*$" | tail -n 40
-  total=$(echo "$out" | grep -oE "Total: [0-9]+" | tail -1 | grep -oE "[0-9]+")
-  bad=$(echo "$out" | grep -oE "Failed: [0-9]+" | tail -1 | grep -oE "[0-9]+")
-  errs=$(echo "$out" | grep -oE "Errors: [0-9]+" | tail -1 | grep -oE "[0-9]+")
-  skip=$(echo "$out" | grep -oE "Skipped: [0-9]+" | tail -1 | grep -oE "[0-9]+")
-  if [ -z "$total" ]; then failed=$((failed+1)); echo "NO RESULT: $name"; continue; fi
-  passed=$((passed + total - ${bad:-0} - ${skip:-0})); failed=$((failed + ${bad:-0} + ${errs:-0}))
+  # -verbose: each test's [FINISHED]/[FAIL]/[SKIP] line is counted, so a runner that dies while unloading the
+  # test domain (Mono's GDI+ finalizers) still reports what ran.
+  out=$(cd "$dir/bin" && timeout 1200 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner/xunit.console.exe" "$asm.dll" -noshadow -parallel none -nologo -verbose 2>&1)
+  echo "$out" | grep -E "\[FAIL\]|Total:" | head -n 40
+  echo "$out" | grep -A 12 "\[FAIL\]" | grep -vE "^\s+at " | head -n 60
+  total=$(echo "$out" | grep -c "\[FINISHED\]")
+  bad=$(echo "$out" | grep -c "\[FAIL\]")
+  skip=$(echo "$out" | grep -c "\[SKIP\]")
+  started=$(echo "$out" | grep -c "\[STARTING\]")
+  if [ "$total" -eq 0 ]; then failed=$((failed+1)); echo "NO RESULT: $name"; echo "$out" | tail -n 20; continue; fi
+  [ "$started" -gt "$total" ] && { echo "UNFINISHED: $name"; failed=$((failed + started - total)); }
+  passed=$((passed + total - bad - skip)); failed=$((failed + bad))
 done
 echo "$passed passed, $failed failed"
 [ "$failed" -eq 0 ]
