@@ -63,6 +63,7 @@ CREATE TABLE Transportadora (
   CGC TEXT(20), Inscrição TEXT(20), Fone1 TEXT(20), Ramal1 TEXT(10), Fone2 TEXT(20), Ramal2 TEXT(10), Fax TEXT(20), Contato TEXT(50),
   [E-Mail] TEXT(100), Internet TEXT(100), Situação TEXT(1), Atividade LONG
 );
+CREATE TABLE Atividade (Código COUNTER PRIMARY KEY, Atividade TEXT(50));
 CREATE TABLE Natureza (Código TEXT(10), Descrição TEXT(60), EntrSaída TEXT(1));
 CREATE TABLE Recebimento (
   numerotitulo TEXT(20), idcliente LONG, tipo TEXT(10), emissao DATETIME, valor CURRENCY, vencimento DATETIME, pagamento DATETIME,
@@ -110,3 +111,5 @@ CREATE TABLE caixa (lançamento COUNTER, data DATETIME, DC TEXT(1), recebimento 
   vencto DATETIME, valor CURRENCY, pedidos TEXT(50), movto TEXT(20), valorrecebido CURRENCY, operador TEXT(20), obs TEXT(100));
 CREATE TABLE duplicatasin (codfor LONG, nfiscal TEXT(10), duplicata TEXT(12), emissão DATETIME, vencto DATETIME, valor CURRENCY);
 CREATE TABLE CodOriginal (CodCli TEXT(10), CodPro TEXT(20), CodOriginal TEXT(30));
+CREATE TABLE contacontabil (código LONG, descrição TEXT(20), data DATETIME, banco TEXT(3), agencia TEXT(10), conta TEXT(20), saldo CURRENCY, ativo YESNO);
+CREATE TABLE banco (numero TEXT(3), nome TEXT(50));

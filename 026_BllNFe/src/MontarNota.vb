@@ -322,7 +322,7 @@ Public Class MontarNota
         nfeNota.dest.CEP = RetornaNúmero(Trim(oEndereco.CEP))
         nfeNota.dest.cPais = "1058"
         nfeNota.dest.xPais = "BRASIL"
-        nfeNota.dest.fone = RetornaNúmero(oFone.Telefone)
+        nfeNota.dest.fone = RetornaNúmero(oFone.a)
         ' Only documents longer than 11 digits send Rg_inscr as the IE. Shorter documents are sent
         ' as ISENTO.
         If Len(Trim(cliente.CgcCpf)) > 11 Then
@@ -391,7 +391,7 @@ Public Class MontarNota
 
         End If
 
-        If Trim(fatura.TranspPlaca) <> "" Or fatura.TranspPlaca <> " " Then
+        If Trim(fatura.TranspPlaca) <> "" And fatura.TranspPlaca <> " " Then
             nfeNota.transp.veic_placa = fatura.TranspPlaca
             nfeNota.transp.veic_UF = fatura.TranspUf
         End If

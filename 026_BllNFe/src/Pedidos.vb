@@ -11,7 +11,7 @@ Public Class Pedidos
     Dim DalObjeto
 
     Public Sub New(ByVal pPastaSistema As String)
-        Me.DalObjeto = New Pedidos(pPastaSistema)
+        Me.DalObjeto = New DaoNFe.Pedidos(pPastaSistema)
     End Sub
 
     ''' <summary>

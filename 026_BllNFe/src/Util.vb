@@ -77,6 +77,18 @@ trata_erro:
         FormataNumero = FormatNumber(campo, 2).Replace(".", "").Replace(",", ".")
     End Function
 
+    Public Shared Function SubstituiAcentos(ByVal strEntrada As String) As String
+        ' Each accented letter becomes its plain letter, in lower and upper case; the ordinal sign
+        ' and the apostrophe become spaces.
+        Dim Acentos As String = "áéíóúàèìòùãõâêîôûäëïöüçº'"
+        Dim SemAcentos As String = "aeiouaeiouaoaeiouaeiouc  "
+        For i As Integer = 1 To Len(Acentos)
+            strEntrada = Replace(strEntrada, Mid(Acentos, i, 1), Mid(SemAcentos, i, 1))
+            strEntrada = Replace(strEntrada, UCase(Mid(Acentos, i, 1)), UCase(Mid(SemAcentos, i, 1)))
+        Next
+        SubstituiAcentos = strEntrada
+    End Function
+
     Public Shared Function RetornaNúmero(ByVal Campo As String) As String
         Dim I As Int32
         For I = 1 To Len(Campo)

@@ -7,7 +7,7 @@ Imports Sistema.Db
 Public Class Pedidos
     Dim BancoDeDados As Object
 Sub New(ByRef PastaSistema As String)
-    BancoDeDados = New Sistema.Db.BancoDeDados(PastaSistema)
+    BancoDeDados = New BancoDeDados(PastaSistema)
 End Sub
 
     ''' <summary>
@@ -27,7 +27,7 @@ End Sub
     ''' </summary>
     Public Function ConsultarPedidoItens(ByVal NumPedido As String)
         Dim Sql As String
-        If Sistema.Util.Fu_le_Meuini("Pedido", "FaturarParcial", 5) = "S" Then
+        If Util.Fu_le_Meuini("Pedido", "FaturarParcial", 5) = "S" Then
             Sql = " select * from pedidos where número=" & NúmeroDoPedido(NumPedido) & " and produto <> '00000' and status ='*' order by lançamento "
 
         Else

@@ -7,7 +7,7 @@ Imports Sistema
 Public Class Produtos
     Dim BancoDeDados As Object
     Public Sub New(ByRef PastaSistema As String)
-        BancoDeDados = New DB.BancoDeDados(PastaSistema)
+        BancoDeDados = New BancoDeDados(PastaSistema)
 
     End Sub
 

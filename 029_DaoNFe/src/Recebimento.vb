@@ -7,7 +7,7 @@ Imports Sistema.Db
 Public Class Recebimento
     Dim BancoDeDados As Object
     Public Sub New(ByRef PastaSistema As String)
-        BancoDeDados = New Sistema.Db.BancoDeDados(PastaSistema)
+        BancoDeDados = New BancoDeDados(PastaSistema)
 
     End Sub
     ''' <summary>

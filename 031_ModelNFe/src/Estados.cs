@@ -11,5 +11,6 @@ namespace ModelNFe
         public  DateTime atualização;
         public  string  SitTributária;
         public  decimal  AliqInterna;
+        public  string  iest;
    }
 }

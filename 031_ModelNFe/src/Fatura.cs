@@ -63,5 +63,14 @@ namespace ModelNFe
         public string Status;
         public string Motivo;
         public string Protocolo;
+        public string finalidade;
+        public string modelo;
+        public string formaPagto;
+        public string indPres;
+        public string indFinal;
+        public decimal vICMSUFDest;
+        public decimal vICMSUFRemet;
+        public decimal vFCPUFDest;
+        public decimal valIcmsAprov;
     }
 }

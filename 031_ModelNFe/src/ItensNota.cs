@@ -43,5 +43,7 @@ namespace ModelNFe
         public string ItemPedido;
         public decimal pCredSN;
         public decimal vCredICMSSN;
+        public string CstPis;
+        public string CstCofins;
     }
 }

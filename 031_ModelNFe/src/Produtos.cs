@@ -66,6 +66,8 @@ namespace ModelNFe
         public string cest;        
         public decimal tributo;        
         public decimal tributoST;
+        public string descANP;
+        public string cProdANP;
 
     }
 }
