@@ -41,6 +41,13 @@ Public Module Setup
                 cmd.Parameters.AddWithValue("?", "MASTER")
                 cmd.Parameters.AddWithValue("?", "")
                 cmd.ExecuteNonQuery()
+                ' The master user may do everything: every function of the parts' permission checks.
+                For funcao As Integer = 1 To 100
+                    cmd = New OleDbCommand("insert into permissao (idusuario, idfuncao, consulta, inclusao, alteracao, alteração, exclusao) values (?,?,True,True,True,True,True)", con)
+                    cmd.Parameters.AddWithValue("?", CInt(UsuárioMestre))
+                    cmd.Parameters.AddWithValue("?", funcao)
+                    cmd.ExecuteNonQuery()
+                Next
             End If
         End Sub)
 

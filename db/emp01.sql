@@ -1,6 +1,6 @@
 -- emp01.mdb: the company's own data.
 CREATE TABLE usuario (idusuario LONG PRIMARY KEY, usuario TEXT(50), senha TEXT(50));
-CREATE TABLE permissao (idusuario LONG, idfuncao LONG, consulta YESNO, inclusao YESNO, alteracao YESNO, exclusao YESNO);
+CREATE TABLE permissao (idusuario LONG, idfuncao LONG, consulta YESNO, inclusao YESNO, alteracao YESNO, alteração YESNO, exclusao YESNO);
 CREATE TABLE Contatos (codcli TEXT(10), data DATETIME, Detalhes MEMO);
 CREATE TABLE clientes (CodigoCliente LONG PRIMARY KEY, RazaoSocial TEXT(60), CgcCpf TEXT(20), Rg_inscr TEXT(20), Email TEXT(100),
   anotações MEMO, cadastro DATETIME, classificação LONG, correspondência LONG, emailnfe TEXT(100), ipisuspenso YESNO, limitecredito CURRENCY,
@@ -30,7 +30,9 @@ CREATE TABLE pedidos (número LONG, data DATETIME,
   fone2 TEXT(20), obs TEXT(255), anotações MEMO, seupedido TEXT(20), requisição LONG, flag TEXT(1), cupom YESNO, lote TEXT(20),
   percicms DOUBLE, valicms CURRENCY, peripi DOUBLE, valipi CURRENCY, estoquefalta TEXT(1), estoquewalleg TEXT(1), faltaspedidas TEXT(1),
   etiquetacorreio TEXT(20), nomeentrega TEXT(60), endentrega MEMO, ruaentrega TEXT(60), númeroentrega TEXT(10), complementoentrega TEXT(30),
-  bairroEntrega TEXT(50), cidadeentrega TEXT(50), estadoentrega TEXT(2), cepentrega TEXT(10), cpfentrega TEXT(20), rgEntrega TEXT(20), faturado YESNO);
+  bairroEntrega TEXT(50), cidadeentrega TEXT(50), estadoentrega TEXT(2), cepentrega TEXT(10), cpfentrega TEXT(20), rgEntrega TEXT(20), faturado YESNO,
+  descrição2 TEXT(120), tabela TEXT(10), representante LONG, comissao DOUBLE, comissrepres DOUBLE, tipopedido TEXT(10), statuspedido TEXT(10),
+  numnota TEXT(10), volume TEXT(20), comanda TEXT(20), chave TEXT(60), motivo TEXT(255), cancelado YESNO);
 CREATE TABLE Movimento (lançamento COUNTER, CodPro TEXT(20), Data DATETIME, referência TEXT(20), tipo TEXT(1), CliFor LONG, NumDoc TEXT(10),
   qte DOUBLE, qteanterior DOUBLE, Custo CURRENCY, ValUnitário CURRENCY, desconto CURRENCY, acrescimo CURRENCY, atualizado TEXT(1),
   vendedor LONG, Hora DATETIME, cliente TEXT(10));
@@ -57,7 +59,8 @@ CREATE TABLE ItensNota (
 );
 CREATE TABLE Enderecos (codcli LONG, codigo LONG, descricao TEXT(20), rua TEXT(60), numero TEXT(10), complemento TEXT(30), bairro TEXT(50), cidade TEXT(50), cep TEXT(10), estado TEXT(2), codmunicípio TEXT(10), latitude TEXT(20), longitude TEXT(20));
 CREATE TABLE Telefones (CodCli LONG, Codigo LONG, Descricao TEXT(20), Telefone TEXT(20), Contato TEXT(50), Ramal TEXT(10));
-CREATE TABLE estados (sigla TEXT(2), estado TEXT(30), icms DOUBLE, atualização DATETIME, sittributária TEXT(4), aliqinterna DOUBLE, iest TEXT(20));
+CREATE TABLE estados (sigla TEXT(2), estado TEXT(30), icms DOUBLE, atualização DATETIME, sittributária TEXT(4), aliqinterna DOUBLE, iest TEXT(20),
+  FCP DOUBLE, Transporte LONG, margem DOUBLE, Protocolo TEXT(50));
 CREATE TABLE Transportadora (
   Código LONG, Empresa TEXT(60), Fantasia TEXT(30), Endereço TEXT(60), Cidade TEXT(50), Bairro TEXT(50), Estado TEXT(2), CEP TEXT(10),
   CGC TEXT(20), Inscrição TEXT(20), Fone1 TEXT(20), Ramal1 TEXT(10), Fone2 TEXT(20), Ramal2 TEXT(10), Fax TEXT(20), Contato TEXT(50),
@@ -102,10 +105,13 @@ CREATE TABLE situação (sit_codigo COUNTER PRIMARY KEY, sit_descrição TEXT(50
 CREATE TABLE seguimento (seg_codigo COUNTER PRIMARY KEY, seg_descrição TEXT(50));
 CREATE TABLE regiao (codigo COUNTER PRIMARY KEY, descricao TEXT(50));
 CREATE TABLE condições (código COUNTER PRIMARY KEY, descrição TEXT(50));
+CREATE TABLE operação (códigooperação LONG, descrOperação TEXT(50));
+CREATE TABLE formapagto (códigopagto COUNTER PRIMARY KEY, descriçãopagto TEXT(50), valor CURRENCY, cupom TEXT(2), tipo TEXT(3),
+  insererecebimento YESNO, receberpago YESNO, documento DOUBLE);
 CREATE TABLE classificação (class_codigo COUNTER PRIMARY KEY, class_descrição TEXT(50));
 CREATE TABLE clitransp (codcli LONG, codtransp LONG);
 CREATE TABLE clicondpagto (cliente LONG, condição LONG);
-CREATE TABLE status (codcli LONG);
+CREATE TABLE status (codcli LONG, NúmeroConsumo TEXT(10));
 CREATE TABLE orçamentos (número LONG, data DATETIME, cliente LONG, vendedor LONG, condições LONG, Frete CURRENCY);
 CREATE TABLE caixa (lançamento COUNTER, data DATETIME, DC TEXT(1), recebimento TEXT(50), documento TEXT(20), banco TEXT(20), agência TEXT(20),
   vencto DATETIME, valor CURRENCY, pedidos TEXT(50), movto TEXT(20), valorrecebido CURRENCY, operador TEXT(20), obs TEXT(100));

@@ -115,7 +115,7 @@ Namespace Global.System.Data.OleDb
             If TypeOf raw Is String Then
                 Dim dbl As Double
                 Dim s As String = DirectCast(raw, String).Trim()
-                If Not Double.TryParse(s, NumberStyles.Any, Inv, dbl) AndAlso Not Double.TryParse(s, NumberStyles.Any, PtBr, dbl) Then Return raw
+                If Not ParseNumber(s, dbl) Then Return raw
                 raw = dbl
             End If
             Try
@@ -128,6 +128,125 @@ Namespace Global.System.Data.OleDb
             Catch ex As OverflowException
                 Return raw
             End Try
+        End Function
+
+        ''' <summary>A number written as text, as Jet reads it under pt-BR: "12,50" is 12.5; "12.5" (no comma) is 12.5.</summary>
+        Friend Shared Function ParseNumber(s As String, ByRef d As Double) As Boolean
+            Dim estilo As NumberStyles = NumberStyles.Number Or NumberStyles.AllowCurrencySymbol
+            If s.Contains(",") Then Return Double.TryParse(s, estilo, PtBr, d) OrElse Double.TryParse(s, estilo, Inv, d)
+            Return Double.TryParse(s, estilo, Inv, d) OrElse Double.TryParse(s, estilo, PtBr, d)
+        End Function
+
+        ''' <summary>
+        ''' A text value given to a Date, number or Yes/No column of an INSERT or UPDATE, converted as Jet converts it
+        ''' under pt-BR ("14/12/2026", "12,50", "True"); Nothing where it isn't such a text.
+        ''' </summary>
+        Friend Shared Function CoerceText(text As String, declared As String) As Object
+            Dim t As String = text.Trim()
+            Select Case BaseType(declared)
+                Case "JETDATE"
+                    Dim d As Date
+                    If t <> "" AndAlso TryDate(t, d) Then Return d.ToString(DateFormat, Inv)
+                Case "JETCURRENCY", "JETDOUBLE"
+                    Dim n As Double
+                    If t <> "" AndAlso ParseNumber(t, n) Then Return n
+                Case "JETINT"
+                    Dim n As Double
+                    If t <> "" AndAlso ParseNumber(t, n) Then Return CLng(Math.Round(n))
+                Case "JETBOOL"
+                    Select Case t.ToLowerInvariant()
+                        Case "true", "verdadeiro", "-1", "1", "s", "sim" : Return -1L
+                        Case "false", "falso", "0", "n", "não" : Return 0L
+                    End Select
+            End Select
+            Return Nothing
+        End Function
+
+        ''' <summary>
+        ''' INSERT INTO t (c, ...) VALUES (v, ...) and UPDATE t SET c = v, ...: where a value is one text literal or one
+        ''' parameter holding text, and its column is a Date, number or Yes/No column, the text is converted (CoerceText).
+        ''' </summary>
+        Friend Shared Function Coerce(sql As String, values As List(Of Object), columnTypes As Func(Of String, Dictionary(Of String, String))) As String
+            Dim tokens As List(Of Token) = Tokenize(sql).Where(Function(x) x.Kind <> " "c).ToList()
+            If tokens.Count < 4 Then Return sql
+            Dim first As String = tokens(0).Text.ToUpperInvariant()
+            Dim targets As New Dictionary(Of Integer, String)   ' token index -> column
+            Dim table As String
+            If first = "INSERT" AndAlso tokens(1).Text.ToUpperInvariant() = "INTO" Then
+                table = tokens(2).Text
+                If tokens.Count < 5 OrElse tokens(3).Text <> "(" Then Return sql
+                Dim cols As New List(Of String)
+                Dim i As Integer = 4
+                While i < tokens.Count AndAlso tokens(i).Text <> ")"
+                    If tokens(i).Text <> "," Then cols.Add(tokens(i).Text)
+                    i += 1
+                End While
+                i += 1
+                If i + 1 >= tokens.Count OrElse tokens(i).Text.ToUpperInvariant() <> "VALUES" OrElse tokens(i + 1).Text <> "(" Then Return sql
+                i += 2
+                Dim col As Integer = 0, depth As Integer = 0, start As Integer = i
+                While i < tokens.Count AndAlso col < cols.Count
+                    Dim x As String = tokens(i).Text
+                    If x = "(" Then
+                        depth += 1
+                    ElseIf (x = "," OrElse x = ")") AndAlso depth = 0 Then
+                        If i - start = 1 Then targets(start) = cols(col)
+                        col += 1 : start = i + 1
+                        If x = ")" Then Exit While
+                    ElseIf x = ")" Then
+                        depth -= 1
+                    End If
+                    i += 1
+                End While
+            ElseIf first = "UPDATE" AndAlso tokens(2).Text.ToUpperInvariant() = "SET" Then
+                table = tokens(1).Text
+                Dim i As Integer = 3
+                While i + 2 < tokens.Count
+                    If tokens(i + 1).Text <> "=" Then Exit While
+                    Dim afterValue As Integer = i + 3
+                    If afterValue >= tokens.Count OrElse tokens(afterValue).Text = "," OrElse tokens(afterValue).Text.ToUpperInvariant() = "WHERE" Then targets(i + 2) = tokens(i).Text
+                    Dim depth As Integer = 0
+                    Dim j As Integer = i + 2
+                    While j < tokens.Count
+                        Dim x As String = tokens(j).Text
+                        If x = "(" Then depth += 1
+                        If x = ")" Then depth -= 1
+                        If depth = 0 AndAlso (x = "," OrElse x.ToUpperInvariant() = "WHERE") Then Exit While
+                        j += 1
+                    End While
+                    If j >= tokens.Count OrElse tokens(j).Text <> "," Then Exit While
+                    i = j + 1
+                End While
+            Else
+                Return sql
+            End If
+            If targets.Count = 0 Then Return sql
+            Dim types As Dictionary(Of String, String) = columnTypes(table.Trim("["c, "]"c))
+            If types Is Nothing OrElse types.Count = 0 Then Return sql
+            Dim changed As Boolean = False
+            Dim param As Integer = -1
+            For k As Integer = 0 To tokens.Count - 1
+                If tokens(k).Text = "?" Then param += 1
+                Dim column As String = Nothing
+                If Not targets.TryGetValue(k, column) Then Continue For
+                Dim declared As String = Nothing
+                If Not types.TryGetValue(column.Trim("["c, "]"c), declared) Then Continue For
+                If tokens(k).Text = "?" Then
+                    If param < values.Count AndAlso TypeOf values(param) Is String Then
+                        Dim v As Object = CoerceText(DirectCast(values(param), String), declared)
+                        If v IsNot Nothing Then values(param) = v
+                    End If
+                ElseIf tokens(k).Kind = "s"c Then
+                    Dim v As Object = CoerceText(tokens(k).Text.Substring(1, tokens(k).Text.Length - 2).Replace("''", "'"), declared)
+                    If TypeOf v Is String Then
+                        tokens(k).Text = "'" & DirectCast(v, String) & "'" : changed = True
+                    ElseIf v IsNot Nothing Then
+                        tokens(k).Text = Convert.ToString(v, Inv) : changed = True
+                    End If
+                End If
+            Next
+            If Not changed Then Return sql
+            Return String.Join(" ", tokens.Select(Function(x) x.Text))
         End Function
 
         Private Shared ReadOnly DateForms As String() = {"yyyy-MM-dd HH:mm:ss", "yyyy-MM-dd", "yyyy-MM-dd HH:mm:ss.FFFFFFF", "yyyy-MM-ddTHH:mm:ss", "yyyy-MM-ddTHH:mm:ss.FFFFFFFK", "yyyy-MM-dd HH:mm"}

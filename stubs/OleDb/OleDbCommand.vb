@@ -140,12 +140,15 @@ Namespace Global.System.Data.OleDb
             If _connection.Inner Is Nothing Then Throw New InvalidOperationException("ExecuteReader requer uma conexão aberta e disponível. O estado atual da conexão é Fechada.")
             Dim sql As String = JetSql.Translate(_text)
             If _type = CommandType.TableDirect Then sql = "SELECT * FROM [" & _text & "]"
+            Dim values As New List(Of Object)
+            For Each p As OleDbParameter In _parameters
+                If p.Direction = ParameterDirection.Input OrElse p.Direction = ParameterDirection.InputOutput Then values.Add(JetSql.ToStored(p.Value))
+            Next
+            sql = JetSql.Coerce(sql, values, AddressOf _connection.ColumnTypes)
             Dim c As New SqliteCommand(sql, _connection.Inner)
             If _connection.CurrentTransaction IsNot Nothing Then c.Transaction = _connection.CurrentTransaction.Inner
-            For Each p As OleDbParameter In _parameters
-                If p.Direction = ParameterDirection.Input OrElse p.Direction = ParameterDirection.InputOutput Then
-                    c.Parameters.Add(New SqliteParameter() With {.Value = JetSql.ToStored(p.Value)})
-                End If
+            For Each v As Object In values
+                c.Parameters.Add(New SqliteParameter() With {.Value = v})
             Next
             Return c
         End Function
@@ -158,6 +161,8 @@ Namespace Global.System.Data.OleDb
         Public Overrides Function ExecuteNonQuery() As Integer
             Try
                 Using c = Build()
+                    Dim verb As String = c.CommandText.TrimStart().Split(" "c)(0).ToUpperInvariant()
+                    If verb <> "INSERT" AndAlso verb <> "UPDATE" AndAlso verb <> "DELETE" Then _connection.Types.Clear()
                     Return c.ExecuteNonQuery()
                 End Using
             Catch ex As SqliteException

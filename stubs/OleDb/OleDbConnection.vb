@@ -16,6 +16,23 @@ Namespace Global.System.Data.OleDb
         Friend Inner As SqliteConnection
         Friend CurrentTransaction As OleDbTransaction
         Friend ReadOnly Readers As New List(Of OleDbDataReader)
+        Friend ReadOnly Types As New Dictionary(Of String, Dictionary(Of String, String))(StringComparer.OrdinalIgnoreCase)
+
+        ''' <summary>A table's columns and their declared types (cached until a statement changes the schema).</summary>
+        Friend Function ColumnTypes(table As String) As Dictionary(Of String, String)
+            Dim found As Dictionary(Of String, String) = Nothing
+            If Types.TryGetValue(table, found) Then Return found
+            found = New Dictionary(Of String, String)(StringComparer.InvariantCultureIgnoreCase)
+            Using c As New SqliteCommand("PRAGMA table_info([" & table & "])", Inner)
+                Using r = c.ExecuteReader()
+                    While r.Read()
+                        found(CStr(r("name"))) = CStr(r("type"))
+                    End While
+                End Using
+            End Using
+            Types(table) = found
+            Return found
+        End Function
 
         Public Sub New()
         End Sub

@@ -26,6 +26,7 @@ Public Class TarefasTests
     <Fact>
     Public Sub TrocarDeEmpresaAbreSeuBancoEMontaOMenuDasPermissões()
         Dim f = NovoMenu("1")
+        Dados.Consultar("emp01.mdb", "delete from permissao")
         Dados.Consultar("emp01.mdb", "insert into permissao (idusuario, idfuncao, consulta) values (1, 7, True)")
         f.ComboEmpresas.Items.Add("DEMONSTRAÇÃO")
         f.ComboEmpresas.SelectedIndex = 0
