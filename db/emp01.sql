@@ -32,7 +32,12 @@ CREATE TABLE pedidos (número LONG, data DATETIME,
   etiquetacorreio TEXT(20), nomeentrega TEXT(60), endentrega MEMO, ruaentrega TEXT(60), númeroentrega TEXT(10), complementoentrega TEXT(30),
   bairroEntrega TEXT(50), cidadeentrega TEXT(50), estadoentrega TEXT(2), cepentrega TEXT(10), cpfentrega TEXT(20), rgEntrega TEXT(20), faturado YESNO,
   descrição2 TEXT(120), tabela TEXT(10), representante LONG, comissao DOUBLE, comissrepres DOUBLE, tipopedido TEXT(10), statuspedido TEXT(10),
-  numnota TEXT(10), volume TEXT(20), comanda TEXT(20), chave TEXT(60), motivo TEXT(255), cancelado YESNO);
+  numnota TEXT(10), volume TEXT(20), comanda TEXT(20), chave TEXT(60), motivo TEXT(255), cancelado YESNO,
+  pericms DOUBLE, datadeentrega DATETIME, faturar DOUBLE, faltas DOUBLE, localização TEXT(20), pesobruto DOUBLE, dadosentrega MEMO,
+  pesoproduto DOUBLE, volumealtura DOUBLE, volumelargura DOUBLE, volumeprofundidade DOUBLE, pesoembalagem DOUBLE, volumetotal DOUBLE,
+  datarecebida DATETIME, datarecebidapor TEXT(50), datarecebidadoc TEXT(20), notafiscal TEXT(10), emissão TEXT(20), orçamento TEXT(10),
+  datacancelado DATETIME, canceladoobs TEXT(255), custopedido CURRENCY, formapagto LONG, itemcompra TEXT(20), alerta TEXT(255),
+  impresso TEXT(1), valorembalagem CURRENCY, ordemdecompra TEXT(20));
 CREATE TABLE Movimento (lançamento COUNTER, CodPro TEXT(20), Data DATETIME, referência TEXT(20), tipo TEXT(1), CliFor LONG, NumDoc TEXT(10),
   qte DOUBLE, qteanterior DOUBLE, Custo CURRENCY, ValUnitário CURRENCY, desconto CURRENCY, acrescimo CURRENCY, atualizado TEXT(1),
   vendedor LONG, Hora DATETIME, cliente TEXT(10));
@@ -111,8 +116,18 @@ CREATE TABLE formapagto (códigopagto COUNTER PRIMARY KEY, descriçãopagto TEXT
 CREATE TABLE classificação (class_codigo COUNTER PRIMARY KEY, class_descrição TEXT(50));
 CREATE TABLE clitransp (codcli LONG, codtransp LONG);
 CREATE TABLE clicondpagto (cliente LONG, condição LONG);
-CREATE TABLE status (codcli LONG, NúmeroConsumo TEXT(10));
-CREATE TABLE orçamentos (número LONG, data DATETIME, cliente LONG, vendedor LONG, condições LONG, Frete CURRENCY);
+CREATE TABLE status (codcli LONG, NúmeroConsumo TEXT(10), PedidoVenda LONG);
+CREATE TABLE orçamentos (número LONG, data DATETIME, cliente LONG, vendedor LONG, condições LONG, Frete CURRENCY, obs TEXT(255), Anotação3 TEXT(100), prazo TEXT(20), Label22 TEXT(20), Valor1 CURRENCY);
+CREATE TABLE orça_itens (número LONG, lançamento LONG, produto TEXT(20), original CURRENCY, descricao TEXT(120), qte DOUBLE, valor CURRENCY,
+  descto CURRENCY, dataentrega TEXT(10), referência TEXT(20), pedido TEXT(10), NumPedido LONG, BaseIcmsST CURRENCY, ValIcmsST CURRENCY);
+CREATE TABLE TipoPedido (codigo TEXT(10), Tipo TEXT(50));
+CREATE TABLE StatusPedido (codigo TEXT(10), Status TEXT(50));
+CREATE TABLE PedidosPagos (número LONG, valor CURRENCY, data DATETIME, documento TEXT(20), status LONG);
+CREATE TABLE pedidosstatus (número LONG, datastatus DATETIME, Codigo TEXT(10), status TEXT(50), recebidopor TEXT(50), documento TEXT(20), Obs TEXT(255));
+CREATE TABLE pedidosVolume (número LONG, volumes LONG, tipo TEXT(10), cubagem DOUBLE, altura DOUBLE, largura DOUBLE, profundidade DOUBLE,
+  PesoProduto DOUBLE, PesoEmbalagem DOUBLE, PesoTotal DOUBLE, valor CURRENCY, frete CURRENCY, obs TEXT(100), conferido TEXT(1));
+CREATE TABLE retirada (lançamento COUNTER, Cliente LONG, Pedido TEXT(10), Produto TEXT(20), Referência TEXT(20), qte DOUBLE, data DATETIME,
+  hora DATETIME, valor CURRENCY, vendedor LONG, flag TEXT(1), desconto CURRENCY, acrescimo CURRENCY, pagto DATETIME);
 CREATE TABLE caixa (lançamento COUNTER, data DATETIME, DC TEXT(1), recebimento TEXT(50), documento TEXT(20), banco TEXT(20), agência TEXT(20),
   vencto DATETIME, valor CURRENCY, pedidos TEXT(50), movto TEXT(20), valorrecebido CURRENCY, operador TEXT(20), obs TEXT(100));
 CREATE TABLE duplicatasin (codfor LONG, nfiscal TEXT(10), duplicata TEXT(12), emissão DATETIME, vencto DATETIME, valor CURRENCY);

@@ -135,9 +135,9 @@ Partial Public Class AlteracaoProdutos
         DataGridView1.RowsDefaultCellStyle.BackColor = Color.Bisque
         DataGridView1.AlternatingRowsDefaultCellStyle.BackColor = Color.Beige
 
-        DataGridView1.Columns("código").Width = 50
-        DataGridView1.Columns("referência").Width = 100
-        DataGridView1.Columns("descrição").Width = 350
+        DataGridView1.Columns("Código").Width = 50
+        DataGridView1.Columns("Referência").Width = 100
+        DataGridView1.Columns("Descrição").Width = 350
         DataGridView1.Columns("UN").Width = 30
         DataGridView1.Columns("CST").Width = 30
         DataGridView1.Columns("NCM").Width = 60
@@ -149,7 +149,7 @@ Partial Public Class AlteracaoProdutos
 
         DataGridView1.Columns("ICMS").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         DataGridView1.Columns("Minimo").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
-        DataGridView1.Columns("icms").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+        DataGridView1.Columns("ICMS").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         DataGridView1.Columns("Tributo").DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
         DataGridView1.Columns("TributoST").DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
         DataGridView1.Columns("Avista").DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight

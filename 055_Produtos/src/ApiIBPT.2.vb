@@ -1,7 +1,7 @@
 Imports System.Net
 Imports System.Net.Http
 Imports System.Net.Http.Formatting
-Public Class ApiIBPT
+Partial Public Class ApiIBPT
 
     ''' <summary>
     ''' Returns Nothing for any status other than 200 OK, so callers must check for Nothing before

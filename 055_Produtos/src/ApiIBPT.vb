@@ -1,7 +1,7 @@
 Imports System.Net.Http
 Imports System.Net.Http.Formatting
 
-Public Class ApiIBPT
+Partial Public Class ApiIBPT
     Public Async Function GetIbptPorNcm(estado As String, ncm As String, Optional codigoInterno As String = "", Optional descricao As String = "", Optional unidadeMedida As String = "", Optional valor As Decimal = 0, Optional gtin As String = "", Optional vigenciainicio As String = "", Optional vigenciafim As String = "", Optional tipo As String = "", Optional chave As String = "", Optional Versao As String = "", Optional Fonte As String = "") As Task(Of ImpostoIBPT)
         Dim url As String
         Using httpClient As New HttpClient

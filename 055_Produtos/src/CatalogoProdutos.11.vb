@@ -25,13 +25,13 @@ Partial Public Class CatalogoProdutos
                 Try
                     ModuloProduto.ConnectionString2 = "Provider=SQLOLEDB.1;Persist Security Info=False;Connect Timeout=10; User ID=" & ListaDeEmpresas(NFL).Usuario & ";Password=" & CripSenha(ListaDeEmpresas(NFL).Senha) & ";Initial Catalog=" & ListaDeEmpresas(NFL).NomeDoBanco & ";Data Source=" & ListaDeEmpresas(NFL).Servidor
                     ModuloProduto.ConexaoSQL = New OleDb.OleDbConnection(ModuloProduto.ConnectionString2)
-                    NomeDaFilial = ListaDeEmpresas(NFL).Item
+                    NomeDaFilial = ListaDeEmpresas(NFL).j
                     Try
                         If ModuloProduto.ConexaoSQL.State = ConnectionState.Closed Then ModuloProduto.ConexaoSQL.Open()
                         ' VerificarCadastroProduto runs first and sets LeuProduto for this branch
                         ' before VerificarProduto_Lojas is called.
                         VerificarCadastroProduto()
-                        VerificarProduto_Lojas()
+                        VerificarProduto_Lojas(SQL)
                         ModuloProduto.ConexaoSQL.Close()
                     Catch ex As Exception
                         MsgBox("Filial: " & NomeDaFilial & " não esta on-Line.", MsgBoxStyle.Critical)
@@ -44,9 +44,9 @@ Partial Public Class CatalogoProdutos
                     ' Only branches whose connection could not be built are added to Atualizadas.
                     ' Branches that fail to open or verify are reported by message box and log
                     ' only.
-                    Atualizadas = Atualizadas & "*** Produto não atualizado em: " & ListaDeEmpresas(NFL).Item & vbNewLine
-                    MsgBox("Não foi possível atualizar Filial: " & ListaDeEmpresas(NFL).Item & " não encontrada. " & Err.Description)
-                    MeuLog.log(String.Format(Now & " - " & "Filial: " & ListaDeEmpresas(NFL).Item & " - " & "Produtos: " & " não foi possível atualizar o Produto. " & Trim(txtCodigo.Text) & " - " & MySql), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
+                    Atualizadas = Atualizadas & "*** Produto não atualizado em: " & ListaDeEmpresas(NFL).j & vbNewLine
+                    MsgBox("Não foi possível atualizar Filial: " & ListaDeEmpresas(NFL).j & " não encontrada. " & Err.Description)
+                    MeuLog.log(String.Format(Now & " - " & "Filial: " & ListaDeEmpresas(NFL).j & " - " & "Produtos: " & " não foi possível atualizar o Produto. " & Trim(txtCodigo.Text) & " - " & MySql), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
                 End Try
                 ' Runs for every SQL Server branch, including after a failure. Closing an already
                 ' closed OleDb connection has no effect.
@@ -55,20 +55,20 @@ Partial Public Class CatalogoProdutos
                 Try
                     ModuloProduto.ConnectionString2 = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & ListaDeEmpresas(NFL).BancoDeDados
                     ModuloProduto.ConexaoSQL = New OleDb.OleDbConnection(ModuloProduto.ConnectionString2)
-                    NomeDaFilial = ListaDeEmpresas(NFL).Item
+                    NomeDaFilial = ListaDeEmpresas(NFL).j
                     Try
                         If ModuloProduto.ConexaoSQL.State = ConnectionState.Closed Then ModuloProduto.ConexaoSQL.Open()
                         VerificarCadastroProduto()
-                        VerificarProduto_Lojas()
+                        VerificarProduto_Lojas(SQL)
                         ModuloProduto.ConexaoSQL.Close()
                     Catch ex As Exception
                         MsgBox("Filial: " & NomeDaFilial & " não esta on-Line.", MsgBoxStyle.Critical)
                         MeuLog.log(String.Format(Now & " - " & "Produtos" & " - " & "Filial: " & NomeDaFilial & " não esta on-line" & " - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - " & "Salvando Produto. " & Trim(txtCodigo.Text) & " - " & MySql), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
                     End Try
                 Catch ex As Exception
-                    Atualizadas = Atualizadas & "*** Produto não atualizado em: " & ListaDeEmpresas(NFL).Item & vbNewLine
-                    MsgBox("Não foi possível atualizar Filial: " & ListaDeEmpresas(NFL).Item & " não encontrada. " & Err.Description)
-                    MeuLog.log(String.Format(Now & " - " & "Filial: " & ListaDeEmpresas(NFL).Item & " - " & "Produtos: " & " não foi possível atualizar o Produto. " & Trim(txtCodigo.Text) & " - " & MySql), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
+                    Atualizadas = Atualizadas & "*** Produto não atualizado em: " & ListaDeEmpresas(NFL).j & vbNewLine
+                    MsgBox("Não foi possível atualizar Filial: " & ListaDeEmpresas(NFL).j & " não encontrada. " & Err.Description)
+                    MeuLog.log(String.Format(Now & " - " & "Filial: " & ListaDeEmpresas(NFL).j & " - " & "Produtos: " & " não foi possível atualizar o Produto. " & Trim(txtCodigo.Text) & " - " & MySql), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
                 End Try
             End If
         Next
@@ -93,7 +93,7 @@ Partial Public Class CatalogoProdutos
                 Try
                     ModuloProduto.ConnectionString2 = "Provider=SQLOLEDB.1;Persist Security Info=False;Connect Timeout=10; User ID=" & ListaDeEmpresas(NFL).Usuario & ";Password=" & CripSenha(ListaDeEmpresas(NFL).Senha) & ";Initial Catalog=" & ListaDeEmpresas(NFL).NomeDoBanco & ";Data Source=" & ListaDeEmpresas(NFL).Servidor
                     ModuloProduto.ConexaoSQL = New OleDb.OleDbConnection(ModuloProduto.ConnectionString2)
-                    NomeDaFilial = ListaDeEmpresas(NFL).Item
+                    NomeDaFilial = ListaDeEmpresas(NFL).j
                     Try
                         If ModuloProduto.ConexaoSQL.State = ConnectionState.Closed Then ModuloProduto.ConexaoSQL.Open()
                         ModuloProduto.cmd = New OleDbCommand(SQL, ModuloProduto.ConexaoSQL)
@@ -115,7 +115,7 @@ Partial Public Class CatalogoProdutos
                     FrmImportarCSV.txtMensagem.Text = FrmImportarCSV.txtMensagem.Text & "*** Filial " & NomeDaFilial & " não esta On-Line " & Err.Description & vbNewLine
                     FrmImportarCSV.txtMensagem.SelectionStart = Len(FrmImportarCSV.txtMensagem.Text)
                     Me.Refresh()
-                    MeuLog.log(String.Format(Now & " - " & "Filial: " & ListaDeEmpresas(NFL).Item & " - " & "Produtos: " & " não foi possível atualizar o Produto. " & Trim(txtCodigo.Text)), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
+                    MeuLog.log(String.Format(Now & " - " & "Filial: " & ListaDeEmpresas(NFL).j & " - " & "Produtos: " & " não foi possível atualizar o Produto. " & Trim(txtCodigo.Text)), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
                 End Try
             End If
         Next
@@ -261,11 +261,10 @@ Partial Public Class CatalogoProdutos
             Else
                 ModuloProduto.Conexao.Close()
                 Conexao = New OleDb.OleDbConnection(ModuloProduto.ConnectionString)
-                ' When no row matches, the code becomes the largest value of the looked-up column
-                ' plus one (for example 41 when the largest is 40). Nothing is inserted here. On
-                ' an empty table MAX returns NULL, the addition fails, and the catch shows the
-                ' read-error message.
-                MySql = " select max(" & campo & ") as [CodigoMax] from " & Nome
+                ' When no row matches, the code becomes the largest code plus one (for example 41
+                ' when the largest is 40). Nothing is inserted here. On an empty table MAX
+                ' returns NULL, the addition fails, and the catch shows the read-error message.
+                MySql = " select max(" & CódigoRetorno & ") as [CodigoMax] from " & Nome
                 cmd = New OleDbCommand(MySql, Conexao)
                 cmd.Connection.Open()
                 MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)

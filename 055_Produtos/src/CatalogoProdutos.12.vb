@@ -488,7 +488,8 @@ Partial Public Class CatalogoProdutos
                                 "select * from Produtos where estoque_codigo = '" & txtCodigo.Text & "'")
             Else
                 ' Caso > 6 permite CodigoReferência
-                LocalizaProduto(txtCodigo.Text,
+                Dim PorReferência As Model.Produtos = oProdutos.ConsultarProdutoPorReferência(Trim(txtCodigo.Text))
+                LocalizaProduto(If(PorReferência Is Nothing, "", PorReferência.estoque_codigo),
                                 "select * from Produtos where estoque_referência = '" & Replace(txtCodigo.Text, "'", "''") & "'")
             End If
 

@@ -88,8 +88,8 @@ Partial Public Class CatalogoProdutos
         ' the title only when the file exists.
         If Dir(App_Path() + "\produtos.ex") <> "" Then
             Dim dt As DateTime
-            dt = FileDateTime(App_Path() + "\Produtos.ex")
-            Me.Text = Me.Text & " - " & dt & " - Empresa: " & EMpresas.Código & " - " & EMpresas.RazaoSocial
+            dt = FileDateTime(App_Path() + "\produtos.ex")
+            Me.Text = Me.Text & " - " & dt & " - Empresa: " & EMpresas.Código & " - " & EMpresas.j
         End If
 
         'altera o estado dos controles
@@ -398,7 +398,7 @@ saida:
 
         ' The name is upper-cased first, so the match ignores case. The code 2 is saved to the
         ' registry and used for the rest of the session.
-        If EMpresas.RazaoSocial.ToUpper.Contains("RENOVE") Then
+        If EMpresas.j.ToUpper.Contains("RENOVE") Then
             SaveSetting("Garmevio", "Empresa", "CódigoDaEmpresa", 2)
             CódigoDaEmpresa = 2
         End If

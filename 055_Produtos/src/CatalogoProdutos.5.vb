@@ -96,7 +96,7 @@ Partial Public Class CatalogoProdutos
         Else
             ' The user name is padded to 20 characters so log columns line up; a 3-character name
             ' gets 17 spaces.
-            log(String.Format(Now & " - Produtos       - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Consultando Produto. " & Codigo & " - " & Sql), App_Path() & "LOGWALLEG.dat")
+            MeuLog.log(String.Format(Now & " - Produtos       - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Consultando Produto. " & Codigo & " - " & Sql), App_Path() & "LOGWALLEG.dat")
             CamposText()
         End If
 
@@ -333,12 +333,12 @@ Partial Public Class CatalogoProdutos
             ' below minimum. The File.Exists check below relies on this to show "Registro não
             ' encontrado".
             If MyDR.HasRows Then
-                log(String.Format("Codigo;Produtos com estoque minimo: " & Now & ";Minimo;Estoque"), Nome)
+                MeuLog.log(String.Format("Codigo;Produtos com estoque minimo: " & Now & ";Minimo;Estoque"), Nome)
                 Do While MyDR.Read
                     If MyDR.Item("estoque_minimo") > 0 Then
                         ' Columns are separated by semicolons in the order code, description,
                         ' minimum, stock, matching the header line.
-                        log(String.Format(MyDR.Item("estoque_codigo") & ";" & MyDR.Item("estoque_descrição") & ";" & MyDR.Item("estoque_minimo") & ";" & MyDR.Item("estoque")), Nome)
+                        MeuLog.log(String.Format(MyDR.Item("estoque_codigo") & ";" & MyDR.Item("estoque_descrição") & ";" & MyDR.Item("estoque_minimo") & ";" & MyDR.Item("estoque")), Nome)
                     End If
                 Loop
             End If

@@ -54,6 +54,7 @@ Partial Public Class CatalogoProdutos
         txtCustoCompra.Text = FormatNumber(Produtos.estoque_CustoReposição, 5)
         txtÚltimoCusto.Text = FormatNumber(Produtos.estoque_ultcusto, 5)
         txtECF.Text = Produtos.cfop
+        TxtCodSubstTrib.Text = Trim(Produtos.CodSubstTributária)
         ' Open-order totals are gathered only when the ini key reads "S", case-insensitively
         ' after trimming.
         If Fu_le_Meuini("Produtos", "totalizarpedidosemaberto", 3).Trim.ToUpper = "S" Then

@@ -209,12 +209,12 @@ Partial Public Class CatalogoProdutos
         CheckAtivo.Checked = True
         CheckNãoComissionar.Checked = False
         CheckSubstTrib.Checked = False
-        ' Setting DataSource to an empty string unbinds the history grids so the previous
-        ' product's rows disappear.
-        DataGridViewAjuste.DataSource = ""
-        DataGridViewMovimento.DataSource = ""
-        DataGridViewCompras.DataSource = ""
-        DataGridViewEntradas.DataSource = ""
+        ' Setting DataSource to Nothing unbinds the history grids so the previous product's rows
+        ' disappear.
+        DataGridViewAjuste.DataSource = Nothing
+        DataGridViewMovimento.DataSource = Nothing
+        DataGridViewCompras.DataSource = Nothing
+        DataGridViewEntradas.DataSource = Nothing
         txtFigura.Text = ""
         PictureBox1.Image = Nothing
         ' Returns to the first tab and re-enables and focuses the code box, so the next product
@@ -470,19 +470,18 @@ Partial Public Class CatalogoProdutos
         DataGridViewMovimento.AllowUserToResizeColumns = False
         DataGridViewMovimento.RowsDefaultCellStyle.BackColor = Color.Bisque
         DataGridViewMovimento.AlternatingRowsDefaultCellStyle.BackColor = Color.Beige
-        ' Every query branch must return these column names, or the Columns lookup returns Nothing
-        ' and the width assignment throws. Lookup by name ignores case, so "Qte" and "qte" refer
-        ' to the same column.
-        DataGridViewMovimento.Columns("data").Width = 70
-        DataGridViewMovimento.Columns("documento").Width = 70
+        ' Every query branch must return these column names, in this case, or the Columns lookup
+        ' returns Nothing and the width assignment throws.
+        DataGridViewMovimento.Columns("Data").Width = 70
+        DataGridViewMovimento.Columns("Documento").Width = 70
         DataGridViewMovimento.Columns("tipo").Width = 30
-        DataGridViewMovimento.Columns("Qte").Width = 60
-        DataGridViewMovimento.Columns("unitário").Width = 100
-        DataGridViewMovimento.Columns("desconto").Width = 60
+        DataGridViewMovimento.Columns("qte").Width = 60
+        DataGridViewMovimento.Columns("Unitário").Width = 100
+        DataGridViewMovimento.Columns("Desconto").Width = 60
         DataGridViewMovimento.Columns("cliente").Width = 250
         DataGridViewMovimento.Columns("qte").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        DataGridViewMovimento.Columns("unitário").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        DataGridViewMovimento.Columns("desconto").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DataGridViewMovimento.Columns("Unitário").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DataGridViewMovimento.Columns("Desconto").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
         ' The adapter leaves a connection open if it was already open before Fill, so it is closed
         ' explicitly here.

@@ -24,6 +24,30 @@ Public Class FrmServiços
     End Sub
 
     ''' <summary>
+    ''' The registered services (FrmTiposServiços) are the choices for a new one; the grid starts
+    ''' with the product in TxtCodpro.
+    ''' </summary>
+    Private Sub Serviços_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ComboBoxServiços.Items.Clear()
+        Conexao = New OleDbConnection(ConnectionString)
+        cmd = New OleDbCommand("select servico from tiposervicos order by servico", Conexao)
+        Try
+            cmd.Connection.Open()
+            MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+            While MyDR.Read
+                ComboBoxServiços.Items.Add(MyDR("servico"))
+            End While
+            MyDR.Close()
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
+        MostraGrid()
+    End Sub
+
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    End Sub
+
+    ''' <summary>
     ''' Rebuilds the grid from the filter boxes, the sort choice and TxtCodpro, then closes the
     ''' connection again.
     ''' </summary>

@@ -238,19 +238,19 @@ Public Class procuraprodutos
                 DataGridViewProcuraProduto.Columns(3).Width = 200
                 DataGridViewProcuraProduto.Columns(4).Width = 100
                 DataGridViewProcuraProduto.Columns(5).Width = 100
-                DataGridViewProcuraProduto.Columns("obs").Visible = False
+                DataGridViewProcuraProduto.Columns("Obs").Visible = False
                 DataGridViewProcuraProduto.Columns("estoque_figura").Visible = False
             Else
-                DataGridViewProcuraProduto.Columns("código").Width = 50
-                DataGridViewProcuraProduto.Columns("referência").Width = 100
-                DataGridViewProcuraProduto.Columns("descrição").Width = 350
-                DataGridViewProcuraProduto.Columns("preço").Width = 70
-                DataGridViewProcuraProduto.Columns("ESTOQUE").Width = 60
+                DataGridViewProcuraProduto.Columns("Código").Width = 50
+                DataGridViewProcuraProduto.Columns("Referência").Width = 100
+                DataGridViewProcuraProduto.Columns("Descrição").Width = 350
+                DataGridViewProcuraProduto.Columns("Preço").Width = 70
+                DataGridViewProcuraProduto.Columns("Estoque").Width = 60
                 DataGridViewProcuraProduto.Columns("Obs").Width = 600
-                DataGridViewProcuraProduto.Columns("estoque_figura").Width = 0
+                DataGridViewProcuraProduto.Columns("estoque_figura").Visible = False
 
-                DataGridViewProcuraProduto.Columns("preço").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-                DataGridViewProcuraProduto.Columns("estoque").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                DataGridViewProcuraProduto.Columns("Preço").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                DataGridViewProcuraProduto.Columns("Estoque").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             End If
             Conexao = Nothing
 
@@ -416,8 +416,8 @@ Public Class procuraprodutos
 
         End If
 
-        If Not IsDBNull(DataGridViewProcuraProduto.SelectedRows(0).Cells("obs").Value) Then
-            txtObs.Text = DataGridViewProcuraProduto.SelectedRows(0).Cells("obs").Value
+        If Not IsDBNull(DataGridViewProcuraProduto.SelectedRows(0).Cells("Obs").Value) Then
+            txtObs.Text = DataGridViewProcuraProduto.SelectedRows(0).Cells("Obs").Value
         End If
 
         If Not IsDBNull(DataGridViewProcuraProduto.SelectedRows(0).Cells("estoque_figura")) Then
@@ -480,7 +480,7 @@ Public Class procuraprodutos
             Exit Sub
         End If
 
-        If IsDBNull(DataGridViewProcuraProduto.SelectedRows(0).Cells("código").Value) Then
+        If IsDBNull(DataGridViewProcuraProduto.SelectedRows(0).Cells("Código").Value) Then
             Exit Sub
         End If
 
@@ -489,7 +489,7 @@ Public Class procuraprodutos
         End If
 
 
-        ws_codigo = DataGridViewProcuraProduto.SelectedRows(0).Cells("código").Value
+        ws_codigo = DataGridViewProcuraProduto.SelectedRows(0).Cells("Código").Value
         Produtos = oProdutos.ConsultarProdutoPorCódigo(ws_codigo)
         If Produtos Is Nothing Then
             MsgBox("Produto não localizado.", MsgBoxStyle.Critical)
@@ -658,7 +658,7 @@ Public Class procuraprodutos
         Conexao = New OleDbConnection(ConnectionString)
         If Conexao.State = ConnectionState.Closed Then Conexao.Open()
         ws_codigo = DataGridViewProcuraProduto.SelectedRows(0).Cells(0).Value
-        ws_Estoque = DataGridViewProcuraProduto.SelectedRows(0).Cells("estoque").Value
+        ws_Estoque = DataGridViewProcuraProduto.SelectedRows(0).Cells("Estoque").Value
         ' The box text is compared and subtracted through VB's implicit numeric conversion, so it
         ' must hold a number.
         If txtSaída.Text > 0 Then
@@ -729,7 +729,7 @@ Public Class procuraprodutos
 
         ' Only the grid cell is updated. The database is not read again, so the next adjustment
         ' starts from this value.
-        DataGridViewProcuraProduto.SelectedRows(0).Cells("estoque").Value = ws_saldo
+        DataGridViewProcuraProduto.SelectedRows(0).Cells("Estoque").Value = ws_saldo
         txtEntrada.Text = ""
         txtSaída.Text = ""
         ws_saldo = 0

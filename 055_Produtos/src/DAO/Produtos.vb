@@ -539,6 +539,12 @@ Public Class Produtos
 
         End If
 
+        obj.cfop = If(IsDBNull(myDR("cfop")), "", myDR("cfop"))
+        obj.estoque_CustoReposição = If(IsDBNull(myDR("estoque_CustoReposição")), 0, myDR("estoque_CustoReposição"))
+        obj.SubstTributária = If(IsDBNull(myDR("SubstTributária")), "0", myDR("SubstTributária"))
+        obj.CodSubstTributária = If(IsDBNull(myDR("CodSubstTributária")), "", myDR("CodSubstTributária"))
+        obj.Combustível = If(IsDBNull(myDR("combustível")), "", myDR("combustível"))
+
         If IsDBNull(myDR("Cubagem")) Then
             obj.Cubagem = 0
         Else
