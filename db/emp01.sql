@@ -92,7 +92,8 @@ CREATE TABLE funcao (idfuncao LONG PRIMARY KEY, descricao TEXT(50));
 CREATE TABLE servicos (codpro TEXT(20), servico TEXT(100), valor1 CURRENCY, valor2 CURRENCY, valor3 CURRENCY, obs TEXT(255), UltimaAlteração DATETIME);
 CREATE TABLE tiposervicos (servico TEXT(100));
 CREATE TABLE ajuste (lançamento COUNTER PRIMARY KEY, Código TEXT(20), Data DATETIME, Anterior DOUBLE, qte DOUBLE, Usuario TEXT(50), Obs TEXT(255));
-CREATE TABLE vendedores (código LONG PRIMARY KEY, nome TEXT(50));
+CREATE TABLE vendedores (código LONG PRIMARY KEY, nome TEXT(50), nomecompleto TEXT(50), Telefone TEXT(20), cidade TEXT(50), estado TEXT(2),
+  cargo TEXT(50), bairro TEXT(50), endereco TEXT(50), comissão DOUBLE);
 CREATE TABLE armazem (código TEXT(20), qte DOUBLE);
 CREATE TABLE kit (codpro TEXT(20), item TEXT(20), qtde DOUBLE);
 CREATE TABLE produtomat (codpro TEXT(20), matprima TEXT(20), qte DOUBLE);

@@ -41,8 +41,6 @@ Partial Public Class CadClientes
         InitializeComponent()
     End Sub
 
-    Private Property row As Object
-
 
     'VARIÁVEIS POSIÇÃO INICIAL E FINAL DAS ABAS
     Dim ntabpinicial As Integer

@@ -343,13 +343,10 @@ Partial Public Class CadClientes
 
     End Function
 
-    ''' <summary>
-    ''' Open is called without checking the state, so an already open Conexao raises an error that
-    ''' is reported as a read failure.
-    ''' </summary>
     Public Function LocalizaTransporte(ByVal Codigo As Integer, ByVal ordem As String) As Integer
 
         mySQLCli = "select * from   transportadora where código = " & (Codigo) & ";"
+        Conexao = New OleDb.OleDbConnection(ConnectionString)
 
         cmd = New OleDb.OleDbCommand(mySQLCli, Conexao)
 

@@ -167,7 +167,7 @@ Partial Public Class CadClientes
         f6 = Nothing
     End Sub
 
-    Private Sub btContatos_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btContatos_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btContatos.Click
         Dim F6 As New CadContato
         F6.ShowDialog()
         F6 = Nothing
@@ -462,14 +462,14 @@ Partial Public Class CadClientes
         txtSituacao.SelectedIndex = -1
         txtSituacao.Text = ""
         ConsumidorFinal.Checked = False
-        DataGridViewTelefones.DataSource = ""
-        DataGridViewPedidos.DataSource = ""
-        DataGridViewContatos.DataSource = ""
-        DataGridViewOrça.DataSource = ""
-        DataGridViewCompras.DataSource = ""
-        DataGridViewFinanceiro.DataSource = ""
-        DataGridViewEndereços.DataSource = ""
-        DataGridViewNotaFiscal.DataSource = ""
+        DataGridViewTelefones.DataSource = Nothing
+        DataGridViewPedidos.DataSource = Nothing
+        DataGridViewContatos.DataSource = Nothing
+        DataGridViewOrça.DataSource = Nothing
+        DataGridViewCompras.DataSource = Nothing
+        DataGridViewFinanceiro.DataSource = Nothing
+        DataGridViewEndereços.DataSource = Nothing
+        DataGridViewNotaFiscal.DataSource = Nothing
         ' The first tab is shown and focus goes to the code field, so the next entry starts at the
         ' top of the form.
         TabControl3.SelectTab(0)

@@ -224,13 +224,13 @@ Partial Public Class CadClientes
                 If TipoBcoDados = "SQL" Then
                     Sql = Sql & "  And convert(date,vencimento,104) < '" & DataHoje & "' and pagamento is not null order by convert(date,Vencimento) desc"
                 Else
-                    Sql = Sql & "  and vencimento < #" & DataHoje & "# and pagamento<>null order by Vencimento desc"
+                    Sql = Sql & "  and vencimento < #" & DataHoje & "# and not isnull(pagamento) order by Vencimento desc"
                 End If
                 VerificarDataGridviewFinanceiro()
                 If TipoBcoDados = "SQL" Then
                     TotalizarFinanceiro("select sum(valor) as [Total] from recebimento where idcliente=" + CodigoCliente + " and not pagamento is null ", LblSaldo)
                 Else
-                    TotalizarFinanceiro("select sum(valor) as [Total] from recebimento where idcliente=" + CodigoCliente + " and pagamento<>null", LblSaldo)
+                    TotalizarFinanceiro("select sum(valor) as [Total] from recebimento where idcliente=" + CodigoCliente + " and not isnull(pagamento)", LblSaldo)
                 End If
 
         End Select
@@ -296,10 +296,10 @@ Partial Public Class CadClientes
             ' Conexao.
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If MyDR.Read() Then
-                ' An empty table gives the first client code 0; otherwise the new code is the
+                ' An empty table gives the first client code 1; otherwise the new code is the
                 ' highest plus one, so 41 becomes 42.
                 If IsDBNull(MyDR("CodigoMax")) Then
-                    txtCodigoCliente.Text = 0
+                    txtCodigoCliente.Text = 1
                 Else
                     txtCodigoCliente.Text = MyDR("CodigoMax") + 1
                 End If

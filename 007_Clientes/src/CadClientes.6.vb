@@ -140,7 +140,7 @@ Partial Public Class CadClientes
         If File.Exists(App_Path() & "\Socios.exe") Then
             ' The partners program receives the client code and then the company code, separated
             ' by a space.
-            Process.Start("socios.exe", txtCodigoCliente.Text & " " & CodEmpresa)
+            Process.Start("socios.exe", txtCodigoCliente.Text & " " & CódigoDaEmpresa)
         Else
             MsgBox("Módulo Sócios, Não encontrado.", MsgBoxStyle.Critical)
         End If
@@ -391,10 +391,10 @@ Partial Public Class CadClientes
     Private Sub BtFinanceiro_Click(sender As Object, e As EventArgs) Handles BtFinanceiro.Click
         If DataGridViewFinanceiro.SelectedRows.Count = 0 Then
             MsgBox("Selecionar Lançamento.", MsgBoxStyle.Critical)
-        ElseIf File.Exists(App_Path() & "\Recebimentos.exe") Then
-            ' The arguments are, in order: the entry code from column 0, the client code and the
-            ' company code, separated by spaces.
-            Process.Start(App_Path() & "\Recebimentos.exe", DataGridViewFinanceiro.SelectedRows(0).Cells(0).Value & " " & txtCodigoCliente.Text & " " & CodEmpresa)
+        ElseIf File.Exists(App_Path() & "\Recebimentos.ex") Then
+            ' Recebimentos takes, in order: the company, the user, a function code and the title
+            ' (column 0), separated by spaces.
+            Process.Start(App_Path() & "\Recebimentos.ex", CódigoDaEmpresa & " " & CódigoDoUsuário & " 12 " & DataGridViewFinanceiro.SelectedRows(0).Cells(0).Value)
         Else
             MsgBox("Módulo Recebimentos, Não Encontrado.", MsgBoxStyle.Critical)
         End If

@@ -25,9 +25,9 @@ Public Class ContatosPeriodo
             End If
         Else
             If CadClientes.txtCodigoCliente.Text = "" Then
-                MySql = "select codcli as [Código],Data,RazaoSocial as [Cliente],Detalhes from Contatos,clientes where codcli=codigocliente  and data between #" & FormatDateTime(DataInicial.Value, DateFormat.ShortDate) & "# and #" & FormatDateTime(DataFinal.Value, DateFormat.ShortDate) & "#"
+                MySql = "select codcli as [Código],Data,RazaoSocial as [Cliente],Detalhes from Contatos,clientes where codcli=codigocliente  and data between #" & Format(DataInicial.Value, "MM/dd/yyyy") & "# and #" & Format(DataFinal.Value, "MM/dd/yyyy") & "#"
             Else
-                MySql = " select codcli as [Código],Data,RazaoSocial as [Cliente],Detalhes from Contatos,clientes where codcli=codigocliente and codcli=? and data between #" & FormatDateTime(DataInicial.Value, DateFormat.ShortDate) & "# and #" & FormatDateTime(DataFinal.Value, DateFormat.ShortDate) & "#"
+                MySql = " select codcli as [Código],Data,RazaoSocial as [Cliente],Detalhes from Contatos,clientes where codcli=codigocliente and codcli=? and data between #" & Format(DataInicial.Value, "MM/dd/yyyy") & "# and #" & Format(DataFinal.Value, "MM/dd/yyyy") & "#"
             End If
         End If
 
@@ -70,7 +70,7 @@ Public Class ContatosPeriodo
         DataGridViewContatos.RowsDefaultCellStyle.BackColor = Color.Bisque
         DataGridViewContatos.AlternatingRowsDefaultCellStyle.BackColor = Color.Beige
         ' Column 0 is the customer code, which btAbrirCliente reads from Cells(0).
-        DataGridViewContatos.Columns.Item(0).Width = 0
+        DataGridViewContatos.Columns.Item(0).Visible = False
         DataGridViewContatos.Columns.Item(1).Width = 80
         DataGridViewContatos.Columns.Item(2).Width = 360
         DataGridViewContatos.Columns.Item(3).Width = 360

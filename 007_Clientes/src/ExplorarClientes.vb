@@ -165,15 +165,14 @@ Public Class ExplorarClientes
                 Me.TxtFiltroGeral.Enabled = False
                 Me.Palavra.Enabled = True
                 Me.Palavra.Focus()
-            ' These Case values are read from the ini file at run time. They match the combo items
-            ' only when those items came from the same non-blank ini values.
-            Case Trim(Fu_le_Meuini("Clientes", "Parametro1", 50))
-                ws_ordem = Trim(Fu_le_Meuini("Clientes", "Parametro1", 50))
+            ' The last two items are the parameter columns, named by the ini or Parametro1/2.
+            Case Me.CmbClassificar.Items(11)
+                ws_ordem = ws_titulo
                 Me.TxtFiltroGeral.Enabled = False
                 Me.Palavra.Enabled = True
                 Me.Palavra.Focus()
-            Case Trim(Fu_le_Meuini("Clientes", "Parametro2", 50))
-                ws_ordem = Trim(Fu_le_Meuini("Clientes", "Parametro2", 50))
+            Case Me.CmbClassificar.Items(12)
+                ws_ordem = ws_titulo
                 Me.TxtFiltroGeral.Enabled = False
                 Me.Palavra.Enabled = True
                 Me.Palavra.Focus()
@@ -286,11 +285,11 @@ Public Class ExplorarClientes
                 Dim Filtro As String = ws_ordem & " like '%" & Palavra.Text & "%'"
                 Dim dw As New DataView(dt, Filtro, ws_ordem & " ASC", DataViewRowState.OriginalRows)
                 DataGridViewClientes.DataSource = dw
-            ElseIf Me.CmbClassificar.Text = "Param1" Then
+            ElseIf Me.CmbClassificar.SelectedIndex = 11 Then
                 Dim Filtro As String = ws_ordem & " like '%" & Palavra.Text & "%'"
                 Dim dw As New DataView(dt, Filtro, ws_ordem & " ASC", DataViewRowState.OriginalRows)
                 DataGridViewClientes.DataSource = dw
-            ElseIf Me.CmbClassificar.Text = "Param2" Then
+            ElseIf Me.CmbClassificar.SelectedIndex = 12 Then
                 Dim Filtro As String = ws_ordem & " like '%" & Palavra.Text & "%'"
                 Dim dw As New DataView(dt, Filtro, ws_ordem & " ASC", DataViewRowState.OriginalRows)
                 DataGridViewClientes.DataSource = dw
@@ -451,7 +450,7 @@ Public Class ExplorarClientes
 
         ' The user name is padded to 20 characters so the columns line up: "Ana" becomes "Ana"
         ' plus 17 spaces.
-        log(String.Format(Now() & " - Clientes         - " &
+        MeuLog.log(String.Format(Now() & " - Clientes         - " &
                           CódigoDoUsuário & " " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) &
                           " - Excluindo Cliente em lote. " & codcli), App_Path() & "LOGWALLEG.dat")
     End Sub

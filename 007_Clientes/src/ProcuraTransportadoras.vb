@@ -32,7 +32,7 @@ Public Class ProcuraTransportadoras
                 Exit Select
 
             Case "Endereço"
-                ws_ordem = "Rua"
+                ws_ordem = "Endereço"
                 Exit Select
 
             Case "Cidade"
@@ -53,7 +53,7 @@ Public Class ProcuraTransportadoras
                 Exit Select
 
             Case "Telefone"
-                ws_ordem = "telefone"
+                ws_ordem = "Fone1"
                 Exit Select
         End Select
 
@@ -116,11 +116,11 @@ Public Class ProcuraTransportadoras
     End Sub
 
     Private Sub txtProcura_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtProcura.TextChanged
-        ' The combo's text is inserted into the SQL as the column name, so only text that exactly
-        ' matches a list item gets this far.
+        ' The column of the combo's choice (ws_ordem) is inserted into the SQL, so only text that
+        ' exactly matches a list item gets this far.
         If Not cmbClassificação.Items.Contains(cmbClassificação.Text) Then Exit Sub
         ' Trim plus % on both sides gives a contains-match. Empty text becomes "%%", which matches
         ' every non-null value.
-        VerificarDataGridviewTransporte("select Código, Empresa ,Fantasia, Cgc as [CNPJ],Endereço,Cidade,Estado as [UF],Cep,Fone1,Fone2 from transportadora where " & cmbClassificação.Text & " like ?  order by empresa  asc ", "%" & Trim(txtProcura.Text) & "%")
+        VerificarDataGridviewTransporte("select Código, Empresa ,Fantasia, Cgc as [CNPJ],Endereço,Cidade,Estado as [UF],Cep,Fone1,Fone2 from transportadora where " & ws_ordem & " like ?  order by empresa  asc ", "%" & Trim(txtProcura.Text) & "%")
     End Sub
 End Class
