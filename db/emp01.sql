@@ -7,7 +7,12 @@ CREATE TABLE clientes (CodigoCliente LONG PRIMARY KEY, RazaoSocial TEXT(60), Cgc
   nascto DATETIME, pessoa TEXT(1), profissão LONG, regiao LONG, representante LONG, seguimento LONG, sexo TEXT(1), situação LONG,
   sobrenome TEXT(60), suframa TEXT(20), alteração DATETIME, ultcompra DATETIME, parametro1 TEXT(50), parametro2 TEXT(50),
   BloquearFrete YESNO, GerarBoleto YESNO, ConsumidorFinal YESNO, HorarioEntregaMercadoria TEXT(100));
-CREATE TABLE pagamento (numerotitulo TEXT(20), vencimento DATETIME, pagamento DATETIME, valor CURRENCY, emissao DATETIME);
+CREATE TABLE pagamento (numerotitulo TEXT(20), vencimento DATETIME, pagamento DATETIME, valor CURRENCY, emissao DATETIME,
+  tipo LONG, idfornecedor LONG, desconto CURRENCY, acrescimo CURRENCY, banco TEXT(20), agencia TEXT(20), conta TEXT(20), ccusto TEXT(10), obs MEMO);
+CREATE TABLE Documentos (Documento TEXT(10), Descrição TEXT(50));
+CREATE TABLE Entradas (Nfiscal TEXT(10), CodFor LONG, Natur TEXT(10), Emissão DATETIME, Valor CURRENCY, BaseICM CURRENCY, ValICM CURRENCY,
+  BaseIPI CURRENCY, ValIPI CURRENCY, Descontos CURRENCY, Encargos CURRENCY, BaseICMSSubst CURRENCY, ValorICMSSubst CURRENCY, ICMIsento CURRENCY,
+  ICMOutros CURRENCY, IPIIsento CURRENCY, IPIOutros CURRENCY, OBS MEMO);
 CREATE TABLE produtos (estoque_codigo TEXT(20) PRIMARY KEY, estoque_descrição TEXT(120), estoque_anterior DOUBLE, entradas DOUBLE, saídas DOUBLE, estoque_customédio CURRENCY, estoque_cadastro DATETIME,
   estoque_referência TEXT(20), estoque_codbarras TEXT(20), estoque_descrição2 TEXT(120), estoque_descrReduzida TEXT(60), substmargem TEXT(10),
   IcmsSubsttrib DOUBLE, ncm TEXT(10), cest TEXT(10), IcmsBaseCalc DOUBLE, sittributária TEXT(4), estoque_ativo TEXT(1), comissionar TEXT(1),
@@ -77,8 +82,15 @@ CREATE TABLE Recebimento (
   numerotitulo TEXT(20), idcliente LONG, tipo TEXT(10), emissao DATETIME, valor CURRENCY, vencimento DATETIME, pagamento DATETIME,
   valorpago CURRENCY, desconto CURRENCY, validadedesconto DATETIME, acrescimo CURRENCY, obs MEMO, banco TEXT(10), agencia TEXT(10),
   conta TEXT(15), numbanco TEXT(20), numorigem TEXT(20), flag TEXT(1), ccusto TEXT(10), contábil TEXT(20), comissrepres DOUBLE,
-  comissvend DOUBLE, vendedor LONG, codrepres LONG, bordero TEXT(20)
+  comissvend DOUBLE, vendedor LONG, codrepres LONG, bordero TEXT(20), contabil TEXT(20), notafiscal TEXT(20), parcela TEXT(10), boleto LONG,
+  codbarras TEXT(60), custo CURRENCY
 );
+CREATE TABLE [Centro de Custo] (Código LONG, Descrição TEXT(50));
+CREATE TABLE Agendamentos (NumeroTitulo TEXT(20), IdFornecedor LONG, Tipo LONG, Emissao DATETIME, Valor CURRENCY, Vencimento DATETIME, Obs MEMO,
+  NumTitulo TEXT(20), CCusto TEXT(10), documento TEXT(10), Parcelas TEXT(5), ContaContabil TEXT(20), FormaPagamento TEXT(20), TipoPagamento TEXT(20),
+  Banco TEXT(10), Agencia TEXT(10), AgenciaDC TEXT(2), ContaCorrente TEXT(20), ContaCorrenteDC TEXT(2), DocTedFin TEXT(20), CgcCpf TEXT(20), RGIE TEXT(20),
+  UltimaParcela DATETIME, tipoparcela TEXT(10));
+CREATE TABLE contacorrente (conta TEXT(20), digitoconta TEXT(2), idbanco LONG, idagencia TEXT(10), limite CURRENCY, UltimaRemessa LONG, CodigoDaEmpresa TEXT(10));
 CREATE TABLE Marca (código COUNTER PRIMARY KEY, Marca TEXT(50));
 CREATE TABLE profissão (código COUNTER, descrição TEXT(50));
 CREATE TABLE linha (linha_codigo COUNTER PRIMARY KEY, linha_descricao TEXT(50));
@@ -117,7 +129,7 @@ CREATE TABLE formapagto (códigopagto COUNTER PRIMARY KEY, descriçãopagto TEXT
 CREATE TABLE classificação (class_codigo COUNTER PRIMARY KEY, class_descrição TEXT(50));
 CREATE TABLE clitransp (codcli LONG, codtransp LONG);
 CREATE TABLE clicondpagto (cliente LONG, condição LONG);
-CREATE TABLE status (codcli LONG, NúmeroConsumo TEXT(10), PedidoVenda LONG);
+CREATE TABLE status (codcli LONG, NúmeroConsumo TEXT(10), PedidoVenda LONG, duplicata LONG);
 CREATE TABLE orçamentos (número LONG, data DATETIME, cliente LONG, vendedor LONG, condições LONG, Frete CURRENCY, obs TEXT(255), Anotação3 TEXT(100), prazo TEXT(20), Label22 TEXT(20), Valor1 CURRENCY);
 CREATE TABLE orça_itens (número LONG, lançamento LONG, produto TEXT(20), original CURRENCY, descricao TEXT(120), qte DOUBLE, valor CURRENCY,
   descto CURRENCY, dataentrega TEXT(10), referência TEXT(20), pedido TEXT(10), NumPedido LONG, BaseIcmsST CURRENCY, ValIcmsST CURRENCY);

@@ -129,10 +129,11 @@ Public Class CadEstados
 
         End If
 
-        ' Hide keeps this instance alive so it can be shown again.
+        ' Close ends ShowDialog and keeps this instance alive (a dialog is not disposed on Close), so it can be
+        ' shown again; ending it by Hide leaves the other windows disabled under Mono.
         LimpaTela()
         Estados.CarregaGrid()
-        Me.Hide()
+        Me.Close()
 
     End Sub
 
@@ -145,11 +146,15 @@ Public Class CadEstados
         cbSitTributaria.Text = ""
         TxtProtocolo.Text = ""
         txtMargem.Text = ""
+        TxtFCP.Text = ""
+        TextIEST.Text = ""
+        ComboTransporte.SelectedIndex = -1
+        CodTransp = 0
     End Sub
 
     Private Sub btSair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btSair.Click
-        ' After Dispose, this instance cannot be shown again.
-        Me.Dispose()
+        ' Closed, not disposed: ComboTransporte is filled only once, when Estados loads.
+        Me.Close()
     End Sub
 
     Private Sub CadEstados_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown

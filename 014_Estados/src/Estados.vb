@@ -285,6 +285,7 @@ Public Class Estados
                 End
             End If
         End If
+        NomeEmpresa = EMpresas.Empresa
         ' Only "SQL" and "POSTGRESQL" change TipoBcoDados; any other value leaves it as it was.
         ' AbreBancoDados opens SQL Server only for "SQL" and takes the Jet branch for everything
         ' else.
@@ -423,8 +424,8 @@ Public Class Estados
                 e.Graphics.DrawString(Sigla.ToString(), fontePadrao, System.Drawing.Brushes.Black, leftMargin + 0, yPos, New StringFormat())
                 e.Graphics.DrawString(Estado.ToString(), fontePadrao, System.Drawing.Brushes.Black, leftMargin + 100, yPos, New StringFormat())
                 e.Graphics.DrawString(Icms.ToString(), fontePadrao, System.Drawing.Brushes.Black, leftMargin + 300, yPos, New StringFormat())
-                e.Graphics.DrawString(MyDR("AliqInterna"), fontePadrao, System.Drawing.Brushes.Black, leftMargin + 360, yPos, New StringFormat())
-                e.Graphics.DrawString(MyDR("FCP"), fontePadrao, System.Drawing.Brushes.Black, leftMargin + 450, yPos, New StringFormat())
+                e.Graphics.DrawString(MyDR("AliqInterna").ToString(), fontePadrao, System.Drawing.Brushes.Black, leftMargin + 360, yPos, New StringFormat())
+                e.Graphics.DrawString(MyDR("FCP").ToString(), fontePadrao, System.Drawing.Brushes.Black, leftMargin + 450, yPos, New StringFormat())
                 If (IsDBNull(MyDR("Transporte")) = False) Then
                     MySql = " select * from transportadora where código=?"
                     Conexao = New OleDbConnection(ConnectionString)

@@ -183,6 +183,7 @@ Public Class Setor
                 End
             End If
         End If
+        CodEmpresa = EMpresas.Código
 
         ' AbreBancoDados uses SQL Server only for "SQL"; every other value takes the Access
         ' branch. A value that matches neither test leaves TipoBcoDados unchanged.

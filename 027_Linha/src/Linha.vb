@@ -177,6 +177,7 @@ Public Class Linha
                 End
             End If
         End If
+        CodEmpresa = EMpresas.Código
 
         ' Any other value leaves TipoBcoDados unchanged.
         If EMpresas.TipoBcoDados = "SQL" Then

@@ -318,8 +318,13 @@ Public Class CadastrodeFuncionarios
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
             If MyDR.Read Then
-                ' Next code is the current maximum plus one, e.g. max 41 gives 42.
-                txtcodigo.Text = MyDR("CodigoMaior") + 1
+                ' Next code is the current maximum plus one, e.g. max 41 gives 42; an empty table
+                ' gives 1.
+                If IsDBNull(MyDR("CodigoMaior")) Then
+                    txtcodigo.Text = 1
+                Else
+                    txtcodigo.Text = MyDR("CodigoMaior") + 1
+                End If
             End If
 
         Catch ex As Exception

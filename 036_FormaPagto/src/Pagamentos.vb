@@ -276,7 +276,6 @@ Public Class Pagamentos
         cmd = New OleDbCommand(MySql, Conexao)
         cmd.Parameters.AddWithValue("?", DataGridView1.CurrentRow.Cells(0).Value)
         MyDR = cmd.ExecuteReader()
-        DataGridView1.DataSource = MyDR
         cupom = ""
         If MyDR.Read Then
             If IsDBNull(MyDR.Item("Cupom")) Then

@@ -186,7 +186,7 @@ Partial Public Class CadFornecedores
     ''' Reloads the payable grid and its total for the chosen filter. Every branch rebuilds the full
     ''' query from the current supplier code.
     ''' </summary>
-    Private Sub txtSaldoFicha_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtSaldoFicha_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSaldoFicha.SelectedIndexChanged
 
         Me.Cursor = Cursors.WaitCursor
 
@@ -281,7 +281,7 @@ Partial Public Class CadFornecedores
     End Sub
 
     Private Sub VerificarDataGridviewFinanceiro()
-        DataFicha.DataSource = ""
+        DataFicha.DataSource = Nothing
         MySql = Sql
 
         ' This uses the shared Conexao, not ConexaoPagamentos, so the filtered reloads depend on
@@ -336,6 +336,7 @@ Partial Public Class CadFornecedores
         cmd = New OleDbCommand(MySqlValorFicha, Conexao)
         Try
             ' CloseConnection closes Conexao when this reader is closed.
+            If Conexao.State = ConnectionState.Closed Then Conexao.Open()
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             ' With no matching titles, SUM still returns one row, holding NULL, rather than no
             ' row.
@@ -345,16 +346,17 @@ Partial Public Class CadFornecedores
                 LblSaldo.Text = Format(MyDR.Item("total"), "###,##0.00")
             End If
         Catch ex As Exception
-            ' Any failure, including a closed connection or a null that cannot be formatted, shows
+            ' Any failure, such as a null that cannot be formatted, shows
             ' zero instead of raising.
             LblSaldo.Text = "0,00"
         Finally
+            If Conexao.State = ConnectionState.Open Then Conexao.Close()
         End Try
     End Sub
 
     'verificar para carregar dados nas tabs
 
-    Public Sub tabcontrol2_click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub tabcontrol2_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl2.Click
         ' A blank code leaves the grids untouched instead of querying supplier 0.
         If Trim(txtCodigo.Text) = "" Then Exit Sub
 
@@ -391,34 +393,34 @@ Partial Public Class CadFornecedores
     End Sub
 
     'Funcao do enter como tab
-    Private Sub txtFantasia_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtFantasia_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtFantasia.KeyPress
         ' Character 13 is the carriage return sent by Enter. Sending TAB moves focus to the next
         ' control in tab order.
         If e.KeyChar = Convert.ToChar(13) Then
             SendKeys.Send("{TAB}")
         End If
     End Sub
-    Private Sub txtNumero_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtNumero_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtNumero.KeyPress
         If e.KeyChar = Convert.ToChar(13) Then
             SendKeys.Send("{TAB}")
         End If
     End Sub
-    Private Sub txtComplemento_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtComplemento_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtComplemento.KeyPress
         If e.KeyChar = Convert.ToChar(13) Then
             SendKeys.Send("{TAB}")
         End If
     End Sub
-    Private Sub txtBairro_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtBairro_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtBairro.KeyPress
         If e.KeyChar = Convert.ToChar(13) Then
             SendKeys.Send("{TAB}")
         End If
     End Sub
-    Private Sub txtContato_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtContato_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtContato.KeyPress
         If e.KeyChar = Convert.ToChar(13) Then
             SendKeys.Send("{TAB}")
         End If
     End Sub
-    Private Sub txtRamal1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtRamal1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtRamal1.KeyPress
         ' Asc maps the typed character to its code in the current ANSI code page. A result of 0
         ' from SoNumeros marks the key as handled, so it never reaches the box.
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
@@ -432,7 +434,7 @@ Partial Public Class CadFornecedores
             SendKeys.Send("{TAB}")
         End If
     End Sub
-    Private Sub txtRamal2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtRamal2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtRamal2.KeyPress
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
         KeyAscii = SoNumeros(KeyAscii)
         If KeyAscii = 0 Then
@@ -442,12 +444,12 @@ Partial Public Class CadFornecedores
             SendKeys.Send("{TAB}")
         End If
     End Sub
-    Private Sub txtEmail_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtEmail_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtEmail.KeyPress
         If e.KeyChar = Convert.ToChar(13) Then
             SendKeys.Send("{TAB}")
         End If
     End Sub
-    Private Sub txtSite_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtSite_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtSite.KeyPress
         If e.KeyChar = Convert.ToChar(13) Then
             SendKeys.Send("{TAB}")
         End If

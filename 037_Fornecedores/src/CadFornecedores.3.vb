@@ -6,7 +6,7 @@ Partial Public Class CadFornecedores
     'Required by the Windows Form Designer
 
     ' Botão de último
-    Private Sub BtnÚltimo_Click(sender As Object, e As EventArgs)
+    Private Sub BtnÚltimo_Click(sender As Object, e As EventArgs) Handles BtnÚltimo.Click
         Conexao = New OleDbConnection(ConnectionString)
 
         Sql = "select top 1 max(forn_codigo) AS Codigo from fornecedores "
@@ -33,7 +33,7 @@ Partial Public Class CadFornecedores
     End Sub
 
     ' Botão de próximo
-    Private Sub BtnPróximo_Click(sender As Object, e As EventArgs)
+    Private Sub BtnPróximo_Click(sender As Object, e As EventArgs) Handles BtnPróximo.Click
         Conexao = New OleDbConnection(ConnectionString)
 
         ' Val turns empty or non-numeric text into 0, so "next" from an empty box goes to the
@@ -59,7 +59,7 @@ Partial Public Class CadFornecedores
     End Sub
 
     ' Botão de anterior
-    Private Sub BtnAnterior_Click(sender As Object, e As EventArgs)
+    Private Sub BtnAnterior_Click(sender As Object, e As EventArgs) Handles BtnAnterior.Click
         ' An empty or non-numeric box gives 0, and then the button does nothing.
         If Val(txtCodigo.Text) = 0 Then Exit Sub
 
@@ -83,16 +83,16 @@ Partial Public Class CadFornecedores
         End Try
     End Sub
 
-    Private Sub btnPrimeiro_Click_1(sender As Object, e As EventArgs)
+    Private Sub btnPrimeiro_Click_1(sender As Object, e As EventArgs) Handles btnPrimeiro.Click
     End Sub
 
-    Private Sub txtCNPJ_MaskInputRejected(sender As Object, e As MaskInputRejectedEventArgs)
+    Private Sub txtCNPJ_MaskInputRejected(sender As Object, e As MaskInputRejectedEventArgs) Handles txtCNPJ.MaskInputRejected
     End Sub
 
-    Private Sub txtCodigo_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtCodigo_TextChanged(sender As Object, e As EventArgs) Handles txtCodigo.TextChanged
     End Sub
 
-    Private Sub CódigoOriginal_Click(sender As Object, e As EventArgs)
+    Private Sub CódigoOriginal_Click(sender As Object, e As EventArgs) Handles CódigoOriginal.Click
         If System.IO.File.Exists(App_Path() & "\codorigfor.ex") Then
             Shell(App_Path() & "\codorigfor.ex", AppWinStyle.NormalFocus)
         Else

@@ -90,6 +90,7 @@ Public Class Unidades
                 End
             End If
         End If
+        CodEmpresa = EMpresas.Código
         ' Any other value leaves TipoBcoDados as it was. AbreBancoDados treats everything but
         ' "SQL" as a Jet database file.
         If EMpresas.TipoBcoDados = "SQL" Then

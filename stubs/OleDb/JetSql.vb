@@ -43,10 +43,15 @@ Namespace Global.System.Data.OleDb
             If value Is Nothing OrElse TypeOf value Is DBNull Then Return DBNull.Value
             If TypeOf value Is Date Then Return DirectCast(value, Date).ToString(DateFormat, Inv)
             If TypeOf value Is Boolean Then Return If(DirectCast(value, Boolean), -1L, 0L)
-            If TypeOf value Is Decimal OrElse TypeOf value Is Single Then Return Convert.ToDouble(value)
+            If TypeOf value Is Decimal OrElse TypeOf value Is Single OrElse TypeOf value Is Double Then
+                ' A whole number goes as an integer, so that it also matches a code kept as text ('1' = 1), as in Jet.
+                Dim d As Double = Convert.ToDouble(value)
+                If d = Math.Floor(d) AndAlso Math.Abs(d) < 1.0E+15 Then Return CLng(d)
+                Return d
+            End If
             If TypeOf value Is Byte OrElse TypeOf value Is Short OrElse TypeOf value Is Integer OrElse TypeOf value Is Long Then Return Convert.ToInt64(value)
             If TypeOf value Is Char Then Return value.ToString()
-            If TypeOf value Is Double OrElse TypeOf value Is String OrElse TypeOf value Is Byte() Then Return value
+            If TypeOf value Is String OrElse TypeOf value Is Byte() Then Return value
             Return value.ToString()
         End Function
 

@@ -75,11 +75,11 @@ Public Class Empresa
     ''' </summary>
     Private Function AtualizaCampos()
 
-        Dim objEmpesa As New Linha.Model.Empresa
+        Dim objEmpesa As New Model.Empresa
 
 
         objEmpesa.Código = CStr(MyDR("código"))
-        objEmpesa.Nome = CStr(MyDR("Empresa"))
+        objEmpesa.Razão = CStr(MyDR("Empresa"))
 
         ' From here on, each column maps DBNull to a default. The default is an empty string
         ' unless noted.

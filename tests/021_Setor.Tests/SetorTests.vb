@@ -1,0 +1,114 @@
+Imports TestSupport
+Imports Xunit
+
+<Collection("Serial")>
+Public Class SetorTests
+
+    Private Shared ReadOnly Modulo As Type = GetType(Setor.Setor).Assembly.GetType("Setor.SetorModulo")
+
+    Private Function Abrir() As Form
+        Dados.Criar()
+        Dados.Consultar("emp01.mdb", "insert into Setor (Setor_Descricao) values ('BAZAR')")
+        Caixas.Responder()
+        ' Mono leaves the list disabled (so Close does not dispose it) after a dialog disposed itself in ShowDialog
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            f.Dispose()
+        Next
+        Dim lista = Partes.Formulário(Of Setor.Setor)()
+        lista.Show()
+        Caixas.Esperar()
+        Return lista
+    End Function
+
+    Private Shared Function Grade(lista As Form) As DataGridView
+        Return Partes.Controle(Of DataGridView)(lista, "DataGridView1")
+    End Function
+
+    ' Drives the CadSetor dialog: types the description and presses the button.
+    Private Shared Sub Dialogo(texto As String, botão As String)
+        Caixas.AoAbrir = Sub(f)
+                             If Not TypeOf f Is Setor.CadSetor Then Return
+                             Partes.Controle(Of TextBox)(f, "txtCadSetor").Text = texto
+                             Partes.Controle(Of Button)(f, botão).PerformClick()
+                             If Not f.IsDisposed Then f.Close()
+                         End Sub
+    End Sub
+
+    <Fact>
+    Public Sub AbreNaEmpresaDoRegistroELista()
+        Dim lista = Abrir()
+        Assert.Equal("1", Partes.Membro(Modulo, "CodEmpresa"))
+        Assert.Equal(1, Grade(lista).Rows.Count)
+        Assert.Equal("BAZAR", Grade(lista).Rows(0).Cells(1).Value)
+        lista.Close()
+    End Sub
+
+    <Fact>
+    Public Sub IncluiSetor()
+        Dim lista = Abrir()
+        Dialogo("LIMPEZA", "btSalvar")
+        Partes.Controle(Of Button)(lista, "btIncluir").PerformClick()
+        Assert.Equal(1, CInt(Dados.Consultar("emp01.mdb", "select count(*) from Setor where Setor_Descricao='LIMPEZA'")))
+        Assert.Equal(2, Grade(lista).Rows.Count)
+        lista.Close()
+    End Sub
+
+    <Fact>
+    Public Sub RecusaSetorRepetido()
+        Dim lista = Abrir()
+        Dialogo("BAZAR", "btSalvar")
+        Partes.Controle(Of Button)(lista, "btIncluir").PerformClick()
+        Assert.Contains("Setor Já Cadastrado.", Caixas.Textos)
+        Assert.Equal(1, CInt(Dados.Consultar("emp01.mdb", "select count(*) from Setor")))
+        lista.Close()
+    End Sub
+
+    <Fact>
+    Public Sub AlteraSetor()
+        Dim lista = Abrir()
+        Dialogo("PAPELARIA", "btAtualizar")
+        Partes.Controle(Of Button)(lista, "btAlterar").PerformClick()
+        Assert.Equal("PAPELARIA", Dados.Consultar("emp01.mdb", "select Setor_Descricao from Setor"))
+        Assert.Equal("PAPELARIA", Grade(lista).Rows(0).Cells(1).Value)
+        lista.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ExcluiSomenteSetorSemProdutos()
+        Dim lista = Abrir()
+        Dados.Consultar("emp01.mdb", "insert into produtos (estoque_codigo, estoque_setor) values ('1', 1)")
+        Partes.Controle(Of Button)(lista, "btExcluir").PerformClick()
+        Assert.Contains("Esta Setor Possui Dados Cadastrados em Produtos, Não Pode Ser Excluído.", Caixas.Textos)
+        Assert.Equal(1, CInt(Dados.Consultar("emp01.mdb", "select count(*) from Setor")))
+
+        Dados.Consultar("emp01.mdb", "delete from produtos")
+        Partes.Controle(Of Button)(lista, "btExcluir").PerformClick()
+        Assert.Equal(0, CInt(Dados.Consultar("emp01.mdb", "select count(*) from Setor")))
+        Assert.Equal(0, Grade(lista).Rows.Count)
+        lista.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ImprimeAListaComONomeDaEmpresa()
+        ' Mono's preview needs an installed printer (without one its status dialog stays modal)
+        Assert.NotEqual(0, Printing.PrinterSettings.InstalledPrinters.Count)
+        Dim lista = Abrir()
+        Caixas.AoAbrir = Sub(f)
+                             If TypeOf f Is PrintPreviewDialog Then
+                                 ' closes the preview once it has drawn its pages
+                                 Dim t As New Timer With {.Interval = 1500}
+                                 AddHandler t.Tick, Sub()
+                                                        t.Stop()
+                                                        f.Close()
+                                                    End Sub
+                                 t.Start()
+                             ElseIf f IsNot lista Then
+                                 f.DialogResult = DialogResult.OK
+                             End If
+                         End Sub
+        Partes.Controle(Of Button)(lista, "btImrimir").PerformClick()
+        Assert.Equal("EMPRESA DEMONSTRAÇÃO LTDA", Partes.Membro(Modulo, "EmpresaRPT"))
+        lista.Close()
+    End Sub
+
+End Class

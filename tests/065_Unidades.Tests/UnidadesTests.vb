@@ -1,0 +1,114 @@
+Imports TestSupport
+Imports Xunit
+
+<Collection("Serial")>
+Public Class UnidadesTests
+
+    Private Shared ReadOnly Modulo As Type = GetType(Unidades.Unidades).Assembly.GetType("Unidades.UnidadesModulo")
+
+    Private Function Abrir() As Form
+        Dados.Criar()
+        Dados.Consultar("emp01.mdb", "insert into Unidade (Unidade_Descricao) values ('UN')")
+        Caixas.Responder()
+        ' Mono leaves the list disabled (so Close does not dispose it) after a dialog disposed itself in ShowDialog
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            f.Dispose()
+        Next
+        Dim lista = Partes.Formulário(Of Unidades.Unidades)()
+        lista.Show()
+        Caixas.Esperar()
+        Return lista
+    End Function
+
+    Private Shared Function Grade(lista As Form) As DataGridView
+        Return Partes.Controle(Of DataGridView)(lista, "DataGridView1")
+    End Function
+
+    ' Drives the CadUnidades dialog: types the description and presses the button.
+    Private Shared Sub Dialogo(texto As String, botão As String)
+        Caixas.AoAbrir = Sub(f)
+                             If Not TypeOf f Is Unidades.CadUnidades Then Return
+                             Partes.Controle(Of TextBox)(f, "txtCadUnidades").Text = texto
+                             Partes.Controle(Of Button)(f, botão).PerformClick()
+                             If Not f.IsDisposed Then f.Close()
+                         End Sub
+    End Sub
+
+    <Fact>
+    Public Sub AbreNaEmpresaDoRegistroELista()
+        Dim lista = Abrir()
+        Assert.Equal("1", Partes.Membro(Modulo, "CodEmpresa"))
+        Assert.Equal(1, Grade(lista).Rows.Count)
+        Assert.Equal("UN", Grade(lista).Rows(0).Cells(1).Value)
+        lista.Close()
+    End Sub
+
+    <Fact>
+    Public Sub IncluiUnidade()
+        Dim lista = Abrir()
+        Dialogo("KG", "btSalvar")
+        Partes.Controle(Of Button)(lista, "btIncluir").PerformClick()
+        Assert.Equal(1, CInt(Dados.Consultar("emp01.mdb", "select count(*) from Unidade where Unidade_Descricao='KG'")))
+        Assert.Equal(2, Grade(lista).Rows.Count)
+        lista.Close()
+    End Sub
+
+    <Fact>
+    Public Sub RecusaUnidadeRepetida()
+        Dim lista = Abrir()
+        Dialogo("UN", "btSalvar")
+        Partes.Controle(Of Button)(lista, "btIncluir").PerformClick()
+        Assert.Contains("Unidade Já Cadastrada.", Caixas.Textos)
+        Assert.Equal(1, CInt(Dados.Consultar("emp01.mdb", "select count(*) from Unidade")))
+        lista.Close()
+    End Sub
+
+    <Fact>
+    Public Sub AlteraUnidade()
+        Dim lista = Abrir()
+        Dialogo("PC", "btAtualizar")
+        Partes.Controle(Of Button)(lista, "btAlterar").PerformClick()
+        Assert.Equal("PC", Dados.Consultar("emp01.mdb", "select Unidade_Descricao from Unidade"))
+        Assert.Equal("PC", Grade(lista).Rows(0).Cells(1).Value)
+        lista.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ExcluiSomenteUnidadeSemProdutos()
+        Dim lista = Abrir()
+        Dados.Consultar("emp01.mdb", "insert into produtos (estoque_codigo, estoque_unidade) values ('1', 'UN')")
+        Partes.Controle(Of Button)(lista, "btExcluir").PerformClick()
+        Assert.Contains("Esta Unidade Possui Dados Cadastrados em Produtos, Não Pode Ser Excluído.", Caixas.Textos)
+        Assert.Equal(1, CInt(Dados.Consultar("emp01.mdb", "select count(*) from Unidade")))
+
+        Dados.Consultar("emp01.mdb", "delete from produtos")
+        Partes.Controle(Of Button)(lista, "btExcluir").PerformClick()
+        Assert.Equal(0, CInt(Dados.Consultar("emp01.mdb", "select count(*) from Unidade")))
+        Assert.Equal(0, Grade(lista).Rows.Count)
+        lista.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ImprimeAListaComONomeDaEmpresa()
+        ' Mono's preview needs an installed printer (without one its status dialog stays modal)
+        Assert.NotEqual(0, Printing.PrinterSettings.InstalledPrinters.Count)
+        Dim lista = Abrir()
+        Caixas.AoAbrir = Sub(f)
+                             If TypeOf f Is PrintPreviewDialog Then
+                                 ' closes the preview once it has drawn its pages
+                                 Dim t As New Timer With {.Interval = 1500}
+                                 AddHandler t.Tick, Sub()
+                                                        t.Stop()
+                                                        f.Close()
+                                                    End Sub
+                                 t.Start()
+                             ElseIf f IsNot lista Then
+                                 f.DialogResult = DialogResult.OK
+                             End If
+                         End Sub
+        Partes.Controle(Of Button)(lista, "btImprimir").PerformClick()
+        Assert.Equal("EMPRESA DEMONSTRAÇÃO LTDA", Partes.Membro(Modulo, "EmpresaRPT"))
+        lista.Close()
+    End Sub
+
+End Class
