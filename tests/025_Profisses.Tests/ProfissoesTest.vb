@@ -72,18 +72,20 @@ Public Class ProfissoesTest
     <Fact>
     Public Sub ImprimeALista()
         Dim lista = Abrir()
-        Dim páginas As Integer = 0
+        Dim prévia As Boolean = False
         Caixas.AoAbrir = Sub(f)
                              If TypeOf f Is PrintPreviewDialog Then
-                                 Caixas.Esperar(500)
-                                 páginas = DirectCast(f, PrintPreviewDialog).PrintPreviewControl.Document.PrinterSettings.ToPage + 1
+                                 Caixas.Esperar(1000)
+                                 prévia = True
                                  f.Close()
                              ElseIf f IsNot lista Then
                                  f.DialogResult = DialogResult.Cancel
                              End If
                          End Sub
         Partes.Controle(Of Button)(lista, "Button1").PerformClick()
-        Assert.True(páginas > 0)
+        Assert.True(prévia)
+        ' PrintPage ran: the page counter went past the first page.
+        Assert.True(CInt(Partes.Membro(lista, "paginaAtual")) >= 2)
         lista.Close()
     End Sub
 End Class
