@@ -52,6 +52,7 @@ Public Module Setup
         End Sub)
 
         SaveSetting("Garmevio", "Empresa", "CódigoDaEmpresa", "1")
+        SaveSetting("Garmevio", "Empresa", "Path", Path.GetFullPath(pasta).TrimEnd("/"c) & "/")
         SaveSetting("Garmevio", "Usuário", "CódigoDoUsuário", UsuárioMestre)
     End Sub
 

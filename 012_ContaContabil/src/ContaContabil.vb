@@ -286,6 +286,7 @@ Public Class ContaContabil
                 End
             End If
         End If
+        CodEmpresa = EMpresas.Código
 
         ' Any other value leaves TipoBcoDados as it was. AbreBancoDados treats everything except
         ' "SQL" as an Access file opened through Jet.

@@ -186,6 +186,7 @@ Public Class Contas
                 End
             End If
         End If
+        CodEmpresa = EMpresas.Código
 
         ' Only "SQL" and "POSTGRESQL" assign TipoBcoDados. Any other value leaves it as it was.
         If EMpresas.TipoBcoDados = "SQL" Then

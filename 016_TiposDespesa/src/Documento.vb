@@ -315,6 +315,7 @@ Partial Class Documento
                 End
             End If
         End If
+        NomeEmpresa = EMpresas.Empresa
 
         ' TipoBcoDados changes only for SQL or POSTGRESQL; any other value leaves it as it was.
         ' AbreBancoDados sends every value other than SQL down the Jet branch.

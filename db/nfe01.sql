@@ -1,0 +1,5 @@
+-- nfe01.mdb: NF-e events, tax rules and the summary of the notes sent.
+
+CREATE TABLE Ocorrencias (NúmeroDaNota TEXT(8), Contador COUNTER PRIMARY KEY, TipoEvento TEXT(3), NúmeroEvento TEXT(3), SeqEvento TEXT(3), DataOcorrencia DATETIME, Ocorrencia MEMO, DataRegistro DATETIME, CodigoEvento TEXT(6), Protocolo TEXT(20), Status TEXT(3), DescricaoEvento TEXT(255));
+CREATE TABLE SitTributaria (natureza TEXT(60), estado TEXT(2), pessoa TEXT(1), regime TEXT(1), operacaopropria YESNO, sittributaria TEXT(4), sittributarianfe TEXT(4), cfop TEXT(5), cfopentrada TEXT(5), cfopisento TEXT(5), codigoNFE LONG, permiteicms YESNO, compoetotal TEXT(1), pis TEXT(1), cofins TEXT(1), tipopis TEXT(2), tipocofins TEXT(2), sitTribIpi TEXT(4), codEnqIpi TEXT(5), classeEnqIpi TEXT(5), mensagem1 MEMO, mensagem2 MEMO, opcao1 TEXT(50), opcao2 TEXT(50), DispositivoLegal TEXT(255), CBenef TEXT(10), IBS_CST TEXT(3), IBS_cClassTrib TEXT(6));
+CREATE TABLE Nfe (número TEXT(10), série TEXT(3), emissao DATETIME, totalprodutos CURRENCY, totalnota CURRENCY, cfop TEXT(5), chaveacesso TEXT(44));
