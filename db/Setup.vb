@@ -25,8 +25,8 @@ Public Module Setup
         Executar(Path.Combine(pasta, "empresa.mdb"), New String() {}, Sub(con)
             Dim cmd As New OleDbCommand("select count(*) from empresa where código='1'", con)
             If CInt(cmd.ExecuteScalar()) = 0 Then
-                cmd = New OleDbCommand("insert into empresa (código, Empresa, fantasia, Estado, Cidade, BancoDeDados, Regime, ativo) values (?,?,?,?,?,?,?,?)", con)
-                For Each valor As String In New String() {"1", "EMPRESA DEMONSTRAÇÃO LTDA", "DEMONSTRAÇÃO", "SP", "SÃO PAULO", bancoDeDados, "1", "S"}
+                cmd = New OleDbCommand("insert into empresa (código, Empresa, fantasia, Estado, Cidade, BancoDeDados, NomeDoBanco, Regime, ativo) values (?,?,?,?,?,?,?,?,?)", con)
+                For Each valor As String In New String() {"1", "EMPRESA DEMONSTRAÇÃO LTDA", "DEMONSTRAÇÃO", "SP", "SÃO PAULO", bancoDeDados, "emp01", "1", "S"}
                     cmd.Parameters.AddWithValue("?", valor)
                 Next
                 cmd.ExecuteNonQuery()

@@ -69,7 +69,7 @@ Public Class procuraprodutos
 
         If CheckProcurarREFCodBarras.Checked = True Then
             ' Two placeholders here, so two values are added.
-            WS_Opção = WS_Opção & "  and estoque_codbarras like ? or estoque_referência like ?"
+            WS_Opção = WS_Opção & "  and (estoque_codbarras like ? or estoque_referência like ?)"
             Parametros.Add("%" & Trim(txtProcurarPor.Text) & "%")
             Parametros.Add("%" & Trim(txtProcurarPor.Text) & "%")
         End If

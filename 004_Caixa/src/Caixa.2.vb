@@ -64,7 +64,7 @@ Partial Public Class Caixa
 
         ' Element 0 is the executable path; when arguments are given, element 1 is the company
         ' code and element 2 the user code, and both override the registry values.
-        If Environment.GetCommandLineArgs.Length > 1 Then
+        If Environment.GetCommandLineArgs.Length > 2 Then
             CódigoDaEmpresa = P(1)
             CodigoDoUsuario = P(2)
         End If
@@ -196,7 +196,7 @@ Partial Public Class Caixa
         ' The month is not zero-padded here, unlike the SAT folder, so March gives "LogCaixa-3…"
         ' and December "LogCaixa-12…".
         If Not File.Exists(ArquivoLog) Then
-            File.Create(ArquivoLog)
+            File.Create(ArquivoLog).Close()
         End If
 
         If Fu_le_Meuini("Caixa", "NFCe", 3).ToUpper = "S" Then
@@ -433,7 +433,7 @@ Partial Public Class Caixa
                 cmd = New OleDbCommand(MySql, Conexao)
                 MyDrCódigo = cmd.ExecuteReader
                 If MyDrCódigo.Read = True Then
-                    ContadorMovimento = MyDrCódigo.Item("CodigoMax") + 1
+                    ContadorMovimento = If(IsDBNull(MyDrCódigo.Item("CodigoMax")), 0, MyDrCódigo.Item("CodigoMax")) + 1
                 End If
             Catch ex As Exception
                 MsgBox("Erro verificando lançamento(Max) Movimento. " & Err.Description, MsgBoxStyle.Critical)
@@ -456,7 +456,7 @@ Partial Public Class Caixa
                 MyDrCódigo = cmd.ExecuteReader
 
                 If MyDrCódigo.Read = True Then
-                    contadorSAT = MyDrCódigo.Item("CodigoMax") + 1
+                    contadorSAT = If(IsDBNull(MyDrCódigo.Item("CodigoMax")), 0, MyDrCódigo.Item("CodigoMax")) + 1
                 End If
 
                 ConexaoSAT.Close()

@@ -33,7 +33,7 @@ Partial Public Class Caixa
         Else
             ' Empresa.mdb must be in the application folder; its row for the current company gives
             ' the path of that company's Access database.
-            Dim ArquivoEmpresa As String = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & App_Path() & "Empresa.mdb;User Id=admin;Password=;"
+            Dim ArquivoEmpresa As String = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & App_Path() & "empresa.mdb;User Id=admin;Password=;"
             Dim ConexaoEmpresa As New OleDbConnection(ArquivoEmpresa)
             'Abre Banco de Dados de Acordo Com a Empresa(variavel)
             MySql = " select código,empresa,bancodedados from empresa " &
@@ -112,14 +112,14 @@ Partial Public Class Caixa
         Me.Cursor = Cursors.Default
     End Sub
 
-    Private Sub cbxSelecionaEmpresa_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub cbxSelecionaEmpresa_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cbxSelecionaEmpresa.KeyPress
         ' Keys for which Sonada returns 0 are discarded.
         If Sonada(CShort(Asc(e.KeyChar))) = 0 Then
             e.Handled = True
         End If
     End Sub
 
-    Private Sub cbxSelecionaEmpresa_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cbxSelecionaEmpresa_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbxSelecionaEmpresa.SelectedIndexChanged
         ' The register check comes first so the buttons are enabled or disabled before the
         ' refresh.
         VerificarAberturaCaixa()

@@ -33,7 +33,7 @@ Partial Public Class Caixa
 
     End Function
 
-    Private Sub cmdSegundaVia_Click(sender As Object, e As EventArgs)
+    Private Sub cmdSegundaVia_Click(sender As Object, e As EventArgs) Handles cmdSegundaVia.Click
 
         If DataGridView1.RowCount > 0 Then
 
@@ -54,7 +54,7 @@ Partial Public Class Caixa
 
     End Sub
 
-    Private Sub cmdAbreCaixa_Click(sender As Object, e As EventArgs)
+    Private Sub cmdAbreCaixa_Click(sender As Object, e As EventArgs) Handles cmdAbreCaixa.Click
 
         ' The two backends take different date literals: quoted text from ConverteDataSQL for SQL,
         ' and a month-first #MM-dd-yyyy# literal otherwise.
@@ -100,22 +100,22 @@ Partial Public Class Caixa
 
     End Sub
 
-    Private Sub btnSair_Click(sender As Object, e As EventArgs)
+    Private Sub btnSair_Click(sender As Object, e As EventArgs) Handles btnSair.Click
         Finalizar()
     End Sub
 
-    Private Sub btnLançamentos_Click(sender As Object, e As EventArgs)
+    Private Sub btnLançamentos_Click(sender As Object, e As EventArgs) Handles btnLançamentos.Click
 
         Lançamentos.ShowDialog()
 
     End Sub
 
-    Private Sub BtnECF_Click(sender As Object, e As EventArgs)
+    Private Sub BtnECF_Click(sender As Object, e As EventArgs) Handles cmdSATCFe.Click
 
         frmSATExplore.ShowDialog()
     End Sub
 
-    Private Sub cmdCFe_Click(sender As Object, e As EventArgs)
+    Private Sub cmdCFe_Click(sender As Object, e As EventArgs) Handles cmdCFe.Click
 
         ' The automatic refresh timer is stopped only when the caixa/TempoAtualizaPedAuto setting
         ' is not blank.
@@ -249,7 +249,7 @@ Partial Public Class Caixa
 
         If ListaDePedidos Is Nothing Then
             MsgBox("erro na leitura do pedido: " & UltimoPedido, MsgBoxStyle.Information)
-
+            Exit Sub
         End If
         Cursor = Cursors.WaitCursor
 

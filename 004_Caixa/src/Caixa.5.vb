@@ -595,7 +595,7 @@ Partial Public Class Caixa
         ws_função = "CriarEnviarCFe"
         ' The response file must be absent before the command is written, or the wait below would
         ' pick up the previous answer.
-        LimparLogSAT.logEvento(PathSaiNfe)
+        LimparLog.logEvento(PathSaiNfe)
         MeuLog.log("SAT.CriarEnviarCFe(" & App_Path() & "\SAT\sat.ini)", PathEntNfe)
         ' Dir returns "" while the response file is missing. The loop has no exit other than that
         ' file appearing, and it runs on the form's thread.
@@ -610,7 +610,7 @@ Partial Public Class Caixa
             LInhaLog = LInhaLog & Now & " SAT - Erro na emissão do pedido: " & Pedido & " erro: " & Xmotivo & vbCrLf
             GoTo Saida
         End If
-        LimparLogSAT.logEvento(PathSaiNfe)
+        LimparLog.logEvento(PathSaiNfe)
 
         ' ws_chave may already end in .xml. The bridge path uses a year-month folder, four digits
         ' then two, while the archive below uses month-year with a dash.
@@ -640,7 +640,7 @@ Partial Public Class Caixa
                 ws_ok = False
                 Rejeição = False
                 ws_função = "ImprimirExtratoVenda"
-                LimparLogSAT.logEvento(PathSaiNfe)
+                LimparLog.logEvento(PathSaiNfe)
                 MeuLog.log("SAT.ImprimirExtratoVenda(" & NomeArquivoSat, PathEntNfe)
                 Do While Dir(PathSaiNfe) = ""
                 Loop
@@ -654,7 +654,7 @@ Partial Public Class Caixa
                 MsgBox("Erro ao imprimir extrato, Arquivo SAT não localizado: " & NomeArquivoSat, MsgBoxStyle.Critical)
             End If
         End If
-        LimparLogSAT.logEvento(PathSaiNfe)
+        LimparLog.logEvento(PathSaiNfe)
         Try
             If ws_chave.Contains(".xml") Then
                 ' FileCopy does not create folders, so the month folder must already exist. A

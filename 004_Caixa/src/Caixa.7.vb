@@ -23,9 +23,10 @@ Partial Public Class Caixa
             Exit Sub
         End If
 
-        TelaRecebimento.ShowDialog()
-
         ws_erro = 0
+        TelaRecebimento.ShowDialog()
+        If ws_erro = "1" Then Exit Sub
+
         VerificarPróximaNota()
         If ws_erro = "1" Then
             Exit Sub

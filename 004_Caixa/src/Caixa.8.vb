@@ -19,7 +19,7 @@ Partial Public Class Caixa
                 If MsgBox("Deseja Reimprimir ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.No Then
                     ' sair
                 Else
-                    ImprimirDanfeACBR(casteFatura.Número)
+                    ImprimirDanfeACBR(casteFatura.Chave)
                 End If
             Else
                 Me.Cursor = Cursors.WaitCursor
@@ -65,8 +65,8 @@ Partial Public Class Caixa
                     ' Sending is two steps: this call returns a receipt (Recibo), and the next
                     ' call uses that receipt to fetch the authorization result. Both calls must
                     ' get the same version and environment values.
-                    retEnviNfe = (New ValvoDor.BuscaNota.AutorizacaoNFe.EnviarNota().Enviar(nota, ws_Nota, "33", "3.10", cert, AmbienteTipo))
-                    retorno = retEnvio.Enviar(retEnviNfe.Recibo, "33", "3.10", cert, AmbienteTipo, nota)
+                    retEnviNfe = (New ValvoDor.BuscaNota.AutorizacaoNFe.EnviarNota().Enviar(nota, CLng(ws_Nota), "3.10", cert, AmbienteTipo))
+                    retorno = retEnvio.Enviar(retEnviNfe.Recibo, "3.10", cert, AmbienteTipo, nota)
 
                     If retorno.Status = "100" Then
                         ' The authorized XML is saved before the database update, so the file
@@ -370,11 +370,11 @@ Sair:
 
         arquivo = ws_chave & "-nfe.xml"
 
-        ' Windows paths ignore case, so \NFe\, \Nfe\ and \nfe\ are the same folder. Both copies
-        ' are skipped when the signed file is missing.
-        If System.IO.File.Exists(App_Path() & "\NFe\" & arquivo) = True Then
-            FileCopy(App_Path() & "\Nfe\" & arquivo, App_Path() & "\nfe\NFCe\xml\autorizadas\" & arquivo)
-            FileCopy(App_Path() & "\nfe\" & arquivo, Fu_le_Meuini("NotaFiscal", "PathAcBrNfeMonitor", 200).Trim & "\respostasdanfe\Autorizadas\" & arquivo)
+        ' The note is in App_Path\NFE\, where MontarNota writes it. Both copies are skipped when the
+        ' signed file is missing.
+        If System.IO.File.Exists(App_Path() & "\NFE\" & arquivo) = True Then
+            FileCopy(App_Path() & "\NFE\" & arquivo, App_Path() & "\NFE\NFCe\xml\autorizadas\" & arquivo)
+            FileCopy(App_Path() & "\NFE\" & arquivo, Fu_le_Meuini("NotaFiscal", "PathAcBrNfeMonitor", 200).Trim & "\respostasdanfe\Autorizadas\" & arquivo)
         End If
 
     End Sub

@@ -220,13 +220,13 @@ Partial Public Class Caixa
     End Function
 
 
-    Private Sub cmdConfigCaixa_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub cmdConfigCaixa_Click(sender As System.Object, e As System.EventArgs) Handles cmdConfigCaixa.Click
 
         SenhaConfigCaixa.ShowDialog()
 
     End Sub
 
-    Private Sub cmdRelatorios_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub cmdRelatorios_Click(sender As System.Object, e As System.EventArgs) Handles cmdRelatorios.Click
 
         Analitico = False
         VerificarPermissao()

@@ -142,7 +142,7 @@ Partial Public Class Caixa
         End If
     End Sub
 
-    Private Sub Timer1_Tick(sender As Object, e As EventArgs)
+    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         ' While received orders are on screen the timer refreshes that list instead of the general
         ' one.
         If baixaNoPedido Then
@@ -152,7 +152,7 @@ Partial Public Class Caixa
         Atualizar()
     End Sub
 
-    Private Sub DataGridView1_KeyUp(sender As Object, e As KeyEventArgs)
+    Private Sub DataGridView1_KeyUp(sender As Object, e As KeyEventArgs) Handles DataGridView1.KeyUp
         ' Arrow keys and F1 recompute the selection totals and the detail grid, and only when the
         ' grid has rows.
         If (e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Or e.KeyCode = Keys.F1) Then
@@ -167,7 +167,7 @@ Partial Public Class Caixa
 
     End Sub
 
-    Private Sub DataGridView1_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub DataGridView1_KeyDown(sender As Object, e As KeyEventArgs) Handles DataGridView1.KeyDown
         Select Case e.KeyCode
             Case (Keys.Delete)
                 ' Deletion needs this confirmation and then the master password.
@@ -311,23 +311,23 @@ Partial Public Class Caixa
         End If
     End Sub
 
-    Private Sub Label11_Click(sender As Object, e As EventArgs)
+    Private Sub Label11_Click(sender As Object, e As EventArgs) Handles Label11.Click
         LocalizarPedidos.ShowDialog()
     End Sub
 
-    Private Sub Label1_Click(sender As Object, e As EventArgs)
+    Private Sub Label1_Click(sender As Object, e As EventArgs) Handles Label1.Click
         Comanda.ShowDialog()
     End Sub
 
-    Private Sub Label5_Click(sender As Object, e As EventArgs)
+    Private Sub Label5_Click(sender As Object, e As EventArgs) Handles Label5.Click
         Atualizar()
     End Sub
 
-    Private Sub Label8_Click(sender As Object, e As EventArgs)
+    Private Sub Label8_Click(sender As Object, e As EventArgs) Handles Label8.Click
         Me.BtnReceber.PerformClick()
     End Sub
 
-    Private Sub DataDoCaixa_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub DataDoCaixa_ValueChanged(sender As Object, e As EventArgs) Handles DataDoCaixa.ValueChanged
         Me.BtnDoDia.PerformClick()
     End Sub
 

@@ -41,9 +41,8 @@ Public Class Email
             ' The password read from the INI goes through CripSenha before it is used as the
             ' credential.
             smtpClient.Credentials = New System.Net.NetworkCredential(Fu_le_Meuini("SAT", "usuario", 100), CripSenha(Fu_le_Meuini("SAT", "senha", 100).Trim()))
-            ' Any nonzero number enables SSL, and blank or non-numeric text gives 0, which
-            ' disables it.
-            If Val(Fu_le_Meuini("sat", "SSL", 3)) = 0 Then
+            ' [SAT]SSL "S" enables SSL.
+            If Fu_le_Meuini("sat", "SSL", 3).Trim.ToUpper <> "S" Then
                 smtpClient.EnableSsl = False
             Else
                 smtpClient.EnableSsl = True

@@ -62,17 +62,17 @@ Public Class EnvioEmail
         TxtMensagem.Text &= " <br/>" & vbNewLine
         TxtMensagem.Text &= TxtContato.Text & "<br/>" & vbNewLine
 
-        ' Every load overwrites the SAT section of ArquivoIni, replacing whatever the Configurar
-        ' button wrote. The password is stored as CripSenha output.
+        ' These are the defaults of the SAT section's e-mail keys: each is written only where the
+        ' key is empty. The password is stored as CripSenha output.
         SenhaCriptografada = CripSenha("<SMTP_PASSWORD>")
-        WritePrivateProfileString("SAT", "smtp", "smtp.mailhost.example", ArquivoIni)
-        WritePrivateProfileString("SAT", "email", "suporte@mailhost.example", ArquivoIni)
-        WritePrivateProfileString("SAT", "usuario", "suporte@mailhost.example", ArquivoIni)
-        WritePrivateProfileString("SAT", "senha", SenhaCriptografada, ArquivoIni)
-        WritePrivateProfileString("SAT", "timeout", "60000", ArquivoIni)
-        WritePrivateProfileString("SAT", "porta", "587", ArquivoIni)
-        WritePrivateProfileString("SAT", "SSL", "N", ArquivoIni)
-        WritePrivateProfileString("SAT", "autenticar", "N", ArquivoIni)
+        If Fu_le_Meuini("SAT", "smtp", 100).Trim = "" Then WritePrivateProfileString("SAT", "smtp", "smtp.mailhost.example", ArquivoIni)
+        If Fu_le_Meuini("SAT", "email", 100).Trim = "" Then WritePrivateProfileString("SAT", "email", "suporte@mailhost.example", ArquivoIni)
+        If Fu_le_Meuini("SAT", "usuario", 100).Trim = "" Then WritePrivateProfileString("SAT", "usuario", "suporte@mailhost.example", ArquivoIni)
+        If Fu_le_Meuini("SAT", "senha", 100).Trim = "" Then WritePrivateProfileString("SAT", "senha", SenhaCriptografada, ArquivoIni)
+        If Fu_le_Meuini("SAT", "timeout", 100).Trim = "" Then WritePrivateProfileString("SAT", "timeout", "60000", ArquivoIni)
+        If Fu_le_Meuini("SAT", "porta", 100).Trim = "" Then WritePrivateProfileString("SAT", "porta", "587", ArquivoIni)
+        If Fu_le_Meuini("SAT", "SSL", 100).Trim = "" Then WritePrivateProfileString("SAT", "SSL", "N", ArquivoIni)
+        If Fu_le_Meuini("SAT", "autenticar", 100).Trim = "" Then WritePrivateProfileString("SAT", "autenticar", "N", ArquivoIni)
 
     End Sub
 

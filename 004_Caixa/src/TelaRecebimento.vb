@@ -117,7 +117,7 @@ Public Class TelaRecebimento
 
 #Region " Verificar DataGrid TelaRecebimento "
     Public Sub VerificarDataGridTelaRecebimento(Sqlv As String)
-        DataGridViewTelaRecebimento.DataSource = ""
+        DataGridViewTelaRecebimento.DataSource = Nothing
         Conexao = New OleDb.OleDbConnection(ConnectionString)
         If Conexao.State = ConnectionState.Closed Then Conexao.Open()
         da = New OleDbDataAdapter(Sqlv, Conexao)
@@ -155,7 +155,7 @@ Public Class TelaRecebimento
         DataGridViewTelaRecebimento.Columns(1).HeaderCell.Style.Font = New Drawing.Font("Tahoma", 10, FontStyle.Bold)
 
         ' Tipo stays in the table but hidden, because the Enter handler reads Cells(2).
-        DataGridViewTelaRecebimento.Columns(2).Width = 0
+        DataGridViewTelaRecebimento.Columns(2).Width = DataGridViewTelaRecebimento.Columns(2).MinimumWidth
         DataGridViewTelaRecebimento.Columns(2).Visible = False
         ' Needs at least one row; Rows.Item(0) raises an error on an empty result.
         DataGridViewTelaRecebimento.Rows.Item(0).Selected = True
@@ -485,13 +485,13 @@ Public Class TelaRecebimento
                             If EscCNPJ Then Exit Sub
                         End If
                     Else
-                        mVariaveis.ImpCpfCnpj = buscaCPFCNPJ(Caixa.DataGridView1.CurrentRow.Cells(0).Value)
-                        If Trim(mVariaveis.ImpCpfCnpj) = String.Empty Then
+                        CaixaModulo.ImpCpfCnpj = buscaCPFCNPJ(Caixa.DataGridView1.CurrentRow.Cells(0).Value)
+                        If Trim(CaixaModulo.ImpCpfCnpj) = String.Empty Then
                             frmCpfCnpj.ShowDialog()
                             If EscCNPJ Then Exit Sub
                         Else
                             ' Keeps digits only, e.g. "123.456.789-09" becomes "12345678909".
-                            mVariaveis.ImpCpfCnpj = Replace(mVariaveis.ImpCpfCnpj, ".", "").Replace(",", "").Replace("-", "").Replace("/", "")
+                            CaixaModulo.ImpCpfCnpj = CaixaModulo.ImpCpfCnpj.Replace(".", "").Replace(",", "").Replace("-", "").Replace("/", "")
 
                         End If
                     End If
@@ -552,7 +552,7 @@ Public Class TelaRecebimento
 #Region " Botão Chamar Forma de Pagamento "
     Private Sub cmdChamaFormaPagto_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdChamaFormaPagto.Click
         ErrorProvider1.Clear()
-        If System.IO.File.Exists(App_Path() & "\formapagto.ex") Then
+        If System.IO.File.Exists(App_Path() & "\FormaPagto.ex") Then
 
             Shell(App_Path() & "\FormaPagto.ex", AppWinStyle.NormalFocus)
         Else
@@ -626,9 +626,7 @@ Public Class TelaRecebimento
             ' Strips thousands separators from the total shown, e.g. "1.234,56" becomes "1234,56",
             ' so it no longer matches text produced by FormatNumber.
             txtValorTotalFixo.Text = txtValorTotalFixo.Text.Replace(".", "")
-            ' Both sides are Strings, so this compares text, not amounts: "9,00" < "10,00" is
-            ' False because '9' sorts after '1'.
-            If txtRecebido.Text < txtValorTotalFixo.Text Then
+            If CDbl(If(txtRecebido.Text = "", "0", txtRecebido.Text)) < CDbl(txtValorTotalFixo.Text) Then
                 If DataGridViewTelaRecebimento.CurrentRow.Cells(2).Value = "DIN" Then
                     If AddPagto1xDIN = 0 Then
                         frmTelaValorDinheiro.ShowDialog()

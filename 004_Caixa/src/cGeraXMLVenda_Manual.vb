@@ -189,6 +189,7 @@ Public Class cGeraXMLVenda_Manual
 
         ' Incremented before writing, so the first item is 1.
         numItem = numItem + 1 'Atribuindo o número dos itens na ordem.
+        cstFinal = Trim(Produtos.SitTributária)
 
         XML = "<det nItem='" & Trim(numItem) & "'>"
         objLogFile.WriteLine(XML)

@@ -3,7 +3,7 @@ Public Class CadCentroCusto
     Private Sub btSair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btSair.Click
         ' ControlBox is False in the designer, so the title bar has no close button and this
         ' button is the way out.
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub btAtualizar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAtualizar.Click
@@ -84,7 +84,7 @@ Public Class CadCentroCusto
 
         ' The grid is reloaded and the dialog closed whether or not the update succeeded.
         CentroCusto.CarregaGrid()
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     ''' <summary>
@@ -159,7 +159,7 @@ Public Class CadCentroCusto
 
         CentroCusto.CarregaGrid()
 
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub txtCadCentroCusto_keypress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCadCentroCusto.KeyPress

@@ -213,6 +213,7 @@ Public Class ClassFiscal
 
         CnnBancoEmpresa = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" _
                                            & App_Path() & "\empresa.mdb" & ";User Id=admin;Password=;"
+        ConnectionStringEmpresa = CnnBancoEmpresa
         ConexaoEmpresa = New OleDbConnection(CnnBancoEmpresa)
         MySql = " select * from empresa where código=" + Empresa
         cmd = New OleDbCommand(MySql, ConexaoEmpresa)
@@ -536,7 +537,7 @@ Public Class ClassFiscal
                 If IsDBNull(MyDR("RN")) Then
                     CadClassFiscal.txtRN.Text = "0"
                 Else
-                    CadClassFiscal.txtRN.Text = DataGridView1.CurrentRow.Cells.Item(23).Value
+                    CadClassFiscal.txtRN.Text = DataGridView1.CurrentRow.Cells.Item(24).Value
                     If CadClassFiscal.txtRN.Text = "0,00" Then
                         CadClassFiscal.txtRN.Text = "0"
                     End If
@@ -545,7 +546,7 @@ Public Class ClassFiscal
                 If IsDBNull(MyDR("RO")) Then
                     CadClassFiscal.txtRO.Text = "0"
                 Else
-                    CadClassFiscal.txtRO.Text = DataGridView1.CurrentRow.Cells.Item(24).Value
+                    CadClassFiscal.txtRO.Text = DataGridView1.CurrentRow.Cells.Item(23).Value
                     If CadClassFiscal.txtRO.Text = "0,00" Then
                         CadClassFiscal.txtRO.Text = "0"
                     End If

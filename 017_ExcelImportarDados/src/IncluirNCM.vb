@@ -25,9 +25,9 @@ Public Class IncluirNCM
         If ws_opção = "Incluir" Then
             Mysql = "insert into synezapro(estado,NCM,protocolo,seguimento,Nacional,importada,cfop,cson,mva,ipi)"
             Mysql = Mysql & " values(?,?,?,?,?,?,?,?,?,?)"
-            ' On insert, estado and protocolo get a trailing space, seguimento is a single space
-            ' and Nacional a leading space. The update trims estado and ncm before matching.
-            valores.AddRange({txtEstado.Text & " ", TxtNCM.Text, Trim(TxtProtocolo.Text) & " ", " ", " " & TxtNacional.Text, TxtImportada.Text, TxtCFOP.Text, TxtCSOSN.Text, txtMVA.Text, txtPercIPI.Text.Trim})
+            ' On insert, protocolo gets a trailing space, seguimento is a single space and Nacional
+            ' a leading space. Estado is stored trimmed, as the update and the readers match it.
+            valores.AddRange({Trim(txtEstado.Text), TxtNCM.Text, Trim(TxtProtocolo.Text) & " ", " ", " " & TxtNacional.Text, TxtImportada.Text, TxtCFOP.Text, TxtCSOSN.Text, txtMVA.Text, txtPercIPI.Text.Trim})
         Else
             Mysql = "update synezapro set Nacional=?, importada=?,cfop=?,cson=?,protocolo=?,mva=?,ipi=?"
             Mysql = Mysql & " where estado =? and  ncm=?"

@@ -40,7 +40,7 @@ Public Class LeituraTXT
     Public Function retornaLinhaPeloId(ByVal txt As TXT, ByVal id As String) As List(Of String)
         Dim retorno As List(Of String) = Nothing
 
-        For Each linha In txt.linhas
+        For Each linha As List(Of String) In txt.linhas
             If linha(0).ToUpper.Equals(id.ToUpper) Then
                 retorno = linha
 

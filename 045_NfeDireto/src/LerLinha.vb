@@ -5,6 +5,8 @@
 ''' resets them.
 ''' </summary>
 Public Class LerLinha
+    ' Keeps each section loop reading; every loop leaves at its own end marker or at end of file.
+    Private Shared ReadOnly IxriVia As Boolean = True
 
     ''' <summary>
     ''' Each section branch leaves the method at its own end marker or at end of file.

@@ -654,7 +654,7 @@ L0:
             ws_erro = 0
 
         Catch ex As Exception
-            log(Now & " - " & "Erro Durante Envio de Email, Nota Fiscal: " & NúmeroDaNota & Err.Description, "LogNFeXML.dat")
+            MeuLog.log(Now & " - " & "Erro Durante Envio de Email, Nota Fiscal: " & NúmeroDaNota & Err.Description, "LogNFeXML.dat")
             My.Forms.NfeDireto.Obs.Text = My.Forms.NfeDireto.Obs.Text & "- " & "Erro Durante Envio de Email, Nota Fiscal: " & NúmeroDaNota & Err.Description & vbCrLf
             ws_erro = 1
         Finally
@@ -662,7 +662,7 @@ L0:
         End Try
 
         If ws_erro = 0 Then
-            log(Now & " - " & "Email Enviado: " & vDestinatario, "LogNFeXML.dat")
+            MeuLog.log(Now & " - " & "Email Enviado: " & vDestinatario, "LogNFeXML.dat")
         End If
 
         ' Disposing the message also disposes its attachments, which releases the invoice file so

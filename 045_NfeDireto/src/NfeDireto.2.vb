@@ -139,9 +139,12 @@ Partial Public Class NfeDireto
         connectionStringGarmevio = ConnectionString
         ConexaoGarmevio = New System.Data.OleDb.OleDbConnection(connectionStringGarmevio)
         ConexaoGarmevio.Open()
+        connectionStringMovto = ConnectionString
+        ConexaoMovto = New System.Data.OleDb.OleDbConnection(connectionStringMovto)
+        ConexaoMovto.Open()
 
 
-        ConnectionStringNfe = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & App_Path() & "nfe01-sefaz.mdb;User Id=admin;Password=;"
+        ConnectionStringNfe = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & App_Path() & "Nfe01-sefaz.mdb;User Id=admin;Password=;"
         ConexaoNfe = New System.Data.OleDb.OleDbConnection(ConnectionStringNfe)
         ConexaoNfe.Open()
         ConnectionStringNfe = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source= " & App_Path() & "Nfe01-sefaz.mdb;User Id=admin;Password=;"

@@ -30,7 +30,7 @@ Partial Public Class NfeDireto
         PastaSistema = Mid(BancoDeDados, 1, indice)
     End Sub
 
-    Private Sub Obs_TextChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub Obs_TextChanged(sender As System.Object, e As System.EventArgs) Handles Obs.TextChanged
         ' A non-blank text guarantees a length of at least 1, so SelectionStart never goes
         ' negative.
         If Trim(Obs.Text) <> "" Then
@@ -47,7 +47,7 @@ Partial Public Class NfeDireto
 
     End Sub
 
-    Private Sub Enviar_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Enviar_Click(sender As System.Object, e As System.EventArgs) Handles Enviar.Click
 
         If DataGridView1.RowCount = 0 Then Exit Sub
 

@@ -6,11 +6,11 @@ Partial Public Class NfeDireto
     ''' <summary>
     ''' End stops the whole process at once, so no form closing events run.
     ''' </summary>
-    Private Sub Sair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Sair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Sair.Click
         End
     End Sub
 
-    Private Sub BtnStatus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnStatus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnStatus.Click
         ' Reset so the check below reflects only this request.
         ws_ok = False
         ws_função = "Status"
@@ -34,15 +34,14 @@ Partial Public Class NfeDireto
 
     End Sub
 
-    Private Sub Consultar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Consultar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Consultar.Click
 
-        ' Throws when no grid row is selected. ws_nota keys every later update, while the invoice
-        ' itself is looked up from NotaInicial.
+        ' Throws when no grid row is selected. ws_nota keys the lookup and every later update.
         ws_nota = Trim(DataGridView1.SelectedRows.Item(0).Cells("número").Value.ToString)
 
         Me.Cursor = Cursors.WaitCursor
 
-        Fatura = Me.OFatura.ConsultarFaturaPorNúmero(NotaInicial.Text)
+        Fatura = Me.OFatura.ConsultarFaturaPorNúmero(ws_nota)
 
         If Fatura Is Nothing Then
             MsgBox("Nota Fiscal Não Encontrada.")

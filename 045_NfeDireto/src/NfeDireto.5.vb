@@ -5,7 +5,7 @@ Imports System.Math
 Partial Public Class NfeDireto
     Inherits System.Windows.Forms.Form
 
-    Private Sub Cancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Cancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancelar.Click
         Dim I As Object
 
         If DataGridView1.RowCount = 0 Then
@@ -174,7 +174,7 @@ Partial Public Class NfeDireto
                             cmd.Parameters.AddWithValue("@motivo", If(Xmotivo, ""))
                             cmd.Parameters.AddWithValue("@protocolo", If(Protocolo, ""))
                             cmd.Parameters.AddWithValue("@status", If(Status, ""))
-                            cmd.Parameters.AddWithValue("@numero", If(NotaInicial.Text, ""))
+                            cmd.Parameters.AddWithValue("@numero", If(ws_nota, ""))
                             cmd.ExecuteNonQuery()
                         Catch ex As Exception
                             MsgBox("erro: " & Err.Description)

@@ -29,7 +29,7 @@ Partial Public Class NfeDireto
         command2.Transaction = transaction2
 
         ListaItensNota = OItensNota.ConsultarItensNota(Trim(Fatura.Número))
-        If ItensNota Is Nothing Then
+        If ListaItensNota Is Nothing Then
             MsgBox("Itens da Nota Não Encontrados, Estoque Não Atualizado, Verificar.", MsgBoxStyle.Critical)
             MeuLog.log(String.Format(Now & " - NF Saida Cancelar  - Itens da Nota Não Encontrados. " + Trim(Fatura.Número)), App_Path() + "LOGWALLEG.dat")
             ws_erro = 1
@@ -105,9 +105,7 @@ Partial Public Class NfeDireto
                 mysql = " update ItensNota set flag ='C'  where NúmeroDaNota =?"
                 ConexaoGarmevio = New OleDbConnection(connectionStringGarmevio)
                 cmd = New OleDbCommand(mysql, ConexaoGarmevio)
-                ' The key is the trimmed number followed by exactly one space, so a stored value
-                ' without that trailing space is not flagged.
-                cmd.Parameters.AddWithValue("NumeroDaNota", Trim(Fatura.Número) & " ")
+                cmd.Parameters.AddWithValue("NumeroDaNota", Trim(Fatura.Número))
                 cmd.Connection.Open()
                 cmd.ExecuteNonQuery()
             Catch ex As Exception
@@ -229,7 +227,7 @@ Partial Public Class NfeDireto
     ''' Requests the printed document for each selected grid row. Its key is taken from the "chave"
     ''' column.
     ''' </summary>
-    Private Sub Danfe_Click(sender As Object, e As EventArgs)
+    Private Sub Danfe_Click(sender As Object, e As EventArgs) Handles Danfe.Click
         If DataGridView1.RowCount = 0 Then
             MsgBox("Favor Selecionar Nota Fiscal.", MsgBoxStyle.Critical)
             Exit Sub

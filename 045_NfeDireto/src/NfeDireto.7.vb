@@ -3,7 +3,7 @@ Imports System.Data.SqlClient
 Partial Public Class NfeDireto
     Inherits System.Windows.Forms.Form
 
-    Private Sub EnviarEmail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub EnviarEmail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EnviarEmail.Click
         Dim ws_enviados, ws_erro_envio As Integer
 
         ' This checks that rows exist, not that any are selected. With no selection the loop sends
@@ -38,7 +38,7 @@ Partial Public Class NfeDireto
 
                 mysql = "select * from clientes where codigocliente =?"
                 cmd = New OleDb.OleDbCommand(mysql, ConexaoGarmevio)
-                cmd.Parameters.AddWithValue("?", Trim(DataGridView1.Rows(row.index).Cells("cliente").Value.ToString))
+                cmd.Parameters.AddWithValue("?", OFatura.ConsultarFaturaPorNúmero(ws_nota).Cliente)
                 MyDrCliente = cmd.ExecuteReader
                 Try
                     If MyDrCliente.Read = False Then
@@ -70,6 +70,7 @@ Partial Public Class NfeDireto
                     ' EnviaEmail.
                     If UCase(Fu_le_Meuini("NotaFiscal", "email", 10)) = "ACBR" Then
                         Obs.Text = Obs.Text & "- Enviando e-mail: " & email & vbNewLine
+                        ws_função = "e-mail"
                         LimparLog.logEvento(PathSaiNfe)
                         MeuLog.log("NFE.EnviarEmail(" & email & "," & PathResposta & "\" & ws_chave & "-nfe.xml,1", PathEntNfe)
                         ' The response file is cleared just before the command is written, so this
@@ -114,7 +115,7 @@ Partial Public Class NfeDireto
                     Else
 
                         Obs.Text = Obs.Text & "- Enviando e-mail..." & email & vbNewLine
-                        EnviaEmail(email, "NFe de " & Empresa.EmpresaNome & " - NFiscal: " & Trim(DataGridView1.Rows(row.index).Cells("número").Value.ToString), mensagem, "smtp.ig.com.br", System.Net.Mail.MailPriority.Normal, PathResposta & "\" & ws_chave & "-nfe.xml", "", Trim(DataGridView1.Rows(row.index).Cells("número").Value.ToString))
+                        EnviaEmail(email, "NFe de " & Empresa.RazaoSocial & " - NFiscal: " & Trim(DataGridView1.Rows(row.index).Cells("número").Value.ToString), mensagem, "smtp.ig.com.br", System.Net.Mail.MailPriority.Normal, PathResposta & "\" & ws_chave & "-nfe.xml", "", Trim(DataGridView1.Rows(row.index).Cells("número").Value.ToString))
                         ' ws_erro of 0 after EnviaEmail counts as sent.
                         If ws_erro = 0 Then
                             Obs.Text = Obs.Text & "- e-mail enviado..." & vbNewLine
@@ -138,7 +139,7 @@ Partial Public Class NfeDireto
         ConexaoGarmevio.Close()
     End Sub
 
-    Private Sub Correção_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Correção_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Correção.Click
         Dim ws_msg As String
         Dim ws_ocorrencias As String
         Dim ws_evento As Integer
@@ -201,8 +202,8 @@ Partial Public Class NfeDireto
                     For i = 0 To Listaocorrencias.Count - 1
                         ws_linha = ws_linha & "[EVENTO" & Listaocorrencias.Item(i).NúmeroEvento & "]" & vbNewLine
                         ws_linha = ws_linha & "chNFe=" & MyDr("chave") & vbNewLine
-                        ws_linha = ws_linha & "cOrgao=" & Mid(MyDrEmpresa("ibge"), 1, 2) & vbNewLine
-                        ws_linha = ws_linha & "CNPJ=" & MyDrEmpresa("cgc") & vbNewLine
+                        ws_linha = ws_linha & "cOrgao=" & Mid(Empresas.Ibge, 1, 2) & vbNewLine
+                        ws_linha = ws_linha & "CNPJ=" & Empresas.cgc & vbNewLine
                         ws_linha = ws_linha & "dhEvento=" & Today() & vbNewLine
                         ws_linha = ws_linha & "nSeqEvento=" & Listaocorrencias.Item(i).SeqEvento & vbNewLine
                         ws_linha = ws_linha & "xCorrecao=" & Trim(Listaocorrencias.Item(i).Ocorrencia) & vbNewLine
@@ -218,8 +219,8 @@ Partial Public Class NfeDireto
                 ' position travels in nSeqEvento.
                 ws_linha = ws_linha & "[EVENTO001]" & vbNewLine
                 ws_linha = ws_linha & "chNFe=" & MyDr("chave") & vbNewLine
-                ws_linha = ws_linha & "cOrgao=" & Mid(MyDrEmpresa("ibge"), 1, 2) & vbNewLine
-                ws_linha = ws_linha & "CNPJ=" & MyDrEmpresa("cgc") & vbNewLine
+                ws_linha = ws_linha & "cOrgao=" & Mid(Empresas.Ibge, 1, 2) & vbNewLine
+                ws_linha = ws_linha & "CNPJ=" & Empresas.cgc & vbNewLine
                 ws_linha = ws_linha & "dhEvento=" & Now() & vbNewLine
                 ' The sequence is sent with two digits (3 becomes "03"). It is stored as "003" in
                 ' númeroevento and "03" in seqevento, and the event file names below use the
@@ -312,7 +313,7 @@ Partial Public Class NfeDireto
         If Dir(PathEvento & "\" & "110110" & Trim(DataGridView1.SelectedRows(0).Cells("chave").Value) & Format(Integer.Parse(ws_evento), "00") & "-procEventoNFe.xml") = "" Then
             MsgBox("Evento Não Localizado na Pasta: " & PathCCe)
         Else
-            MeuLog.log("NFE.ImprimirEventoPDF(" & PathEvento & "\" & "110110" & Trim(DataGridView1.SelectedRows(0).Cells(5).Value) & Format(Integer.Parse(ws_evento), "00") & "-procEventoNFe.xml" & ")", PathEntNfe)
+            MeuLog.log("NFE.ImprimirEventoPDF(" & PathEvento & "\" & "110110" & Trim(DataGridView1.SelectedRows(0).Cells("chave").Value) & Format(Integer.Parse(ws_evento), "00") & "-procEventoNFe.xml" & ")", PathEntNfe)
             Do Until Dir(PathSaiNfe) <> ""
                 System.Threading.Thread.Sleep(1000)
             Loop

@@ -3,7 +3,7 @@ Imports System.Data.OleDb
 Partial Public Class NfeDireto
     Inherits System.Windows.Forms.Form
 
-    Private Sub Inutilizar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Inutilizar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Inutilizar.Click
 
         ' A blank or too-short justification stops the void before anything reaches the gateway.
         ' The text is trimmed first, so spaces do not count toward the 15 characters.
@@ -35,7 +35,7 @@ Partial Public Class NfeDireto
 
         ' The request carries the current year and the fixed values 55 and 001 alongside the
         ' company's cgc and the number range.
-        MeuLog.log("NFE.InutilizarNfe(" & MyDrEmpresa("cgc") & "," & Trim(Justificativas.Text) & "," & Year(Today) & "," & "55,001" & "," & Trim(NotaInicial.Text) & "," & Trim(NotaFinal.Text) & ")", PathEntNfe)
+        MeuLog.log("NFE.InutilizarNfe(" & Empresas.cgc & "," & Trim(Justificativas.Text) & "," & Year(Today) & "," & "55,001" & "," & Trim(NotaInicial.Text) & "," & Trim(NotaFinal.Text) & ")", PathEntNfe)
 
         ' The form polls for the reply file once per second with no time limit. The UI thread
         ' stays blocked until the gateway writes that file.
@@ -117,7 +117,7 @@ Partial Public Class NfeDireto
     End Sub
 
 
-    Private Sub LimparChave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LimparChave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LimparChave.Click
 
         If MsgBox("Atenção! Esta Operação Elimina os Dados(Chave, Protocolo) da Fatura, Confirma?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then Exit Sub
 
@@ -153,7 +153,7 @@ Partial Public Class NfeDireto
 
 
 
-    Private Sub Filtrar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Filtrar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Filtrar.Click
 
         If Trim(NotaInicial.Text) = Nothing Then NotaInicial.Text = ""
         If Trim(NotaFinal.Text) = Nothing Then NotaFinal.Text = ""
@@ -337,7 +337,7 @@ Partial Public Class NfeDireto
     ''' Pressing Enter in the start box copies it to the end box, which makes a one-note range, and
     ''' moves focus to the end box.
     ''' </summary>
-    Private Sub NotaInicial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub NotaInicial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles NotaInicial.KeyPress
 
         If e.KeyChar = Convert.ToChar(13) Then
             NotaFinal.Text = NotaInicial.Text
@@ -357,7 +357,7 @@ Partial Public Class NfeDireto
 
     End Sub
 
-    Private Sub NotaFinal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub NotaFinal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles NotaFinal.KeyPress
         If e.KeyChar = Convert.ToChar(13) Then
 
             ' Pressing Enter in the end box runs the filter.
@@ -374,7 +374,7 @@ Partial Public Class NfeDireto
     ''' <summary>
     ''' Shows the event history of the selected invoice, ordered by contador with the highest first.
     ''' </summary>
-    Private Sub DataGridView1_CellClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DataGridView1_CellClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellClick
 
         If DataGridView1.SelectedRows.Count = 0 Then
 
@@ -452,7 +452,7 @@ Partial Public Class NfeDireto
     ''' Requests a DANFE PDF for each selected invoice from the gateway and opens each file as it is
     ''' produced.
     ''' </summary>
-    Private Sub GeraPDF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GeraPDF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GeraPDF.Click
 
         If DataGridView1.SelectedRows.Count = 0 Then
 

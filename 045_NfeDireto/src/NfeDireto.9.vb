@@ -51,7 +51,7 @@ Partial Public Class NfeDireto
         Return NossoNúmero
 
     End Function
-    Private Sub LimparFiltro_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LimparFiltro_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LimparFiltro.Click
         NotaInicial.Text = ""
         NotaFinal.Text = ""
         ComboFiltro.Text = ""
@@ -63,7 +63,7 @@ Partial Public Class NfeDireto
 
     End Sub
 
-    Private Sub EnviarDpec_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub EnviarDpec_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EnviarDpec.Click
         MsgBox("Esta Opção Esta em Fase de Testes, Não Utilizar.")
         If MsgBox("Atenção! Esta Operação Somente Deve Ser Utilizada Caso o Sistema Sefaz Não Esteja em Operação, Confirma?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then Exit Sub
 
@@ -93,7 +93,7 @@ Partial Public Class NfeDireto
         End If
 
 
-        ws_nota = Trim(DataGridView1.SelectedRows(0).Cells(0).Value.ToString)
+        ws_nota = Trim(DataGridView1.SelectedRows(0).Cells("número").Value.ToString)
 
         ' For example, "123" is shown as "00000123". A non-numeric cell makes Integer.Parse throw.
         NotaInicial.Text = Format(Integer.Parse(ws_nota), "00000000")
@@ -268,17 +268,15 @@ Partial Public Class NfeDireto
         Obs.Text = Obs.Text & "Operação Concluída. " & Err.Description & vbNewLine
 
 
-        ' Cells 5 to 9 must stay in the order chave, recibo, status, motivo, protocolo, or the
-        ' wrong columns are overwritten.
-        DataGridView1.SelectedRows(0).Cells(5).Value = ws_chave
-        DataGridView1.SelectedRows(0).Cells(6).Value = Recibo
-        DataGridView1.SelectedRows(0).Cells(7).Value = Status
-        DataGridView1.SelectedRows(0).Cells(8).Value = Xmotivo
-        DataGridView1.SelectedRows(0).Cells(9).Value = Protocolo
+        DataGridView1.SelectedRows(0).Cells("chave").Value = ws_chave
+        DataGridView1.SelectedRows(0).Cells("Recibo").Value = Recibo
+        DataGridView1.SelectedRows(0).Cells("Status").Value = Status
+        DataGridView1.SelectedRows(0).Cells("Motivo").Value = Xmotivo
+        DataGridView1.SelectedRows(0).Cells("Protocolo").Value = Protocolo
 
 
     End Sub
-    Private Sub DataGridView2_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DataGridView2_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView2.CellClick
 
         If MsgBox("Deseja Gerar PDF Deste Evento?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
             Exit Sub
@@ -301,7 +299,7 @@ Partial Public Class NfeDireto
 
         ' CAN events use the 110111 prefix and PathCan; every other type uses 110110 and PathCCe.
         If Trim(DataGridView2.SelectedRows(0).Cells("tipo").Value) = "CAN" Then
-            Variável = PathCan & "\110111" & Trim(DataGridView1.SelectedRows(0).Cells("nota").Value) & Trim(DataGridView2.SelectedRows(0).Cells("seq").Value) & "-procEventoNFe.xml"
+            Variável = PathCan & "\110111" & Trim(DataGridView1.SelectedRows(0).Cells("chave").Value) & Trim(DataGridView2.SelectedRows(0).Cells("seq").Value) & "-procEventoNFe.xml"
         Else
             Variável = PathCCe & "\110110" & Trim(DataGridView1.SelectedRows(0).Cells("chave").Value) & Trim(DataGridView2.SelectedRows(0).Cells("seq").Value) & "-procEventoNFe.xml"
         End If
@@ -357,7 +355,7 @@ Partial Public Class NfeDireto
 
     End Sub
 
-    Private Sub DataGridView2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub DataGridView2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DataGridView2.KeyDown
 
         If e.KeyCode = Keys.Enter Then
             ' Enter copies column 4 of the selected event into Justificativas.
@@ -375,7 +373,7 @@ Partial Public Class NfeDireto
 
     End Sub
 
-    Private Sub Justificativas_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub Justificativas_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Justificativas.KeyPress
         Dim Asc As Short
 
         Asc = Microsoft.VisualBasic.Asc(e.KeyChar)

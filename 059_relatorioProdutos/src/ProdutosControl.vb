@@ -79,8 +79,8 @@ Public Class produtosControl
         End If
         If relatorioProdutos.checkDescricao.Checked = True Then
             ' The description filter has no join of its own. It opens the WHERE itself when no
-            ' lookup filter was chosen.
-            If wherepegar = "" Then
+            ' lookup filter or location join was chosen.
+            If wherepegar = "" And relatorioProdutos.CheckUtilizarLocal.Checked = False Then
                 Model.complemento += " where estoque_descrição like ?"
             Else
                 Model.complemento += " And estoque_descrição like ?"
@@ -211,7 +211,7 @@ Public Class produtosControl
         Model.Sql = "SELECT  estoque_codigo as Código,mid(estoque_referência,1,45) As Referência,mid(estoque_descrição,1,45) As Descrição,estoque_unidade as Unidade,"
         Model.Sql += " estoque_avista as [A vista], estoque_desconto as Desconto, estoque_promocao as Promoção, estoque_tabela as Tabela, estoque_custoMédio as [Custo Médio], "
         Model.Sql += " estoque_CodBarras as [Cod Barras], estoque_ativo as Ativo, CEST, estoque_anterior + entradas - saídas as Estoque, estoque_linha as Linha, "
-        Model.Sql += " estoque_setor as Setor, estoque_marca as Marca, descrição as EstoqueLocal, estoque_margem as Margem, "
+        Model.Sql += " estoque_setor as Setor, estoque_marca as Marca, " & IIf(relatorioProdutos.CheckUtilizarLocal.Checked, "descrição", "Null") & " as EstoqueLocal, estoque_margem as Margem, "
         Model.Sql += " estoque_margem2 as [Margem 2], estoque_margem3 as [Margem 3], estoque_minimo as Mínimo, NCM, Pacote, estoque_pesoliq as [Peso Liq], SitTributária "
         ' Assembly order is SELECT, FROM tables, join conditions, user filters, then sort.
         Model.Sql += "FROM " & Sqlfrom
@@ -648,7 +648,7 @@ Public Class produtosControl
         Model.Sql = "SELECT  estoque_codigo as Código,mid(estoque_referência,1,45) As Referência,mid(estoque_descrição,1,45) As Descrição,estoque_unidade as Unidade,"
         Model.Sql += " estoque_avista as [A vista], estoque_desconto as Desconto, estoque_promocao as Promoção, estoque_tabela as Tabela, estoque_custoMédio as [Custo Médio], "
         Model.Sql += " estoque_CodBarras as [Cod Barras], estoque_ativo as Ativo, CEST, estoque_anterior + entradas - saídas as Estoque, estoque_linha as Linha, "
-        Model.Sql += " estoque_setor as Setor, estoque_marca as Marca, descrição as EstoqueLocal, estoque_margem as Margem, "
+        Model.Sql += " estoque_setor as Setor, estoque_marca as Marca, estoque_margem as Margem, "
         Model.Sql += " estoque_margem2 as [Margem 2], estoque_margem3 as [Margem 3], estoque_minimo as Mínimo, NCM, Pacote, estoque_pesoliq as [Peso Liq], SitTributária "
         Model.Sql += "FROM " & Sqlfrom
         Model.Sql += wherepegar

@@ -19,10 +19,16 @@ const char *DesbloquearSAT(int s, const char *cod) { return no_sat(s); }
 const char *CodigoErro(void) { return "99999"; }
 const char *ConsultarNumeroSessao(int s, const char *cod, const char *n) { return no_sat(s); }
 const char *TesteFimAFim(int s, const char *cod, const char *dados) { return no_sat(s); }
-const char *EnviarDadosVenda(int s, const char *cod, const char *dados) { return no_sat(s); }
+/* A sale or a cancellation answers "session|EEEEE|CCCC|message|cod|messageSEFAZ". */
+static const char *no_sat_sale(int session) {
+    snprintf(reply, sizeof reply, "%d|99999|0000|Dispositivo SAT não encontrado||", session);
+    return reply;
+}
+
+const char *EnviarDadosVenda(int s, const char *cod, const char *dados) { return no_sat_sale(s); }
 const char *ConsultarStatusOperacional(int s, const char *cod) { return no_sat(s); }
 const char *AssociarAssinatura(int s, const char *cod, const char *cnpj, const char *ass) { return no_sat(s); }
-const char *CancelarUltimaVenda(int s, const char *cod, const char *chave, const char *dados) { return no_sat(s); }
+const char *CancelarUltimaVenda(int s, const char *cod, const char *chave, const char *dados) { return no_sat_sale(s); }
 const char *ComunicarCertificadoICPBRASIL(int s, const char *cod, const char *cert) { return no_sat(s); }
 const char *ConfigurarInterfaceDeRede(int s, const char *cod, const char *dados) { return no_sat(s); }
 const char *ExtrairLogs(int s, const char *cod) { return no_sat(s); }

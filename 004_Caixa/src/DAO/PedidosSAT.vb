@@ -62,7 +62,7 @@ Public Class PedidosSAT
     ''' than DBNull.
     ''' </summary>
     Private Function AtualizaCampos()
-        Dim pedidoSat As New Caixa.Model.PedidosSat
+        Dim pedidoSat As New Model.PedidosSat
         With pedidoSat
             If IsDBNull(MyDR("pedido")) Then
                 .Pedido = 0

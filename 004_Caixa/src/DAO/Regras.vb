@@ -27,7 +27,7 @@ Public Class Regras
             ' CloseConnection makes closing the reader also close the connection. The reader stays
             ' in MyDR so that AtualizaCampos can read the current row.
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
-            Dim ListaRetorno As New List(Of Caixa.Model.Regras)
+            Dim ListaRetorno As New List(Of Model.Regras)
             If MyDR.HasRows Then
                 While MyDR.Read
                     ws_erro = 0

@@ -1,6 +1,5 @@
 Imports System.Data.OleDb
 Imports System.Data
-Imports System.String
 Namespace CodOrigFor
 Public Class ExplorarProdutos
     Dim dt As DataTable

@@ -1,6 +1,5 @@
 Imports System.Data.OleDb
 Imports System.Data
-Imports System.String
 Namespace CodOrigFor
 Public Class explorarfornecedores
     Dim dt As DataTable

@@ -9,5 +9,6 @@ Public Class Telefone
     Public tipo As String
     Public Contato As String
     Public Ramal As String
+    Public Fone As String
 End Class
 End Namespace

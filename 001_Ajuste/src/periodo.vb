@@ -1,0 +1,3 @@
+Public Class periodo
+
+End Class
