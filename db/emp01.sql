@@ -122,9 +122,9 @@ CREATE TABLE kit (codpro TEXT(20), item TEXT(20), qtde DOUBLE,
 CREATE TABLE produtomat (codpro TEXT(20), matprima TEXT(20), qte DOUBLE);
 CREATE TABLE grade (código TEXT(20), id LONG, referência TEXT(20), descrição TEXT(120), Variação TEXT(50), qte DOUBLE, preço CURRENCY);
 CREATE TABLE compras (Número LONG, DataPedido DATETIME, DataEntrega DATETIME, codfor LONG, comprador TEXT(50), Obs MEMO,
-  Condições TEXT(50), DataPrevista DATETIME, HoraPrevista TEXT(10), DataRecebida DATETIME, Contato TEXT(50), Situação TEXT(20));
+  Condições TEXT(50), DataPrevista DATETIME, HoraPrevista TEXT(10), DataRecebida DATETIME, Contato TEXT(50), Situação TEXT(20), frete CURRENCY);
 CREATE TABLE compras2 (número LONG, codproduto TEXT(20), Quantidade DOUBLE, UN TEXT(5), Valor CURRENCY, ValIpi CURRENCY, IcmsSubst CURRENCY,
-  DataEntrega DATETIME, DataRecebida DATETIME, QtdeRecebida DOUBLE, contador COUNTER, NotaFiscal TEXT(10));
+  DataEntrega DATETIME, DataRecebida DATETIME, QtdeRecebida DOUBLE, contador LONG, NotaFiscal TEXT(10), Descrição TEXT(120), peripi DOUBLE);
 CREATE TABLE Itens_in (coditem TEXT(20), codfor LONG, DataEntrada DATETIME, NFiscal TEXT(10), Qte DOUBLE, Unitário CURRENCY, Pericm DOUBLE, ValIcms CURRENCY, peripi DOUBLE, valipi CURRENCY, BaseIcmsSubst CURRENCY, ValorIcmsSubst CURRENCY, totitem CURRENCY, SitTributária TEXT(4), CFOP TEXT(5), flag TEXT(1),
   lançamento COUNTER, referência TEXT(20), descrição TEXT(120), un TEXT(5), classificação TEXT(20), tributado TEXT(1), AVista CURRENCY, Tabela CURRENCY, Promoção CURRENCY,
   encargos CURRENCY, atacadoQte TEXT(5), atacadoValor CURRENCY, IcmsProd DOUBLE, Sittributaria2 TEXT(4), BaseIcms CURRENCY, frete CURRENCY, desconto CURRENCY, PercIcmsST DOUBLE,
@@ -154,10 +154,16 @@ CREATE TABLE classificação (class_codigo COUNTER PRIMARY KEY, class_descriçã
 CREATE TABLE clitransp (codcli LONG, codtransp LONG);
 CREATE TABLE clicondpagto (cliente LONG, condição LONG);
 CREATE TABLE status (codcli LONG, NúmeroConsumo TEXT(10), PedidoVenda LONG, duplicata LONG,
-  NúmeroFatura TEXT(10), NúmeroServiço LONG, CheckOut LONG, retiraseq LONG, NúmeroFaturaIn LONG, CodPro TEXT(20), UltNSU TEXT(20), MaxNSU TEXT(20));
-CREATE TABLE orçamentos (número LONG, data DATETIME, cliente LONG, vendedor LONG, condições LONG, Frete CURRENCY, obs TEXT(255), Anotação3 TEXT(100), prazo TEXT(20), Label22 TEXT(20), Valor1 CURRENCY);
+  NúmeroFatura TEXT(10), NúmeroServiço LONG, CheckOut LONG, retiraseq LONG, NúmeroFaturaIn LONG, CodPro TEXT(20), UltNSU TEXT(20), MaxNSU TEXT(20), pedidocompra LONG);
+CREATE TABLE orçamentos (número LONG, data DATETIME, cliente LONG, vendedor LONG, condições TEXT(50), Frete CURRENCY, obs TEXT(255), Anotação3 TEXT(100), prazo TEXT(20), Label22 TEXT(20), Valor1 CURRENCY,
+  objeto TEXT(50), marca TEXT(50), modêlo TEXT(50), côr TEXT(30), série TEXT(30), ano TEXT(10), flag TEXT(1), Anotação1 TEXT(100), Anotação2 TEXT(100),
+  Anotação4 TEXT(100), Anotação5 TEXT(255), Anotação6 TEXT(100), Label14 TEXT(20), Label15 TEXT(20), Valor2 CURRENCY, Valor3 CURRENCY, Valor4 CURRENCY,
+  Valor5 CURRENCY, Valor6 CURRENCY);
 CREATE TABLE orça_itens (número LONG, lançamento LONG, produto TEXT(20), original CURRENCY, descricao TEXT(120), qte DOUBLE, valor CURRENCY,
-  descto CURRENCY, dataentrega TEXT(10), referência TEXT(20), pedido TEXT(10), NumPedido LONG, BaseIcmsST CURRENCY, ValIcmsST CURRENCY);
+  descto CURRENCY, dataentrega TEXT(10), referência TEXT(20), pedido TEXT(10), NumPedido LONG, BaseIcmsST CURRENCY, ValIcmsST CURRENCY,
+  ValorIpi CURRENCY, ValorIcmsST CURRENCY, ValorFrete CURRENCY);
+CREATE TABLE ClienteProduto (cliente LONG, produto TEXT(20), referência TEXT(20), qte DOUBLE, valor CURRENCY, data DATETIME, desconto CURRENCY,
+  docto LONG, vendedor LONG, acrescimo CURRENCY, hora DATETIME);
 CREATE TABLE TipoPedido (codigo TEXT(10), Tipo TEXT(50));
 CREATE TABLE StatusPedido (codigo TEXT(10), Status TEXT(50));
 CREATE TABLE PedidosPagos (número LONG, valor CURRENCY, data DATETIME, documento TEXT(20), status LONG);

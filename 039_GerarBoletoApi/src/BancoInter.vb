@@ -8,6 +8,8 @@ Imports GerarBoletoApi.BLL
 Public Class BancoInter
     Private ContaCorrente As String
     Private certificado As X509Certificate2
+    ''' <summary>The address of the bank's slip API (a setting, so it can point at another server).</summary>
+    Public Shared Property EndereçoApi As String = "https://mag.bancointer.com.br:8443/openbanking/v1/certificado/boletos"
     Sub New(pfx As String, segredo As String, conta As String)
         ContaCorrente = conta
         certificado = New X509Certificate2(pfx, segredo)
@@ -50,7 +52,7 @@ Public Class BancoInter
         Return respostaBytes
     End Function
     Public Function ListarBoletos(DataInicial As Date, DataFinal As Date, Filtro As String)
-        Dim url As String = "https://mag.bancointer.com.br:8443/openbanking/v1/certificado/boletos"
+        Dim url As String = EndereçoApi
         Dim parametros As New List(Of Parameter)
         parametros.Add(New Parameter("dataInicial", Format(DataInicial, "yyyy-MM-dd"), ParameterType.QueryString))
         parametros.Add(New Parameter("dataFinal", Format(DataFinal, "yyyy-MM-dd"), ParameterType.QueryString))
@@ -69,7 +71,7 @@ Public Class BancoInter
         Next
     End Function
     Public Function ConsultarBoleto(NossoNúmero As String) As String
-        Dim url As String = "https://mag.bancointer.com.br:8443/openbanking/v1/certificado/boletos/" & NossoNúmero
+        Dim url As String = EndereçoApi & "/" & NossoNúmero
         Dim parametros As New List(Of Parameter)
         Dim resposta As IRestResponse = Acesso(url, Method.GET, parametros)
         Dim jsonLexico As JObject = JObject.Parse(resposta.Content)
@@ -78,13 +80,13 @@ Public Class BancoInter
         Return situacaobol
     End Function
     Public Function BoletoPDF(NossoNúmero As String)
-        Dim url As String = "https://mag.bancointer.com.br:8443/openbanking/v1/certificado/boletos/" & NossoNúmero & "/pdf"
+        Dim url As String = EndereçoApi & "/" & NossoNúmero & "/pdf"
         Dim parametros As New List(Of Parameter)
         Dim resposta As Byte() = AcessoDownload(url, Method.GET, parametros)
         Return resposta
     End Function
     Public Function BaixarBoletos(NossoNumero As String, TipoBaixa As String) As Boolean
-        Dim url As String = "https://mag.bancointer.com.br:8443/openbanking/v1/certificado/boletos/" & NossoNumero & "/baixas"
+        Dim url As String = EndereçoApi & "/" & NossoNumero & "/baixas"
         Dim parametros As New List(Of Parameter)
         parametros.Add(New Parameter("application/json", "{ ""codigoBaixa"": """ & TipoBaixa & """}", ParameterType.RequestBody))
         Dim resposta As IRestResponse = Acesso(url, Method.POST, parametros)
@@ -144,7 +146,7 @@ Public Class BancoInter
         "     ""valor""     : 0," &
         "     ""data"": """"     " &
         "}," &
-        "     ""valorNominal""     : " & Doc(0).Valor & "," &
+        "     ""valorNominal""     : " & Doc(0).Valor.ToString(Globalization.CultureInfo.InvariantCulture) & "," &
         "     ""valorAbatimento""     : 0," &
         "     ""multa""     : {" &
         "     ""codigoMulta"": ""PERCENTUAL"",     " &
@@ -162,7 +164,7 @@ Public Class BancoInter
         "     ""numDiasAgenda"": ""SESSENTA""     " &
         "}"
 
-        Dim url As String = "https://mag.bancointer.com.br:8443/openbanking/v1/certificado/boletos"
+        Dim url As String = EndereçoApi
         Dim parametros As New List(Of Parameter)
         parametros.Add(New Parameter("application/json", corpobol, ParameterType.RequestBody))
         Dim resposta As IRestResponse = Acesso(url, Method.POST, parametros)

@@ -68,6 +68,7 @@ Public Class GerarBoletoClass
             connectionString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Empresas.BancoDeDados & ";User Id=admin;Password=;"
             Conexao = New OleDb.OleDbConnection(connectionString)
         End If
+        CriarConsultas()
 
         ' NumOrigemPedido chooses whether NumTitulo is matched as the origin order number or as
         ' the title number.
@@ -402,6 +403,7 @@ Public Class GerarBoletoClass
             connectionString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Empresas.BancoDeDados & ";User Id=admin;Password=;"
             Conexao = New OleDb.OleDbConnection(connectionString)
         End If
+        CriarConsultas()
 
         ' The NumOrigemPedido argument is not read here. The INI key NumOrigemPedido decides
         ' whether NumTitulo is matched as origin order number or title number.
@@ -655,6 +657,7 @@ Public Class GerarBoletoClass
             connectionString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Empresas.BancoDeDados & ";User Id=admin;Password=;"
             Conexao = New OleDb.OleDbConnection(connectionString)
         End If
+        CriarConsultas()
 
         If NumOrigemPedido Then
             ListaRecebimento = OlistaRecebimento.ConsultarTítuloPorNúmeroOrigem(Trim(CodCliente), NumTitulo)
@@ -1049,6 +1052,7 @@ Public Class GerarBoletoClass
             connectionString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Empresas.BancoDeDados & ";User Id=admin;Password=;"
             Conexao = New OleDb.OleDbConnection(connectionString)
         End If
+        CriarConsultas()
 
         ListaRecebimento = OlistaRecebimento.ConsultarTítuloPorNúmero(Trim(CodCliente), NumTitulo)
 
@@ -1305,7 +1309,7 @@ Public Class GerarBoletoClass
     End Function
 
     ''' <summary>
-    ''' Takes the slip number from the INI instead of status and writes the PDF under boletos.
+    ''' Takes the slip number from the INI instead of status.
     ''' Client and address lookup failures exit the function instead of the loop.
     ''' </summary>
     Public Function GerarBoletoCaixa(Empresa As String, CodCliente As String, NumTitulo As String, GerarTodos As Boolean, Visualizar As Boolean, Imprimir As Boolean, Enviar As Boolean) As List(Of String)
@@ -1343,6 +1347,7 @@ Public Class GerarBoletoClass
             connectionString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Empresas.BancoDeDados & ";User Id=admin;Password=;"
             Conexao = New OleDb.OleDbConnection(connectionString)
         End If
+        CriarConsultas()
 
         ListaRecebimento = OlistaRecebimento.ConsultarTítuloPorNúmero(Trim(CodCliente), NumTitulo)
 
@@ -1497,8 +1502,7 @@ Public Class GerarBoletoClass
                 streamWriter.Close()
             End Using
 
-            ' Saved under boletos, not under nfe\boletos as in the first three methods.
-            Dim boletoPathPDF = Path.Combine(App_Path() & "\boletos\", Replace(NumTitulo, "/", "-") & ".pdf")
+            Dim boletoPathPDF = Path.Combine(App_Path() & "\nfe\boletos\", Replace(NumTitulo, "/", "-") & ".pdf")
             Dim ImagemGerada = GerarImagem(boletoPath)
             Dim doc As iTextSharp.text.Document = New iTextSharp.text.Document(iTextSharp.text.PageSize.A4, 50, 10, 10, 0)
             Dim writer As iTextSharp.text.pdf.PdfWriter = iTextSharp.text.pdf.PdfWriter.GetInstance(doc, New FileStream(boletoPathPDF, FileMode.Create))
@@ -1540,19 +1544,19 @@ Public Class GerarBoletoClass
             End If
 
         Next
-        ' Unlike the other banks, this result is built after the loop. It holds Banco, Agencia and
-        ' the last NumeroBoleto with its check digit. An empty receivable list still reaches it,
-        ' while every failure inside the loop exits with Nothing.
+        ' Unlike the other banks, this result is built after the loop. It holds Banco, Agencia, the
+        ' title number and the last NumeroBoleto with its check digit. An empty receivable list still
+        ' reaches it, while every failure inside the loop exits with Nothing.
         Dim retorno As New List(Of String)
         retorno.Add(Banco)
         retorno.Add(Agencia)
+        retorno.Add(NumTitulo)
         retorno.Add(NumeroBoleto)
         Return retorno
     End Function
 
     ''' <summary>
-    ''' Same numbering as the first method, but no fine or interest is set, and the PDF goes under
-    ''' boletos.
+    ''' Same numbering as the first method, but no fine or interest is set.
     ''' </summary>
     Public Function GerarBoletoSantander(Empresa As String, CodCliente As String, NumTitulo As String, GerarTodos As Boolean, Visualizar As Boolean, Imprimir As Boolean, Enviar As Boolean) As List(Of String)
         ArquivoIni = App_Path() & "estoque.ini"
@@ -1589,6 +1593,7 @@ Public Class GerarBoletoClass
             connectionString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Empresas.BancoDeDados & ";User Id=admin;Password=;"
             Conexao = New OleDb.OleDbConnection(connectionString)
         End If
+        CriarConsultas()
 
         ListaRecebimento = OlistaRecebimento.ConsultarTítuloPorNúmero(Trim(CodCliente), NumTitulo)
 
@@ -1746,8 +1751,7 @@ Public Class GerarBoletoClass
                 streamWriter.Close()
             End Using
 
-            ' Saved under boletos, not under nfe\boletos as in the first three methods.
-            Dim boletoPathPDF = Path.Combine(App_Path() & "\boletos\", Replace(NumTitulo, "/", "-") & ".pdf")
+            Dim boletoPathPDF = Path.Combine(App_Path() & "\nfe\boletos\", Replace(NumTitulo, "/", "-") & ".pdf")
             Dim ImagemGerada = GerarImagem(boletoPath)
             Dim doc As iTextSharp.text.Document = New iTextSharp.text.Document(iTextSharp.text.PageSize.A4, 50, 10, 10, 0)
             Dim writer As iTextSharp.text.pdf.PdfWriter = iTextSharp.text.pdf.PdfWriter.GetInstance(doc, New FileStream(boletoPathPDF, FileMode.Create))
@@ -1787,13 +1791,25 @@ Public Class GerarBoletoClass
                 Finally
                 End Try
             End If
-            ' This result has three items: Banco, Agencia and the slip number with its check
-            ' digit. It is returned on the first pass; any Exit For above ends in Nothing.
+            ' Returns on the first pass: Banco, Agencia, the title number, and the slip number
+            ' with its check digit. Any Exit For above ends in Nothing.
             Dim retorno As New List(Of String)
             retorno.Add(Banco)
             retorno.Add(Agencia)
+            retorno.Add(NumTitulo)
             retorno.Add(NumeroBoleto)
             Return retorno
         Next
     End Function
+
+    ''' <summary>
+    ''' Creates the lookups of receivables, customers and addresses on the company's database once its
+    ''' connection string is built.
+    ''' </summary>
+    Private Sub CriarConsultas()
+        OlistaRecebimento = New BLL.Recebimento(connectionString)
+        OCliente = New BLL.Clientes(connectionString)
+        OEndereço = New BLL.Endereços(connectionString)
+        Oendereços = New BLL.Endereços(connectionString)
+    End Sub
 End Class

@@ -249,10 +249,10 @@ Partial Public Class ConfiguraçãoINI
 
         'atualizar o arquivo de msg
 
-        If File.Exists(App_Path() & "\MensagemBoleto.txt") Then
+        If File.Exists(App_Path() & "\mensagemboleto.txt") Then
             ' This StreamWriter overwrites the whole file. WriteLine adds a line break at the end,
             ' so each save leaves the template ending in a newline.
-            Dim objReader1 As New StreamWriter(App_Path() & "\MensagemBoleto.txt")
+            Dim objReader1 As New StreamWriter(App_Path() & "\mensagemboleto.txt")
             objReader1.WriteLine(txtMsgEmail.Text)
 
             ' If opening or writing the file throws, the error leaves this handler. The INI keys
@@ -266,16 +266,16 @@ Partial Public Class ConfiguraçãoINI
             MessageBox.Show("Arquivo 'MensagemBoleto.Txt',não existe")
         End If
 
-        If File.Exists(App_Path() & "\MensagemReenvioBoleto.txt") Then
-            Dim objReader1 As New StreamWriter(App_Path() & "\MensagemReenvioBoleto.txt")
+        If File.Exists(App_Path() & "\mensagemReenvioboleto.txt") Then
+            Dim objReader1 As New StreamWriter(App_Path() & "\mensagemReenvioboleto.txt")
             objReader1.WriteLine(txtMsgEmailReenvio.Text)
             objReader1.Close()
         Else
             MessageBox.Show("Arquivo 'MensagemReenvioBoleto.Txt',não existe")
         End If
 
-        If File.Exists(App_Path() & "\MensagemAtrasoBoleto.txt") Then
-            Dim objReader1 As New StreamWriter(App_Path() & "\MensagemAtrasoBoleto.txt")
+        If File.Exists(App_Path() & "\mensagemAtrasoBoleto.txt") Then
+            Dim objReader1 As New StreamWriter(App_Path() & "\mensagemAtrasoBoleto.txt")
             objReader1.WriteLine(txtMsgEmailVencido.Text)
             objReader1.Close()
         Else

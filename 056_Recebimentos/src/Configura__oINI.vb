@@ -5,7 +5,7 @@ Partial Public Class ConfiguraçãoINI
     ''' Fills every control from the INI file, the three message text files and the contacontabil
     ''' table. The saved account is applied last because the combo list must be filled first.
     ''' </summary>
-    Private Sub ConfiguraçãoINI_Load(sender As Object, e As EventArgs)
+    Private Sub ConfiguraçãoINI_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         'carrega conteudo do INI
         If UCase(Trim(Fu_le_Meuini("boleto", "LimparTela", 3))) = "S" Then
             ' Every flag in this method is on only when its key, trimmed and uppercased, equals

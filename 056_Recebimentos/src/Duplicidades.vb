@@ -43,7 +43,7 @@ Public Class Duplicidades
                 SqlCmd.ExecuteNonQuery()
                 ' The user name is padded to 20 characters. "NomeDoUsurio" has 12, so 8 spaces
                 ' follow it.
-                log(String.Format(Now & " - " & "recebimentos" & " - " & Trim("NomeDoUsurio") & Space(20 - Len(Trim("NomeDoUsurio"))) & " - " & "Excluindo recebimento duplicidade. " & DataDuplicidades.CurrentRow.Cells(1).Value & " - " & DataDuplicidades.CurrentRow.Cells(0).Value & " - " & Sql), App_Path() & "LOGWALLEG.dat")
+                MeuLog.log(String.Format(Now & " - " & "recebimentos" & " - " & Trim("NomeDoUsurio") & Space(20 - Len(Trim("NomeDoUsurio"))) & " - " & "Excluindo recebimento duplicidade. " & DataDuplicidades.CurrentRow.Cells(1).Value & " - " & DataDuplicidades.CurrentRow.Cells(0).Value & " - " & Sql), App_Path() & "LOGWALLEG.dat")
                 MsgBox("Registro Excluido Com Sucesso.", MsgBoxStyle.Information, "Garmevio")
                 Me.Close()
             Catch ex As Exception

@@ -18,16 +18,16 @@ Public Class EnvioEmail
             Exit Sub
         End If
 
-        ' For document number "123" this checks App_Path() & "\nfe\Boletos\123.pdf". The
+        ' For document number "123" this checks App_Path() & "\nfe\boletos\123.pdf". The
         ' attachment path passed to EnviaEmail must match it.
-        If File.Exists(App_Path() & "\nfe\Boletos\" & Trim(Recebimentos.txtNumDoc.Text) & ".pdf") <> True Then
-            MsgBox("Boleto Não Encontrado: " & App_Path() & "\nfe\Boletos\" & Trim(Recebimentos.txtNumDoc.Text) & ".pdf", MsgBoxStyle.Critical)
+        If File.Exists(App_Path() & "\nfe\boletos\" & Trim(Recebimentos.txtNumDoc.Text) & ".pdf") <> True Then
+            MsgBox("Boleto Não Encontrado: " & App_Path() & "\nfe\boletos\" & Trim(Recebimentos.txtNumDoc.Text) & ".pdf", MsgBoxStyle.Critical)
             Exit Sub
         End If
 
         Me.Cursor = Cursors.WaitCursor
         Dim ws_envia As New Email
-        ws_envia.EnviaEmail(Trim(txtDestino.Text), Trim(txtAssunto.Text), Trim(TxtMensagem.Text), App_Path() & "\nfe\Boletos\" & Trim(Recebimentos.txtNumDoc.Text) & ".pdf", Trim(Recebimentos.txtNumDoc.Text))
+        ws_envia.EnviaEmail(Trim(txtDestino.Text), Trim(txtAssunto.Text), Trim(TxtMensagem.Text), App_Path() & "\nfe\boletos\" & Trim(Recebimentos.txtNumDoc.Text) & ".pdf", Trim(Recebimentos.txtNumDoc.Text))
         ' The slip is marked as sent only when ws_erro is 0. Any other value skips the update, and
         ' the form still closes.
         If ws_erro = 0 Then

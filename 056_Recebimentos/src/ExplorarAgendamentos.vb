@@ -660,7 +660,7 @@ Public Class ExplorarAgendamentos
         empresas = CType(oempresa.ConsultarEmpresaPorCódigo(CódigoDaEmpresa), Model.Empresa)
         ' Overrides the 41 set above. The header lines use the fixed positions 5, 9 and 12 mm.
         l1 = 10
-        p1.AddCB_MM(5, New RepString(FontMediaNegrito, empresas.RazaoSocial))
+        p1.AddCB_MM(5, New RepString(FontMediaNegrito, empresas.b))
         ' Definir CNPJ,Insc. Estadual, Endereço
         enderecoempresa = Trim(empresas.Endereço) & "," & Trim(empresas.Numero) & " - " & Trim(empresas.Bairro) & " - " & Trim(empresas.Cidade) & " - " & Trim(empresas.Estado) & " CEP:" & Trim(empresas.Cep)
         p1.AddCB_MM(9, New RepString(FontProp1, enderecoempresa))
@@ -686,7 +686,7 @@ Public Class ExplorarAgendamentos
             p1.AddLT_MM(5, l1, New RepString(FontProp1, mydatareader("NumeroTitulo")))
             p1.AddLT_MM(25, l1, New RepString(FontProp1, mydatareader("idFornecedor")))
             'Procurar o Cliente fornecedor
-            cliente = CType(oCliente.ConsultarClientePorCódigo(mydatareader("idFornecedor")), Recebimentos.Model.Clientes)
+            cliente = CType(oCliente.ConsultarClientePorCódigo(mydatareader("idFornecedor")), Global.Recebimentos.Model.Clientes)
             If Not cliente Is Nothing Then
                 p1.AddLT_MM(35, l1, New RepString(FontProp1, cliente.RazaoSocial))
             End If
@@ -745,7 +745,7 @@ Public Class ExplorarAgendamentos
         p1.AddCB_MM(18, 292, New RepString(FontProp1, "Garmevio"))
 
         ' Chama o leitor pdf que estiver definido para vizualizar o arquivo gerado.
-        Dim mystring3 As String = App_Path() & "\Arquivos\Relatorio-" & EliminaPontoseBarras(Today & TimeOfDay) & ".pdf"
+        Dim mystring3 As String = App_Path() & "\arquivos\Relatorio-" & EliminaPontoseBarras(Today & TimeOfDay) & ".pdf"
         Try
 
             r.Save(mystring3)

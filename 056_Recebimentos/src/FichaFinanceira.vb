@@ -336,7 +336,7 @@ Public Class FichaFinanceira
 
             End If
         End If
-        DataFicha.DataSource = ""
+        DataFicha.DataSource = Nothing
 
         ' Both queries must keep the same column order, because other code reads cells by
         ' position: 0 client code, 2 title number, 9 Banco, 10 Agencia and 12 numbanco. The width
@@ -832,7 +832,7 @@ Public Class FichaFinanceira
             ws_linha = ws_linha & "NumeroDocumento=" & Recebimento(0).NumeroTitulo & vbNewLine
             ' When the title already has a nosso número, GerarBoletoPDF is set and the banco
             ' update after the file write is skipped for it.
-            If IsDBNull(Recebimento(0).NumBanco) Then
+            If Trim(Recebimento(0).NumBanco) = "" Then
                 ws_linha = ws_linha & "NossoNumero=" & vbNewLine
             Else
                 ws_linha = ws_linha & "NossoNumero=" & Recebimento(0).NumBanco & vbNewLine
@@ -946,7 +946,7 @@ Public Class FichaFinanceira
         LimparLog.log(PathSaiNfe)
 
         Threading.Thread.Sleep(1000)
-        MeuLog.log("Boleto.IncluirTitulos(c:\acbrmonitorplus\arqs\titulos.ini)", PathEntNfe)
+        MeuLog.log("Boleto.IncluirTitulos(" & PathAcBrNfeMonitor & "\arqs\titulos.ini)", PathEntNfe)
         Threading.Thread.Sleep(1000)
         Do While (Dir(PathSaiNfe, FileAttribute.Normal) = "")
             System.Threading.Thread.Sleep(1000)
@@ -977,7 +977,7 @@ Public Class FichaFinanceira
             ws_função = "Remessa"
             LimparLog.log(PathSaiNfe)
             ' Remessa is both the remittance number and the file name, so 15 gives 15.rem.
-            MeuLog.log("BOLETO.GerarRemessa(c:\acbrmonitorplus\remessa\," & Remessa & "," & Remessa & ".rem)", PathEntNfe)
+            MeuLog.log("BOLETO.GerarRemessa(" & PathAcBrNfeMonitor & "\remessa\," & Remessa & "," & Remessa & ".rem)", PathEntNfe)
 
             Do While (Dir(PathSaiNfe, FileAttribute.Normal) = "")
                 Threading.Thread.Sleep(1000)
@@ -1332,7 +1332,7 @@ Public Class FichaFinanceira
 
         Cursor = Cursors.WaitCursor
 
-        Dim gb As New GerarBoleto.GerarBoletoClass
+        Dim gb As New GerarBoletoApi.GerarBoletoClass
         Dim dValues As List(Of String)
 
         Conexao = New OleDb.OleDbConnection(ConnectionString)
@@ -1575,7 +1575,7 @@ Public Class FichaFinanceira
 
                         'enviados local
                         Try
-                            If File.Exists(App_Path() & "\nfe\boletos\Enviados\" & Trim(row.Cells(2).Value) & ".pdf") = False Then
+                            If File.Exists(App_Path() & "\nfe\boletos\enviados\" & Trim(row.Cells(2).Value) & ".pdf") = False Then
                                 Try
                                     File.Copy(App_Path() & "\nfe\boletos\" & Trim(row.Cells(2).Value) & ".pdf", App_Path() & "\nfe\boletos\enviados\" & Trim(row.Cells(2).Value) & ".pdf")
 

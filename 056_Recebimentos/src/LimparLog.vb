@@ -4,18 +4,12 @@ Public Class LimparLog
     Public Shared Sub log(NomeArquivo As String)
         Try
 
-            ' Only an existing file is reset, to one empty line; a missing one is reported, not
-            ' created.
+            ' An existing reply file is deleted, so that a wait for the next reply lasts until the
+            ' monitor writes it; a missing one is reported.
             If IO.File.Exists(NomeArquivo) = True Then
 
                 IO.File.Delete(NomeArquivo)
 
-                Dim objReader As New System.IO.StreamWriter(NomeArquivo)
-
-                objReader.WriteLine("")
-
-
-                objReader.Close()
             Else
                 MessageBox.Show("Arquivo não existe: " + NomeArquivo)
 

@@ -160,14 +160,14 @@ Partial Public Class Recebimentos
             boleto2.CodigoBanco = CType(Banco, Int16)
             boleto2.MostrarComprovanteEntrega = False
 
-            Dim cedente2 As New BoletoNet.Cedente(EMpresas.cgc, EMpresas.RazaoSocial, Agencia, Conta)
+            Dim cedente2 As New BoletoNet.Cedente(EMpresas.cgc, EMpresas.b, Agencia, Conta)
 
             cedente2.ContaBancaria.Agencia = Agencia
             cedente2.ContaBancaria.DigitoAgencia = ""
             cedente2.ContaBancaria.Conta = Conta
             cedente2.ContaBancaria.DigitoConta = dcConta
             cedente2.CPFCNPJ = EMpresas.cgc
-            cedente2.Nome = EMpresas.RazaoSocial
+            cedente2.Nome = EMpresas.b
 
 
             Boleto = New BoletoNet.Boleto(Recebimento(i).Vencimento, Recebimento(i).Valor, "109", NumeroBoleto, cedente2, New EspecieDocumento_Itau(2))
@@ -541,7 +541,7 @@ Partial Public Class Recebimentos
 
     ''' <summary>
     ''' On Enter, keeps only the digits of the scanned code and checks them. Then it moves the
-    ''' downloaded boleto.pdf into NFe\Boletos under the current document number.
+    ''' downloaded boleto.pdf into nfe\boletos under the current document number.
     ''' </summary>
     Private Sub txtCodBarras_KeyDown(sender As Object, e As KeyEventArgs) Handles txtCodBarras.KeyDown
         If e.KeyCode = Keys.Enter Then
@@ -549,9 +549,9 @@ Partial Public Class Recebimentos
             If txtCodBarras.Text.Trim() <> "" Then
                 VerificarCódigoBarrasBoleto()
                 caminho = ("c:\users\" & Environment.UserName & "\Downloads\boleto.pdf")
-                caminho2 = App_Path() & "\NFe\Boletos\" & txtNumDoc.Text & ".pdf"
+                caminho2 = App_Path() & "\nfe\boletos\" & txtNumDoc.Text & ".pdf"
                 If File.Exists(caminho) Then
-                    If File.Exists(App_Path() & "\NFe\Boletos\" & txtNumDoc.Text & ".pdf") <> False Then
+                    If File.Exists(App_Path() & "\nfe\boletos\" & txtNumDoc.Text & ".pdf") <> False Then
                         If MsgBox("Já existe boleto na pasta destino, deseja substituir ?.", vbCritical + vbYesNo) = MsgBoxResult.No Then
                             Exit Sub
                         End If

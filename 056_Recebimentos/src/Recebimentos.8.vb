@@ -154,7 +154,7 @@ Partial Public Class Recebimentos
         End If
 
         Me.Cursor = Cursors.WaitCursor
-        Dim X As New GerarBoleto.GerarBoletoClass
+        Dim X As New GerarBoletoApi.GerarBoletoClass
         Dim letras As List(Of String)
         Try
             Select Case Trim(Fu_le_Meuini("Boleto-Padrao", "boleto", 20)).ToUpper
@@ -176,7 +176,7 @@ Partial Public Class Recebimentos
         If Not letras Is Nothing Then
             txtBanco.Text = letras(0)
             txtAgencia.Text = letras(1)
-            txtNumBanco.Text = letras(2)
+            txtNumBanco.Text = letras(3)
             ws_função = ""
             If File.Exists(App_Path() & "\nfe\boletos\" & Trim(txtNumDoc.Text) & ".pdf") Then
                 EnvioEmail.ShowDialog()
@@ -190,9 +190,8 @@ Partial Public Class Recebimentos
     End Sub
 
     Private Sub Clientes_Click(sender As Object, e As EventArgs) Handles Clientes.Click
-        ' Windows file names are not case-sensitive, so the check and the launch refer to the same
-        ' file.
-        If File.Exists(App_Path() & "\Clientes.ex") Then
+        ' The check and the launch name the same file, clientes.ex.
+        If File.Exists(App_Path() & "\clientes.ex") Then
             Shell(App_Path() & "\clientes.ex", AppWinStyle.NormalFocus)
         Else
             MsgBox("Módulo de Clientes, Não encontrado.", MsgBoxStyle.Critical)
@@ -248,7 +247,7 @@ Partial Public Class Recebimentos
         If Not Directory.Exists(App_Path() & "\nfe\boletos") Then
             Directory.CreateDirectory(App_Path() & "\nfe\boletos")
         End If
-        Dim X As New GerarBoleto.GerarBoletoClass
+        Dim X As New GerarBoletoApi.GerarBoletoClass
         Dim letras As List(Of String)
         Try
             Select Case ComboBoleto.Text.Trim.ToUpper
@@ -256,7 +255,7 @@ Partial Public Class Recebimentos
                     Dim objInter As GerarBoletoApi.BancoInter
                     Try
                         objInter = New GerarBoletoApi.BancoInter(App_Path() & "\certificado.pfx", "CERTIFICATE_PASSWORD", "ACCOUNT_NUMBER")
-                        Dim dicBoleto As Dictionary(Of String, String) = objInter.GerarBoleto(txtNumDoc.Text, txtCodigo.Text, CódigoDaEmpresa, ConnectionString, ConnectionStringEmpresa)
+                        Dim dicBoleto As Dictionary(Of String, String) = objInter.GerarBoleto(txtNumDoc.Text, txtCodigo.Text, CódigoDaEmpresa, ConnectionString, RecebimentosModulo.ConnectionStringempresa)
                         ' An empty nossonumero stops here, before the receivable is updated or a
                         ' PDF is requested.
                         If dicBoleto("nossonumero").Trim = "" Then
@@ -340,8 +339,9 @@ Partial Public Class Recebimentos
             txtAgencia.Text = letras(1)
             txtNumBanco.Text = letras(3)
             ' The parameters are added in the same order as the "?" marks. The first two values
-            ' come from letras(0) and letras(1), and the bank number from letras(3).
-            MySql = "update recebimento set banco=?,agencia=?,conta=?, numbanco=?"
+            ' come from letras(0) and letras(1), and the bank number from letras(3); the account
+            ' is the one the slip generator has just stored.
+            MySql = "update recebimento set banco=?,agencia=?, numbanco=?"
             MySql = MySql & " where numerotitulo=? and idcliente =?"
             Conexao = New OleDb.OleDbConnection(ConnectionString)
             If Conexao.State = ConnectionState.Closed Then Conexao.Open()
@@ -351,7 +351,6 @@ Partial Public Class Recebimentos
                 cmd = New OleDb.OleDbCommand(MySql, Conexao)
                 cmd.Parameters.AddWithValue("?", txtBanco.Text & " ")
                 cmd.Parameters.AddWithValue("?", txtAgencia.Text & " ")
-                cmd.Parameters.AddWithValue("?", Conta & " ")
                 cmd.Parameters.AddWithValue("?", txtNumBanco.Text)
                 cmd.Parameters.AddWithValue("?", txtNumDoc.Text.Trim)
                 cmd.Parameters.AddWithValue("?", CDbl(txtCodigo.Text))
@@ -410,13 +409,13 @@ Partial Public Class Recebimentos
             If File.Exists(PathAcBrNfeMonitor & "\boleto.pdf") Then
                 ' The file is named after the first title returned by the lookup, not after the
                 ' text box.
-                If File.Exists(App_Path() & "\nfe\boletos\" & Recebimento(0).NumeroTitulo & ".PDF") Then
-                    File.Delete(App_Path() & "\nfe\boletos\" & Recebimento(0).NumeroTitulo & ".PDF")
+                If File.Exists(App_Path() & "\nfe\boletos\" & Recebimento(0).NumeroTitulo & ".pdf") Then
+                    File.Delete(App_Path() & "\nfe\boletos\" & Recebimento(0).NumeroTitulo & ".pdf")
                 End If
-                File.Copy(PathAcBrNfeMonitor & "\boleto.pdf", App_Path() & "\nfe\boletos\" & Recebimento(0).NumeroTitulo & ".PDF")
+                File.Copy(PathAcBrNfeMonitor & "\boleto.pdf", App_Path() & "\nfe\boletos\" & Recebimento(0).NumeroTitulo & ".pdf")
             End If
-            If File.Exists(App_Path() & "\nfe\boletos\" & Recebimento(0).NumeroTitulo & ".PDF") Then
-                Process.Start(App_Path() & "\nfe\boletos\" & Recebimento(0).NumeroTitulo & ".PDF")
+            If File.Exists(App_Path() & "\nfe\boletos\" & Recebimento(0).NumeroTitulo & ".pdf") Then
+                Process.Start(App_Path() & "\nfe\boletos\" & Recebimento(0).NumeroTitulo & ".pdf")
             End If
 
             Call MeuLog.log(String.Format(Now & " - Recebimentos" & " - " & Trim("NomeDoUsurio") & Space(20 - Len(Trim("NomeDoUsurio"))) & " - Documento: " & txtNumDoc.Text & " - Boleto Gerado(Manual): " & txtNumBanco.Text), App_Path() & "LOGWALLEG.dat")

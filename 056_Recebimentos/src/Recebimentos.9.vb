@@ -282,7 +282,7 @@ Partial Public Class Recebimentos
         Thread.Sleep(1000)
         ' The monitor reads the file named in this command, so that path has to be the same
         ' titulos.ini written above under PathAcBrNfeMonitor.
-        MeuLog.log("Boleto.IncluirTitulos(c:\acbrmonitorplus\arqs\titulos.ini)", PathEntNfe)
+        MeuLog.log("Boleto.IncluirTitulos(" & PathAcBrNfeMonitor & "\arqs\titulos.ini)", PathEntNfe)
         Thread.Sleep(1000)
         While Dir(PathSaiNfe) = ""
             Thread.Sleep(1000)
@@ -311,13 +311,13 @@ Partial Public Class Recebimentos
         If System.IO.File.Exists(PathAcBrNfeMonitor & "\boleto.pdf") Then
             ' File.Copy without overwrite throws when the target exists, so an earlier copy for
             ' the same NumeroTitulo is deleted first.
-            If System.IO.File.Exists(App_Path() & "\nfe\boletos\" & Recebimento(0).NumeroTitulo & ".PDF") Then System.IO.File.Delete(App_Path() & "\nfe\boletos\" & Recebimento(0).NumeroTitulo & ".PDF")
-            System.IO.File.Copy(PathAcBrNfeMonitor & "\boleto.pdf", App_Path() & "\nfe\boletos\" & Recebimento(0).NumeroTitulo & ".PDF")
+            If System.IO.File.Exists(App_Path() & "\nfe\boletos\" & Recebimento(0).NumeroTitulo & ".pdf") Then System.IO.File.Delete(App_Path() & "\nfe\boletos\" & Recebimento(0).NumeroTitulo & ".pdf")
+            System.IO.File.Copy(PathAcBrNfeMonitor & "\boleto.pdf", App_Path() & "\nfe\boletos\" & Recebimento(0).NumeroTitulo & ".pdf")
         End If
 
         ' If the monitor made no new PDF, an earlier copy with this number is still opened here.
-        If System.IO.File.Exists(App_Path() & "\nfe\boletos\" & Recebimento(0).NumeroTitulo & ".PDF") Then
-            System.Diagnostics.Process.Start(App_Path() & "\nfe\boletos\" & Recebimento(0).NumeroTitulo & ".PDF")
+        If System.IO.File.Exists(App_Path() & "\nfe\boletos\" & Recebimento(0).NumeroTitulo & ".pdf") Then
+            System.Diagnostics.Process.Start(App_Path() & "\nfe\boletos\" & Recebimento(0).NumeroTitulo & ".pdf")
         End If
 
     End Sub

@@ -580,6 +580,7 @@ L0:
 
             Exit Sub
         End If
+        AcbrAtivo = True
 
 
     End Sub

@@ -28,6 +28,7 @@ Public Module Comandos
                 Config.Secao("WebService")("Ambiente") = If(Arg(a, 0) = "1", "0", "1")
                 GravarConfig()
                 Return "OK: Ambiente " & If(Arg(a, 0) = "1", "Producao", "Homologacao")
+            Case "NFE.CRIARNFESEFAZ" : Return CriarNFeSefaz(Arg(a, 0))
             Case "NFE.ENVIARNFE" : Return EnviarNFe(Arg(a, 0))
             Case "NFE.CONSULTARNFE" : Return ConsultarNFe(Arg(a, 0))
             Case "NFE.CANCELARNFE" : Return Cancelar(Arg(a, 0), String.Join(",", a.Skip(1)))
@@ -143,6 +144,51 @@ Public Module Comandos
             End Try
         Next
         Return lista.OrderBy(Function(n) n.DhRecbto).ThenBy(Function(n) n.Chave).ToList
+    End Function
+
+    ''' <summary>
+    ''' Takes an NF-e in ACBr's TXT layout (records B, C/C02, E/E02/E03, H/I) and writes the note's XML, with its key
+    ''' computed from those fields, as PathSalvar\key-nfe.xml; answers "OK: " and that file. Nothing is signed.
+    ''' </summary>
+    Private Function CriarNFeSefaz(ByVal arquivoTxt As String) As String
+        If Not File.Exists(Local(arquivoTxt)) Then Return "ERRO: Arquivo " & arquivoTxt & " nao encontrado."
+        Dim reg As New Dictionary(Of String, String())(StringComparer.OrdinalIgnoreCase)
+        Dim itens As New List(Of String())
+        For Each linha As String In File.ReadAllLines(Local(arquivoTxt))
+            Dim c() As String = linha.Split("|"c)
+            If c(0) = "I" Then itens.Add(c)
+            If Not reg.ContainsKey(c(0)) Then reg(c(0)) = c
+        Next
+        If Not reg.ContainsKey("B") OrElse Not reg.ContainsKey("C02") Then Return "ERRO: Arquivo " & arquivoTxt & " sem os registros B e C02."
+        Dim b() As String = reg("B")
+        Dim emissao As Date
+        If Not Date.TryParse(Arg(b, 8), New CultureInfo("pt-BR"), DateTimeStyles.None, emissao) Then emissao = Today
+        Dim cnpj As String = Digitos(Arg(reg("C02"), 1)).PadLeft(14, "0"c)
+        Dim cuf As String = Digitos(Arg(b, 1)).PadLeft(2, "0"c), modelo As String = Digitos(Arg(b, 5)).PadLeft(2, "0"c)
+        Dim serie As String = Digitos(Arg(b, 6)), nnf As String = Digitos(Arg(b, 7)), tpEmis As String = If(Arg(b, 14) = "", "1", Arg(b, 14))
+        Dim cnf As String = Digitos(Arg(b, 2)).PadLeft(8, "0"c)
+        cnf = cnf.Substring(cnf.Length - 8)
+        Dim chave As String = cuf & emissao.ToString("yyMM", Inv) & cnpj & modelo & serie.PadLeft(3, "0"c) & nnf.PadLeft(9, "0"c) & tpEmis & cnf
+        chave &= DV(chave)
+        Dim dest As New XElement(Nfe + "dest")
+        If reg.ContainsKey("E02") Then dest.Add(New XElement(Nfe + "CNPJ", Digitos(Arg(reg("E02"), 1))))
+        If reg.ContainsKey("E03") Then dest.Add(New XElement(Nfe + "CPF", Digitos(Arg(reg("E03"), 1))))
+        If reg.ContainsKey("E") Then dest.Add(New XElement(Nfe + "xNome", Arg(reg("E"), 1)))
+        Dim inf As New XElement(Nfe + "infNFe", New XAttribute("Id", "NFe" & chave), New XAttribute("versao", "4.00"),
+            New XElement(Nfe + "ide", New XElement(Nfe + "cUF", cuf), New XElement(Nfe + "cNF", cnf), New XElement(Nfe + "natOp", Arg(b, 3)),
+                New XElement(Nfe + "mod", modelo), New XElement(Nfe + "serie", serie), New XElement(Nfe + "nNF", nnf),
+                New XElement(Nfe + "dhEmi", emissao.ToString("yyyy-MM-ddTHH:mm:ss", Inv) & "-03:00"), New XElement(Nfe + "tpNF", Arg(b, 10)),
+                New XElement(Nfe + "tpEmis", tpEmis), New XElement(Nfe + "cDV", chave.Substring(43)), New XElement(Nfe + "tpAmb", Arg(b, 16))),
+            New XElement(Nfe + "emit", New XElement(Nfe + "CNPJ", cnpj), New XElement(Nfe + "xNome", If(reg.ContainsKey("C"), Arg(reg("C"), 1), "")),
+                New XElement(Nfe + "IE", If(reg.ContainsKey("C"), Arg(reg("C"), 3), ""))),
+            dest)
+        For n As Integer = 0 To itens.Count - 1
+            inf.Add(New XElement(Nfe + "det", New XAttribute("nItem", n + 1),
+                New XElement(Nfe + "prod", New XElement(Nfe + "cProd", Arg(itens(n), 1)), New XElement(Nfe + "xProd", Arg(itens(n), 3)))))
+        Next
+        Dim arquivo As String = Path.Combine(PastaDe("Geral", "PathSalvar"), chave & "-nfe.xml")
+        Call New XDocument(New XElement(Nfe + "NFe", inf)).Save(arquivo)
+        Return "OK: " & arquivo
     End Function
 
     Private Function EnviarNFe(ByVal arg As String) As String

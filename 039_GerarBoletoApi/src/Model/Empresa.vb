@@ -1,7 +1,16 @@
 Namespace Model
 Public Class Empresa
     Public Código As String
-    Public a As String
+    Public Nome As String
+    ' DAO.Empresa fills the company name under its column's name.
+    Public Property Empresa As String
+        Get
+            Return Nome
+        End Get
+        Set(value As String)
+            Nome = value
+        End Set
+    End Property
     Public cgc As String
     Public IEstadual As String
     Public Endereço As String
