@@ -9,8 +9,22 @@ CREATE TABLE clientes (CodigoCliente LONG PRIMARY KEY, RazaoSocial TEXT(60), Cgc
   BloquearFrete YESNO, GerarBoleto YESNO, ConsumidorFinal YESNO, HorarioEntregaMercadoria TEXT(100),
   ObsNota MEMO);
 CREATE TABLE pagamento (numerotitulo TEXT(20), vencimento DATETIME, pagamento DATETIME, valor CURRENCY, emissao DATETIME,
-  tipo LONG, idfornecedor LONG, desconto CURRENCY, acrescimo CURRENCY, banco TEXT(20), agencia TEXT(20), conta TEXT(20), ccusto TEXT(10), obs MEMO,
-  numtitulo TEXT(20), tipodespesa TEXT(10));
+  tipo LONG, idfornecedor LONG, desconto CURRENCY, acrescimo CURRENCY, banco TEXT(20), agencia TEXT(20), conta TEXT(20), ccusto TEXT(10), Obs MEMO,
+  numtitulo TEXT(20), tipodespesa TEXT(10), validadedesconto DATETIME, cheque TEXT(20), notafiscal TEXT(20), parcela TEXT(10),
+  numbanco TEXT(20), bordero TEXT(20), codbarras TEXT(60), Referência TEXT(20), valorpago CURRENCY, DocTedFin TEXT(20),
+  TipoPagamento TEXT(20), FormaDePagamento TEXT(20), dcAgencia TEXT(2), dcConta TEXT(2), ContaContabil TEXT(20), agendado YESNO,
+  Autorizado YESNO);
+CREATE TABLE FluxoCaixa (NumeroTitulo TEXT(20), IdFornecedor LONG, nome TEXT(60), Tipo LONG, tipoconta TEXT(1), Emissao DATETIME,
+  debito CURRENCY, credito CURRENCY, Vencimento DATETIME, pagamento DATETIME, Saldo CURRENCY, obs TEXT(100));
+CREATE TABLE Pagamento_Tributos (ID COUNTER PRIMARY KEY, NumeroTitulo TEXT(20), IdFornecedor LONG, CódigoTributo TEXT(2),
+  CódigoReceita TEXT(10), TipoInscrição TEXT(2), Inscrição TEXT(20), IEstadual TEXT(20), PeríodoApuração DATETIME,
+  NúmeroDocOrigem TEXT(20), Referência TEXT(20), Competência TEXT(10), Identificador TEXT(20), ValorPrincipal CURRENCY,
+  ValorReceitaBruta CURRENCY, PercentualSobreReceita DOUBLE, AtualizaçãoMonetária CURRENCY, Multa CURRENCY, JurosEncargos CURRENCY,
+  ValorTotal CURRENCY, Vencimento DATETIME, Pagamento DATETIME, PeríodoParcela TEXT(10), NomeContribuinte TEXT(30), Exercicio TEXT(4),
+  UF TEXT(2), CodMunicípio TEXT(10), PlacaVeículo TEXT(10), OpçãoPagto TEXT(1), ValorIPVA_DPVAT CURRENCY, Desconto CURRENCY,
+  ValorPagamento CURRENCY, Renavam TEXT(20), CódigoBarras TEXT(60), Identificador_FGTS TEXT(20), Lacre_ConectivSocial TEXT(20),
+  Lacre_dc TEXT(2), DividaAtiva_Etiqueta TEXT(20), Parcela_Notificação TEXT(20), ValorDoTributo CURRENCY,
+  ValorOutrasEntidades CURRENCY, ValorArrecadado CURRENCY, DataArrecadação DATETIME, InformaçõesComplementares MEMO);
 CREATE TABLE Documentos (Documento TEXT(10), Descrição TEXT(50));
 CREATE TABLE Entradas (Nfiscal TEXT(10), CodFor LONG, Natur TEXT(10), Emissão DATETIME, Valor CURRENCY, BaseICM CURRENCY, ValICM CURRENCY,
   BaseIPI CURRENCY, ValIPI CURRENCY, Descontos CURRENCY, Encargos CURRENCY, BaseICMSSubst CURRENCY, ValorICMSSubst CURRENCY, ICMIsento CURRENCY,
@@ -121,7 +135,7 @@ CREATE TABLE kit (codpro TEXT(20), item TEXT(20), qtde DOUBLE,
   referencia TEXT(20), valor CURRENCY);
 CREATE TABLE produtomat (codpro TEXT(20), matprima TEXT(20), qte DOUBLE);
 CREATE TABLE grade (código TEXT(20), id LONG, referência TEXT(20), descrição TEXT(120), Variação TEXT(50), qte DOUBLE, preço CURRENCY);
-CREATE TABLE compras (Número LONG, DataPedido DATETIME, DataEntrega DATETIME, codfor LONG, comprador TEXT(50), Obs MEMO,
+CREATE TABLE compras (Número LONG, DataPedido DATETIME, codfor LONG, comprador TEXT(50), Obs MEMO,
   Condições TEXT(50), DataPrevista DATETIME, HoraPrevista TEXT(10), DataRecebida DATETIME, Contato TEXT(50), Situação TEXT(20), frete CURRENCY);
 CREATE TABLE compras2 (número LONG, codproduto TEXT(20), Quantidade DOUBLE, UN TEXT(5), Valor CURRENCY, ValIpi CURRENCY, IcmsSubst CURRENCY,
   DataEntrega DATETIME, DataRecebida DATETIME, QtdeRecebida DOUBLE, contador LONG, NotaFiscal TEXT(10), Descrição TEXT(120), peripi DOUBLE);

@@ -13,7 +13,7 @@ Partial Public Class Orcamento
         ws_erro = 0
         Conexao = New OleDbConnection(ConnectionString)
         If Conexao.State = ConnectionState.Closed Then
-            cmd.Connection.Open()
+            Conexao.Open()
         End If
         ' The total starts from zero on every run, so calling again does not add to an earlier
         ' order.
@@ -151,8 +151,8 @@ Partial Public Class Orcamento
                     Finally
                     End Try
 
+                    SomaPedido += FormatNumber(.Rows(row.index).Cells("valor unitário").Value * .Rows(row.index).Cells("quantidade").Value, 2)
                 End If
-                SomaPedido += FormatNumber(.Rows(row.index).Cells("valor unitário").Value * .Rows(row.index).Cells("quantidade").Value, 2)
             Next
         End With
         '--------------------- pega Codigo de Frete conforme transportadora selecionada para incluir frete como produto../

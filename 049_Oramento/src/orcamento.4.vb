@@ -141,7 +141,7 @@ Partial Public Class Orcamento
         SendKeys.Send("{DELETE}")
     End Sub
 
-    Private Sub txtFrete_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txtFrete_LostFocus(sender As Object, e As EventArgs) Handles txtFrete.LostFocus
 
         ' Recalculates and saves only when the quote total is not "0,00".
         If lbltotal.Text.Trim <> "0,00" Then
@@ -287,9 +287,9 @@ Partial Public Class Orcamento
         If txtnumero.Text.Trim = "" Then
             Exit Sub
         End If
-        ' Substituted ICMS is recalculated only for companies whose field b contains ABASTECE or
+        ' Substituted ICMS is recalculated only for companies whose name contains ABASTECE or
         ' RENOVE.
-        If Empresas.b.ToUpper.Contains("ABASTECE") Or Empresas.b.ToUpper.Contains("RENOVE") Then
+        If Empresas.Empresa.ToUpper.Contains("ABASTECE") Or Empresas.Empresa.ToUpper.Contains("RENOVE") Then
         Else
             Exit Sub
         End If

@@ -73,10 +73,10 @@ Public Class Telefone
             tel.Descricao = MyDR("Descricao")
         End If
         If IsDBNull(MyDR("Telefone")) Then
-            tel.c = ""
+            tel.Telefone = ""
         Else
 
-            tel.c = MyDR("Telefone")
+            tel.Telefone = MyDR("Telefone")
         End If
         If IsDBNull(MyDR("Contato")) Then
             tel.Contato = ""
