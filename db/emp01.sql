@@ -61,7 +61,8 @@ CREATE TABLE pedidos (número LONG, data DATETIME,
   datarecebida DATETIME, datarecebidapor TEXT(50), datarecebidadoc TEXT(20), notafiscal TEXT(10), emissão TEXT(20), orçamento TEXT(10),
   datacancelado DATETIME, canceladoobs TEXT(255), custopedido CURRENCY, formapagto LONG, itemcompra TEXT(20), alerta TEXT(255),
   impresso TEXT(1), valorembalagem CURRENCY, ordemdecompra TEXT(20),
-  OCDepartamento TEXT(50), OrdemServico TEXT(20), rua TEXT(60), numero TEXT(10), complemento TEXT(30), bairro TEXT(50), cidade TEXT(50), estado TEXT(2), cep TEXT(10), codmunicipio TEXT(10), comprador TEXT(60));
+  OCDepartamento TEXT(50), OrdemServico TEXT(20), rua TEXT(60), numero TEXT(10), complemento TEXT(30), bairro TEXT(50), cidade TEXT(50), estado TEXT(2), cep TEXT(10), codmunicipio TEXT(10), comprador TEXT(60),
+  rastreio TEXT(50), fretecobrado CURRENCY);
 CREATE TABLE Movimento (lançamento COUNTER, CodPro TEXT(20), Data DATETIME, referência TEXT(20), tipo TEXT(1), CliFor LONG, NumDoc TEXT(10),
   qte DOUBLE, qteanterior DOUBLE, Custo CURRENCY, ValUnitário CURRENCY, desconto CURRENCY, acrescimo CURRENCY, atualizado TEXT(1),
   vendedor LONG, Hora DATETIME, cliente TEXT(10));

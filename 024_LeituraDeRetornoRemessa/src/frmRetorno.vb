@@ -501,7 +501,7 @@ Public Class frmRetorno
             sql = "SELECT NumeroTitulo, NumBanco FROM recebimento WHERE  NumeroTitulo = ?"
 
             Dim cmdRec As New OleDbCommand(sql, concliente)
-            cmdRec.Parameters.AddWithValue("?", NumeroTitulo)
+            cmdRec.Parameters.AddWithValue("?", Trim(NumeroTitulo))
 
             If concliente.State = ConnectionState.Closed Then concliente.Open()
 

@@ -91,7 +91,7 @@ L0:
             ElseIf Len(numeros) = 6 Then
                 cod = "00" & Mid(numeros, 1, 6) & letra
             ElseIf Len(numeros) = 7 Then
-                cod = Mid(numeros, 1, 7) & letra
+                cod = "0" & Mid(numeros, 1, 7) & letra
             End If
         End If
         Return cod

@@ -1,0 +1,30 @@
+Namespace Model
+
+''' <summary>
+''' A company row of empresa.mdb, as DAO.Empresa maps it; every field is text.
+''' </summary>
+Public Class Empresa
+    Public Código As String
+    Public Empresa As String
+    Public cgc As String
+    Public IEstadual As String
+    Public Endereço As String
+    Public Numero As String
+    Public Bairro As String
+    Public Cidade As String
+    Public Estado As String
+    Public Cep As String
+    Public Contato As String
+    Public Fone As String
+    Public Fax As String
+    Public EndCobrança As String
+    Public EndEntrega As String
+    Public Atualiza_Pedido As String
+    Public Ibge As String
+    Public Fantasia As String
+    Public CodMunicipio As String
+    Public Regime As String
+    Public BancoDeDados As String
+End Class
+
+End Namespace
