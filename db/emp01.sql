@@ -173,7 +173,7 @@ CREATE TABLE status (codcli LONG, NúmeroConsumo TEXT(10), PedidoVenda LONG, dup
 CREATE TABLE orçamentos (número LONG, data DATETIME, cliente LONG, vendedor LONG, condições TEXT(50), Frete CURRENCY, obs TEXT(255), Anotação3 TEXT(100), prazo TEXT(20), Label22 TEXT(20), Valor1 CURRENCY,
   objeto TEXT(50), marca TEXT(50), modêlo TEXT(50), côr TEXT(30), série TEXT(30), ano TEXT(10), flag TEXT(1), Anotação1 TEXT(100), Anotação2 TEXT(100),
   Anotação4 TEXT(100), Anotação5 TEXT(255), Anotação6 TEXT(100), Label14 TEXT(20), Label15 TEXT(20), Valor2 CURRENCY, Valor3 CURRENCY, Valor4 CURRENCY,
-  Valor5 CURRENCY, Valor6 CURRENCY);
+  Valor5 CURRENCY, Valor6 CURRENCY, Volumes LONG);
 CREATE TABLE orça_itens (número LONG, lançamento LONG, produto TEXT(20), original CURRENCY, descricao TEXT(120), qte DOUBLE, valor CURRENCY,
   descto CURRENCY, dataentrega TEXT(10), referência TEXT(20), pedido TEXT(10), NumPedido LONG, BaseIcmsST CURRENCY, ValIcmsST CURRENCY,
   ValorIpi CURRENCY, ValorIcmsST CURRENCY, ValorFrete CURRENCY);

@@ -56,7 +56,7 @@ Partial Public Class Compras
             Exit Sub
         End If
 
-        pag.AddLT_MM(100, 2, New RepString(FontPropMM10, Empresas.Razao))
+        pag.AddLT_MM(100, 2, New RepString(FontPropMM10, Empresas.Nome))
         pag.AddLT_MM(115, 8, New RepString(FontPropMM_detalhe3, Empresas.Endereço & ", " & Empresas.Numero & " Bairro: " & Empresas.Bairro))
         pag.AddLT_MM(115, 12, New RepString(FontPropMM_detalhe3, "Cep: " & Empresas.Cep & " " & Empresas.Cidade & " - " & Empresas.Estado & "     Fone : " & Empresas.Fone))
         pag.AddLT_MM(115, 16, New RepString(FontPropMM_detalhe3, "CNPJ: " & Empresas.cgc & "    IE: " & Empresas.IEstadual))
@@ -100,15 +100,14 @@ Partial Public Class Compras
                 pag.AddLT_MM(125, 30, New RepString(FontPropMM_detalhe2, "Ordem de Compra N°: " & txtNumero.Text))
 
                 ' The barcode is written to a fixed file in the application folder and read back
-                ' by RepImage. Deleting it first makes SaveImage write a fresh image. The ".JPG"
-                ' and ".jpg" spellings name the same file on Windows.
+                ' by RepImage. Deleting it first makes SaveImage write a fresh image.
                 Dim b As BarcodeLib.Barcode = New BarcodeLib.Barcode(txtNumero.Text, BarcodeLib.TYPE.CODE39)
                 PictureBox1.Image = b.Encode(BarcodeLib.TYPE.CODE39, txtNumero.Text, 300, 150)
                 If System.IO.File.Exists(App_Path() & "\comprasBARRAS.JPG") Then
                     System.IO.File.Delete(App_Path() & "\comprasBARRAS.JPG")
                 End If
                 b.SaveImage(App_Path() & "\comprasBARRAS.JPG", BarcodeLib.SaveTypes.JPG)
-                pag.AddLT_MM(195, 15, New RepImage(App_Path() & "\comprasBARRAS.jpg", 150, 50))
+                pag.AddLT_MM(195, 15, New RepImage(App_Path() & "\comprasBARRAS.JPG", 150, 50))
 
                 pag.AddLT_MM(5, 43, New RepLineMM(penP1_05, 290, 0))
 
@@ -332,7 +331,7 @@ Partial Public Class Compras
         ' The name combines order number, machine name and the current second (0–59). Example:
         ' order 1234 on PC01 at 10:15:07 gives compras-1234-PC017.pdf. Two runs in the same second
         ' on the same machine reuse the name.
-        caminho = App_Path() & "\Compras\compras-" & txtNumero.Text & "-" & Environment.MachineName & Replace(TimeOfDay.Second, ":", "") & ".pdf"
+        caminho = App_Path() & "\compras\compras-" & txtNumero.Text & "-" & Environment.MachineName & Replace(TimeOfDay.Second, ":", "") & ".pdf"
 
         Try
             ' If saving fails, the method ends after the message and nothing is opened.

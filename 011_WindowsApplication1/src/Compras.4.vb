@@ -123,7 +123,7 @@ Partial Public Class Compras
             MySql2 = "select CodProduto as Produto, Descrição, Quantidade as QTE, UN, convert(money,Valor) as [Valor],convert(money,(quantidade*valor)) as Total,DataEntrega as Entrega, convert(money,ValIPI) as [IPI],"
             MySql2 = MySql2 & " convert(money,IcmsSubst ) as [ICMS],Número as Compra,DataRecebida,QtdeRecebida,NotaFiscal,contador as item from Compras2 where Número = ? order by contador "
         Else
-            MySql2 = "select  CodProduto as Produto, Descrição, Quantidade as QTE, UN, Format(Valor, '###,##0.000000') as [Valor],format((qte*valor),'###,##0.000000') as Total,DataEntrega as Entrega, Format(ValIPI, '###,##0.00') as [IPI],"
+            MySql2 = "select  CodProduto as Produto, Descrição, Quantidade as QTE, UN, Format(Valor, '###,##0.000000') as [Valor],format((quantidade*valor),'###,##0.000000') as Total,DataEntrega as Entrega, Format(ValIPI, '###,##0.00') as [IPI],"
             MySql2 = MySql2 & " Format(IcmsSubst , '###,##0.00') as [ICMS],Número as Compra,DataRecebida,QtdeRecebida,NotaFiscal,contador as item from Compras2 where Número = ? order by contador "
         End If
 
@@ -156,18 +156,18 @@ Partial Public Class Compras
         Me.DataGridCompra.AlternatingRowsDefaultCellStyle.BackColor = System.Drawing.Color.Beige
 
         DataGridCompra.Columns("Produto").Width = 50
-        DataGridCompra.Columns("descrição").Width = 400
-        DataGridCompra.Columns("Qte").Width = 50
-        DataGridCompra.Columns("Qte").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DataGridCompra.Columns("Descrição").Width = 400
+        DataGridCompra.Columns("QTE").Width = 50
+        DataGridCompra.Columns("QTE").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         DataGridCompra.Columns("UN").Width = 40
 
         DataGridCompra.Columns("Valor").Width = 80
         DataGridCompra.Columns("Total").Width = 80
         DataGridCompra.Columns("Valor").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        DataGridCompra.Columns("total").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DataGridCompra.Columns("Total").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         DataGridCompra.Columns("QtdeRecebida").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        DataGridCompra.Columns("icms").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        DataGridCompra.Columns("ipi").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DataGridCompra.Columns("ICMS").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DataGridCompra.Columns("IPI").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
     End Sub
 
@@ -176,7 +176,7 @@ Partial Public Class Compras
     End Sub
 
     Private Sub btPesquisaProdutos_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btPesquisaProdutos.Click
-        procuraprodutos.Show()
+        ExplorarProdutos.Show()
 
     End Sub
 
@@ -186,7 +186,7 @@ Partial Public Class Compras
 
             If DataGridCompra.RowCount <> 0 Then
 
-                For Each row In DataGridCompra.Rows
+                For Each row In DataGridCompra.SelectedRows.Cast(Of DataGridViewRow).ToList()
 
                     If row.selected = True Then
 
@@ -200,7 +200,7 @@ Partial Public Class Compras
 
                                     Sql = "delete FROM compras2 where número = '" & txtNumero.Text & "' and  codproduto = '" & Trim(DataGridCompra.Rows(row.Index).Cells("produto").Value.ToString()) & "' "
                                     ExcluirItem(Sql)
-                                    If ws_erro = 0 Then DataGridCompra.Rows.Remove(row)
+                                    If ws_erro = 0 Then CType(row.DataBoundItem, DataRowView).Delete()
 
                                 Else
                                     MsgBox("Item possui quantidade recebida, não pode ser excluído.", MsgBoxStyle.Critical)
@@ -211,7 +211,7 @@ Partial Public Class Compras
 
                                 Sql = "delete FROM compras2 where número = '" & txtNumero.Text & "' and  codproduto = '" & Trim(DataGridCompra.Rows(row.Index).Cells("produto").Value.ToString()) & "' "
                                 ExcluirItem(Sql)
-                                If ws_erro = 0 Then DataGridCompra.Rows.Remove(row)
+                                If ws_erro = 0 Then CType(row.DataBoundItem, DataRowView).Delete()
 
                             End If
                         End If

@@ -352,7 +352,7 @@ Partial Public Class Compras
         cmd.Parameters.AddWithValue("@descricao", Trim(txtDescProduto.Text))
         cmd.Parameters.AddWithValue("@quantidade", wsQuantidade)
         cmd.Parameters.AddWithValue("@valor", wsValor)
-        cmd.Parameters.AddWithValue("@dataentrega", Trim(DataEntrega.Value))
+        cmd.Parameters.AddWithValue("@dataentrega", Trim(DataEntregaProd.Value))
         cmd.Parameters.AddWithValue("@valipi", wsVrIPI)
         cmd.Parameters.AddWithValue("@icmssubst", wsICMS)
         ' The IPI percentage gets a decimal point for both database types.

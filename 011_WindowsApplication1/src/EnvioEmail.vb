@@ -53,7 +53,7 @@ Public Class EnvioEmail
             MsgBox("Erro Verificando Empresas.")
             Exit Sub
         Else
-            txtAssunto.Text = "Pedido de Compra  Nº " & TxtNúmeroCompra.Text & " de " & Empresas.Nome_Empresa
+            txtAssunto.Text = "Pedido de Compra  Nº " & TxtNúmeroCompra.Text & " de " & Empresas.Nome
             txtDestino.Text = txtemail.Text
             ' <br/> gives the line breaks because the body is sent as HTML; vbCrLf only keeps the
             ' text box readable.

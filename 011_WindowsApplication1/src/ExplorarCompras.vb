@@ -13,7 +13,8 @@ Public Class ExplorarCompras
         txtPesquisa.Items.Add("Data da Compra")
 
         ' On a DropDownList combo this selects the matching item and raises SelectedIndexChanged,
-        ' which loads the grid for the first time.
+        ' which loads the grid for the first time. OrdemCombo is shared with the other searches.
+        OrdemCombo = ""
         txtPesquisa.Text = "Razão Social"
 
         txtProcurar.Focus()

@@ -72,7 +72,10 @@ Namespace BarcodeLib
         End Function
 
         Public Sub SaveImage(Filename As String, FileType As SaveTypes)
-            EncodedImage.Save(Filename, ImageFormat.Jpeg)
+            ' Through a stream, so that the program's backslash path is mapped like its other files (MONO_IOMAP).
+            Using arquivo As New IO.FileStream(Filename, IO.FileMode.Create)
+                EncodedImage.Save(arquivo, ImageFormat.Jpeg)
+            End Using
         End Sub
     End Class
 

@@ -136,7 +136,7 @@ Public Class Empresa
 
         Empresa.Código = MyDR.Item("código")
 
-        Empresa.Empresa = MyDR.Item("Empresa")
+        Empresa.Nome = MyDR.Item("Empresa")
 
         If IsDBNull(MyDR.Item("cgc")) Then
 
