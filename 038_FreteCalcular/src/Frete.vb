@@ -114,7 +114,6 @@ Public Class Frete
                         Municípios.Volumes = Volumes
                         Municípios.Peso = PesoTotal
                         Municípios.VFreteTNT = ValorDoFrete
-                        Municípios.VFreteTNT = FreteParcial + ValorDaEmbalagem
                         MsgBox(ValorDoFrete)
                     Else
                         Municípios = OMunicípios.ConsultarEstadoCidade(Endereços.Estado.Trim, Endereços.Cidade.Trim)
@@ -193,11 +192,9 @@ Public Class Frete
             End If
         End If
     End Function
-    ''' <summary>
-    ''' Cubagem and PesoTotal are not zeroed here, so the totals build on whatever values the fields
-    ''' already hold.
-    ''' </summary>
     Public Function Calcular_TNT_Web(ByVal número As Double)
+        Cubagem = 0
+        PesoTotal = 0
         Select Case ws_tipo
             Case "Pedido", "Manual"
                 mysql = "Select * from pedidosvolume where número =" & número
@@ -258,7 +255,8 @@ Public Class Frete
         ' The request is sent with psReal only. The cubic weight worked out above is not part of
         ' it.
         RetornoWS = ServicoWSCalculando.calculaFrete(serviceWS)
-        ValorDoFrete = RetornoWS.vlTotalFrete
+        ' The service answers with a dot as the decimal separator too, so Val reads it whatever the culture.
+        ValorDoFrete = Val(RetornoWS.vlTotalFrete)
 
 
     End Function

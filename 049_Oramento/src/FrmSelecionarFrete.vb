@@ -89,8 +89,8 @@ Public Class FrmSelecionarFrete
         DataGridViewSelecionarFrete.Columns.Add("Prazo", "Prazo")
 
         DataGridViewSelecionarFrete.Columns("Transportadora").Width = 140
-        DataGridViewSelecionarFrete.Columns("vr Frete").Width = 100
-        DataGridViewSelecionarFrete.Columns("vr Frete").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DataGridViewSelecionarFrete.Columns("Vr Frete").Width = 100
+        DataGridViewSelecionarFrete.Columns("Vr Frete").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         DataGridViewSelecionarFrete.Columns("Prazo").Width = 60
         DataGridViewSelecionarFrete.Columns("Prazo").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 

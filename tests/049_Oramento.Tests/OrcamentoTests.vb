@@ -219,6 +219,32 @@ Public Class OrcamentoTests
     End Sub
 
     <Fact>
+    Public Sub CotaOFreteDoOrçamentoEEscolheATransportadora()
+        Dim f = Abrir()
+        Dados.Consultar("emp01.mdb", "update Enderecos set cidade='Belo Horizonte'")
+        Dados.Consultar("emp01.mdb", "update produtos set Altura=10, Largura=10, Comprimento=10, estoque_pesoliq=1.5 where estoque_codigo='P1'")
+        Dados.Consultar("Transporte.mdb", "insert into Municípios (Estado, Município, Sedex, [Sedex-Prazo]) values ('MG', 'BELO HORIZONTE', 'Capital', '2')")
+        Dados.Consultar("Transporte.mdb", "insert into Sedex (Pesode, Pesoaté, [MG-Capital]) values (2001, 3000, 25)")
+        Novo(f, "P1", "2")
+        f.GravarOrçamento.PerformClick()
+        Dim linhas As New List(Of String)
+        Caixas.AoAbrir = Sub(x As Form)
+                             If Not TypeOf x Is FrmSelecionarFrete Then Return
+                             Dim grade = Partes.Controle(Of DataGridView)(x, "DataGridViewSelecionarFrete")
+                             For Each linha As DataGridViewRow In grade.Rows
+                                 linhas.Add(String.Join("|", linha.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value))))
+                             Next
+                             grade.Rows(0).Selected = True
+                             Partes.Controle(Of Button)(x, "Button1").PerformClick()
+                         End Sub
+        f.CalcularFrete.PerformClick()
+        ' 2 x 1,5 kg in the 2001-3000 g band of Sedex for a capital of MG, plus 50%.
+        Assert.Equal({"Sedex|37,50|2"}, linhas)
+        Assert.Equal("37,50", f.txtFrete.Text)
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub ClonaOOrçamentoParaOutroCliente()
         Dim f = Abrir()
         Dados.Consultar("emp01.mdb", "insert into clientes (CodigoCliente, RazaoSocial) values (11, 'BETA SA')")
