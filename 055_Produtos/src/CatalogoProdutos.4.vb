@@ -421,7 +421,7 @@ saida:
 
                 Conexao.Open()
 
-                ConnectionStringImposto = "Provider=SQLOLEDB.1;Persist Security Info=False;Connect Timeout=900; User ID=sa;Password=<password>;Initial Catalog=ImpostoIBPT;Data Source=203.0.113.10"
+                ConnectionStringImposto = "Provider=SQLOLEDB.1;Persist Security Info=False;Connect Timeout=900; User ID=sa;Password=<password>;Initial Catalog=ImpostoIBPT;Data Source=" & ServidorIBPT()
 
                 ConnectionStringCest = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" + PastaSistema + "cest.mdb"
 
@@ -461,9 +461,15 @@ saida:
             ConnectionStringKardex = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" + PastaSistema + "Estoque" + Format(Cod, "00") + ".mdb"
             ConnectionStringCest = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" + PastaSistema + "cest.mdb"
             ConnectionStringNCM = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" + PastaSistema + "ncm.mdb"
-            ConnectionStringImposto = "Provider=SQLOLEDB.1;Persist Security Info=False;Connect Timeout=900; User ID=sa;Password=<password>;Initial Catalog=ImpostoIBPT;Data Source=203.0.113.10"
+            ConnectionStringImposto = "Provider=SQLOLEDB.1;Persist Security Info=False;Connect Timeout=900; User ID=sa;Password=<password>;Initial Catalog=ImpostoIBPT;Data Source=" & ServidorIBPT()
 
         End If
     End Sub
+
+    ''' <summary>The IBPT tax database's server: estoque.ini [Produtos] ServidorIBPT, by default the address it always had.</summary>
+    Private Function ServidorIBPT() As String
+        ServidorIBPT = Trim(Fu_le_Meuini("Produtos", "ServidorIBPT", 100))
+        If ServidorIBPT = "" Then ServidorIBPT = "203.0.113.10"
+    End Function
 
 End Class
