@@ -188,7 +188,8 @@ CREATE TABLE pedidosVolume (número LONG, volumes LONG, tipo TEXT(10), cubagem D
   PesoProduto DOUBLE, PesoEmbalagem DOUBLE, PesoTotal DOUBLE, valor CURRENCY, frete CURRENCY, obs TEXT(100), conferido TEXT(1),
   VolumeInicio LONG, VolumeFim LONG, ValorFrete CURRENCY, ValorNfe CURRENCY, NotaFiscal TEXT(10), Status TEXT(10));
 CREATE TABLE retirada (lançamento COUNTER, Cliente LONG, Pedido TEXT(10), Produto TEXT(20), Referência TEXT(20), qte DOUBLE, data DATETIME,
-  hora DATETIME, valor CURRENCY, vendedor LONG, flag TEXT(1), desconto CURRENCY, acrescimo CURRENCY, pagto DATETIME);
+  hora DATETIME, valor CURRENCY, vendedor LONG, flag TEXT(1), desconto CURRENCY, acrescimo CURRENCY, pagto DATETIME,
+  pedidoAgrupado TEXT(10), datarecebida DATETIME);
 CREATE TABLE caixa (lançamento COUNTER, data DATETIME, DC TEXT(1), recebimento TEXT(50), documento TEXT(20), banco TEXT(20), agência TEXT(20),
   vencto DATETIME, valor CURRENCY, pedidos TEXT(50), movto TEXT(20), valorrecebido CURRENCY, operador TEXT(20), obs TEXT(100));
 CREATE TABLE duplicatasin (codfor LONG, nfiscal TEXT(10), duplicata TEXT(12), emissão DATETIME, vencto DATETIME, valor CURRENCY);

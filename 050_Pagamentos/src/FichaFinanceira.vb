@@ -236,7 +236,7 @@ Public Class FichaFinanceira
             End Select
             If txtSaldoFicha.Text = "À Vencer" Then ' filtros acima acrescidos de
                 If TipoBcoDados = "SQL" Then
-                    ws_filtro = ws_filtro & " and Vencimento >= '" & dia & "' and Pagamento=null)"
+                    ws_filtro = ws_filtro & " and Vencimento >= '" & dia & "' and Pagamento is null"
                 Else
                     ws_filtro = ws_filtro & " and Vencimento >= #" & dia & "# and isnull(Pagamento)"
                 End If
@@ -249,7 +249,7 @@ Public Class FichaFinanceira
                 Else
                     ws_filtro = ws_filtro & " and Vencimento < #" & dia & "# and isnull(Pagamento)"
                 End If
-                TotalizarFinanceiro("select sum(valor) as [Total] from Pagamento where Vencimento valor <> 0 " & ws_filtro)
+                TotalizarFinanceiro("select sum(valor) as [Total] from Pagamento where valor <> 0 " & ws_filtro)
 
             End If
 
@@ -355,7 +355,7 @@ Public Class FichaFinanceira
 
         End If
 
-        DataFicha.DataSource = ""
+        DataFicha.DataSource = Nothing
         Conexao = New OleDbConnection(ConnectionString)
         da = New OleDbDataAdapter(MySql, Conexao)
         If txtFiltro.Text.Trim <> "" Then
@@ -454,7 +454,7 @@ Public Class FichaFinanceira
             Else
                 Dim data As Date
                 data = DateAdd(DateInterval.Day, 1, DataSaldo)
-                DataInicial = CDate(Format(data, "MM-dd-yyyy"))
+                DataInicial = Format(data, "MM-dd-yyyy")
 
             End If
 
@@ -544,7 +544,12 @@ Public Class FichaFinanceira
             'Pagamento saida do dinheiro
             'Recebimento entrada credito
             Sql = "INSERT INTO FluxoCaixa	(NumeroTitulo,IdFornecedor,nome,Tipo,tipoconta,Emissao,debito,credito,Vencimento,pagamento,obs) "
-            Sql = Sql & " select   numerotitulo,IdFornecedor,fornecedores.forn_razao,tipo,'P',Emissao,Valor,0,Vencimento,pagamento,SUBSTRING(obs,1,100) from pagamento,fornecedores "
+            Sql = Sql & " select   numerotitulo,IdFornecedor,fornecedores.forn_razao,tipo,'P',Emissao,Valor,0,Vencimento,pagamento,"
+            If TipoBcoDados = "SQL" Then
+                Sql = Sql & "SUBSTRING(obs,1,100) from pagamento,fornecedores "
+            Else
+                Sql = Sql & "mid(obs,1,100) from pagamento,fornecedores "
+            End If
             Sql = Sql & " where idfornecedor=fornecedores.forn_codigo   "
             Sql = Sql & " and pagamento.contacontabil =" & "'" & ComboContaContabil.SelectedValue.ToString & "'"
             ' quando saldo é anterior =pagamentos,  -  recebimento Saldo é momento
@@ -596,7 +601,7 @@ Public Class FichaFinanceira
                         End If
                         MySql = MySql & " order by pagamento asc "
                     End If
-                    DataFicha.DataSource = ""
+                    DataFicha.DataSource = Nothing
                     Conexao = New OleDbConnection(ConnectionString)
                     da = New OleDbDataAdapter(MySql, Conexao)
                     If txtFiltro.Text.Trim <> "" Then
@@ -680,7 +685,7 @@ Public Class FichaFinanceira
                             End If
                         End If
                         ' depois ler valor pegar e so alterar o texto 
-                        DataFicha.Columns("saldo").DefaultCellStyle.Format = "N2"
+                        DataFicha.Columns("Saldo").DefaultCellStyle.Format = "N2"
                         DataFicha.Rows(dr.Index).Cells("Saldo").Value = Replace(FormatNumber(vsaldo, 2), ".", "")
 
                     Next
@@ -723,7 +728,7 @@ Public Class FichaFinanceira
             Else
                 Dim data As Date
                 data = DateAdd(DateInterval.Day, 1, DataSaldo)
-                DataInicial = CDate(Format(data, "MM-dd-yyyy"))
+                DataInicial = Format(data, "MM-dd-yyyy")
 
             End If
 
@@ -858,7 +863,7 @@ Public Class FichaFinanceira
                     MySql = MySql & " ORDER BY vencimento ASC "
 
                 End If
-                DataFicha.DataSource = ""
+                DataFicha.DataSource = Nothing
                 Conexao = New OleDbConnection(ConnectionString)
                 da = New OleDbDataAdapter(MySql, Conexao)
                 If txtFiltro.Text.Trim <> "" Then
@@ -928,7 +933,7 @@ Public Class FichaFinanceira
                         End If
                     End If
                     ' depois ler valor pegar e so alterar o texto 
-                    DataFicha.Columns("saldo").DefaultCellStyle.Format = "N2"
+                    DataFicha.Columns("Saldo").DefaultCellStyle.Format = "N2"
                     DataFicha.Rows(dr.Index).Cells("Saldo").Value = Replace(FormatNumber(vsaldo1, 2), ".", "")
 
                 Next
@@ -1479,7 +1484,7 @@ Public Class FichaFinanceira
 
         lin = 10
         ' exibir endereço
-        p.AddCB_MM(5, New Root.Reports.RepString(fontT, empresas.Razaosocial))
+        p.AddCB_MM(5, New Root.Reports.RepString(fontT, empresas.Empresa))
         saldo = Trim(empresas.Endereço) & "," & Trim(empresas.Numero) & " - " & Trim(empresas.Bairro) & " - " & Trim(empresas.Cidade) & " - " & Trim(empresas.Estado) & " CEP:" & Trim(empresas.Cep)
         p.AddCB_MM(9, New Root.Reports.RepString(fontl, saldo))
         saldo = "Fone: " & Trim(empresas.Fone)
@@ -1525,6 +1530,7 @@ Public Class FichaFinanceira
         p.AddLT_MM(5, lin, New Root.Reports.RepLineMM(penThin, 200, 0))
         lin = lin + 1
         For Each dr As DataGridViewRow In DataFicha.Rows
+            If ComboContaContabil.Text.Trim = "" Then
             p.AddLT_MM(5, lin, New Root.Reports.RepString(fontl, DataFicha.Rows(dr.Index).Cells("fornecedores").Value))
             p.AddLT_MM(15, lin, New Root.Reports.RepString(fontl, Mid(DataFicha.Rows(dr.Index).Cells("nome").Value, 1, 30)))
             p.AddLT_MM(70, lin, New Root.Reports.RepString(fontl, Mid(DataFicha.Rows(dr.Index).Cells("Número do titulo").Value, 1, 20)))
@@ -1546,6 +1552,7 @@ Public Class FichaFinanceira
                 End If
             End If
             SomaGeral = SomaGeral + FormatNumber(DataFicha.Rows(dr.Index).Cells("valor").Value, 2)
+            End If
             If ComboContaContabil.Text.Trim <> "" Then
                 If checkExtrato.Checked = True Then
                     'saldo do dia

@@ -42,6 +42,7 @@ Partial Public Class FrmTributos
 
             'verifica se o titulo já existe
             Tributos = oTributos.consultarTributoPorCódigo(Me.TxtNumDoc.Text, Me.txtIdFornecedor.Text)
+            Sql = Nothing
             ' With no existing record for this document and supplier, an INSERT is built. The Else
             ' branch builds an UPDATE of the existing row instead.
             If Tributos Is Nothing Then
@@ -92,14 +93,14 @@ Partial Public Class FrmTributos
                         Sql = " INSERT INTO Pagamento_Tributos(NumeroTitulo,IdFornecedor,códigoTributo,exercicio,Identificador,"
                         Sql = Sql + "ValorPrincipal,Multa,ValorTotal,Vencimento,NomeContribuinte,renavam,placaveículo)"
                         Sql = Sql + " values ('" & TextoSql(TxtNumDoc.Text.Trim) & "'," & NumeroSql(txtIdFornecedor.Text) & ",'07','" + TextoSql(Mid(TxtDPVATExercicio.Text, 1, 4)) + "','"
-                        Sql = Sql + TextoSql(TxtDPVATCNPJ.Text) + "','" + TextoSql(txtDPVATValorPago.Text) + "','" + TextoSql(txtDPVATJuros.Text) + "','" + TextoSql(TxtDPVATValorTotal.Text) + "','"
+                        Sql = Sql + TextoSql(TxtDPVATCNPJ.Text) + "','" + TextoSql(TxtDPVATValorTotal.Text) + "','" + TextoSql(txtDPVATJuros.Text) + "','" + TextoSql(txtDPVATValorPago.Text) + "','"
                         Sql = Sql + TextoSql(TxtDPVATVencimento.Text) + "','" + TextoSql(Mid(TxtDPVATNome.Text, 1, 30)) + "','" + TextoSql(TxtDPVATRenavan.Text) + "','" + TextoSql(TxtDPVATPlaca.Text) + "')"
 
                     Case "08 - DPVAT"
                         Sql = " INSERT INTO Pagamento_Tributos(NumeroTitulo,IdFornecedor,códigoTributo,exercicio,Identificador,"
                         Sql = Sql + "ValorPrincipal,Multa,ValorTotal,Vencimento,NomeContribuinte,renavam,placaveículo)"
                         Sql = Sql + " values ('" & TextoSql(TxtNumDoc.Text.Trim) & "'," & NumeroSql(txtIdFornecedor.Text) & ",'08','" + TextoSql(Mid(TxtDPVATExercicio.Text, 1, 4)) + "','"
-                        Sql = Sql + TextoSql(TxtDPVATCNPJ.Text) + "','" + TextoSql(txtDPVATValorPago.Text) + "','" + TextoSql(txtDPVATJuros.Text) + "','" + TextoSql(TxtDPVATValorTotal.Text) + "','"
+                        Sql = Sql + TextoSql(TxtDPVATCNPJ.Text) + "','" + TextoSql(TxtDPVATValorTotal.Text) + "','" + TextoSql(txtDPVATJuros.Text) + "','" + TextoSql(txtDPVATValorPago.Text) + "','"
                         Sql = Sql + TextoSql(TxtDPVATVencimento.Text) + "','" + TextoSql(Mid(TxtDPVATNome.Text, 1, 30)) + "','" + TextoSql(TxtDPVATRenavan.Text) + "','" + TextoSql(TxtDPVATPlaca.Text) + "')"
 
                     Case "05 - GARE"
@@ -114,7 +115,7 @@ Partial Public Class FrmTributos
                     Case "00 - GNRE/Tributos Código de Barras"
                         Sql = " INSERT INTO Pagamento_Tributos(NumeroTitulo,IdFornecedor,códigoTributo,Códigoreceita,REFERÊNCIA,inscrição,"
                         Sql = Sql + "ValorPrincipal,Multa,jurosencargos,ValorTotal,Vencimento,NomeContribuinte)"
-                        Sql = Sql + " values ('" & TextoSql(TxtNumDoc.Text.Trim) & "'," & NumeroSql(txtIdFornecedor.Text) & ",'05',' ','" + TextoSql(txtGNREReferência.Text) + "','"
+                        Sql = Sql + " values ('" & TextoSql(TxtNumDoc.Text.Trim) & "'," & NumeroSql(txtIdFornecedor.Text) & ",'00',' ','" + TextoSql(txtGNREReferência.Text) + "','"
                         Sql = Sql + TextoSql(txtGNRECNPJ.Text) + "','" + TextoSql(txtGNREValor.Text) + "','" + TextoSql(txtGNREMultaJuros.Text) + "','0','" + TextoSql(txtGNRETotal.Text) + "','"
                         Sql = Sql + TextoSql(txtGNREVencimento.Text) + "','" + TextoSql(Mid(txtGNRENome.Text, 1, 30)) + "')"
                 End Select
@@ -268,7 +269,7 @@ Partial Public Class FrmTributos
                     ' The user field is padded to 20 columns so log entries line up. Val keeps
                     ' only the leading numeric part of the supplier id, e.g. "12a" logs 12. The
                     ' full SQL text is written to the log as well.
-                    MeuLog.log(String.Format(Now & " - Pagamentos - " & Trim("NomeDoUsurio") & Space(20 - Len(Trim("NomeDoUsurio"))) & " - Alterando Pagamento. " & TxtNumDoc.Text & " - " & Val(txtIdFornecedor.Text) & " - " & Sql), App_Path() & "LOGWALLEG.dat")
+                    MeuLog.log(String.Format(Now & " - Pagamentos - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Alterando Pagamento. " & TxtNumDoc.Text & " - " & Val(txtIdFornecedor.Text) & " - " & Sql), App_Path() & "LOGWALLEG.dat")
 
                     ' Saves the payment form only after its txtValor has been filled in by the
                     ' update branch above, so the saved payment carries the tax total.

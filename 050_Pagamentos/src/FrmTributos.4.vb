@@ -10,7 +10,7 @@ Partial Public Class FrmTributos
 
         ' Nothing below runs without the company, because both branches read its name, CNPJ or
         ' state data.
-        empresas = Oempresas.ConsultarEmpresaPorCódigo(CodEmpresa)
+        empresas = Oempresas.ConsultarEmpresaPorCódigo(CódigoDaEmpresa)
         If empresas Is Nothing Then
             MsgBox("Erro na leitura da empresa.", MsgBoxStyle.Critical)
             Exit Sub
@@ -43,7 +43,7 @@ Partial Public Class FrmTributos
                 txtGPSIdentificador.Text = empresas.cgc
                 txtGPSValorOutros.Text = "0,00"
                 txtGPSMultaJuros.Text = "0,00"
-                txtGPSNome.Text = empresas.Descricao
+                txtGPSNome.Text = empresas.Empresa
                 ComboCodTributo.Enabled = False
             ElseIf InStr(Pagamentos.ComboFormaDepagamento.Text.Trim.ToUpper, "DARF SIMPLES") <> 0 Then
                 GroupGNRE.Visible = False
@@ -57,7 +57,7 @@ Partial Public Class FrmTributos
                 txtDARFValorPrincipal.Text = Pagamentos.txtValor.Text
                 txtDARFMulta.Text = "0,00"
                 txtDARFJuros.Text = "0,00"
-                txtDARFNome.Text = empresas.Descricao
+                txtDARFNome.Text = empresas.Empresa
                 TxtDARFCNPJ.Text = empresas.cgc
 
                 txtDARFValorTotal.Text = Pagamentos.txtValor.Text
@@ -79,7 +79,7 @@ Partial Public Class FrmTributos
                 TxtDARFReferência.Text = Format(Month(Today), "00") & Year(Today)
                 txtDARFMulta.Text = "0,00"
                 txtDARFJuros.Text = "0,00"
-                txtDARFNome.Text = empresas.Descricao
+                txtDARFNome.Text = empresas.Empresa
                 TxtDARFCNPJ.Text = empresas.cgc
                 txtDARFValorTotal.Text = Pagamentos.txtValor.Text
                  
@@ -95,7 +95,7 @@ Partial Public Class FrmTributos
                 txtGAREReferência.Text = Format(Month(Today), "00") & Year(Today)
                 txtGAREMulta.Text = "0,00"
                 txtGAREJuros.Text = "0,00"
-                txtGARENome.Text = empresas.Descricao
+                txtGARENome.Text = empresas.Empresa
                 txtGARECNPJ.Text = empresas.cgc
                 txtGAREIEstadual.Text = empresas.IEstadual
                 txtGAREVAlorTotal.Text = Pagamentos.txtValor.Text
@@ -111,7 +111,7 @@ Partial Public Class FrmTributos
                 ComboCodTributo.Enabled = False
                 txtGNREReferência.Text = Format(Month(Today), "00") & Year(Today)
                 txtGNREMultaJuros.Text = "0,00"
-                txtGNRENome.Text = empresas.Descricao
+                txtGNRENome.Text = empresas.Empresa
                 txtGNRECNPJ.Text = empresas.cgc
 
                 txtGNRETotal.Text = Pagamentos.txtValor.Text
@@ -137,7 +137,7 @@ Partial Public Class FrmTributos
                 TxtDPVATExercicio.Text = Year(Today)
                 TxtDPVATDesconto.Text = "0,00"
                 txtDPVATJuros.Text = "0,00"
-                TxtDPVATNome.Text = empresas.Descricao
+                TxtDPVATNome.Text = empresas.Empresa
                 TxtDPVATCNPJ.Text = empresas.cgc
                 TxtDPVATValorTotal.Text = Pagamentos.txtValor.Text
 
@@ -167,7 +167,7 @@ Partial Public Class FrmTributos
                 TxtDPVATExercicio.Text = Year(Today)
                 TxtDPVATDesconto.Text = "0,00"
                 txtDPVATJuros.Text = "0,00"
-                TxtDPVATNome.Text = empresas.Descricao
+                TxtDPVATNome.Text = empresas.Empresa
                 TxtDPVATCNPJ.Text = empresas.cgc
                 TxtDPVATValorTotal.Text = Pagamentos.txtValor.Text
 
@@ -195,7 +195,7 @@ Partial Public Class FrmTributos
                 txtFGTSValorPrincipal.Text = Pagamentos.txtValor.Text
                 txtFGTSMulta.Text = "0,00"
                 txtFGTSJuros.Text = "0,00"
-                txtFGTSNome.Text = empresas.Descricao
+                txtFGTSNome.Text = empresas.Empresa
                 txtFGTSCnpj.Text = empresas.cgc
                 txtFGTSCompetência.Text = Format(Month(Today), "00") & Year(Today)
 
@@ -381,7 +381,7 @@ Partial Public Class FrmTributos
                 txtGNREValor.Text = FormatNumber(Tributos.ValorPrincipal, 2)
                 txtGNRETotal.Text = FormatNumber(Tributos.ValorTotal, 2)
                 txtGNRECNPJ.Text = Tributos.Inscrição
-                txtGNREMultaJuros.Text = FormatNumber(Tributos.JurosEncargos, 2)
+                txtGNREMultaJuros.Text = FormatNumber(Tributos.Multa, 2)
                 txtGNRENome.Text = Tributos.NomeContribuinte
                 txtGNREReferência.Text = Tributos.Referência
                 txtGNREVencimento.Text = Tributos.Vencimento

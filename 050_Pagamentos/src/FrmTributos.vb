@@ -35,16 +35,16 @@ Partial Public Class FrmTributos
 #Region "Atributos"
     ''' <summary>
     ''' Dim at class level makes these fields Private, so unlike the Friend controls above, only
-    ''' this form's own code can reach them. Each starts as Nothing until some member of the class
-    ''' assigns it.
+    ''' this form's own code can reach them. The two models start as Nothing until some member of
+    ''' the class assigns them.
     ''' </summary>
-    Dim oTributos As BLL.Tributos
+    Dim oTributos As New BLL.Tributos
     ''' <summary>
     ''' Inside this class an unqualified Tributos refers to this field, not to a type, so code here
     ''' must write Model.Tributos or BLL.Tributos to reach the types themselves.
     ''' </summary>
     Dim Tributos As Model.Tributos
-    Dim Oempresas As BLL.Empresa
+    Dim Oempresas As New BLL.Empresa
     Dim empresas As Model.Empresa
     Private meulog As MeuLog
 #End Region

@@ -290,7 +290,7 @@ Public Class ImportarExtrato
     Private Sub LerArquivoTexto()
         Dim sr As System.IO.StreamReader = System.IO.File.OpenText(txtarquivos.Text.Trim)
 
-        If System.IO.File.Exists(txtarquivos.Text) = True Then
+        If System.IO.File.Exists(txtarquivos.Text.Trim) = True Then
             ' The box holds the path followed by CrLf, so removing the CrLf gives the path back.
             Dim objReader As New System.IO.StreamReader(txtarquivos.Text.Replace(ControlChars.CrLf, ""))
             Dim Myline As String = objReader.ReadLine

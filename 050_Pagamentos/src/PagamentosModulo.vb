@@ -257,6 +257,7 @@ L0:
 
     'FUNÇÃO QUE RETORNA CONVERSÃO DE DATA EXEMPLO 20030802 PARA BASE SQL
     Public Function ConverteDataSQL(ByVal data As String)
+        If TipoBcoDados <> "SQL" Then Return data ' Jet reads dd/mm/yyyy text under the system's locale
         Select Case TipoDataSql
             Case "103"
                 ConverteDataSQL = Mid(data, 7, 4) & "/" & Mid(data, 1, 2) & "/" & Mid(data, 4, 2)

@@ -133,7 +133,7 @@ Public Class TipoDespesa
 
     Public Sub VisualizarCentros()
 
-        DataGridView1.DataSource = ""
+        DataGridView1.DataSource = Nothing
 
         MySql = " select *  From [Tipo de Documento]"
 
