@@ -254,6 +254,31 @@ Namespace Global.System.Data.OleDb
             Return String.Join(" ", tokens.Select(Function(x) x.Text))
         End Function
 
+        ''' <summary>
+        ''' Jet matches names without case also in accented letters ("REFERÊNCIA" is the column "Referência"); SQLite only
+        ''' in ASCII letters. A name with an accented letter takes the case of the table or column it names.
+        ''' </summary>
+        Friend Shared Function MatchNames(sql As String, names As Dictionary(Of String, String)) As String
+            If Not sql.Any(Function(ch) AscW(ch) > 127) Then Return sql
+            Dim tokens As List(Of Token) = Tokenize(sql)
+            Dim changed As Boolean = False
+            For k As Integer = 0 To tokens.Count - 1
+                Dim t As Token = tokens(k)
+                If (t.Kind <> "w"c AndAlso t.Kind <> "i"c) OrElse Not t.Text.Any(Function(ch) AscW(ch) > 127) Then Continue For
+                ' an alias (AS name) is the program's own name: it stays as written
+                Dim pv As Integer = PrevIndex(tokens, k)
+                If pv >= 0 AndAlso tokens(pv).Text.ToUpperInvariant() = "AS" Then Continue For
+                Dim bare As String = t.Text.Trim("["c, "]"c)
+                Dim actual As String = Nothing
+                If names.TryGetValue(bare.ToLowerInvariant(), actual) AndAlso actual <> bare AndAlso Not names.ContainsValue(bare) Then
+                    t.Text = If(t.Kind = "i"c, "[" & actual & "]", actual)
+                    changed = True
+                End If
+            Next
+            If Not changed Then Return sql
+            Return String.Join("", tokens.Select(Function(x) x.Text))
+        End Function
+
         Private Shared ReadOnly DateForms As String() = {"yyyy-MM-dd HH:mm:ss", "yyyy-MM-dd", "yyyy-MM-dd HH:mm:ss.FFFFFFF", "yyyy-MM-ddTHH:mm:ss", "yyyy-MM-ddTHH:mm:ss.FFFFFFFK", "yyyy-MM-dd HH:mm"}
 
         Friend Shared Function TryDate(s As String, ByRef d As Date) As Boolean

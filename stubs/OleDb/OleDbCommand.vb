@@ -144,6 +144,7 @@ Namespace Global.System.Data.OleDb
             For Each p As OleDbParameter In _parameters
                 If p.Direction = ParameterDirection.Input OrElse p.Direction = ParameterDirection.InputOutput Then values.Add(JetSql.ToStored(p.Value))
             Next
+            If sql.Any(Function(ch) AscW(ch) > 127) Then sql = JetSql.MatchNames(sql, _connection.Names())
             sql = JetSql.Coerce(sql, values, AddressOf _connection.ColumnTypes)
             Dim c As New SqliteCommand(sql, _connection.Inner)
             If _connection.CurrentTransaction IsNot Nothing Then c.Transaction = _connection.CurrentTransaction.Inner

@@ -18,6 +18,39 @@ Namespace Global.System.Data.OleDb
         Friend ReadOnly Readers As New List(Of OleDbDataReader)
         Friend ReadOnly Types As New Dictionary(Of String, Dictionary(Of String, String))(StringComparer.OrdinalIgnoreCase)
 
+        Private Shared ReadOnly NameCache As New Dictionary(Of String, KeyValuePair(Of Long, Dictionary(Of String, String)))
+
+        ''' <summary>Every table and column name of the file, by its lower-case form (kept per file and schema version).</summary>
+        Friend Function Names() As Dictionary(Of String, String)
+            Dim version As Long
+            Using c As New SqliteCommand("PRAGMA schema_version", Inner)
+                version = Convert.ToInt64(c.ExecuteScalar())
+            End Using
+            SyncLock NameCache
+                Dim kept As KeyValuePair(Of Long, Dictionary(Of String, String)) = Nothing
+                If NameCache.TryGetValue(_file, kept) AndAlso kept.Key = version Then Return kept.Value
+            End SyncLock
+            Dim found As New Dictionary(Of String, String)
+            Dim tables As New List(Of String)
+            Using c As New SqliteCommand("SELECT name FROM sqlite_master WHERE type='table'", Inner)
+                Using r = c.ExecuteReader()
+                    While r.Read()
+                        tables.Add(r.GetString(0))
+                    End While
+                End Using
+            End Using
+            For Each table As String In tables
+                found(table.ToLowerInvariant()) = table
+                For Each column As String In ColumnTypes(table).Keys
+                    found(column.ToLowerInvariant()) = column
+                Next
+            Next
+            SyncLock NameCache
+                NameCache(_file) = New KeyValuePair(Of Long, Dictionary(Of String, String))(version, found)
+            End SyncLock
+            Return found
+        End Function
+
         ''' <summary>A table's columns and their declared types (cached until a statement changes the schema).</summary>
         Friend Function ColumnTypes(table As String) As Dictionary(Of String, String)
             Dim found As Dictionary(Of String, String) = Nothing
