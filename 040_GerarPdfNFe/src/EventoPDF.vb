@@ -298,7 +298,10 @@ Public Class EventoPDF
             ' Each call writes the image to the same fixed file in the application folder and then
             ' reads it back. The bytes are loaded into memory, so the report does not depend on
             ' that file afterwards.
-            ima.Save(App_Path() & "\bCod.jpeg", Imaging.ImageFormat.Jpeg)
+            ' Through a stream, so that the backslash path is mapped like the program's other files (MONO_IOMAP).
+            Using arquivo As New FileStream(App_Path() & "\bCod.jpeg", FileMode.Create)
+                ima.Save(arquivo, Imaging.ImageFormat.Jpeg)
+            End Using
 
             Dim image() As Byte = File.ReadAllBytes(App_Path() & "\bCod.jpeg")
             Dim streamImage As New MemoryStream(image)

@@ -26,7 +26,10 @@ Partial Public Class NFePDF
             ' Code 128B at 300 x 30 pixels; the file is copied with the page number appended so
             ' each page has its own image.
             img = New System.Drawing.Bitmap(codigoBarra.Encode(TYPE.CODE128B, Trim(Fatura.Chave), 300, 30))
-            img.Save(App_Path() & "\logo\GeraCodBarras.jpeg", System.Drawing.Imaging.ImageFormat.Jpeg)
+            ' Through a stream, so that the backslash path is mapped like the program's other files (MONO_IOMAP).
+            Using arquivo As New FileStream(App_Path() & "\logo\GeraCodBarras.jpeg", FileMode.Create)
+                img.Save(arquivo, System.Drawing.Imaging.ImageFormat.Jpeg)
+            End Using
 
             If System.IO.Directory.Exists(caminho) = False Then
                 System.IO.Directory.CreateDirectory(caminho)

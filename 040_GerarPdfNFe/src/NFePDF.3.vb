@@ -25,7 +25,10 @@ Partial Public Class NFePDF
             ' CODE128C encodes digit pairs, so the trimmed access key must be all digits and of
             ' even length, or Encode throws.
             bcBitMap = New System.Drawing.Bitmap(b.Encode(BarcodeLib.TYPE.CODE128C, Trim(Fatura.Chave), 300, 30))
-            bcBitMap.Save(GeraPDFModulo.App_Path & "\logo\GeraCodBarras.jpeg", ImageFormat.Jpeg)
+            ' Through a stream, so that the backslash path is mapped like the program's other files (MONO_IOMAP).
+            Using arquivo As New FileStream(GeraPDFModulo.App_Path & "\logo\GeraCodBarras.jpeg", FileMode.Create)
+                bcBitMap.Save(arquivo, ImageFormat.Jpeg)
+            End Using
             If Not System.IO.Directory.Exists(caminho) Then System.IO.Directory.CreateDirectory(caminho)
             FileCopy(GeraPDFModulo.App_Path & "\logo\GeraCodBarras.jpeg", caminho & "\GeraCodBarras" & numerador & ".jpeg")
 

@@ -287,7 +287,7 @@ Public Class XMLNfe
             transp.Inscrição = xElem.Elements(ns + "IE").Value
             transp.Endereço = xElem.Elements(ns + "xEnder").Value
             transp.Estado = xElem.Elements(ns + "UF").Value
-            transp.Bairro = xElem.Elements(ns + "xMun").Value
+            transp.Cidade = xElem.Elements(ns + "xMun").Value
 
             For Each xveic As XElement In xElem.Descendants(ns + "veicTransp")
 
@@ -321,7 +321,7 @@ Public Class XMLNfe
 
             If xVol.Elements(ns + "pesoB").Value <> Nothing Then fat.PesoBruto = xVol.Elements(ns + "pesoB").Value
 
-            If xVol.Elements(ns + "pesoL").Value <> Nothing Then fat.PesoLiquido = xVol.Elements(ns + "pesoL").Value
+            If xVol.Elements(ns + "pesoL").Value <> Nothing Then fat.PesoLiquido = xVol.Elements(ns + "pesoL").Value.Replace(".", ",")
 
         Next
 

@@ -1,0 +1,152 @@
+Imports System.IO
+Imports System.Drawing.Printing
+Imports Xunit
+Imports <xmlns="http://www.portalfiscal.inf.br/nfe">
+
+''' <summary>The DANFE, event and NFC-e prints from authorised XML files laid out as 066 (ValvoDor) saves them.</summary>
+<Collection("Serial")>
+Public Class GerarPdfTests
+    Private Const Chave As String = "35240312345678000195550010000001231000001234"
+
+    Shared Sub New()
+        Dados.AjustarPasta()
+    End Sub
+
+    ''' <summary>Fresh folders and an estoque.ini pointing [Danfe] at them; message boxes answered.</summary>
+    Private Shared Sub Preparar()
+        Caixas.Responder()
+        For Each pasta As String In {"xml", "evento", "logo", "imgDanfe", "nfe/pdf"}
+            If Directory.Exists(Dados.Pasta & pasta) Then Directory.Delete(Dados.Pasta & pasta, True)
+            Directory.CreateDirectory(Dados.Pasta & pasta)
+        Next
+        File.WriteAllText(Dados.Pasta & "estoque.ini", "[Danfe]" & vbCrLf & "CaminhoXml=" & Dados.Pasta & "xml/" & vbCrLf &
+                          "CaminhoXmlEvento=" & Dados.Pasta & "evento/" & vbCrLf & "caminhoPdfEvento=" & Dados.Pasta & "evento/" & vbCrLf &
+                          "ImprimirLogo=N" & vbCrLf & "impressoraNFC=PDF" & vbCrLf)
+    End Sub
+
+    ''' <summary>An authorised nfeProc (test environment) with the given number of items, saved as CaminhoXml\chave-nfe.xml.</summary>
+    Private Shared Sub SalvarNota(itens As Integer, Optional qrCode As String = Nothing)
+        Dim nota = <nfeProc versao="4.00"><NFe><infNFe Id=<%= "NFe" & Chave %>>
+                       <ide><cUF>35</cUF><cNF>00000123</cNF><natOp>VENDA DE MERCADORIA</natOp><mod>55</mod><serie>1</serie><nNF>123</nNF>
+                           <dhEmi>2024-03-05T10:00:00-03:00</dhEmi><tpNF>1</tpNF><tpAmb>2</tpAmb><finNFe>1</finNFe></ide>
+                       <emit><CNPJ>12345678000195</CNPJ><xNome>EMPRESA EMITENTE LTDA</xNome><enderEmit><xLgr>RUA UM</xLgr><nro>10</nro>
+                           <xBairro>CENTRO</xBairro><xMun>SAO PAULO</xMun><UF>SP</UF><CEP>01000000</CEP><fone>1133334444</fone></enderEmit><IE>111222333444</IE></emit>
+                       <dest><CNPJ>98765432000198</CNPJ><xNome>CLIENTE TESTE LTDA</xNome><enderDest><xLgr>AVENIDA BRASIL</xLgr><nro>200</nro>
+                           <xBairro>JARDIM</xBairro><xMun>GUARULHOS</xMun><UF>SP</UF><CEP>02000000</CEP></enderDest><IE>555666777888</IE></dest>
+                       <%= From i In Enumerable.Range(1, itens) Select
+                           <det nItem=<%= i %>><prod><cProd>P<%= i %></cProd><cEAN></cEAN><xProd>ITEM <%= i %></xProd><NCM>73181500</NCM><CFOP>5102</CFOP>
+                               <uCom>UN</uCom><qCom>2.0000</qCom><vUnCom>50.00</vUnCom><vProd>100.00</vProd><uTrib>UN</uTrib><indTot>1</indTot></prod>
+                               <imposto><ICMS><ICMS00><orig>0</orig><CST>00</CST><vBC>100.00</vBC><pICMS>18.00</pICMS><vICMS>18.00</vICMS></ICMS00></ICMS></imposto></det> %>
+                       <total><ICMSTot><vBC>100.00</vBC><vICMS>18.00</vICMS><vProd>1500.00</vProd><vNF>1500.00</vNF></ICMSTot></total>
+                       <transp><modFrete>0</modFrete><transporta><CNPJ>11222333000181</CNPJ><xNome>TRANSPORTES RAPIDOS</xNome><xEnder>RUA TRES</xEnder>
+                           <xMun>CAMPINAS</xMun><UF>SP</UF></transporta><vol><qVol>1</qVol><esp>CAIXA</esp><pesoB>2.500</pesoB><pesoL>2.500</pesoL></vol></transp>
+                       <cobr><dup><nDup>001</nDup><dVenc>2024-04-05</dVenc><vDup>1500.00</vDup></dup></cobr>
+                       <infAdic><infCpl>PEDIDO 77</infCpl></infAdic></infNFe>
+                       <%= If(qrCode Is Nothing, Nothing, <infNFeSupl><qrCode><%= qrCode %></qrCode></infNFeSupl>) %></NFe>
+                       <protNFe versao="4.00"><infProt><tpAmb>2</tpAmb><chNFe><%= Chave %></chNFe><dhRecbto>2024-03-05T10:01:00-03:00</dhRecbto>
+                           <nProt>135240000012345</nProt><cStat>100</cStat><xMotivo>Autorizado o uso da NF-e</xMotivo></infProt></protNFe></nfeProc>
+        nota.Save(Dados.Pasta & "xml/" & Chave & "-nfe.xml")
+    End Sub
+
+    ''' <summary>The text of each page of a PDF, as its content stream holds it.</summary>
+    Private Shared Function Paginas(arquivo As String) As List(Of String)
+        Dim leitor As New iTextSharp.text.pdf.PdfReader(arquivo)
+        Paginas = Enumerable.Range(1, leitor.NumberOfPages).Select(Function(n) Text.Encoding.GetEncoding(1252).GetString(leitor.GetPageContent(n))).ToList()
+        leitor.Close()
+    End Function
+
+    <Fact>
+    Public Sub Danfe_da_nota_autorizada()
+        Preparar()
+        SalvarNota(1)
+        Call New GerarPdfNFe.GerarPDF().gerarPDF(Chave, False, False, "")
+        Assert.Empty(Caixas.Textos)
+        Dim pdf As List(Of String) = Paginas(Dados.Pasta & "nfe/pdf/" & Chave & ".pdf")
+        Assert.Equal(1, pdf.Count)
+        For Each texto As String In {"EMPRESA EMITENTE LTDA", "3524 0312 3456 7800 0195 5500 1000 0001 2310 0000 1234", "N°: 00000123",
+                                     "135240000012345 - 05/03/2024", "CLIENTE TESTE LTDA", "98.765.432/0001-98", "GUARULHOS", "1.500,00",
+                                     "TRANSPORTES RAPIDOS", "CAMPINAS", "2,500", "ITEM 1", "73181500", "Duplicata - Num.: 001", "- PEDIDO 77 - - SEM VALOR FISCAL"}
+            Assert.Contains("(" & texto, pdf(0))
+        Next
+        Assert.Empty(Directory.GetFiles(Dados.Pasta & "imgDanfe"))
+    End Sub
+
+    <Fact>
+    Public Sub Danfe_continua_os_itens_na_pagina_seguinte()
+        Preparar()
+        SalvarNota(54)
+        Call New GerarPdfNFe.GerarPDF().gerarPDF(Chave, False, False, "")
+        Dim pdf As List(Of String) = Paginas(Dados.Pasta & "nfe/pdf/" & Chave & ".pdf")
+        Assert.Equal(2, pdf.Count)
+        Assert.Contains("(ITEM 53)", pdf(0))
+        Assert.DoesNotContain("(ITEM 54)", pdf(0))
+        Assert.Contains("(ITEM 54)", pdf(1))
+        Assert.Contains("(Página 2 de 2)", pdf(1))
+    End Sub
+
+    <Fact>
+    Public Sub Danfe_sem_xml_avisa_e_nao_gera()
+        Preparar()
+        Call New GerarPdfNFe.GerarPDF().gerarPDF(Chave, False, False, "")
+        Assert.Equal("XML Não encontrado no Caminho Especificado: " & Dados.Pasta & "xml/" & Chave & "-nfe.xml", Caixas.Textos.Single())
+        Assert.Empty(Directory.GetFiles(Dados.Pasta & "nfe/pdf"))
+    End Sub
+
+    ''' <summary>An event XML as 066 saves it: the signed evento, then retEvento with the given status.</summary>
+    Private Shared Function SalvarEvento(cStat As String, xMotivo As String) As String
+        Dim nome As String = "110110" & Chave & "-procEventoNFe"
+        Dim evento = <procEventoNFe versao="1.00"><evento versao="1.00"><infEvento Id=<%= "ID110110" & Chave & "01" %>>
+                         <cOrgao>35</cOrgao><tpAmb>2</tpAmb><CNPJ>12345678000195</CNPJ><chNFe><%= Chave %></chNFe><dhEvento>2024-03-06T09:00:00-03:00</dhEvento>
+                         <tpEvento>110110</tpEvento><nSeqEvento>1</nSeqEvento><verEvento>1.00</verEvento>
+                         <detEvento versao="1.00"><descEvento>Carta de Correcao</descEvento><xCorrecao>PESO BRUTO CORRETO 3,000 KG</xCorrecao></detEvento></infEvento></evento>
+                         <retEvento versao="1.00"><infEvento><tpAmb>2</tpAmb><cOrgao>35</cOrgao><cStat><%= cStat %></cStat><xMotivo><%= xMotivo %></xMotivo>
+                             <chNFe><%= Chave %></chNFe><tpEvento>110110</tpEvento><nSeqEvento>1</nSeqEvento><dhRegEvento>2024-03-06T09:00:05-03:00</dhRegEvento>
+                             <nProt>135240000054321</nProt></infEvento></retEvento></procEventoNFe>
+        evento.Save(Dados.Pasta & "evento/" & nome & ".xml")
+        Return nome
+    End Function
+
+    <Fact>
+    Public Sub Evento_carta_de_correcao()
+        Preparar()
+        Call New GerarPdfNFe.GerarPDF().gerarPDFEvento(SalvarEvento("135", "Evento registrado e vinculado a NF-e"), False, False, "")
+        Assert.Empty(Caixas.Textos)
+        Dim pdf As String = Paginas(Dados.Pasta & "evento/" & Chave & "-procEventoNFe.pdf").Single()
+        For Each texto As String In {"CARTA DE CORREÇÃO ELETRÔNICA", "CONDIÇÕES DE USO", "PESO BRUTO CORRETO 3,000 KG",
+                                     "135 - Evento registrado e vinculado a NF-e", "135240000054321", "000000123", "03/24"}
+            Assert.Contains("(" & texto, pdf)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Evento_rejeitado_so_mostra_o_motivo()
+        Preparar()
+        Call New GerarPdfNFe.GerarPDF().gerarPDFEvento(SalvarEvento("573", "Rejeicao: Duplicidade de Evento"), False, False, "")
+        Assert.Equal("573 : Rejeicao: Duplicidade de Evento", Caixas.Textos.Single())
+        Assert.Empty(Directory.GetFiles(Dados.Pasta & "evento", "*.pdf"))
+    End Sub
+
+    <Fact>
+    Public Sub Cupom_NFCe_traz_o_qrcode_da_nota()
+        Preparar()
+        Dim url As String = "https://www.homologacao.nfce.fazenda.sp.gov.br/qrcode?p=" & Chave & "|2|2|1|ABCDEF"
+        SalvarNota(2, url)
+        Dim pagina As Bitmap = Nothing
+        Caixas.AoAbrir = Sub(f As Form)
+                             ' The preview's document printed again to a preview controller gives the page as an image.
+                             Try
+                                 Dim documento As PrintDocument = DirectCast(f, PrintPreviewDialog).Document
+                                 Dim controlador As New PreviewPrintController
+                                 documento.PrintController = controlador
+                                 documento.Print()
+                                 pagina = New Bitmap(controlador.GetPreviewPageInfo().Single().Image)
+                             Finally
+                                 f.Close()
+                             End Try
+                         End Sub
+        Call New GerarPdfNFe.GerarPDF().gerarPDFNFC(Chave, True, False)
+        Assert.NotNull(pagina)
+        Dim leitor As New ZXing.BarcodeReader With {.Options = New ZXing.Common.DecodingOptions With {.TryHarder = True}}
+        Assert.Equal(url, leitor.Decode(pagina).Text)
+    End Sub
+End Class
