@@ -89,13 +89,13 @@ Public Class cRelatorioAnalitico
             End If
         Else
             If TipoBcoDados = "SQL" Then
-                sql = "SELECT  documento,caixa.pedidos,caixa.data,pedidos.vendedor,obs FROM caixa,pedidos      "
+                sql = "SELECT  documento,caixa.pedidos,caixa.data,caixa.valor,recebimento,pedidos.vendedor,caixa.obs FROM caixa,pedidos      "
                 ' val(documento) turns the text documento into a number so it can join on
                 ' pedidos.número, which the seller filter needs.
                 sql = sql & " where val(documento)=pedidos.número And caixa.data >= '" & ConverteDataSQL(impDataInicial) & "' and caixa.data <= '" & ConverteDataSQL(impDataFinal) & "' and documento is not null and vendedor=? and recebimento <> '- Despesas' "
                 sql = sql & " order by  caixa.data,documento "
             Else
-                sql = "SELECT distinct documento,caixa.pedidos,caixa.data,pedidos.vendedor,obs FROM caixa,pedidos      "
+                sql = "SELECT distinct documento,caixa.pedidos,caixa.data,caixa.valor,recebimento,pedidos.vendedor,caixa.obs FROM caixa,pedidos      "
                 sql = sql & " where val(documento)=pedidos.número  and caixa.data >= #" & Format(impDataInicial, "MM/dd/yyyy") & "# and caixa.data <= #" & Format(impDataFinal, "MM/dd/yyyy") & "# and documento is not null and vendedor=? and recebimento <> '- Despesas' "
                 sql = sql & " order by  caixa.data,documento "
             End If
@@ -501,7 +501,7 @@ Public Class cRelatorioAnalitico
             Do While myDr1.Read()
                 ' Opening-balance rows are left out of both the method subtotal and Total
                 ' Recebido.
-                If myDr1("recebimento") = "Saldo inicial" Then
+                If myDr1("recebimento") = "Saldo Inicial" Then
 
                 Else
                     If VarRecAntigo = "" Then

@@ -50,7 +50,8 @@ Public Class frmHome
         ' too.
         If empresas Is Nothing Then
             MsgBox("Empresa " & CódigoDaEmpresa & " não localizada, configurando empresa padrão(1).", MsgBoxStyle.Critical)
-            empresas = Oempresas.ConsultarEmpresaPorCódigo(1)
+            CódigoDaEmpresa = 1
+            empresas = Oempresas.ConsultarEmpresaPorCódigo(CódigoDaEmpresa)
             If empresas Is Nothing Then
                 MsgBox("Empresa " & CódigoDaEmpresa & " não localizada.", MsgBoxStyle.Critical)
                 End

@@ -1,3 +1,4 @@
+Namespace Model
 ''' <summary>
 ''' Holds bank-account fields, all kept as strings.
 ''' </summary>
@@ -17,3 +18,4 @@ Public Class Bancos
     Public codigoDoBanco As String
 
 End Class
+End Namespace

@@ -114,7 +114,7 @@ Public Class Bordero
         ModuloBordero.ArquivoIni = ModuloBordero.App_Path() & "estoque.ini"
         CarregarEmpresas()
         AbreBancoDados(ModuloBordero.CódigoDaEmpresa)
-        Text = Text + "   <<< " + Empresas.Código + " - " + Empresas.a + " >>> "
+        Text = Text + "   <<< " + Empresas.Código + " - " + Empresas.Empresa + " >>> "
         cmbBancos.ValueMember = "IdBanco"
         cmbBancos.DisplayMember = "NNome"
         cmbBancos.DataSource = bancosBLL.getBancos()
@@ -285,8 +285,9 @@ Public Class Bordero
                 If ModuloBordero.Fu_le_Meuini("Boleto-Itau", "Carteira", 10).Trim = "" Then
                     MsgBox("Verificar Carteira.", 16)
                     ModuloBordero.carteira = "09"
+                Else
+                    ModuloBordero.carteira = ModuloBordero.Fu_le_Meuini("Boleto-Itau", "Carteira", 10)
                 End If
-                ModuloBordero.carteira = ModuloBordero.Fu_le_Meuini("Boleto-Itau", "Carteira", 10)
 
                 If ModuloBordero.Fu_le_Meuini("Boleto-Itau", "PercMulta", 20).Trim = "" Then
                     ModuloBordero.Multa = 0
@@ -311,8 +312,9 @@ Public Class Bordero
                 If ModuloBordero.Fu_le_Meuini("Boleto-Bradesco", "Carteira", 10).Trim = "" Then
                     MsgBox("Verificar Carteira.", 16)
                     ModuloBordero.carteira = "09"
+                Else
+                    ModuloBordero.carteira = ModuloBordero.Fu_le_Meuini("Boleto-Bradesco", "Carteira", 10)
                 End If
-                ModuloBordero.carteira = ModuloBordero.Fu_le_Meuini("Boleto-Bradesco", "Carteira", 10)
 
                 If ModuloBordero.Fu_le_Meuini("Boleto-Bradesco", "PercMulta", 20).Trim = "" Then
                     MsgBox("Verificar Perc Multa/Juros.", 16)
@@ -340,8 +342,9 @@ Public Class Bordero
                 If ModuloBordero.Fu_le_Meuini("Boleto-Brasil", "Carteira", 10).Trim = "" Then
                     MsgBox("Verificar Carteira.", 16)
                     ModuloBordero.carteira = "09"
+                Else
+                    ModuloBordero.carteira = ModuloBordero.Fu_le_Meuini("Boleto-Brasil", "Carteira", 10)
                 End If
-                ModuloBordero.carteira = ModuloBordero.Fu_le_Meuini("Boleto-Brasil", "Carteira", 10)
 
                 If ModuloBordero.Fu_le_Meuini("Boleto-Brasil", "PercMulta", 20).Trim = "" Then
                     MsgBox("Verificar Perc Multa/Juros.", 16)
@@ -379,7 +382,7 @@ Public Class Bordero
             End If
 
             boletos = New Boletos
-            cedente = New Cedente(Empresas.cgc, Empresas.a, ModuloBordero.Agencia, ModuloBordero.dcAgencia, ModuloBordero.Conta, ModuloBordero.dcConta)
+            cedente = New Cedente(Empresas.cgc, Empresas.Empresa, ModuloBordero.Agencia, ModuloBordero.dcAgencia, ModuloBordero.Conta, ModuloBordero.dcConta)
 
             ' Codigo is limited to the first 20 characters of the account's company code.
             cedente.Codigo = Mid(ModuloBordero.CodigoCedente, 1, 20)
@@ -626,8 +629,8 @@ Public Class Bordero
     End Sub
     ''' <summary>
     ''' Picks the first free suffix for today's output file. For 237 it tries 01 to 100 in
-    ''' cbDDMM##.REM. For any other bank it tries the letters A to T in cYYDDMM?.TXT. With a
-    ''' dd/MM/yyyy date string, 5 March 2024 gives cb050301.REM first, or c240503A.TXT. If every
+    ''' CBDDMM##.REM. For any other bank it tries the letters A to T in CYYDDMM?.txt. With a
+    ''' dd/MM/yyyy date string, 5 March 2024 gives CB050301.REM first, or C240503A.txt. If every
     ''' name is taken, SeqRemessa keeps its previous value.
     ''' </summary>
     Public Sub VerificarSequenciaRemessa()
@@ -635,7 +638,7 @@ Public Class Bordero
             For x = 1 To 100
                 ' This name must match the one written by corrigirRegistroDetalheNBradesco, or the
                 ' search never sees the files already created.
-                Dim caminho = ModuloBordero.App_Path() & "remessa\cb" & Mid(Today, 1, 2) & Mid(Today, 4, 2) & Format(x, "00") & ".REM"
+                Dim caminho = ModuloBordero.App_Path() & "Remessa\CB" & Mid(Today, 1, 2) & Mid(Today, 4, 2) & Format(x, "00") & ".REM"
                 If Not System.IO.File.Exists(caminho) Then
                     ModuloBordero.SeqRemessa = Format(x, "00")
                     Exit For
@@ -646,9 +649,8 @@ Public Class Bordero
             Dim letraitau As String
             For x = 1 To 20
                 letraitau = Chr(codascii)
-                ' This name must match the one written by corrigirRegistroDetalheNItau. Windows
-                ' file names ignore case, so .TXT here and .txt there refer to the same file.
-                Dim caminho = ModuloBordero.App_Path() & "remessa\c" & Mid(Today, 9, 2) & Mid(Today, 1, 2) & Mid(Today, 4, 2) & letraitau & ".TXT"
+                ' This name must match the one written by corrigirRegistroDetalheNItau.
+                Dim caminho = ModuloBordero.App_Path() & "Remessa\C" & Mid(Today, 9, 2) & Mid(Today, 1, 2) & Mid(Today, 4, 2) & letraitau & ".txt"
                 If Not System.IO.File.Exists(caminho) Then
                     ModuloBordero.SeqRemessa = letraitau
                     Exit For
@@ -660,7 +662,7 @@ Public Class Bordero
             Dim letraitau As String
             For x = 1 To 20
                 letraitau = Chr(codascii)
-                Dim caminho = ModuloBordero.App_Path() & "remessa\c" & Mid(Today, 9, 2) & Mid(Today, 1, 2) & Mid(Today, 4, 2) & letraitau & ".TXT"
+                Dim caminho = ModuloBordero.App_Path() & "Remessa\C" & Mid(Today, 9, 2) & Mid(Today, 1, 2) & Mid(Today, 4, 2) & letraitau & ".txt"
                 If Not System.IO.File.Exists(caminho) Then
                     ModuloBordero.SeqRemessa = letraitau
                     Exit For

@@ -36,7 +36,10 @@ Namespace BoletoNet
 
         ''' <summary>Alphanumeric field: upper case, cut or filled with spaces on the right.</summary>
         Private Shared Function A(texto As String, tamanho As Integer) As String
-            Return Left(If(texto, "").ToUpper().PadRight(tamanho), tamanho)
+            ' CNAB fields take no accents: each letter is written without its mark (Ç as C, Ã as A).
+            Dim semAcento As String = New String(If(texto, "").Normalize(Text.NormalizationForm.FormD).
+                Where(Function(c) Globalization.CharUnicodeInfo.GetUnicodeCategory(c) <> Globalization.UnicodeCategory.NonSpacingMark).ToArray())
+            Return Left(semAcento.ToUpper().PadRight(tamanho), tamanho)
         End Function
 
         ''' <summary>Numeric field: digits only, cut or filled with zeros on the left.</summary>

@@ -6,7 +6,7 @@ Public Class Empresa
 
     Public Código As String
 
-    Public RazaoSocial As String
+    Public Empresa As String
 
     Public cgc As String
 

@@ -1,0 +1,8 @@
+Namespace BLL
+Public Class Clientes
+    Private DAOClientes As New DAO.clientes
+    Public Function ConsultarClientePorCódigo(ByVal CódigoDoCliente As String)
+        Return DAOClientes.consultarClientePorCódigo(CódigoDoCliente)
+    End Function
+End Class
+End Namespace
