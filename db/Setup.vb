@@ -51,11 +51,6 @@ Public Module Setup
             End If
         End Sub)
 
-        ' Folders the programs write into without making them (the DANFE's logo and PDFs).
-        For Each pastaDoSistema As String In New String() {"logo", Path.Combine("nfe", "pdf")}
-            Directory.CreateDirectory(Path.Combine(pasta, pastaDoSistema))
-        Next
-
         SaveSetting("Garmevio", "Empresa", "CódigoDaEmpresa", "1")
         SaveSetting("Garmevio", "Empresa", "Path", Path.GetFullPath(pasta).TrimEnd("/"c) & "/")
         SaveSetting("Garmevio", "Usuário", "CódigoDoUsuário", UsuárioMestre)

@@ -7,3 +7,5 @@ CREATE TABLE empresa (
   Usuario TEXT(50), Senha TEXT(50), TipoDataSql TEXT(20), TipoBcoDados TEXT(20), porta TEXT(10), licença TEXT(20),
   Serial TEXT(50), ADM TEXT(50), ativo TEXT(1)
 );
+-- The salespeople 054's commission list offers as its filter.
+CREATE TABLE vendedores (código LONG PRIMARY KEY, Nome TEXT(50));

@@ -69,7 +69,7 @@ Public Class LogBoleto
             sw.Close()
         Catch ex As Exception
             ' Open or write failures are logged through MeuLog rather than raised.
-            NotaFiscal.MeuLog.log(Now() & " - Erro Abrindo Arquivo Log. ", NotaFiscalEletronica.App_Path() & "Pedidositelog.dat")
+            Global.NotaFiscal.MeuLog.log(Now() & " - Erro Abrindo Arquivo Log. ", NotaFiscalEletronica.App_Path() & "Pedidositelog.dat")
         End Try
     End Sub
 End Class

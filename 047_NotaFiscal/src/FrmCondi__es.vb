@@ -8,7 +8,7 @@ Public Class FrmCondições
     ''' after each save or delete.
     ''' </summary>
     Public Sub VisualizarCentros() 'visualizar o GRID
-        DataGridView1.DataSource = ""
+        DataGridView1.DataSource = Nothing
         MySql = " select Descrição,Prazo1,Prazo2,Prazo3,Prazo4,Prazo5,Prazo6,Prazo7,Prazo8,Prazo9,Prazo10,Prazo11,Prazo12  From  condições order by descrição "
 
         Conexao = New OleDb.OleDbConnection(ConnectionString)

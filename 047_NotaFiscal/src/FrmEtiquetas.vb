@@ -64,7 +64,7 @@ Public Class FrmEtiquetas
         If txtQtde.Text.Trim = "" Then txtQtde.Text = 1
 
         ' Stops before any label is printed if no label printer is configured.
-        If NotaFiscal.Fu_le_Meuini("produtos", "ImpressoraCodBarras", 200).Trim = "" Then
+        If Global.NotaFiscal.Fu_le_Meuini("produtos", "ImpressoraCodBarras", 200).Trim = "" Then
             MsgBox("Configurar nome da impressora em cofigurações do produto.", MsgBoxStyle.Critical)
             Exit Sub
         End If
@@ -185,7 +185,7 @@ Public Class FrmEtiquetas
 
             End Try
 
-            PrintDocument1.PrinterSettings.PrinterName = NotaFiscal.Fu_le_Meuini("produtos", "ImpressoraCodBarras", 200).Trim
+            PrintDocument1.PrinterSettings.PrinterName = Global.NotaFiscal.Fu_le_Meuini("produtos", "ImpressoraCodBarras", 200).Trim
             PrintDocument1.Print()
             NúmeroVolume = NúmeroVolume + 1
 
@@ -239,7 +239,7 @@ Public Class FrmEtiquetas
         Linha = CStr(CDbl(Linha) + 20)
         ' The phone printed comes from the ImpressoraEtiquetaFone setting, not from the Telefone
         ' record.
-        e.Graphics.DrawString("Cep: " & Trim(Endereço.CEP) & "      Fone: " & Trim(NotaFiscal.Fu_le_Meuini("NotaFiscal", "ImpressoraEtiquetaFone", 200)), fnt, Brushes.Black, 15, CSng(Linha), CresceDireita)
+        e.Graphics.DrawString("Cep: " & Trim(Endereço.CEP) & "      Fone: " & Trim(Global.NotaFiscal.Fu_le_Meuini("NotaFiscal", "ImpressoraEtiquetaFone", 200)), fnt, Brushes.Black, 15, CSng(Linha), CresceDireita)
 
         Linha = CStr(CDbl(Linha) + 20)
         e.Graphics.DrawString("CNPJ " & cliente.CgcCpf & "  - IE: " & cliente.Rg_inscr, fnt, Brushes.Black, 15, CSng(Linha), CresceDireita)

@@ -16,7 +16,7 @@ Public Class FrmFormaPagto
     ''' </summary>
     Sub VisualizarCentros()
 
-        DataGridView1.DataSource = ""
+        DataGridView1.DataSource = Nothing
 
         MySql = " select DescriçãoPagto as Descrição  From FormaPagto order by DescriçãoPagto "
 

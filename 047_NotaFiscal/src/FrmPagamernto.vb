@@ -89,7 +89,7 @@ Public Class FrmPagamernto
             Exit Sub
         End If
 
-        txtDataPago.Value = fatura.DataPagto
+        If fatura.DataPagto <> Nothing Then txtDataPago.Value = fatura.DataPagto
 
         txtValor.Text = FormatNumber(fatura.ValorPago, 2)
 

@@ -45,7 +45,7 @@ Public Class GerenciarXML
         Dim PathColocarXML = App_Path() & "\Nfe\XML\" & Format(Month(Data1.Value), "00") & "-" & Year(Data1.Value) & "\"
         Label2.Text = PathColocarXML
 
-        For Each linha In DataGridView1.Rows
+        For Each linha As DataGridViewRow In DataGridView1.Rows
 
             ' A null número ends the whole pass, not just this row, so rows below it are never
             ' checked.
@@ -534,7 +534,7 @@ Public Class GerenciarXML
         ws_NOTFIS = ws_NOTFIS & Mid(EliminaPontoseBarras(Empresas.Ibge), 1, 10)
         ws_NOTFIS = ws_NOTFIS & Space(67)
 
-        For Each linha In DataGridView1.Rows
+        For Each linha As DataGridViewRow In DataGridView1.Rows
             If DataGridView1.Rows(linha.index).Selected Then
                 ' A selected row must have a chave here, because it is trimmed without a null
                 ' check.

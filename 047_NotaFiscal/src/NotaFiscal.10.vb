@@ -15,7 +15,7 @@ Partial Public Class NotaFiscal
 
 #Disable Warning BC42105 ' Function doesn't return a value on all code paths
 #Disable Warning BC42105 ' Function doesn't return a value on all code paths
-    Private Sub Limpar_Click(sender As Object, e As EventArgs)
+    Private Sub Limpar_Click(sender As Object, e As EventArgs) Handles Limpar.Click
         DataGridView1.DataSource = Nothing
         With DataGridView1.RowTemplate
             .Height = 22
@@ -296,7 +296,7 @@ Partial Public Class NotaFiscal
     End Sub
 #Enable Warning BC42105 ' Function doesn't return a value on all code paths
 #Enable Warning BC42105 ' Function doesn't return a value on all code paths
-    Private Sub ComboNatureza_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub ComboNatureza_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboNatureza.SelectedIndexChanged
         ' Skips the lookup while Limpar_Click is resetting combos.
         If CarregarCombos = True Then Exit Sub
         If Trim(ComboNatureza.Text) = "" Then Exit Sub

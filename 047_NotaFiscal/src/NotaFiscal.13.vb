@@ -102,8 +102,8 @@ Partial Public Class NotaFiscal
 
         ' Column indexes follow the select list: 0 cliente, 1 notafiscal, 2 duplicata, 3
         ' Vencimento, 4 Valor, 5 vendedor.
-        DataGridView2.Columns(0).Width = 0
-        DataGridView2.Columns(1).Width = 0
+        DataGridView2.Columns(0).Visible = False
+        DataGridView2.Columns(1).Visible = False
         DataGridView2.Columns(2).Width = 70
         DataGridView2.Columns(3).Width = 80
         DataGridView2.Columns(4).Width = 60

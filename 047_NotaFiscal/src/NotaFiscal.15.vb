@@ -64,7 +64,7 @@ Partial Public Class NotaFiscal
         Recalcula_Totais()
     End Sub
 
-    Private Sub NumPedido_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub NumPedido_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles NumPedido.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             e.Handled = True
             AbrirPedido.PerformClick()
@@ -76,7 +76,7 @@ Partial Public Class NotaFiscal
         FormAlterado = True
     End Sub
 
-    Private Sub Frete_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub Frete_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Frete.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
 
             ' The log records the freight as typed, before formatting. The user name is padded to
@@ -100,7 +100,7 @@ Partial Public Class NotaFiscal
     Private Sub Frete_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub ComboCondPagto_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub ComboCondPagto_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboCondPagto.SelectedIndexChanged
         ' Any mode other than "Novo" is cleared before the instalments are regenerated.
         If ws_botão <> "Novo" Then
             ws_botão = ""

@@ -437,7 +437,7 @@ Partial Public Class NotaFiscal
                 ws_linha = ws_linha & "Emissao=" & ClienteModelX.Emissão & vbCrLf
                 ' Model 55 takes the stored issue date with the current time shifted back two
                 ' hours. Model 65 uses the current date and time for both keys.
-                ws_linha = ws_linha & "dhEmi=" & ClienteModelX.Emissão & " " & TimeOfDay.AddHours(-2) & vbCrLf
+                ws_linha = ws_linha & "dhEmi=" & ClienteModelX.Emissão & " " & Format(Now.AddHours(-2), "HH:mm:ss") & vbCrLf
             End If
 
             ' The two-hour shift on the exit time applies only when both Horasaida and
@@ -446,7 +446,7 @@ Partial Public Class NotaFiscal
             If Fu_le_Meuini("NotaFiscal", "Horasaida", 3) = "S" Then
 
                 If Fu_le_Meuini("NotaFiscal", "AtrasarDuasHorasNaSaida", 3).Trim.ToUpper = "S" Then
-                    ws_linha = ws_linha & "Saida=" & Today() & " " & TimeOfDay.AddHours(-2) & vbCrLf
+                    ws_linha = ws_linha & "Saida=" & Today() & " " & Format(Now.AddHours(-2), "HH:mm:ss") & vbCrLf
                 Else
                     ws_linha = ws_linha & "Saida=" & Today() & " " & TimeOfDay & vbCrLf
                 End If

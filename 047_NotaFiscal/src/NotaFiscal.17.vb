@@ -203,7 +203,7 @@ Partial Public Class NotaFiscal
             Exit Sub
         End If
         '
-        If Val(Fu_le_Meuini("Geral", "BloquearInadimplente", 3)) > 0 Then
+        If Fu_le_Meuini("NotaFiscal", "BloquearInadimplente", 3).Trim.ToUpper = "S" Then
             ListaRecebimento = ORecebimento.ConsultarTitulosEmAberto(Cliente.CodigoCliente, CDate("01/01/1900"), Today)
             If Not ListaRecebimento Is Nothing Then
                 MsgBox("Atenção! Cliente Possui " & ListaRecebimento.Count & " Recebimentos em Atraso, Verificar.")

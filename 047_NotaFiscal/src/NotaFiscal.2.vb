@@ -130,7 +130,7 @@ Partial Public Class NotaFiscal
 
     End Sub
 
-    Private Sub Sair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Sair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Sair.Click
         EncerrarTela()
     End Sub
 

@@ -264,7 +264,7 @@ Partial Public Class NotaFiscal
 
         'FCP ST
         If IsDBNull(DataGridView1.CurrentRow.Cells("vFCPST").Value) = False Then
-            TxtBaseIcmsRetidoST.Text = FormatNumber(DataGridView1.CurrentRow.Cells("vFCPST").Value, 2)
+            TxtBaseIcmsRetidoST.Text = FormatNumber(DataGridView1.CurrentRow.Cells("vBCFCPST").Value, 2)
         End If
         If IsDBNull(DataGridView1.CurrentRow.Cells("pFCPST").Value) = False Then
             TxtPercIcmsRetidoST.Text = FormatNumber(DataGridView1.CurrentRow.Cells("pFCPST").Value, 2)

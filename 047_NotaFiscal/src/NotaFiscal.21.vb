@@ -172,7 +172,7 @@ Partial Public Class NotaFiscal
         End If
     End Sub
 
-    Private Sub ItemCodPro_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub ItemCodPro_KeyDown(sender As Object, e As KeyEventArgs) Handles ItemCodPro.KeyDown
         If e.KeyCode = Keys.Enter Then
             ' The lookup runs only on Enter, not on every keystroke.
             Produto = OProdutos.ConsultarProdutoPorCódigo(ItemCodPro.Text)

@@ -185,7 +185,7 @@ Partial Public Class NotaFiscal
     Private Sub TextBox34_TextChanged(sender As System.Object, e As System.EventArgs) Handles ItemVrComlTotal.TextChanged
 
     End Sub
-    Private Sub ItemDescrição_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub ItemDescrição_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles ItemDescrição.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             SendKeys.Send("{TAB}")
         End If
@@ -197,7 +197,7 @@ Partial Public Class NotaFiscal
 
 
 
-    Private Sub ItemNCM_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub ItemNCM_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles ItemNCM.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             SendKeys.Send("{TAB}")
 
@@ -218,7 +218,7 @@ Partial Public Class NotaFiscal
 
     End Sub
 
-    Private Sub ItemCFOP_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub ItemCFOP_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles ItemCFOP.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             SendKeys.Send("{TAB}")
         End If
@@ -228,7 +228,7 @@ Partial Public Class NotaFiscal
 
     End Sub
 
-    Private Sub ItemEXIPI_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub ItemEXIPI_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles ItemEXIPI.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             SendKeys.Send("{TAB}")
         End If
@@ -238,7 +238,7 @@ Partial Public Class NotaFiscal
 
     End Sub
 
-    Private Sub ItemUnComl_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub ItemUnComl_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles ItemUnComl.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             SendKeys.Send("{TAB}")
         End If
@@ -248,7 +248,7 @@ Partial Public Class NotaFiscal
 
     End Sub
 
-    Private Sub ItemQteComl_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub ItemQteComl_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles ItemQteComl.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             ' The commercial total is refreshed before focus leaves the field. For example, 2 ×
             ' 7,5 shows as 15,00, using the culture's decimal separator.
@@ -261,7 +261,7 @@ Partial Public Class NotaFiscal
 
     End Sub
 
-    Private Sub ItemVrComl_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub ItemVrComl_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles ItemVrComl.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             ItemVrComlTotal.Text = Format(ItemVrComl.Text * ItemQteComl.Text, "0.00")
             SendKeys.Send("{TAB}")
@@ -282,7 +282,7 @@ Partial Public Class NotaFiscal
 
     End Sub
 
-    Private Sub ItemSeguro_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub ItemSeguro_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles ItemSeguro.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             SendKeys.Send("{TAB}")
         End If
@@ -292,7 +292,7 @@ Partial Public Class NotaFiscal
 
     End Sub
 
-    Private Sub ItemDesconto_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub ItemDesconto_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles ItemDesconto.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             SendKeys.Send("{TAB}")
         End If
@@ -302,7 +302,7 @@ Partial Public Class NotaFiscal
 
     End Sub
 
-    Private Sub ItemFrete_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub ItemFrete_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles ItemFrete.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             SendKeys.Send("{TAB}")
         End If
@@ -312,7 +312,7 @@ Partial Public Class NotaFiscal
 
     End Sub
 
-    Private Sub ItemDespesa_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub ItemDespesa_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles ItemDespesa.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             SendKeys.Send("{TAB}")
         End If
@@ -322,7 +322,7 @@ Partial Public Class NotaFiscal
 
     End Sub
 
-    Private Sub TxtBaseIcms_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TxtBaseIcms_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtBaseIcms.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             SendKeys.Send("{TAB}")
         End If
@@ -332,7 +332,7 @@ Partial Public Class NotaFiscal
 
     End Sub
 
-    Private Sub TxtIcms_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TxtIcms_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtIcms.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             SendKeys.Send("{TAB}")
         End If
@@ -342,7 +342,7 @@ Partial Public Class NotaFiscal
 
     End Sub
 
-    Private Sub TxtValorIcms_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TxtValorIcms_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtValorIcms.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             SendKeys.Send("{TAB}")
         End If
@@ -352,7 +352,7 @@ Partial Public Class NotaFiscal
 
     End Sub
 
-    Private Sub TxtBaseIPI_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TxtBaseIPI_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtBaseIPI.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             SendKeys.Send("{TAB}")
         End If
@@ -362,7 +362,7 @@ Partial Public Class NotaFiscal
 
     End Sub
 
-    Private Sub TxtIPI_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TxtIPI_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtIPI.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             SendKeys.Send("{TAB}")
             ' Val reads text only up to the first comma. A base such as "0,50" therefore counts as
@@ -378,7 +378,7 @@ Partial Public Class NotaFiscal
 
     End Sub
 
-    Private Sub TxtValorIPI_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TxtValorIPI_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtValorIPI.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             SendKeys.Send("{TAB}")
         End If
@@ -388,7 +388,7 @@ Partial Public Class NotaFiscal
 
     End Sub
 
-    Private Sub TxtBaseST_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TxtBaseST_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtBaseST.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             SendKeys.Send("{TAB}")
         End If
@@ -398,7 +398,7 @@ Partial Public Class NotaFiscal
 
     End Sub
 
-    Private Sub TxtPercST_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TxtPercST_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtPercST.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             SendKeys.Send("{TAB}")
         End If
@@ -408,7 +408,7 @@ Partial Public Class NotaFiscal
 
     End Sub
 
-    Private Sub TxtValorST_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TxtValorST_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtValorST.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             SendKeys.Send("{TAB}")
         End If
@@ -418,7 +418,7 @@ Partial Public Class NotaFiscal
 
     End Sub
 
-    Private Sub TxtMargemST_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TxtMargemST_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtMargemST.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             SendKeys.Send("{TAB}")
         End If
@@ -428,7 +428,7 @@ Partial Public Class NotaFiscal
 
     End Sub
 
-    Private Sub ItemPedidoCompra_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub ItemPedidoCompra_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles ItemPedidoCompra.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             SendKeys.Send("{TAB}")
         End If
@@ -452,7 +452,7 @@ Partial Public Class NotaFiscal
 
     End Sub
 
-    Private Sub ItemUnTrib_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub ItemUnTrib_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles ItemUnTrib.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             SendKeys.Send("{TAB}")
         End If
@@ -462,7 +462,7 @@ Partial Public Class NotaFiscal
 
     End Sub
 
-    Private Sub ItemQteTrib_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub ItemQteTrib_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles ItemQteTrib.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             ' The taxable total is refreshed before focus leaves the field, in the same way as the
             ' commercial total.
@@ -475,7 +475,7 @@ Partial Public Class NotaFiscal
 
     End Sub
 
-    Private Sub ItemVrTrib_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub ItemVrTrib_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles ItemVrTrib.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             ItemVrTribTotal.Text = Format(ItemVrTrib.Text * ItemQteTrib.Text, "0.00")
             SendKeys.Send("{TAB}")

@@ -30,7 +30,7 @@ Partial Public Class NotaFiscal
     ''' and releases the order. Each step commits on its own, so a failure leaves the earlier steps
     ''' applied.
     ''' </summary>
-    Private Sub Cancelar_Click(sender As Object, e As EventArgs)
+    Private Sub Cancelar_Click(sender As Object, e As EventArgs) Handles Excluir.Click
         Fatura = OFatura.ConsultarFaturaPorNúmero(NúmeroDaNota.Text)
         If (Fatura Is Nothing) Then
             MsgBox("Fatura Não Localizada.", MsgBoxStyle.Critical)
@@ -204,7 +204,7 @@ Partial Public Class NotaFiscal
                             cmd.Connection.Open()
                             cmd.ExecuteNonQuery()
                         Catch Ex As Exception
-                            MsgBox("Erro Atualizando Movimento, Produto: " & MyDR.Item("codpro") & " " & Err.Description)
+                            MsgBox("Erro Atualizando Movimento, Produto: " & MyDR.Item("código") & " " & Err.Description)
                             Exit Sub
                         Finally
                             ConexaoMovto.Close()
@@ -274,7 +274,7 @@ Partial Public Class NotaFiscal
 
                 Conexao = New OleDbConnection(ConnectionString)
                 cmd = New OleDbCommand(Sql, Conexao)
-                cmd.Parameters.AddWithValue("?", Trim(NúmeroDaNota.Text) & " ")
+                cmd.Parameters.AddWithValue("?", Trim(NúmeroDaNota.Text))
                 cmd.Connection.Open()
                 cmd.ExecuteNonQuery()
 

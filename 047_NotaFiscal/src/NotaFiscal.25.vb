@@ -46,7 +46,7 @@ Partial Public Class NotaFiscal
                 cmd.Parameters.AddWithValue("@cidade", CStr(DestinatárioCidade.Text))
                 cmd.Parameters.AddWithValue("@cep", CStr(DestinatárioCep.Text))
                 cmd.Parameters.AddWithValue("@estado", CStr(DestinatárioEstado.Text))
-                cmd.Parameters.AddWithValue("@codmunicipio", CStr(DestinatárioIBGEEntrega.Text))
+                cmd.Parameters.AddWithValue("@codmunicipio", CStr(DestinatárioIBGE.Text))
                 ' CInt throws on an empty or non-numeric customer code, and the error is caught
                 ' and shown by the Catch below.
                 cmd.Parameters.AddWithValue("@codcli", CInt(codcli.Text))

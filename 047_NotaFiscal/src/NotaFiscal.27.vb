@@ -413,7 +413,7 @@ Partial Public Class NotaFiscal
     Private Sub Button32_Click(sender As Object, e As EventArgs)
 
     End Sub
-    Private Sub Button33_Click(sender As Object, e As EventArgs)
+    Private Sub Button33_Click(sender As Object, e As EventArgs) Handles Button33.Click
 
         ' Dir returns an empty string when the file is absent. Checking first shows a message
         ' instead of letting Shell fail on a missing program.
@@ -437,7 +437,7 @@ Partial Public Class NotaFiscal
 
 
     End Sub
-    Private Sub Button31_Click_1(sender As Object, e As EventArgs)
+    Private Sub Button31_Click_1(sender As Object, e As EventArgs) Handles Button31.Click
 
 
         ' Modal. Code after this line runs only once FrmCondições is closed.
@@ -450,7 +450,7 @@ Partial Public Class NotaFiscal
 
 
     End Sub
-    Private Sub Button35_Click(sender As Object, e As EventArgs)
+    Private Sub Button35_Click(sender As Object, e As EventArgs) Handles Button35.Click
         FrmFormaPagto.ShowDialog()
 
 

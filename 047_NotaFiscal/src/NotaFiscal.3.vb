@@ -8,7 +8,7 @@ Imports System.Data.OleDb
 Partial Public Class NotaFiscal
     Inherits System.Windows.Forms.Form
 
-    Private Sub Gravar_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Gravar_Click(sender As System.Object, e As System.EventArgs) Handles Gravar.Click
 
         If PermissãoParaAlterar = False Then
             MsgBox("Usuário Não tem Permissão Para alterar.", MsgBoxStyle.Critical)
@@ -207,7 +207,7 @@ L0:
 
         'verificar somatória do valor base de icms 
         If CDbl(BaseIcms.Text) > 0 Then
-            If Fu_le_Meuini("NotaFiscal", "MostrarDiferencaBaseEICMS", 3).Trim.ToUpper = "S" Then 'MEUINI
+            If Fu_le_Meuini("NotaFiscal", "MostrarDiferencaBaseICMS", 3).Trim.ToUpper = "S" Then 'MEUINI
                 ' This is a warning only: base = products + freight − discounts, e.g. 500 + 30 −
                 ' 10 = 520. A mismatch is logged and saving continues.
                 If FormatNumber(CDbl(ValorProdutos.Text) + CDbl(Frete.Text) - CDbl(Descontos.Text), 2) <> FormatNumber(CDbl(BaseIcms.Text), 2) Then

@@ -555,92 +555,18 @@ Partial Public Class NotaFiscal
             Catch ex As Exception
                 MsgBox("Erro Durante Exclusão de Entrada/Sinal em Wduplicatas na Atualização da Nota. " & Err.Description)
             End Try
-            'gravar duplicata
-            If DataGridView2.Rows.Count > 0 Then
-                AtualizarDuplicatas()
-                If ws_erro = 1 Then Exit Sub
-                If Conexao.State = 0 Then
-                    Conexao.Open()
-                End If
-                For X = 0 To ListadeDuplicatas.Count - 1
-                    Try
-                        contador += 1
-                        MySql = " insert into recebimento(NumeroTitulo,idCliente,Tipo,Emissao,Valor,Vencimento,Desconto,"
-                        MySql += "Acrescimo,Obs,banco,Agencia,conta,Vendedor,NumBanco,numOrigem,flag,ccusto,Contábil,bordero,codrepres,comissRepres,comissVend,NotaFiscal,Parcela,pagamento,boleto )"
-                        MySql += " values ('" & ListadeDuplicatas(X).Duplicata & "'," & ListadeDuplicatas(X).cliente & ","
-                        If ComboFormaPagto.SelectedIndex = -1 Then
-                            MySql += "0,'"
-                        Else
-                            MySql += Mid(ComboFormaPagto.Text, 1, 2) & ",'"
-                        End If
-                        MySql += CStr(ListadeDuplicatas(X).Emissao) & "','"
-                        If TipoBcoDados = "SQL" Then
-                            MySql += ListadeDuplicatas(X).Valor.ToString.Replace(",", ".") & "','"
-                        Else
-                            MySql += CStr(ListadeDuplicatas(X).Valor) & "','"
-                        End If
-                        MySql += CStr(ListadeDuplicatas(X).Vencto) & "','0','0',' ',' ',' ',' '," & CStr(ListaPedidos(0).vendedor) & ",' ','"
-                        If NotaFiscalEletronica.Fu_le_Meuini("NotaFiscal", "NumOrigemPedido", 3).Trim.ToUpper = "S" Then
-                            MySql += NumPedido.Text.Trim
-                        Else
-                            MySql += Trim(NúmeroDaNota.Text)
-                        End If
-                        MySql += "','0','" & NotaFiscalEletronica.CCusto & " ','" & ListaPedidos(0).TipoPedido & "',' ','" & CStr(ListaPedidos(0).Representante) & "','"
-                        MySql += CStr(ListaPedidos(0).ComissRepres * ListadeDuplicatas(X).Valor / 100) & "','" & CStr(ListaPedidos(0).comissao * ListadeDuplicatas(X).Valor / 100) & "','" & NúmeroDaNota.Text & "','" & contador & "',"
-                        If InStr(1, UCase(Trim(ComboCondPagto.Text)), "A VISTA", CompareMethod.Text) Then
-                            MySql += "'" + CStr(Today) + "'"
-                        Else
-                            If ComboFormaPagto.SelectedValue <> Nothing Then
-                                If FormaPagto.ReceberPago = True Then
-                                    MySql += "'" + CStr(Today) + "'"
-                                Else
-                                    MySql += "null"
-                                End If
-                            Else
-                                MySql += "null"
-                            End If
-                        End If
-                        MySql += ",'0')"
-                        cmd = New OleDb.OleDbCommand(MySql, Conexao)
-                        cmd.ExecuteNonQuery()
-                    Catch ex As Exception
-                        MsgBox("Erro Durante Inclusão de Recebimentos. " & Err.Description)
-                    End Try
-                Next
-            End If
-            'atualizar sinal
-            If Val(TxtSinal.Text) > 0 Then
-                Try
-                    'gravar como sinal
-                    MySql = " insert into recebimento(NumeroTitulo,idCliente,Tipo,Emissao,Valor,Vencimento,Desconto,"
-                    MySql += "Acrescimo,Obs,banco,Agencia,conta,Vendedor,NumBanco,numOrigem,flag,ccusto,Contábil,bordero,codrepres,comissRepres,comissVend ,pagamento,notafiscal,parcela,boleto)"
-                    MySql += " values ('" & NúmeroDaNota.Text & "S'," & codcli.Text & ","
-                    If Val(Fu_le_Meuini("NotaFiscal", "CodigoSinal", 3)) = 0 Then
-                        MySql += ComboFormaPagto.SelectedValue.ToString & ",'"
-                    Else
-                        MySql += Val(Fu_le_Meuini("NotaFiscal", "CodigoSinal", 3)) & ",'"
-                    End If
-                    MySql += CStr(DataEmissão.Value) & "','"
-                    MySql += TxtSinal.Text & "','" & CStr(DataEmissão.Value) & "','0','0',' ',' ',' ',' '," & CStr(ListaPedidos(0).vendedor) & ",' ','"
-                    MySql += Trim(NúmeroDaNota.Text)
-                    MySql += "','0','" & NotaFiscalEletronica.CCusto & " ','" & ListaPedidos(0).TipoPedido & "',' ','" & CStr(ListaPedidos(0).Representante) & "','"
-                    MySql += CStr(ListaPedidos(0).ComissRepres * TxtSinal.Text / 100) & "','" & CStr(ListaPedidos(0).comissao * TxtSinal.Text / 100) & "','" & CStr(DataEmissão.Value) & "','" & NúmeroDaNota.Text & "','Entrada/Sinal','0')"
-                    cmd = New OleDb.OleDbCommand(MySql, Conexao)
-                    cmd.ExecuteNonQuery()
-                Catch ex As Exception
-                    MsgBox("Erro Durante Inclusão de Recebimento do Sinal. " & Err.Description)
-                End Try
-            End If
-
+            'gravar duplicata e sinal
+            GerarFinanceiro()
+            If ws_erro = 1 Then Exit Sub
             If Conexao.State = ConnectionState.Open Then
                 Conexao.Close()
             End If
             If UCase(Trim(Fu_le_Meuini("notafiscal", "RecriarMovto", 3))) = "S" Then
                 If Natureza.AtualizarEstoque Then
                     If FaturarParcial Then
-                        AtualizarEstoque(0)
+                        AtualizarEstoqueEntrada(0)
                     Else
-                        AtualizarEstoque(1)
+                        AtualizarEstoqueEntrada(1)
                     End If
                 End If
             End If
@@ -649,5 +575,93 @@ Partial Public Class NotaFiscal
             MsgBox("Nota Fiscal Atualizada.", 64, "Garmevio")
             MeuLog.log(String.Format(CStr(Now) & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Atualizando Nota de Saída. " & Trim(NúmeroDaNota.Text) & " - " & MySql), App_Path() & "LogNFeXML.dat")
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Writes the receivables of the invoice: one recebimento per instalment of Wduplicatas and the
+    ''' down-payment title ("S") when there is a Sinal. Sets ws_erro = 1 when there are no instalments.
+    ''' </summary>
+    Private Sub GerarFinanceiro()
+        contador = 0
+        Conexao = New OleDb.OleDbConnection(ConnectionString)
+        If Conexao.State = ConnectionState.Closed Then Conexao.Open()
+        'gravar duplicata
+        If DataGridView2.Rows.Count > 0 Then
+            AtualizarDuplicatas()
+            If ws_erro = 1 Then Exit Sub
+            If Conexao.State = 0 Then
+                Conexao.Open()
+            End If
+            For X = 0 To ListadeDuplicatas.Count - 1
+                Try
+                    contador += 1
+                    MySql = " insert into recebimento(NumeroTitulo,idCliente,Tipo,Emissao,Valor,Vencimento,Desconto,"
+                    MySql += "Acrescimo,Obs,banco,Agencia,conta,Vendedor,NumBanco,numOrigem,flag,ccusto,Contábil,bordero,codrepres,comissRepres,comissVend,NotaFiscal,Parcela,pagamento,boleto )"
+                    MySql += " values ('" & ListadeDuplicatas(X).Duplicata & "'," & ListadeDuplicatas(X).cliente & ","
+                    If ComboFormaPagto.SelectedIndex = -1 Then
+                        MySql += "0,'"
+                    Else
+                        MySql += Mid(ComboFormaPagto.Text, 1, 2) & ",'"
+                    End If
+                    MySql += CStr(ListadeDuplicatas(X).Emissao) & "','"
+                    If TipoBcoDados = "SQL" Then
+                        MySql += ListadeDuplicatas(X).Valor.ToString.Replace(",", ".") & "','"
+                    Else
+                        MySql += CStr(ListadeDuplicatas(X).Valor) & "','"
+                    End If
+                    MySql += CStr(ListadeDuplicatas(X).Vencto) & "','0','0',' ',' ',' ',' '," & CStr(ListaPedidos(0).vendedor) & ",' ','"
+                    If NotaFiscalEletronica.Fu_le_Meuini("NotaFiscal", "NumOrigemPedido", 3).Trim.ToUpper = "S" Then
+                        MySql += NumPedido.Text.Trim
+                    Else
+                        MySql += Trim(NúmeroDaNota.Text)
+                    End If
+                    MySql += "','0','" & NotaFiscalEletronica.CCusto & " ','" & ListaPedidos(0).TipoPedido & "',' ','" & CStr(ListaPedidos(0).Representante) & "','"
+                    MySql += CStr(ListaPedidos(0).ComissRepres * ListadeDuplicatas(X).Valor / 100) & "','" & CStr(ListaPedidos(0).comissao * ListadeDuplicatas(X).Valor / 100) & "','" & NúmeroDaNota.Text & "','" & contador & "',"
+                    If InStr(1, UCase(Trim(ComboCondPagto.Text)), "A VISTA", CompareMethod.Text) Then
+                        MySql += "'" + CStr(Today) + "'"
+                    Else
+                        If ComboFormaPagto.SelectedValue <> Nothing Then
+                            If FormaPagto.ReceberPago = True Then
+                                MySql += "'" + CStr(Today) + "'"
+                            Else
+                                MySql += "null"
+                            End If
+                        Else
+                            MySql += "null"
+                        End If
+                    End If
+                    MySql += ",'0')"
+                    cmd = New OleDb.OleDbCommand(MySql, Conexao)
+                    cmd.ExecuteNonQuery()
+                Catch ex As Exception
+                    MsgBox("Erro Durante Inclusão de Recebimentos. " & Err.Description)
+                End Try
+            Next
+        End If
+        'atualizar sinal
+        If Val(TxtSinal.Text) > 0 Then
+            Try
+                'gravar como sinal
+                MySql = " insert into recebimento(NumeroTitulo,idCliente,Tipo,Emissao,Valor,Vencimento,Desconto,"
+                MySql += "Acrescimo,Obs,banco,Agencia,conta,Vendedor,NumBanco,numOrigem,flag,ccusto,Contábil,bordero,codrepres,comissRepres,comissVend ,pagamento,notafiscal,parcela,boleto)"
+                MySql += " values ('" & NúmeroDaNota.Text & "S'," & codcli.Text & ","
+                If Val(Fu_le_Meuini("NotaFiscal", "CodigoSinal", 3)) = 0 Then
+                    MySql += ComboFormaPagto.SelectedValue.ToString & ",'"
+                Else
+                    MySql += Val(Fu_le_Meuini("NotaFiscal", "CodigoSinal", 3)) & ",'"
+                End If
+                MySql += CStr(DataEmissão.Value) & "','"
+                MySql += TxtSinal.Text & "','" & CStr(DataEmissão.Value) & "','0','0',' ',' ',' ',' '," & CStr(ListaPedidos(0).vendedor) & ",' ','"
+                MySql += Trim(NúmeroDaNota.Text)
+                MySql += "','0','" & NotaFiscalEletronica.CCusto & " ','" & ListaPedidos(0).TipoPedido & "',' ','" & CStr(ListaPedidos(0).Representante) & "','"
+                MySql += CStr(ListaPedidos(0).ComissRepres * TxtSinal.Text / 100) & "','" & CStr(ListaPedidos(0).comissao * TxtSinal.Text / 100) & "','" & CStr(DataEmissão.Value) & "','" & NúmeroDaNota.Text & "','Entrada/Sinal','0')"
+                cmd = New OleDb.OleDbCommand(MySql, Conexao)
+                cmd.ExecuteNonQuery()
+            Catch ex As Exception
+                MsgBox("Erro Durante Inclusão de Recebimento do Sinal. " & Err.Description)
+            End Try
+        End If
+
+        Conexao.Close()
     End Sub
 End Class

@@ -16,7 +16,7 @@ Partial Public Class NotaFiscal
         If Natureza.EntrSaída <> "N" Then
             ConexaoItens = New OleDbConnection(ConnectionString)
             If ConexaoItens.State = ConnectionState.Closed Then ConexaoItens.Open()
-            For Each Linha In DataGridView1.Rows
+            For Each Linha As DataGridViewRow In DataGridView1.Rows
                 ' A case-sensitive "MP" anywhere in the description skips this row's own stock
                 ' update and movement. Its raw-material components below are still processed. A
                 ' description cell holding Nothing throws here, outside any Try, and ends the
@@ -45,14 +45,14 @@ Partial Public Class NotaFiscal
                         ' OleDb binds "?" by position, not name, so quantity must be added before
                         ' product code.
                         cmd.Parameters.AddWithValue("?", DataGridView1.Rows(Linha.index).Cells("qtde").Value)
-                        cmd.Parameters.AddWithValue("?", DataGridView1.Rows(Linha.index).Cells("produto").Value)
+                        cmd.Parameters.AddWithValue("?", DataGridView1.Rows(Linha.index).Cells("Código").Value)
                         cmd.ExecuteNonQuery()
                         ' The name is padded to 20 columns. A name over 20 characters makes Space
                         ' throw, which lands in the Catch even though the update already ran.
-                        Call MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Atualizando Estoque, Produto: " & DataGridView1.Rows(Linha.index).Cells("produto").Value & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
+                        Call MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Atualizando Estoque, Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
                     Catch ex As Exception
-                        P &= "Erro Atualizando Estoque, Produto: " & DataGridView1.Rows(Linha.index).Cells("produto").Value.ToString & " " & Err.Description & vbNewLine
-                        Call MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Erro Atualizando Estoque, Produto: " & DataGridView1.Rows(Linha.index).Cells("produto").Value & " " & Err.Description & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
+                        P &= "Erro Atualizando Estoque, Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value.ToString & " " & Err.Description & vbNewLine
+                        Call MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Erro Atualizando Estoque, Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value & " " & Err.Description & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
                     End Try
                 End If
 
@@ -81,25 +81,25 @@ Partial Public Class NotaFiscal
                         Sql &= "?)"
                         cmd = New OleDbCommand(Sql, ConexaoItens)
                         ' Parameter order must follow the five markers in the VALUES list.
-                        cmd.Parameters.AddWithValue("?", DataGridView1.Rows(Linha.index).Cells("produto").Value.ToString)
+                        cmd.Parameters.AddWithValue("?", DataGridView1.Rows(Linha.index).Cells("Código").Value.ToString)
                         cmd.Parameters.AddWithValue("?", codcli.Text)
                         cmd.Parameters.AddWithValue("?", NúmeroDaNota.Text)
                         cmd.Parameters.AddWithValue("?", DataGridView1.Rows(Linha.index).Cells("qtde").Value)
                         cmd.Parameters.AddWithValue("?", Nomecli.Text)
                         cmd.ExecuteNonQuery()
-                        Call MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Atualizando Movimento, Produto: " & DataGridView1.Rows(Linha.index).Cells("produto").Value.ToString & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
+                        Call MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Atualizando Movimento, Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value.ToString & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
                     Catch ex As Exception
-                        P &= "Erro Atualizando Movimento, Produto: " & DataGridView1.Rows(Linha.index).Cells("produto").Value.ToString & " " & Err.Description & vbNewLine
-                        Call MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Erro Atualizando Movimento, Produto: " & DataGridView1.Rows(Linha.index).Cells("produto").Value.ToString & " " & Err.Description & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
+                        P &= "Erro Atualizando Movimento, Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value.ToString & " " & Err.Description & vbNewLine
+                        Call MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Erro Atualizando Movimento, Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value.ToString & " " & Err.Description & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
                     Finally
-                        If ConexaoMovto.State = ConnectionState.Open Then ConexaoMovto.Close()
+                        If ConexaoMovto IsNot Nothing AndAlso ConexaoMovto.State = ConnectionState.Open Then ConexaoMovto.Close()
                     End Try
                 End If
 
                 'se a matéria-prima estiver habilitada
                 If Trim(Fu_le_Meuini("NotaFiscal", "VerificarMateriaPrima", 3)) = "S" Then
                     ' código da Matéria-Prima
-                    ListaMatériaPrima = OMatériaPrima.ConsultarMatériaPrimaPorCódigo(DataGridView1.Rows(Linha.index).Cells("produto").Value.ToString)
+                    ListaMatériaPrima = OMatériaPrima.ConsultarMatériaPrimaPorCódigo(DataGridView1.Rows(Linha.index).Cells("Código").Value.ToString)
                     ' Nothing means the product has no components, and the row is done.
                     If ListaMatériaPrima IsNot Nothing Then
                         For I = 0 To ListaMatériaPrima.Count - 1
@@ -121,11 +121,11 @@ Partial Public Class NotaFiscal
                                 cmd.Parameters.AddWithValue("?", ListaMatériaPrima(I).Qte * DataGridView1.Rows(Linha.index).Cells("qtde").Value)
                                 cmd.Parameters.AddWithValue("?", ListaMatériaPrima(I).MatPrima)
                                 cmd.ExecuteNonQuery()
-                                Call MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Atualizando Estoque(Matéria-Prima) " & ListaMatériaPrima(I).MatPrima & ", Produto: " & DataGridView1.Rows(Linha.index).Cells("produto").Value.ToString & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
+                                Call MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Atualizando Estoque(Matéria-Prima) " & ListaMatériaPrima(I).MatPrima & ", Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value.ToString & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
                             Catch ex As Exception
                                 ' This failure goes only to the log. P is not appended, so callers
                                 ' reading P will not see it.
-                                Call MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Erro Atualizando Estoque(Matéria-Prima) " & ListaMatériaPrima(I).MatPrima & ", Produto: " & DataGridView1.Rows(Linha.index).Cells("produto").Value.ToString & " " & Err.Description & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
+                                Call MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Erro Atualizando Estoque(Matéria-Prima) " & ListaMatériaPrima(I).MatPrima & ", Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value.ToString & " " & Err.Description & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
                             End Try
 
                             ' atualiza Movimento Matéria-Prima
@@ -151,16 +151,17 @@ Partial Public Class NotaFiscal
                                 cmd.Parameters.AddWithValue("?", DataGridView1.Rows(Linha.index).Cells("qtde").Value.ToString)
                                 cmd.Parameters.AddWithValue("?", Nomecli.Text)
                                 cmd.ExecuteNonQuery()
-                                Call MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Atualizando Movimento, Produto: " & DataGridView1.Rows(Linha.index).Cells("produto").Value.ToString & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
+                                Call MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Atualizando Movimento, Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value.ToString & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
                             Catch ex As Exception
-                                P &= "Erro Atualizando Movimento, Produto: " & DataGridView1.Rows(Linha.index).Cells("produto").Value.ToString & " " & Err.Description & vbNewLine
-                                Call MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Erro Atualizando Movimento, Produto: " & DataGridView1.Rows(Linha.index).Cells("produto").Value.ToString & " " & Err.Description & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
+                                P &= "Erro Atualizando Movimento, Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value.ToString & " " & Err.Description & vbNewLine
+                                Call MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Erro Atualizando Movimento, Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value.ToString & " " & Err.Description & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
                             End Try
 
                         Next
                     End If
                 End If
             Next ' da linha
+            ConexaoItens.Close()
         End If
 
     End Sub

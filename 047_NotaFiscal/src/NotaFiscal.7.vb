@@ -174,6 +174,7 @@ Partial Public Class NotaFiscal
                 ws_rateioFrete -= (Frete.Text - ws_TotalRateio)
             End If
         End If
+        DataGridView1.Rows(ws_contador).Cells(22).Value = ws_rateioFrete
     End Sub
     Public Sub RatearDespesas()
         ' Natures described as "Remessa para troca" get no expenses spread.

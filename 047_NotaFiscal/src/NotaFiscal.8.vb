@@ -100,8 +100,7 @@ Partial Public Class NotaFiscal
                 MsgBox("Erro ao copiar arquivo temporário witensnota", MsgBoxStyle.Critical)
             End Try
         End If
-        ' Windows file names ignore case, so this matches the lowercase file copied above.
-        ConnectionStringWitensNota = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & App_Path() & "\" & "WitensNota" & CódigoDoUsuário & ".mdb"
+        ConnectionStringWitensNota = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & App_Path() & "\" & "witensnota" & CódigoDoUsuário & ".mdb"
         ws_botão = ""
         DataSaída.Checked = False
         DataGridViewNFeRef.DataSource = Nothing

@@ -17,7 +17,7 @@ Partial Public Class NotaFiscal
         If Fu_le_Meuini("notafiscal", "Multiusuario", 3).Trim.ToUpper = "S" Then
             Conexao = New OleDbConnection(ConnectionString)
             If Empresas.b.ToUpper.Contains("ZALDENIX") Then
-                MySql = "select max(val(número)) as número from fatura where  emissão > #2017/01/01# "
+                MySql = "select max(val(número)) as UltimaNota from fatura where  emissão > #2017/01/01# "
             Else
                 MySql = "select max(número) as UltimaNota from fatura where natureza <>'NFC-e' and emissão > #2017/01/01#"
             End If
@@ -224,7 +224,7 @@ Partial Public Class NotaFiscal
         End Try
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' Blank or space-only input does nothing.
         If Trim(NúmeroDaNota.Text) <> "" Then
             ' CDbl throws on text that is not numeric, and nothing in this handler catches it.
@@ -292,8 +292,6 @@ Partial Public Class NotaFiscal
         DataGridView1.Columns(21).Width = 70
         DataGridView1.Columns(22).Width = 70
         DataGridView1.Columns(23).Width = 90
-        DataGridView1.Columns(24).Width = 90
-        DataGridView1.Columns(25).Width = 30
         DataGridView1.Columns(3).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
         DataGridView1.Columns(5).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         DataGridView1.Columns(6).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight

@@ -27,7 +27,7 @@ Partial Public Class NotaFiscal
         ws_EstadoComSubstituição = "N"
 
         '10 / 12 /17
-        If (UCase(Fu_le_Meuini("NotaFiscal", "RegrasPorEstado", 3)) = "S") And Natureza.EntrSaída = "S" And VerificarSynezaPro() Then
+        If (UCase(Fu_le_Meuini("NotaFiscal", "RegrasPorEstado", 3)) = "S") And Natureza.EntrSaída = "S" And VerificarSynezaPro Then
 
             ' ST and DIFAL values are cleared for every product so figures from the previous item
             ' don't carry into this one when no calculation runs.

@@ -39,7 +39,7 @@ Module NotaFiscalEletronica
     Public PathSistema, Pathempresa, ACBRAmbiente As String
     Public NumSeqEvento As Integer
     Public TipoEvento As String
-    Dim oempresa As BLL.Empresa = New NotaFiscal.BLL.Empresa()
+    Dim oempresa As BLL.Empresa = New Global.NotaFiscal.BLL.Empresa()
     Dim empresa As New Model.Empresa
     Public ws_ValidaSenha As Boolean
 #End Region
@@ -47,7 +47,7 @@ Module NotaFiscalEletronica
 #Region "Declarações Variaveis de conexão"
     ' variaveis de conexão.
     Public Conexao, ConexaoConexao2, ConexaoNota, ConexaoItens, ConexaoIbge, ConexaoPro, ConexaoSyneza, ConexaoNfe, ConexaoWitensNota, ConexaoPedidos As OleDbConnection
-    Public Conexaoempresa, ConexaoMovto, ConexaoReceber, ConexaoGarmevio, ConexaoSAT As OleDbConnection
+    Public Conexaoempresa, ConexaoMovto, ConexaoReceber, ConexaoGarmevio, ConexaoWalleg, ConexaoSAT As OleDbConnection
     Public cmd, cmd2 As OleDbCommand
     Public Sql, MySql As String
     Public MyDR, Mydr2, MyDRNota, MyDRItens, MyDrPro As OleDbDataReader
@@ -79,7 +79,7 @@ Module NotaFiscalEletronica
     ''' This is read while the module initializes, so it uses whatever ArquivoIni holds at that
     ''' moment. Later changes to the INI file are not seen.
     ''' </summary>
-    Public PastaWebNfe As String = Fu_le_Meuini("NotaFiscal", "PasteWebNfe", 20)
+    Public PastaWebNfe As String = Fu_le_Meuini("NotaFiscal", "PastaWebNfe", 20)
     Public winDir As String = Environment.GetEnvironmentVariable("windir")
 #End Region
     ' variáveis para emissão de nota avulsa.
@@ -146,7 +146,7 @@ Module NotaFiscalEletronica
     Public SeuPedido As String
     Public NotaReferênciada As String
     Public ws_dificms, ws_DifIcmsAliq As Decimal
-    Private OEmpresas As BLL.Empresa = New NotaFiscal.BLL.Empresa()
+    Private OEmpresas As BLL.Empresa = New Global.NotaFiscal.BLL.Empresa()
     Public Empresas As Model.Empresa = New Model.Empresa()
     Public vBCUFDest, vICMSUFDest, vICMSUFRemet, vFCPUFDest, pFCPUFDest, AliqInterna As Decimal
     Public pICMSInterPart As Decimal

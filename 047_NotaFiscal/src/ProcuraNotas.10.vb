@@ -12,7 +12,7 @@ Partial Public Class ProcuraNotas
         ' instalments are still included. For example, invoices with 3 and 2 instalments report 5.
         contador = 0
 
-        For Each linha In DataGridViewProcuraProduto.Rows()
+        For Each linha As DataGridViewRow In DataGridViewProcuraProduto.Rows()
 
             If linha.selected = True Then
                 ws_nota = Trim(DataGridViewProcuraProduto.Rows(linha.index).Cells("número").Value.ToString)
@@ -62,7 +62,7 @@ Partial Public Class ProcuraNotas
                 'iniciando o loop para geração de boleto
                 '*******************************************************************************************************
 
-                Dim Boleto As New GerarBoleto.GerarBoletoClass
+                Dim Boleto As New GerarBoletoApi.GerarBoletoClass
                 ' Cleared for each invoice, so after the outer loop the list holds only the last
                 ' invoice's titles.
                 NotaFiscalEletronica.ListaDeBoletos.Clear()
@@ -263,7 +263,7 @@ Partial Public Class ProcuraNotas
         End If
         Dim NFEDireto As String = UCase(Fu_le_Meuini("NotaFiscal", "NFEDireto", 3))
         If NFEDireto = "S" Then
-            NomeArquivo = PathResposta & "\" & ws_chave & "-nfe.xml"
+            NomeArquivo = PathResposta & "\" & ws_chave
             If System.IO.File.Exists(NomeArquivo) = False Then
                 MsgBox("Arquivo XML não encontrado em: " & NomeArquivo)
                 Exit Sub

@@ -28,7 +28,7 @@ Partial Public Class ProcuraNotas
 
         Dim enviados As Integer = 0
         Dim naoenviados As Integer = 0
-        For Each linha In DataGridViewProcuraProduto.Rows
+        For Each linha As DataGridViewRow In DataGridViewProcuraProduto.Rows
             If linha.selected = True Then
                 ws_nota = Trim(DataGridViewProcuraProduto.Rows(linha.index).Cells("número").Value.ToString)
 
@@ -82,11 +82,10 @@ Partial Public Class ProcuraNotas
                 If Trim(email) <> "" Then
                     Obs.Text = Obs.Text & "- Localizando XML da Nota: " & Trim(DataGridViewProcuraProduto.Rows(linha.index).Cells("número").Value.ToString) & vbNewLine
                     Me.Refresh()
-                    ' The file name is the access key followed by -NFe.xml. Windows file names
-                    ' ignore case, so this also matches the -nfe.xml spelling used below.
-                    If System.IO.File.Exists(NotaFiscal.PathResposta & "\" & ws_chave & "-NFe.xml") = False Then
+                    ' The file name is the access key followed by -nfe.xml.
+                    If System.IO.File.Exists(Global.NotaFiscal.PathResposta & "\" & ws_chave & "-nfe.xml") = False Then
                         Me.Cursor = Cursors.Default
-                        MsgBox("Atenção! Arquivo XML Não Encontrado em :  " & NotaFiscal.PathResposta & "\" & ws_chave & "-nfe.xml")
+                        MsgBox("Atenção! Arquivo XML Não Encontrado em :  " & Global.NotaFiscal.PathResposta & "\" & ws_chave & "-nfe.xml")
                         Exit Sub
                     End If
                     Me.Refresh()
@@ -96,7 +95,7 @@ Partial Public Class ProcuraNotas
                     If UCase(Fu_le_Meuini("NotaFiscal", "email", 10)) = "ACBR" Then
                         ' On both sending paths an unauthorised XML stops the whole run, so
                         ' nothing is mailed for it or for any later row.
-                        If VerificarXMLAutorizado(NotaFiscal.PathResposta & "\" & ws_chave & "-nfe.xml") = False Then
+                        If VerificarXMLAutorizado(Global.NotaFiscal.PathResposta & "\" & ws_chave & "-nfe.xml") = False Then
                             MsgBox("XML não autorizado.", vbCritical)
                             Exit Sub
                         End If
@@ -107,19 +106,19 @@ Partial Public Class ProcuraNotas
                         ' The answer file is cleared before the command is written. If the
                         ' previous reply were still present, the wait below would end at once and
                         ' LerLog would read the old result.
-                        LimparLog.logEvento(NotaFiscal.PathSaiNfe)
-                        MeuLog.log("NFE.EnviarEmail(" & email & "," & NotaFiscal.PathResposta & "\" & ws_chave & "-nfe.xml,1", NotaFiscal.PathEntNfe)
+                        LimparLog.logEvento(Global.NotaFiscal.PathSaiNfe)
+                        MeuLog.log("NFE.EnviarEmail(" & email & "," & Global.NotaFiscal.PathResposta & "\" & ws_chave & "-nfe.xml,1", Global.NotaFiscal.PathEntNfe)
                         System.Threading.Thread.Sleep(1000)
                         ' This polls once a second until the monitor's answer file exists in
                         ' PathSaiNfe. The wait has no time limit, so the screen stays blocked
                         ' until the monitor replies.
-                        Do While Dir(NotaFiscal.PathSaiNfe) = ""
+                        Do While Dir(Global.NotaFiscal.PathSaiNfe) = ""
                             System.Threading.Thread.Sleep(1000)
                         Loop
                         ' LerLog reads the reply one second after the file first appears, rather
                         ' than the moment it shows up.
                         System.Threading.Thread.Sleep(1000)
-                        LerLog.log(ws_nota, NotaFiscal.PathSaiNfe)
+                        LerLog.log(ws_nota, Global.NotaFiscal.PathSaiNfe)
 
                         ' The totals count only what ws_ok holds after LerLog has read this note's
                         ' reply.
@@ -130,19 +129,19 @@ Partial Public Class ProcuraNotas
                         End If
                         'cópia de email
 
-                        If Trim(Fu_le_Meuini("email", "emailCopia", 100)) <> "" Then
-                            email = Trim(Fu_le_Meuini("email", "emailCopia", 100))
+                        If Trim(Fu_le_Meuini("email", "copia", 100)) <> "" Then
+                            email = Trim(Fu_le_Meuini("email", "copia", 100))
                             ws_função = "e-mail"
                             Obs.Text = Obs.Text & "- Enviando cópia de e-mail: " & email & vbNewLine
                             Me.Refresh()
-                            LimparLog.logEvento(NotaFiscal.PathSaiNfe)
-                            MeuLog.log("NFE.EnviarEmail(" & email & "," & NotaFiscal.PathResposta & "\" & ws_chave & "-nfe.xml,1", NotaFiscal.PathEntNfe)
+                            LimparLog.logEvento(Global.NotaFiscal.PathSaiNfe)
+                            MeuLog.log("NFE.EnviarEmail(" & email & "," & Global.NotaFiscal.PathResposta & "\" & ws_chave & "-nfe.xml,1", Global.NotaFiscal.PathEntNfe)
                             System.Threading.Thread.Sleep(1000)
-                            Do While Dir(NotaFiscal.PathSaiNfe) = ""
+                            Do While Dir(Global.NotaFiscal.PathSaiNfe) = ""
                                 System.Threading.Thread.Sleep(1000)
                             Loop
                             System.Threading.Thread.Sleep(1000)
-                            LerLog.log(ws_nota, NotaFiscal.PathSaiNfe)
+                            LerLog.log(ws_nota, Global.NotaFiscal.PathSaiNfe)
                             Me.Cursor = Cursors.Default
                             If ws_ok = False Then
                                 Obs.Text = Obs.Text & "erro no envio da cópia de e-mail: " & Xmotivo & " Chave Atual: " & ws_chave & vbNewLine
@@ -152,7 +151,7 @@ Partial Public Class ProcuraNotas
                         End If
 
                     Else
-                        If VerificarXMLAutorizado(NotaFiscal.PathResposta & "\" & ws_chave & "-nfe.xml") = False Then
+                        If VerificarXMLAutorizado(Global.NotaFiscal.PathResposta & "\" & ws_chave & "-nfe.xml") = False Then
                             MsgBox("XML não autorizado.", vbCritical)
                             Exit Sub
                         End If
@@ -249,7 +248,7 @@ Partial Public Class ProcuraNotas
             Exit Sub
         End If
 
-        For Each linha In DataGridViewProcuraProduto.Rows
+        For Each linha As DataGridViewRow In DataGridViewProcuraProduto.Rows
             If linha.selected = True Then
                 ws_nota = Trim(DataGridViewProcuraProduto.Rows(linha.index).Cells("número").Value.ToString)
 
@@ -264,12 +263,12 @@ Partial Public Class ProcuraNotas
 
                 ' Here an unauthorised XML only raises a warning and the copy still goes ahead,
                 ' unlike the e-mail path, which stops.
-                If VerificarXMLAutorizado(NotaFiscal.PathResposta & "\" & ws_chave & "-nfe.xml") = False Then
+                If VerificarXMLAutorizado(Global.NotaFiscal.PathResposta & "\" & ws_chave & "-nfe.xml") = False Then
                     MsgBox("Atenção! XML não autorizado: " & ws_nota, 16)
                 End If
 
-                If System.IO.File.Exists(NotaFiscal.PathResposta & "\" & ws_chave & "-nfe.xml") = False Then
-                    MsgBox("Atenção! Arquivo XML Não Encontrado em : " & NotaFiscal.PathResposta & "\" & ws_chave & "-nfe.xml")
+                If System.IO.File.Exists(Global.NotaFiscal.PathResposta & "\" & ws_chave & "-nfe.xml") = False Then
+                    MsgBox("Atenção! Arquivo XML Não Encontrado em : " & Global.NotaFiscal.PathResposta & "\" & ws_chave & "-nfe.xml")
                 Else
                     Try
                         ' Existing desktop copies are deleted first because File.Copy without the
@@ -283,12 +282,12 @@ Partial Public Class ProcuraNotas
                         End If
 
 
-                        System.IO.File.Copy(NotaFiscal.PathResposta & "\" & ws_chave & "-nfe.xml", System.Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory) & "\" & ws_chave & "-nfe.xml")
+                        System.IO.File.Copy(Global.NotaFiscal.PathResposta & "\" & ws_chave & "-nfe.xml", System.Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory) & "\" & ws_chave & "-nfe.xml")
 
                         ' The PDF is optional. When it is missing, only the XML is copied and no
                         ' message is shown.
-                        If System.IO.File.Exists(NotaFiscal.PathPDF & "\" & ws_chave & "-nfe.pdf") = True Then
-                            System.IO.File.Copy(NotaFiscal.PathPDF & "\" & ws_chave & "-nfe.pdf", System.Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory) & "\" & ws_chave & "-nfe.pdf")
+                        If System.IO.File.Exists(Global.NotaFiscal.PathPDF & "\" & ws_chave & "-nfe.pdf") = True Then
+                            System.IO.File.Copy(Global.NotaFiscal.PathPDF & "\" & ws_chave & "-nfe.pdf", System.Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory) & "\" & ws_chave & "-nfe.pdf")
                         End If
                         MsgBox("Arquivo copiado para o Desktop.", vbInformation)
                     Catch ex As Exception

@@ -149,16 +149,16 @@ Partial Public Class ProcuraNotas
                     ' key and the 2-digit sequence.
                     cce.caminhoSalvarXml = App_Path() & "\nfe\xml\Correção\" & "110110" & fatura.Chave & Format(Integer.Parse(SeqEvento), "00") & "-procEventoNFe.xml"
                     cce.caminhoSchema = App_Path() & "NFeSchemas\3.1.0\" & "envCCe_v1.00.xsd"
-                    cce.tipoEvento = ValvoDor.BuscaNota.RecepcaoEvento.TipoEvento.TP_EVENTO_CARTA_CORRECAO
+                    cce.tipoEvento = ValvoDor.BuscaNota.RecepcaoEvento.TipoEvento.CartaCorrecao
                     cce.uf = Mid(Empresa.Ibge, 1, 2)
                     cce.versao = "1.00"
                     cce.sequenciaEvento = Format(Integer.Parse(SeqEvento), "00")
 
                     ' Homologacao set to "S" sends to the test environment.
                     If Fu_le_Meuini("NotaFiscal", "Homologacao", 3).Trim = "S" Then
-                        cce.tipoAmbiente = ValvoDor.BuscaNota.RecepcaoEvento.Ambiente.HOMOLOGACAO
+                        cce.tipoAmbiente = 2
                     Else
-                        cce.tipoAmbiente = ValvoDor.BuscaNota.RecepcaoEvento.Ambiente.PRODUCAO
+                        cce.tipoAmbiente = 1
                     End If
                     ' A failure while sending lands in the outer Catch. A failure while saving is
                     ' only reported by the inner Catch.

@@ -99,8 +99,8 @@ Partial Public Class ProcuraNotas
 
         consulta = False
 
-        Dim OEmpresa As New NotaFiscal.BLL.Empresa
-        Dim empresa As New NotaFiscal.Model.Empresa
+        Dim OEmpresa As New Global.NotaFiscal.BLL.Empresa
+        Dim empresa As New Global.NotaFiscal.Model.Empresa
 
         empresa = OEmpresa.ConsultarEmpresaPorCódigo(CódigoDaEmpresa)
         If empresa Is Nothing Then
@@ -128,9 +128,9 @@ Partial Public Class ProcuraNotas
         LerLog.log(ws_nota, PathSaiNfe)
         If ws_ok = True Then
             MsgBox(Xmotivo, MsgBoxStyle.Information)
-            Dim Ocorrencia As New NotaFiscal.Model.OcorrenciasNfe
-            Dim OOcorrenciasNfe As New NotaFiscal.BLL.OcorrenciasNfe
-            Dim ListaOcorrencia As New List(Of NotaFiscal.Model.OcorrenciasNfe)
+            Dim Ocorrencia As New Global.NotaFiscal.Model.OcorrenciasNfe
+            Dim OOcorrenciasNfe As New Global.NotaFiscal.BLL.OcorrenciasNfe
+            Dim ListaOcorrencia As New List(Of Global.NotaFiscal.Model.OcorrenciasNfe)
             ' Every number in the range gets the same event sequence. With no earlier occurrences
             ' it is "001"; with two earlier ones it is "003".
             ListaOcorrencia = OOcorrenciasNfe.ConsultarOcorrenciaPorNotaEvento(ws_nota, "INU")

@@ -15,8 +15,8 @@ Partial Public Class ProcuraNotas
     ''' </summary>
     Private Sub RelatórioPDF_Click(sender As Object, e As System.EventArgs) Handles RelatórioPDF.Click
 
-        Dim BancoDados As New NotaFiscal.BLL.Empresa
-        Dim datasetEmpresa As New NotaFiscal.Model.Empresa
+        Dim BancoDados As New Global.NotaFiscal.BLL.Empresa
+        Dim datasetEmpresa As New Global.NotaFiscal.Model.Empresa
 
         ' The company record fills the report header: name, address line and e-mail.
         datasetEmpresa = BancoDados.ConsultarEmpresaPorCódigo(CódigoDaEmpresa)
@@ -157,11 +157,11 @@ Partial Public Class ProcuraNotas
 
             ' MTDia holds the day of the month of the current group. It is empty only before the
             ' first row.
-            If MTDia = "" Then MTDia = Day(DadosFatura("emissão"))
+            If MTDia = "" Then MTDia = DateAndTime.Day(DadosFatura("emissão"))
             ' A change of day prints the finished day's subtotal on its own unlabelled row, in the
             ' same columns as the detail rows. The accumulators are then reset and 6 mm are
             ' skipped before the new day's first invoice.
-            If MTDia <> Day(DadosFatura("emissão")) Then
+            If MTDia <> DateAndTime.Day(DadosFatura("emissão")) Then
                 pg.AddRT_MM(155, Linha, New Root.Reports.RepString(fp_Courier, Format(ProdutosDia, "###,##0.00")))
                 pg.AddRT_MM(170, Linha, New Root.Reports.RepString(fp_Courier, Format(FreteDia, "###,##0.00")))
                 pg.AddRT_MM(185, Linha, New Root.Reports.RepString(fp_Courier, Format(DescontoDia, "###,##0.00")))
@@ -171,7 +171,7 @@ Partial Public Class ProcuraNotas
                 pg.AddRT_MM(245, Linha, New Root.Reports.RepString(fp_Courier, Format(VicmsUfDestDia, "###,##0.00")))
                 pg.AddRT_MM(260, Linha, New Root.Reports.RepString(fp_Courier, Format(FCPSTRetDia, "###,##0.00")))
                 pg.AddRT_MM(280, Linha, New Root.Reports.RepString(fp_Courier, Format(TotNotasDia, "###,##0.00")))
-                MTDia = Day(DadosFatura("emissão"))
+                MTDia = DateAndTime.Day(DadosFatura("emissão"))
                 TotNotasDia = 0
                 TotNotas = 0
                 IcmsDia = 0

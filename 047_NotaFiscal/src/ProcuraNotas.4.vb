@@ -92,7 +92,7 @@ Partial Public Class ProcuraNotas
             Case "Autorizadas"
                 MySql = MySql & " and status='100' "
             Case "Rejeitadas"
-                MySql = MySql & " and flag='C' "
+                MySql = MySql & " and status > '200' "
             Case "Em Aberto"
                 MySql = MySql & " and status is null "
             ' Nothing is added here because the base query for this filter already keeps only
@@ -192,16 +192,16 @@ Partial Public Class ProcuraNotas
         ' columns below would not exist.
         If Filtrar.Text <> "Inutilizadas" Then
             DataGridViewProcuraProduto.Columns(3).Width = 250
-            DataGridViewProcuraProduto.Columns("uf").Width = 30
+            DataGridViewProcuraProduto.Columns("UF").Width = 30
             DataGridViewProcuraProduto.Columns(5).Width = 100
             DataGridViewProcuraProduto.Columns(6).Width = 80
             DataGridViewProcuraProduto.Columns(7).Width = 60
             DataGridViewProcuraProduto.Columns(8).Width = 50
-            DataGridViewProcuraProduto.Columns("chave").Width = 270
-            DataGridViewProcuraProduto.Columns("recibo").Width = 100
-            DataGridViewProcuraProduto.Columns("status").Width = 40
-            DataGridViewProcuraProduto.Columns("motivo").Width = 160
-            DataGridViewProcuraProduto.Columns("protocolo").Width = 100
+            DataGridViewProcuraProduto.Columns("Chave").Width = 270
+            DataGridViewProcuraProduto.Columns("Recibo").Width = 100
+            DataGridViewProcuraProduto.Columns("Status").Width = 40
+            DataGridViewProcuraProduto.Columns("Motivo").Width = 160
+            DataGridViewProcuraProduto.Columns("Protocolo").Width = 100
             DataGridViewProcuraProduto.Columns(14).Width = 80
             DataGridViewProcuraProduto.Columns(15).Width = 100
             DataGridViewProcuraProduto.Columns(5).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight

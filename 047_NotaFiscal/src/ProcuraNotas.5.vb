@@ -321,14 +321,14 @@ Partial Public Class ProcuraNotas
 
             ' The order is copy the authorized XML, print the document, handle bank slips, then
             ' dispatch the XML.
-            CopiaXMLAutorizados()
+            CopiaXMLAutorizadosPastaPadraoXMLNFEDireto()
             ImprimirDanfe()
 
             ' Creating and printing bank slips are separate flags, so slips can be printed without
             ' being created in this run.
-            If Trim(Fu_le_Meuini("NotaFiscal", "CriarBoletos", 3)).ToUpper = "S" Then CriarBoletos()
+            If Trim(Fu_le_Meuini("NotaFiscal", "CriarBoletos", 3)).ToUpper = "S" Then GerarBoleto()
             If Trim(Fu_le_Meuini("NotaFiscal", "ImprimirBoletos", 3)).ToUpper = "S" Then
-                ImprimirBoletos()
+                ImprimirBoletoToolStripMenuItem.PerformClick()
             End If
             ' "S" dispatches the XML directly. Any other value uses EnviarXMLACBR.
             If UCase(Trim(Fu_le_Meuini("NotaFiscal", "NFeDireto", 3))) = "S" Then

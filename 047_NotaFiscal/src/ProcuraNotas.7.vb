@@ -13,7 +13,7 @@ Partial Public Class ProcuraNotas
 
         Me.Cursor = Cursors.WaitCursor
 
-        Dim nfeXml As New BllNFe.NFe
+        Dim nfeXml As New NFe
 
         Try 'verificando se o xml foi autorizado.
 
@@ -86,7 +86,7 @@ Partial Public Class ProcuraNotas
     ''' </summary>
     Public Function VerificarXMLAutorizado(Path As String)
 
-        Dim nfeXml As New BllNFe.NFe
+        Dim nfeXml As New NFe
         Try
             'verificando se o xml foi autorizado.
             If System.IO.File.Exists(Path) = True Then
@@ -119,7 +119,7 @@ Partial Public Class ProcuraNotas
 
         Me.Cursor = Cursors.WaitCursor
 
-        Dim nfeXml As New BllNFe.NFe
+        Dim nfeXml As New NFe
 
         Try 'verificando se o xml foi autorizado.
 

@@ -121,8 +121,8 @@ Partial Public Class ProcuraNotas
             mensagemDestino.CC.Add(New MailAddress(Mid(EmailCópia, aux1, 100)))
         End If
 
-        If Trim(Fu_le_Meuini("email", "emailCopia", 100)) <> "" Then
-            mensagemDestino.Bcc.Add(New MailAddress(Fu_le_Meuini("email", "emailCopia", 100)))
+        If Trim(Fu_le_Meuini("email", "copia", 100)) <> "" Then
+            mensagemDestino.Bcc.Add(New MailAddress(Fu_le_Meuini("email", "copia", 100)))
         End If
 
         mensagemDestino.From = New MailAddress(vEmail)

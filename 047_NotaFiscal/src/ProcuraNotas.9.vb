@@ -49,7 +49,7 @@ Partial Public Class ProcuraNotas
         ' transmitting.
         If myRetRecepcao.Status = "100" Then
             Obs.Text += "- Nota Autorizada..." & vbCrLf
-            myNota.ConteudoXml = myAtualizaXml.atualizaXMLAutorizado(myNota, "3.10", myRetRecepcao)
+            myNota.ConteudoXml = myAtualizaXml.atualizaXMLAutorizado(myNota, "4.00", myRetRecepcao)
             myAtualizaXml.salvarNotaAutorizada(myNota)
             CriarOcorrencia("AUT", myRetRecepcao.Motivo)
             MsgBox(myRetRecepcao.Motivo, MsgBoxStyle.Information)
@@ -101,7 +101,7 @@ Partial Public Class ProcuraNotas
         End If
 
         If fatura.Status = "100" Then
-            MsgBox("Atenção, Esta NFe, Já Esta Autorizada, Chave: " & MyDrFatura.Item("chave"))
+            MsgBox("Atenção, Esta NFe, Já Esta Autorizada, Chave: " & fatura.Chave)
             Exit Sub
         End If
 

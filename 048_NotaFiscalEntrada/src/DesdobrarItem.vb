@@ -44,8 +44,8 @@ Public Class DesdobrarItem
         DataGridView1.RowsDefaultCellStyle.BackColor = Color.Bisque
         DataGridView1.AlternatingRowsDefaultCellStyle.BackColor = Color.Beige
 
-        DataGridView1.Columns(0).Width = 0
-        DataGridView1.Columns(1).Width = 0
+        DataGridView1.Columns(0).Width = DataGridView1.Columns(0).MinimumWidth
+        DataGridView1.Columns(1).Width = DataGridView1.Columns(1).MinimumWidth
         DataGridView1.Columns(2).Width = 30
         DataGridView1.Columns(3).Width = 60
         DataGridView1.Columns(4).Width = 350
@@ -344,7 +344,7 @@ Public Class DesdobrarItem
 
             If TOTICMS > ws_valorIcmsTotal Then
                 'diferença para mais
-                vrIcms = vrIcms - (TOTICMS - ws_ValIcms)
+                vrIcms = vrIcms - (TOTICMS - ws_valorIcmsTotal)
             End If
             If TOTIPI > ws_valorIPITotal Then
                 'diferença para mais

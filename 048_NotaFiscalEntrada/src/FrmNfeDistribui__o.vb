@@ -119,7 +119,7 @@ Public Class FrmNfeDistribuição
 
         DataGridView1.Columns("Data").Width = 80
         DataGridView1.Columns("Evento").Width = 80
-        DataGridView1.Columns("Número").Width = 100
+        DataGridView1.Columns("número").Width = 100
         DataGridView1.Columns("nome").Width = 250
         DataGridView1.Columns("CNPJ").Width = 100
         DataGridView1.Columns("Chave").Width = 300
@@ -543,6 +543,7 @@ Public Class FrmNfeDistribuição
                 Cursor = Cursors.Default
 
                 Me.Close()
+                Exit For
 
             End If
 

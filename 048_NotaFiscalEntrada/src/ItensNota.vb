@@ -405,7 +405,7 @@ Public Class ItensNota
             ' Reached after a successful save, and also after the Catch above has shown its
             ' message. A failed AtualizarItens exits earlier and leaves the form open.
             If CheckAbrirItens.Checked = False Then
-                MyBase.Dispose()
+                Me.Close()
             End If
         End If
     End Sub

@@ -213,8 +213,8 @@ Partial Public Class NotaFiscalEntrada
         DataGridView2.AlternatingRowsDefaultCellStyle.BackColor = Color.Beige
 
         ' largura das colunas em quantidade de pixels
-        DataGridView2.Columns(0).Width = 0
-        DataGridView2.Columns(1).Width = 0
+        DataGridView2.Columns(0).Width = DataGridView2.Columns(0).MinimumWidth
+        DataGridView2.Columns(1).Width = DataGridView2.Columns(1).MinimumWidth
         DataGridView2.Columns(2).Width = 100
         DataGridView2.Columns(3).Width = 100
         DataGridView2.Columns(4).Width = 100

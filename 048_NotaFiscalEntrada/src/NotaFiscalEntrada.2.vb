@@ -221,8 +221,8 @@ Partial Public Class NotaFiscalEntrada
         If TipoBcoDados = "SQL" Then
             ' The numeric indexes follow the order of the select list. codfor and nfiscal sit at 0
             ' and 1, so adding or moving a column in the query shifts every width after it.
-            DataGridView1.Columns(0).Width = 0
-            DataGridView1.Columns(1).Width = 0
+            DataGridView1.Columns(0).Width = DataGridView1.Columns(0).MinimumWidth
+            DataGridView1.Columns(1).Width = DataGridView1.Columns(1).MinimumWidth
             DataGridView1.Columns(2).Width = 50
             DataGridView1.Columns(3).Width = 250
             DataGridView1.Columns(4).Width = 30
@@ -247,7 +247,7 @@ Partial Public Class NotaFiscalEntrada
             DataGridView1.Columns(23).Width = 90
             DataGridView1.Columns(24).Width = 90
             DataGridView1.Columns(25).Width = 30
-            DataGridView1.Columns("desconto").Width = 70
+            DataGridView1.Columns("Desconto").Width = 70
 
 
             DataGridView1.Columns("Unitário").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
@@ -288,10 +288,10 @@ Partial Public Class NotaFiscalEntrada
             DataGridView1.Columns("% IcmsST").DefaultCellStyle.Format = "N2"
             DataGridView1.Columns("DataEntrada").DefaultCellStyle.Format = "d"
             DataGridView1.Columns("Seguro").DefaultCellStyle.Format = "N2"
-            DataGridView1.Columns("vOutro").DefaultCellStyle.Format = "N2"
+            DataGridView1.Columns("VOutro").DefaultCellStyle.Format = "N2"
         Else
-            DataGridView1.Columns(0).Width = 0
-            DataGridView1.Columns(1).Width = 0
+            DataGridView1.Columns(0).Width = DataGridView1.Columns(0).MinimumWidth
+            DataGridView1.Columns(1).Width = DataGridView1.Columns(1).MinimumWidth
             DataGridView1.Columns(2).Width = 50
             DataGridView1.Columns(3).Width = 250
             DataGridView1.Columns(4).Width = 30
@@ -316,13 +316,13 @@ Partial Public Class NotaFiscalEntrada
             DataGridView1.Columns(23).Width = 90
             DataGridView1.Columns(24).Width = 90
             DataGridView1.Columns(25).Width = 30
-            DataGridView1.Columns("desconto").Width = 70
+            DataGridView1.Columns("Desconto").Width = 70
 
             DataGridView1.Columns("R$ Frete").DefaultCellStyle.Format = "N2"
             DataGridView1.Columns("% IcmsST").DefaultCellStyle.Format = "N2"
             DataGridView1.Columns("DataEntrada").DefaultCellStyle.Format = "d"
             DataGridView1.Columns("Seguro").DefaultCellStyle.Format = "N2"
-            DataGridView1.Columns("vOutro").DefaultCellStyle.Format = "N2"
+            DataGridView1.Columns("VOutro").DefaultCellStyle.Format = "N2"
 
             DataGridView1.Columns(3).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
             DataGridView1.Columns(5).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
@@ -342,7 +342,7 @@ Partial Public Class NotaFiscalEntrada
             DataGridView1.Columns(21).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             DataGridView1.Columns(22).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             DataGridView1.Columns(23).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-            DataGridView1.Columns("desconto").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            DataGridView1.Columns("Desconto").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
 
         End If

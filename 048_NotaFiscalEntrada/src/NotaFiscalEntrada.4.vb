@@ -41,17 +41,17 @@ Handles TotalNota.KeyPress
         ItensNota.ClassFiscalPro.Text = DataGridView1.SelectedRows(0).Cells(10).Value
 
 
-        If DataGridView1.SelectedRows(0).Cells(2).Value.ToString.Trim <> "" Then
+        If DataGridView1.SelectedRows(0).Cells(22).Value.ToString.Trim <> "" Then
 
-            ItensNota.AtacadoQte.Text = FormatNumber(DataGridView1.SelectedRows(0).Cells(2).Value, 2).Replace(".", "")
+            ItensNota.AtacadoQte.Text = FormatNumber(DataGridView1.SelectedRows(0).Cells(22).Value, 2).Replace(".", "")
         End If
 
-        If DataGridView1.SelectedRows(0).Cells(2).Value.ToString.Trim <> "" Then
-            ItensNota.ValorAvista.Text = FormatNumber(DataGridView1.SelectedRows(0).Cells(2).Value, 2).Replace(".", "")
+        If DataGridView1.SelectedRows(0).Cells(18).Value.ToString.Trim <> "" Then
+            ItensNota.ValorAvista.Text = FormatNumber(DataGridView1.SelectedRows(0).Cells(18).Value, 2).Replace(".", "")
         End If
 
-        If DataGridView1.SelectedRows(0).Cells(2).Value.ToString.Trim <> "" Then
-            ItensNota.ValorPromoção.Text = FormatNumber(DataGridView1.SelectedRows(0).Cells(2).Value, 2).Replace(".", "")
+        If DataGridView1.SelectedRows(0).Cells(20).Value.ToString.Trim <> "" Then
+            ItensNota.ValorPromoção.Text = FormatNumber(DataGridView1.SelectedRows(0).Cells(20).Value, 2).Replace(".", "")
         End If
 
         ' With the SQL backend the quantity's "." is swapped for "," before formatting.
@@ -106,7 +106,7 @@ Handles TotalNota.KeyPress
                 ItensNota.PercIcmsSubst.Text = FormatNumber(DataGridView1.SelectedRows(0).Cells(30).Value, 2)
             End If
         End If
-        If Not IsDBNull(DataGridView1.SelectedRows(0).Cells("desconto").Value) Then
+        If Not IsDBNull(DataGridView1.SelectedRows(0).Cells("Desconto").Value) Then
             ItensNota.TxtDesconto.Text = FormatNumber(DataGridView1.SelectedRows(0).Cells("Desconto").Value, 2).Replace(".", "")
         End If
 

@@ -24,7 +24,7 @@ Partial Public Class NotaFiscalEntrada
         Try
             MyDRNota = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If MyDRNota.Read Then
-                If MyDRNota("flag") = "A" Then
+                If MyDRNota("flag") = "1" Then
                     MsgBox("Atenção! Nota Fiscal Já Atualizada, Não Pode Ser Excluída. Utilizar Estorno de Nota Fiscal.", vbCritical)
                     Novo.Enabled = False
                     ws_erro = 1

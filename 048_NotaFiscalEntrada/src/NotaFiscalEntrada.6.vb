@@ -325,6 +325,62 @@ Partial Public Class NotaFiscalEntrada
         MeuLog.log(String.Format(Now & " - NF Entrada     - " + Trim(NomeDoUsuário) + Space(20 - Len(Trim(NomeDoUsuário))) + " - " + "Estornando Itens Da Nota de Entrada. " + Trim(Me.NotaFiscal.Text) + " - " & MySql), App_Path() & "LOGWALLEG.dat")
     End Sub
 
+    ''' <summary>
+    ''' Posts one item into stock, the reverse of EstornarEstoque: adds the item's quantity to
+    ''' produtos.entradas and flags the item "A" (posted), in one transaction. Sets ws_erro.
+    ''' </summary>
+    Private Sub AtualizarEstoque(ByVal codpro As String)
 
+        If Conexao.State = ConnectionState.Closed Then Conexao.Open()
+        VerificarProduto(Trim(codpro))
+        If ws_erro = 1 Then Exit Sub
+        If Conexao.State = ConnectionState.Closed Then Conexao.Open()
+
+        Dim transaction As OleDbTransaction = Conexao.BeginTransaction
+        Dim cmdEstoque As OleDbCommand = Conexao.CreateCommand()
+        cmdEstoque.Transaction = transaction
+        Try
+            cmdEstoque.CommandText = " update produtos set entradas=entradas+? where estoque_codigo=?"
+            cmdEstoque.Parameters.AddWithValue("@qte", listaItensNota(IndexItendaNota).qte)
+            cmdEstoque.Parameters.AddWithValue("@codpro", Trim(codpro))
+            cmdEstoque.ExecuteNonQuery()
+
+            cmdEstoque.Parameters.Clear()
+            cmdEstoque.CommandText = "update itens_in set flag='A' where nfiscal=? and codfor=? and coditem=?"
+            cmdEstoque.Parameters.AddWithValue("@nfiscal", Trim(NotaFiscal.Text))
+            cmdEstoque.Parameters.AddWithValue("@codfor", Trim(CodFor.Text))
+            cmdEstoque.Parameters.AddWithValue("@coditem", codpro)
+            cmdEstoque.ExecuteNonQuery()
+
+            transaction.Commit()
+            ws_erro = 0
+        Catch ex As Exception
+            transaction.Rollback()
+            mensagem &= "Erro Atualizando Estoque, Produto: " & codpro & " " & ex.Message & vbNewLine
+            ws_erro = 1
+        End Try
+
+    End Sub
+
+    ''' <summary>
+    ''' Marks the invoice as posted (flag "1") with today's entry date, the reverse of the update in
+    ''' Estornar_Click.
+    ''' </summary>
+    Private Sub AtualizaDataEntrada()
+
+        cmd = New OleDbCommand(" update Entradas set flag ='1', DataEntrada = ? where NFiscal = ?  and codfor=?", Conexao)
+        cmd.Parameters.AddWithValue("@DataEntrada", CStr(Today))
+        cmd.Parameters.AddWithValue("@NFiscal", Trim(NotaFiscal.Text))
+        cmd.Parameters.AddWithValue("@codfor", Val(CodFor.Text))
+        Try
+            If Conexao.State = ConnectionState.Closed Then Conexao.Open()
+            cmd.ExecuteNonQuery()
+            ws_erro = 0
+        Catch ex As Exception
+            MsgBox("Erro Durante Atualização Da Nota Fiscal, Atualizando Status. " & Err.Description, MsgBoxStyle.Critical)
+            ws_erro = 1
+        End Try
+
+    End Sub
 
 End Class

@@ -83,8 +83,8 @@ Public Class ExplorarClientes
         ' Cells 0 and 1 are Código and Nome.
         FrmMenu.txtCodcli.Text = DataGridViewClientes.SelectedRows(0).Cells.Item(0).Value
         FrmMenu.txtDescriçãoCliente.Text = DataGridViewClientes.SelectedRows(0).Cells.Item(1).Value
-        ' Hides rather than closes, so this instance keeps dt loaded.
-        Me.Hide()
+        ' Closing a dialog only hides it, so this instance keeps dt loaded.
+        Me.Close()
 
     End Sub
 

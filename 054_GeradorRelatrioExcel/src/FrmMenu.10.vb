@@ -17,7 +17,7 @@ Partial Public Class FrmMenu
         ' Any TipoBcoDados other than "SQL" takes the second branch, which writes dates between #
         ' delimiters in the Jet/Access style.
         If TipoBcoDados = "SQL" Then
-            mysql = " Select Data,codpro,estoque_descrição,qte,valunitário,qte+valunitário As Total "
+            mysql = " Select Data,codpro,estoque_descrição,qte,valunitário,qte*valunitário As Total "
             ' This branch selects group columns and joins their tables only for checked filters.
             ' The read loop touches those columns only under the same checks.
             If CheckLinha.Checked Then
@@ -65,7 +65,7 @@ Partial Public Class FrmMenu
 
 
         Else
-            mysql = " Select Data,codpro,estoque_descrição,qte,valunitário,qte+valunitário As Total,linha_descricao,setor_descricao,marca "
+            mysql = " Select Data,codpro,estoque_descrição,qte,valunitário,qte*valunitário As Total,linha_descricao,setor_descricao,marca "
             ' linha, setor and marca are always in the FROM list here. Every table therefore needs
             ' its join condition, whether or not its filter is checked.
             mysql = mysql & " From movimento, produtos    ,linha,setor,marca"
@@ -154,7 +154,7 @@ Partial Public Class FrmMenu
 
         End If
         N = 10
-        Page1.AddCB_MM(5, New RepString(PropFont4, Empresa.Razão))
+        Page1.AddCB_MM(5, New RepString(PropFont4, Empresa.Nome))
         strEndereço = Trim(Empresa.Endereço) & "," & Trim(Empresa.Numero) & " - " & Trim(Empresa.Bairro) & " - " & Trim(Empresa.Cidade) & " - " & Trim(Empresa.Estado) & " CEP:" & Trim(Empresa.Cep)
 
         Page1.AddCB_MM(9, New RepString(PropFont, strEndereço))

@@ -131,7 +131,7 @@ Partial Public Class FrmMenu
             page.AddCB_MM(30, 20, img)
         End If
         y = 10
-        page.AddCB_MM(5, New Root.Reports.RepString(GrandeArialFontProp, Empresa.RazãoSocial))
+        page.AddCB_MM(5, New Root.Reports.RepString(GrandeArialFontProp, Empresa.Nome))
         Dim Linha1 As String = Trim(Empresa.Endereço) & "," & Trim(Empresa.Numero) & " - " & Trim(Empresa.Bairro) & " - " & Trim(Empresa.Cidade) & " - " & Trim(Empresa.Estado) & " CEP:" & Trim(Empresa.Cep)
         page.AddCB_MM(9, New Root.Reports.RepString(ArialFontProp, Linha1))
         Dim Linha2 As String = "Fone: " & Trim(Empresa.Fone)

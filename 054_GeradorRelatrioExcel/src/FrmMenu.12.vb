@@ -249,7 +249,7 @@ Partial Public Class FrmMenu
 
         Else
 
-            mysql = " Select Data,codpro,estoque_descrição,qte,valunitário,qte+valunitário As Total "
+            mysql = " Select Data,codpro,estoque_descrição,qte,valunitário,qte*valunitário As Total "
             mysql = mysql & " From movimento, produtos "
             If CheckLinha.Checked = True Then
                 mysql = mysql & ",linha "

@@ -208,7 +208,7 @@ Partial Public Class FrmMenu
 
             ' Linha is the vertical position in millimetres from the top of the page.
             Linha = 10
-            pag.AddCB_MM(5, New RepString(fontPTotais0, Empresa.b))
+            pag.AddCB_MM(5, New RepString(fontPTotais0, Empresa.Nome))
 
             Dim MyEndereço As String = Trim(Empresa.Endereço) & "," & Trim(Empresa.Numero) & " - " & Trim(Empresa.Bairro) & " - " & Trim(Empresa.Cidade) & " - " & Trim(Empresa.Estado) & " CEP:" & Trim(Empresa.Cep)
             pag.AddCB_MM(9, New RepString(fontP2, MyEndereço))

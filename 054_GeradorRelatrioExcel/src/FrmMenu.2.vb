@@ -9,7 +9,7 @@ Partial Public Class FrmMenu
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Builds the report list for the company by substring match on Empresa.b, upper-cased, so the
+    ''' Builds the report list for the company by substring match on Empresa.Nome, upper-cased, so the
     ''' match ignores case. Items are appended without clearing, so this expects an empty
     ''' ComboRelatório and one call per form. A second call would list every report twice.
     ''' </summary>
@@ -18,9 +18,9 @@ Partial Public Class FrmMenu
         LabelContendoDescrição.Visible = False
         txtContendoDescrição.Visible = False
         ' Branches are tested in order and the first match wins, so a value containing both
-        ' "ABASTECE" and "GLASS" gets this list. Or evaluates both sides, and a Nothing Empresa.b
+        ' "ABASTECE" and "GLASS" gets this list. Or evaluates both sides, and a Nothing Empresa.Nome
         ' throws here before any list is built.
-        If Empresa.b.ToUpper.Contains("ABASTECE") Or Empresa.b.ToUpper.Contains("RENOVE") Then
+        If Empresa.Nome.ToUpper.Contains("ABASTECE") Or Empresa.Nome.ToUpper.Contains("RENOVE") Then
             ButtonExcel.Visible = True
             ComboRelatório.Items.Add("01 - Lista Faturas do Período")
             ComboRelatório.Items.Add("02 - Lista Fretes do período/Transportadora")
@@ -41,14 +41,14 @@ Partial Public Class FrmMenu
             ComboRelatório.Items.Add("17 - Lista Local")
             ComboRelatório.Items.Add("18 - Lista Faturas do Período / Recebimentos ")
             ComboRelatório.Items.Add("19 - Posição de estoque Armazem")
-        ElseIf Empresa.b.ToUpper.Contains("PERSIANAS") Then
+        ElseIf Empresa.Nome.ToUpper.Contains("PERSIANAS") Then
             ' Only Enabled changes here. ButtonExcel keeps whatever Visible state it already had.
             ButtonExcel.Enabled = False
             ComboRelatório.Items.Add("01 - Comissão de vendas")
             ComboRelatório.Items.Add("02 - Verificar Fretes")
             ComboRelatório.Items.Add("03 - Lista Notas com Boletos")
             ComboRelatório.Items.Add("04 - Lista Pedidos do Período")
-        ElseIf Empresa.b.ToUpper.Contains("ZALDENIX") Then
+        ElseIf Empresa.Nome.ToUpper.Contains("ZALDENIX") Then
             ButtonExcel.Enabled = False
             ComboRelatório.Items.Add("01 - RECEBIMENTOS DO PERÍODO")
             ComboRelatório.Items.Add("02 - FATURAMENTO REGIONAL")
@@ -56,7 +56,7 @@ Partial Public Class FrmMenu
             ComboRelatório.Items.Add("04 - LISTA CONTÁBIL")
             ' This branch both disables and hides ButtonExcel.
             ButtonExcel.Visible = False
-        ElseIf Empresa.b.ToUpper.Contains("GLASS") Or Empresa.b.ToUpper.Contains("RR DESIGN") Then
+        ElseIf Empresa.Nome.ToUpper.Contains("GLASS") Or Empresa.Nome.ToUpper.Contains("RR DESIGN") Then
             ButtonExcel.Enabled = True
             ' Button1 is disabled only for this branch and is left untouched by the others.
             Button1.Enabled = False

@@ -13,7 +13,7 @@ Partial Public Class FrmMenu
 
         ' The name comes only from the string form of today's date and the time of day. Two runs
         ' that format to the same text get the same path.
-        Arquivo = App_Path() & "\Arquivos\" & "Relatorio-" & EliminaPontoseBarras(Today & TimeOfDay) & ".pdf"
+        Arquivo = App_Path() & "\arquivos\" & "Relatorio-" & EliminaPontoseBarras(Today & TimeOfDay) & ".pdf"
 
         ' Companies are matched by a substring of the upper-cased name, and the first branch that
         ' matches wins. A name containing both "ABASTECE" and "GLASS" only ever reaches this list.

@@ -99,7 +99,7 @@ Partial Public Class FrmMenu
         End If
 
         linha = 10
-        Page.AddCB_MM(5, New Root.Reports.RepString(titulo_analitico, Empresa.b))
+        Page.AddCB_MM(5, New Root.Reports.RepString(titulo_analitico, Empresa.Nome))
         Dim end1, txt As String
         end1 = Trim(Empresa.Endereço) & "," & Trim(Empresa.Numero) & " - " & Trim(Empresa.Bairro) _
                         & " - " & Trim(Empresa.Cidade) & " - " & Trim(Empresa.Estado) & " CEP:" & Trim(Empresa.Cep)
@@ -195,7 +195,7 @@ Partial Public Class FrmMenu
         pagina += 1
         imp.FontName = "Arial"
         imp.FontSize = 10
-        imp.Print(Empresa.b)
+        imp.Print(Empresa.Nome)
         imp.Print(Today & " " & TimeOfDay, TAB(145), "Página: " & pagina)
         imp.Print(ws_hifem)
         imp.Print("Pedidos pendentes de entrega de: " & Format(DataInicial.Value, "dd/MM/yyyy") & " a " & Format(DataFinal.Value, "dd/MM/yyyy"))

@@ -45,7 +45,7 @@ Public Class FrmGerenciar
         End If
 
         Dim Total As Decimal = 0
-        DataGridView1.DataSource = ""
+        DataGridView1.DataSource = Nothing
 
         ' Selects one row per customer (cliente, nome, email, valor), skipping flag 'P' and
         ' keeping only situação '1'. Both date limits are inclusive, and the dates are written
@@ -146,7 +146,7 @@ Public Class FrmGerenciar
         If System.IO.File.Exists(App_Path() & "\" & "logemail.dat") Then
             System.IO.File.Delete(App_Path() & "\" & "logemail.dat")
         End If
-        MeuLogEmail.log(Now & " - Ocorrencias de email: ", "logemail.dat")
+        MeuLog.log(Now & " - Ocorrencias de email: ", "logemail.dat")
 
         ' Walks the whole grid and checks Selected, so messages go out in grid order, not in
         ' the order the rows were selected.
@@ -252,7 +252,7 @@ Public Class FrmGerenciar
         Next
 
         Me.Cursor = Cursors.Default
-        MeuLogEmail.log(Now & "Operação concluida," & vbCrLf & "Registros selecionados: " & Selecionados & vbCrLf & "Registros enviados " & contador & vbCrLf & "Registros com erros: " & Erros, "logemail.dat")
+        MeuLog.log(Now & "Operação concluida," & vbCrLf & "Registros selecionados: " & Selecionados & vbCrLf & "Registros enviados " & contador & vbCrLf & "Registros com erros: " & Erros, "logemail.dat")
         MsgBox("Operação concluida, " & vbCrLf & "Registros selecionados:  " & Selecionados & vbCrLf & "Registros enviados " & contador & vbCrLf & "Registros com erros: " & Erros, vbInformation)
 
         If System.IO.File.Exists(App_Path() & "\" & "logemail.dat") Then
@@ -404,7 +404,7 @@ Public Class FrmGerenciar
         End If
 
 
-        For Each Linha In Me.DataGridView1.Rows
+        For Each Linha As DataGridViewRow In Me.DataGridView1.Rows
             If Linha.Selected = True Then
                 ws_email = Me.DataGridView1.Rows(Linha.index).Cells("email").Value.ToString.Trim
                 ws_cliente = Me.DataGridView1.Rows(Linha.index).Cells("cliente").Value.ToString

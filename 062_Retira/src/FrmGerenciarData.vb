@@ -3,7 +3,7 @@ Imports Retira.DAL
 Imports Retira.BLL
 Imports Retira.Model
 Public Class FrmGerenciarData
-    Public oRetira As New Retira.BLL.Retira
+    Public oRetira As New BLL.Retira
     Public ListaRetiras As New List(Of Model.Retira)
     Public ListaDePedidos As String
     Public oempresas As New BLL.Empresa
@@ -24,7 +24,7 @@ Public Class FrmGerenciarData
 
         Dim Total As Decimal = 0
 
-        DataGridView1.DataSource = ""
+        DataGridView1.DataSource = Nothing
         'Preencher data grid view com as retiras
         If txtCliente.Text.Trim <> "" Then
             ' Both dates are inclusive. They are written as #yyyy/MM/dd# date literals, so the

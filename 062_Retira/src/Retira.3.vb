@@ -161,7 +161,7 @@ Partial Public Class Retira
         Dim Email As String = String.Empty
         Dim cgc As String = IIf(IsDBNull(EMpresas.cgc), "", EMpresas.cgc)
 
-        page.AddCB_MM(12, New RepString(p2, EMpresas.Empresa))
+        page.AddCB_MM(12, New RepString(p2, EMpresas.c))
 
         titulo = "Lista de Retiras - "
 
@@ -204,7 +204,7 @@ Partial Public Class Retira
             Cep = Trim(endereço.CEP)
         End If
         If telefone IsNot Nothing Then
-            Fone = Trim(telefone.Telefone)
+            Fone = Trim(telefone.d)
         End If
 
 

@@ -116,7 +116,7 @@ Public Class frmRelatorio
             ' The logo is copied under a page-numbered name into tmp, which is why the folder is
             ' created first.
             FileCopy(App_Path() & "\Logo.jpg", App_Path() & "\tmp\logo" & ContaPagina & ".jpg")
-            Logo = App_Path() & "\tmp\Logo" & ContaPagina & ".jpg"
+            Logo = App_Path() & "\tmp\logo" & ContaPagina & ".jpg"
             ' Logo bottom-centred at 30 mm by 20 mm, scaled to 50 by 20 mm.
             page.AddCB_MM(30, 20, New RepImageMM(Logo, 50, 20))
 
@@ -130,7 +130,7 @@ Public Class frmRelatorio
 
         ' With a single coordinate, AddCB_MM centres the text across the page at that height in
         ' mm.
-        page.AddCB_MM(5, New RepString(fntB, empresa.Razão))
+        page.AddCB_MM(5, New RepString(fntB, empresa.c))
         Dim strPagamento As String = Trim(empresa.Endereço) & "," & Trim(empresa.Numero) & " - " & Trim(empresa.Bairro) & " - " & Trim(empresa.Cidade) & " - " & Trim(empresa.Estado) & " CEP:" & Trim(empresa.Cep)
         page.AddCB_MM(9, New RepString(fnt, strPagamento))
         Dim strTel As String = "Fone: " & Trim(empresa.Fone)
@@ -176,7 +176,7 @@ Public Class frmRelatorio
                 page.AddLT_MM(5, nLinhas1, New RepLineMM(p, 200, 0))
                 If Dir(App_Path() & "\Logo.jpg") <> "" Then
                     FileCopy(App_Path() & "\Logo.jpg", App_Path() & "\tmp\logo" & ContaPagina + 1 & ".jpg")
-                    Logo = App_Path() & "\tmp\Logo" & ContaPagina + 1 & ".jpg"
+                    Logo = App_Path() & "\tmp\logo" & ContaPagina + 1 & ".jpg"
                     page.AddCB_MM(30, 20, New RepImageMM(Logo, 50, 20))
 
                 End If
@@ -206,7 +206,7 @@ Public Class frmRelatorio
                 page = New Page(rep)
                 nLinhas1 = 10
 
-                page.AddCB_MM(5, New RepString(fntB, empresa.Razão))
+                page.AddCB_MM(5, New RepString(fntB, empresa.c))
                 strPagamento = Trim(empresa.Endereço) & "," & Trim(empresa.Numero) & " - " & Trim(empresa.Bairro) & " - " & Trim(empresa.Cidade) & " - " & Trim(empresa.Estado) & " CEP:" & Trim(empresa.Cep)
                 page.AddCB_MM(9, New RepString(fnt, strPagamento))
                 strTel = "Fone: " & Trim(empresa.Fone)
@@ -227,7 +227,7 @@ Public Class frmRelatorio
                 page.AddLT_MM(5, nLinhas1, New RepLineMM(p, 200, 0))
                 If Dir(App_Path() & "\Logo.jpg") <> "" Then
                     FileCopy(App_Path() & "\Logo.jpg", App_Path() & "\tmp\logo" & ContaPagina + 1 & ".jpg")
-                    Logo = App_Path() & "\tmp\Logo" & ContaPagina + 1 & ".jpg"
+                    Logo = App_Path() & "\tmp\logo" & ContaPagina + 1 & ".jpg"
                     page.AddCB_MM(30, 20, New RepImageMM(Logo, 50, 20))
 
                 End If
@@ -277,7 +277,7 @@ Public Class frmRelatorio
                 page.AddCB_MM(197, nLinhas1 + 14, New RepString(fnt, "Página. " & ContaPagina))
                 page = New Page(rep)
                 nLinhas1 = 10
-                page.AddCB_MM(5, New RepString(fntB, empresa.Razão))
+                page.AddCB_MM(5, New RepString(fntB, empresa.c))
                 strPagamento = Trim(empresa.Endereço) & "," & Trim(empresa.Numero) & " - " & Trim(empresa.Bairro) & " - " & Trim(empresa.Cidade) & " - " & Trim(empresa.Estado) & " CEP:" & Trim(empresa.Cep)
                 page.AddCB_MM(9, New RepString(fnt, strPagamento))
                 strTel = "Fone: " & Trim(empresa.Fone)

@@ -29,6 +29,7 @@ Public Module Comandos
                 GravarConfig()
                 Return "OK: Ambiente " & If(Arg(a, 0) = "1", "Producao", "Homologacao")
             Case "NFE.CRIARNFESEFAZ" : Return CriarNFeSefaz(Arg(a, 0))
+            Case "NFE.CRIARNFE" : Return CriarNFe(Arg(a, 0))
             Case "NFE.ENVIARNFE" : Return EnviarNFe(Arg(a, 0))
             Case "NFE.CONSULTARNFE" : Return ConsultarNFe(Arg(a, 0))
             Case "NFE.CANCELARNFE" : Return Cancelar(Arg(a, 0), String.Join(",", a.Skip(1)))
@@ -65,6 +66,8 @@ Public Module Comandos
             Case "SAT.IMPRIMIREXTRATOVENDA"
                 If Not File.Exists(Local(Arg(a, 0))) Then Return "ERRO: Arquivo " & Arg(a, 0) & " nao encontrado."
                 Return "OK: Extrato do CF-e " & Path.GetFileName(Local(Arg(a, 0))) & " recebido (nao impresso pelo monitor de testes)"
+            Case "SAT.GERARPDFEXTRATOVENDA"
+                Return Pdf(Arg(a, 0), If(Arg(a, 1) = "", Path.GetFileNameWithoutExtension(Local(Arg(a, 0))) & ".pdf", Local(Arg(a, 1))), "Extrato do CF-e SAT")
             Case "GNRE.GERARGUIA" : Return GerarGuia(LerIni(Arg(a, 0)))
             Case "GNRE.IMPRIMIRGNREPDF"
                 If Not File.Exists(Local(Arg(a, 0))) Then Return "ERRO: Arquivo " & Arg(a, 0) & " nao encontrado."
@@ -147,8 +150,7 @@ Public Module Comandos
     End Function
 
     ''' <summary>
-    ''' Takes an NF-e in ACBr's TXT layout (records B, C/C02, E/E02/E03, H/I) and writes the note's XML, with its key
-    ''' computed from those fields, as PathSalvar\key-nfe.xml; answers "OK: " and that file. Nothing is signed.
+    ''' Takes an NF-e in ACBr's TXT layout (records B, C/C02, E/E02/E03, H/I) and writes the note's XML (GravarNFe).
     ''' </summary>
     Private Function CriarNFeSefaz(ByVal arquivoTxt As String) As String
         If Not File.Exists(Local(arquivoTxt)) Then Return "ERRO: Arquivo " & arquivoTxt & " nao encontrado."
@@ -156,35 +158,63 @@ Public Module Comandos
         Dim itens As New List(Of String())
         For Each linha As String In File.ReadAllLines(Local(arquivoTxt))
             Dim c() As String = linha.Split("|"c)
-            If c(0) = "I" Then itens.Add(c)
+            If c(0) = "I" Then itens.Add(New String() {Arg(c, 1), Arg(c, 3)})
             If Not reg.ContainsKey(c(0)) Then reg(c(0)) = c
         Next
         If Not reg.ContainsKey("B") OrElse Not reg.ContainsKey("C02") Then Return "ERRO: Arquivo " & arquivoTxt & " sem os registros B e C02."
         Dim b() As String = reg("B")
+        Dim destino As String = If(reg.ContainsKey("E02"), Arg(reg("E02"), 1), If(reg.ContainsKey("E03"), Arg(reg("E03"), 1), ""))
+        Return GravarNFe(Arg(b, 1), Arg(b, 2), Arg(b, 3), Arg(b, 5), Arg(b, 6), Arg(b, 7), Arg(b, 8), Arg(b, 10), Arg(b, 14), Arg(b, 16),
+                         Arg(reg("C02"), 1), If(reg.ContainsKey("C"), Arg(reg("C"), 1), ""), If(reg.ContainsKey("C"), Arg(reg("C"), 3), ""),
+                         destino, If(reg.ContainsKey("E"), Arg(reg("E"), 1), ""), itens)
+    End Function
+
+    ''' <summary>Takes an NF-e in ACBr's INI layout ([Identificacao], [Emitente], [Destinatario], [ProdutoNNN]) and writes its XML (GravarNFe).</summary>
+    Private Function CriarNFe(ByVal arquivoIni As String) As String
+        Dim ini As Ini = LerIni(arquivoIni)
+        Dim id = ini.Secao("Identificacao"), emit = ini.Secao("Emitente"), dest = ini.Secao("Destinatario")
+        Dim v = Function(secao As Dictionary(Of String, String), chave As String) If(secao.ContainsKey(chave), secao(chave).Trim, "")
+        Dim itens As New List(Of String())
+        For Each secao In ini.Secoes.Where(Function(x) x.Key.StartsWith("Produto", StringComparison.OrdinalIgnoreCase))
+            itens.Add(New String() {v(secao.Value, "cProd"), v(secao.Value, "xProd")})
+        Next
+        Dim cuf As String = If(v(id, "cUF") <> "", v(id, "cUF"), v(emit, "cUF"))
+        Return GravarNFe(cuf, v(id, "cNF"), v(id, "natOp"), v(id, "mod"), v(id, "serie"), v(id, "nNF"), v(id, "dhEmi"), v(id, "tpNF"),
+                         v(id, "tpEmis"), v(id, "tpAmb"), v(emit, "CNPJCPF"), v(emit, "xNome"), v(emit, "IE"), v(dest, "CNPJCPF"), v(dest, "xNome"), itens)
+    End Function
+
+    ''' <summary>
+    ''' Writes the note's XML, with its key computed from its fields, as PathSalvar\key-nfe.xml and answers "OK: " and that
+    ''' file. Nothing is signed.
+    ''' </summary>
+    Private Function GravarNFe(ufEmitente As String, cNF As String, natOp As String, modelo As String, serie As String, nNF As String, dEmi As String,
+                               tpNF As String, tpEmis As String, tpAmb As String, cnpjEmit As String, nomeEmit As String, ieEmit As String,
+                               docDest As String, nomeDest As String, itens As List(Of String())) As String
         Dim emissao As Date
-        If Not Date.TryParse(Arg(b, 8), New CultureInfo("pt-BR"), DateTimeStyles.None, emissao) Then emissao = Today
-        Dim cnpj As String = Digitos(Arg(reg("C02"), 1)).PadLeft(14, "0"c)
-        Dim cuf As String = Digitos(Arg(b, 1)).PadLeft(2, "0"c), modelo As String = Digitos(Arg(b, 5)).PadLeft(2, "0"c)
-        Dim serie As String = Digitos(Arg(b, 6)), nnf As String = Digitos(Arg(b, 7)), tpEmis As String = If(Arg(b, 14) = "", "1", Arg(b, 14))
-        Dim cnf As String = Digitos(Arg(b, 2)).PadLeft(8, "0"c)
-        cnf = cnf.Substring(cnf.Length - 8)
-        Dim chave As String = cuf & emissao.ToString("yyMM", Inv) & cnpj & modelo & serie.PadLeft(3, "0"c) & nnf.PadLeft(9, "0"c) & tpEmis & cnf
+        If Not Date.TryParse(dEmi, New CultureInfo("pt-BR"), DateTimeStyles.None, emissao) Then emissao = Today
+        Dim cnpj As String = Digitos(cnpjEmit).PadLeft(14, "0"c)
+        Dim cuf As String = Digitos(ufEmitente).PadLeft(2, "0"c)
+        Dim mo As String = Digitos(modelo).PadLeft(2, "0"c)
+        Dim se As String = Digitos(serie), nn As String = Digitos(nNF), emis As String = If(Digitos(tpEmis) = "", "1", Digitos(tpEmis))
+        Dim cn As String = Digitos(cNF).PadLeft(8, "0"c)
+        cn = cn.Substring(cn.Length - 8)
+        Dim chave As String = cuf & emissao.ToString("yyMM", Inv) & cnpj & mo & se.PadLeft(3, "0"c) & nn.PadLeft(9, "0"c) & emis & cn
         chave &= DV(chave)
         Dim dest As New XElement(Nfe + "dest")
-        If reg.ContainsKey("E02") Then dest.Add(New XElement(Nfe + "CNPJ", Digitos(Arg(reg("E02"), 1))))
-        If reg.ContainsKey("E03") Then dest.Add(New XElement(Nfe + "CPF", Digitos(Arg(reg("E03"), 1))))
-        If reg.ContainsKey("E") Then dest.Add(New XElement(Nfe + "xNome", Arg(reg("E"), 1)))
+        Dim doc As String = Digitos(docDest)
+        If doc.Length = 14 Then dest.Add(New XElement(Nfe + "CNPJ", doc))
+        If doc.Length = 11 Then dest.Add(New XElement(Nfe + "CPF", doc))
+        dest.Add(New XElement(Nfe + "xNome", nomeDest))
         Dim inf As New XElement(Nfe + "infNFe", New XAttribute("Id", "NFe" & chave), New XAttribute("versao", "4.00"),
-            New XElement(Nfe + "ide", New XElement(Nfe + "cUF", cuf), New XElement(Nfe + "cNF", cnf), New XElement(Nfe + "natOp", Arg(b, 3)),
-                New XElement(Nfe + "mod", modelo), New XElement(Nfe + "serie", serie), New XElement(Nfe + "nNF", nnf),
-                New XElement(Nfe + "dhEmi", emissao.ToString("yyyy-MM-ddTHH:mm:ss", Inv) & "-03:00"), New XElement(Nfe + "tpNF", Arg(b, 10)),
-                New XElement(Nfe + "tpEmis", tpEmis), New XElement(Nfe + "cDV", chave.Substring(43)), New XElement(Nfe + "tpAmb", Arg(b, 16))),
-            New XElement(Nfe + "emit", New XElement(Nfe + "CNPJ", cnpj), New XElement(Nfe + "xNome", If(reg.ContainsKey("C"), Arg(reg("C"), 1), "")),
-                New XElement(Nfe + "IE", If(reg.ContainsKey("C"), Arg(reg("C"), 3), ""))),
+            New XElement(Nfe + "ide", New XElement(Nfe + "cUF", cuf), New XElement(Nfe + "cNF", cn), New XElement(Nfe + "natOp", natOp),
+                New XElement(Nfe + "mod", mo), New XElement(Nfe + "serie", se), New XElement(Nfe + "nNF", nn),
+                New XElement(Nfe + "dhEmi", emissao.ToString("yyyy-MM-ddTHH:mm:ss", Inv) & "-03:00"), New XElement(Nfe + "tpNF", tpNF),
+                New XElement(Nfe + "tpEmis", emis), New XElement(Nfe + "cDV", chave.Substring(43)), New XElement(Nfe + "tpAmb", tpAmb)),
+            New XElement(Nfe + "emit", New XElement(Nfe + "CNPJ", cnpj), New XElement(Nfe + "xNome", nomeEmit), New XElement(Nfe + "IE", ieEmit)),
             dest)
         For n As Integer = 0 To itens.Count - 1
             inf.Add(New XElement(Nfe + "det", New XAttribute("nItem", n + 1),
-                New XElement(Nfe + "prod", New XElement(Nfe + "cProd", Arg(itens(n), 1)), New XElement(Nfe + "xProd", Arg(itens(n), 3)))))
+                New XElement(Nfe + "prod", New XElement(Nfe + "cProd", itens(n)(0)), New XElement(Nfe + "xProd", itens(n)(1)))))
         Next
         Dim arquivo As String = Path.Combine(PastaDe("Geral", "PathSalvar"), chave & "-nfe.xml")
         Call New XDocument(New XElement(Nfe + "NFe", inf)).Save(arquivo)

@@ -21,7 +21,7 @@ Namespace Global.System.Data.OleDb
             {"COUNTER", "INTEGER PRIMARY KEY AUTOINCREMENT"}, {"AUTOINCREMENT", "INTEGER PRIMARY KEY AUTOINCREMENT"},
             {"IDENTITY", "INTEGER PRIMARY KEY AUTOINCREMENT"},
             {"DATETIME", "JETDATE"}, {"DATE", "JETDATE"}, {"TIME", "JETDATE"}, {"SMALLDATETIME", "JETDATE"},
-            {"YESNO", "JETBOOL"}, {"BIT", "JETBOOL"}, {"LOGICAL", "JETBOOL"}, {"BOOLEAN", "JETBOOL"},
+            {"YESNO", "JETBOOL DEFAULT 0"}, {"BIT", "JETBOOL DEFAULT 0"}, {"LOGICAL", "JETBOOL DEFAULT 0"}, {"BOOLEAN", "JETBOOL DEFAULT 0"},
             {"CURRENCY", "JETCURRENCY"}, {"MONEY", "JETCURRENCY"}, {"DECIMAL", "JETCURRENCY"}, {"NUMERIC", "JETCURRENCY"},
             {"DOUBLE", "JETDOUBLE"}, {"FLOAT", "JETDOUBLE"}, {"NUMBER", "JETDOUBLE"}, {"REAL", "JETDOUBLE"}, {"SINGLE", "JETDOUBLE"},
             {"LONG", "JETINT"}, {"INTEGER", "JETINT"}, {"INT", "JETINT"}, {"SHORT", "JETINT"}, {"SMALLINT", "JETINT"},
@@ -279,6 +279,21 @@ Namespace Global.System.Data.OleDb
             Return String.Join("", tokens.Select(Function(x) x.Text))
         End Function
 
+        ''' <summary>A text value of a parameter declared as a number or a date, converted as OleDb converts it.</summary>
+        Friend Shared Function AsDeclared(value As Object, tipo As OleDbType) As Object
+            If Not TypeOf value Is String Then Return value
+            Select Case tipo
+                Case OleDbType.Integer, OleDbType.SmallInt, OleDbType.BigInt, OleDbType.TinyInt, OleDbType.UnsignedTinyInt,
+                     OleDbType.Double, OleDbType.Single, OleDbType.Currency, OleDbType.Decimal, OleDbType.Numeric
+                    Dim n As Double
+                    If ParseNumber(DirectCast(value, String).Trim(), n) Then Return n
+                Case OleDbType.Date, OleDbType.DBDate, OleDbType.DBTimeStamp
+                    Dim d As Date
+                    If TryDate(DirectCast(value, String).Trim(), d) Then Return d
+            End Select
+            Return value
+        End Function
+
         Private Shared ReadOnly DateForms As String() = {"yyyy-MM-dd HH:mm:ss", "yyyy-MM-dd", "yyyy-MM-dd HH:mm:ss.FFFFFFF", "yyyy-MM-ddTHH:mm:ss", "yyyy-MM-ddTHH:mm:ss.FFFFFFFK", "yyyy-MM-dd HH:mm"}
 
         Friend Shared Function TryDate(s As String, ByRef d As Date) As Boolean
@@ -350,7 +365,10 @@ Namespace Global.System.Data.OleDb
                         End If
                         sb.Append(sql(j)) : j += 1
                     End While
-                    list.Add(New Token("s"c, "'" & sb.ToString().Replace("'", "''") & "'"))
+                    Dim texto As String = sb.ToString()
+                    ' A date written year first ('2026/01/15', '2026-01-15') is compared as the stored dates are kept.
+                    If Text.RegularExpressions.Regex.IsMatch(texto, "^\d{4}[/-]\d{1,2}[/-]\d{1,2}( \d{1,2}:\d{2}(:\d{2})?)?$") Then texto = JetDateLiteral(texto)
+                    list.Add(New Token("s"c, "'" & texto.Replace("'", "''") & "'"))
                     i = j + 1
                 ElseIf ch = "["c Then
                     Dim j As Integer = sql.IndexOf("]"c, i)
@@ -402,6 +420,8 @@ Namespace Global.System.Data.OleDb
             {"mid", "jmid"}, {"instr", "jinstr"}, {"int", "jint"}, {"date", "jdate"}, {"replace", "jreplace"}, {"iif", "jiif"},
             {"isnull", "jisnull"}, {"substring", "jmid"}, {"trim", "jtrim"}, {"ltrim", "jltrim"}, {"rtrim", "jrtrim"}}
 
+        Private Shared ReadOnly NumericFunctions As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {"int", "val", "cint", "clng", "cdbl", "ccur", "csng"}
+
         ''' <summary>Jet SQL (and the T-SQL the code mixes in) as SQLite SQL.</summary>
         Friend Shared Function Translate(sql As String) As String
             Dim tokens As List(Of Token) = Tokenize(If(sql, ""))
@@ -418,6 +438,7 @@ Namespace Global.System.Data.OleDb
             Dim ddl As Boolean = (firstWord = "CREATE" OrElse firstWord = "ALTER") AndAlso secondWord = "TABLE"
             Dim depth As Integer = 0
             Dim limits As New Dictionary(Of Integer, String)
+            Dim casts As New HashSet(Of Integer)
             Dim sb As New StringBuilder()
             Dim i As Integer = 0
             While i < tokens.Count
@@ -433,6 +454,7 @@ Namespace Global.System.Data.OleDb
                             depth += 1
                         ElseIf t.Text = ")" Then
                             If limits.ContainsKey(depth) Then sb.Append(" LIMIT " & limits(depth)) : limits.Remove(depth)
+                            If casts.Remove(depth) Then sb.Append(")") : depth -= 1 : sb.Append(" AS NUMERIC)") : i += 1 : Continue While
                             depth -= 1
                         End If
                         If t.Text = "&" Then
@@ -445,7 +467,11 @@ Namespace Global.System.Data.OleDb
                             sb.Append(t.Text)
                         End If
                     Case "w"c
-                        If up = "@@IDENTITY" Then
+                        If firstWord = "UPDATE" AndAlso nextText = "." AndAlso (prevText.ToUpperInvariant() = "SET" OrElse prevText = ",") AndAlso
+                           tokens.Count > NextIndex(tokens, NextIndex(tokens, nx)) AndAlso tokens(NextIndex(tokens, NextIndex(tokens, nx))).Text = "=" Then
+                            ' UPDATE t SET t.column = ...: SQLite names the column alone
+                            i = nx
+                        ElseIf up = "@@IDENTITY" Then
                             sb.Append("last_insert_rowid()")
                         ElseIf t.Text.StartsWith("@") Then
                             sb.Append("?")
@@ -482,6 +508,10 @@ Namespace Global.System.Data.OleDb
                             sb.Append("jconvert('" & tokens(ty).Text & "'")
                             i = ty
                             If NextIndex(tokens, i) < tokens.Count AndAlso tokens(NextIndex(tokens, i)).Text = "(" Then i = tokens.FindIndex(i, Function(x) x.Text = ")")
+                        ElseIf nextText = "(" AndAlso NumericFunctions.Contains(up) AndAlso prevText <> "." Then
+                            ' Jet compares a number function's result with a quoted number as numbers: CAST gives it numeric affinity
+                            sb.Append("CAST(" & If(Renamed.ContainsKey(up), Renamed(up), t.Text))
+                            casts.Add(depth + 1)
                         ElseIf nextText = "(" AndAlso Renamed.ContainsKey(up) AndAlso prevText <> "." Then
                             sb.Append(Renamed(up))
                         ElseIf up = "MOD" Then

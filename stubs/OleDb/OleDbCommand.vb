@@ -142,7 +142,7 @@ Namespace Global.System.Data.OleDb
             If _type = CommandType.TableDirect Then sql = "SELECT * FROM [" & _text & "]"
             Dim values As New List(Of Object)
             For Each p As OleDbParameter In _parameters
-                If p.Direction = ParameterDirection.Input OrElse p.Direction = ParameterDirection.InputOutput Then values.Add(JetSql.ToStored(p.Value))
+                If p.Direction = ParameterDirection.Input OrElse p.Direction = ParameterDirection.InputOutput Then values.Add(JetSql.ToStored(JetSql.AsDeclared(p.Value, p.OleDbType)))
             Next
             If sql.Any(Function(ch) AscW(ch) > 127) Then sql = JetSql.MatchNames(sql, _connection.Names())
             sql = JetSql.Coerce(sql, values, AddressOf _connection.ColumnTypes)

@@ -1,6 +1,6 @@
 Namespace BLL
 Public Class CódigoOriginalCliente
-    Private DAOCódigoOriginalCliente As NotaFiscal.DAO.CódigoOriginalCliente = New NotaFiscal.DAO.CódigoOriginalCliente
+    Private DAOCódigoOriginalCliente As Global.NotaFiscal.DAO.CódigoOriginalCliente = New Global.NotaFiscal.DAO.CódigoOriginalCliente
     Function ConsultarPorCliente(CodCli As String)
         Return DAOCódigoOriginalCliente.ConsultarPoCódigoCliente(CodCli)
     End Function

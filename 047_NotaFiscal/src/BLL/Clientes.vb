@@ -1,6 +1,6 @@
 Namespace BLL
 Public Class Clientes
-    Private DAOClientes As NotaFiscal.DAO.clientes = New NotaFiscal.DAO.clientes
+    Private DAOClientes As Global.NotaFiscal.DAO.clientes = New Global.NotaFiscal.DAO.clientes
     Function ConsultarClientePorCódigo(ByVal CódigoDoCliente As String)
         Return DAOClientes.consultarClientePorCódigo(CódigoDoCliente)
     End Function

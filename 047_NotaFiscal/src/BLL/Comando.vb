@@ -1,6 +1,6 @@
 Namespace BLL
 Public Class Comando
-    Private DAOComando As NotaFiscal.DAO.Comando = New NotaFiscal.DAO.Comando
+    Private DAOComando As Global.NotaFiscal.DAO.Comando = New Global.NotaFiscal.DAO.Comando
     Function ExecutarComando(ByVal Instrução As String)
         Return DAOComando.ExecutarComando(Instrução)
     End Function

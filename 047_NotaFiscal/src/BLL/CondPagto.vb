@@ -1,6 +1,6 @@
 Namespace BLL
 Public Class CondPagto
-    Private DAOCondPagto As NotaFiscal.DAO.CondPagto = New NotaFiscal.DAO.CondPagto
+    Private DAOCondPagto As Global.NotaFiscal.DAO.CondPagto = New Global.NotaFiscal.DAO.CondPagto
     Function ConsultarCondiçãoPorCódigo(ByVal Código As String)
         Return DAOCondPagto.ConsultarCondiçãoPorCódigo(Código)
     End Function

@@ -1,6 +1,6 @@
 Namespace BLL
 Public Class Empresa
-    Private DAOEmpresa As NotaFiscal.DAO.Empresa = New NotaFiscal.DAO.Empresa
+    Private DAOEmpresa As Global.NotaFiscal.DAO.Empresa = New Global.NotaFiscal.DAO.Empresa
     Function ConsultarEmpresaPorCódigo(ByVal CodigoDaEmpresa As String)
         Return DAOEmpresa.ConsultarEmpresaPorCódigo(CodigoDaEmpresa)
     End Function

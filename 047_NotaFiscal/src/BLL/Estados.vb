@@ -1,6 +1,6 @@
 Namespace BLL
 Public Class Estados
-    Private DAOEstados As NotaFiscal.DAO.Estados = New NotaFiscal.DAO.Estados
+    Private DAOEstados As Global.NotaFiscal.DAO.Estados = New Global.NotaFiscal.DAO.Estados
     Function ConsultarEstadoPorsigla(ByVal SigladoEstado As String)
         Return DAOEstados.ConsultarEstadoPorSigla(SigladoEstado)
     End Function

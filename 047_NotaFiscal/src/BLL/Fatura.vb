@@ -1,6 +1,6 @@
 Namespace BLL
 Public Class Fatura
-    Private DAOFaturas As NotaFiscal.DAO.Fatura = New NotaFiscal.DAO.Fatura
+    Private DAOFaturas As Global.NotaFiscal.DAO.Fatura = New Global.NotaFiscal.DAO.Fatura
     Function ConsultarFaturaPorNúmero(ByVal NúmeroDaFatura As String)
         Return DAOFaturas.consultarFaturaPorNúmero(NúmeroDaFatura)
     End Function

@@ -1,6 +1,6 @@
 Namespace BLL
 Public Class FaturaRef
-    Private DAOFaturas As NotaFiscal.DAO.FaturaRef = New NotaFiscal.DAO.FaturaRef
+    Private DAOFaturas As Global.NotaFiscal.DAO.FaturaRef = New Global.NotaFiscal.DAO.FaturaRef
     Function ConsultarFatuPorNúmero(ByVal NúmeroDaFatura As String)
         Return DAOFaturas.consultarFaturaRefPorNúmero(NúmeroDaFatura)
     End Function

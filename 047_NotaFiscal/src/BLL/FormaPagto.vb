@@ -1,6 +1,6 @@
 Namespace BLL
 Public Class FormaPagto
-    Private DAOFormaPagto As NotaFiscal.DAO.FormaPagto = New NotaFiscal.DAO.FormaPagto
+    Private DAOFormaPagto As Global.NotaFiscal.DAO.FormaPagto = New Global.NotaFiscal.DAO.FormaPagto
     Function ConsultarFormaPagtoPorCódigo(ByVal código As Integer)
         Return DAOFormaPagto.ConsultarFormaPorCódigo(código)
     End Function

@@ -1,6 +1,6 @@
 Namespace BLL
 Public Class IBGE
-    Private DAOIbge As NotaFiscal.DAO.IBGE = New NotaFiscal.DAO.IBGE
+    Private DAOIbge As Global.NotaFiscal.DAO.IBGE = New Global.NotaFiscal.DAO.IBGE
     Function ConsultarIbgePorNomeMunic(ByVal NomeMunic As String, ByVal UF As String)
         Return DAOIbge.ConsultarIbgePorNomeMunic(NomeMunic, UF)
     End Function

@@ -1,6 +1,6 @@
 Namespace BLL
 Public Class Intermediador
-    Private DAOIntermediador As NotaFiscal.DAO.Intermediador = New NotaFiscal.DAO.Intermediador
+    Private DAOIntermediador As Global.NotaFiscal.DAO.Intermediador = New Global.NotaFiscal.DAO.Intermediador
     Function ConsultaPorCNPJ(ByVal cnpj As String)
         Return DAOIntermediador.ConsultarPorCNPJ(cnpj)
     End Function

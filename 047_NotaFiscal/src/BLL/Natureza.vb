@@ -1,6 +1,6 @@
 Namespace BLL
 Public Class Natureza
-    Private DAONatureza As NotaFiscal.DAO.Natureza = New NotaFiscal.DAO.Natureza
+    Private DAONatureza As Global.NotaFiscal.DAO.Natureza = New Global.NotaFiscal.DAO.Natureza
     Function ConsultarNaturezaPorCódigo(ByVal CódigoDaNatureza As String)
         Return DAONatureza.ConsultarNaturezaPorCódigo(CódigoDaNatureza)
     End Function

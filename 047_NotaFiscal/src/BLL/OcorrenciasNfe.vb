@@ -1,6 +1,6 @@
 Namespace BLL
 Public Class OcorrenciasNfe
-    Private DaoOcorrenciasNfe As NotaFiscal.DAO.OcorrenciasNfe = New NotaFiscal.DAO.OcorrenciasNfe
+    Private DaoOcorrenciasNfe As Global.NotaFiscal.DAO.OcorrenciasNfe = New Global.NotaFiscal.DAO.OcorrenciasNfe
     Function ConsultarOcorrenciaPorNotaFiscal(ByVal NotaFiscal As String)
         Return DaoOcorrenciasNfe.ConsultarOcorrenciaNúmeroDaNota(NotaFiscal)
     End Function

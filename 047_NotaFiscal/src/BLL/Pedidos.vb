@@ -1,6 +1,6 @@
 Namespace BLL
 Public Class Pedidos
-    Private DAOPedidos As NotaFiscal.DAO.Pedidos = New NotaFiscal.DAO.Pedidos
+    Private DAOPedidos As Global.NotaFiscal.DAO.Pedidos = New Global.NotaFiscal.DAO.Pedidos
     Function ConsultarPedidoHeader(ByVal NúmeroDoPedido As String)
         Return DAOPedidos.ConsultarPedidoHeader(NúmeroDoPedido)
     End Function

@@ -1,6 +1,6 @@
 Namespace BLL
 Public Class Produtos
-    Private DAOProdutos As NotaFiscal.DAO.Produtos = New NotaFiscal.DAO.Produtos
+    Private DAOProdutos As Global.NotaFiscal.DAO.Produtos = New Global.NotaFiscal.DAO.Produtos
     Function ConsultarProdutoPorCódigo(ByVal CódigoProduto As String)
         Return DAOProdutos.ConsultarProdutoPorCódigo(CódigoProduto)
     End Function

@@ -1,6 +1,6 @@
 Namespace BLL
 Public Class Recebimento
-    Private DAORecebimento As NotaFiscal.DAO.Recebimento = New NotaFiscal.DAO.Recebimento
+    Private DAORecebimento As Global.NotaFiscal.DAO.Recebimento = New Global.NotaFiscal.DAO.Recebimento
     Function ConsultarTítuloPorNúmero(ByVal CódigoDoCliente As Integer, ByVal NúmeroDoTítulo As String)
         Return DAORecebimento.ConsultarTituloPorNúmero(CódigoDoCliente, NúmeroDoTítulo)
     End Function

@@ -1,6 +1,6 @@
 Namespace BLL
 Public Class Regras
-    Private DAORegras As NotaFiscal.DAO.Regras = New NotaFiscal.DAO.Regras
+    Private DAORegras As Global.NotaFiscal.DAO.Regras = New Global.NotaFiscal.DAO.Regras
     Function ConsultarRegrasPorNatureza(ByVal Natureza As String)
         Return DAORegras.ConsultarRegraPorNatureza(Natureza)
     End Function

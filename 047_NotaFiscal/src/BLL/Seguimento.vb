@@ -1,6 +1,6 @@
 Namespace BLL
 Public Class Seguimento
-    Private DAOSeguimento As NotaFiscal.DAO.Seguimento = New NotaFiscal.DAO.Seguimento
+    Private DAOSeguimento As Global.NotaFiscal.DAO.Seguimento = New Global.NotaFiscal.DAO.Seguimento
     Function ConsultarSeguimentoPoCódigo(ByVal código As Integer)
         Return DAOSeguimento.ConsultarSeguimentoPorCódigo(código)
     End Function

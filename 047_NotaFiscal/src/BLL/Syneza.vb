@@ -1,6 +1,6 @@
 Namespace BLL
 Public Class Syneza
-    Private DAOSyneza As NotaFiscal.DAO.Syneza = New NotaFiscal.DAO.Syneza
+    Private DAOSyneza As Global.NotaFiscal.DAO.Syneza = New Global.NotaFiscal.DAO.Syneza
     Function ConsultarSynezaPorCódigo(ByVal CódigoSyneza As String)
         Return DAOSyneza.ConsultarSynezaPorCódigo(CódigoSyneza)
     End Function

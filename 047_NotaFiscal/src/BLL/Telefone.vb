@@ -1,6 +1,6 @@
 Namespace BLL
 Public Class Telefone
-    Private DAOTelefone As NotaFiscal.DAO.Telefone = New NotaFiscal.DAO.Telefone
+    Private DAOTelefone As Global.NotaFiscal.DAO.Telefone = New Global.NotaFiscal.DAO.Telefone
     Function ConsultarTelefonePorCódigo(ByVal CódigoDoCliente As String)
         Return DAOTelefone.consultarTelefonePorCódigo(CódigoDoCliente)
     End Function

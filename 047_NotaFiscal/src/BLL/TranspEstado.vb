@@ -1,6 +1,6 @@
 Namespace BLL
 Public Class TranspEstado
-    Private DAOTransEstado As NotaFiscal.DAO.TranspEstado = New NotaFiscal.DAO.TranspEstado
+    Private DAOTransEstado As Global.NotaFiscal.DAO.TranspEstado = New Global.NotaFiscal.DAO.TranspEstado
     Function ConsultarTransportePorEstado(ByVal Estado As String)
         Return DAOTransEstado.ConsultarTransportePorEstado(Estado)
     End Function

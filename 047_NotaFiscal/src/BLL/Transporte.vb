@@ -1,6 +1,6 @@
 Namespace BLL
 Public Class Transporte
-    Private DAOTransporte As NotaFiscal.DAO.Transporte = New NotaFiscal.DAO.Transporte
+    Private DAOTransporte As Global.NotaFiscal.DAO.Transporte = New Global.NotaFiscal.DAO.Transporte
     Function ConsultarTransportePorCódigo(ByVal código As Integer)
         Return DAOTransporte.ConsultarTransportePorCódigo(código)
     End Function

@@ -1,6 +1,6 @@
 Namespace BLL
 Public Class Wduplicatas
-    Private DAOWduplicatas As NotaFiscal.DAO.WDuplicatas = New NotaFiscal.DAO.WDuplicatas
+    Private DAOWduplicatas As Global.NotaFiscal.DAO.WDuplicatas = New Global.NotaFiscal.DAO.WDuplicatas
     Function consultasWDuplicatasPorNotaFiscal(ByVal NotaFiscal As Integer)
         Return DAOWduplicatas.ConsultarDuplicatasPorNotaFiscal(NotaFiscal)
     End Function

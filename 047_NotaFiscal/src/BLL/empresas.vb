@@ -7,7 +7,7 @@ Namespace BLL
 ''' </summary>
 Public Class empresas
 
-    Dim DAOEmpresas As New NotaFiscal.DAO.Empresas
+    Dim DAOEmpresas As New Global.NotaFiscal.DAO.Empresas
 
     Public Function ConsultarEmpresaPorCódigo(CódigoDaEmpresa As String)
         Return DAOEmpresas.consultarEmpresaPorCódigo(CódigoDaEmpresa)

@@ -1,6 +1,6 @@
 Namespace BLL
 Public Class Kit
-    Private DAOKit As NotaFiscal.DAO.kit = New NotaFiscal.DAO.kit
+    Private DAOKit As Global.NotaFiscal.DAO.kit = New Global.NotaFiscal.DAO.kit
     Function ConsultarKitPorCódigo(ByVal CódigoProduto As String)
         Return DAOKit.ConsultarKitPorCóodigo(CódigoProduto)
     End Function

@@ -49,7 +49,7 @@ Public Class Empresas
     ''' </summary>
     Private Function AtualizaCampos()
 
-            Dim objEmpresa As New NotaFiscal.Model.Empresas
+            Dim objEmpresa As New Global.NotaFiscal.Model.Empresas
             ' código and atualiza_pedido have no DBNull check, so a NULL in either throws and is
             ' reported by the Catch in Consultar.
             objEmpresa.código = MyDR("código")

@@ -43,7 +43,7 @@ Public Class Endereços
     End Function
 
     Private Function AtualizaCampos()
-        Dim MyModel As New NotaFiscal.Model.Endereços
+        Dim MyModel As New Global.NotaFiscal.Model.Endereços
 
         MyModel.CodCli = MyDR("codcli")
         MyModel.Codigo = MyDR("codigo")

@@ -35,7 +35,7 @@ Public Class Estados
     End Function
 
     Private Function AtualizaCampos()
-        Dim MyModel As New NotaFiscal.Model.Estados
+        Dim MyModel As New Global.NotaFiscal.Model.Estados
 
         ' Only sigla and estado have no null fallback. Every other column defaults to 0, a blank
         ' or Nothing.

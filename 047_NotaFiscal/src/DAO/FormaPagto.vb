@@ -68,6 +68,9 @@ Public Class FormaPagto
             formaPagto.DescriçãoPagto = MyDR("Descriçãopagto")
         End If
 
+        'Coluna ReceberPago
+        formaPagto.ReceberPago = Not IsDBNull(MyDR("ReceberPago")) AndAlso CBool(MyDR("ReceberPago"))
+
         Return formaPagto
 
     End Function

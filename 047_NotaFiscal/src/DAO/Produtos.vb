@@ -67,7 +67,7 @@ Public Class Produtos
     ''' </summary>
     Private Function AtualizaCampos()
 
-        Dim MProd As New NotaFiscal.Model.Produtos
+        Dim MProd As New Global.NotaFiscal.Model.Produtos
 
         ' Code and description have no DBNull check. A null in either column makes CStr throw, and
         ' Consultar reports that error.

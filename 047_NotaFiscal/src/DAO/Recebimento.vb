@@ -25,7 +25,7 @@ Namespace DAO
             ' The date literal syntax depends on the backend: quoted strings when TipoBcoDados is
             ' "SQL", #-delimited literals otherwise. Both bounds are inclusive, and only titles
             ' with no payment date are returned.
-            If NotaFiscal.NotaFiscalEletronica.TipoBcoDados = "SQL" Then
+            If Global.NotaFiscal.NotaFiscalEletronica.TipoBcoDados = "SQL" Then
                 MySql = "select * from Recebimento where idcliente=" & CódigoDoCliente & " and vencimento >='" & PeríodoInicial & "' and vencimento <='" & PeríodoFinal & "' and pagamento is null "
             Else
                 MySql = "select * from Recebimento where idcliente=" & CódigoDoCliente & " and vencimento >=#" & PeríodoInicial & "# and vencimento <=#" & PeríodoFinal & "# and pagamento is null "

@@ -71,7 +71,7 @@ Public Class Transporte
     ''' so callers never receive DBNull in those fields.
     ''' </summary>
     Private Function AtualizaCampos()
-        Dim _Transportadora As New NotaFiscal.Model.Transporte
+        Dim _Transportadora As New Global.NotaFiscal.Model.Transporte
         _Transportadora.código = MyDR("código")
         If IsDBNull(MyDR("empresa")) Then
             _Transportadora.Empresa = ""

@@ -192,6 +192,8 @@ Public Class Empresa
         Else
             dadosEmpresa.Fantasia = MyDR.Item("Fantasia")
         End If
+        dadosEmpresa.NomeFilial = dadosEmpresa.Fantasia
+        dadosEmpresa.RazãoSocial = dadosEmpresa.Empresa
 
         If IsDBNull(MyDR.Item("CodMunicipio")) Then
             dadosEmpresa.CodMunicipio = ""

@@ -6,10 +6,8 @@ Imports System.Data
 Imports System.Data.OleDb
 Imports System.Data.OleDb.OleDbConnection
 Imports System.Data.OleDb.OleDbCommand
-Imports System.Data.OleDb.OleDbDataReader
 Imports System.Data.OleDb.OleDbParameter
 Imports System.Data.OleDb.OleDbDataAdapter
-Imports System.Data.OleDb.OleDbType
 Imports System.Globalization
 
 Namespace DAO

@@ -36,6 +36,8 @@ Public Class Empresa
     Public TipoDataSQL As String
     Public TipoBcoDados As String
     Public Porta As String
+    Public NomeFilial As String
+    Public RazãoSocial As String
 
 End Class
 End Namespace

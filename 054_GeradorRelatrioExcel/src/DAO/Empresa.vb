@@ -110,7 +110,7 @@ Public Class Empresa
         objempresa = New Model.Empresa()
 
         objempresa.Código = MyDR("código")
-        objempresa.Empresa = MyDR("Empresa")
+        objempresa.Nome = MyDR("Empresa")
 
         If IsDBNull(MyDR("cgc")) Then
             objempresa.cgc = ""

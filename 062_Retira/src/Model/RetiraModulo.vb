@@ -219,6 +219,15 @@ End Namespace
 
 
 Module RetiraModulo
+
+    ''' <summary>The screen is the default instance of Retira (the customer search writes into it).</summary>
+    Public Sub Main()
+        Application.EnableVisualStyles()
+        Application.Run(My.Forms.Retira)
+    End Sub
+
+    ' The operação code the grouped order (Agrupa Retira) carries.
+    Public opNota As String = "0"
     Public ConnectionString
     Public ConnectionStringEmpresa As String = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & App_Path() & "\empresa.mdb;User Id=admin;Password=;"
     Public nomeDaEmpresaRelatorio As String

@@ -1,0 +1,2 @@
+Public Class FrmGNRE
+End Class

@@ -1,0 +1,54 @@
+Namespace Model
+Public Class CondPagto
+    Public Código As Long
+    Public descrição As String
+    Public prazo1 As String
+    Public prazo2 As String
+    Public prazo3 As String
+    Public prazo4 As String
+    Public prazo5 As String
+    Public prazo6 As String
+    Public prazo7 As String
+    Public prazo8 As String
+    Public prazo9 As String
+    Public prazo10 As String
+    Public Prazo11 As String
+    Public Prazo12 As String
+    Public Prazo13 As String
+    Public Prazo14 As String
+    Public Prazo15 As String
+    Public Prazo16 As String
+    Public Prazo17 As String
+    Public prazo18 As String
+    Public Prazo19 As String
+    Public Prazo20 As String
+    Public Prazo21 As String
+    Public Prazo22 As String
+    Public Prazo23 As String
+    Public Prazo24 As String
+    Public coef1 As Decimal
+    Public coef2 As Decimal
+    Public coef3 As Decimal
+    Public coef4 As Decimal
+    Public coef5 As Decimal
+    Public coef6 As Decimal
+    Public coef7 As Decimal
+    Public coef8 As Decimal
+    Public coef9 As Decimal
+    Public coef10 As Decimal
+    Public coef11 As Decimal
+    Public coef12 As Decimal
+    Public coef13 As Decimal
+    Public coef14 As Decimal
+    Public coef15 As Decimal
+    Public coef16 As Decimal
+    Public coef17 As Decimal
+    Public coef18 As Decimal
+    Public coef19 As Decimal
+    Public coef20 As Decimal
+    Public coef21 As Decimal
+    Public coef22 As Decimal
+    Public coef23 As Decimal
+    Public coef24 As Decimal
+End Class
+End Namespace

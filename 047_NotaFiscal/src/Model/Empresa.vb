@@ -1,0 +1,55 @@
+Namespace Model
+Public Class Empresa
+    Public Código As String
+    Public Empresa As String
+    Public cgc As String
+    Public IEstadual As String
+    Public Endereço As String
+    Public Numero As String
+    Public Bairro As String
+    Public Cidade As String
+    Public Estado As String
+    Public Cep As String
+    Public Contato As String
+    Public Fone As String
+    Public Fax As String
+    Public EndCobrança As String
+    Public EndEntrega As String
+    Public Atualiza_Pedido As String
+    Public Ibge As String
+    Public Fantasia As String
+    Public CodMunicipio As String
+    Public Regime As String
+    Public BancoDeDados As String
+    Public NomeDoUsuario As String
+    Public Servidor As String
+    Public NomeDoBanco As String
+    Public Usuario As String
+    Public Senha As String
+    Public TipoDataSQL As String
+    Public TipoBcoDados As String
+    Public Porta As String
+    Public Certificado As String
+    ''' <summary>The company name, under the names the code reads it by.</summary>
+    Public ReadOnly Property b As String
+        Get
+            Return Empresa
+        End Get
+    End Property
+    Public ReadOnly Property Razao As String
+        Get
+            Return Empresa
+        End Get
+    End Property
+    Public ReadOnly Property Razão As String
+        Get
+            Return Empresa
+        End Get
+    End Property
+    Public ReadOnly Property RazaoSocial As String
+        Get
+            Return Empresa
+        End Get
+    End Property
+End Class
+End Namespace

@@ -1,0 +1,6 @@
+Namespace Model
+Public Class TranspEstado
+    Public código As Integer
+    Public Estado As String
+End Class
+End Namespace
