@@ -103,6 +103,29 @@ Public Class CadEnderecos
     Inherits CadItemCliente
     Public Sub New()
         MyBase.New("Endereços", "enderecos", {"codigo", "descricao", "rua", "numero", "complemento", "bairro", "cidade", "estado", "cep", "codmunicípio"}, CadClientes.DataGridViewEndereços)
+        AddHandler Campo("cep").KeyPress, AddressOf txtCep_KeyPress
+    End Sub
+
+    ''' <summary>
+    ''' Enter in the CEP fills state and city, and street and district where the service knows them (BuscaCep).
+    ''' </summary>
+    Private Sub txtCep_KeyPress(sender As Object, e As KeyPressEventArgs)
+        If e.KeyChar <> Convert.ToChar(13) Then Exit Sub
+        Try
+            Dim Cep As Hashtable = BuscaCep(Campo("cep").Text)
+            If Cep Is Nothing OrElse Cep("tipo") = 0 Then
+                MsgBox("CEP Não Localizado.", MsgBoxStyle.Information)
+                Exit Sub
+            End If
+            Campo("estado").Text = Cep("UF")
+            Campo("cidade").Text = Cep("cidade")
+            If Cep("tipo") = 1 Then
+                Campo("bairro").Text = Cep("bairro")
+                Campo("rua").Text = Trim(Cep("tipologradouro") & " " & Cep("logradouro"))
+            End If
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+        End Try
     End Sub
 End Class
 

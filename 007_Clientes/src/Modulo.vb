@@ -528,7 +528,10 @@ Module Modulo
     Public Function BuscaCep(ByVal cep As String) As Hashtable
         Try
             Dim ds As New DataSet
-            ds.ReadXml("http://cep.republicavirtual.com.br/web_cep.php?cep=" & cep.Replace("-", "").Trim & "&formato=xml")
+            ' The CEP service's address (before the digits) is estoque.ini [Sistema] ServidorCep.
+            Dim Servidor As String = Fu_le_Meuini("Sistema", "ServidorCep", 200).Trim
+            If Servidor = "" Then Servidor = "http://cep.republicavirtual.com.br/web_cep.php?cep="
+            ds.ReadXml(Servidor & cep.Replace("-", "").Trim & "&formato=xml")
             If Not IsNothing(ds) Then
                 If ds.Tables(0).Rows.Count > 0 Then
                     Dim resultado As String = ds.Tables(0).Rows(0)("resultado").ToString

@@ -434,4 +434,98 @@ Public Class ClientesTests
         Barra("Relatório")
         Assert.Contains("Relatório de Clientes não encontrado.", Caixas.Textos)
     End Sub
+
+    ''' <summary>A stand-in program of the test folder that records its arguments in <nome>.iniciado.</summary>
+    Private Shared Function Simular(nome As String) As String
+        IO.File.WriteAllText(Dados.Pasta & nome, "#!/bin/sh" & vbLf & "echo ""$@"" > ""$0.iniciado""" & vbLf)
+        Process.Start("chmod", "+x """ & Dados.Pasta & nome & """").WaitForExit()
+        IO.File.Delete(Dados.Pasta & nome & ".iniciado")
+        Return Dados.Pasta & nome & ".iniciado"
+    End Function
+
+    <Fact>
+    Public Sub FinanceiroAbreOTítuloEmRecebimentos()
+        Dados.Consultar("emp01.mdb", "insert into recebimento (numerotitulo, idcliente, emissao, vencimento, pagamento, valor) values ('P1', 10, ?, ?, ?, 40)", Today.AddDays(-30), Today.AddDays(-10), Today.AddDays(-11))
+        Dim iniciado = Simular("Recebimentos.ex")
+        Buscar(10)
+        Aba("TabFinanceiro")
+        C(Of DataGridView)("DataGridViewFinanceiro").Rows(0).Selected = True
+        C(Of Button)("BtFinanceiro").PerformClick()
+        Caixas.Esperar(1000)
+        Assert.Equal("1 1 12 P1", IO.File.ReadAllText(iniciado).Trim)
+    End Sub
+
+    <Fact>
+    Public Sub AbrePedidoProdutoENotaDoCliente()
+        Dados.Consultar("emp01.mdb", "insert into pedidos (número, data, cliente, produto, qte, valor) values (7, ?, 10, 'P1', 2, 15)", Today)
+        Dados.Consultar("emp01.mdb", "insert into fatura (número, emissão, cliente, totalnota) values ('900', ?, 10, 30)", Today)
+        Dim pedido = Simular("pedidos.ex"), produto = Simular("produtos.ex"), nota = Simular("NotaFiscal.ex")
+        Buscar(10)
+        Aba("TabPedidos")
+        C(Of Button)("BTPedidos").PerformClick()
+        C(Of DataGridView)("DataGridViewPedidos").Rows(0).Selected = True
+        CType(Partes.Membro(f, "AbrirPedido"), ToolStripMenuItem).PerformClick()
+        CType(Partes.Membro(f, "AbrirProduto"), ToolStripMenuItem).PerformClick()
+        Aba("TabNotaFiscal")
+        C(Of ComboBox)("cmbNotasFiscais").SelectedItem = "Últimos 6 Meses"
+        C(Of DataGridView)("DataGridViewNotaFiscal").Rows(0).Selected = True
+        CType(Partes.Membro(f, "AbrirNFe"), ToolStripMenuItem).PerformClick()
+        Caixas.Esperar(1000)
+        Assert.Equal({"01 01 7", "01 01 P1", "01 01 900"}, {pedido, produto, nota}.Select(Function(a) IO.File.ReadAllText(a).Trim))
+    End Sub
+
+    <Fact>
+    Public Sub ImprimeAsComprasDoCliente()
+        Dados.Consultar("emp01.mdb", "insert into fatura (número, emissão, cliente, totalnota) values ('900', ?, 10, 30)", Today)
+        Dados.Consultar("emp01.mdb", "insert into itensnota (númerodanota, código, descrição, qtde, total) values ('900', 'P1', 'PRODUTO UM', 2, 30)")
+        Buscar(10)
+        Aba("TabCompras")
+        C(Of Button)("BtCompras").PerformClick()
+        Dim páginas As New Printing.PreviewPrintController
+        CType(Partes.Membro(f, "PrintDocument1"), Printing.PrintDocument).PrintController = páginas
+        Caixas.AoAbrir = Sub(d As Form) d.DialogResult = DialogResult.OK
+        C(Of Button)("Button4").PerformClick()
+        Assert.Equal(1, páginas.GetPreviewPageInfo().Length)
+        Assert.Equal(C(Of DataGridView)("DataGridViewCompras").Rows.Count, CInt(Partes.Membro(f, "LinhaImpressa")))
+    End Sub
+
+    <Fact>
+    Public Sub SóciosSemOProgramaAvisa()
+        Tela()
+        Aba("TabCatálogo")
+        C(Of Button)("btSocio").PerformClick()
+        Assert.Contains("Módulo Sócios, Não encontrado.", Caixas.Textos)
+    End Sub
+
+    <Fact>
+    Public Sub EndereçoPeloCepDoServidorDoIni()
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start() : Dim porta As Integer = CType(l.LocalEndpoint, Net.IPEndPoint).Port : l.Stop()
+        Dim servidor As New Net.HttpListener()
+        servidor.Prefixes.Add("http://localhost:" & porta & "/")
+        servidor.Start()
+        Dim pedido As String = Nothing
+        servidor.BeginGetContext(Sub(r)
+                                     Dim c = servidor.EndGetContext(r)
+                                     pedido = c.Request.Url.Query
+                                     Dim xml = Text.Encoding.UTF8.GetBytes("<?xml version=""1.0""?><webservicecep><resultado>1</resultado><uf>SP</uf><cidade>Campinas</cidade><bairro>Centro</bairro><tipo_logradouro>Rua</tipo_logradouro><logradouro>Barão de Jaguara</logradouro></webservicecep>")
+                                     c.Response.OutputStream.Write(xml, 0, xml.Length)
+                                     c.Response.Close()
+                                 End Sub, Nothing)
+        Buscar(20)
+        IO.File.WriteAllText(Dados.Pasta & "estoque.ini", "[Sistema]" & vbCrLf & "ServidorCep=http://localhost:" & porta & "/cep?cep=" & vbCrLf)
+        Caixas.AoAbrir = Sub(d As Form)
+                             If Not TypeOf d Is CadEnderecos Then Return
+                             Partes.Controle(Of TextBox)(d, "txtcep").Text = "13015-001"
+                             Tecla(Partes.Controle(Of TextBox)(d, "txtcep"), Chr(13))
+                             Partes.Controle(Of Button)(d, "btGravar").PerformClick()
+                         End Sub
+        Aba("TabEndereços")
+        C(Of Button)("btEnderecos").PerformClick()
+        servidor.Close()
+        Assert.Equal("?cep=13015001&formato=xml", pedido)
+        Assert.Equal("Rua Barão de Jaguara", Dados.Consultar("emp01.mdb", "select rua from enderecos where codcli=20"))
+        Assert.Equal("Campinas", Dados.Consultar("emp01.mdb", "select cidade from enderecos where codcli=20"))
+    End Sub
+
 End Class

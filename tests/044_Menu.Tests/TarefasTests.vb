@@ -41,9 +41,7 @@ Public Class TarefasTests
     Public Sub ProgramasSãoIniciadosPeloNomeDoArquivo()
         Dim f = NovoMenu("999")
         f.MontarMenudoUsuárioADM()
-        File.WriteAllText(Dados.Pasta & "fornecedores.ex", "#!/bin/sh" & vbLf & "touch ""$0.iniciado""" & vbLf)
-        Process.Start("chmod", "+x """ & Dados.Pasta & "fornecedores.ex""").WaitForExit()
-        File.Delete(Dados.Pasta & "fornecedores.ex.iniciado")
+        Simular("fornecedores.ex")
         f.BTFornecedores.PerformClick()
         f.BTCaixa.PerformClick()
         Caixas.Esperar(1000)
@@ -109,6 +107,94 @@ Public Class TarefasTests
         Modulo.NomeDoUsuário = "VENDEDOR"
         f.AtualizarSistemaToolStripMenuItem1.PerformClick()
         Assert.Equal({"Usuário não permite atualização."}, Caixas.Textos)
+    End Sub
+
+    ''' <summary>A stand-in program of the test folder that records its arguments in &lt;nome&gt;.iniciado.</summary>
+    Private Shared Sub Simular(nome As String)
+        File.WriteAllText(Dados.Pasta & nome, "#!/bin/sh" & vbLf & "echo ""$@"" > ""$0.iniciado""" & vbLf)
+        Process.Start("chmod", "+x """ & Dados.Pasta & nome & """").WaitForExit()
+        File.Delete(Dados.Pasta & nome & ".iniciado")
+    End Sub
+
+    <Fact>
+    Public Sub ContatosDeHojeAbremOsClientes()
+        Dim f = NovoMenu("1")
+        Simular("clientes.ex")
+        Dados.Consultar("emp01.mdb", "insert into clientes (CodigoCliente, RazaoSocial) values ('10', 'ALFA')")
+        Dados.Consultar("emp01.mdb", "insert into contatos (codcli, data, detalhes) values ('10', ?, 'LIGAR')", Today)
+        f.AbreBancoDados("1")
+        Partes.Chamar(f, "VerificarContatosDoPeríodo")
+        Caixas.Esperar(1000)
+        Assert.Equal({"Existem contatos para hoje."}, Caixas.Textos)
+        Assert.True(File.Exists(Dados.Pasta & "clientes.ex.iniciado"))
+    End Sub
+
+    <Fact>
+    Public Sub LogMaiorQue5MBVaiParaArquivos()
+        Dim f = NovoMenu("1")
+        Dim arquivo As String = Dados.Pasta & "arquivos/LOGBackup-" & Replace(Today, "/", "-") & ".dat"
+        Directory.CreateDirectory(Dados.Pasta & "arquivos")
+        File.Delete(arquivo)
+        File.WriteAllBytes(Dados.Pasta & "LOGBackup.dat", New Byte(5000000) {})
+        Partes.Chamar(f, "VerificarLogs", "LOGBackup")
+        Assert.Equal(5000001, New FileInfo(arquivo).Length)
+        Assert.False(File.Exists(Dados.Pasta & "LOGBackup.dat"))
+        File.Delete(arquivo)
+    End Sub
+
+    <Fact>
+    Public Sub RelatórioPersonalizadoCriaOBancoDoUsuário()
+        Dim f = NovoMenu("999")
+        f.MontarMenudoUsuárioADM()
+        Simular("Personal.ex")
+        f.PersonalizadoToolStripMenuItem.PerformClick()
+        Caixas.Esperar(1000)
+        Assert.Equal({"Arquivo personal999.mdb não existe, deseja criar ? "}, Caixas.Textos)
+        Assert.True(File.Exists(Dados.Pasta & "personal999.mdb"))
+        Assert.True(File.Exists(Dados.Pasta & "Personal.ex.iniciado"))
+    End Sub
+
+    <Fact>
+    Public Sub SobreMostraAVersão()
+        Dim f = NovoMenu("1")
+        Dim texto As String = ""
+        Caixas.AoAbrir = Sub(d As Form)
+                             texto = d.Controls(0).Text
+                             d.Close()
+                         End Sub
+        Partes.Chamar(f, "SobreOGarmevioToolStripMenuItem_Click")
+        Assert.Contains("Versão", texto)
+    End Sub
+
+    <Fact>
+    Public Sub F12MostraEEscondeAsInstânciasSql()
+        Dim f = NovoMenu("1")
+        ' The Menu is never shown: taken off it, the combo reports its own Visible.
+        f.Controls.Remove(f.cboInstanciasSQL)
+        Partes.Chamar(f, "OnKeyDown", New KeyEventArgs(Keys.F12))
+        Assert.True(f.cboInstanciasSQL.Visible)
+        Partes.Chamar(f, "OnKeyDown", New KeyEventArgs(Keys.F12))
+        Assert.False(f.cboInstanciasSQL.Visible)
+    End Sub
+
+    ''' <summary>Encerrar ends with End: a second runner of this test alone (MENU_SAIR set) clicks Sair and ends.</summary>
+    <Fact>
+    Public Sub SairComoMasterOfereceBackupEEncerra()
+        If Environment.GetEnvironmentVariable("MENU_SAIR") = "S" Then
+            Dim m = NovoMenu("1")
+            Modulo.NomeDoUsuário = "MASTER"
+            m.BTSair.PerformClick()
+        End If
+        Simular("backup.exe")
+        Dim info As New ProcessStartInfo("mono", """" & Environment.GetCommandLineArgs()(0) & """ MenuTests.dll -noshadow -method MenuTests.TarefasTests.SairComoMasterOfereceBackupEEncerra") With {
+            .UseShellExecute = False, .RedirectStandardOutput = True, .WorkingDirectory = Dados.Pasta}
+        info.EnvironmentVariables("MENU_SAIR") = "S"
+        Using p As Process = Process.Start(info)
+            If Not p.WaitForExit(60000) Then p.Kill()
+        End Using
+        Caixas.Esperar(500)
+        Assert.True(File.Exists(Dados.Pasta & "backup.exe.iniciado"))
+        Assert.Contains("backup=" & Today.ToShortDateString, File.ReadAllText(Dados.Pasta & "estoque.ini"))
     End Sub
 
 End Class
