@@ -45,7 +45,7 @@ CREATE TABLE produtos (estoque_codigo TEXT(20) PRIMARY KEY, estoque_descrição 
   TempoReposição LONG, comprar DOUBLE, Altura DOUBLE, Largura DOUBLE, Comprimento DOUBLE, DesctoMaximo DOUBLE, CodBarrasCaixa TEXT(20),
   CodBarrasCaixaQtde DOUBLE, cstpis TEXT(2), cstCofins TEXT(2), icmsCompra DOUBLE, sku TEXT(30), códigoSite TEXT(20), Modelo TEXT(50),
   composição TEXT(100), validade TEXT(20), cor TEXT(30), tamanho TEXT(20), PreçoSite CURRENCY,
-  CBENEF TEXT(10), IBS_AliqCBS DOUBLE, IBS_AliqIBS DOUBLE, IBS_CST TEXT(3), IBS_cClassTrib TEXT(6));
+  CBENEF TEXT(10), IBS_AliqCBS DOUBLE, IBS_AliqIBS DOUBLE, IBS_CST TEXT(3), IBS_cClassTrib TEXT(6), moq DOUBLE);
 CREATE TABLE pedidos (número LONG, data DATETIME,
   lançamento LONG, produto TEXT(20), referência TEXT(20), descrição TEXT(120), cliente LONG, vendedor LONG, qte DOUBLE, valor CURRENCY,
   desconto CURRENCY, acrescimo CURRENCY, custo CURRENCY, hora DATETIME, dataalteração DATETIME, dataentrega DATETIME, pagto LONG,
@@ -55,7 +55,7 @@ CREATE TABLE pedidos (número LONG, data DATETIME,
   etiquetacorreio TEXT(20), nomeentrega TEXT(60), endentrega MEMO, ruaentrega TEXT(60), númeroentrega TEXT(10), complementoentrega TEXT(30),
   bairroEntrega TEXT(50), cidadeentrega TEXT(50), estadoentrega TEXT(2), cepentrega TEXT(10), cpfentrega TEXT(20), rgEntrega TEXT(20), faturado YESNO,
   descrição2 TEXT(120), tabela TEXT(10), representante LONG, comissao DOUBLE, comissrepres DOUBLE, tipopedido TEXT(10), statuspedido TEXT(10),
-  numnota TEXT(10), volume TEXT(20), comanda TEXT(20), chave TEXT(60), motivo TEXT(255), cancelado YESNO,
+  numnota TEXT(10), volume TEXT(20), comanda TEXT(20), chave TEXT(60), motivo TEXT(255), cancelado YESNO, correio TEXT(50),
   pericms DOUBLE, datadeentrega DATETIME, faturar DOUBLE, faltas DOUBLE, localização TEXT(20), pesobruto DOUBLE, dadosentrega MEMO,
   pesoproduto DOUBLE, volumealtura DOUBLE, volumelargura DOUBLE, volumeprofundidade DOUBLE, pesoembalagem DOUBLE, volumetotal DOUBLE,
   datarecebida DATETIME, datarecebidapor TEXT(50), datarecebidadoc TEXT(20), notafiscal TEXT(10), emissão TEXT(20), orçamento TEXT(10),

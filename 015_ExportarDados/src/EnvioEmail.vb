@@ -121,7 +121,7 @@ Public Class EnvioEmail
             Exit Sub
         End If
 
-        txtAssunto.Text = "Arquivo Produtos de " & Empresas.RazãoSocial
+        txtAssunto.Text = "Arquivo Produtos de " & Empresas.Razao
         ' txtemail and TxtContato are hidden, so their text must be set before the form loads in
         ' order to fill the recipient and signature.
         txtDestino.Text = txtemail.Text

@@ -41,10 +41,9 @@ Module ExportarDados
 
     Public Conexaoempresa As New OleDb.OleDbConnection
     ''' <summary>
-    ''' Evaluated once, when the module's fields are initialized. Assigning PathSistema afterwards
-    ''' leaves this string unchanged.
+    ''' empresa.mdb in the program's folder, as the other parts open it.
     ''' </summary>
-    Public ConnectionStringEmpresa As String = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & PathSistema & "empresa.mdb;User Id=admin;Password=;"
+    Public ConnectionStringEmpresa As String = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & App_Path() & "empresa.mdb;User Id=admin;Password=;"
 
     ''' <summary>
     ''' Also built once, at initialization, from the executable's folder.

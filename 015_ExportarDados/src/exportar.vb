@@ -475,8 +475,79 @@ Public Class exportar
 
     Private Sub ProcessarClientesImportar()
 
+        Me.Cursor = Cursors.WaitCursor
+        incremento = 100 / DataGridView1.Rows.Count
+        contaprocesso = incremento
+
+        ' mostrar processamento
+        Processando.Show()
+
+        Linhas = DataGridView1.Rows.Count - 1
+        For Each linha In DataGridView1.Rows
+            Indice = linha.index
+            If (CheckSelecionados.Checked And DataGridView1.Rows(Indice).Selected) Or (Not CheckSelecionados.Checked And Linhas > 0) Then
+                Cliente = oCliente.ConsultarClientePorCódigo(DataGridView1.Rows(Indice).Cells("CodigoCliente").Value.ToString)
+                If Cliente Is Nothing Then
+                    ' incluir
+                    GravarCliente(True)
+                    RegInclusos += 1
+                Else
+                    ' alterar
+                    GravarCliente(False)
+                    RegAlterados += 1
+                End If
+            End If
+            Linhas -= 1
+
+            ' incremento da barra de processos
+            contaprocesso += incremento
+            Processando.ProcessarRegistros(contaprocesso)
+        Next
+        ' concluido
+
+        Processando.Close()
+        Me.Cursor = Cursors.Default
+
+        MsgBox("Operação concluída, foram incluídos " & RegInclusos & " e alterados  " & RegAlterados & " registros.", MsgBoxStyle.Information)
 
     End Sub
+
+    ''' <summary>
+    ''' Writes the current grid row (Indice) of clientes.xml into clientes: a new customer, or the one with that code.
+    ''' </summary>
+    Private Sub GravarCliente(incluir As Boolean)
+        Dim campos() As String = {"RazaoSocial", "Pessoa", "CgcCpf", "Rg_inscr", "classificação", "sexo", "nascto", "anotações", "Cadastro",
+            "Alteração", "seguimento", "Situação", "Representante", "Sobrenome", "profissão", "UltCompra", "Email", "Regiao", "LimiteCredito",
+            "correspondência", "emailNfe", "suframa", "ipisuspenso"}
+
+        If incluir Then
+            mysql = "insert into clientes (CodigoCliente, " & String.Join(", ", campos) & ") values (?" & String.Concat(Enumerable.Repeat(", ?", campos.Length)) & ")"
+        Else
+            mysql = "update clientes set " & String.Join(" = ?, ", campos) & " = ? where CodigoCliente = ?"
+        End If
+
+        conexao = New OleDbConnection(connectionString)
+        cmd = New OleDbCommand(mysql, conexao)
+        If incluir Then cmd.Parameters.AddWithValue("?", ValorDaCélula("CodigoCliente"))
+        For Each campo As String In campos
+            cmd.Parameters.AddWithValue("?", ValorDaCélula(campo))
+        Next
+        If Not incluir Then cmd.Parameters.AddWithValue("?", ValorDaCélula("CodigoCliente"))
+        Try
+            cmd.Connection.Open()
+            cmd.ExecuteNonQuery()
+        Catch ex As Exception
+            MsgBox("Erro na gravação do cliente:" & DataGridView1.Rows(Indice).Cells("CodigoCliente").Value.ToString & " " & ex.Message, MsgBoxStyle.Critical)
+        Finally
+            conexao.Close()
+        End Try
+    End Sub
+
+    Private Function ValorDaCélula(coluna As String) As Object
+        Dim valor As Object = DataGridView1.Rows(Indice).Cells(coluna).Value
+        If IsDBNull(valor) OrElse valor Is Nothing OrElse Trim(valor.ToString) = "" Then Return DBNull.Value
+        Return valor.ToString
+    End Function
 
     Private Sub ProcessarProdutosExportar()
 
@@ -792,7 +863,7 @@ Public Class exportar
             dr(18) = Clientes(i).Regiao
             dr(19) = Clientes(i).LimiteCredito
             dr(20) = Clientes(i).correspondência
-            dr(21) = Clientes(i).Email
+            dr(21) = Clientes(i).emailNfe
             dr(22) = Clientes(i).suframa
             dr(23) = Clientes(i).ipisuspenso
 
@@ -1104,9 +1175,11 @@ Public Class exportar
 
     End Sub
 
-    Private Sub exibirGridProdutos()
+    Private Sub exibirGridProdutos(Optional arquivo As String = "")
 
-        If Fu_le_Meuini("ExportarDados", "PastaImportar", 200).Trim <> "" Then
+        If arquivo <> "" Then
+            caminho = arquivo
+        ElseIf Fu_le_Meuini("ExportarDados", "PastaImportar", 200).Trim <> "" Then
             caminho = Fu_le_Meuini("ExportarDados", "PastaImportar", 200).Trim & "\Produtos-" & FormatDateTime(Data.Value, DateFormat.ShortDate).Replace("/", "-") & ".xml"
         Else
             caminho = App_Path() & "\arquivos\Produtos-" & FormatDateTime(Data.Value, DateFormat.ShortDate).Replace("/", "-") & ".xml"
@@ -1183,12 +1256,13 @@ Public Class exportar
 
     End Sub
 
-    Private Sub exibirGridCaixa()
-        If System.IO.File.Exists(App_Path() & "\arquivos\caixa-" & Format(Month(Data.Value), "00") & ".xml") Then
+    Private Sub exibirGridCaixa(Optional arquivo As String = "")
+        If arquivo = "" Then arquivo = App_Path() & "\arquivos\caixa-" & Format(Month(Data.Value), "00") & ".xml"
+        If System.IO.File.Exists(arquivo) Then
             Me.Cursor = Cursors.WaitCursor
             ds = New DataSet
             Try
-                ds.ReadXml(App_Path() & "\arquivos\caixa-" & Format(Month(Data.Value), "00") & ".xml")
+                ds.ReadXml(arquivo)
                 dt = ds.Tables("caixa")
                 DataGridView1.DataSource = dt
                 DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.None
@@ -1214,12 +1288,13 @@ Public Class exportar
         End If
 
     End Sub
-    Private Sub exibirGridPedidos()
-        If System.IO.File.Exists(App_Path() & "\arquivos\pedidos-" & Format(Month(Data.Value), "00") & ".xml") Then
+    Private Sub exibirGridPedidos(Optional arquivo As String = "")
+        If arquivo = "" Then arquivo = App_Path() & "\arquivos\pedidos-" & Format(Month(Data.Value), "00") & ".xml"
+        If System.IO.File.Exists(arquivo) Then
             Me.Cursor = Cursors.WaitCursor
             ds = New DataSet
             Try
-                ds.ReadXml(App_Path() & "\arquivos\pedidos-" & Format(Month(Data.Value), "00") & ".xml")
+                ds.ReadXml(arquivo)
                 dt = ds.Tables("pedidos")
                 DataGridView1.DataSource = dt
                 DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.None
@@ -1507,19 +1582,19 @@ Public Class exportar
                 If RadioImportar.Checked Then
                     CheckPreços.Visible = True
                     CheckPreços.Checked = True
-                    exibirGridProdutos()
+                    exibirGridProdutos(OpenFileDialog1.FileName)
                 End If
 
             End If
 
             If CheckCaixa.Checked Then
                 If RadioImportar.Checked Then
-                    exibirGridCaixa()
+                    exibirGridCaixa(OpenFileDialog1.FileName)
                 End If
             End If
             If CheckPedidos.Checked Then
                 If RadioImportar.Checked Then
-                    exibirGridPedidos()
+                    exibirGridPedidos(OpenFileDialog1.FileName)
                 End If
             End If
 
@@ -1772,7 +1847,7 @@ Public Class exportar
                 cmd.Parameters.AddWithValue("@codcli", Telefone.CodCli)
                 cmd.Parameters.AddWithValue("@codigo", Telefone.Codigo)
                 cmd.Parameters.AddWithValue("@Descricao", Telefone.Descricao)
-                cmd.Parameters.AddWithValue("@telefone", Telefone.b)
+                cmd.Parameters.AddWithValue("@telefone", Telefone.Numero)
                 cmd.Parameters.AddWithValue("@contato", Telefone.Contato)
                 cmd.Parameters.AddWithValue("@ramal", Telefone.Ramal)
 

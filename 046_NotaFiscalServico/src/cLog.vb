@@ -111,8 +111,8 @@ Public Class cLog
                     arquivoLog.WriteLine("[NFS-e cancelada em:] " & Date.Now)
                     With frmNFSe_Home
                         For Each row As DataGridViewRow In .dgvNFSe.SelectedRows
-                            arquivoLog.WriteLine("[Código do Cliente:] " & row.Cells("cliente").Value)
-                            arquivoLog.WriteLine("[Num.NFS-e:] " & row.Cells("nota").Value)
+                            arquivoLog.WriteLine("[Código do Cliente:] " & row.Cells("Cliente").Value)
+                            arquivoLog.WriteLine("[Num.NFS-e:] " & row.Cells("Nota").Value)
                         Next
                     End With
                     arquivoLog.WriteLine("")
@@ -147,7 +147,7 @@ Public Class cLog
                     With frmNFSe_Home
                         For Each row As DataGridViewRow In .dgvNFSe.SelectedRows
                             arquivoLog.WriteLine("[Código do Cliente:] " & row.Cells("Cliente").Value)
-                            arquivoLog.WriteLine("[Num.NFS-e:] " & row.Cells("nota").Value)
+                            arquivoLog.WriteLine("[Num.NFS-e:] " & row.Cells("Nota").Value)
                         Next
                     End With
                     arquivoLog.WriteLine("")
@@ -181,8 +181,8 @@ Public Class cLog
                     arquivoLog.WriteLine("[NFS-e enviada por email em:] " & Date.Now)
                     With frmNFSe_Home
                         For Each row As DataGridViewRow In .dgvNFSe.SelectedRows
-                            arquivoLog.WriteLine("[Código do Cliente:] " & row.Cells("cliente").Value)
-                            arquivoLog.WriteLine("[Num.NFS-e:] " & row.Cells("nota").Value)
+                            arquivoLog.WriteLine("[Código do Cliente:] " & row.Cells("Cliente").Value)
+                            arquivoLog.WriteLine("[Num.NFS-e:] " & row.Cells("Nota").Value)
                         Next
                         ' The address is written once, after all rows, so one entry covers every
                         ' invoice sent to it.

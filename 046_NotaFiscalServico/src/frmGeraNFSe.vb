@@ -113,6 +113,8 @@ Public Class frmGeraNFSe
     Private Sub txtCodPedido_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtCodPedido.KeyDown
         If e.KeyCode = Keys.Enter Then
             callDTPed.ChamaDataGridPedido()
+            ' Mono raises no RowsAdded when the grid is bound, so the total is summed here too.
+            dgvProdutos_RowsAdded(dgvProdutos, Nothing)
             ' The customer code is read from column index 6 of the current row of the order grid.
             ' This needs the grid to have a current row.
             txtCodCliente.Text = dgvProdutos.CurrentRow.Cells(6).Value

@@ -195,7 +195,7 @@ Public Class frmNFSe_Home
 
                 ' Single quotes are doubled so a code that contains one stays inside the quoted
                 ' literal.
-                str &= "and CodigoCliente='" & Replace(Me.txtCodCliente.Text, "'", "''") & "'"
+                str &= " and CodigoCliente='" & Replace(Me.txtCodCliente.Text, "'", "''") & "'"
 
             End If
 
@@ -392,8 +392,8 @@ Public Class frmNFSe_Home
         'se a NFS-e estiver transmitida envia email
         For Each dr In Me.dgvNFSe.SelectedRows
             ' Here the status is read by column name, so the query must return a column called
-            ' "status atual".
-            If dr.Cells("status atual").Value = "Transmitida" Then
+            ' "Status Atual".
+            If dr.Cells("Status Atual").Value = "Transmitida" Then
                 EnvioEmail.TxtNúmeroOrçamento.Text = dr.Cells(0).Value
                 'carrega variaves e-mail
                 EnvioEmail.txtemail.Text = txtEmail.Text

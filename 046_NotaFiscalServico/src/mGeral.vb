@@ -50,8 +50,8 @@ Module mGeral
 
     Sub IniciaNFSe()
         ' Strips the file name and keeps its folder, so "C:\Dados\emp01.mdb" becomes "C:\Dados\".
-        ' The INI reads and the Jet path for the main database depend on PastaLocal, so this must
-        ' run before IniciaEmp01.
+        ' The Jet path for the main database depends on PastaLocal, so this must run before
+        ' IniciaEmp01.
         PastaLocal = Replace(Empresa.BancoDeDados, "emp01.mdb", "")
         ConnectionStringNFSe = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & PastaLocal & "\NFSe.mdb"
         ConexaoNFSe = New OleDbConnection(ConnectionStringNFSe)
@@ -95,7 +95,7 @@ Module mGeral
     Function Fu_le_Meuini(ByVal VL_Sec As String, ByVal VL_Key As String, ByVal VL_Size As Integer) As String
 
         'Função para ler qualquer tipo de "entrada" do ARQUIVO INI do Windows
-        ArquivoIni = String.Concat(PastaLocal, "estoque.ini")
+        ArquivoIni = App_Path() & "estoque.ini"
 
         On Error GoTo L0
 
@@ -127,9 +127,8 @@ L0:
     Function EscreveIni(ByVal seção As String, ByVal chave As String, ByVal Valor As String) As String
 
         Dim caminhoIni As String
-        ' Writes go to the file in the application folder, while Fu_le_Meuini reads from
-        ' PastaLocal. A saved value is read back only when both point to the same folder.
-        caminhoIni = App_Path() & "\estoque.ini"
+        ' Reads and writes use the same file in the application folder.
+        caminhoIni = App_Path() & "estoque.ini"
         EscreveIni = WritePrivateProfileString(seção, chave, Valor, caminhoIni)
 
     End Function

@@ -420,7 +420,7 @@ Namespace Global.System.Data.OleDb
             {"mid", "jmid"}, {"instr", "jinstr"}, {"int", "jint"}, {"date", "jdate"}, {"replace", "jreplace"}, {"iif", "jiif"},
             {"isnull", "jisnull"}, {"substring", "jmid"}, {"trim", "jtrim"}, {"ltrim", "jltrim"}, {"rtrim", "jrtrim"}}
 
-        Private Shared ReadOnly NumericFunctions As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {"int", "val", "cint", "clng", "cdbl", "ccur", "csng"}
+        Private Shared ReadOnly NumericFunctions As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {"int", "val", "cint", "clng", "cdbl", "ccur", "csng", "year", "month", "day", "len"}
 
         ''' <summary>Jet SQL (and the T-SQL the code mixes in) as SQLite SQL.</summary>
         Friend Shared Function Translate(sql As String) As String

@@ -51,7 +51,7 @@ Public Class Empresa
     Private Function AtualizaCampos()
         Dim detalhes As New Model.Empresa
         detalhes.Código = mydr("código")
-        detalhes.Empresa = mydr("Empresa")
+        detalhes.Razao = mydr("Empresa")
         If IsDBNull(mydr("cgc")) Then
             detalhes.cgc = ""
         Else

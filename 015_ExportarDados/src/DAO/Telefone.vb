@@ -65,9 +65,9 @@ Public Class Telefone
         End If
 
         If IsDBNull(mydr("Telefone")) Then
-            oTelefone.Telefone = ""
+            oTelefone.Numero = ""
         Else
-            oTelefone.Telefone = mydr("Telefone")
+            oTelefone.Numero = mydr("Telefone")
         End If
         If IsDBNull(mydr("Contato")) Then
             oTelefone.Contato = ""
