@@ -315,6 +315,7 @@ Namespace Global.System.Data.OleDb
                     Dim y, m, dd As Integer
                     If parts(0).Length = 4 Then
                         y = a : m = b : dd = c
+                        If m > 12 AndAlso dd <= 12 Then m = c : dd = b
                     Else
                         y = c : m = a : dd = b
                         If y < 100 Then y += If(y < 30, 2000, 1900)
