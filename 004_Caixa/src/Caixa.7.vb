@@ -24,6 +24,8 @@ Partial Public Class Caixa
         End If
 
         ws_erro = 0
+        ' TelaRecebimento receives UltimoPedido.
+        UltimoPedido = ws_pedido.Trim
         TelaRecebimento.ShowDialog()
         If ws_erro = "1" Then Exit Sub
 

@@ -242,8 +242,11 @@ Partial Public Class Caixa
 
         LerLog.log(ws_nota, PathSaiNfe)
         ' LerLog sets ws_ok. Any other outcome, including the timeout, ends with the message
-        ' below.
-        If ws_ok = True Then Exit Sub
+        ' below. A monitor that answers is running, also when it was started above.
+        If ws_ok = True Then
+            ws_erro = 0
+            Exit Sub
+        End If
 
         MsgBox("- *** Monitor ACBR Não esta Ativo ***")
 

@@ -17,7 +17,7 @@ Public Class LerLog
 End Class
 
 ''' <summary>
-''' Reads the reply of a SAT command: besides ws_ok and Xmotivo (the reply's message), the coupon's key from the
+''' Reads the reply of a SAT command: besides ws_ok and Xmotivo (the reply's message), the coupon's key (no extension) from the
 ''' file name of the sale's XML (Arquivo=...\ADkey.xml) and, for ConsultarStatusOperacional, whether the SAT's
 ''' certificate is still valid (CERT_VENCIMENTO).
 ''' </summary>
@@ -34,7 +34,7 @@ Public Class LerLogACBR
                 Case "RETORNOSTR", "XMOTIVO", "MENSAGEMRETORNO"
                     Xmotivo = valor
                 Case "ARQUIVO"
-                    ws_chave = Path.GetFileName(valor.Replace("\", "/"))
+                    ws_chave = Path.GetFileNameWithoutExtension(valor.Replace("\", "/"))
                     If ws_chave.ToUpper.StartsWith("AD") Then ws_chave = ws_chave.Substring(2)
                 Case "CERT_VENCIMENTO"
                     If IsDate(valor) Then ValidadeCertificado = CDate(valor) >= Today

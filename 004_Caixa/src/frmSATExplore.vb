@@ -35,6 +35,17 @@ Public Class frmSATExplore
         Dim data As Date = dgvCupons.CurrentRow.Cells("Data").Value
         nomearquivosat = PastaSistema & "SAT\Autorizadas\" & Format(data.Month, "#00") & "-" & data.Year & "\AD" & chave & ".xml"
         nomearquivoPdf = Path.ChangeExtension(nomearquivosat, ".pdf")
+        ' The extract's PDF comes from ACBrMonitor, as the coupon did (Caixa.ImprimirSATACBR).
+        LimparLog.logEvento(Caixa.PathSaiNfe)
+        MeuLog.log("SAT.GerarPDFExtratoVenda(" & nomearquivosat & "," & nomearquivoPdf & ")", Caixa.PathEntNfe)
+        Do While Dir(Caixa.PathSaiNfe) = ""
+            Threading.Thread.Sleep(1000)
+        Loop
+        LerLogACBR.log(chave, Caixa.PathSaiNfe)
+        If ws_ok = False Then
+            MsgBox(Xmotivo, MsgBoxStyle.Critical)
+            Exit Sub
+        End If
         EnvioEmail.TxtNúmeroOrçamento.Text = dgvCupons.CurrentRow.Cells("nCFe").Value.ToString.Trim
         EnvioEmail.TxtContato.Text = NomeDoUsuário
         EnvioEmail.ShowDialog()

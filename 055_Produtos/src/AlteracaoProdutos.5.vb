@@ -104,9 +104,9 @@ Partial Public Class AlteracaoProdutos
             MySql = MySql & "From produtos " & ws_filtro
         Else
             MySql = " Select estoque_codigo As Código,estoque_referência As Referência,estoque_descrição As Descrição,estoque_unidade As UN, "
-            MySql = MySql & " sittributária As CST,NCM,estoque_minimo As Minimo,estoque_icms As ICMS,cfop As ECF,Pacote,estoque_ativo As Ativo,estoque_linha As linha,"
+            MySql = MySql & " sittributária As CST,NCM As NCM,estoque_minimo As Minimo,estoque_icms As ICMS,cfop As ECF,Pacote As Pacote,estoque_ativo As Ativo,estoque_linha As linha,"
             MySql = MySql & " estoque_setor As setor,estoque_marca As marca,estoque_local As Localização,estoque_avista As Avista, estoque_tabela As Tabela,"
-            MySql = MySql & " estoque_promocao As Promocao,estoque_pesoliq As Peso,CSTPis,CSTCofins,CEST,estoque_codbarras,Tributo,TributoST,PreçoSite "
+            MySql = MySql & " estoque_promocao As Promocao,estoque_pesoliq As Peso,CSTPis,CSTCofins,CEST,estoque_codbarras As estoque_codBarras,Tributo As Tributo,TributoST As TributoST,PreçoSite "
             MySql = MySql & " ,estoque_margem,estoque_margem2,estoque_margem3 "
             If Fu_le_Meuini("Produtos", "AtualizarCusto", 3).Trim.ToUpper = "S" Then
                 MySql = MySql & " ,estoque_ultcusto "

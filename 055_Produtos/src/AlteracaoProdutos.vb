@@ -129,4 +129,21 @@ Partial Public Class AlteracaoProdutos
         NomeCombo.SelectedIndex = -1
     End Sub
 
+    ' Each list is chosen only while its box is checked (btProcessar reads it then).
+    Private Sub CheckLinha_CheckedChanged(sender As Object, e As EventArgs) Handles CheckLinha.CheckedChanged
+        ComboLinha.Enabled = CheckLinha.Checked
+    End Sub
+
+    Private Sub CheckSetor_CheckedChanged(sender As Object, e As EventArgs) Handles CheckSetor.CheckedChanged
+        ComboSetor.Enabled = CheckSetor.Checked
+    End Sub
+
+    Private Sub CheckMarca_CheckedChanged(sender As Object, e As EventArgs) Handles CheckMarca.CheckedChanged
+        ComboMarca.Enabled = CheckMarca.Checked
+    End Sub
+
+    Private Sub CheckLocal_CheckedChanged(sender As Object, e As EventArgs) Handles CheckLocal.CheckedChanged
+        ComboLocal.Enabled = CheckLocal.Checked
+    End Sub
+
 End Class

@@ -26,4 +26,37 @@ Partial Public Class CatalogoProdutos
         PathSaiNfe = PathAcBrNfeMonitor & "\sai.txt"
         PathEntNfe = PathAcBrNfeMonitor & "\ent.txt"
     End Sub
+
+    ''' <summary>Totals beside the stock boxes: the open orders (Button5) and the warehouse (Button6).</summary>
+    Private Sub Button5_Click1(ByVal sender As Object, ByVal e As EventArgs) Handles Button5.Click
+        VerificarPedidosEmAberto(txtCodigo.Text.Trim)
+    End Sub
+
+    Private Sub Button6_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button6.Click
+        VerificarPedidosGalpão(txtCodigo.Text.Trim)
+    End Sub
+
+    ''' <summary>
+    ''' The internal barcode: "2000000" and the product code with the EAN-13 check digit, as the bulk change makes it;
+    ''' a barcode the product already has stays.
+    ''' </summary>
+    Private Sub Button3_Click1(ByVal sender As Object, ByVal e As EventArgs) Handles Button3.Click
+        If txtCodigo.Text.Trim = "" Or txtCodBarras.Text.Trim <> "" Then Exit Sub
+        For digito As Integer = 0 To 9
+            If Ean13("2000000" & txtCodigo.Text.Trim & digito) Then
+                txtCodBarras.Text = "2000000" & txtCodigo.Text.Trim & digito
+                Exit For
+            End If
+        Next
+    End Sub
+
+    ''' <summary>Opens the product's picture with its program, as the product search does.</summary>
+    Private Sub Button4_Click1(ByVal sender As Object, ByVal e As EventArgs) Handles Button4.Click
+        If txtFigura.Text.Trim = "" Then Exit Sub
+        Try
+            Process.Start(App_Path() & "figuras\" & txtFigura.Text.Trim)
+        Catch ex As Exception
+            MsgBox(Err.Description, MsgBoxStyle.Critical)
+        End Try
+    End Sub
 End Class

@@ -505,10 +505,10 @@ Partial Public Class CatalogoProdutos
         If TipoBcoDados = "SQL" Then
             ' Ordering by convert(date,data) drops the time of day, so orders placed on the same
             ' day come back in no fixed order.
-            MySql = "select top 50 convert(varchar(10), data, 103) as Data ,número as [Pedido], Qte,format(Valor,'0.00') as [Unitário],format(Desconto,'0.00') as [Desconto],Clientes.razaosocial as [Cliente] from pedidos,clientes where   produto=?  and pedidos.cliente=clientes.codigocliente  order by convert(date,data) desc   "
+            MySql = "select top 50 convert(varchar(10), data, 103) as Data ,número as [Pedido], Qte,format(Valor,'0.00') as [unitário],format(Desconto,'0.00') as [desconto],Clientes.razaosocial as [Cliente] from pedidos,clientes where   produto=?  and pedidos.cliente=clientes.codigocliente  order by convert(date,data) desc   "
 
         Else
-            MySql = "select top 50 Data,número as [pedido], Qte,format(Valor,'0.00') as [Unitário],format(Desconto,'0.00') as [Desconto],Clientes.razaosocial as [Cliente] from pedidos,clientes where   produto=? and pedidos.cliente=clientes.codigocliente order by Data Desc "
+            MySql = "select top 50 Data,número as [Pedido], Qte,format(Valor,'0.00') as [unitário],format(Desconto,'0.00') as [desconto],Clientes.razaosocial as [Cliente] from pedidos,clientes where   produto=? and pedidos.cliente=clientes.codigocliente order by Data Desc "
 
         End If
 
@@ -534,7 +534,7 @@ Partial Public Class CatalogoProdutos
         DataGridViewPedidos.AlternatingRowsDefaultCellStyle.BackColor = Color.Beige
         DataGridViewPedidos.Columns("data").Width = 70
         DataGridViewPedidos.Columns("Pedido").Width = 70
-        DataGridViewPedidos.Columns("Qte").Width = 60
+        DataGridViewPedidos.Columns("qte").Width = 60
         DataGridViewPedidos.Columns("unitário").Width = 60
         DataGridViewPedidos.Columns("desconto").Width = 60
         DataGridViewPedidos.Columns("Cliente").Width = 280

@@ -35,7 +35,7 @@ Partial Public Class CatalogoProdutos
         Else
             ' Here format() returns text, so Valor and VrItem reach the grid as strings. The total
             ' loop turns them back into numbers with CDbl.
-            ModuloProduto.MySql = "select  codpro,item as código,estoque_descrição as Descrição,format(" & ws_preçoKit & ",'0.00') as valor,Qtde,format( " & ws_preçoKit & "*qtde,'0.00') as VrItem  from kit,produtos where   codpro=?  and estoque_codigo=item  order by item   "
+            ModuloProduto.MySql = "select  codpro,item as Código,estoque_descrição as Descrição,format(" & ws_preçoKit & ",'0.00') as Valor,Qtde as Qtde,format( " & ws_preçoKit & "*qtde,'0.00') as VrItem  from kit,produtos where   codpro=?  and estoque_codigo=item  order by item   "
         End If
         ModuloProduto.da = New OleDbDataAdapter(ModuloProduto.MySql, ModuloProduto.Conexao)
         ' OleDb binds "?" placeholders by position, not by name. The name given here is ignored,
@@ -60,14 +60,14 @@ Partial Public Class CatalogoProdutos
         DataGridViewKit.AlternatingRowsDefaultCellStyle.BackColor = Color.Beige
         ' These names must match the column aliases in the query above. A name the query does not
         ' return makes the line fail.
-        DataGridViewKit.Columns("codpro").Width = 0
+        DataGridViewKit.Columns("codpro").Visible = False
         DataGridViewKit.Columns("Código").Width = 50
         DataGridViewKit.Columns("Descrição").Width = 300
         DataGridViewKit.Columns("Qtde").Width = 90
         DataGridViewKit.Columns("Valor").Width = 90
         DataGridViewKit.Columns("VrItem").Width = 90
         DataGridViewKit.Columns("Qtde").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        DataGridViewKit.Columns("valor").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DataGridViewKit.Columns("Valor").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         DataGridViewKit.Columns("VrItem").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         If ModuloProduto.Conexao.State = ConnectionState.Open Then ModuloProduto.Conexao.Close()
         ' The label text is the running total. Each row's VrItem is added to the parsed label
@@ -117,7 +117,7 @@ Partial Public Class CatalogoProdutos
         DataGridViewMatPrima.AllowUserToResizeColumns = False
         DataGridViewMatPrima.RowsDefaultCellStyle.BackColor = Color.Bisque
         DataGridViewMatPrima.AlternatingRowsDefaultCellStyle.BackColor = Color.Beige
-        DataGridViewMatPrima.Columns("codpro").Width = 0
+        DataGridViewMatPrima.Columns("codpro").Visible = False
         DataGridViewMatPrima.Columns("Código").Width = 50
         DataGridViewMatPrima.Columns("Descrição").Width = 300
         DataGridViewMatPrima.Columns("Qte").Width = 90
@@ -160,7 +160,7 @@ Partial Public Class CatalogoProdutos
         DataGridViewNotas.Columns("Total").Width = 60
         DataGridViewNotas.Columns("Pedido").Width = 100
         DataGridViewNotas.Columns("Qtde").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        DataGridViewNotas.Columns("unitário").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DataGridViewNotas.Columns("Unitário").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         DataGridViewNotas.Columns("Total").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         Dim totalQtde As Decimal = 0
         ' Example: rows with Qtde 2, 5 and 1 give the caption "Notas: 8". A DBNull quantity would
@@ -239,7 +239,7 @@ Partial Public Class CatalogoProdutos
             ' decimal places.
             ModuloProduto.MySql = "select código,id,referência,descrição,Variação,convert(decimal(10,2),preço) as Preço from grade  where código =?  order by convert(int,id)  "
         Else
-            ModuloProduto.MySql = "select código,id,referência,descrição,qte,preço from grade  where código =? order by convert(int,id)  "
+            ModuloProduto.MySql = "select código,id,referência as referência,descrição as descrição,Variação,qte,preço from grade  where código =? order by convert(int,id)  "
         End If
         ModuloProduto.da = New OleDbDataAdapter(ModuloProduto.MySql, ModuloProduto.Conexao)
         ModuloProduto.da.SelectCommand.Parameters.AddWithValue("?", txtCodigo.Text)
@@ -261,7 +261,7 @@ Partial Public Class CatalogoProdutos
         DataGridViewGrade.AllowUserToResizeColumns = False
         DataGridViewGrade.RowsDefaultCellStyle.BackColor = Color.Bisque
         DataGridViewGrade.AlternatingRowsDefaultCellStyle.BackColor = Color.Beige
-        DataGridViewGrade.Columns("código").Width = 0
+        DataGridViewGrade.Columns("código").Visible = False
         DataGridViewGrade.Columns("id").Width = 40
         DataGridViewGrade.Columns("referência").Width = 60
         DataGridViewGrade.Columns("descrição").Width = 450
@@ -405,7 +405,7 @@ Partial Public Class CatalogoProdutos
         DataGridViewAjuste.Columns(3).Width = 80
         ' Obs is found by name because its position is the same in both queries, while the other
         ' columns are set by index.
-        DataGridViewAjuste.Columns("obs").Width = 300
+        DataGridViewAjuste.Columns("Obs").Width = 300
         DataGridViewAjuste.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         DataGridViewAjuste.Columns(2).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         ModuloProduto.Conexao = Nothing

@@ -184,11 +184,11 @@ Public Class FrmEtiquetas
             ' Image.FromFile keeps the JPG locked until logo is disposed, which happens after
             ' printing; without that release the next print could not delete and rebuild the same
             ' file.
-            logo = Image.FromFile(App_Path() & "\arquivos\barras-" & txtBarcode.Text.Trim & ".jpg")
+            logo = Image.FromFile(Path.Combine(App_Path(), "arquivos", "BARRAS-" & txtBarcode.Text.Trim & ".JPG"))
         End If
         ' The shop logo is optional. Every place that draws it checks for Nothing first.
         If File.Exists(App_Path() & "\logotipo.jpg") Then
-            logotipo = Image.FromFile(App_Path() & "\logotipo.jpg")
+            logotipo = Image.FromFile(Path.Combine(App_Path(), "logotipo.jpg"))
         Else
             logotipo = Nothing
         End If

@@ -106,6 +106,8 @@ Public Class FrmTransferirEstoque
 
         ' RealizarTransferencia sets ws_erro to "1" on failure. Local stock is deducted only while
         ' ws_erro is "0".
+        ' The catalogue fills the code and description without loading the product: its balance is read here.
+        If Produto.estoque_codigo <> txtcodpro.Text.Trim Then Produto = oProduto.ConsultarProdutoPorCódigo(txtcodpro.Text.Trim)
         Call RealizarTransferencia(MySql)
 
         If ws_erro = "0" Then

@@ -42,7 +42,7 @@ Public Class ProcuraNCM
     Private Sub DataGridView1_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
         If DataGridView1.SelectedRows.Count > 0 AndAlso Not IsDBNull(DataGridView1.SelectedRows(0).Cells(1).Value) Then
             CatalogoProdutos.txtNCM.Text = DataGridView1.SelectedRows(0).Cells(1).Value.replace(".", "")
-            Me.Hide()
+            Me.Close()
         End If
     End Sub
 End Class

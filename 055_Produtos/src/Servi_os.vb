@@ -81,10 +81,10 @@ Public Class FrmServiços
             ' The price column aliases come from the Label2, Label3 and Label4 captions. Changing
             ' those captions renames the columns, and Button5 reads the columns back by the same
             ' captions.
-            MySql = "select  codpro as Código, estoque_descrição as Produto,Servico as Serviço,format(valor1,'0.00') as " & Label2.Text & ",format(valor2,'0.00') as " & Label3.Text & ",format(valor3,'0.00') as " & Label4.Text & ",UltimaAlteração  from servicos,produtos where estoque_codigo=codpro " & Filtro
+            MySql = "select  codpro as Código, estoque_descrição as Produto,Servico as Serviço,format(valor1,'0.00') as [" & Label2.Text & "],format(valor2,'0.00') as [" & Label3.Text & "],format(valor3,'0.00') as [" & Label4.Text & "],UltimaAlteração  from servicos,produtos where estoque_codigo=codpro " & Filtro
         Else
             ' Here codpro=? comes before any filter ?, so its parameter has to be added first.
-            MySql = "select  codpro as Código, estoque_descrição as Produto,Servico as Serviço,format(valor1,'0.00') as " & Label2.Text & ",format(valor2,'0.00') as " & Label3.Text & ",format(valor3,'0.00') as " & Label4.Text & ",UltimaAlteração  from servicos,produtos where estoque_codigo=codpro and codpro=?" & Filtro
+            MySql = "select  codpro as Código, estoque_descrição as Produto,Servico as Serviço,format(valor1,'0.00') as [" & Label2.Text & "],format(valor2,'0.00') as [" & Label3.Text & "],format(valor3,'0.00') as [" & Label4.Text & "],UltimaAlteração  from servicos,produtos where estoque_codigo=codpro and codpro=?" & Filtro
         End If
         da = New OleDbDataAdapter(MySql, Conexao)
         ' Added before the filter values to match the position of codpro=? in the SQL.
@@ -482,9 +482,9 @@ Public Class FrmServiços
         End Select
 
         If Trim(TxtCodpro.Text) = "" Then
-            MySql = "select  codpro as Código, estoque_descrição as Produto,Servico as Serviço,format(valor1,'0.00') as " & Label2.Text & ",format(valor2,'0.00') as " & Label3.Text & ",format(valor3,'0.00') as " & Label4.Text & "  from servicos,produtos where estoque_codigo=codpro " & Filtro
+            MySql = "select  codpro as Código, estoque_descrição as Produto,Servico as Serviço,format(valor1,'0.00') as [" & Label2.Text & "],format(valor2,'0.00') as [" & Label3.Text & "],format(valor3,'0.00') as [" & Label4.Text & "]  from servicos,produtos where estoque_codigo=codpro " & Filtro
         Else
-            MySql = "select  codpro as Código, estoque_descrição as Produto,Servico as Serviço,format(valor1,'0.00') as " & Label2.Text & ",format(valor2,'0.00') as " & Label3.Text & ",format(valor3,'0.00') as " & Label4.Text & "  from servicos,produtos where estoque_codigo=codpro and codpro=?" & Filtro
+            MySql = "select  codpro as Código, estoque_descrição as Produto,Servico as Serviço,format(valor1,'0.00') as [" & Label2.Text & "],format(valor2,'0.00') as [" & Label3.Text & "],format(valor3,'0.00') as [" & Label4.Text & "]  from servicos,produtos where estoque_codigo=codpro and codpro=?" & Filtro
         End If
 
         Dim Conn As New OleDb.OleDbConnection()

@@ -42,7 +42,36 @@ Public Class CaixaTests
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             f.Dispose()
         Next
+        ' The monitors this test started: its own, and those the till started by Shell (F12, and Verificar_ACBR, which
+        ' doesn't find the monitor by process name under Mono).
+        For Each processo As String In Directory.GetDirectories("/proc")
+            Try
+                If File.ReadAllText(processo & "/cmdline").Replace("\", "/").Contains(Dados.Pasta & "ACBrMonitor.exe") Then Process.GetProcessById(CInt(Path.GetFileName(processo))).Kill()
+            Catch ex As Exception
+            End Try
+        Next
     End Sub
+
+    ''' <summary>The ACBrMonitor stand-in in this folder (where ACBrMonitor.exe lands), checked at start with the SAT.</summary>
+    Private Shared Sub Monitor()
+        Ini("caixa", "PathAcBrNfeMonitor", Dados.Pasta.TrimEnd("/"c))
+        Ini("NotaFiscal", "PathAcBrNfeMonitor", Dados.Pasta.TrimEnd("/"c))
+        Ini("SAT", "Ativo", "S")
+        Ini("caixa", "VerificarStatusOperacional", "S")
+        File.Delete(Dados.Pasta & "ACBrMonitor.pid")
+        Dim info As New ProcessStartInfo("mono", """" & Dados.Pasta & "ACBrMonitor.exe""") With {.UseShellExecute = False}
+        info.EnvironmentVariables("MONO_IOMAP") = "all"
+        Process.Start(info)
+        Dim fim As Date = Now.AddSeconds(30)
+        While Not File.Exists(Dados.Pasta & "ACBrMonitor.ini") AndAlso Now < fim
+            Threading.Thread.Sleep(100)
+        End While
+    End Sub
+
+    ''' <summary>What the monitor was asked (its LOG.TXT).</summary>
+    Private Shared Function Comandos() As String
+        Return File.ReadAllText(Dados.Pasta & "LOG.TXT")
+    End Function
 
     ''' <summary>An order: its header (lançamento 0) and one item of qte x 10,00 of P1.</summary>
     Private Shared Sub Pedido(número As Integer, qte As Integer, Optional status As String = "0", Optional cliente As Integer = 0, Optional data As Date = Nothing)
@@ -287,6 +316,122 @@ Public Class CaixaTests
         f.cmdSATCFe.PerformClick()
         Assert.Contains("Cancelar o cupom do pedido 7?", Caixas.Textos)
         Assert.Equal(0, CInt(Dados.Consultar("SAT.mdb", "select count(*) from PedidosSAT where flag='2'")))
+    End Sub
+
+    <Fact>
+    Public Sub AberturaVerificaOMonitorEOSAT()
+        Monitor()
+        Abrir()
+        Assert.Contains("SAT.ConsultarStatusOperacional", Comandos())
+        Assert.Equal(Today.ToShortDateString, CaixaModulo.Fu_le_Meuini("sat", "UltimaVerificacao", 20))
+        Assert.Empty(Caixas.Textos)
+    End Sub
+
+    <Fact>
+    Public Sub F12ReiniciaOMonitor()
+        Monitor()
+        Dim f = Abrir()
+        Dim antes As String = File.ReadAllText(Dados.Pasta & "ACBrMonitor.pid")
+        Partes.Chamar(f, "Caixa_KeyDown", Nothing, New KeyEventArgs(Keys.F12))
+        Dim fim As Date = Now.AddSeconds(20)
+        While (Not File.Exists(Dados.Pasta & "ACBrMonitor.pid") OrElse File.ReadAllText(Dados.Pasta & "ACBrMonitor.pid") = antes) AndAlso Now < fim
+            Threading.Thread.Sleep(100)
+        End While
+        Assert.Contains("NFE.EncerrarMonitor", Comandos())
+        Assert.NotEqual(antes, File.ReadAllText(Dados.Pasta & "ACBrMonitor.pid"))
+        Assert.Equal({"Monitor reiniciado."}, Caixas.Textos)
+    End Sub
+
+    ''' <summary>The CF-e through ACBrMonitor ([Caixa]VerificarACBR=S), then sent by e-mail from "Emitidos" with the monitor's PDF.</summary>
+    <Fact>
+    Public Sub CupomSATPeloMonitorEEnvioPorEmail()
+        Monitor()
+        Ini("Caixa", "VerificarACBR", "S")
+        Pedido(7, 2, "1")
+        Dados.Consultar("emp01.mdb", "insert into caixa (data, DC, recebimento, valor, documento, pedidos) values (?, 'C', 'dinheiro', 20, '7', '7')", Today)
+        Dim f = Abrir()
+        f.BtnBaixados.PerformClick()
+        Caixas.AoAbrir = Sub(t) If TypeOf t Is frmCpfCnpj Then Partes.Chamar(t, "frmCpfCnpj_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+        f.cmdCFe.PerformClick()
+        Assert.Contains("SAT.ImprimirExtratoVenda", Comandos())
+        Dim chave As String = CStr(Dados.Consultar("SAT.mdb", "select Chave from PedidosSAT where Pedido=7 and Motivo='Emitido com sucesso'"))
+        Assert.Equal(chave, Dados.Consultar("emp01.mdb", "select chave from pedidos where número=7 and lançamento=0 and cupom=1"))
+        Assert.True(File.Exists(Dados.Pasta & "SAT/Autorizadas/" & Format(Today.Month, "00") & "-" & Today.Year & "/AD" & chave & ".xml"))
+
+        Dim porta As Integer
+        Dim livre As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        livre.Start() : porta = CType(livre.LocalEndpoint, Net.IPEndPoint).Port : livre.Stop()
+        Dim mensagens As String = Dados.Pasta & "mensagens"
+        If Directory.Exists(mensagens) Then Directory.Delete(mensagens, True)
+        Directory.CreateDirectory(mensagens)
+        Dim smtp As Process = Process.Start(New ProcessStartInfo("bash", """" & Path.GetFullPath(Dados.Pasta & "../../../stubs/smtp/start.sh") & """ " & porta & " """ & mensagens & """") With {.UseShellExecute = False})
+        Try
+            Ini("SAT", "smtp", "127.0.0.1")
+            Ini("SAT", "porta", CStr(porta))
+            Ini("SAT", "email", "caixa@empresa.com.br")
+            Dim fim As Date = Now.AddSeconds(20)
+            Do
+                Try
+                    Using c As New Net.Sockets.TcpClient("127.0.0.1", porta)
+                    End Using
+                    Exit Do
+                Catch ex As Net.Sockets.SocketException
+                    Threading.Thread.Sleep(200)
+                End Try
+            Loop While Now < fim
+            Caixas.AoAbrir = Sub(t)
+                                 If TypeOf t Is frmSATExplore Then
+                                     CType(t, frmSATExplore).cmdEmail.PerformClick()
+                                     t.Close()
+                                 ElseIf TypeOf t Is EnvioEmail Then
+                                     CType(t, EnvioEmail).txtDestino.Text = "cliente@cliente.com.br"
+                                     CType(t, EnvioEmail).btnEnvia.PerformClick()
+                                     t.Close()
+                                 End If
+                             End Sub
+            f.cmdSATCFe.PerformClick()
+            Assert.Contains("E-mail Enviado Com Sucesso", Caixas.Textos)
+            Dim eml As String = File.ReadAllText(Directory.GetFiles(mensagens, "*.eml").Single())
+            Assert.Contains("cliente@cliente.com.br", eml)
+            Assert.Contains("AD" & chave & ".pdf", eml)
+        Finally
+            smtp.Kill()
+        End Try
+    End Sub
+
+    ''' <summary>The NFC-e ([Caixa]NFCe=S): model 65 built (026), signed with an A1 test certificate and sent to the SEFAZ
+    ''' stand-in (066's tests), its receipt printed through ACBrMonitor.</summary>
+    <Fact>
+    Public Sub NFCeAutorizadaEImpressaPeloMonitor()
+        Using ambiente As New ValvoDorTests.Ambiente()
+            Monitor()
+            Ini("Caixa", "NFCe", "S")
+            Ini("NotaFiscal", "Homologacao", "S")
+            Ini("NotaFiscal", "SerialCert", ambiente.Certificado.SerialNumber)
+            Ini("NFC", "CSC", "ABC123")
+            Ini("NFC", "idCSC", "000001")
+            Dados.Consultar("empresa.mdb", "update empresa set cgc=?, IEstadual=?, Endereço=?, Numero=?, Bairro=?, Cep=?, Fone=?, IBGE=?, Estado='RJ', Cidade='RIO DE JANEIRO' where código='1'",
+                            "11.222.333/0001-81", "11222333", "RUA UM", "10", "CENTRO", "20000-000", "(21) 3333-4444", "3304557")
+            Dados.Consultar("emp01.mdb", "insert into clientes (CodigoCliente, RazaoSocial, CgcCpf, Pessoa) values ('1', 'CLIENTE TESTE', '123.456.789-09', 'F')")
+            Dados.Consultar("emp01.mdb", "insert into Enderecos (codcli, codigo, descricao, rua, numero, complemento, bairro, cidade, cep, estado, codmunicípio) values (1, 1, 'COMERCIAL', 'RUA DOIS', '20', '', 'CENTRO', 'RIO DE JANEIRO', '20000-000', 'RJ', '3304557')")
+            Dados.Consultar("emp01.mdb", "insert into Telefones (CodCli, Codigo, Descricao, Telefone) values (1, 1, 'COMERCIAL', '(21) 5555-6666')")
+            Dados.Consultar("emp01.mdb", "insert into status (NúmeroConsumo) values ('00000010')")
+            Dados.Consultar("nfe01.mdb", "insert into sittributaria (natureza, estado, pessoa, regime, operacaopropria, sittributaria, sittributarianfe, cfop, codigoNFE, permiteicms, compoetotal, pis, cofins, tipopis, tipocofins, sitTribIpi) " &
+                            "values ('NFC-e', 'RJ', 'F', '1', true, '0102 ', '0102', '5102', 1, false, 'S', 'N', 'N', '07', '07', '')")
+            ' The folders of an installation that the authorised XML is copied to.
+            Directory.CreateDirectory(Dados.Pasta & "NFE/NFCe/xml/autorizadas")
+            Directory.CreateDirectory(Dados.Pasta & "respostasdanfe/Autorizadas")
+            Pedido(7, 2, cliente:=1)
+            Pedido(8, 1) ' Gerar_NFCe goes on only while the list, refreshed after receiving, still has a row.
+            Dim f = Abrir()
+            f.DataGridView1.CurrentCell = f.DataGridView1.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = 7).Cells(0)
+            Caixas.AoAbrir = Sub(t) If TypeOf t Is TelaRecebimento Then CType(t, TelaRecebimento).cmdConfirmarPagamento.PerformClick()
+            f.cmdCFe.PerformClick()
+            Assert.Equal("100", Dados.Consultar("emp01.mdb", "select status from fatura where número='00000011' and modelo='65'"))
+            Dim chave As String = CStr(Dados.Consultar("emp01.mdb", "select chave from fatura where número='00000011'"))
+            Assert.Contains("OK: DANFE da NF-e " & chave, Comandos())
+            Assert.Equal(11, CInt(Dados.Consultar("emp01.mdb", "select NúmeroConsumo from status")))
+        End Using
     End Sub
 
     <Fact>

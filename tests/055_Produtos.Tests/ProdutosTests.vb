@@ -23,6 +23,10 @@ Public Class ProdutosTests
         f.GetType().GetMethod(metodo, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(f, args)
     End Sub
 
+    Shared Sub New()
+        Dados.AjustarPasta()
+    End Sub
+
     Public Sub New()
         Dados.Criar()
         File.WriteAllText(Path.Combine(Dados.Pasta, "estoque.ini"), "[Produtos]" & vbCrLf & "ValidadeIBPT=31/12/2099" & vbCrLf & "ListarEstoqueMinimo=N" & vbCrLf)
@@ -241,6 +245,288 @@ Public Class ProdutosTests
         Chamar(f, "tabcontrol1_click", abas, EventArgs.Empty)
         Assert.Equal(1, grade.Rows.Count)
         Assert.Equal("123", grade.Rows(0).Cells("Documento").Value)
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub HistoricosDasAbas()
+        Produto("00001", "MARTELO")
+        Produto("00002", "CABO")
+        Dados.Consultar("emp01.mdb", "update produtos set estoque_promocao=4 where estoque_codigo='00002'")
+        Dados.Consultar("emp01.mdb", "insert into clientes (codigocliente, razaosocial) values (1, 'JOAO')")
+        Dados.Consultar("emp01.mdb", "insert into fornecedores (forn_codigo, forn_razao) values (1, 'ACME')")
+        Dados.Consultar("emp01.mdb", "insert into compras (Número, DataPedido, codfor, comprador, Obs) values (7, #2024-03-01#, 1, 'ANA', ' ')")
+        Dados.Consultar("emp01.mdb", "insert into compras2 (número, codproduto, Quantidade, UN, Valor, ValIpi, IcmsSubst) values (7, '00001', 3, 'UN', 5, 0, 0)")
+        Dados.Consultar("emp01.mdb", "insert into itensnota (NúmerodaNota, código, Qtde, Unitário, Total, NumPedido) values ('100', '00001', 2, 10, 20, 5)")
+        Dados.Consultar("emp01.mdb", "insert into itens_in (coditem, codfor, DataEntrada, NFiscal, Qte, Unitário, Pericm, ValIcms, peripi, valipi, BaseIcmsSubst, ValorIcmsSubst, totitem, SitTributária, CFOP, flag) values ('00001', 1, #2024-03-02#, '55', 3, 5, 0, 0, 0, 0, 0, 0, 15, '000', '1102', 'A')")
+        Dados.Consultar("emp01.mdb", "insert into ajuste (Código, Data, Anterior, qte, Usuario, Obs) values ('00001', #2024-03-03#, 0, 4, 'MASTER', 'INVENTARIO')")
+        Dados.Consultar("emp01.mdb", "insert into pedidos (número, produto, qte, valor, desconto, data, cliente) values (5, '00001', 2, 10, 0, #2024-03-04#, 1)")
+        Dados.Consultar("emp01.mdb", "insert into kit (codpro, item, qtde) values ('00001', '00002', 2)")
+        Dados.Consultar("emp01.mdb", "insert into grade (código, id, referência, descrição, Variação, qte, preço) values ('00001', 1, 'R1', 'MARTELO P', 'P', 1, 9)")
+        Dim f = Catalogo()
+        Campo(f, "txtCodigo").Text = "1"
+        Teclar(Campo(f, "txtCodigo"), ChrW(13))
+        Dim abas = CType(Campo(f, "TabControl1"), TabControl)
+        For Each aba In {"Compras:DataGridViewCompras", "TabNotas:DataGridViewNotas", "Entradas:DataGridViewEntradas", "Ajustes:DataGridViewAjuste", "Pedidos:DataGridViewPedidos", "Kit:DataGridViewKit", "Grade:DataGridViewGrade"}
+            abas.SelectedTab = abas.TabPages(aba.Split(":"c)(0))
+            Chamar(f, "tabcontrol1_click", abas, EventArgs.Empty)
+            Assert.True(CType(Campo(f, aba.Split(":"c)(1)), DataGridView).Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow) = 1, aba)
+        Next
+        Assert.Equal("Notas: 2", abas.TabPages("TabNotas").Text)
+        Assert.Equal("Total do Kit R$ 8", Campo(f, "SomaKit").Text)
+        f.Dispose()
+    End Sub
+
+    Private Shared Sub Ini(ParamArray linhas() As String)
+        File.AppendAllText(Path.Combine(Dados.Pasta, "estoque.ini"), String.Join(vbCrLf, linhas) & vbCrLf)
+    End Sub
+
+    ' The catalogue showing one product, found by its code.
+    Private Shared Function Abrir(código As String) As CatalogoProdutos
+        Dim f = Catalogo()
+        Campo(f, "txtCodigo").Text = código
+        Teclar(Campo(f, "txtCodigo"), ChrW(13))
+        Return f
+    End Function
+
+    ' A branch on SQL Server: company 2, whose catalog emp02 the data stand-in serves as a copy of emp01.
+    Private Shared Sub Filial()
+        Dados.Consultar("empresa.mdb", "insert into empresa (código, Empresa, Fantasia, Estado, TipoBcoDados, NomeDoBanco, Servidor, Usuario, Senha, Regime, ativo) values ('2', 'FILIAL LTDA', 'FILIAL', 'SP', 'SQL', 'emp02', 'localhost', 'sa', '', '1', 'S')")
+        File.Copy(Path.Combine(Dados.Pasta, "emp01.mdb"), Path.Combine(Dados.Pasta, "emp02.mdb"), True)
+    End Sub
+
+    Private Shared Sub Ibpt()
+        Dados.Consultar("ImpostoIBPT.mdb", "insert into IBPTSP (codigo, descricao, NacionalFederal, ImportadosFederal, estadual, municipal, vigenciafim, chave, versao, fonte) values ('73182200', 'ARRUELAS', '13.45', '15.00', '18.00', '0.00', '2099-12-31', 'K1', '24.1.A', 'IBPT')")
+    End Sub
+
+    <Fact>
+    Public Sub TotaisDePedidosEmAberto()
+        Ini("totalizarpedidosemaberto=S")
+        Produto("00001", "MARTELO")
+        Dados.Consultar("emp01.mdb", "update produtos set entradas=10, estoque_unidade='UN'")
+        Dados.Consultar("emp01.mdb", "insert into pedidos (número, produto, qte, data, faturado) values (9, '00001', 3, ?, false)", Today)
+        Dados.Consultar("emp01.mdb", "insert into armazem (código, qte) values ('00001', 2)")
+        Dim f = Abrir("1")
+        Assert.Equal("3", Campo(f, "txtPedidos").Text)
+        Assert.Equal("7", Campo(f, "txtDisponível").Text)
+        CType(Campo(f, "Button6"), Button).PerformClick()
+        Assert.Equal("2", Campo(f, "txtGalpão").Text)
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub IbptDeUmNcm()
+        Ibpt()
+        Dim f = Catalogo()
+        Campo(f, "txtNCM").Text = "73182200"
+        Chamar(f, "ValidaNcm_Click", f, EventArgs.Empty)
+        Caixas.Esperar()
+        Assert.Equal("31,45", Campo(f, "Tributo").Text)
+        Assert.Equal("33,00", Campo(f, "TributoST").Text)
+        Assert.Contains("Imposto IBPT atualizado com sucesso.", Caixas.Textos)
+        f.Dispose()
+    End Sub
+
+    ' Without a valid IBPT date the start brings every product's rates up to date.
+    <Fact>
+    Public Sub IbptDeTodosOsProdutosNaAbertura()
+        File.WriteAllText(Path.Combine(Dados.Pasta, "estoque.ini"), "[Produtos]" & vbCrLf & "ListarEstoqueMinimo=N" & vbCrLf)
+        Ibpt()
+        Produto("00001", "ARRUELA")
+        Dados.Consultar("emp01.mdb", "update produtos set ncm='73182200'")
+        Dim f = Catalogo()
+        Caixas.Esperar()
+        Assert.Equal(31.45, CDbl(Dados.Consultar("emp01.mdb", "select tributo from produtos")))
+        Assert.Contains("ValidadeIBPT=31/12/2099", File.ReadAllText(Path.Combine(Dados.Pasta, "estoque.ini")))
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ProcurarCest()
+        Dados.Consultar("cest.mdb", "insert into cest (Cest, NCM, Descricao) values ('17.001.00', '19053100', 'BOLACHAS')")
+        Produto("00001", "BISCOITO")
+        Dados.Consultar("emp01.mdb", "update produtos set ncm='19053100'")
+        Dim f = Catalogo()
+        Chamar(f, "Button2_Click_1", f, EventArgs.Empty)
+        Dim p = Tela("ProcurarCEST")
+        Campo(p, "TxtDescrição").Text = "BOLACHA"
+        Campo(p, "ComboSeguimento").Text = "17 - Produtos alimentícios"
+        CType(Campo(p, "BtProcurar"), Button).PerformClick()
+        ' the CEST of every product by its NCM
+        CType(Campo(p, "Button3"), Button).PerformClick()
+        Assert.Equal("17.001.00", Dados.Consultar("emp01.mdb", "select cest from produtos"))
+        Dim grade = CType(Campo(p, "DataGridView1"), DataGridView)
+        grade.Rows(0).Selected = True
+        Chamar(p, "DataGridView1_CellDoubleClick", grade, New DataGridViewCellEventArgs(0, 0))
+        Assert.Equal("1700100", Campo(f, "txtCest").Text)
+        p.Dispose()
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ProcurarNcm()
+        Dados.Consultar("ncm.mdb", "insert into ncm (NCM, Descricao) values ('73182200', 'ARRUELAS')")
+        Dim f = Catalogo()
+        Caixas.AoAbrir = Sub(x)
+                             If TypeOf x IsNot ProcuraNCM Then Return
+                             Campo(x, "TxtDescrição").Text = "ARRUELA"
+                             CType(Campo(x, "BtProcurar"), Button).PerformClick()
+                             Dim grade = CType(Campo(x, "DataGridView1"), DataGridView)
+                             grade.Rows(0).Selected = True
+                             Chamar(x, "DataGridView1_CellDoubleClick", grade, New DataGridViewCellEventArgs(0, 0))
+                         End Sub
+        Chamar(f, "Button1_Click_2", f, EventArgs.Empty)
+        Assert.Equal("73182200", Campo(f, "txtNCM").Text)
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub AlteracaoEmLote()
+        Produto("00001", "MARTELO")
+        Produto("00002", "SERROTE")
+        Dados.Consultar("emp01.mdb", "insert into linha (linha_descricao) values ('FERRAGENS')")
+        Dim f = Catalogo()
+        CType(Campo(f, "btAtualizacoes"), Button).PerformClick()
+        Dim a = Application.OpenForms.OfType(Of AlteracaoProdutos).First()
+        Campo(a, "txtCodigo1").Text = "00001"
+        Campo(a, "txtCodigo2").Text = "00002"
+        CType(Campo(a, "Button1"), Button).PerformClick()
+        CType(Campo(a, "CheckLinha"), CheckBox).Checked = True
+        Assert.True(Campo(a, "ComboLinha").Enabled)
+        Campo(a, "ComboLinha").Text = "FERRAGENS"
+        CType(Campo(a, "CheckEstoqueMinimo"), CheckBox).Checked = True
+        Campo(a, "txtEstoqueMinimo").Text = "5"
+        CType(Campo(a, "btProcessar"), Button).PerformClick()
+        Assert.Equal(2, CInt(Dados.Consultar("emp01.mdb", "select count(*) from produtos where estoque_minimo=5 and estoque_linha=(select linha_codigo from linha)")))
+        a.Dispose()
+        f.Dispose()
+    End Sub
+
+    ' Argox labels go to the ACBr monitor (stand-in) as ETQ commands.
+    <Fact>
+    Public Sub Etiquetas()
+        Dim pasta = Dados.Pasta.TrimEnd("/"c)
+        Ini("ImpressoraCodBarras=PDF", "[NotaFiscal]", "PathAcBrNfeMonitor=" & pasta)
+        File.Delete(Path.Combine(pasta, "sai.txt"))
+        Directory.CreateDirectory(Path.Combine(pasta, "arquivos"))
+        Dim monitor = Process.Start(New ProcessStartInfo("mono", """" & pasta & "/ACBrMonitor.exe"" """ & pasta & """") With {.UseShellExecute = False})
+        Try
+            Produto("00001", "MARTELO")
+            Dados.Consultar("emp01.mdb", "update produtos set estoque_codbarras='7891234567895'")
+            Dim f = Abrir("1")
+            Botão(f, "Etiquetas")
+            Dim e = Tela("FrmEtiquetas")
+            Campo(e, "ComboFormato").Text = "Argox - 2 colunas (50x30mm)"
+            CType(Campo(e, "BtnPrint"), Button).PerformClick()
+            Dim fim = Now.AddSeconds(20)
+            While Not File.Exists(Path.Combine(pasta, "sai.txt")) AndAlso Now < fim
+                Caixas.Esperar(200)
+            End While
+            Assert.Contains("ETQ.Imprimir", File.ReadAllText(Path.Combine(pasta, "sai.txt")))
+            Assert.True(File.Exists(Path.Combine(pasta, "arquivos", "BARRAS-7891234567895.JPG")))
+            e.Dispose()
+            f.Dispose()
+        Finally
+            monitor.Kill()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TransferirEstoqueParaFilial()
+        Produto("00001", "MARTELO")
+        Dados.Consultar("emp01.mdb", "update produtos set estoque_anterior=10")
+        Filial()
+        Dim f = Abrir("1")
+        Caixas.AoAbrir = Sub(x)
+                             If x.Name <> "FrmTransferirEstoque" Then Return
+                             Campo(x, "ComboFilial").Text = "FILIAL"
+                             Campo(x, "txtquantidade").Text = "4"
+                             CType(Campo(x, "Button1"), Button).PerformClick()
+                             x.Close()
+                         End Sub
+        Botão(f, "Transferencia")
+        Assert.Equal(4.0, CDbl(Dados.Consultar("emp02.mdb", "select entradas from produtos")))
+        Assert.Equal(4.0, CDbl(Dados.Consultar("emp01.mdb", "select saídas from produtos")))
+        Assert.Equal(-4.0, CDbl(Dados.Consultar("emp01.mdb", "select qte from ajuste")))
+        Assert.Equal(10.0, CDbl(Dados.Consultar("emp01.mdb", "select anterior from ajuste")))
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub EstoqueNasFiliais()
+        Ini("AtualizarLojas=S")
+        Produto("00001", "MARTELO")
+        Filial()
+        Dados.Consultar("emp02.mdb", "update produtos set estoque_anterior=7")
+        Dim f = Catalogo()
+        Dim p = Tela("procuraprodutos")
+        p.Show()
+        CType(Campo(p, "btProcurar"), Button).PerformClick()
+        CType(Campo(p, "DataGridViewProcuraProduto"), DataGridView).Rows(0).Selected = True
+        Dim linhas As New List(Of String)
+        Caixas.AoAbrir = Sub(x)
+                             If x.Name <> "FrmConsultaEstoque" Then Return
+                             For Each r As DataGridViewRow In CType(Campo(x, "DataGridView1"), DataGridView).Rows
+                                 If Not r.IsNewRow Then linhas.Add(r.Cells(0).Value & "=" & r.Cells(1).Value)
+                             Next
+                             x.Close()
+                         End Sub
+        Chamar(p, "procuraprodutos_KeyDown", p, New KeyEventArgs(Keys.F2))
+        Assert.Equal({"FILIAL=7"}, linhas)
+        p.Dispose()
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ServicosDoProduto()
+        Produto("00001", "PORTA")
+        Dados.Consultar("emp01.mdb", "insert into tiposervicos (servico) values ('INSTALAÇÃO')")
+        Dim f = Abrir("1")
+        Botão(f, "Serviços")
+        Dim s = Tela("FrmServiços")
+        CType(Campo(s, "ComboBoxServiços"), ComboBox).SelectedIndex = 0
+        Campo(s, "TxtPreço1").Text = "50"
+        Campo(s, "TxtPreço2").Text = "60"
+        Campo(s, "TxtPreço3").Text = "70"
+        CType(Campo(s, "Button1"), Button).PerformClick()
+        Assert.Equal(60.0, CDbl(Dados.Consultar("emp01.mdb", "select valor2 from servicos where codpro='00001' and servico='INSTALAÇÃO'")))
+        Assert.Equal(1, CType(Campo(s, "DataGridView1"), DataGridView).RowCount)
+        s.Dispose()
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub Configuracoes()
+        Dim f = Catalogo()
+        Caixas.AoAbrir = Sub(x)
+                             If TypeOf x Is frmsenha Then
+                                 Campo(x, "TxtSenha").Text = "SENHA_CONFIGURACAO"
+                                 CType(Campo(x, "Button1"), Button).PerformClick()
+                             ElseIf TypeOf x Is FrmConfiguraçãoINI Then
+                                 Campo(x, "TxtEmail").Text = "loja@example.com"
+                                 Campo(x, "TxtSenha").Text = "segredo"
+                                 CType(Campo(x, "Button1"), Button).PerformClick()
+                                 x.Close()
+                             End If
+                         End Sub
+        Botão(f, "Configurações")
+        Assert.Contains("email=loja@example.com", File.ReadAllText(Path.Combine(Dados.Pasta, "estoque.ini")))
+        f.Dispose()
+    End Sub
+
+    ' The report and inventory programs of the program folder.
+    <Fact>
+    Public Sub RelatoriosEInventario()
+        Dim f = Catalogo()
+        For Each nome In {"relatorioprodutos.ex:Relatórios", "inventário.ex:Inventário"}
+            Dim programa = Path.Combine(Dados.Pasta, nome.Split(":"c)(0))
+            File.WriteAllText(programa, "#!/bin/sh" & vbLf & "touch ""$0.iniciado""" & vbLf)
+            Process.Start("chmod", "+x """ & programa & """").WaitForExit()
+            File.Delete(programa & ".iniciado")
+            Botão(f, nome.Split(":"c)(1))
+            Caixas.Esperar(1000)
+            Assert.True(File.Exists(programa & ".iniciado"), nome)
+        Next
         f.Dispose()
     End Sub
 
