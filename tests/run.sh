@@ -16,7 +16,19 @@ for proj in tests/*/*.vbproj tests/*/*.csproj; do
   runner=${runner:-$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472)}
   # -verbose: each test's [FINISHED]/[FAIL]/[SKIP] line is counted, so a runner that dies while unloading the
   # test domain (Mono's GDI+ finalizers) still reports what ran.
-  out=$(cd "$dir/bin" && timeout 1200 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner/xunit.console.exe" "$asm.dll" -noshadow -parallel none -nologo -verbose 2>&1)
+  # Mono may hang while unloading the test domain after the last test: once the runner says Finished, it gets 30 s to
+  # end, then its process group is stopped (20 minutes at most for a project).
+  log=$(mktemp)
+  (cd "$dir/bin" && exec setsid xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner/xunit.console.exe" "$asm.dll" -noshadow -parallel none -nologo -verbose > "$log" 2>&1) &
+  pid=$!; waited=0; finished_at=0
+  while kill -0 $pid 2>/dev/null && [ $waited -lt 1200 ]; do
+    if [ $finished_at -eq 0 ] && grep -q "^  Finished: " "$log"; then finished_at=$waited; fi
+    if [ $finished_at -gt 0 ] && [ $((waited - finished_at)) -ge 30 ]; then break; fi
+    sleep 1; waited=$((waited+1))
+  done
+  if kill -0 $pid 2>/dev/null; then pgid=$(ps -o pgid= -p "$(pgrep -P $pid | head -1)" 2>/dev/null | tr -d ' '); [ -n "$pgid" ] && kill -- -"$pgid" 2>/dev/null; kill $pid 2>/dev/null; fi
+  wait $pid 2>/dev/null
+  out=$(cat "$log"); rm -f "$log"
   echo "$out" | grep -E "\[FAIL\]|Total:" | head -n 40
   echo "$out" | grep -A 12 "\[FAIL\]" | grep -vE "^\s+at " | head -n 60
   total=$(echo "$out" | grep -c "\[FINISHED\]")
