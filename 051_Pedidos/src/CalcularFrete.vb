@@ -408,7 +408,7 @@ Public Class CalcularFrete
     End Sub
 
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
-        PlanilhaTransporte.Show()
+        FrmTransporte.Show()
     End Sub
 
     ''' <summary>
@@ -559,7 +559,7 @@ Public Class CalcularFrete
     ''' </summary>
     Private Sub CarregaGridVolumes()
         Sql = "Select Número, volumes as Volume, largura,Altura,Profundidade as Comprimento,PesoProduto as Peso,PesoEmbalagem as Embalagem,PesoTotal from pedidosvolume where número =" & Val(frmTelaPedidos.txtPedNumTB1.Text) & " order by volumes "
-        DataGridVolumes.DataSource = ""
+        DataGridVolumes.DataSource = Nothing
         Conexao = New OleDb.OleDbConnection(ConnectionString)
         If Conexao.State = ConnectionState.Closed Then Conexao.Open()
         Dim rowTemplate As DataGridViewRow
@@ -589,7 +589,7 @@ Public Class CalcularFrete
         DataGridVolumes.RowsDefaultCellStyle.BackColor = Color.Bisque
         DataGridVolumes.AlternatingRowsDefaultCellStyle.BackColor = Color.Beige
         ' Column 0 stays in the grid for the delete handler even though it gets no display width.
-        DataGridVolumes.Columns(0).Width = 0
+        DataGridVolumes.Columns(0).Width = DataGridVolumes.Columns(0).MinimumWidth
 
         DataGridVolumes.Columns(1).Width = 50
         DataGridVolumes.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -925,8 +925,7 @@ Public Class CalcularFrete
             cmd = New OleDb.OleDbCommand(Sql, Conexao)
 
             If Conexao.State = ConnectionState.Closed Then Conexao.Open()
-            ' This targets a different address row from the codcli 0 row that Calculate updates.
-            Sql = " update enderecos set estado=?,cidade=? where codcli =1889  "
+            Sql = " update enderecos set estado=?,cidade=? where codcli =0  "
             Try
                 cmd.CommandText = Sql
                 cmd.Parameters.Clear()

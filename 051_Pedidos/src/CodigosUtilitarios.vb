@@ -532,7 +532,7 @@ Friend Class CodigosUtilitarios
                             SitCliente = "A Vista"
                         Case "ATACADO"
                             SitCliente = "A Vista"
-                        Case "CCONSIGNAÇÃO"
+                        Case "CONSIGNAÇÃO"
                             SitCliente = "Promoção"
                         Case "PROMOÇÃO"
                             SitCliente = "Promoção"

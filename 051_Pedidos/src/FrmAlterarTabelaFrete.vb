@@ -95,7 +95,7 @@ Public Class FrmAlterarTabelaFrete
         ' Columns 0 to 6 are never adjusted.
         For i = 7 To nomCol.Count - 1
             linhaAtual = linhaini
-            Sql = "Select * from TNT where '" & nomCol(i).ToString & "' and ordem >" & linhaini & " order by ordem "
+            Sql = "Select * from TNT where [" & nomCol(i).ToString & "] is not null and ordem >" & linhaini & " order by ordem "
 
             Try
                 cmd = New OleDbCommand(Sql, ConexaoTransporte)

@@ -53,7 +53,7 @@ Public Class FrmStatusPedido
             .Columns("Observação").Width = 140
             .Columns("Frete").Width = 80
             ' Frete is text, so it is right-aligned here to line up like a number.
-            .Columns("frete").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            .Columns("Frete").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             .Columns("Rastreio").Width = 140
         End With
     End Sub

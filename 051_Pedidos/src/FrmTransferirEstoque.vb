@@ -142,6 +142,8 @@ Public Class FrmTransferirEstoque
 
 
             For x = 1 To ListaDePedidos.Count - 1
+                Produto = oProduto.ConsultarProdutoPorCódigo(ListaDePedidos.Item(x).produto)
+                If Produto Is Nothing Then Produto = New Model.Produtos
 
                 Try
                     cmd4.CommandText = "update produtos set entradas=entradas+? where estoque_codigo=?"

@@ -35,7 +35,7 @@ Public Class LogStatus
         If Conexao.State = ConnectionState.Open Then Conexao.Close()
     End Sub
     Private Sub CarregaDataGridviewPedido()
-        DataGridView1.DataSource = ""
+        DataGridView1.DataSource = Nothing
         da = New OleDb.OleDbDataAdapter(Sql, Conexao)
         ' OLE DB matches parameters by position, not by the "?" name, so this must stay the only
         ' parameter.
@@ -58,11 +58,11 @@ Public Class LogStatus
         DataGridView1.RowsDefaultCellStyle.BackColor = Color.Bisque
         DataGridView1.AlternatingRowsDefaultCellStyle.BackColor = Color.Beige
         ' These names must match the query's column aliases or the lookup fails.
-        DataGridView1.Columns("data").Width = 70
-        DataGridView1.Columns("codigo").Width = 50
-        DataGridView1.Columns("Status").Width = 100
+        DataGridView1.Columns("Data").Width = 70
+        DataGridView1.Columns("Codigo").Width = 50
+        DataGridView1.Columns("status").Width = 100
         DataGridView1.Columns("Usuário").Width = 80
-        DataGridView1.Columns("Hora").Width = 80
-        DataGridView1.Columns("obs").Width = 300
+        DataGridView1.Columns("hora").Width = 80
+        DataGridView1.Columns("Obs").Width = 300
     End Sub
 End Class

@@ -1,7 +1,5 @@
 Imports Root.Reports
-Imports System.Windows.Forms.DialogResult
 Imports System.Data.OleDb
-Imports System.Data.OleDb.OleDbDataReader
 Imports System.Data
 Imports Pedidos.Model.Validacao
 Imports Pedidos.Model

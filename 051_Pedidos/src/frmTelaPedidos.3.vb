@@ -83,7 +83,7 @@ Partial Public Class frmTelaPedidos
         Else
             txtComissaoVendedor.Text = 0
         End If
-        If IsDBNull(ListadePedidos.Item(0).DatadeEntrega) Then
+        If ListadePedidos.Item(0).DatadeEntrega <> Nothing Then
             DataEntrega.Value = ListadePedidos.Item(0).DatadeEntrega
         End If
         If Not IsDBNull(ListadePedidos.Item(0).Condição) Then

@@ -72,7 +72,7 @@ Partial Public Class frmTelaPedidos
 
     End Sub
 
-    Private Sub btnSalvar_Click(sender As Object, e As EventArgs)
+    Private Sub btnSalvar_Click(sender As Object, e As EventArgs) Handles btnSalvar.Click
 
         If DataGridviewPedido1.Rows.Count = 0 Then
             MsgBox("Favor Inserir Itens do Pedido.", MsgBoxStyle.Critical)
@@ -228,6 +228,7 @@ Partial Public Class frmTelaPedidos
                 ' If this delete fails, the stock movement already written stays in place and no
                 ' new sale is written.
                 Sql = " delete * from pedidos where número = ?"
+                If Conexao.State = ConnectionState.Closed Then Conexao.Open()
                 cmd = New OleDbCommand(Sql, Conexao)
                 cmd.Parameters.AddWithValue("@numero", Val(NumPedido))
                 cmd.ExecuteNonQuery()

@@ -110,7 +110,7 @@ Partial Public Class frmTelaPedidos
         Dim CodLancamento As String
         ' Item lines are numbered 1, 2, 3 and so on in the order the rows are read from Pedido1.
         CodLancamento = 1
-        Dim dta As String
+        Dim dta As String = If(CheckBoxDataEntrega.Checked, "#" & Format(DataEntrega.Value, "MM/dd/yyyy") & "#", "")
         If dta = "  /  /" OrElse dta = "" Then
             ' A blank date, or one showing only the "  /  /" mask, is written into the SQL as NULL
             ' for DataDeEntrega.

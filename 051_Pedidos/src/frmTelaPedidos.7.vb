@@ -83,7 +83,7 @@ Partial Public Class frmTelaPedidos
                     ImprimirCupomPedido_VB6()
                 End If
                 'Imprimindo segunda via para o cliente
-                If EscreveIni("pedido", "ImprimirSegundaViaCliente", "S").Trim.ToUpper = "S" Then
+                If Fu_le_Meuini("pedido", "ImprimirSegundaViaCliente", 3).Trim.ToUpper = "S" Then
                     ' This copy is printed in addition to the configured ones, so with Copias = 2
                     ' and this condition met, three receipts print.
                     ImprimirCupomPedido_VB6()
@@ -205,7 +205,7 @@ Partial Public Class frmTelaPedidos
         Dim nomeArquivoSaida As String = ModuloPedidos.App_Path & NomeArquivoImp
 
 
-        myText.Add(String.Format(Empresa.RazaoSocial))
+        myText.Add(String.Format(Empresa.b))
         myText.Add(New String("-"c, 80))
         myText.Add(String.Format(txtNomeCliTB1.Text))
         myText.Add(New String("-"c, 80))
