@@ -894,7 +894,10 @@ Public Class CalcularFrete
             frmTelaPedidos.txtPedNumTB1.Text = 0
             Try
                 Dim ds As New DataSet()
-                Dim URL As String = "http://viacep.com.br/ws/" & EliminaPontoseBarras(txtCep.Text.Trim) & "/xml/"
+                ' The CEP service's address (before the digits) is estoque.ini [Sistema] ServidorViaCep.
+                Dim Servidor As String = Fu_le_Meuini("Sistema", "ServidorViaCep", 200).Trim
+                If Servidor = "" Then Servidor = "http://viacep.com.br/ws/"
+                Dim URL As String = Servidor & EliminaPontoseBarras(txtCep.Text.Trim) & "/xml/"
                 Dim settings As New System.Xml.XmlReaderSettings()
                 ' With DTD processing prohibited and no resolver, the reader cannot fetch external
                 ' DTDs or entities while it parses the service response.

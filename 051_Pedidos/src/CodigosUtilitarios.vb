@@ -592,7 +592,7 @@ Friend Class CodigosUtilitarios
         MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
         Try
             If MyDR.Read Then
-                frmTelaPedidos.cboxTransporteTB1.SelectedValue = Val(MyDR("CodTransp"))
+                frmTelaPedidos.cboxTransporteTB1.SelectedValue = CInt(Val(MyDR("CodTransp")))
                 CliTransp = MyDR("CodTransp")
             Else
                 CliTransp = ""

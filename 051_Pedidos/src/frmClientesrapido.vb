@@ -243,7 +243,10 @@ Public Class ClientesRápido
     Private Sub LocalizaCep()
         Try
             Dim RETORNO_DATA_SET As New DataSet
-            Dim CONSULTA_WEB As String = "http://viacep.com.br/ws/" & Trim(txtCep.Text) & "/xml/"
+            ' The CEP service's address (before the digits) is estoque.ini [Sistema] ServidorViaCep.
+            Dim Servidor As String = Fu_le_Meuini("Sistema", "ServidorViaCep", 200).Trim
+            If Servidor = "" Then Servidor = "http://viacep.com.br/ws/"
+            Dim CONSULTA_WEB As String = Servidor & Trim(txtCep.Text) & "/xml/"
             Dim Configuração As New System.Xml.XmlReaderSettings
             ' DTDs are refused and no resolver is set, so the response cannot expand a DTD or
             ' fetch external resources.

@@ -90,7 +90,7 @@ Partial Public Class frmTelaPedidos
             cboxCondPagtoTB1.SelectedValue = Trim(ListadePedidos.Item(0).Condição)
         End If
         If Not IsDBNull(ListadePedidos.Item(0).Transporte) Then
-            cboxTransporteTB1.SelectedValue = Val(ListadePedidos.Item(0).Transporte)
+            cboxTransporteTB1.SelectedValue = CInt(Val(ListadePedidos.Item(0).Transporte))
         Else
             cboxTransporteTB1.SelectedValue = 0
         End If

@@ -138,7 +138,13 @@ Partial Public Class frmTelaPedidos
         CalcularFrete.ShowDialog()
     End Sub
 
+    ''' <summary>The carrier's occurrences of the order's invoices.</summary>
     Private Sub Welranex_Click(sender As Object, e As EventArgs) Handles Welranex.Click
+        FrmStatusPedido.ComboNotaFiscal.Items.Clear()
+        For Each linha As DataGridViewRow In DataGridviewPedido1.Rows
+            Dim nota As String = Trim(linha.Cells("notafiscal").Value & "")
+            If nota <> "" AndAlso Not FrmStatusPedido.ComboNotaFiscal.Items.Contains(nota) Then FrmStatusPedido.ComboNotaFiscal.Items.Add(nota)
+        Next
         FrmStatusPedido.ShowDialog()
     End Sub
 

@@ -265,5 +265,5 @@ int WritePrivateProfileStringA(char *a, char *k, char *v, char *f) {
 
 long GetSystemDirectoryA(char *buf, long size) { return copy_out(buf, (int)size, "C:\\Windows\\System32"); }
 long GetSystemDirectory(char *buf, long size) { return GetSystemDirectoryA(buf, size); }
-long GetWindowsDirectoryA(char *buf, long size) { return copy_out(buf, (int)size, "C:\\Windows"); }
+long GetWindowsDirectoryA(char *buf, long size) { return copy_out(buf, (int)size, "\\Windows"); }
 long GetWindowsDirectory(char *buf, long size) { return GetWindowsDirectoryA(buf, size); }
