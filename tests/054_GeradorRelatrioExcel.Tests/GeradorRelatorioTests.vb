@@ -176,11 +176,14 @@ Public Class GeradorRelatorioTests
         f.Close()
     End Sub
 
-    <Fact(Skip:="Open: the branches' payables workbook comes out empty on the data stand-in (issue 28).")>
+    <Fact>
     Public Sub ContasAPagarDasFiliais()
         Fechar()
         Dados.Consultar("empresa.mdb", "update empresa set TipoBcoDados='SQL', Servidor='localhost' where código='1'")
         Dados.Consultar("emp01.mdb", "insert into fornecedores (forn_codigo, forn_razao) values (3, 'PAPELARIA BETA')")
+        ' The report joins each payable to its document type: a type without a documentos row leaves it out.
+        Dados.Consultar("emp01.mdb", "insert into documentos (documento, descrição) values ('1', 'BOLETO')")
+        If IO.Directory.Exists(Pasta) Then IO.Directory.Delete(Pasta, True)
         Dados.Consultar("emp01.mdb", "insert into pagamento (numerotitulo, idfornecedor, tipo, emissao, vencimento, valor) values ('NF-1', 3, 1, ?, ?, 150)", New Date(2026, 1, 5), New Date(2026, 1, 15))
         Caixas.Responder()
         Dim f = Partes.Formulário(Of FrmMenu)()
@@ -190,7 +193,9 @@ Public Class GeradorRelatorioTests
         f.ComboRelatório.SelectedIndex = 21
         f.ComboTipoRelatório.SelectedIndex = 0
         f.ButtonExcel.PerformClick()
-        Assert.Contains("PAPELARIA BETA", Planilha(IO.Directory.GetFiles(Pasta, "Pagamentos_Filial*.xlsx").Single()))
+        Dim texto As String = Planilha(IO.Directory.GetFiles(Pasta, "Pagamentos_Filial*.xlsx").Single())
+        Assert.Contains("PAPELARIA BETA", texto)
+        Assert.Contains("BOLETO", texto)
         Assert.Equal(1, CInt(Dados.Consultar("emp01.mdb", "select count(*) from parpagamento where filial='DEMONSTRAÇÃO'")))
         f.Close()
     End Sub
