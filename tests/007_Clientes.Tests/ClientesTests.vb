@@ -389,6 +389,38 @@ Public Class ClientesTests
         Assert.Contains("PDF da Nota Fiscal Não Encontrado.", Caixas.Textos)
     End Sub
 
+    ''' <summary>
+    ''' Button6 opens the invoice's PDF with the desktop's viewer. Mono's Process.Start(document) reaches one only
+    ''' through stubs/Visualizador (LD_PRELOAD): a runner without it runs this test alone in a runner with it.
+    ''' </summary>
+    <Fact>
+    Public Sub PdfDaNotaAbreNoVisualizador()
+        Dim registro As String = Dados.Pasta & "visualizador.log"
+        IO.File.Delete(registro)
+        If (Environment.GetEnvironmentVariable("LD_PRELOAD") & "").Contains("libabrir.so") Then
+            Dados.Consultar("emp01.mdb", "insert into fatura (número, emissão, cliente, chave) values ('900', ?, 10, '3590')", Today)
+            IO.Directory.CreateDirectory(Dados.Pasta & "nfe/pdf")
+            IO.File.WriteAllText(Dados.Pasta & "nfe/pdf/3590-nfe.pdf", "%PDF-1.4")
+            Buscar(10)
+            Aba("TabNotaFiscal")
+            C(Of ComboBox)("cmbNotasFiscais").SelectedItem = "Últimos 6 Meses"
+            C(Of DataGridView)("DataGridViewNotaFiscal").Rows(0).Selected = True
+            C(Of Button)("Button6").PerformClick()
+            Caixas.Esperar(1000)
+            IO.File.Delete(Dados.Pasta & "nfe/pdf/3590-nfe.pdf")
+        Else
+            Dim info As New ProcessStartInfo("mono", """" & Environment.GetCommandLineArgs()(0) & """ 007_Clientes.Tests.dll -noshadow -method ClientesTests.ClientesTests.PdfDaNotaAbreNoVisualizador") With {
+                .UseShellExecute = False, .RedirectStandardOutput = True, .WorkingDirectory = Dados.Pasta}
+            info.EnvironmentVariables("LD_PRELOAD") = Dados.Pasta & "libabrir.so"
+            info.EnvironmentVariables("VISUALIZADOR") = IO.Path.GetFullPath(Dados.Pasta & "../../../stubs/Visualizador/visualizador")
+            Using p As Process = Process.Start(info)
+                p.StandardOutput.ReadToEndAsync()
+                If Not p.WaitForExit(120000) Then p.Kill()
+            End Using
+        End If
+        Assert.EndsWith("/nfe/pdf/3590-nfe.pdf", IO.File.ReadAllText(registro).Trim)
+    End Sub
+
     <Fact>
     Public Sub EnviarEmailAoClienteDaTela()
         Dados.Consultar("emp01.mdb", "update clientes set email='alfa@exemplo.com.br'")
