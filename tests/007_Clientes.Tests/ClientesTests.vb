@@ -461,10 +461,15 @@ Public Class ClientesTests
     End Sub
 
     <Fact>
-    Public Sub RelatórioSemOProgramaAvisa()
+    Public Sub RelatórioAbreOProgramaComAEmpresaOuAvisa()
         Tela()
+        IO.File.Delete(Dados.Pasta & "RelatorioClientes.ex")
         Barra("Relatório")
         Assert.Contains("Relatório de Clientes não encontrado.", Caixas.Textos)
+        Dim iniciado = Simular("RelatorioClientes.ex")
+        Barra("Relatório")
+        Caixas.Esperar(1000)
+        Assert.Equal("1", IO.File.ReadAllText(iniciado).Trim)
     End Sub
 
     ''' <summary>A stand-in program of the test folder that records its arguments in <nome>.iniciado.</summary>
