@@ -1633,7 +1633,7 @@ Public Class exportar
             Exit Sub
         End Try
 
-        ConnectionStringDestino = "Provider=SQLOLEDB.1;Persist Security Info=False;Connect Timeout=2; User ID=<usuario>;Password=<senha>;Initial Catalog=<banco>;Data Source=cloud-sql.example,5003"
+        ConnectionStringDestino = "Provider=SQLOLEDB.1;Persist Security Info=False;Connect Timeout=2; User ID=<usuario>;Password=<senha>;Initial Catalog=<banco>;Data Source=" & ServidorNuvem()
         ConexaoDestino = New OleDbConnection(ConnectionStringDestino)
         Try
             ConexaoDestino.Open()
@@ -1655,6 +1655,12 @@ Public Class exportar
         MsgBox(mensagem, MsgBoxStyle.Information)
 
     End Sub
+
+    ''' <summary>The cloud server: estoque.ini [ExportarDados] ServidorNuvem, by default the address it always had.</summary>
+    Private Function ServidorNuvem() As String
+        ServidorNuvem = Trim(Fu_le_Meuini("ExportarDados", "ServidorNuvem", 100))
+        If ServidorNuvem = "" Then ServidorNuvem = "cloud-sql.example,5003"
+    End Function
 
     Private Sub VerificarCliente()
 

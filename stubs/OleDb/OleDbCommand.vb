@@ -144,6 +144,7 @@ Namespace Global.System.Data.OleDb
             For Each p As OleDbParameter In _parameters
                 If p.Direction = ParameterDirection.Input OrElse p.Direction = ParameterDirection.InputOutput Then values.Add(JetSql.ToStored(JetSql.AsDeclared(p.Value, p.OleDbType)))
             Next
+            If _type = CommandType.StoredProcedure Then sql = Procedure(values)
             If sql.Any(Function(ch) AscW(ch) > 127) Then sql = JetSql.MatchNames(sql, _connection.Names())
             sql = JetSql.Coerce(sql, values, AddressOf _connection.ColumnTypes)
             Dim c As New SqliteCommand(sql, _connection.Inner)
@@ -152,6 +153,38 @@ Namespace Global.System.Data.OleDb
                 c.Parameters.Add(New SqliteParameter() With {.Value = v})
             Next
             Return c
+        End Function
+
+        ''' <summary>
+        ''' A SQL Server maintenance procedure (there is no server here): "Manutencao<Table>" with @Action 'Incluir' inserts
+        ''' the row of its other parameters (those naming columns) into that table and answers 0. The table is the one whose
+        ''' "_"-separated words begin the name's words or are their plurals ("Cliente": clientes; "Orçamentos_Itens": orça_itens).
+        ''' </summary>
+        Private Function Procedure(values As List(Of Object)) As String
+            Dim wanted As String() = _text.Trim("["c, "]"c).Replace("Manutencao", "").ToLowerInvariant().Split("_"c)
+            Dim action As OleDbParameter = _parameters.Cast(Of OleDbParameter).FirstOrDefault(Function(p) p.ParameterName.TrimStart("@"c).Equals("Action", StringComparison.OrdinalIgnoreCase))
+            Dim tables As New List(Of String)
+            Using c As New SqliteCommand("SELECT name FROM sqlite_master WHERE type='table'", _connection.Inner)
+                Using r = c.ExecuteReader()
+                    While r.Read()
+                        tables.Add(r.GetString(0))
+                    End While
+                End Using
+            End Using
+            Dim table As String = tables.OrderByDescending(Function(t) t.Length).FirstOrDefault(Function(t)
+                Dim words As String() = t.ToLowerInvariant().Split("_"c)
+                Return words.Length = wanted.Length AndAlso Enumerable.Range(0, words.Length).All(Function(i) wanted(i).StartsWith(words(i)) OrElse words(i) = wanted(i) & "s")
+            End Function)
+            If table Is Nothing OrElse action Is Nothing OrElse CStr(action.Value) <> "Incluir" Then Throw New OleDbException("Não foi possível encontrar o procedimento armazenado '" & _text & "'.", Nothing)
+            Dim columns As Dictionary(Of String, String) = _connection.ColumnTypes(table)
+            Dim names As New List(Of String), kept As New List(Of Object)
+            For i As Integer = 0 To _parameters.Count - 1
+                Dim name As String = _parameters(i).ParameterName.TrimStart("@"c)
+                If columns.ContainsKey(name) AndAlso Not names.Contains(name, StringComparer.InvariantCultureIgnoreCase) Then names.Add(name) : kept.Add(values(i))
+            Next
+            values.Clear()
+            values.AddRange(kept)
+            Return "INSERT INTO [" & table & "] ([" & String.Join("], [", names) & "]) VALUES (" & String.Join(", ", names.Select(Function(n) "?")) & "); SELECT 0"
         End Function
 
         Friend Shared Function Wrap(ex As Exception) As Exception

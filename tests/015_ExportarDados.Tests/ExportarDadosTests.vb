@@ -203,6 +203,35 @@ Public Class ExportarDadosTests
     End Sub
 
     <Fact>
+    Public Sub SincronizaANuvem()
+        Dados.Consultar("emp01.mdb", "update produtos set estoque_codigo=iif(estoque_codigo='A1', '1', '2')")
+        For Each linha As String In {"insert into Enderecos (codcli, codigo, descricao, rua, complemento, bairro, cidade, cep, estado, codmunicípio) values (6, 1, 'ENTREGA', 'RUA A', '', 'CENTRO', 'SANTOS', '11010000', 'SP', '3548500')", "insert into Telefones (CodCli, Codigo, Telefone) values (6, 1, '1133334444')",
+                                     "insert into orçamentos (número, cliente) values (1, 5)", "insert into orçamentos (número, cliente) values (2, 6)",
+                                     "insert into orça_itens (número, lançamento, produto, qte) values (2, 1, '2', 3)",
+                                     "insert into pedidos (número, lançamento, cliente, produto, cupom) values (77, 0, 5, '', '')",
+                                     "insert into pedidos (número, lançamento, cliente, produto, cupom) values (78, 0, 6, '', '')", "insert into pedidos (número, lançamento, cliente, produto, cupom, qte) values (78, 1, 6, '2', '', 3)"}
+            Dados.Consultar("emp01.mdb", linha)
+        Next
+        ' The cloud's copy of the company (the SQL Server's catalog, here a file of the data folder) lacks the newest of each.
+        File.Copy(Dados.Pasta & "emp01.mdb", Dados.Pasta & "<banco>.mdb", True)
+        For Each linha As String In {"delete from clientes where CodigoCliente=6", "delete from Enderecos", "delete from Telefones", "delete from produtos where estoque_codigo='2'",
+                                     "delete from orçamentos where número=2", "delete from orça_itens", "delete from pedidos where número=78"}
+            Dados.Consultar("<banco>.mdb", linha)
+        Next
+        File.WriteAllText(Dados.Pasta & "estoque.ini", "[ExportarDados]" & vbCrLf & "ServidorNuvem=localhost" & vbCrLf)
+        Dim f = Abrir()
+        Partes.Chamar(f, "exportar_KeyDown", f, New KeyEventArgs(Keys.F10))
+        Assert.Equal({"Sincronizar informações na nuvem?", "Clientes: foram processados 1 registros." & vbNewLine & "Orçamentos: foram processados 1 registros." & vbNewLine &
+                      "Produtos: foram processados 1 registros." & vbNewLine & "Pedidos: foram processados 2 registros." & vbNewLine}, Caixas.Textos)
+        Assert.Equal("CLIENTE BETA", Dados.Consultar("<banco>.mdb", "select RazaoSocial from clientes where CodigoCliente=6"))
+        Assert.Equal("RUA A", Dados.Consultar("<banco>.mdb", "select rua from Enderecos where codcli=6"))
+        Assert.Equal("1133334444", Dados.Consultar("<banco>.mdb", "select Telefone from Telefones where CodCli=6"))
+        Assert.Equal(3.0, CDbl(Dados.Consultar("<banco>.mdb", "select qte from orça_itens where número=2")))
+        Assert.Equal("PORCA", Dados.Consultar("<banco>.mdb", "select estoque_descrição from produtos where estoque_codigo='2'"))
+        Assert.Equal(3.0, CDbl(Dados.Consultar("<banco>.mdb", "select qte from pedidos where número=78 and lançamento=1")))
+    End Sub
+
+    <Fact>
     Public Sub NuvemSemServidorAvisaEPara()
         Dim f = Abrir()
         Partes.Chamar(f, "exportar_KeyDown", f, New KeyEventArgs(Keys.F10))
