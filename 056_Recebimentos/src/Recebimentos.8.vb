@@ -383,6 +383,12 @@ Partial Public Class Recebimentos
                 End If
                 FileCopy(App_Path() & "\nfe\boletos\" & txtNumDoc.Text.Replace("/", "-") & ".pdf", PastaPublica & "\" & txtNumDoc.Text.Replace("/", "-") & ".pdf")
             End If
+            If AcbrAtivo = False Then
+                Verificar_ACBR()
+                If AcbrAtivo = False Then
+                    Exit Sub
+                End If
+            End If
             ws_função = "pdf"
             Call LimparLog.log(PathSaiNfe)
 

@@ -801,7 +801,7 @@ Partial Class Recebimentos
         Me.ComboBoleto.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ComboBoleto.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboBoleto.FormattingEnabled = True
-        Me.ComboBoleto.Items.AddRange(New Object() {"Boleto-Bradesco", "Boleto-Brasil", "Boleto-Caixa", "Boleto-Inter", "Boleto-Itau", "Boleto-Santander"})
+        Me.ComboBoleto.Items.AddRange(New Object() {"Boleto-Bradesco", "Boleto-Brasil", "Boleto-Caixa", "Boleto-Inter", "Boleto-Inter-API", "Boleto-Itau", "Boleto-Santander"})
         Me.ComboBoleto.Location = New System.Drawing.Point(653, 69)
         Me.ComboBoleto.Name = "ComboBoleto"
         Me.ComboBoleto.Size = New System.Drawing.Size(121, 21)

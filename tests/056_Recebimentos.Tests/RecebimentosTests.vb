@@ -554,4 +554,132 @@ Public Class RecebimentosTests
         Assert.Contains("Consulta Recebimento. T8 - 10 - Numbanco:  Valor: 150,50", File.ReadAllText(log))
     End Sub
 
+    ' The Bradesco account of the slips that 039 makes; the last slip number is 41.
+    Private Shared Function ContaBradesco(ParamArray linhas() As String) As String()
+        Dados.Consultar("emp01.mdb", "insert into status (duplicata) values (41)")
+        Return {"[Boleto-padrao]", "boleto=BOLETO-BRADESCO", "[Boleto-Bradesco]", "Banco=237", "Agencia=1234", "DigitoAgencia=5", "Conta=0012345", "DigitoConta=6", "Carteira=09"}.Concat(linhas).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub BoletoBradescoPelaTela()
+        Título("T9", "150,5", "10/04/2024")
+        Dim pasta = Monitor(ContaBradesco())
+        If File.Exists(Dados.Pasta & "nfe/boletos/T9.pdf") Then File.Delete(Dados.Pasta & "nfe/boletos/T9.pdf")
+        Try
+            Dim f = Buscar("T9")
+            Try
+                f.BtnBoleto.PerformClick()
+            Catch ex As ComponentModel.Win32Exception ' the job ends by opening the PDF, which Mono refuses ("Access denied")
+            End Try
+            Assert.Equal("237 |1234 |000000000429", CStr(Dados.Consultar("emp01.mdb", "select banco & '|' & agencia & '|' & numbanco from recebimento where numerotitulo='T9'")))
+            Assert.StartsWith("%PDF", File.ReadAllText(Dados.Pasta & "nfe/boletos/T9.pdf"))
+            Assert.Contains("Boleto.gerarpdf", File.ReadAllText(pasta & "LOG.TXT"))
+        Finally
+            EncerrarMonitor(pasta)
+        End Try
+    End Sub
+
+    ' A client certificate for the Inter API, under the password the form passes.
+    Private Shared Sub Certificado()
+        Dim p = Process.Start(New ProcessStartInfo("bash", "-c ""openssl req -x509 -newkey rsa:2048 -nodes -keyout k.pem -out c.pem -days 2 -subj /CN=TESTE 2>/dev/null && " &
+                              "openssl pkcs12 -export -in c.pem -inkey k.pem -out certificado.pfx -passout pass:CERTIFICATE_PASSWORD -keypbe PBE-SHA1-3DES -certpbe PBE-SHA1-3DES -macalg sha1""") With
+                              {.UseShellExecute = False, .WorkingDirectory = Dados.Pasta})
+        p.WaitForExit()
+    End Sub
+
+    ' A local stand-in of the Inter API: a slip's number for a POST, the slip's PDF in base64 for .../pdf.
+    Private Shared Function ServidorInter() As Net.HttpListener
+        Dim livre As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        livre.Start()
+        Dim endereço = "http://127.0.0.1:" & CType(livre.LocalEndpoint, Net.IPEndPoint).Port & "/"
+        livre.Stop()
+        Dim servidor As New Net.HttpListener()
+        servidor.Prefixes.Add(endereço)
+        servidor.Start()
+        GerarBoletoApi.BancoInter.EndereçoApi = endereço & "boletos"
+        Dim atender As New Threading.Thread(
+            Sub()
+                While servidor.IsListening
+                    Try
+                        Dim c = servidor.GetContext()
+                        Dim resposta = If(c.Request.Url.AbsolutePath.EndsWith("/pdf"), Convert.ToBase64String(Text.Encoding.ASCII.GetBytes("%PDF-1.4 INTER")),
+                                          "{""nossoNumero"":""00012345678"",""linhaDigitavel"":""07790.00116""}")
+                        Dim bytes = Text.Encoding.UTF8.GetBytes(resposta)
+                        c.Response.OutputStream.Write(bytes, 0, bytes.Length)
+                        c.Response.Close()
+                    Catch
+                    End Try
+                End While
+            End Sub) With {.IsBackground = True}
+        atender.Start()
+        Return servidor
+    End Function
+
+    <Fact>
+    Public Sub BoletoInterPelaApi()
+        Título("T10", "150,5", "10/04/2024")
+        Ini("[Boleto-padrao]", "boleto=BOLETO-INTER-API")
+        Certificado()
+        Using ServidorInter()
+            Dim f = Buscar("T10")
+            f.BtnBoleto.PerformClick()
+        End Using
+        Assert.Equal("077|00012345678|07790.00116", CStr(Dados.Consultar("emp01.mdb", "select banco & '|' & numbanco & '|' & codbarras from recebimento where numerotitulo='T10'")))
+        Assert.Equal("%PDF-1.4 INTER", File.ReadAllText(Dados.Pasta & "nfe/boletos/T10.pdf"))
+        Assert.Contains("Número do banco gerado: 00012345678", Caixas.Textos)
+    End Sub
+
+    <Fact>
+    Public Sub BoletoEnviadoPorEmailPelaTela()
+        Título("T11", "150,5", "10/04/2024")
+        Ini(ContaBradesco("[recebimentos]", "smtp=127.0.0.1", "porta=2526", "email=cobranca@x.com", "SSL=N"))
+        File.WriteAllText(Dados.Pasta & "mensagemboleto.txt", "Segue o boleto.")
+        Dim smtp = ServidorSmtp()
+        Try
+            Dim f = Buscar("T11")
+            Caixas.AoAbrir = Sub(j) If TypeOf j Is R.EnvioEmail Then CType(j, R.EnvioEmail).btnEnvia.PerformClick()
+            f.Email.PerformClick()
+            Dim mensagem = File.ReadAllText(Directory.GetFiles(Dados.Pasta & "mensagens").Single())
+            Assert.Contains("X-Envelope-To: alfa@x.com", mensagem)
+            Assert.Contains("T11.pdf", mensagem)
+            Assert.Equal("1|000000000429", CStr(Dados.Consultar("emp01.mdb", "select boleto & '|' & numbanco from recebimento where numerotitulo='T11'")))
+            Assert.Equal("000000000429", f.txtNumBanco.Text)
+            Assert.Empty(Caixas.Textos)
+        Finally
+            smtp.Kill()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BoletosBradescoDaFicha()
+        Dim ficha = AbrirFicha("Em Aberto")
+        Ini(ContaBradesco())
+        ficha.DataFicha.ClearSelection()
+        ficha.DataFicha.Rows(0).Selected = True
+        ficha.GerarBoletoToolStripMenuItem.PerformClick()
+        Assert.Contains("Operação Concluída, Foram Processados: 1 Títulos.", Caixas.Textos)
+        Assert.Equal("237 |000000000429", CStr(Dados.Consultar("emp01.mdb", "select banco & '|' & numbanco from recebimento where numerotitulo='A1'")))
+        Assert.Equal("000000000429", CStr(ficha.DataFicha.Rows(0).Cells(12).Value))
+        Assert.StartsWith("%PDF", File.ReadAllText(Dados.Pasta & "nfe/boletos/A1.pdf"))
+    End Sub
+
+    <Fact>
+    Public Sub ClienteEscolhidoNaPesquisa()
+        Dados.Consultar("emp01.mdb", "insert into telefones (codcli, codigo, telefone) values (10, 1, '1133334444')")
+        Dados.Consultar("emp01.mdb", "insert into clientes (codigocliente, razaosocial) values (20, 'BETA SA')")
+        Dados.Consultar("emp01.mdb", "insert into enderecos (codcli, codigo, rua) values (20, 1, 'RUA DOIS')")
+        Dados.Consultar("emp01.mdb", "insert into telefones (codcli, codigo, telefone) values (20, 1, '1122223333')")
+        Dim f = Tela()
+        f.btExplorarClientes.PerformClick()
+        Dim p = Partes.Formulário(Of R.ExplorarClientes)()
+        Assert.Equal(2, p.DataGridViewClientes.RowCount)
+        p.Palavra.Text = "alfa"
+        Assert.Equal(1, p.DataGridViewClientes.RowCount)
+        Partes.Chamar(p, "DataGridViewClientes_CellDoubleClick", Nothing, New DataGridViewCellEventArgs(0, 0))
+        Assert.Equal("10", f.txtCodigo.Text)
+        Assert.False(p.Visible)
+        Enter(f.txtCodigo) ' the Enter its SendKeys gives the code field
+        Assert.Equal("ALFA LTDA", f.txtCliente.Text)
+    End Sub
+
 End Class
