@@ -116,6 +116,53 @@ Public Class TarefasTests
         File.Delete(Dados.Pasta & nome & ".iniciado")
     End Sub
 
+    ''' <summary>stubs/Externos under the names of outside programs, in the test folder; returns its log, emptied.</summary>
+    Private Shared Function Externo(ParamArray nomes() As String) As String
+        For Each nome As String In nomes
+            File.Copy(Dados.Pasta & "Externos.exe", Dados.Pasta & nome, True)
+            Process.Start("chmod", "+x """ & Dados.Pasta & nome & """").WaitForExit()
+        Next
+        File.Delete(Dados.Pasta & "externos.log")
+        Return Dados.Pasta & "externos.log"
+    End Function
+
+    <Fact>
+    Public Sub TrocarDeEmpresaEncerraOsProgramasIniciados()
+        Dim f = NovoMenu("1")
+        Partes.Chamar(f, "VerificarProcessos")
+        ' Under Mono the parts run as mono-sgen: a native program under a listed name stands in for one.
+        File.Copy("/bin/sleep", Dados.Pasta & "Clientes", True)
+        Dim programa As Process = Process.Start(Dados.Pasta & "Clientes", "60")
+        f.ComboEmpresas.Items.Add("DEMONSTRAÇÃO")
+        f.ComboEmpresas.SelectedIndex = 0
+        Assert.True(programa.WaitForExit(5000))
+    End Sub
+
+    <Fact>
+    Public Sub ScriptSqlRodaNoBatosql()
+        Dim f = NovoMenu("999")
+        f.MontarMenudoUsuárioADM()
+        Dim registro As String = Externo("batosql.bat")
+        File.WriteAllText(Dados.Pasta & "script.sql", "update produtos set saídas=0;")
+        f.ExecutarScriptsSQLToolStripMenuItem.PerformClick()
+        Assert.Equal("batosql.bat " & Dados.Pasta & "script.sql", File.ReadAllText(registro).Trim)
+    End Sub
+
+    <Fact>
+    Public Sub PastaSiteEManualAbremNoExplorer()
+        Dim f = NovoMenu("999")
+        f.MontarMenudoUsuárioADM()
+        Dim registro As String = Externo("explorer")
+        f.ExplorarPastaGarmevioToolStripMenuItem.PerformClick()
+        f.SiteToolStripMenuItem.PerformClick()
+        f.ManualToolStripMenuItem.PerformClick()
+        For i As Integer = 1 To 50
+            If File.Exists(registro) AndAlso File.ReadAllLines(registro).Length = 3 Then Exit For
+            Caixas.Esperar(200)
+        Next
+        Assert.Equivalent({"explorer " & Dados.Pasta, "explorer http://www.sistema-gestao.example", "explorer https://docs.example/#/"}, File.ReadAllLines(registro))
+    End Sub
+
     <Fact>
     Public Sub ContatosDeHojeAbremOsClientes()
         Dim f = NovoMenu("1")
