@@ -126,6 +126,25 @@ Public Class TarefasTests
         Return Dados.Pasta & "externos.log"
     End Function
 
+    ''' <summary>The lines of a log once it has as many as given (the programs run on their own), within 10 s.</summary>
+    Private Shared Function Linhas(registro As String, quantas As Integer) As String()
+        For i As Integer = 1 To 50
+            If File.Exists(registro) AndAlso File.ReadAllLines(registro).Length >= quantas Then Exit For
+            Caixas.Esperar(200)
+        Next
+        Return File.ReadAllLines(registro)
+    End Function
+
+    <Fact>
+    Public Sub BackupDeEmpresaAccessIniciaOBackupExe()
+        Dim f = NovoMenu("999")
+        f.MontarMenudoUsuárioADM()
+        Dim registro As String = Externo("backup.exe")
+        f.BackupToolStripMenuItem.PerformClick()
+        Assert.Equal({"backup.exe "}, Linhas(registro, 1))
+        Assert.Equal({"Deseja Inserir Pen Drive para realizar cópia de segurança ?"}, Caixas.Textos)
+    End Sub
+
     <Fact>
     Public Sub TrocarDeEmpresaEncerraOsProgramasIniciados()
         Dim f = NovoMenu("1")
@@ -156,11 +175,7 @@ Public Class TarefasTests
         f.ExplorarPastaGarmevioToolStripMenuItem.PerformClick()
         f.SiteToolStripMenuItem.PerformClick()
         f.ManualToolStripMenuItem.PerformClick()
-        For i As Integer = 1 To 50
-            If File.Exists(registro) AndAlso File.ReadAllLines(registro).Length = 3 Then Exit For
-            Caixas.Esperar(200)
-        Next
-        Assert.Equivalent({"explorer " & Dados.Pasta, "explorer http://www.sistema-gestao.example", "explorer https://docs.example/#/"}, File.ReadAllLines(registro))
+        Assert.Equivalent({"explorer " & Dados.Pasta, "explorer http://www.sistema-gestao.example", "explorer https://docs.example/#/"}, Linhas(registro, 3))
     End Sub
 
     <Fact>
