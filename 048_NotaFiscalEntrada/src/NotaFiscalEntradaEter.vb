@@ -115,7 +115,7 @@ Partial Public Class NotaFiscalEntrada
             cmd = New OleDb.OleDbCommand(MySql, Conexao)
             cmd.Parameters.AddWithValue("?", ws_codigo)
             Try
-                cmd.Connection.Open()
+                If Conexao.State = ConnectionState.Closed Then cmd.Connection.Open()
                 MyDrPro = cmd.ExecuteReader(CommandBehavior.CloseConnection)
                 If MyDrPro.Read Then
                     MySql = " INSERT INTO itens_in (codfor,Nfiscal,coditem,referência,descrição,un,qte,unitário,"

@@ -7,7 +7,7 @@ Imports Mono.Data.Sqlite
 
 Namespace Global.System.Data.OleDb
 
-    Public NotInheritable Class OleDbConnection
+    Partial Public NotInheritable Class OleDbConnection
         Inherits DbConnection
         Implements ICloneable
 
@@ -172,13 +172,21 @@ Namespace Global.System.Data.OleDb
             If _file = "" OrElse Not File.Exists(_file) Then
                 Throw New OleDbException("Não foi possível localizar o arquivo '" & _file & "'.", Nothing)
             End If
-            Dim c As New SqliteConnection("Data Source=" & _file & ";Version=3;Journal Mode=WAL;")
-            c.Open()
-            Using pragma As New SqliteCommand("PRAGMA busy_timeout=15000; PRAGMA journal_mode=WAL;", c)
-                pragma.ExecuteNonQuery()
-            End Using
+            Dim c As SqliteConnection = Nothing
+            OpenWorkbook(c)
+            If c Is Nothing Then
+                c = New SqliteConnection("Data Source=" & _file & ";Version=3;Journal Mode=WAL;")
+                c.Open()
+                Using pragma As New SqliteCommand("PRAGMA busy_timeout=15000; PRAGMA journal_mode=WAL;", c)
+                    pragma.ExecuteNonQuery()
+                End Using
+            End If
             Inner = c
             OnStateChange(New StateChangeEventArgs(ConnectionState.Closed, ConnectionState.Open))
+        End Sub
+
+        ''' <summary>An Excel workbook's sheets as tables (OleDbExcel.vb, in projects that read workbooks).</summary>
+        Partial Private Sub OpenWorkbook(ByRef c As SqliteConnection)
         End Sub
 
         Public Overrides Sub Close()

@@ -243,6 +243,17 @@ Public Class NotaFiscalEntradaTests
     End Sub
 
     <Fact>
+    Public Sub AtualizarNotaComLojasAtualizaAsFiliais()
+        IO.File.WriteAllText(Dados.Pasta & "estoque.ini", "[Produtos]" & vbLf & "AtualizarLojas=S" & vbLf)
+        IO.File.Copy(Dados.Pasta & "emp01.mdb", Dados.Pasta & "loja2.mdb", True)
+        Dados.Consultar("empresa.mdb", "insert into empresa (código, empresa, fantasia, tipobcodados, nomedobanco, servidor, usuario, senha, ativo) values ('2', 'LOJA DOIS', 'LOJA 2', 'SQL', 'loja2', 'localhost', 'sa', '', 'S')")
+        Dim f = Buscar()
+        f.Atualizar.PerformClick()
+        Assert.Equal(Today, CDate(Dados.Consultar("loja2.mdb", "select estoque_cadastro from produtos where estoque_codigo='00001'")))
+        Assert.Equal("1", V("select flag from entradas where nfiscal='100'"))
+    End Sub
+
+    <Fact>
     Public Sub EstornarNotaAtualizada()
         Dim f = Buscar()
         Partes.Chamar(f, "Calcular_Click")
@@ -406,6 +417,29 @@ Public Class NotaFiscalEntradaTests
     End Sub
 
     <Fact>
+    Public Sub ImportarItensDaPlanilhaExcel()
+        IO.File.WriteAllText(Dados.Pasta & "estoque.ini", "[Entradas]" & vbLf & String.Join(vbLf,
+            {"QTde", "Codigo", "Custo", "PerIpi", "ValIpi", "Despesas", "PerIcms", "ValIcms"}.Select(Function(k, i) "ExcelCol" & k & "=" & i)) & vbLf)
+        Produto("00002", "PORCA")
+        Dim f = Tela()
+        f.NotaFiscal.Text = "300"
+        f.CodFor.Text = "5"
+        Caixas.AoAbrir = Sub(x)
+                             f.OpenFileDialog1.FileName = Dados.Pasta & "entrada.xls"
+                             x.Close()
+                         End Sub
+        f.Excel.PerformClick()
+        Assert.Contains("Encontrado Fim de Arquivo.", Caixas.Textos)
+        Assert.Equal(25.0, CDbl(V("select totitem from itens_in where nfiscal='300' and coditem='00001'")))
+        Assert.Equal(10.0, CDbl(V("select peripi from itens_in where nfiscal='300' and coditem='00001'")))
+        Assert.Equal(12.0, CDbl(V("select pericm from itens_in where nfiscal='300' and coditem='00002'")))
+        Assert.Equal(1.25, CDbl(V("select unitário from itens_in where nfiscal='300' and coditem='00002'")))
+        Assert.Equal("0", V("select flag from entradas where nfiscal='300' and codfor=5"))
+        Assert.Equal(1, CInt(V("select count(*) from entradas where nfiscal='300'")))
+        Assert.Equal(2, f.DataGridView1.Rows.Count)
+    End Sub
+
+    <Fact>
     Public Sub ItemSemCódigoImpedeAtualizar()
         Item("", "SEM CADASTRO", 1, 1)
         Dim f = Buscar()
@@ -434,6 +468,20 @@ Public Class NotaFiscalEntradaTests
         Dim i = Partes.Formulário(Of N.ItensNota)()
         Dim preços = i.ValorAvista.Text & " " & i.ValorPromoção.Text & " " & i.AtacadoQte.Text
         Assert.Equal("11,00 9,00 6,00", preços)
+    End Sub
+
+    <Fact>
+    Public Sub CódigosOriginaisAbreOCadastroDoFornecedor()
+        IO.File.WriteAllText(Dados.Pasta & "codorigfor.ex", "#!/bin/sh" & vbLf & "touch ""$0.iniciado""" & vbLf)
+        Process.Start("chmod", "+x """ & Dados.Pasta & "codorigfor.ex""").WaitForExit()
+        IO.File.Delete(Dados.Pasta & "codorigfor.ex.iniciado")
+        Tela().CodOrigFor.PerformClick()
+        Dim fim As Date = Now.AddSeconds(10)
+        While Not IO.File.Exists(Dados.Pasta & "codorigfor.ex.iniciado") AndAlso Now < fim
+            Threading.Thread.Sleep(100)
+        End While
+        IO.File.Delete(Dados.Pasta & "codorigfor.ex")
+        Assert.True(IO.File.Exists(Dados.Pasta & "codorigfor.ex.iniciado"))
     End Sub
 
     Private Const Chave As String = "35240311111111000111550010000003211000003210"
