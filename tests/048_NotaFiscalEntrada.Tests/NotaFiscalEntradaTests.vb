@@ -299,8 +299,8 @@ Public Class NotaFiscalEntradaTests
     <Fact>
     Public Sub ExplorarNotasDoFornecedorAbreANota()
         Dim f = Tela()
+        f.Localizar.PerformClick()
         Dim x = Partes.Formulário(Of N.ExplorarNotas)()
-        x.Show()
         x.CodFor.Text = "5"
         Enter(x.CodFor)
         Assert.Equal(1, x.DataGridView1.Rows.Count)
