@@ -513,6 +513,72 @@ Partial Public Class Orcamento
         End If
     End Sub
 
+    ''' <summary>
+    ''' The quote as an A4 PDF, laid out as the order screen's quote print (051's ImprimindoOrçamentoA4): company,
+    ''' customer, terms, carrier, lines and totals, saved as orçamento-número-usuário.pdf (the file the e-mail sends).
+    ''' </summary>
+    Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
+        If Val(txtnumero.Text) = 0 Or Datagriditem.Rows.Count = 0 Then
+            MsgBox("Favor Abrir o Orçamento.", MsgBoxStyle.Information)
+            Exit Sub
+        End If
+        Dim report As New Root.Reports.Report(New Root.Reports.PdfFormatter())
+        Dim p As New Root.Reports.Page(report)
+        Dim font As New Root.Reports.FontDef(report, "Arial")
+        Dim fs1 As New Root.Reports.FontPropMM(font, 2)
+        Dim fs2 As New Root.Reports.FontPropMM(font, 4) : fs2.bBold = True
+        Dim Fonte3 As New Root.Reports.FontPropMM(New Root.Reports.FontDef(report, Root.Reports.FontDef.StandardFont.CourierOblique), 2.5)
+        Dim pn1 As New Root.Reports.PenPropMM(report, 0.2, Color.Black)
+        If IO.File.Exists(App_Path() & "Imagens\Logo.jpg") Then p.AddCB_MM(30, 20, New Root.Reports.RepImageMM(App_Path() & "Imagens\Logo.jpg", 50.0, 20.0))
+        p.AddCB_MM(5, New Root.Reports.RepString(fs2, Empresas.Empresa))
+        p.AddCB_MM(9, New Root.Reports.RepString(fs1, Trim(Empresas.Endereço) & "," & Trim(Empresas.Numero) & " - " & Trim(Empresas.Bairro) & " - " & Trim(Empresas.Cidade) & " - " & Trim(Empresas.Estado) & " CEP:" & Trim(Empresas.Cep)))
+        p.AddCB_MM(12, New Root.Reports.RepString(fs1, "Fone: " & Trim(Empresas.Fone) & " e-mail: " & Trim(Empresas.EndEntrega)))
+        p.AddCB_MM(18, New Root.Reports.RepString(Fonte3, "Orçamento "))
+        p.AddLT_MM(190, 4, New Root.Reports.RepString(fs1, Today))
+        p.AddLT_MM(5, 20, New Root.Reports.RepLineMM(pn1, 200, 0))
+        Dim i As Integer = 23
+        For Each linha As String In {"Número: " & txtnumero.Text & "     Vendedor: " & cmbresponsavel.Text & "     Data: " & txtdata.Text,
+                                     "Cliente: " & txtcodigo.Text & " - " & txtcliente.Text & "     e-mail: " & TxtEmail.Text,
+                                     "Endereço: " & If(Enderecos Is Nothing, "", Trim(Enderecos.Rua) & ", " & Trim(Enderecos.Numero) & " - " & Trim(Enderecos.Bairro) & " - " & Trim(Enderecos.Cidade) & " - " & Trim(Enderecos.Estado) & " CEP: " & Trim(Enderecos.CEP)),
+                                     "Obs: " & TxtObs.Text, "Condição Pagto: " & cmbPag.Text & "     Validade: " & dtpVencimento.Text, "Transportadora: " & cmbtransportadora.Text}
+            p.AddLT_MM(5, i, New Root.Reports.RepString(fs1, linha))
+            i += 4
+        Next
+        p.AddLT_MM(5, i, New Root.Reports.RepLineMM(pn1, 200, 0))
+        For Each coluna As String In {"5|Qtde", "18|Código", "40|Descrição", "156|Valor Unitário", "176|Desconto", "199|Total"}
+            p.AddLT_MM(Val(coluna), i + 2, New Root.Reports.RepString(fs1, Split(coluna, "|")(1)))
+        Next
+        i += 11
+        For Each linha As DataGridViewRow In Datagriditem.Rows
+            p.AddRT_MM(13, i, New Root.Reports.RepString(Fonte3, linha.Cells("quantidade").Value & ""))
+            p.AddLT_MM(18, i, New Root.Reports.RepString(Fonte3, linha.Cells("produto").Value & ""))
+            p.AddLT_MM(40, i, New Root.Reports.RepString(Fonte3, Mid(linha.Cells("descrição").Value & "", 1, 60)))
+            p.AddRightMM(173, i + 2, New Root.Reports.RepString(Fonte3, Format(linha.Cells("valor unitário").Value, "###,##0.00")))
+            p.AddRightMM(187, i + 2, New Root.Reports.RepString(Fonte3, Format(linha.Cells("desconto").Value, "###,##0.00")))
+            p.AddRightMM(205, i + 2, New Root.Reports.RepString(Fonte3, Format(linha.Cells("total").Value - linha.Cells("desconto").Value, "###,##0.00")))
+            i += 5
+            If i >= 281 Then
+                p = New Root.Reports.Page(report)
+                i = 6
+            End If
+        Next
+        p.AddLT_MM(5, i, New Root.Reports.RepLineMM(pn1, 200, 0))
+        For Each total As String In {"SubTotal    R$ |" & txtTotalProduto.Text, "Frete    R$ |" & txtFrete.Text, "ICMS ST    R$ |" & txtIcmsST.Text, "Total     R$ |" & lbltotal.Text}
+            i += 4
+            p.AddRightMM(188, i, New Root.Reports.RepString(Fonte3, Split(total, "|")(0)))
+            p.AddRightMM(205, i, New Root.Reports.RepString(Fonte3, Split(total, "|")(1)))
+        Next
+        p.AddLT_MM(5, i + 25, New Root.Reports.RepLineMM(pn1, 80, 0))
+        p.AddLT_MM(5, i + 30, New Root.Reports.RepString(Fonte3, "ASSINATURA E NOME LEGÍVEL DO CLIENTE"))
+        Dim arquivo As String = App_Path() & "orçamento-" & Trim(txtnumero.Text) & CódigoDoUsuário & ".pdf"
+        Try
+            report.Save(arquivo)
+            Process.Start(arquivo)
+        Catch ex As Exception
+            MsgBox("Erro Durante Visualização do Orçamento, Verificar Instalação do Adobe Reader: " & Err.Description)
+        End Try
+    End Sub
+
     ''' <summary>Mails the quote's printout (orçamento-número-usuário.pdf) to the customer's e-mail.</summary>
     Private Sub enviarEmail_Click(sender As Object, e As EventArgs) Handles enviarEmail.Click
         If Val(txtnumero.Text) = 0 Or Trim(TxtEmail.Text) = "" Then

@@ -307,8 +307,10 @@ Partial Public Class frmTelaPedidos
         If GravarPedido() Then ImprimirPedidoGravado()
     End Sub
 
-    ''' <summary>An order checked item by item: saved as it stands, without stock or print.</summary>
+    ''' <summary>An order checked item by item: saved as it stands (over the opened order), without stock or print.</summary>
     Sub OperaçãoConferência()
+        If txtPedNumTB1.Text.Trim <> "" Then Verificar_Se_Ja_Existe_Pedido()
+        If AtualizarPedidoTB1 = "NÃO" Then Exit Sub
         If GravarPedido() Then
             If ExibirPedidoNaTelaINI = "S" Then MsgBox("Pedido Número: " & UltimoPedido1, MsgBoxStyle.Information, "Garmevio")
             LimparTelaPedidos_TB1()

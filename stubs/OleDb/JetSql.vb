@@ -168,7 +168,7 @@ Namespace Global.System.Data.OleDb
         End Function
 
         ''' <summary>
-        ''' INSERT INTO t (c, ...) VALUES (v, ...) and UPDATE t SET c = v, ...: where a value is one text literal or one
+        ''' INSERT INTO t [(c, ...)] VALUES (v, ...) and UPDATE t SET c = v, ...: where a value is one text literal or one
         ''' parameter holding text, and its column is a Date, number or Yes/No column, the text is converted (CoerceText).
         ''' </summary>
         Friend Shared Function Coerce(sql As String, values As List(Of Object), columnTypes As Func(Of String, Dictionary(Of String, String))) As String
@@ -179,14 +179,22 @@ Namespace Global.System.Data.OleDb
             Dim table As String
             If first = "INSERT" AndAlso tokens(1).Text.ToUpperInvariant() = "INTO" Then
                 table = tokens(2).Text
-                If tokens.Count < 5 OrElse tokens(3).Text <> "(" Then Return sql
+                If tokens.Count < 5 Then Return sql
                 Dim cols As New List(Of String)
                 Dim i As Integer = 4
-                While i < tokens.Count AndAlso tokens(i).Text <> ")"
-                    If tokens(i).Text <> "," Then cols.Add(tokens(i).Text)
+                If tokens(3).Text.ToUpperInvariant() = "VALUES" Then
+                    ' No column list: the values follow the table's columns in their order.
+                    Dim all As Dictionary(Of String, String) = columnTypes(table.Trim("["c, "]"c))
+                    If all IsNot Nothing Then cols.AddRange(all.Keys)
+                    i = 3
+                Else
+                    If tokens(3).Text <> "(" Then Return sql
+                    While i < tokens.Count AndAlso tokens(i).Text <> ")"
+                        If tokens(i).Text <> "," Then cols.Add(tokens(i).Text)
+                        i += 1
+                    End While
                     i += 1
-                End While
-                i += 1
+                End If
                 If i + 1 >= tokens.Count OrElse tokens(i).Text.ToUpperInvariant() <> "VALUES" OrElse tokens(i + 1).Text <> "(" Then Return sql
                 i += 2
                 Dim col As Integer = 0, depth As Integer = 0, start As Integer = i

@@ -266,6 +266,17 @@ Public Class OrcamentoTests
     End Sub
 
     <Fact>
+    Public Sub ImprimeOOrçamentoEmPdf()
+        Dim f = Abrir()
+        Dim pdf As String = Dados.Pasta & "orçamento-11.pdf"
+        IO.File.Delete(pdf)
+        Novo(f, "P1", "2")
+        f.ToolStripButton1.PerformClick()
+        Assert.StartsWith("%PDF", IO.File.ReadAllText(pdf))
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub EnviaOOrçamentoPorEmail()
         Dim f = Abrir()
         Dim livre As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
@@ -278,7 +289,7 @@ Public Class OrcamentoTests
         Try
             IO.File.WriteAllText(Dados.Pasta & "estoque.ini", "[Orcamento]" & vbCrLf & "smtp=127.0.0.1" & vbCrLf & "porta=" & porta & vbCrLf & "SSL=N" & vbCrLf & "email=loja@exemplo.com.br" & vbCrLf & "timeout=10000" & vbCrLf)
             Novo(f, "P1", "2")
-            IO.File.WriteAllText(Dados.Pasta & "orçamento-11.pdf", "%PDF-1.4")
+            IO.File.Delete(Dados.Pasta & "orçamento-11.pdf")
             For i As Integer = 1 To 50
                 Try
                     Using c As New Net.Sockets.TcpClient("127.0.0.1", porta) : End Using
@@ -291,7 +302,7 @@ Public Class OrcamentoTests
             Assert.Contains("E-mail Enviado Com Sucesso", Caixas.Textos)
             Dim mensagem As String = IO.File.ReadAllText(IO.Directory.GetFiles(pasta).Single())
             Assert.Contains("alfa@exemplo.com.br", mensagem)
-            Assert.Contains("JVBERi0xLjQ=", mensagem)
+            Assert.Contains("JVBERi0xL", mensagem)   ' the printed quote, "%PDF-1"
         Finally
             smtp.Kill()
         End Try

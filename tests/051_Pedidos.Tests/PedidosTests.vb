@@ -97,7 +97,7 @@ Public Class PedidosTests
 
     Private Shared Sub Dialogo(Of T As Form)(ação As Action(Of T))
         Caixas.AoAbrir = Sub(x As Form)
-                             If Not TypeOf x Is T Then Return
+                             If Not TypeOf x Is T OrElse TypeOf x Is frmTelaPedidos Then Return
                              Try
                                  ação(DirectCast(x, T))
                              Catch ex As Exception
@@ -477,5 +477,115 @@ Public Class PedidosTests
         Assert.Equal("", f.txtPedNumTB1.Text)
         f.btnSair.PerformClick()
         Assert.False(f.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub NotaGravaSemBaixarEstoqueEPresenteBaixa()
+        Ini("[Sistema]|BaixarEstoquePedido=S")
+        E("insert into operação (códigooperação, descrOperação) values (3, 'Nota')")
+        E("insert into operação (códigooperação, descrOperação) values (6, 'Presente')")
+        Item("P1", 1, 2, 5)
+        Tela()
+        f.cboxOperacaoTB1.SelectedValue = 3
+        f.cboxVendedorTB1.SelectedValue = 3
+        Tecla(Keys.F10)
+        Assert.Equal(2, CInt(Q("select count(*) from pedidos where número = 101")))
+        Assert.Equal(0.0, CDbl(Q("select saídas from produtos where estoque_codigo = 'P1'")))
+        Item("P1", 1, 2, 5)
+        f.AtualizaTela_TB1()
+        Gravar(6)
+        Assert.Equal(6, CInt(Q("select operação from pedidos where número = 102 and lançamento = 0")))
+        Assert.Equal(2.0, CDbl(Q("select saídas from produtos where estoque_codigo = 'P1'")))
+    End Sub
+
+    <Fact>
+    Public Sub ConferênciaRegravaOPedidoAbertoNoMesmoNúmero()
+        E("insert into operação (códigooperação, descrOperação) values (8, 'Conferência')")
+        Pedido(50, "P1", "P2")
+        Tela()
+        Dialogo(Of FrmLembrete)(Sub(x) Return)
+        f.txtPedNumTB1.Text = "50"
+        f.ActiveControl = f.txtPedNumTB1
+        Tecla(Keys.Enter)
+        f.cboxOperacaoTB1.SelectedValue = 8
+        f.btnSalvar.PerformClick()
+        Assert.Contains("Pedido 50 já existe, deseja atualizar?", Caixas.Textos)
+        Assert.Equal(3, CInt(Q("select count(*) from pedidos where número = 50")))
+        Assert.Equal(8, CInt(Q("select operação from pedidos where número = 50 and lançamento = 2")))
+        Assert.Equal(0.0, CDbl(Q("select saídas from produtos where estoque_codigo = 'P2'")))
+    End Sub
+
+    <Fact>
+    Public Sub CancelarItemMarcaALinhaComOMotivo()
+        Item("P1", 1, 3, 5)
+        Tela()
+        Dialogo(Of FrmFaturarParcial)(Sub(x)
+                                          x.CheckBox1.Checked = True
+                                          x.TxtObsCancelar.Text = "DESISTIU"
+                                          Partes.Chamar(x, "Button1_Click")
+                                      End Sub)
+        Partes.Chamar(f, "FaturarItem_Click")
+        Assert.Contains("Item Cancelado.", Caixas.Textos)
+        Assert.True(CBool(W("select cancelado from Pedido1 where lançamento = 1")))
+        Assert.Equal("DESISTIU", W("select canceladoobs from Pedido1"))
+        Assert.Equal(0.0, CDbl(W("select faltas from Pedido1")))
+    End Sub
+
+    <Fact>
+    Public Sub CalcularCotaOFreteDoPedidoEOLançaNoTerminal()
+        Pedido(50, "P1")
+        E("update pedidos set faturar = 2 where número = 50")
+        E("insert into enderecos (codcli, codigo, cidade, estado) values (10, 1, 'Belo Horizonte', 'MG')")
+        E("insert into estados (sigla, estado, icms) values ('MG', 'MINAS GERAIS', 12)")
+        Dados.Consultar("Transporte.mdb", "insert into Municípios (Estado, Município, Sedex, [Sedex-Prazo]) values ('MG', 'BELO HORIZONTE', 'Capital', '2')")
+        Dados.Consultar("Transporte.mdb", "insert into Sedex (Pesode, Pesoaté, [MG-Capital]) values (2001, 3000, 25)")
+        Tela()
+        f.txtPedNumTB1.Text = "50"
+        Dim fretes As New List(Of String)
+        Dialogo(Of Form)(Sub(x)
+                             If TypeOf x Is CalcularFrete Then
+                                 Dim c = DirectCast(x, CalcularFrete)
+                                 c.txtQtdeVolumes.Text = "1"
+                                 c.txtAltura.Text = "10"
+                                 c.txtLargura.Text = "10"
+                                 c.txtComprimento.Text = "10"
+                                 c.txtPeso.Text = "2,5"
+                                 Partes.Chamar(c, "Button6_Click_2")
+                                 Partes.Chamar(c, "Button1_Click")
+                             ElseIf TypeOf x Is FrmSelecionaFrete Then
+                                 Dim grade = DirectCast(x, FrmSelecionaFrete).DataGridViewSelecionarFrete
+                                 For Each linha As DataGridViewRow In grade.Rows
+                                     fretes.Add(linha.Cells(0).Value & "|" & linha.Cells(1).Value)
+                                 Next
+                                 grade.Rows(0).Selected = True
+                                 Partes.Chamar(x, "Button1_Click")
+                             End If
+                         End Sub)
+        Partes.Chamar(f, "BtnCalcularFrete_Click")
+        ' 2,5 kg in the 2001-3000 g band of Sedex for a capital of MG, plus 50%.
+        Assert.Equal({"Sedex|37,50"}, fretes)
+        Assert.Equal(37.5D, CDec(W("select valor from Pedido1 where produto = '01000'")))
+    End Sub
+
+    <Fact>
+    Public Sub AlterarValorReajustaATabelaDaTNT()
+        Dados.Consultar("Transporte.mdb", "insert into TNT (ordem, cidadeOrigem, Pesode, Pesoaté, [SP - Interior], [RJ - Interior], [MG - BELO HORIZONTE], [MG - Interior]) values (1, 'SAO PAULO', 0, 20, 30, 90, 45, 18)")
+        Tela()
+        Dialogo(Of Form)(Sub(x)
+                             If TypeOf x Is CalcularFrete Then
+                                 Partes.Chamar(x, "BtAlterarValor_Click")
+                                 Dim a = Partes.Formulário(Of FrmAlterarTabelaFrete)()
+                                 a.ComboTipoTransporte.SelectedItem = "Terrestre - TNT"
+                                 a.ComboCampos.SelectedItem = "01 - Frete"
+                                 a.txtIndice.Text = "10"
+                                 Partes.Chamar(a, "Button1_Click")
+                                 a.Close()
+                             End If
+                         End Sub)
+        Partes.Chamar(f, "BtnCalcularFrete_Click")
+        Assert.Contains("Operação concluída, foram processados 3 registros.", Caixas.Textos)
+        ' Each price over (100 - 10)%: 90 -> 100, 18 -> 20.
+        Assert.Equal(100.0, CDbl(Dados.Consultar("Transporte.mdb", "select [RJ - Interior] from TNT")))
+        Assert.Equal(20.0, CDbl(Dados.Consultar("Transporte.mdb", "select [MG - Interior] from TNT")))
     End Sub
 End Class
