@@ -342,7 +342,10 @@ Public Class RecebimentosTests
         Dim prévia As Boolean = False
         Caixas.AoAbrir = Sub(j)
                              If TypeOf j Is PrintPreviewDialog Then
-                                 Caixas.Esperar(1000)
+                                 For i = 1 To 20 ' the preview draws its page a while after it opens
+                                     Caixas.Esperar(500)
+                                     If CInt(Partes.Membro(GetType(R.RecebimentosModulo), "paginaAtual")) = 2 Then Exit For
+                                 Next
                                  prévia = True
                                  j.Close()
                              ElseIf TypeOf j Is R.ImprimirDocumento Then
@@ -554,7 +557,7 @@ Public Class RecebimentosTests
         Assert.Contains("Consulta Recebimento. T8 - 10 - Numbanco:  Valor: 150,50", File.ReadAllText(log))
     End Sub
 
-    ' The Bradesco account of the slips that 039 makes; the last slip number is 41.
+    ' The Bradesco account of the slips that 039 makes, after the last slip number (41) is stored.
     Private Shared Function ContaBradesco(ParamArray linhas() As String) As String()
         Dados.Consultar("emp01.mdb", "insert into status (duplicata) values (41)")
         Return {"[Boleto-padrao]", "boleto=BOLETO-BRADESCO", "[Boleto-Bradesco]", "Banco=237", "Agencia=1234", "DigitoAgencia=5", "Conta=0012345", "DigitoConta=6", "Carteira=09"}.Concat(linhas).ToArray()
