@@ -7,4 +7,7 @@ program=${1:-menu.ex}
 [ -e "bin/$program" ] || dotnet build Garmevio.slnx -nologo -v q -clp:ErrorsOnly || exit 1
 mono bin/Setup.exe bin/ || exit 1
 cd bin
+# Mono 6.8 opens no document with Process.Start: libabrir.so hands documents to the viewer (stubs/Visualizador).
+export LD_PRELOAD="$PWD/libabrir.so"
+[ -n "${DISPLAY:-}" ] || export VISUALIZADOR="$(dirname "$PWD")/stubs/Visualizador/visualizador"
 if [ -z "${DISPLAY:-}" ]; then exec xvfb-run -a mono "$program"; else exec mono "$program"; fi

@@ -4,6 +4,7 @@
 set -uo pipefail
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all LANG=pt_BR.UTF-8
+root=$(pwd)
 dotnet build Garmevio.slnx -nologo -v q -clp:ErrorsOnly || { echo "0 passed, 1 failed"; exit 1; }
 runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472 2>/dev/null)
 passed=0; failed=0
@@ -19,7 +20,7 @@ for proj in tests/*/*.vbproj tests/*/*.csproj; do
   # Mono may hang while unloading the test domain after the last test: once the runner says Finished, it gets 30 s to
   # end, then its process group is stopped (20 minutes at most for a project).
   log=$(mktemp)
-  (cd "$dir/bin" && exec setsid xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner/xunit.console.exe" "$asm.dll" -noshadow -parallel none -nologo -verbose > "$log" 2>&1) &
+  (cd "$dir/bin" && LD_PRELOAD="$root/bin/libabrir.so" VISUALIZADOR="$root/stubs/Visualizador/visualizador" exec setsid xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner/xunit.console.exe" "$asm.dll" -noshadow -parallel none -nologo -verbose > "$log" 2>&1) &
   pid=$!; waited=0; finished_at=0
   while kill -0 $pid 2>/dev/null && [ $waited -lt 1200 ]; do
     if [ $finished_at -eq 0 ] && grep -q "^  Finished: " "$log"; then finished_at=$waited; fi
