@@ -25,7 +25,8 @@ Partial Public Class CatalogoProdutos
     End Sub
 
     Private Sub catalogoProdutos_FormClosing(sender As System.Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Application.Exit()
+        ' Mono's Application.Exit closes this form again without .NET's guard: once is enough.
+        If e.CloseReason <> CloseReason.ApplicationExitCall Then Application.Exit()
     End Sub
 
     Private Sub CatalogoProdutos_Load(sender As Object, e As EventArgs) Handles MyBase.Load

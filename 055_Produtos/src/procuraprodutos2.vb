@@ -244,7 +244,7 @@ Public Class procuraprodutos2
             .Columns(3).Width = 70
             .Columns(4).Width = 60
             .Columns(5).Width = 600
-            .Columns(6).Width = 0
+            .Columns(6).Visible = False
             '====Alinha os itens cxusto e venda , casa 6 é quantidadesque é centralizada.
             .Columns(3).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             .Columns(4).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight

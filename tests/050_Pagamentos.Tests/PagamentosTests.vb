@@ -133,6 +133,21 @@ Public Class PagamentosTests
     End Sub
 
     <Fact>
+    Public Sub GráficoDoFluxo()
+        Dim ficha = AbrirConta(False)
+        Dim meses As String = Nothing
+        Caixas.AoAbrir = Sub(c)
+                             If Not TypeOf c Is GráficoFluxo Then Return
+                             Dim g = CType(c, GráficoFluxo).Chart1
+                             meses = String.Join(";", g.Series.Select(Function(s) s.Name & ":" & s.Points(10).YValues(0) & "/" & s.Points(11).AxisLabel & "=" & s.Points(11).YValues(0)))
+                             c.Close()
+                         End Sub
+        ficha.BtnGráfico.PerformClick()
+        Assert.Equal("Pagamentos:0/Dez=300;Recebimentos:900/Dez=250", meses)
+        ficha.Close()
+    End Sub
+
+    <Fact>
     Public Sub BaixaEmLoteESomaDosSelecionados()
         Dim ficha = AbrirFicha(Abrir())
         ficha.txtSaldoFicha.SelectedItem = "Todos"
@@ -296,6 +311,21 @@ Public Class PagamentosTests
         Dim telas As String = Nothing
         Tributo(f, "IPVA", Sub(g) telas = g.TxtDPVATValorTotal.Text & "/" & g.txtDPVATValorPago.Text)
         Assert.Equal("250,00/255,00", telas)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub GuiasDarfGareGnre()
+        Dim f = Abrir()
+        For Each guia In {"DARF SIMPLES:03", "DARF:02", "GARE:05", "GNRE:00"}
+            Valor("delete from Pagamento_Tributos")
+            Tributo(f, guia.Split(":"c)(0), Sub(g)
+                                                If guia.StartsWith("GNRE") Then g.txtGNREMultaJuros.Text = "7,00"
+                                                g.Button1.PerformClick()
+                                            End Sub)
+            Assert.Equal(guia.Split(":"c)(1) & "/250", Slip("CódigoTributo") & "/" & CDec(Slip("ValorTotal")))
+        Next
+        Assert.Equal(7D, CDec(Slip("Multa")))
         f.Close()
     End Sub
 

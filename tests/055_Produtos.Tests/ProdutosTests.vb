@@ -29,7 +29,7 @@ Public Class ProdutosTests
 
     Public Sub New()
         Dados.Criar()
-        File.WriteAllText(Path.Combine(Dados.Pasta, "estoque.ini"), "[Produtos]" & vbCrLf & "ValidadeIBPT=31/12/2099" & vbCrLf & "ListarEstoqueMinimo=N" & vbCrLf)
+        File.WriteAllText(Path.Combine(Dados.Pasta, "estoque.ini"), "[Produtos]" & vbCrLf & "ValidadeIBPT=31/12/2099" & vbCrLf & "ListarEstoqueMinimo=N" & vbCrLf & "ServidorIBPT=localhost" & vbCrLf)
         Dados.Consultar("emp01.mdb", "insert into permissao (idusuario, idfuncao, consulta, alteracao, exclusao) values (1, 13, true, true, true)")
         Caixas.Responder()
     End Sub
@@ -91,6 +91,12 @@ Public Class ProdutosTests
         ' six characters or more are a reference
         Campo(f, "txtCodigo").Text = "ABC123"
         Teclar(Campo(f, "txtCodigo"), ChrW(13))
+        Assert.Equal("00007", Campo(f, "txtCodigo").Text)
+
+        Dados.Consultar("emp01.mdb", "update produtos set estoque_codbarras='7891234567895'")
+        Botão(f, "Novo")
+        Campo(f, "txtCodBarras").Text = "7891234567895"
+        Teclar(Campo(f, "txtCodBarras"), ChrW(13))
         Assert.Equal("00007", Campo(f, "txtCodigo").Text)
         f.Dispose()
     End Sub
@@ -210,6 +216,13 @@ Public Class ProdutosTests
         Chamar(p, "DataGridViewProcuraProduto_CellDoubleClick", grade, New DataGridViewCellEventArgs(0, 0))
         Assert.Equal("00002", Campo(f, "txtCodigo").Text)
         p.Dispose()
+
+        ' the price list: typing filters it
+        Botão(f, "Procurar2")
+        Dim p2 = Tela("procuraprodutos2")
+        Campo(p2, "txtProcurarPor").Text = "MART"
+        Assert.Equal("00001", CType(Campo(p2, "DataGridViewProcuraProduto"), DataGridView).Rows.Cast(Of DataGridViewRow).Single(Function(r) Not r.IsNewRow).Cells(0).Value)
+        p2.Dispose()
         f.Dispose()
     End Sub
 
@@ -330,7 +343,7 @@ Public Class ProdutosTests
     ' Without a valid IBPT date the start brings every product's rates up to date.
     <Fact>
     Public Sub IbptDeTodosOsProdutosNaAbertura()
-        File.WriteAllText(Path.Combine(Dados.Pasta, "estoque.ini"), "[Produtos]" & vbCrLf & "ListarEstoqueMinimo=N" & vbCrLf)
+        File.WriteAllText(Path.Combine(Dados.Pasta, "estoque.ini"), "[Produtos]" & vbCrLf & "ListarEstoqueMinimo=N" & vbCrLf & "ServidorIBPT=localhost" & vbCrLf)
         Ibpt()
         Produto("00001", "ARRUELA")
         Dados.Consultar("emp01.mdb", "update produtos set ncm='73182200'")
@@ -528,6 +541,80 @@ Public Class ProdutosTests
             Assert.True(File.Exists(programa & ".iniciado"), nome)
         Next
         f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub GraficoDeVendas()
+        Produto("00001", "MARTELO")
+        For Each venda In {"#2024-03-01#, 'S', 2", "#2024-03-20#, 'S', 3", "#2024-05-02#, 'S', 1", "#2024-05-03#, 'E', 9"}
+            Dados.Consultar("emp01.mdb", "insert into movimento (CodPro, Data, tipo, qte) values ('00001', " & venda & ")")
+        Next
+        Dim f = Abrir("1")
+        CType(Campo(f, "btGraficos"), Button).PerformClick()
+        Dim g = Tela("GraficoPro")
+        Assert.Equal("03/2024=5;05/2024=1", String.Join(";", CType(Campo(g, "Chart1"), DataVisualization.Charting.Chart).Series("Vendas").Points.Select(Function(p) p.AxisLabel & "=" & p.YValues(0))))
+        g.Dispose()
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ImprimirListaDaPesquisa()
+        Produto("00001", "MARTELO")
+        Dados.Consultar("emp01.mdb", "update produtos set estoque_tabela=10, estoque_memo=' '")
+        Dim f = Catalogo()
+        Dim p = Tela("procuraprodutos")
+        p.Show()
+        CType(Campo(p, "btProcurar"), Button).PerformClick()
+        Dim pdf = Path.Combine(Environment.CurrentDirectory, ".pdf")
+        File.Delete(pdf)
+        CType(Campo(p, "Button3"), Button).PerformClick()
+        Assert.True(New FileInfo(pdf).Length > 0)
+        p.Dispose()
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ListaDeEstoqueMinimo()
+        Produto("00001", "MARTELO")
+        Produto("00002", "SERROTE")
+        Dados.Consultar("emp01.mdb", "update produtos set estoque_minimo=5, estoque_anterior=3")
+        Dados.Consultar("emp01.mdb", "update produtos set entradas=4 where estoque_codigo='00002'")
+        For Each csv In Directory.GetFiles(Dados.Pasta, "EstoqueMinimo-*.csv") : File.Delete(csv) : Next
+        Dim f = Catalogo()
+        ' Mono opens no document here (Process.Start: "Access denied"), which comes after the list is written.
+        Dim erro = Record.Exception(Sub() Botão(f, "EstoqueMinimo"))
+        Assert.True(erro Is Nothing OrElse TypeOf erro.InnerException Is Win32Exception)
+        Dim linhas = File.ReadAllLines(Directory.GetFiles(Dados.Pasta, "EstoqueMinimo-*.csv").Single())
+        Assert.Equal({"00001;MARTELO;5;3"}, linhas.Skip(1))
+        Assert.Contains("ListarEstoqueMinimo=S", File.ReadAllText(Path.Combine(Dados.Pasta, "estoque.ini")))
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub FiguraDoProduto()
+        Directory.CreateDirectory(Path.Combine(Dados.Pasta, "figuras"))
+        Dim figura = Path.Combine(Dados.Pasta, "figuras", "martelo.png")
+        Using b As New Bitmap(4, 4), s = File.Create(figura)
+            b.Save(s, Imaging.ImageFormat.Png)
+        End Using
+        Dim f = Catalogo()
+        Dim dialogo = CType(Partes.Membro(f, "OpenFileDialog1"), OpenFileDialog)
+        Caixas.AoAbrir = Sub(x)
+                             If x Is f Then Return
+                             dialogo.FileName = figura
+                             x.Close()
+                         End Sub
+        Chamar(f, "LocalizarFigura_Click", f, EventArgs.Empty)
+        Assert.Equal("martelo.png", Campo(f, "txtFigura").Text)
+        Assert.NotNull(CType(Campo(f, "PictureBox1"), PictureBox).Image)
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub SairFechaOCatalogo()
+        Dim f = Catalogo()
+        Botão(f, "Sair")
+        Assert.True(f.IsDisposed)
     End Sub
 
 End Class
