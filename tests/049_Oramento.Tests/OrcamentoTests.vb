@@ -276,28 +276,34 @@ Public Class OrcamentoTests
         f.Close()
     End Sub
 
-    <Fact>
-    Public Sub EnviaOOrçamentoPorEmail()
-        Dim f = Abrir()
+    ''' <summary>The SMTP stand-in on a free port (its messages in mensagens/), once it answers; estoque.ini points at it.</summary>
+    Private Function ServidorSmtp() As Process
         Dim livre As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         livre.Start()
         Dim porta As Integer = CType(livre.LocalEndpoint, Net.IPEndPoint).Port
         livre.Stop()
+        If IO.Directory.Exists(Dados.Pasta & "mensagens/") Then IO.Directory.Delete(Dados.Pasta & "mensagens/", True)
+        Dim smtp = Process.Start(New ProcessStartInfo("bash", Dados.Pasta & "../../../stubs/smtp/start.sh " & porta & " " & Dados.Pasta & "mensagens/") With {.UseShellExecute = False})
+        IO.File.WriteAllText(Dados.Pasta & "estoque.ini", "[Orcamento]" & vbCrLf & "smtp=127.0.0.1" & vbCrLf & "porta=" & porta & vbCrLf & "SSL=N" & vbCrLf & "email=loja@exemplo.com.br" & vbCrLf & "timeout=10000" & vbCrLf)
+        For i As Integer = 1 To 50
+            Try
+                Using c As New Net.Sockets.TcpClient("127.0.0.1", porta) : End Using
+                Exit For
+            Catch ex As Net.Sockets.SocketException
+                Threading.Thread.Sleep(100)
+            End Try
+        Next
+        Return smtp
+    End Function
+
+    <Fact>
+    Public Sub EnviaOOrçamentoPorEmail()
+        Dim f = Abrir()
         Dim pasta As String = Dados.Pasta & "mensagens/"
-        If IO.Directory.Exists(pasta) Then IO.Directory.Delete(pasta, True)
-        Dim smtp = Process.Start(New ProcessStartInfo("bash", Dados.Pasta & "../../../stubs/smtp/start.sh " & porta & " " & pasta) With {.UseShellExecute = False})
+        Dim smtp = ServidorSmtp()
         Try
-            IO.File.WriteAllText(Dados.Pasta & "estoque.ini", "[Orcamento]" & vbCrLf & "smtp=127.0.0.1" & vbCrLf & "porta=" & porta & vbCrLf & "SSL=N" & vbCrLf & "email=loja@exemplo.com.br" & vbCrLf & "timeout=10000" & vbCrLf)
             Novo(f, "P1", "2")
             IO.File.Delete(Dados.Pasta & "orçamento-11.pdf")
-            For i As Integer = 1 To 50
-                Try
-                    Using c As New Net.Sockets.TcpClient("127.0.0.1", porta) : End Using
-                    Exit For
-                Catch ex As Net.Sockets.SocketException
-                    Threading.Thread.Sleep(100)
-                End Try
-            Next
             f.enviarEmail.PerformClick()
             Assert.Contains("E-mail Enviado Com Sucesso", Caixas.Textos)
             Dim mensagem As String = IO.File.ReadAllText(IO.Directory.GetFiles(pasta).Single())
@@ -310,22 +316,29 @@ Public Class OrcamentoTests
     End Sub
 
     <Fact>
-    Public Sub GravaAsConfiguraçõesComASenha()
+    Public Sub GravaAsConfiguraçõesComASenhaTestaOEmailEEscolheAImpressora()
         Dim f = Abrir()
+        Dim smtp = ServidorSmtp()
         Caixas.AoAbrir = Sub(x As Form)
                              If TypeOf x Is frmsenha Then
                                  Partes.Controle(Of TextBox)(x, "TxtSenha").Text = "SenhaNova"
                                  Partes.Controle(Of Button)(x, "Button1").PerformClick()
                              ElseIf TypeOf x Is FrmConfiguraçãoINI Then
+                                 Partes.Chamar(x, "Button3_Click_1")
+                                 Partes.Controle(Of ComboBox)(x, "ComboImpressoras").SelectedItem = "PDF"
                                  Partes.Controle(Of TextBox)(x, "txtSMTP").Text = "smtp.exemplo.com.br"
                                  Partes.Controle(Of CheckBox)(x, "ckbTabelaCliente").Checked = True
                                  Partes.Controle(Of Button)(x, "Button1").PerformClick()
                              End If
                          End Sub
         f.btnConfig.PerformClick()
+        smtp.Kill()
+        Assert.Contains("Email enviado com sucesso!", Caixas.Textos)
+        Assert.Single(IO.Directory.GetFiles(Dados.Pasta & "mensagens/"))
         Assert.Contains("Alterações serão atualizadas apenas ao reiniciar o sistema", Caixas.Textos)
         Assert.Equal("smtp.exemplo.com.br", OrcamentoModulo.Fu_le_Meuini("Orcamento", "SMTP", 100))
         Assert.Equal("S", OrcamentoModulo.Fu_le_Meuini("Orcamento", "TabelaCliente", 3))
+        Assert.Equal("PDF", OrcamentoModulo.Fu_le_Meuini("Orcamento", "ImpressoraPadrao", 100))
         f.Close()
     End Sub
 

@@ -92,6 +92,22 @@ Public Class PedidosTests
         Caixas.Esperar()
     End Sub
 
+    ''' <summary>The CEP service's stand-in, which estoque.ini points at: one answer, as the real one gives it.</summary>
+    Private Shared Function ServidorCep(endereço As String) As Net.HttpListener
+        Dim porta As Integer = 18000 + New Random().Next(1000)
+        Dim servidor As New Net.HttpListener
+        servidor.Prefixes.Add("http://localhost:" & porta & "/ws/")
+        servidor.Start()
+        Task.Run(Sub()
+                     Dim c = servidor.GetContext()
+                     Dim xml = Text.Encoding.UTF8.GetBytes("<xmlcep>" & endereço & "</xmlcep>")
+                     c.Response.OutputStream.Write(xml, 0, xml.Length)
+                     c.Response.Close()
+                 End Sub)
+        Ini("[Sistema]|ServidorViaCep=http://localhost:" & porta & "/ws/")
+        Return servidor
+    End Function
+
     ' A dialog's error is kept for the end of the test (thrown in the message loop, it would end the runner).
     Private Shared erroNoDiálogo As Exception
 
@@ -176,18 +192,7 @@ Public Class PedidosTests
 
     <Fact>
     Public Sub ClienteRápidoTomaOPróximoCódigoEOEndereçoDoCep()
-        ' The CEP service's stand-in: one answer, as the real one gives it.
-        Dim porta As Integer = 18000 + New Random().Next(1000)
-        Dim servidor As New Net.HttpListener
-        servidor.Prefixes.Add("http://localhost:" & porta & "/ws/")
-        servidor.Start()
-        Task.Run(Sub()
-                     Dim c = servidor.GetContext()
-                     Dim xml = Text.Encoding.UTF8.GetBytes("<xmlcep><cep>11010-000</cep><logradouro>RUA XV</logradouro><bairro>CENTRO</bairro><localidade>SANTOS</localidade><uf>SP</uf></xmlcep>")
-                     c.Response.OutputStream.Write(xml, 0, xml.Length)
-                     c.Response.Close()
-                 End Sub)
-        Ini("[Sistema]|ServidorViaCep=http://localhost:" & porta & "/ws/")
+        Dim servidor = ServidorCep("<cep>11010-000</cep><logradouro>RUA XV</logradouro><bairro>CENTRO</bairro><localidade>SANTOS</localidade><uf>SP</uf>")
         Tela()
         Dialogo(Of ClientesRápido)(Sub(x)
                                        x.TxtNome.Text = "BETA ME"
@@ -531,20 +536,16 @@ Public Class PedidosTests
         Assert.Equal(0.0, CDbl(W("select faltas from Pedido1")))
     End Sub
 
-    <Fact>
-    Public Sub CalcularCotaOFreteDoPedidoEOLançaNoTerminal()
-        Pedido(50, "P1")
-        E("update pedidos set faturar = 2 where número = 50")
-        E("insert into enderecos (codcli, codigo, cidade, estado) values (10, 1, 'Belo Horizonte', 'MG')")
+    ''' <summary>Sedex prices to Belo Horizonte; on Calcular, one volume of 2,5 kg, then the first quote on offer.</summary>
+    Private Function Fretes(cotação As Action(Of CalcularFrete)) As List(Of String)
         E("insert into estados (sigla, estado, icms) values ('MG', 'MINAS GERAIS', 12)")
         Dados.Consultar("Transporte.mdb", "insert into Municípios (Estado, Município, Sedex, [Sedex-Prazo]) values ('MG', 'BELO HORIZONTE', 'Capital', '2')")
         Dados.Consultar("Transporte.mdb", "insert into Sedex (Pesode, Pesoaté, [MG-Capital]) values (2001, 3000, 25)")
-        Tela()
-        f.txtPedNumTB1.Text = "50"
-        Dim fretes As New List(Of String)
+        Dim ofertas As New List(Of String)
         Dialogo(Of Form)(Sub(x)
                              If TypeOf x Is CalcularFrete Then
                                  Dim c = DirectCast(x, CalcularFrete)
+                                 cotação(c)
                                  c.txtQtdeVolumes.Text = "1"
                                  c.txtAltura.Text = "10"
                                  c.txtLargura.Text = "10"
@@ -555,16 +556,45 @@ Public Class PedidosTests
                              ElseIf TypeOf x Is FrmSelecionaFrete Then
                                  Dim grade = DirectCast(x, FrmSelecionaFrete).DataGridViewSelecionarFrete
                                  For Each linha As DataGridViewRow In grade.Rows
-                                     fretes.Add(linha.Cells(0).Value & "|" & linha.Cells(1).Value)
+                                     ofertas.Add(linha.Cells(0).Value & "|" & linha.Cells(1).Value)
                                  Next
                                  grade.Rows(0).Selected = True
                                  Partes.Chamar(x, "Button1_Click")
                              End If
                          End Sub)
         Partes.Chamar(f, "BtnCalcularFrete_Click")
+        Return ofertas
+    End Function
+
+    <Fact>
+    Public Sub CalcularCotaOFreteDoPedidoEOLançaNoTerminal()
+        Pedido(50, "P1")
+        E("update pedidos set faturar = 2 where número = 50")
+        E("insert into enderecos (codcli, codigo, cidade, estado) values (10, 1, 'Belo Horizonte', 'MG')")
+        Tela()
+        f.txtPedNumTB1.Text = "50"
         ' 2,5 kg in the 2001-3000 g band of Sedex for a capital of MG, plus 50%.
-        Assert.Equal({"Sedex|37,50"}, fretes)
+        Assert.Equal({"Sedex|37,50"}, Fretes(Sub(c) c.txtCep.Text = ""))   ' no CEP: the order's own address and goods
         Assert.Equal(37.5D, CDec(W("select valor from Pedido1 where produto = '01000'")))
+    End Sub
+
+    <Fact>
+    Public Sub CalcularSemPedidoCotaOCepEOValorDigitados()
+        ' The quote's placeholders: customer 0, its address and order 0.
+        E("insert into clientes (codigocliente, razaosocial) values (0, 'COTAÇÃO')")
+        E("insert into enderecos (codcli, codigo) values (0, 1)")
+        E("insert into pedidos (número, lançamento, produto, cliente, qte, valor) values (0, 0, '00000', 0, 1, 0)")
+        Dim servidor = ServidorCep("<cep>30130-000</cep><localidade>Belo Horizonte</localidade><uf>MG</uf>")
+        Tela()
+        Dim ofertas = Fretes(Sub(c)
+                                 c.txtCep.Text = "30130000"
+                                 Partes.Chamar(c, "txtCep_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+                                 c.txtValorPedido.Text = "100"
+                             End Sub)
+        servidor.Close()
+        Assert.Equal("MG|Belo Horizonte", Q("select estado & '|' & cidade from enderecos where codcli = 0"))
+        ' The same band with the smaller margin of a typed value (30%).
+        Assert.Equal({"Sedex|32,50"}, ofertas)
     End Sub
 
     <Fact>
