@@ -443,6 +443,20 @@ Public Class PedidosTests
     End Sub
 
     <Fact>
+    Public Sub CupomDoOrçamentoImprimeSeusItens()
+        Ini("[Pedido]|ImprimirTexto=S")
+        E("insert into orça_itens (número, lançamento, produto, descricao, qte, valor, descto) values (7, 1, 'P1', 'ITEM P1', 2, 5, 0)")
+        Tela()
+        f.cboxOperacaoTB1.SelectedValue = 2
+        f.txtPedNumTB1.Text = "7"
+        Partes.Chamar(f, "cmdImprimirCupom_Click")
+        Assert.Empty(Caixas.Textos)
+        f.txtPedNumTB1.Text = "8"
+        Partes.Chamar(f, "cmdImprimirCupom_Click")
+        Assert.Equal({"Orçamento não encontrado."}, Caixas.Textos)
+    End Sub
+
+    <Fact>
     Public Sub A4GeraOPdfDoPedido()
         Pedido(50, "P1")
         Item("P1", 1, 2, 5)
