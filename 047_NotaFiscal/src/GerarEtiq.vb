@@ -332,8 +332,8 @@ Public Class GerarEtiq
             fs.Close()
 
             fs = Nothing
-            ' Image.FromFile keeps the file locked while this Image is alive.
-            logo = Image.FromFile(figura)
+            ' Read through a stream, mapped like the program's other files; it keeps the file locked while this Image is alive.
+            logo = Image.FromStream(New FileStream(figura, FileMode.Open))
 
             b = Nothing
         Catch ex As Exception
@@ -442,7 +442,7 @@ Public Class GerarEtiq
             fs.Close()
 
             fs = Nothing
-            logo = Image.FromFile(figura)
+            logo = Image.FromStream(New FileStream(figura, FileMode.Open))
 
             b = Nothing
         Catch ex As Exception

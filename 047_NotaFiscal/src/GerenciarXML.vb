@@ -45,7 +45,8 @@ Public Class GerenciarXML
         Dim PathColocarXML = App_Path() & "\Nfe\XML\" & Format(Month(Data1.Value), "00") & "-" & Year(Data1.Value) & "\"
         Label2.Text = PathColocarXML
 
-        For Each linha As DataGridViewRow In DataGridView1.Rows
+        ' A copy of the rows: moving the current cell onto the new row below adds a row to the grid.
+        For Each linha As DataGridViewRow In DataGridView1.Rows.Cast(Of DataGridViewRow).ToList()
 
             ' A null número ends the whole pass, not just this row, so rows below it are never
             ' checked.
@@ -410,10 +411,10 @@ Public Class GerenciarXML
         DataGridView1.Columns(6).Width = 80
         DataGridView1.Columns(7).Width = 60
         DataGridView1.Columns(8).Width = 50
-        DataGridView1.Columns("chave").Width = 270
-        DataGridView1.Columns("recibo").Width = 100
-        DataGridView1.Columns("status").Width = 40
-        DataGridView1.Columns("motivo").Width = 200
+        DataGridView1.Columns("Chave").Width = 270
+        DataGridView1.Columns("Recibo").Width = 100
+        DataGridView1.Columns("Status").Width = 40
+        DataGridView1.Columns("Motivo").Width = 200
 
         DataGridView1.Columns("XML").Width = 200
 

@@ -10,8 +10,8 @@ Public Class NFE_Retorno
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        ' Hide keeps this instance alive, so the typed invoices stay readable afterwards.
-        Me.Hide()
+        ' Close ends the dialog without disposing this instance, so the typed invoices stay readable afterwards.
+        Me.Close()
 
     End Sub
 End Class

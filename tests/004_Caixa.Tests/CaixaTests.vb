@@ -285,6 +285,43 @@ Public Class CaixaTests
         Assert.Equal(Today.ToShortDateString, CaixaModulo.Fu_le_Meuini("SAT", "DataEnvioXML", 20))
     End Sub
 
+    ''' <summary>Yes opens 047's XML check on the till's database: last month's NF-e is listed and its missing XML named.</summary>
+    <Fact>
+    Public Sub SimAbreAConferênciaDosXMLs()
+        Ini("SAT", "DataEnvioXML", Today.AddMonths(-13).ToShortDateString)
+        Dados.Consultar("emp01.mdb", "insert into natureza (código, descrição) values ('5102', 'VENDA')")
+        Dados.Consultar("emp01.mdb", "insert into clientes (codigocliente, razaosocial) values (10, 'ALFA LTDA')")
+        Dados.Consultar("emp01.mdb", "insert into fatura (número, emissão, cliente, estado, natureza, totalnota, flag, chave) values ('00000001', ?, 10, 'SP', '5102', 10, '0', '35261211222333000181550010000000011000000010')", Today.AddDays(-Today.Day))
+        Caixas.Respostas.Enqueue(DialogResult.Yes)
+        Caixas.Respostas.Enqueue(DialogResult.Cancel)
+        Caixas.AoAbrir = Sub(t) If t.GetType.Name = "GerenciarXML" Then t.Close()
+        Abrir()
+        Assert.Contains(Caixas.Textos, Function(t) t.StartsWith("Atenção!! Foram verificados 1 notas, sendo que 1 XMLs não foram encontrados"))
+    End Sub
+
+    ''' <summary>The payment-method register (036) started from the payment screen by its name, FormaPagto.ex.</summary>
+    <Fact>
+    Public Sub RecebimentoAbreOCadastroDeFormasDePagamento()
+        File.WriteAllText(Dados.Pasta & "FormaPagto.ex", "#!/bin/sh" & vbLf & "touch ""$0.iniciado""" & vbLf)
+        Process.Start("chmod", "+x """ & Dados.Pasta & "FormaPagto.ex""").WaitForExit()
+        File.Delete(Dados.Pasta & "FormaPagto.ex.iniciado")
+        Pedido(7, 2)
+        Dim f = Abrir()
+        Caixas.AoAbrir = Sub(t)
+                             If TypeOf t Is TelaRecebimento Then
+                                 CType(t, TelaRecebimento).cmdChamaFormaPagto.PerformClick()
+                                 t.Close()
+                             End If
+                         End Sub
+        f.BtnReceber.PerformClick()
+        Dim fim As Date = Now.AddSeconds(10)
+        While Not File.Exists(Dados.Pasta & "FormaPagto.ex.iniciado") AndAlso Now < fim
+            Threading.Thread.Sleep(100)
+        End While
+        File.Delete(Dados.Pasta & "FormaPagto.ex")
+        Assert.True(File.Exists(Dados.Pasta & "FormaPagto.ex.iniciado"))
+    End Sub
+
     <Fact>
     Public Sub ConfiguraçãoMostraAImpressoraDoSAT()
         Ini("SAT", "ImpPadraoSAT", "PDF")

@@ -41,11 +41,12 @@ Public Class NotaFiscalTests
 
     Public Sub New()
         Dados.Criar()
-        ' The program's folder NFE (the code also writes nfe and the monitor NFe: one folder on Windows, links here).
-        Executar("rm", "-rf NFE nfe NFe Eventos PDF Logs")
+        ' The program's folder NFE (the code also writes nfe and Nfe, and the monitor NFe: one folder on Windows, links here).
+        Executar("rm", "-rf NFE nfe NFe Nfe Eventos PDF Logs")
         Directory.CreateDirectory(Path.Combine(Dados.Pasta, "NFE", "Xml", "Autorizadas"))
         Executar("ln", "-s NFE nfe")
         Executar("ln", "-s NFE NFe")
+        Executar("ln", "-s NFE Nfe")
         Caixas.Responder()
     End Sub
 
@@ -668,5 +669,123 @@ Public Class NotaFiscalTests
         Partes.Controle(Of ToolStrip)(f, "ComboMenu").Items("Excluir").PerformClick()
         Assert.Contains("Nota Fiscal Autorizada, Não Pode Ser Cancelada.", Caixas.Textos)
         Assert.Equal("0", Dados.Consultar("emp01.mdb", "select flag from fatura where número='00000003'"))
+    End Sub
+
+    ' Conferir XML: last month's authorised XMLs go to App_Path\Nfe\XML\MM-YYYY, the list PDF beside them, and 010
+    ' (compactarpasta.ex, a script here) packs them.
+    <Fact>
+    Public Sub ConferirXmlDoMes()
+        Dim g = ComMonitor()
+        Dim mês = Today.AddMonths(-1)
+        Dados.Consultar("emp01.mdb", "update fatura set emissão=? where número='00000101'", New Date(mês.Year, mês.Month, 15))
+        Dim pasta = Dados.Pasta & "NFE/Xml/" & mês.ToString("MM-yyyy") & "/"
+        Directory.CreateDirectory(pasta)
+        Executar("ln", "-s Xml NFE/XML")
+        File.WriteAllText(Dados.Pasta & "compactarpasta.ex", "#!/bin/sh" & vbLf & "echo ""$1"" > ""$0.iniciado""" & vbLf)
+        Executar("chmod", "+x compactarpasta.ex")
+        File.Delete(Dados.Pasta & "compactarpasta.ex.iniciado")
+        C(Of ToolStrip)(g, "Validar").Items("ConferirXML").PerformClick()
+        Dim fim As Date = Now.AddSeconds(10)
+        While Not File.Exists(Dados.Pasta & "compactarpasta.ex.iniciado") AndAlso Now < fim
+            Threading.Thread.Sleep(100)
+        End While
+        File.Delete(Dados.Pasta & "compactarpasta.ex")
+        Assert.True(File.Exists(pasta & Chave & "-nfe.xml"))
+        Assert.True(File.Exists(Dados.Pasta & "NFE/Xml/ListaFatura-" & mês.ToString("MM-yyyy") & ".pdf"))
+        Assert.Equal("NF-e", File.ReadAllText(Dados.Pasta & "compactarpasta.ex.iniciado").Trim)
+    End Sub
+
+    ' GNRE (ACBr) of a sale to RS: GNRE.GerarGuia of the guide's INI, its PDF filed under the payment date and the receipt
+    ' kept in fatura.gnre.
+    <Fact>
+    Public Sub GuiaGnrePeloMonitor()
+        Dim g = ComMonitor()
+        Dados.Consultar("emp01.mdb", "insert into estados (sigla, estado, icms, aliqinterna, FCP, Transporte, margem, Protocolo) values ('RS', 'RIO GRANDE DO SUL', 12, 17, 0, 0, 0, '')")
+        Dados.Consultar("emp01.mdb", "update fatura set estado='RS', vICMSUFDest=12, vFCPUFDest=0, icmsubst=0, gnre='' where número='00000101'")
+        Directory.CreateDirectory(Dados.Pasta & "Logs")
+        C(Of ToolStrip)(g, "Validar").Items("GNRE").PerformClick()
+        Assert.Equal({"Lote processado."}, Caixas.Textos)
+        Assert.Equal(10, CStr(Dados.Consultar("emp01.mdb", "select gnre from fatura where número='00000101'")).Length)
+        Assert.True(File.Exists(Dados.Pasta & "PDF/" & Today.ToString("ddMMyyyy") & "/101-guia.pdf"))
+    End Sub
+
+    ' Boletos (Bradesco, 039): one slip per receivable of the invoice; its bank number kept in recebimento.
+    <Fact>
+    Public Sub GerarBoletos()
+        Pedido()
+        Fatura("00000001", "100")
+        Dados.Consultar("emp01.mdb", "insert into recebimento (numerotitulo, idcliente, tipo, emissao, valor, vencimento, numorigem) values ('00000001-1', 10, 1, ?, 220, ?, '00000001')", Today, Today.AddDays(30))
+        Dados.Consultar("emp01.mdb", "update status set duplicata=41")
+        Dados.Consultar("empresa.mdb", "update empresa set cgc='12.345.678/0001-95' where código='1'")
+        Directory.CreateDirectory(Dados.Pasta & "NFE/boletos")
+        File.WriteAllLines(Dados.Pasta & "estoque.ini", {"[NotaFiscal]", "NFeDireto=S", "[Boleto-Padrao]", "boleto=Boleto-Bradesco", "[Boleto-Bradesco]", "Banco=237",
+                           "Agencia=1234", "DigitoAgencia=5", "Conta=0012345", "DigitoConta=6", "Carteira=09"})
+        Dim g = Selecionar(Tela())
+        C(Of ToolStrip)(g, "Validar").Items("BtnBoleto").PerformClick()
+        Assert.Equal({"Operação Concluída, Foram Gerados 1 Boletos."}, Caixas.Textos.Skip(1).ToArray())
+        Assert.Equal("000000000429", Dados.Consultar("emp01.mdb", "select numbanco from recebimento where numerotitulo='00000001-1'"))
+        Assert.True(File.Exists(Dados.Pasta & "NFE/boletos/00000001-1.pdf"))
+    End Sub
+
+    ' Etiqueta: one label per volume of the selected invoice, printed with the order's bar code (App_Path\barras).
+    <Fact>
+    Public Sub EtiquetasDosVolumes()
+        Pedido()
+        Fatura("00000001", "100")
+        Dados.Consultar("emp01.mdb", "update fatura set qtevolume='2', transportadora=0 where número='00000001'")
+        File.WriteAllLines(Dados.Pasta & "estoque.ini", {"[NotaFiscal]", "NFeDireto=S", "ImpressoraEtiqueta=PDF"})
+        If Directory.Exists(Dados.Pasta & "barras") Then Directory.Delete(Dados.Pasta & "barras", True)
+        Dim g = Selecionar(Tela())
+        C(Of ToolStrip)(g, "Validar").Items("EtiqEndereço").PerformClick()
+        Assert.Equal({"Operação Concluida."}, Caixas.Textos)
+        Assert.True(File.Exists(Dados.Pasta & "barras/ConfBARRAS-100-2.JPG"))
+    End Sub
+
+    ' Limpar: a new invoice, the form cleared and the next number.
+    <Fact>
+    Public Sub LimparNovaNota()
+        Pedido()
+        Fatura("00000004")
+        Dim f = AbrirPedido100()
+        Partes.Controle(Of ToolStrip)(f, "ComboMenu").Items("Limpar").PerformClick()
+        Assert.Equal(0, C(Of DataGridView)(f, "DataGridView1").Rows.Count)
+        Assert.Equal("0,00", C(Of TextBox)(f, "ValorProdutos").Text)
+        Assert.Equal("00000005", C(Of TextBox)(f, "NúmeroDaNota").Text)
+    End Sub
+
+    ' Retorno: the returned invoice typed in NFE_Retorno goes into the saved invoice's message.
+    <Fact>
+    Public Sub RetornoNaMensagem()
+        Pedido()
+        Dim f = AbrirPedido100()
+        Caixas.AoAbrir = Sub(x As Form)
+                             If TypeOf x Is NFE_Retorno Then
+                                 Partes.Controle(Of TextBox)(x, "TxtNfeRetorno1").Text = "123"
+                                 Partes.Controle(Of TextBox)(x, "TxtValorRetorno1").Text = "50"
+                                 Partes.Controle(Of Button)(x, "Button1").PerformClick()
+                             End If
+                         End Sub
+        Partes.Controle(Of ToolStrip)(f, "ComboMenu").Items("Retorno").PerformClick()
+        Assert.True(f.Enabled)
+        Partes.Chamar(f, "Gravar_Click", Nothing, EventArgs.Empty)
+        Assert.Contains("RETORNO REF NF: 123 DE: ", CStr(Dados.Consultar("emp01.mdb", "select obs from fatura where número='00000001'")))
+    End Sub
+
+    ' Abrir Cliente: the invoice's customer opened in clientes.ex (007; a script here) by its code.
+    <Fact>
+    Public Sub AbrirClienteDaNota()
+        Pedido()
+        Fatura("00000001")
+        File.WriteAllText(Dados.Pasta & "estoque.ini", "[NotaFiscal]" & vbCrLf & "NFeDireto=S" & vbCrLf)
+        File.WriteAllText(Dados.Pasta & "clientes.ex", "#!/bin/sh" & vbLf & "echo ""$1"" > ""$0.iniciado""" & vbLf)
+        Executar("chmod", "+x clientes.ex")
+        File.Delete(Dados.Pasta & "clientes.ex.iniciado")
+        Partes.Chamar(Selecionar(Tela()), "AbrirCliente_click", Nothing, EventArgs.Empty)
+        Dim fim As Date = Now.AddSeconds(10)
+        While Not File.Exists(Dados.Pasta & "clientes.ex.iniciado") AndAlso Now < fim
+            Threading.Thread.Sleep(100)
+        End While
+        File.Delete(Dados.Pasta & "clientes.ex")
+        Assert.Equal("10", File.ReadAllText(Dados.Pasta & "clientes.ex.iniciado").Trim)
     End Sub
 End Class

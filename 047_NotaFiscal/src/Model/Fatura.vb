@@ -26,7 +26,7 @@ Public Class Fatura
     Public TotalNota As Decimal
     Public Obs As String
     Public flag As String
-    Public Pedido As Integer
+    Public Pedido As String
     Public vendedor As Integer
     Public Endereço As String
     Public Bairro As String
