@@ -147,8 +147,9 @@ Namespace Global.System.Data.OleDb
             If _type = CommandType.StoredProcedure Then sql = Procedure(values)
             If sql.Any(Function(ch) AscW(ch) > 127) Then sql = JetSql.MatchNames(sql, _connection.Names())
             sql = JetSql.Coerce(sql, values, AddressOf _connection.ColumnTypes)
-            Dim c As New SqliteCommand(sql, _connection.Inner)
-            If _connection.CurrentTransaction IsNot Nothing Then c.Transaction = _connection.CurrentTransaction.Inner
+            Dim t As OleDbTransaction = If(_connection.CurrentTransaction Is Nothing, Nothing, _connection.CurrentTransaction.Running())
+            Dim c As New SqliteCommand(sql, If(t Is Nothing, _connection.Inner, t.Connection.Inner))
+            If t IsNot Nothing Then c.Transaction = t.Inner
             For Each v As Object In values
                 c.Parameters.Add(New SqliteParameter() With {.Value = v})
             Next

@@ -20,6 +20,11 @@ Namespace Global.System.Data.OleDb
 
         Private Shared ReadOnly NameCache As New Dictionary(Of String, KeyValuePair(Of Long, Dictionary(Of String, String)))
 
+        ''' <summary>Per file, the transaction of this program that holds it. SQLite locks the whole file from BEGIN to the
+        ''' end where Jet locks pages, so a transaction that another connection of the program begins on that file runs in
+        ''' the holder's and ends with it.</summary>
+        Private Shared ReadOnly Holders As New Dictionary(Of String, OleDbTransaction)
+
         ''' <summary>Every table and column name of the file, by its lower-case form (kept per file and schema version).</summary>
         Friend Function Names() As Dictionary(Of String, String)
             Dim version As Long
@@ -222,7 +227,15 @@ Namespace Global.System.Data.OleDb
 
         Protected Overrides Function BeginDbTransaction(isolationLevel As IsolationLevel) As DbTransaction
             If Inner Is Nothing Then Throw New InvalidOperationException("A conexão está fechada.")
-            CurrentTransaction = New OleDbTransaction(Me, Inner.BeginTransaction(), isolationLevel)
+            SyncLock Holders
+                Dim holder As OleDbTransaction = Nothing
+                If Holders.TryGetValue(_file, holder) AndAlso holder.Connection IsNot Me AndAlso holder.Connection.CurrentTransaction Is holder Then
+                    CurrentTransaction = New OleDbTransaction(Me, Nothing, isolationLevel) With {.Holder = holder}
+                Else
+                    CurrentTransaction = New OleDbTransaction(Me, Inner.BeginTransaction(), isolationLevel)
+                    Holders(_file) = CurrentTransaction
+                End If
+            End SyncLock
             Return CurrentTransaction
         End Function
 
@@ -280,6 +293,7 @@ Namespace Global.System.Data.OleDb
         Private ReadOnly _connection As OleDbConnection
         Private ReadOnly _isolation As IsolationLevel
         Friend Inner As SqliteTransaction
+        Friend Holder As OleDbTransaction
 
         Friend Sub New(connection As OleDbConnection, inner As SqliteTransaction, isolation As IsolationLevel)
             _connection = connection
@@ -305,13 +319,20 @@ Namespace Global.System.Data.OleDb
             End Get
         End Property
 
+        ''' <summary>The transaction its commands run in: itself, or the holder's while that is open.</summary>
+        Friend Function Running() As OleDbTransaction
+            If Holder Is Nothing Then Return Me
+            If Holder.Connection.CurrentTransaction Is Holder Then Return Holder
+            Return Nothing
+        End Function
+
         Public Overrides Sub Commit()
-            Inner.Commit()
+            If Holder Is Nothing Then Inner.Commit()
             _connection.CurrentTransaction = Nothing
         End Sub
 
         Public Overrides Sub Rollback()
-            Inner.Rollback()
+            If Holder Is Nothing Then Inner.Rollback()
             _connection.CurrentTransaction = Nothing
         End Sub
     End Class

@@ -84,13 +84,15 @@ Public Class NfeDiretoTest
         If f.DataGridView1.Rows.Count > 0 Then f.DataGridView1.Rows(0).Selected = True
     End Sub
 
-    ''' <summary>A job that ends by opening its PDF, which Mono refuses ("Access denied").</summary>
-    Private Shared Sub AtéOPdf(botão As ToolStripButton)
+    ''' <summary>A job that opens its PDF, which Mono refuses ("Access denied") unless stubs/Visualizador is preloaded (tests/run.sh): whether it went on.</summary>
+    Private Shared Function AtéOPdf(botão As ToolStripButton) As Boolean
         Try
             botão.PerformClick()
+            Return True
         Catch ex As ComponentModel.Win32Exception
+            Return False
         End Try
-    End Sub
+    End Function
 
     Private Shared Function Contar(arquivo As String, sql As String, ParamArray valores() As Object) As Long
         Return CLng(Dados.Consultar(arquivo, "select count(*) from " & sql, valores))
@@ -156,12 +158,15 @@ Public Class NfeDiretoTest
         Dados.Consultar("ibge.mdb", "insert into IBGE (UF, Estado, NomeUF, Munic, NomeMunic) values ('35', 'SP', 'SAO PAULO', '3550308', 'SAO PAULO')")
         Dados.Consultar("emp01.mdb", "insert into produtos (estoque_codigo, estoque_descrição, estoque_unidade) values ('P1', 'PARAFUSO', 'UN')")
         Dados.Consultar("emp01.mdb", "insert into ItensNota (númerodanota, código, lançamento, descrição, Qtde, Unitário, Total, cfop, SitTrib) values ('00000101', 'P1', 1, 'PARAFUSO', 2, 50, 100, '5102', '000')")
+        Ini("Homologacao=S")
         Listar(f, "101", "101")
         f.Enviar.PerformClick()
         Dim txt As String = File.ReadAllText(Dados.Pasta & "NFE/00000101.txt")
         Assert.Contains("B|35|00000101|Venda|2|55|1|101|", txt)
         Assert.Contains("I|P1||PARAFUSO", txt)
         Assert.Contains("NFE.CriarNFeSefaz(" & Dados.Pasta & "NFE\00000101.txt)", Comandos())
+        Assert.Equal("100", Dados.Consultar("emp01.mdb", "select Status from fatura where número='00000101'"))
+        Assert.Equal(1L, Contar("Nfe01-sefaz.mdb", "Ocorrencias where NúmeroDaNota='00000101' and TipoEvento='AUT'"))
     End Sub
 
     <Fact>
@@ -185,15 +190,36 @@ Public Class NfeDiretoTest
     End Sub
 
     <Fact>
-    Public Sub CancelaANotaAutorizada()
+    Public Sub CancelaANotaAutorizadaEEstornaOEstoque()
         Dim f = Abrir()
+        Dim filial As String = Dados.Pasta & "filial"
+        If Directory.Exists(filial) Then Directory.Delete(filial, True)
+        Directory.CreateDirectory(filial)
+        Setup.Setup.Criar(filial)
+        Ini("[Sistema]", "BaixarEstoqueNF=S", "[Conexao2]", "pasta=" & filial)
         Nota("00000101", status:="100")
+        For Each banco As String In {"emp01.mdb", "filial/emp01.mdb"}
+            Dados.Consultar(banco, "insert into produtos (estoque_codigo, estoque_descrição, saídas) values ('P1', 'PARAFUSO', 10)")
+        Next
+        Dados.Consultar("emp01.mdb", "insert into ItensNota (númerodanota, código, lançamento, Qtde, Unitário, Total) values ('00000101', 'P1', 1, 4, 5, 20)")
+        Dados.Consultar("emp01.mdb", "insert into Recebimento (numerotitulo, idcliente, numorigem, valor) values ('101-1', 1, '00000101', 20)")
+        Dados.Consultar("emp01.mdb", "insert into pedidos (número, lançamento, numnota) values (55, 1, '00000101')")
         Autorizada()
-        Listar(f, "101", "101")
+        Listar(f, "", "")
         f.Justificativas.Text = Justificativa
-        AtéOPdf(f.Cancelar)
+        ' Without stubs/Visualizador the job stops at the event's PDF, before the stock: that step then runs alone.
+        Dim abriu As Boolean = AtéOPdf(f.Cancelar)
+        If Not abriu Then f.CancelarEstoqueNfe("00000101")
         Assert.Equal(1L, Contar("Nfe01-sefaz.mdb", "Ocorrencias where NúmeroDaNota='00000101' and TipoEvento='CAN' and SeqEvento='01' and Status='135'"))
         Assert.True(File.Exists(Dados.Pasta & "PDF/110111" & Chave & "01-procEventoNFe.pdf"))
+        For Each banco As String In {"emp01.mdb", "filial/emp01.mdb"}
+            Assert.Equal(6.0, CDbl(Dados.Consultar(banco, "select saídas from produtos where estoque_codigo='P1'")))
+            Assert.Equal(-4.0, CDbl(Dados.Consultar(banco, "select qte from Movimento where NumDoc='00000101'")))
+        Next
+        Assert.Equal(0L, Contar("emp01.mdb", "Recebimento"))
+        Assert.Equal("C", Dados.Consultar("emp01.mdb", "select flag from ItensNota"))
+        Assert.Equal("", Dados.Consultar("emp01.mdb", "select numnota from pedidos"))
+        If abriu Then Assert.Equal("C", Dados.Consultar("emp01.mdb", "select flag from fatura where número='00000101'"))
     End Sub
 
     <Fact>
@@ -208,23 +234,6 @@ Public Class NfeDiretoTest
         f.Cancelar.PerformClick()
         Assert.Contains("Nota Fiscal 00000101, Não Autorizada, Não Pode Ser Cancelada.", Caixas.Textos)
         Assert.Equal(0L, Contar("Nfe01-sefaz.mdb", "Ocorrencias"))
-    End Sub
-
-    <Fact(Skip:="stubs/OleDb: a second write transaction on the same file (ConexaoMovto beside ConexaoGarmevio) waits until 'database is locked'")>
-    Public Sub EstornaOEstoqueDaNotaCancelada()
-        Dim f = Abrir()
-        Nota("00000101", status:="100")
-        Dados.Consultar("emp01.mdb", "insert into produtos (estoque_codigo, estoque_descrição, saídas) values ('P1', 'PARAFUSO', 10)")
-        Dados.Consultar("emp01.mdb", "insert into ItensNota (númerodanota, código, lançamento, Qtde, Unitário, Total) values ('00000101', 'P1', 1, 4, 5, 20)")
-        Dados.Consultar("emp01.mdb", "insert into Recebimento (numerotitulo, idcliente, numorigem, valor) values ('101-1', 1, '00000101', 20)")
-        Dados.Consultar("emp01.mdb", "insert into pedidos (número, lançamento, numnota) values (55, 1, '00000101')")
-        f.Fatura = f.OFatura.ConsultarFaturaPorNúmero("00000101")
-        f.CancelarEstoqueNfe("00000101")
-        Assert.Equal(6.0, CDbl(Dados.Consultar("emp01.mdb", "select saídas from produtos where estoque_codigo='P1'")))
-        Assert.Equal(-4.0, CDbl(Dados.Consultar("emp01.mdb", "select qte from Movimento where NumDoc='00000101'")))
-        Assert.Equal(0L, Contar("emp01.mdb", "Recebimento"))
-        Assert.Equal("C", Dados.Consultar("emp01.mdb", "select flag from ItensNota"))
-        Assert.Equal("", Dados.Consultar("emp01.mdb", "select numnota from pedidos"))
     End Sub
 
     <Fact>
