@@ -10,10 +10,12 @@ Public Class FrmCancelar
 
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        ' Button1 runs the cancellation only when the form's title is "Cancelar". Any other title
-        ' does nothing here.
+        ' Button1 runs the cancellation under the title "Cancelar" and the correction letter under
+        ' "Correção" (the context menu's two items).
         If Me.Text = "Cancelar" Then
             Cancelar()
+        ElseIf Me.Text = "Correção" Then
+            Correção()
         End If
     End Sub
 

@@ -108,8 +108,8 @@ Partial Public Class NotaFiscal
             MySql += ",CBSTot_vDevTrib = '" & 0 & "'"
             MySql += ",CBSTot_vCBS ='" & vCBSTotal.ToString.Replace(".", "").Replace(",", ".") & "'"
             MySql += ",CBSTot_vCredPres ='" & 0 & "'"
-            MySql += ",TpNFCredito ='" & Mid(ComboTipoNfCrédito.Text, 1, 2) & "'"
-            MySql += ",TpNFDebito ='" & Mid(ComboTipoNfCrédito.Text, 1, 2) & "'"
+            MySql += ",TpNFCredito ='" & If(Mid(comboFinalidade.Text, 1, 1) = "5", Mid(ComboTipoNfCrédito.Text, 1, 2), " ") & "'"
+            MySql += ",TpNFDebito ='" & If(Mid(comboFinalidade.Text, 1, 1) = "5", " ", Mid(ComboTipoNfCrédito.Text, 1, 2)) & "'"
             MySql += " where  Número ='" + Trim(NúmeroDaNota.Text) + "' and natureza <> 'NFC-e' "
         Else
             MySql = " update fatura set baseicms='" + FormatNumber(BaseIcms.Text, 2) + "', valoricms='" + FormatNumber(ValorIcms.Text, 2) + "' "

@@ -263,6 +263,23 @@ Public Class CaixaTests
     End Sub
 
     <Fact>
+    Public Sub ComandaSelecionaALinha()
+        Pedido(7, 2)
+        Pedido(8, 1)
+        Dados.Consultar("emp01.mdb", "update pedidos set comanda='15' where número=7")
+        Dim f = Abrir()
+        Caixas.AoAbrir = Sub(t)
+                             If TypeOf t Is Comanda Then
+                                 CType(t, Comanda).TxtComanda.Text = "15"
+                                 Partes.Chamar(t, "Comanda_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+                             End If
+                         End Sub
+        Partes.Chamar(f, "Caixa_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+        Assert.Equal(7, CInt(f.DataGridView1.CurrentRow.Cells(0).Value))
+        Assert.Empty(Caixas.Textos)
+    End Sub
+
+    <Fact>
     Public Sub LimpezaApagaCaixaEPedidosAntigos()
         Ini("caixa", "LimparRegistrosAuto", "S")
         Ini("caixa", "DataLimpezaRegistros", "01/01/2020")

@@ -459,6 +459,21 @@ Public Class NotaFiscalTests
         Assert.Equal(1L, CLng(Dados.Consultar("nfe01.mdb", "select count(*) from ocorrencias where númerodanota='00000101' and tipoevento='CCE'")))
     End Sub
 
+    ' The context menu's "Carta de Correção" (FrmCancelar titled Correção): NFE.CartadeCorrecao; the event 'CCE' recorded.
+    <Fact>
+    Public Sub CartaDeCorrecaoPeloMenu()
+        Dim g = ComMonitor()
+        Caixas.AoAbrir = Sub(x As Form)
+                             If TypeOf x Is FrmCancelar Then
+                                 Partes.Controle(Of TextBox)(x, "txtMotivo").Text = "ALTERAR O ENDERECO DE ENTREGA PARA RUA DOIS"
+                                 AtéOPdf(Sub() Partes.Controle(Of Button)(x, "Button1").PerformClick())
+                                 x.Close()
+                             End If
+                         End Sub
+        Partes.Chamar(g, "CartaDeCorreçãoToolStripMenuItem_Click", Nothing, EventArgs.Empty)
+        Assert.Equal(1L, CLng(Dados.Consultar("nfe01.mdb", "select count(*) from ocorrencias where númerodanota='00000101' and tipoevento='CCE'")))
+    End Sub
+
     ' Imprimir evento (Button3) on the direct path: GerarPdfNFe reads [Danfe]CaminhoXmlEvento\110111<chave>-procEventoNFe.xml
     ' of the selected 'CAN' event and saves <chave>-procEventoNFe.pdf in [Danfe]caminhoPdfEvento.
     <Fact>
@@ -787,5 +802,22 @@ Public Class NotaFiscalTests
         End While
         File.Delete(Dados.Pasta & "clientes.ex")
         Assert.Equal("10", File.ReadAllText(Dados.Pasta & "clientes.ex.iniciado").Trim)
+    End Sub
+
+    ' Enviar (ACBr): the saved invoice's INI (NFE\<n>.txt) made into the NF-e by NFE.CriarNFe, sent by NFE.EnviarNfe;
+    ' the authorisation goes to fatura and Ocorrencias 'AUT'.
+    <Fact>
+    Public Sub EnviarSelecionadasPeloMonitor()
+        Pedido()
+        Dados.Consultar("empresa.mdb", "update empresa set cgc='11.222.333/0001-81', IEstadual='111222333444', Estado='SP', IBGE='3548500' where código='1'")
+        File.WriteAllText(Dados.Pasta & "estoque.ini", "[NotaFiscal]" & vbCrLf & "Homologacao=S" & vbCrLf & "PathAcBrNfeMonitor=" & Dados.Pasta.TrimEnd("/"c) & vbCrLf)
+        Monitor.Iniciar()
+        Directory.CreateDirectory(Dados.Pasta & "Logs")
+        Dim f = AbrirPedido100()
+        Partes.Chamar(f, "Gravar_Click", Nothing, EventArgs.Empty)
+        Dim g = Selecionar(f)
+        C(Of ToolStrip)(g, "Validar").Items("Enviar").PerformClick()
+        Assert.Equal("100", Dados.Consultar("emp01.mdb", "select status from fatura where número='00000001'"))
+        Assert.Equal(1L, CLng(Dados.Consultar("nfe01.mdb", "select count(*) from ocorrencias where númerodanota='00000001' and tipoevento='AUT'")))
     End Sub
 End Class
