@@ -119,7 +119,8 @@ L0:     Fu_le_Meuini = VL_Def
         Dim res As Integer
 
         arquivo = App_Path() & "\estoque.ini"
-        res = WritePrivateProfileString(seção, chave, Valor, arquivo)
+        ' Mono's marshaling throws on a Nothing value (CripSenha of an empty password), where Windows deletes the key.
+        res = WritePrivateProfileString(seção, chave, If(Valor, ""), arquivo)
         EscreveIni = res
 
     End Function

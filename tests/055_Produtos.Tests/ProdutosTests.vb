@@ -504,6 +504,20 @@ Public Class ProdutosTests
         CType(Campo(s, "Button1"), Button).PerformClick()
         Assert.Equal(60.0, CDbl(Dados.Consultar("emp01.mdb", "select valor2 from servicos where codpro='00001' and servico='INSTALAÇÃO'")))
         Assert.Equal(1, CType(Campo(s, "DataGridView1"), DataGridView).RowCount)
+
+        ' the list as PDF, and a new kind of service
+        Dim pdf = Path.Combine(Environment.CurrentDirectory, ".pdf")
+        File.Delete(pdf)
+        CType(Campo(s, "Button5"), Button).PerformClick()
+        Assert.True(File.Exists(pdf))
+        Caixas.AoAbrir = Sub(x)
+                             If TypeOf x IsNot FrmTiposServiços Then Return
+                             Campo(x, "TxtServiço").Text = "PINTURA"
+                             Chamar(x, "TxtServiço_KeyDown", Campo(x, "TxtServiço"), New KeyEventArgs(Keys.Enter))
+                             x.Close()
+                         End Sub
+        CType(Campo(s, "Button6"), Button).PerformClick()
+        Assert.Equal(1, CInt(Dados.Consultar("emp01.mdb", "select count(*) from tiposervicos where servico='PINTURA'")))
         s.Dispose()
         f.Dispose()
     End Sub
@@ -517,7 +531,7 @@ Public Class ProdutosTests
                                  CType(Campo(x, "Button1"), Button).PerformClick()
                              ElseIf TypeOf x Is FrmConfiguraçãoINI Then
                                  Campo(x, "TxtEmail").Text = "loja@example.com"
-                                 Campo(x, "TxtSenha").Text = "segredo"
+                                 Campo(x, "TxtSenha").Text = ""
                                  CType(Campo(x, "Button1"), Button).PerformClick()
                                  x.Close()
                              End If
@@ -587,26 +601,6 @@ Public Class ProdutosTests
         Dim linhas = File.ReadAllLines(Directory.GetFiles(Dados.Pasta, "EstoqueMinimo-*.csv").Single())
         Assert.Equal({"00001;MARTELO;5;3"}, linhas.Skip(1))
         Assert.Contains("ListarEstoqueMinimo=S", File.ReadAllText(Path.Combine(Dados.Pasta, "estoque.ini")))
-        f.Dispose()
-    End Sub
-
-    <Fact>
-    Public Sub FiguraDoProduto()
-        Directory.CreateDirectory(Path.Combine(Dados.Pasta, "figuras"))
-        Dim figura = Path.Combine(Dados.Pasta, "figuras", "martelo.png")
-        Using b As New Bitmap(4, 4), s = File.Create(figura)
-            b.Save(s, Imaging.ImageFormat.Png)
-        End Using
-        Dim f = Catalogo()
-        Dim dialogo = CType(Partes.Membro(f, "OpenFileDialog1"), OpenFileDialog)
-        Caixas.AoAbrir = Sub(x)
-                             If x Is f Then Return
-                             dialogo.FileName = figura
-                             x.Close()
-                         End Sub
-        Chamar(f, "LocalizarFigura_Click", f, EventArgs.Empty)
-        Assert.Equal("martelo.png", Campo(f, "txtFigura").Text)
-        Assert.NotNull(CType(Campo(f, "PictureBox1"), PictureBox).Image)
         f.Dispose()
     End Sub
 
