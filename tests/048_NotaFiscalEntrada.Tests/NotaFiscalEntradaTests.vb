@@ -38,6 +38,7 @@ Public Class NotaFiscalEntradaTests
 
     Public Sub New()
         Dados.Criar()
+        IO.File.Delete(Dados.Pasta & "visualizador.log")
         E("insert into fornecedores (forn_codigo, forn_razao, forn_fantasia, forn_cgc, forn_usuario) values (5, 'FORNECEDOR CINCO', 'CINCO', '11.111.111/0001-11', '1')")
         Produto("00001", "PARAFUSO")
         E("insert into condições (descrição, prazo1, prazo2) values ('30/60', '30', '60')")
@@ -92,6 +93,15 @@ Public Class NotaFiscalEntradaTests
         Enter(f.CodFor)
         Caixas.Esperar()
         Return f
+    End Function
+
+    ' What the document viewer (stubs/Visualizador, preloaded by tests/run.sh) was handed.
+    Private Shared Function Aberto() As String
+        Dim fim As Date = Now.AddSeconds(10)
+        While Not IO.File.Exists(Dados.Pasta & "visualizador.log") AndAlso Now < fim
+            Caixas.Esperar(100)
+        End While
+        Return IO.File.ReadAllText(Dados.Pasta & "visualizador.log").Trim
     End Function
 
     Private Shared Function Tela() As N.NotaFiscalEntrada
@@ -352,8 +362,9 @@ Public Class NotaFiscalEntradaTests
     <Fact>
     Public Sub RelatórioDeEntradasEmPdf()
         E("update entradas set flag='1'")
-        For Each a In IO.Directory.GetFiles(Dados.Pasta, "Relatorio-*.pdf", IO.SearchOption.AllDirectories)
-            IO.File.Delete(a)
+        ' Linux keeps the XML dialog's arquivos apart from the reports' Arquivos, the folder the PDF is opened from.
+        For Each pasta In IO.Directory.GetDirectories(Dados.Pasta, "?rquivos")
+            IO.Directory.Delete(pasta, True)
         Next
         Dim f = Tela()
         f.Relatórios.PerformClick()
@@ -364,6 +375,7 @@ Public Class NotaFiscalEntradaTests
         r.Button1.PerformClick()
         Dim pdf = IO.Directory.GetFiles(Dados.Pasta, "Relatorio-*.pdf", IO.SearchOption.AllDirectories).Single()
         Assert.True(New IO.FileInfo(pdf).Length > 500)
+        Assert.EndsWith(IO.Path.GetFileName(pdf), Aberto())
     End Sub
 
     <Fact>
@@ -519,7 +531,7 @@ Public Class NotaFiscalEntradaTests
     End Sub
 
     <Fact>
-    Public Sub ManifestarBaixarEImportarXml()
+    Public Sub ManifestarBaixarAbrirEImportarXml()
         Dim d = Distribuição()
         d.Button2.PerformClick()
         d.DataGridView1.Rows(0).Selected = True
@@ -529,6 +541,9 @@ Public Class NotaFiscalEntradaTests
         d.DataGridView1.Rows(0).Selected = True
         d.Button5.PerformClick()
         Assert.Equal("OK", V("select xml from distribuiçãodfe where chave=?", Chave))
+        d.DataGridView1.Rows(0).Selected = True
+        d.Button6.PerformClick()
+        Assert.EndsWith("/DFE/FORNECEDORCINCO/" & Chave & "-nfe.xml", Aberto().Replace("\", "/"))
         d.DataGridView1.Rows(0).Selected = True
         d.Button7.PerformClick()
         Assert.Equal("XML", Partes.Formulário(Of N.NotaFiscalEntrada)().Condição.Text)

@@ -21,7 +21,17 @@ Public Class RecebimentosTests
         Dados.Consultar("emp01.mdb", "insert into contacontabil (código, descrição) values (5, 'RECEITAS')")
         Caixas.Responder()
         Partes.Definir(GetType(R.RecebimentosModulo), "AcbrAtivo", False)
+        File.Delete(Dados.Pasta & "visualizador.log")
     End Sub
+
+    ' The documents handed to the viewer (stubs/Visualizador, preloaded by tests/run.sh), once there are as many.
+    Private Shared Function Abertos(quantos As Integer) As String()
+        Dim registro = Dados.Pasta & "visualizador.log", fim = Now.AddSeconds(10)
+        While (Not File.Exists(registro) OrElse File.ReadAllLines(registro).Length < quantos) AndAlso Now < fim
+            Caixas.Esperar(100)
+        End While
+        Return If(File.Exists(registro), File.ReadAllLines(registro), {})
+    End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
@@ -220,6 +230,7 @@ Public Class RecebimentosTests
         ficha.Button4.PerformClick()
         Dim pdf = Directory.GetFiles(Dados.Pasta & "arquivos", "relatórioRecebimentos-*.pdf").Single()
         Assert.StartsWith("%PDF", File.ReadAllText(pdf))
+        Assert.EndsWith("/arquivos/" & Path.GetFileName(pdf), Abertos(1).Single())
     End Sub
 
     <Fact>
@@ -331,6 +342,7 @@ Public Class RecebimentosTests
         Agendamentos().Button4.PerformClick()
         Dim pdf = Directory.GetFiles(Dados.Pasta & "arquivos", "Relatorio-*.pdf").Single()
         Assert.StartsWith("%PDF", File.ReadAllText(pdf))
+        Assert.EndsWith("/arquivos/" & Path.GetFileName(pdf), Abertos(1).Single())
     End Sub
 
     <Fact>
@@ -429,6 +441,7 @@ Public Class RecebimentosTests
             Assert.Contains("NumeroDocumento=T5", File.ReadAllText(pasta & "arqs/titulos.ini"))
             Assert.Contains("Sacado.NomeSacado =ALFA LTDA", File.ReadAllText(pasta & "arqs/titulos.ini"))
             Assert.True(File.Exists(Dados.Pasta & "nfe/boletos/T5.pdf"))
+            Assert.EndsWith("/nfe/boletos/T5.pdf", Abertos(1).Single())
         Finally
             EncerrarMonitor(pasta)
         End Try
@@ -488,6 +501,17 @@ Public Class RecebimentosTests
         Finally
             smtp.Kill()
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub BoletoDaFichaVistoEImpresso()
+        Dim ficha = AbrirFicha("Em Aberto")
+        File.WriteAllText(Dados.Pasta & "nfe/boletos/A1.pdf", "%PDF-1.4")
+        ficha.DataFicha.ClearSelection()
+        ficha.DataFicha.Rows(0).Selected = True
+        ficha.VisualizarBoletoToolStripMenuItem.PerformClick()
+        ficha.ImprimirBoletoToolStripMenuItem.PerformClick()
+        Assert.Equal(2, Abertos(2).Count(Function(l) l.EndsWith("/nfe/boletos/A1.pdf")))
     End Sub
 
     <Fact>
@@ -570,13 +594,11 @@ Public Class RecebimentosTests
         If File.Exists(Dados.Pasta & "nfe/boletos/T9.pdf") Then File.Delete(Dados.Pasta & "nfe/boletos/T9.pdf")
         Try
             Dim f = Buscar("T9")
-            Try
-                f.BtnBoleto.PerformClick()
-            Catch ex As ComponentModel.Win32Exception ' the job ends by opening the PDF, which Mono refuses ("Access denied")
-            End Try
+            f.BtnBoleto.PerformClick()
             Assert.Equal("237 |1234 |000000000429", CStr(Dados.Consultar("emp01.mdb", "select banco & '|' & agencia & '|' & numbanco from recebimento where numerotitulo='T9'")))
             Assert.StartsWith("%PDF", File.ReadAllText(Dados.Pasta & "nfe/boletos/T9.pdf"))
             Assert.Contains("Boleto.gerarpdf", File.ReadAllText(pasta & "LOG.TXT"))
+            Assert.EndsWith("/nfe/boletos/T9.pdf", Abertos(1).Single())
         Finally
             EncerrarMonitor(pasta)
         End Try
