@@ -287,6 +287,52 @@ Namespace Global.System.Data.OleDb
             Return String.Join("", tokens.Select(Function(x) x.Text))
         End Function
 
+        ''' <summary>
+        ''' Jet lets a SELECT list use a name given earlier in the same list ("descto AS desconto, qte*valor-desconto AS
+        ''' Total"); SQLite doesn't. Such a name, where no table of the FROM list has a column of that name, becomes its
+        ''' expression.
+        ''' </summary>
+        Friend Shared Function InlineAliases(sql As String, columns As Func(Of String, Dictionary(Of String, String))) As String
+            If Not sql.TrimStart().StartsWith("select", StringComparison.OrdinalIgnoreCase) Then Return sql
+            Dim tokens As List(Of Token) = Tokenize(sql)
+            Dim aliases As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+            Dim uses As New List(Of Integer)
+            Dim depth As Integer = 0, start As Integer = -1, k As Integer
+            For k = 0 To tokens.Count - 1
+                Dim t As Token = tokens(k)
+                If t.Text = "(" Then depth += 1
+                If t.Text = ")" Then depth -= 1
+                Dim up As String = t.Text.ToUpperInvariant()
+                If depth = 0 AndAlso t.Kind = "w"c Then
+                    If up = "FROM" Then Exit For
+                    If (up = "SELECT" AndAlso start < 0) OrElse up = "DISTINCT" Then start = k + 1 : Continue For
+                End If
+                If start < 0 Then Continue For
+                If depth = 0 AndAlso t.Text = "," Then start = k + 1 : Continue For
+                If t.Kind <> "w"c AndAlso t.Kind <> "i"c Then Continue For
+                Dim bare As String = t.Text.Trim("["c, "]"c)
+                Dim pv As Integer = PrevIndex(tokens, k)
+                If depth = 0 AndAlso pv >= 0 AndAlso tokens(pv).Text.ToUpperInvariant() = "AS" Then
+                    aliases(bare) = "(" & String.Join("", tokens.Skip(start).Take(pv - start).Select(Function(x) x.Text)).Trim() & ")"
+                ElseIf aliases.ContainsKey(bare) AndAlso (pv < 0 OrElse tokens(pv).Text <> ".") Then
+                    uses.Add(k)
+                End If
+            Next
+            If uses.Count = 0 Then Return sql
+            ' the tables of the FROM list (up to its first clause word)
+            Dim tables As New List(Of Dictionary(Of String, String))
+            For j As Integer = k + 1 To tokens.Count - 1
+                Dim up As String = tokens(j).Text.ToUpperInvariant()
+                If {"WHERE", "GROUP", "ORDER", "HAVING", "UNION", "LIMIT"}.Contains(up) Then Exit For
+                If tokens(j).Kind = "w"c OrElse tokens(j).Kind = "i"c Then tables.Add(columns(tokens(j).Text.Trim("["c, "]"c)))
+            Next
+            For Each u As Integer In uses
+                Dim bare As String = tokens(u).Text.Trim("["c, "]"c)
+                If Not tables.Any(Function(c) c.ContainsKey(bare)) Then tokens(u).Text = aliases(bare)
+            Next
+            Return String.Join("", tokens.Select(Function(x) x.Text))
+        End Function
+
         ''' <summary>A text value of a parameter declared as a number or a date, converted as OleDb converts it.</summary>
         Friend Shared Function AsDeclared(value As Object, tipo As OleDbType) As Object
             If Not TypeOf value Is String Then Return value

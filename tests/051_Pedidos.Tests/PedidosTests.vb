@@ -469,6 +469,20 @@ Public Class PedidosTests
     End Sub
 
     <Fact>
+    Public Sub A4DoOrçamentoGeraOPdf()
+        Dados.Consultar("empresa.mdb", "update empresa set endereço = 'RUA A', numero = '1', bairro = 'CENTRO', cidade = 'SAO PAULO', estado = 'SP', cep = '01001000', fone = '1133334444'")
+        E("insert into orçamentos (número, data, cliente, vendedor, obs, anotação3, prazo) values (7, ?, 10, 3, '', '', '5 DIAS')", Today)
+        E("insert into orça_itens (número, lançamento, produto, descricao, qte, valor, descto) values (7, 1, 'P1', 'ITEM P1', 2, 5, 1)")
+        Item("P1", 1, 2, 5)
+        Tela()
+        f.cboxOperacaoTB1.SelectedValue = 2
+        f.txtPedNumTB1.Text = "7"
+        Partes.Chamar(f, "cmdImprimirA4_Click")
+        Assert.Empty(Caixas.Textos)
+        Assert.Single(Directory.GetFiles(Dados.Pasta, "orçamento-7*.pdf"))
+    End Sub
+
+    <Fact>
     Public Sub RelatórioDoPeríodoGeraOPdf()
         Pedido(50, "P1")
         Directory.CreateDirectory(Dados.Pasta & "tmp")
