@@ -72,7 +72,7 @@ Partial Public Class ProcuraNotas
                 If ws_ok <> True Then
                     MsgBox("Erro: " & Xmotivo)
                 End If
-                Process.Start(PathPDF & "\" & ws_chave & "-NFE.pdf")
+                Process.Start(PathPDF & "\" & ws_chave & "-nfe.pdf")
                 Obs.Text = Obs.Text & (Now()) & " - XML Simplificado impresso manualmente : " & PathResposta & "\" & ws_chave & "-nfe.xml" & vbCrLf
                 MeuLogObs.log(Now() & " - xml Simplificado impresso manualmente : " & PathResposta & "\" & ws_chave & "-nfe.xml", App_Path() & "LogNfe.dat")
             End If

@@ -8,14 +8,14 @@ Public Class Monitor
     Implements IDisposable
     Public Shared Processo As Process
 
-    Public Shared Sub Iniciar()
+    Public Shared Sub Iniciar(Optional programa As String = "mono")
         If Processo IsNot Nothing AndAlso Not Processo.HasExited Then
             If File.Exists(Dados.Pasta & "ACBrMonitor.ini") Then Return
             Processo.Kill()
             Processo.WaitForExit()
         End If
         File.Delete(Dados.Pasta & "ACBrMonitor.pid")
-        Dim info As New ProcessStartInfo("mono", """" & Dados.Pasta & "ACBrMonitor.exe"" """ & Dados.Pasta.TrimEnd("/"c) & """") With {.UseShellExecute = False}
+        Dim info As New ProcessStartInfo(programa, """" & Dados.Pasta & "ACBrMonitor.exe"" """ & Dados.Pasta.TrimEnd("/"c) & """") With {.UseShellExecute = False}
         info.EnvironmentVariables("MONO_IOMAP") = "all"
         Processo = Process.Start(info)
         Dim fim As Date = Now.AddSeconds(30)
@@ -432,20 +432,25 @@ Public Class NotaFiscalTests
         Return Selecionar(f)
     End Function
 
-    ' A job that ends by opening its PDF, which Mono refuses ("Access denied").
-    Private Shared Sub AtéOPdf(job As Action)
-        Try
-            job()
-        Catch ex As ComponentModel.Win32Exception
-        End Try
-    End Sub
+    ' A job that ends by opening a document: what the viewer got (stubs/Visualizador, preloaded as tests/run.sh does).
+    Private Shared Function Aberto(job As Action) As String
+        Dim registro = Dados.Pasta & "visualizador.log"
+        File.Delete(registro)
+        job()
+        Dim fim As Date = Now.AddSeconds(10)
+        While Not File.Exists(registro) AndAlso Now < fim
+            Threading.Thread.Sleep(100)
+        End While
+        Threading.Thread.Sleep(300)
+        Return If(File.Exists(registro), File.ReadAllText(registro), "")
+    End Function
 
     ' Cancelar (ACBr): NFE.CancelarNfe of the authorised note; fatura flagged 'C' and the event 'CAN' recorded.
     <Fact>
     Public Sub CancelarPeloMonitor()
         Dim g = ComMonitor()
         C(Of TextBox)(g, "Justificativas").Text = "ERRO NO PESO DOS VOLUMES"
-        AtéOPdf(Sub() Partes.Chamar(g, "BtnCancelar_Click", Nothing, EventArgs.Empty))
+        Assert.Contains("PDF/110111" & Chave & "01-procEventoNFe.pdf", Aberto(Sub() Partes.Chamar(g, "BtnCancelar_Click", Nothing, EventArgs.Empty)))
         Assert.Equal("C", Dados.Consultar("emp01.mdb", "select flag from fatura where número='00000101'"))
         Assert.Equal(1L, CLng(Dados.Consultar("nfe01.mdb", "select count(*) from ocorrencias where númerodanota='00000101' and tipoevento='CAN'")))
     End Sub
@@ -455,7 +460,7 @@ Public Class NotaFiscalTests
     Public Sub CartaDeCorrecaoPeloMonitor()
         Dim g = ComMonitor()
         C(Of TextBox)(g, "Justificativas").Text = "ALTERAR O ENDERECO DE ENTREGA PARA RUA DOIS"
-        AtéOPdf(Sub() Partes.Chamar(g, "Button9_Click", Nothing, EventArgs.Empty))
+        Assert.Contains("PDF/110110" & Chave & "01-procEventoNFe.pdf", Aberto(Sub() Partes.Chamar(g, "Button9_Click", Nothing, EventArgs.Empty)))
         Assert.Equal(1L, CLng(Dados.Consultar("nfe01.mdb", "select count(*) from ocorrencias where númerodanota='00000101' and tipoevento='CCE'")))
     End Sub
 
@@ -466,11 +471,11 @@ Public Class NotaFiscalTests
         Caixas.AoAbrir = Sub(x As Form)
                              If TypeOf x Is FrmCancelar Then
                                  Partes.Controle(Of TextBox)(x, "txtMotivo").Text = "ALTERAR O ENDERECO DE ENTREGA PARA RUA DOIS"
-                                 AtéOPdf(Sub() Partes.Controle(Of Button)(x, "Button1").PerformClick())
+                                 Partes.Controle(Of Button)(x, "Button1").PerformClick()
                                  x.Close()
                              End If
                          End Sub
-        Partes.Chamar(g, "CartaDeCorreçãoToolStripMenuItem_Click", Nothing, EventArgs.Empty)
+        Assert.Contains("PDF/110110" & Chave & "01-procEventoNFe.pdf", Aberto(Sub() Partes.Chamar(g, "CartaDeCorreçãoToolStripMenuItem_Click", Nothing, EventArgs.Empty)))
         Assert.Equal(1L, CLng(Dados.Consultar("nfe01.mdb", "select count(*) from ocorrencias where númerodanota='00000101' and tipoevento='CCE'")))
     End Sub
 
@@ -498,18 +503,32 @@ Public Class NotaFiscalTests
         Partes.Chamar(g, "ExibirEventos")
         Dim eventos = C(Of DataGridView)(g, "DataGridView1")
         eventos.Rows(0).Selected = True
-        AtéOPdf(Sub() Partes.Chamar(g, "Button3_Click_1", Nothing, EventArgs.Empty))
-        Assert.True(File.Exists(Dados.Pasta & "PDF/" & Chave & "-procEventoNFe.pdf"), String.Join(" | ", Caixas.Textos))
+        Assert.Contains("PDF/" & Chave & "-procEventoNFe.pdf", Aberto(Sub() Partes.Chamar(g, "Button3_Click_1", Nothing, EventArgs.Empty)))
         g.Dispose()
         f.Dispose()
     End Sub
 
-    ' DANFE em PDF (Button6): NFE.ImprimirDanfePdf of the authorised XML; the PDF lands in [DANFE]PathPDF.
+    ' DANFE of the authorised XML: in PDF (Button6, NFE.ImprimirDanfePdf into [DANFE]PathPDF, then opened), printed
+    ' (Button8, NFE.ImprimirDanfe) and simplified on the receipt printer (Button9, [NotaFiscal]ImpressoraCupom, opened).
     <Fact>
-    Public Sub DanfePdfPeloMonitor()
+    Public Sub DanfePeloMonitor()
         Dim g = ComMonitor()
-        AtéOPdf(Sub() Partes.Chamar(g, "Button6_Click", Nothing, EventArgs.Empty))
-        Assert.True(File.Exists(Dados.Pasta & "PDF/" & Chave & "-nfe.pdf"))
+        Assert.Contains("PDF/" & Chave & "-nfe.pdf", Aberto(Sub() Partes.Chamar(g, "Button6_Click", Nothing, EventArgs.Empty)))
+        File.Delete(Dados.Pasta & "LOG.TXT")
+        Partes.Chamar(g, "Button8_Click", Nothing, EventArgs.Empty)
+        Assert.Contains("OK: DANFE da NF-e " & Chave & " recebido", File.ReadAllText(Dados.Pasta & "LOG.TXT"))
+        File.AppendAllText(Dados.Pasta & "estoque.ini", "ImpressoraCupom=PDF" & vbCrLf)
+        Assert.Contains("PDF/" & Chave & "-nfe.pdf", Aberto(Sub() Partes.Chamar(g, "Button9_Click_1", Nothing, EventArgs.Empty)))
+    End Sub
+
+    ' Abrir XML (Button5) and TXT (Button4): the selected invoice's authorised XML ([Arquivos]PathNFe) and its ACBr INI
+    ' (NFE\<n>.txt) open in the viewer.
+    <Fact>
+    Public Sub AbrirXmlETxt()
+        Dim g = ComMonitor()
+        File.WriteAllText(Dados.Pasta & "NFE/00000101.txt", "[infNFe]")
+        Assert.Contains("/" & Chave & "-nfe.xml", Aberto(Sub() Partes.Chamar(g, "Button5_Click", Nothing, EventArgs.Empty)))
+        Assert.Contains("/00000101.txt", Aberto(Sub() Partes.Chamar(g, "Button4_Click", Nothing, EventArgs.Empty)))
     End Sub
 
     ' Status (BtnStatus): NFE.StatusServico answered by the monitor.
@@ -546,7 +565,7 @@ Public Class NotaFiscalTests
         C(Of TextBox)(g, "TxtNumNota1").Text = "102"
         C(Of TextBox)(g, "TxtNumNota2").Text = "103"
         C(Of TextBox)(g, "Justificativas").Text = "NUMERACAO PULADA POR ERRO DO SISTEMA"
-        Partes.Chamar(g, "BtnInutilizar_Click", Nothing, EventArgs.Empty)
+        Assert.Contains("-procInutNFe.pdf", Aberto(Sub() Partes.Chamar(g, "BtnInutilizar_Click", Nothing, EventArgs.Empty)))
         Assert.Equal(2L, CLng(Dados.Consultar("nfe01.mdb", "select count(*) from ocorrencias where tipoevento='INU'")))
         Assert.Equal("INUTIL.", Dados.Consultar("emp01.mdb", "select motivo from fatura where número='00000103'"))
     End Sub
@@ -631,8 +650,8 @@ Public Class NotaFiscalTests
         Dim g = Gerenciador(f)
         C(Of DateTimePicker)(g, "Data1").Value = Today.AddDays(-1)
         C(Of DateTimePicker)(g, "Data2").Value = Today.AddDays(1)
-        AtéOPdf(Sub() C(Of ToolStrip)(g, "Validar").Items("RelatórioPDF").PerformClick())
-        Assert.Single(Directory.GetFiles(Dados.Pasta & "Arquivos", "ListaFatura-*.pdf"))
+        Dim documento = Aberto(Sub() C(Of ToolStrip)(g, "Validar").Items("RelatórioPDF").PerformClick())
+        Assert.Contains("/" & Path.GetFileName(Assert.Single(Directory.GetFiles(Dados.Pasta & "Arquivos", "ListaFatura-*.pdf"))), documento)
     End Sub
 
     Private Shared Function AbrirPedido100() As Global.NotaFiscal.NotaFiscal
@@ -819,5 +838,36 @@ Public Class NotaFiscalTests
         C(Of ToolStrip)(g, "Validar").Items("Enviar").PerformClick()
         Assert.Equal("100", Dados.Consultar("emp01.mdb", "select status from fatura where número='00000001'"))
         Assert.Equal(1L, CLng(Dados.Consultar("nfe01.mdb", "select count(*) from ocorrencias where númerodanota='00000001' and tipoevento='AUT'")))
+    End Sub
+
+    ' Sair: EncerrarTela stops ACBrMonitor ([NotaFiscal]FecharACBR=S), found by its process name, and ends the program
+    ' (End): this test reruns itself alone in a second runner, which clicks Sair and records at its exit whether the
+    ' monitor stopped. Started by mono, the monitor's process is named mono-sgen; here it runs as a process named
+    ' ACBrMonitor, as on Windows (a copy of mono under that name).
+    <Fact>
+    Public Sub SairEncerraOMonitor()
+        Dim registro = Dados.Pasta & "sair.log"
+        If Environment.GetEnvironmentVariable("NOTAFISCAL_SAIR") = "S" Then
+            If Not File.Exists(Dados.Pasta & "ACBrMonitor") Then File.Copy(Process.GetCurrentProcess().MainModule.FileName, Dados.Pasta & "ACBrMonitor")
+            Monitor.Iniciar(Dados.Pasta & "ACBrMonitor")
+            ComMonitor()
+            File.AppendAllText(Dados.Pasta & "estoque.ini", "FecharACBR=S" & vbCrLf)
+            AddHandler AppDomain.CurrentDomain.ProcessExit, Sub()
+                                                                 File.WriteAllText(registro, If(Monitor.Processo.WaitForExit(5000), "parado", "ativo"))
+                                                                 Call New Monitor().Dispose()
+                                                             End Sub
+            Partes.Controle(Of ToolStrip)(Partes.Formulário(Of Global.NotaFiscal.NotaFiscal)(), "ComboMenu").Items("Sair").PerformClick()
+        Else
+            Call New Monitor().Dispose()
+            File.Delete(registro)
+            Dim info As New ProcessStartInfo("mono", """" & Environment.GetCommandLineArgs()(0) & """ NotaFiscalTests.dll -noshadow -method NotaFiscalTests.NotaFiscalTests.SairEncerraOMonitor") With {
+                .UseShellExecute = False, .RedirectStandardOutput = True, .WorkingDirectory = Dados.Pasta}
+            info.EnvironmentVariables("NOTAFISCAL_SAIR") = "S"
+            Using p As Process = Process.Start(info)
+                p.StandardOutput.ReadToEndAsync()
+                If Not p.WaitForExit(120000) Then p.Kill()
+            End Using
+            Assert.Equal("parado", File.ReadAllText(registro))
+        End If
     End Sub
 End Class
