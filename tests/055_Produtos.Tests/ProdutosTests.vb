@@ -605,6 +605,30 @@ Public Class ProdutosTests
     End Sub
 
     <Fact>
+    Public Sub FiguraDoProduto()
+        ' The dialog opens on an empty figuras: Mono's dialog draws a picture's thumbnail on a thread that a Close can
+        ' deadlock with, so the picture is picked from another folder.
+        Dim pasta = Path.Combine(Dados.Pasta, "figuras")
+        If Directory.Exists(pasta) Then Directory.Delete(pasta, True)
+        Directory.CreateDirectory(pasta)
+        Dim figura = Path.Combine(Dados.Pasta, "martelo.png")
+        Using b As New Bitmap(4, 4), s = File.Create(figura)
+            b.Save(s, Imaging.ImageFormat.Png)
+        End Using
+        Dim f = Catalogo()
+        Dim dialogo = CType(Partes.Membro(f, "OpenFileDialog1"), OpenFileDialog)
+        Caixas.AoAbrir = Sub(x)
+                             If x Is f Then Return
+                             dialogo.FileName = figura
+                             x.Close()
+                         End Sub
+        Chamar(f, "LocalizarFigura_Click", f, EventArgs.Empty)
+        Assert.Equal("martelo.png", Campo(f, "txtFigura").Text)
+        Assert.NotNull(CType(Campo(f, "PictureBox1"), PictureBox).Image)
+        f.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub SairFechaOCatalogo()
         Dim f = Catalogo()
         Botão(f, "Sair")
