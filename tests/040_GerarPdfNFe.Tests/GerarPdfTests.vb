@@ -15,6 +15,7 @@ Public Class GerarPdfTests
     ''' <summary>Fresh folders and an estoque.ini pointing [Danfe] at them; message boxes answered.</summary>
     Private Shared Sub Preparar()
         Caixas.Responder()
+        File.Delete(Dados.Pasta & "visualizador.log")
         For Each pasta As String In {"xml", "evento", "logo", "imgDanfe", "nfe/pdf"}
             If Directory.Exists(Dados.Pasta & pasta) Then Directory.Delete(Dados.Pasta & pasta, True)
             Directory.CreateDirectory(Dados.Pasta & pasta)
@@ -23,6 +24,15 @@ Public Class GerarPdfTests
                           "CaminhoXmlEvento=" & Dados.Pasta & "evento/" & vbCrLf & "caminhoPdfEvento=" & Dados.Pasta & "evento/" & vbCrLf &
                           "ImprimirLogo=N" & vbCrLf & "impressoraNFC=PDF" & vbCrLf)
     End Sub
+
+    ''' <summary>The documents handed to the viewer (stubs/Visualizador, preloaded by tests/run.sh), once there are as many.</summary>
+    Private Shared Function Abertos(Optional quantos As Integer = 1) As String()
+        Dim registro = Dados.Pasta & "visualizador.log", fim = Now.AddSeconds(10)
+        While (Not File.Exists(registro) OrElse File.ReadAllLines(registro).Length < quantos) AndAlso Now < fim
+            Caixas.Esperar(100)
+        End While
+        Return If(File.Exists(registro), File.ReadAllLines(registro), {})
+    End Function
 
     ''' <summary>An authorised nfeProc (test environment) with the given number of items, saved as CaminhoXml\chave-nfe.xml.</summary>
     Private Shared Sub SalvarNota(itens As Integer, Optional qrCode As String = Nothing)
@@ -109,13 +119,14 @@ Public Class GerarPdfTests
     <Fact>
     Public Sub Evento_carta_de_correcao()
         Preparar()
-        Call New GerarPdfNFe.GerarPDF().gerarPDFEvento(SalvarEvento("135", "Evento registrado e vinculado a NF-e"), False, False, "")
+        Call New GerarPdfNFe.GerarPDF().gerarPDFEvento(SalvarEvento("135", "Evento registrado e vinculado a NF-e"), True, False, "") ' as 047 asks for it
         Assert.Empty(Caixas.Textos)
         Dim pdf As String = Paginas(Dados.Pasta & "evento/" & Chave & "-procEventoNFe.pdf").Single()
         For Each texto As String In {"CARTA DE CORREÇÃO ELETRÔNICA", "CONDIÇÕES DE USO", "PESO BRUTO CORRETO 3,000 KG",
                                      "135 - Evento registrado e vinculado a NF-e", "135240000054321", "000000123", "03/24"}
             Assert.Contains("(" & texto, pdf)
         Next
+        Assert.Equal(Dados.Pasta & "evento/" & Chave & "-procEventoNFe.pdf", Abertos().Single())
     End Sub
 
     <Fact>

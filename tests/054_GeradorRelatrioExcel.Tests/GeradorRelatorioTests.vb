@@ -50,7 +50,16 @@ Public Class GeradorRelatorioTests
         Dados.Criar()
     End Sub
 
-    ''' <summary>Runs the report of the list whose entry starts with código and returns the file it wrote.</summary>
+    ''' <summary>The documents handed to the viewer (stubs/Visualizador, preloaded by tests/run.sh), once there are as many.</summary>
+    Private Shared Function Abertos(Optional quantos As Integer = 1) As String()
+        Dim registro = Dados.Pasta & "visualizador.log", fim = Now.AddSeconds(10)
+        While (Not IO.File.Exists(registro) OrElse IO.File.ReadAllLines(registro).Length < quantos) AndAlso Now < fim
+            Caixas.Esperar(100)
+        End While
+        Return If(IO.File.Exists(registro), IO.File.ReadAllLines(registro), {})
+    End Function
+
+    ''' <summary>Runs the report of the list whose entry starts with código and returns the file it wrote and opened.</summary>
     Private Function Gerar(f As FrmMenu, código As String, botão As Button, Optional padrão As String = "*") As String
         If IO.Directory.Exists(Pasta) Then
             For Each arquivo As String In IO.Directory.GetFiles(Pasta)
@@ -59,8 +68,10 @@ Public Class GeradorRelatorioTests
         End If
         f.ComboRelatório.SelectedIndex = f.ComboRelatório.Items.Cast(Of Object).ToList().FindIndex(Function(x) CStr(x).StartsWith(código))
         botão.Enabled = True
+        IO.File.Delete(Dados.Pasta & "visualizador.log")
         botão.PerformClick()
-        Return IO.Directory.GetFiles(Pasta, padrão).Single()
+        Gerar = IO.Directory.GetFiles(Pasta, padrão).Single()
+        Assert.EndsWith("/arquivos/" & IO.Path.GetFileName(Gerar), Abertos().Single())
     End Function
 
     ''' <summary>The text of a workbook's sheets and strings.</summary>
@@ -192,8 +203,10 @@ Public Class GeradorRelatorioTests
         f.DataFinal.Value = New Date(2026, 1, 31)
         f.ComboRelatório.SelectedIndex = 21
         f.ComboTipoRelatório.SelectedIndex = 0
+        IO.File.Delete(Dados.Pasta & "visualizador.log")
         f.ButtonExcel.PerformClick()
         Dim texto As String = Planilha(IO.Directory.GetFiles(Pasta, "Pagamentos_Filial*.xlsx").Single())
+        Assert.Contains("/arquivos/Pagamentos_Filial", Abertos().Single())
         Assert.Contains("PAPELARIA BETA", texto)
         Assert.Contains("BOLETO", texto)
         Assert.Equal(1, CInt(Dados.Consultar("emp01.mdb", "select count(*) from parpagamento where filial='DEMONSTRAÇÃO'")))

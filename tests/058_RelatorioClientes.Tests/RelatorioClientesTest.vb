@@ -15,6 +15,7 @@ Public Class RelatorioClientesTest
         Dados.Criar()
         Directory.CreateDirectory(Arquivos)
         For Each a In Directory.GetFiles(Arquivos) : File.Delete(a) : Next
+        File.Delete(Dados.Pasta & "visualizador.log")
         Dados.Consultar("emp01.mdb", "insert into clientes (CodigoCliente, RazaoSocial, Email, classificação, seguimento, situação, regiao) values (1, 'ALFA LTDA', 'a@x.com', 0, 0, 0, 0), (2, 'BETA SA', '', 0, 0, 0, 0)")
         Dados.Consultar("emp01.mdb", "insert into enderecos (codcli, codigo, rua, numero, bairro, cidade, cep, estado) values (1, 1, 'RUA A', '10', 'CENTRO', 'CAMPINAS', '13010-000', 'SP'), (2, 1, 'RUA B', '20', 'CENTRO', 'CURITIBA', '80010-000', 'PR')")
         Dados.Consultar("emp01.mdb", "insert into telefones (CodCli, Codigo, Telefone) values (1, 1, '1933330000'), (2, 1, '4133330000')")
@@ -24,9 +25,20 @@ Public Class RelatorioClientesTest
         Return f
     End Function
 
-    ''' <summary>The report written to Arquivos: its page count and the text drawn on its first page.</summary>
+    ''' <summary>The documents handed to the viewer (stubs/Visualizador, preloaded by tests/run.sh), once there are as many.</summary>
+    Private Shared Function Abertos(Optional quantos As Integer = 1) As String()
+        Dim registro = Dados.Pasta & "visualizador.log", fim = Now.AddSeconds(10)
+        While (Not File.Exists(registro) OrElse File.ReadAllLines(registro).Length < quantos) AndAlso Now < fim
+            Caixas.Esperar(100)
+        End While
+        Return If(File.Exists(registro), File.ReadAllLines(registro), {})
+    End Function
+
+    ''' <summary>The report written to Arquivos and opened: its page count and the text drawn on its first page.</summary>
     Private Function Relatorio() As (Paginas As Integer, Texto As String)
-        Dim leitor As New iTextSharp.text.pdf.PdfReader(Directory.GetFiles(Arquivos, "Relatorio-Clientes*.pdf").Single())
+        Dim pdf = Directory.GetFiles(Arquivos, "Relatorio-Clientes*.pdf").Single()
+        Assert.EndsWith("/Arquivos/" & Path.GetFileName(pdf), Abertos().Single())
+        Dim leitor As New iTextSharp.text.pdf.PdfReader(pdf)
         Relatorio = (leitor.NumberOfPages, Text.Encoding.GetEncoding(1252).GetString(leitor.GetPageContent(1)))
         leitor.Close()
     End Function

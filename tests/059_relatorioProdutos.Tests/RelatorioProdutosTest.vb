@@ -14,6 +14,7 @@ Public Class RelatorioProdutosTest
     Private Function Abrir() As relatorioProdutos.relatorioProdutos
         Dados.Criar()
         File.Delete(Pdf)
+        File.Delete(Dados.Pasta & "visualizador.log")
         Dados.Consultar("emp01.mdb", "insert into linha (linha_descricao) values ('FERRAGENS'), ('ELETRICA')")
         Dados.Consultar("emp01.mdb", "insert into localização (descrição) values ('PRATELEIRA A')")
         Dados.Consultar("emp01.mdb", "insert into produtos (estoque_codigo, estoque_descrição, estoque_linha, estoque_local, estoque_tabela) values " &
@@ -24,8 +25,18 @@ Public Class RelatorioProdutosTest
         Return f
     End Function
 
-    ''' <summary>The text drawn on the report's first page.</summary>
+    ''' <summary>The documents handed to the viewer (stubs/Visualizador, preloaded by tests/run.sh), once there are as many.</summary>
+    Private Shared Function Abertos(Optional quantos As Integer = 1) As String()
+        Dim registro = Dados.Pasta & "visualizador.log", fim = Now.AddSeconds(10)
+        While (Not File.Exists(registro) OrElse File.ReadAllLines(registro).Length < quantos) AndAlso Now < fim
+            Caixas.Esperar(100)
+        End While
+        Return If(File.Exists(registro), File.ReadAllLines(registro), {})
+    End Function
+
+    ''' <summary>The text drawn on the first page of the report, which was opened.</summary>
     Private Function Texto() As String
+        Assert.EndsWith("/produtos.pdf", Abertos().Single())
         Dim leitor As New iTextSharp.text.pdf.PdfReader(Pdf)
         Texto = Text.Encoding.GetEncoding(1252).GetString(leitor.GetPageContent(1))
         leitor.Close()
