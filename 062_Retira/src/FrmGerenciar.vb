@@ -146,7 +146,7 @@ Public Class FrmGerenciar
         If System.IO.File.Exists(App_Path() & "\" & "logemail.dat") Then
             System.IO.File.Delete(App_Path() & "\" & "logemail.dat")
         End If
-        MeuLog.log(Now & " - Ocorrencias de email: ", "logemail.dat")
+        MeuLog.log(Now & " - Ocorrencias de email: ", App_Path() & "logemail.dat")
 
         ' Walks the whole grid and checks Selected, so messages go out in grid order, not in
         ' the order the rows were selected.
@@ -252,7 +252,7 @@ Public Class FrmGerenciar
         Next
 
         Me.Cursor = Cursors.Default
-        MeuLog.log(Now & "Operação concluida," & vbCrLf & "Registros selecionados: " & Selecionados & vbCrLf & "Registros enviados " & contador & vbCrLf & "Registros com erros: " & Erros, "logemail.dat")
+        MeuLog.log(Now & "Operação concluida," & vbCrLf & "Registros selecionados: " & Selecionados & vbCrLf & "Registros enviados " & contador & vbCrLf & "Registros com erros: " & Erros, App_Path() & "logemail.dat")
         MsgBox("Operação concluida, " & vbCrLf & "Registros selecionados:  " & Selecionados & vbCrLf & "Registros enviados " & contador & vbCrLf & "Registros com erros: " & Erros, vbInformation)
 
         If System.IO.File.Exists(App_Path() & "\" & "logemail.dat") Then

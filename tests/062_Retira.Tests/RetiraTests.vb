@@ -11,6 +11,7 @@ Public Class RetiraTests
     ''' <summary>Customer 10 with the open items of order 100 (2 x 5,00 and 1 x 3,00) and a settled order 90.</summary>
     Private Function Abrir() As Retira.Retira
         Dados.Criar()
+        IO.File.Delete(Dados.Pasta & "visualizador.log")
         ' MeuLog writes a bare file name in the working folder, else in c:\log (here relative to it).
         IO.Directory.CreateDirectory("c:/log")
         For Each pasta As String In {"tmp", "Arquivos"}
@@ -32,6 +33,15 @@ Public Class RetiraTests
         Dim f = Partes.Formulário(Of Retira.Retira)()
         f.Show()
         Return f
+    End Function
+
+    ''' <summary>The documents handed to the viewer (stubs/Visualizador, preloaded by tests/run.sh), once there are as many.</summary>
+    Private Shared Function Abertos(Optional quantos As Integer = 1) As String()
+        Dim registro = Dados.Pasta & "visualizador.log", fim = Now.AddSeconds(10)
+        While (Not IO.File.Exists(registro) OrElse IO.File.ReadAllLines(registro).Length < quantos) AndAlso Now < fim
+            Caixas.Esperar(100)
+        End While
+        Return If(IO.File.Exists(registro), IO.File.ReadAllLines(registro), {})
     End Function
 
     Private Sub Item(pedido As String, produto As String, qte As Integer, valor As Decimal, flag As String)
@@ -182,6 +192,7 @@ Public Class RetiraTests
         f.cmdRelatorio.PerformClick()
         Dim pdf As String = IO.Directory.GetFiles(Dados.Pasta & "tmp", "Retira-*.pdf").Single()
         Assert.StartsWith("%PDF", IO.File.ReadAllText(pdf))
+        Assert.EndsWith("/tmp/" & IO.Path.GetFileName(pdf), Abertos().Single())
         f.Close()
     End Sub
 
@@ -191,6 +202,7 @@ Public Class RetiraTests
         IO.File.Delete("RetiraEmAberto.pdf")
         f.cmdRelatorioCupom.PerformClick()
         Assert.StartsWith("%PDF", IO.File.ReadAllText("RetiraEmAberto.pdf"))
+        Assert.EndsWith("RetiraEmAberto.pdf", Abertos().Single())
         f.Close()
     End Sub
 
@@ -207,6 +219,7 @@ Public Class RetiraTests
         f.cmdRelatorioGeral.PerformClick()
         Dim pdf As String = IO.Directory.GetFiles(Dados.Pasta & "Arquivos", "Relatorio-Retira-*.pdf").Single()
         Assert.StartsWith("%PDF", IO.File.ReadAllText(pdf))
+        Assert.EndsWith("/Arquivos/" & IO.Path.GetFileName(pdf), Abertos().Single())
         f.Close()
     End Sub
 
@@ -243,6 +256,8 @@ Public Class RetiraTests
             Assert.Contains("E-mail enviado para: ALUNO UM", obs)
             Dim mensagem As String = IO.File.ReadAllText(IO.Directory.GetFiles(pasta).Single())
             Assert.Contains("X-Envelope-To: aluno@exemplo.com.br", mensagem)
+            Assert.EndsWith("/logemail.dat", Abertos().Single())
+            Assert.Contains("Ocorrencias de email", IO.File.ReadAllText(Dados.Pasta & "logemail.dat"))
         Finally
             smtp.Kill()
         End Try
