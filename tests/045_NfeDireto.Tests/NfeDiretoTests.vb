@@ -181,7 +181,7 @@ Public Class NfeDiretoTest
         Dim f = Abrir()
         Nota("00000101")
         Autorizada()
-        Listar(f, "101", "101")
+        Listar(f, "", "")
         f.Consultar.PerformClick()
         Assert.Equal("100", Dados.Consultar("emp01.mdb", "select Status from fatura where número='00000101'"))
         Assert.Equal("135260000000001", Dados.Consultar("emp01.mdb", "select Protocolo from fatura where número='00000101'"))
