@@ -45,6 +45,7 @@ Partial Class Pagamentos
         Me.Ficha = New System.Windows.Forms.Button()
         Me.Imprimir = New System.Windows.Forms.Button()
         Me.Sair = New System.Windows.Forms.Button()
+        Me.Configuração = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
         'Label1
@@ -244,6 +245,14 @@ Partial Class Pagamentos
         Me.Sair.TabIndex = 15
         Me.Sair.Text = "Sair"
         '
+        'Configuração
+        '
+        Me.Configuração.Location = New System.Drawing.Point(467, 200)
+        Me.Configuração.Name = "Configuração"
+        Me.Configuração.Size = New System.Drawing.Size(91, 28)
+        Me.Configuração.TabIndex = 16
+        Me.Configuração.Text = "Configuração"
+        '
         'Pagamentos
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
@@ -275,6 +284,7 @@ Partial Class Pagamentos
         Me.Controls.Add(Me.Ficha)
         Me.Controls.Add(Me.Imprimir)
         Me.Controls.Add(Me.Sair)
+        Me.Controls.Add(Me.Configuração)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.MaximizeBox = False
         Me.Name = "Pagamentos"
@@ -310,4 +320,5 @@ Partial Class Pagamentos
     Friend WithEvents Ficha As System.Windows.Forms.Button
     Friend WithEvents Imprimir As System.Windows.Forms.Button
     Friend WithEvents Sair As System.Windows.Forms.Button
+    Friend WithEvents Configuração As System.Windows.Forms.Button
 End Class

@@ -228,6 +228,17 @@ Public Class Pagamentos
         ImprimirDocumento.Show()
     End Sub
 
+    ''' <summary>
+    ''' The settings behind a password, as 056 opens them: frmsenha and ConfiguraçãoINI are built in 056 and
+    ''' read that part's module, which gets this start's INI and database first.
+    ''' </summary>
+    Private Sub Configuração_Click(sender As Object, e As EventArgs) Handles Configuração.Click
+        Recebimentos.RecebimentosModulo.ArquivoIni = ArquivoIni
+        Recebimentos.RecebimentosModulo.ConnectionString = ConnectionString
+        Dim senha As New Recebimentos.frmsenha
+        senha.ShowDialog()
+    End Sub
+
     Private Sub Sair_Click(sender As Object, e As EventArgs) Handles Sair.Click
         Me.Close()
     End Sub

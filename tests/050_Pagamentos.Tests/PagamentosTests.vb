@@ -419,4 +419,27 @@ Public Class PagamentosTests
         imp.Close()
     End Sub
 
+    <Fact>
+    Public Sub ConfiguraçõesComSenha()
+        Dim f = Abrir()
+        IO.File.WriteAllText(Dados.Pasta & "estoque.ini", "[recebimentos]" & vbCrLf & "email=cobranca@x.com" & vbCrLf)
+        Dim lido As String = ""
+        Caixas.AoAbrir = Sub(j)
+                             If TypeOf j Is Recebimentos.frmsenha Then
+                                 For Each senha In {"errada", "SenhaNova"}
+                                     Partes.Controle(Of TextBox)(j, "TxtSenha").Text = senha
+                                     Partes.Controle(Of Button)(j, "Button1").PerformClick()
+                                 Next
+                             ElseIf TypeOf j Is Recebimentos.ConfiguraçãoINI Then
+                                 lido = Partes.Controle(Of TextBox)(j, "txtemail").Text
+                                 Partes.Controle(Of TextBox)(j, "txtsmtp").Text = "smtp.local"
+                                 Partes.Controle(Of Button)(j, "Button1").PerformClick()
+                             End If
+                         End Sub
+        f.Configuração.PerformClick()
+        Assert.Contains("Senha Inválida!", Caixas.Textos)
+        Assert.Equal("cobranca@x.com", lido)
+        Assert.Contains("smtp=smtp.local", IO.File.ReadAllText(Dados.Pasta & "estoque.ini"))
+        f.Close()
+    End Sub
 End Class
