@@ -294,7 +294,7 @@ Public Class GerarBoletoClass
             doc.Add(img)
             doc.Close()
 
-            If VisualizarBoleto Then
+            If Visualizar Then
                 Dim proc As System.Diagnostics.Process
                 proc = Process.Start(boletoPathPDF)
             End If
@@ -611,7 +611,7 @@ Public Class GerarBoletoClass
         ' NotaFiscal is overwritten on each pass, so the file is named after the last receivable's
         ' invoice number and replaces any file of that name.
         IO.File.WriteAllBytes(App_Path() & "\boletos\" & NotaFiscal & ".pdf", boletoPdfBytes)
-        If VisualizarBoleto Then
+        If Visualizar Then
             Dim proc As System.Diagnostics.Process
             proc = Process.Start(App_Path() & "\boletos\" & NotaFiscal & ".pdf")
         End If
@@ -852,7 +852,7 @@ Public Class GerarBoletoClass
             doc.Add(img)
             doc.Close()
 
-            If VisualizarBoleto Then
+            If Visualizar Then
                 Dim proc As System.Diagnostics.Process
                 proc = Process.Start(boletoPathPDF)
             End If
@@ -1265,7 +1265,7 @@ Public Class GerarBoletoClass
             doc.Add(img)
             doc.Close()
 
-            If VisualizarBoleto Then
+            If Visualizar Then
                 Dim proc As System.Diagnostics.Process
                 proc = Process.Start(boletoPathPDF)
             End If
@@ -1512,7 +1512,7 @@ Public Class GerarBoletoClass
             doc.Add(img)
             doc.Close()
 
-            If VisualizarBoleto Then
+            If Visualizar Then
                 Dim proc As System.Diagnostics.Process
                 proc = Process.Start(boletoPathPDF)
             End If
@@ -1761,7 +1761,7 @@ Public Class GerarBoletoClass
             doc.Add(img)
             doc.Close()
 
-            If VisualizarBoleto Then
+            If Visualizar Then
                 Dim proc As System.Diagnostics.Process
                 proc = Process.Start(boletoPathPDF)
             End If

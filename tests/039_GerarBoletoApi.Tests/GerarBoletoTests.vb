@@ -23,18 +23,29 @@ Public Class GerarBoletoTests
         Dados.Consultar("emp01.mdb", "insert into status (duplicata) values (41)")
         Directory.CreateDirectory(Dados.Pasta & "nfe/boletos")
         File.Delete(Dados.Pasta & "nfe/boletos/A1.pdf")
+        File.Delete(Dados.Pasta & "visualizador.log")
     End Sub
+
+    ' The documents handed to the viewer (stubs/Visualizador, preloaded by tests/run.sh), once there are as many.
+    Private Shared Function Abertos(Optional quantos As Integer = 1) As String()
+        Dim registro = Dados.Pasta & "visualizador.log", fim = Now.AddSeconds(10)
+        While (Not File.Exists(registro) OrElse File.ReadAllLines(registro).Length < quantos) AndAlso Now < fim
+            Caixas.Esperar(100)
+        End While
+        Return If(File.Exists(registro), File.ReadAllLines(registro), {})
+    End Function
 
     Private Shared Sub Ini(seção As String, banco As String, ParamArray outras() As String)
         File.WriteAllLines(Dados.Pasta & "estoque.ini", {"[" & seção & "]", "Banco=" & banco, "Agencia=1234", "DigitoAgencia=5", "Conta=0012345",
                            "DigitoConta=6", "Carteira=09", "PercMulta=2", "PercJurosMora=1", "Instrucao1=NAO RECEBER APOS 30 DIAS"}.Concat(outras))
     End Sub
 
-    ' The result 056 shows (banco, agência, título, nosso número), the slip's PDF and the number kept on the title.
+    ' The result 056 shows (banco, agência, título, nosso número), the slip's PDF, opened as asked, and the number kept on the title.
     Private Shared Sub Conferir(r As List(Of String), banco As String, nossoNúmero As String)
         Assert.Empty(Caixas.Textos)
         Assert.Equal({banco, "1234", "A1", nossoNúmero}, r.ToArray())
         Assert.Equal("%PDF", File.ReadAllText(Dados.Pasta & "nfe/boletos/A1.pdf").Substring(0, 4))
+        Assert.EndsWith("/nfe/boletos/A1.pdf", Abertos().Single())
         Assert.Equal(banco & " |" & nossoNúmero, CStr(Dados.Consultar("emp01.mdb", "select banco & '|' & numbanco from recebimento where numerotitulo='A1'")))
     End Sub
 

@@ -598,7 +598,7 @@ Public Class RecebimentosTests
             Assert.Equal("237 |1234 |000000000429", CStr(Dados.Consultar("emp01.mdb", "select banco & '|' & agencia & '|' & numbanco from recebimento where numerotitulo='T9'")))
             Assert.StartsWith("%PDF", File.ReadAllText(Dados.Pasta & "nfe/boletos/T9.pdf"))
             Assert.Contains("Boleto.gerarpdf", File.ReadAllText(pasta & "LOG.TXT"))
-            Assert.EndsWith("/nfe/boletos/T9.pdf", Abertos(1).Single())
+            Assert.Equal(2, Abertos(2).Count(Function(l) l.EndsWith("/nfe/boletos/T9.pdf"))) ' by 039, asked to show it, then by the screen
         Finally
             EncerrarMonitor(pasta)
         End Try
