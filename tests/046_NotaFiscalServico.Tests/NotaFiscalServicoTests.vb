@@ -61,6 +61,15 @@ Public Class NotaFiscalServicoTests
         Return f
     End Function
 
+    ' The documents handed to the viewer (stubs/Visualizador, preloaded by tests/run.sh), once there are as many.
+    Private Shared Function Abertos(Optional quantos As Integer = 1) As String()
+        Dim registro = Dados.Pasta & "visualizador.log", fim = Now.AddSeconds(10)
+        While (Not File.Exists(registro) OrElse File.ReadAllLines(registro).Length < quantos) AndAlso Now < fim
+            Caixas.Esperar(100)
+        End While
+        Return If(File.Exists(registro), File.ReadAllLines(registro), {})
+    End Function
+
     Private Function Status(numero As Integer) As Object
         Return Dados.Consultar("NFSe.mdb", "select StatusNotaWS from Nota_Servico where Numero_Nota=?", numero)
     End Function
@@ -314,6 +323,7 @@ Public Class NotaFiscalServicoTests
         Nota(1, "Transmitida")
         Dim arquivo As String = Dados.Pasta & "impressa.pdf"
         File.Delete(arquivo)
+        File.Delete(Dados.Pasta & "visualizador.log")
         Dim f = Abrir()
         Caixas.AoAbrir = Sub(x As Form)
                              If x.AcceptButton Is Nothing Then Return
@@ -323,6 +333,7 @@ Public Class NotaFiscalServicoTests
                          End Sub
         f.cmdGeraPDF.PerformClick()
         Assert.StartsWith("%PDF", File.ReadAllText(arquivo))
+        Assert.Equal(arquivo, Abertos().Single())
     End Sub
 
     <Fact>
