@@ -314,7 +314,7 @@ Namespace Global.System.Data.OleDb
                 Dim pv As Integer = PrevIndex(tokens, k)
                 If depth = 0 AndAlso pv >= 0 AndAlso tokens(pv).Text.ToUpperInvariant() = "AS" Then
                     aliases(bare) = "(" & String.Join("", tokens.Skip(start).Take(pv - start).Select(Function(x) x.Text)).Trim() & ")"
-                ElseIf aliases.ContainsKey(bare) AndAlso (pv < 0 OrElse tokens(pv).Text <> ".") Then
+                ElseIf aliases.ContainsKey(bare) AndAlso (pv < 0 OrElse tokens(pv).Text <> ".") AndAlso (k + 1 >= tokens.Count OrElse tokens(k + 1).Text <> ".") Then
                     uses.Add(k)
                 End If
             Next
