@@ -16,15 +16,6 @@ Public Class ComprasTests
         File.WriteAllLines(Dados.Pasta & "estoque.ini", linhas)
     End Sub
 
-    ' The documents handed to the viewer (stubs/Visualizador, preloaded by tests/run.sh), once there are as many.
-    Private Shared Function Abertos(Optional quantos As Integer = 1) As String()
-        Dim registro = Dados.Pasta & "visualizador.log", fim = Now.AddSeconds(10)
-        While (Not File.Exists(registro) OrElse File.ReadAllLines(registro).Length < quantos) AndAlso Now < fim
-            Caixas.Esperar(100)
-        End While
-        Return If(File.Exists(registro), File.ReadAllLines(registro), {})
-    End Function
-
     ' Fresh data (supplier 7 in SP, products 00001/00002, order counter 40), the Compras screen open as the program starts it.
     Private Shared Function Abrir(ParamArray linhas() As String) As Compras
         For Each aberto In Application.OpenForms.Cast(Of Form).ToList()
@@ -170,7 +161,7 @@ Public Class ComprasTests
         File.Delete(Dados.Pasta & "visualizador.log")
         f.Relatorios.PerformClick()
         Assert.True(File.Exists(ComprasModulo.caminho.Replace("\", "/")))
-        Assert.EndsWith("/compras/" & Path.GetFileName(ComprasModulo.caminho.Replace("\", "/")), Abertos().Single())
+        Assert.EndsWith("/compras/" & Path.GetFileName(ComprasModulo.caminho.Replace("\", "/")), Dados.Abertos().Single())
         Assert.True(File.Exists(Dados.Pasta & "comprasBARRAS.JPG"))
         Assert.NotNull(f.PictureBox1.Image)
         f.Close()

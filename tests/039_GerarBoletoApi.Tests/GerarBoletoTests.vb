@@ -26,15 +26,6 @@ Public Class GerarBoletoTests
         File.Delete(Dados.Pasta & "visualizador.log")
     End Sub
 
-    ' The documents handed to the viewer (stubs/Visualizador, preloaded by tests/run.sh), once there are as many.
-    Private Shared Function Abertos(Optional quantos As Integer = 1) As String()
-        Dim registro = Dados.Pasta & "visualizador.log", fim = Now.AddSeconds(10)
-        While (Not File.Exists(registro) OrElse File.ReadAllLines(registro).Length < quantos) AndAlso Now < fim
-            Caixas.Esperar(100)
-        End While
-        Return If(File.Exists(registro), File.ReadAllLines(registro), {})
-    End Function
-
     Private Shared Sub Ini(seção As String, banco As String, ParamArray outras() As String)
         File.WriteAllLines(Dados.Pasta & "estoque.ini", {"[" & seção & "]", "Banco=" & banco, "Agencia=1234", "DigitoAgencia=5", "Conta=0012345",
                            "DigitoConta=6", "Carteira=09", "PercMulta=2", "PercJurosMora=1", "Instrucao1=NAO RECEBER APOS 30 DIAS"}.Concat(outras))
@@ -45,7 +36,7 @@ Public Class GerarBoletoTests
         Assert.Empty(Caixas.Textos)
         Assert.Equal({banco, "1234", "A1", nossoNúmero}, r.ToArray())
         Assert.Equal("%PDF", File.ReadAllText(Dados.Pasta & "nfe/boletos/A1.pdf").Substring(0, 4))
-        Assert.EndsWith("/nfe/boletos/A1.pdf", Abertos().Single())
+        Assert.EndsWith("/nfe/boletos/A1.pdf", Dados.Abertos().Single())
         Assert.Equal(banco & " |" & nossoNúmero, CStr(Dados.Consultar("emp01.mdb", "select banco & '|' & numbanco from recebimento where numerotitulo='A1'")))
     End Sub
 

@@ -25,15 +25,6 @@ Public Class GerarPdfTests
                           "ImprimirLogo=N" & vbCrLf & "impressoraNFC=PDF" & vbCrLf)
     End Sub
 
-    ''' <summary>The documents handed to the viewer (stubs/Visualizador, preloaded by tests/run.sh), once there are as many.</summary>
-    Private Shared Function Abertos(Optional quantos As Integer = 1) As String()
-        Dim registro = Dados.Pasta & "visualizador.log", fim = Now.AddSeconds(10)
-        While (Not File.Exists(registro) OrElse File.ReadAllLines(registro).Length < quantos) AndAlso Now < fim
-            Caixas.Esperar(100)
-        End While
-        Return If(File.Exists(registro), File.ReadAllLines(registro), {})
-    End Function
-
     ''' <summary>An authorised nfeProc (test environment) with the given number of items, saved as CaminhoXml\chave-nfe.xml.</summary>
     Private Shared Sub SalvarNota(itens As Integer, Optional qrCode As String = Nothing)
         Dim nota = <nfeProc versao="4.00"><NFe><infNFe Id=<%= "NFe" & Chave %>>
@@ -126,7 +117,7 @@ Public Class GerarPdfTests
                                      "135 - Evento registrado e vinculado a NF-e", "135240000054321", "000000123", "03/24"}
             Assert.Contains("(" & texto, pdf)
         Next
-        Assert.Equal(Dados.Pasta & "evento/" & Chave & "-procEventoNFe.pdf", Abertos().Single())
+        Assert.Equal(Dados.Pasta & "evento/" & Chave & "-procEventoNFe.pdf", Dados.Abertos().Single())
     End Sub
 
     <Fact>

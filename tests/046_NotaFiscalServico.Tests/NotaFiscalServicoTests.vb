@@ -61,15 +61,6 @@ Public Class NotaFiscalServicoTests
         Return f
     End Function
 
-    ' The documents handed to the viewer (stubs/Visualizador, preloaded by tests/run.sh), once there are as many.
-    Private Shared Function Abertos(Optional quantos As Integer = 1) As String()
-        Dim registro = Dados.Pasta & "visualizador.log", fim = Now.AddSeconds(10)
-        While (Not File.Exists(registro) OrElse File.ReadAllLines(registro).Length < quantos) AndAlso Now < fim
-            Caixas.Esperar(100)
-        End While
-        Return If(File.Exists(registro), File.ReadAllLines(registro), {})
-    End Function
-
     Private Function Status(numero As Integer) As Object
         Return Dados.Consultar("NFSe.mdb", "select StatusNotaWS from Nota_Servico where Numero_Nota=?", numero)
     End Function
@@ -333,7 +324,7 @@ Public Class NotaFiscalServicoTests
                          End Sub
         f.cmdGeraPDF.PerformClick()
         Assert.StartsWith("%PDF", File.ReadAllText(arquivo))
-        Assert.Equal(arquivo, Abertos().Single())
+        Assert.Equal(arquivo, Dados.Abertos().Single())
     End Sub
 
     <Fact>

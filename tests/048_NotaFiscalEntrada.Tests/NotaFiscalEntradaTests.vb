@@ -95,15 +95,6 @@ Public Class NotaFiscalEntradaTests
         Return f
     End Function
 
-    ' What the document viewer (stubs/Visualizador, preloaded by tests/run.sh) was handed.
-    Private Shared Function Aberto() As String
-        Dim fim As Date = Now.AddSeconds(10)
-        While Not IO.File.Exists(Dados.Pasta & "visualizador.log") AndAlso Now < fim
-            Caixas.Esperar(100)
-        End While
-        Return IO.File.ReadAllText(Dados.Pasta & "visualizador.log").Trim
-    End Function
-
     Private Shared Function Tela() As N.NotaFiscalEntrada
         Dim f = Partes.Formulário(Of N.NotaFiscalEntrada)()
         f.Show()
@@ -375,7 +366,7 @@ Public Class NotaFiscalEntradaTests
         r.Button1.PerformClick()
         Dim pdf = IO.Directory.GetFiles(Dados.Pasta, "Relatorio-*.pdf", IO.SearchOption.AllDirectories).Single()
         Assert.True(New IO.FileInfo(pdf).Length > 500)
-        Assert.EndsWith(IO.Path.GetFileName(pdf), Aberto())
+        Assert.EndsWith(IO.Path.GetFileName(pdf), Dados.Abertos().Last())
     End Sub
 
     <Fact>
@@ -543,7 +534,7 @@ Public Class NotaFiscalEntradaTests
         Assert.Equal("OK", V("select xml from distribuiçãodfe where chave=?", Chave))
         d.DataGridView1.Rows(0).Selected = True
         d.Button6.PerformClick()
-        Assert.EndsWith("/DFE/FORNECEDORCINCO/" & Chave & "-nfe.xml", Aberto().Replace("\", "/"))
+        Assert.EndsWith("/DFE/FORNECEDORCINCO/" & Chave & "-nfe.xml", Dados.Abertos().Last().Replace("\", "/"))
         d.DataGridView1.Rows(0).Selected = True
         d.Button7.PerformClick()
         Assert.Equal("XML", Partes.Formulário(Of N.NotaFiscalEntrada)().Condição.Text)

@@ -50,15 +50,6 @@ Public Class GeradorRelatorioTests
         Dados.Criar()
     End Sub
 
-    ''' <summary>The documents handed to the viewer (stubs/Visualizador, preloaded by tests/run.sh), once there are as many.</summary>
-    Private Shared Function Abertos(Optional quantos As Integer = 1) As String()
-        Dim registro = Dados.Pasta & "visualizador.log", fim = Now.AddSeconds(10)
-        While (Not IO.File.Exists(registro) OrElse IO.File.ReadAllLines(registro).Length < quantos) AndAlso Now < fim
-            Caixas.Esperar(100)
-        End While
-        Return If(IO.File.Exists(registro), IO.File.ReadAllLines(registro), {})
-    End Function
-
     ''' <summary>Runs the report of the list whose entry starts with código and returns the file it wrote and opened.</summary>
     Private Function Gerar(f As FrmMenu, código As String, botão As Button, Optional padrão As String = "*") As String
         If IO.Directory.Exists(Pasta) Then
@@ -71,7 +62,7 @@ Public Class GeradorRelatorioTests
         IO.File.Delete(Dados.Pasta & "visualizador.log")
         botão.PerformClick()
         Gerar = IO.Directory.GetFiles(Pasta, padrão).Single()
-        Assert.EndsWith("/arquivos/" & IO.Path.GetFileName(Gerar), Abertos().Single())
+        Assert.EndsWith("/arquivos/" & IO.Path.GetFileName(Gerar), Dados.Abertos().Single())
     End Function
 
     ''' <summary>The text of a workbook's sheets and strings.</summary>
@@ -206,7 +197,7 @@ Public Class GeradorRelatorioTests
         IO.File.Delete(Dados.Pasta & "visualizador.log")
         f.ButtonExcel.PerformClick()
         Dim texto As String = Planilha(IO.Directory.GetFiles(Pasta, "Pagamentos_Filial*.xlsx").Single())
-        Assert.Contains("/arquivos/Pagamentos_Filial", Abertos().Single())
+        Assert.Contains("/arquivos/Pagamentos_Filial", Dados.Abertos().Single())
         Assert.Contains("PAPELARIA BETA", texto)
         Assert.Contains("BOLETO", texto)
         Assert.Equal(1, CInt(Dados.Consultar("emp01.mdb", "select count(*) from parpagamento where filial='DEMONSTRAÇÃO'")))

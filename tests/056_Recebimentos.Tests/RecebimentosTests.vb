@@ -24,15 +24,6 @@ Public Class RecebimentosTests
         File.Delete(Dados.Pasta & "visualizador.log")
     End Sub
 
-    ' The documents handed to the viewer (stubs/Visualizador, preloaded by tests/run.sh), once there are as many.
-    Private Shared Function Abertos(quantos As Integer) As String()
-        Dim registro = Dados.Pasta & "visualizador.log", fim = Now.AddSeconds(10)
-        While (Not File.Exists(registro) OrElse File.ReadAllLines(registro).Length < quantos) AndAlso Now < fim
-            Caixas.Esperar(100)
-        End While
-        Return If(File.Exists(registro), File.ReadAllLines(registro), {})
-    End Function
-
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             f.Dispose()
@@ -230,7 +221,7 @@ Public Class RecebimentosTests
         ficha.Button4.PerformClick()
         Dim pdf = Directory.GetFiles(Dados.Pasta & "arquivos", "relatórioRecebimentos-*.pdf").Single()
         Assert.StartsWith("%PDF", File.ReadAllText(pdf))
-        Assert.EndsWith("/arquivos/" & Path.GetFileName(pdf), Abertos(1).Single())
+        Assert.EndsWith("/arquivos/" & Path.GetFileName(pdf), Dados.Abertos(1).Single())
     End Sub
 
     <Fact>
@@ -342,7 +333,7 @@ Public Class RecebimentosTests
         Agendamentos().Button4.PerformClick()
         Dim pdf = Directory.GetFiles(Dados.Pasta & "arquivos", "Relatorio-*.pdf").Single()
         Assert.StartsWith("%PDF", File.ReadAllText(pdf))
-        Assert.EndsWith("/arquivos/" & Path.GetFileName(pdf), Abertos(1).Single())
+        Assert.EndsWith("/arquivos/" & Path.GetFileName(pdf), Dados.Abertos(1).Single())
     End Sub
 
     <Fact>
@@ -441,7 +432,7 @@ Public Class RecebimentosTests
             Assert.Contains("NumeroDocumento=T5", File.ReadAllText(pasta & "arqs/titulos.ini"))
             Assert.Contains("Sacado.NomeSacado =ALFA LTDA", File.ReadAllText(pasta & "arqs/titulos.ini"))
             Assert.True(File.Exists(Dados.Pasta & "nfe/boletos/T5.pdf"))
-            Assert.EndsWith("/nfe/boletos/T5.pdf", Abertos(1).Single())
+            Assert.EndsWith("/nfe/boletos/T5.pdf", Dados.Abertos(1).Single())
         Finally
             EncerrarMonitor(pasta)
         End Try
@@ -511,7 +502,7 @@ Public Class RecebimentosTests
         ficha.DataFicha.Rows(0).Selected = True
         ficha.VisualizarBoletoToolStripMenuItem.PerformClick()
         ficha.ImprimirBoletoToolStripMenuItem.PerformClick()
-        Assert.Equal(2, Abertos(2).Count(Function(l) l.EndsWith("/nfe/boletos/A1.pdf")))
+        Assert.Equal(2, Dados.Abertos(2).Count(Function(l) l.EndsWith("/nfe/boletos/A1.pdf")))
     End Sub
 
     <Fact>
@@ -598,7 +589,7 @@ Public Class RecebimentosTests
             Assert.Equal("237 |1234 |000000000429", CStr(Dados.Consultar("emp01.mdb", "select banco & '|' & agencia & '|' & numbanco from recebimento where numerotitulo='T9'")))
             Assert.StartsWith("%PDF", File.ReadAllText(Dados.Pasta & "nfe/boletos/T9.pdf"))
             Assert.Contains("Boleto.gerarpdf", File.ReadAllText(pasta & "LOG.TXT"))
-            Assert.Equal(2, Abertos(2).Count(Function(l) l.EndsWith("/nfe/boletos/T9.pdf"))) ' by 039, asked to show it, then by the screen
+            Assert.Equal(2, Dados.Abertos(2).Count(Function(l) l.EndsWith("/nfe/boletos/T9.pdf"))) ' by 039, asked to show it, then by the screen
         Finally
             EncerrarMonitor(pasta)
         End Try

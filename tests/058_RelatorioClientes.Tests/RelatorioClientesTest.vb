@@ -25,19 +25,10 @@ Public Class RelatorioClientesTest
         Return f
     End Function
 
-    ''' <summary>The documents handed to the viewer (stubs/Visualizador, preloaded by tests/run.sh), once there are as many.</summary>
-    Private Shared Function Abertos(Optional quantos As Integer = 1) As String()
-        Dim registro = Dados.Pasta & "visualizador.log", fim = Now.AddSeconds(10)
-        While (Not File.Exists(registro) OrElse File.ReadAllLines(registro).Length < quantos) AndAlso Now < fim
-            Caixas.Esperar(100)
-        End While
-        Return If(File.Exists(registro), File.ReadAllLines(registro), {})
-    End Function
-
     ''' <summary>The report written to Arquivos and opened: its page count and the text drawn on its first page.</summary>
     Private Function Relatorio() As (Paginas As Integer, Texto As String)
         Dim pdf = Directory.GetFiles(Arquivos, "Relatorio-Clientes*.pdf").Single()
-        Assert.EndsWith("/Arquivos/" & Path.GetFileName(pdf), Abertos().Single())
+        Assert.EndsWith("/Arquivos/" & Path.GetFileName(pdf), Dados.Abertos().Single())
         Dim leitor As New iTextSharp.text.pdf.PdfReader(pdf)
         Relatorio = (leitor.NumberOfPages, Text.Encoding.GetEncoding(1252).GetString(leitor.GetPageContent(1)))
         leitor.Close()

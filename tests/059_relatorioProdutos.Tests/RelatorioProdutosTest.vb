@@ -25,18 +25,9 @@ Public Class RelatorioProdutosTest
         Return f
     End Function
 
-    ''' <summary>The documents handed to the viewer (stubs/Visualizador, preloaded by tests/run.sh), once there are as many.</summary>
-    Private Shared Function Abertos(Optional quantos As Integer = 1) As String()
-        Dim registro = Dados.Pasta & "visualizador.log", fim = Now.AddSeconds(10)
-        While (Not File.Exists(registro) OrElse File.ReadAllLines(registro).Length < quantos) AndAlso Now < fim
-            Caixas.Esperar(100)
-        End While
-        Return If(File.Exists(registro), File.ReadAllLines(registro), {})
-    End Function
-
     ''' <summary>The text drawn on the first page of the report, which was opened.</summary>
     Private Function Texto() As String
-        Assert.EndsWith("/produtos.pdf", Abertos().Single())
+        Assert.EndsWith("/produtos.pdf", Dados.Abertos().Single())
         Dim leitor As New iTextSharp.text.pdf.PdfReader(Pdf)
         Texto = Text.Encoding.GetEncoding(1252).GetString(leitor.GetPageContent(1))
         leitor.Close()

@@ -33,15 +33,6 @@ Public Class RelatoriosCaixaTests
         Return f
     End Function
 
-    ''' <summary>The documents handed to the viewer (stubs/Visualizador, preloaded by tests/run.sh), once there are as many.</summary>
-    Private Shared Function Abertos(Optional quantos As Integer = 1) As String()
-        Dim registro = Dados.Pasta & "visualizador.log", fim = Now.AddSeconds(10)
-        While (Not File.Exists(registro) OrElse File.ReadAllLines(registro).Length < quantos) AndAlso Now < fim
-            Caixas.Esperar(100)
-        End While
-        Return If(File.Exists(registro), File.ReadAllLines(registro), {})
-    End Function
-
     ''' <summary>The text drawn on the first page of the analytic PDF, which was opened.</summary>
     Private Function Analitico(f As frmHome) As String
         Dim pdf = Dados.Pasta & "CaixaAnaliticoPedidos.pdf"
@@ -49,7 +40,7 @@ Public Class RelatoriosCaixaTests
         File.Delete(Dados.Pasta & "visualizador.log")
         f.rdbAnalitico.Checked = True
         f.cmdConfirma.PerformClick()
-        Assert.EndsWith("/CaixaAnaliticoPedidos.pdf", Abertos().Single())
+        Assert.EndsWith("/CaixaAnaliticoPedidos.pdf", Dados.Abertos().Single())
         Dim leitor As New iTextSharp.text.pdf.PdfReader(pdf)
         Analitico = Text.Encoding.GetEncoding(1252).GetString(leitor.GetPageContent(1))
         leitor.Close()

@@ -35,15 +35,6 @@ Public Class RetiraTests
         Return f
     End Function
 
-    ''' <summary>The documents handed to the viewer (stubs/Visualizador, preloaded by tests/run.sh), once there are as many.</summary>
-    Private Shared Function Abertos(Optional quantos As Integer = 1) As String()
-        Dim registro = Dados.Pasta & "visualizador.log", fim = Now.AddSeconds(10)
-        While (Not IO.File.Exists(registro) OrElse IO.File.ReadAllLines(registro).Length < quantos) AndAlso Now < fim
-            Caixas.Esperar(100)
-        End While
-        Return If(IO.File.Exists(registro), IO.File.ReadAllLines(registro), {})
-    End Function
-
     Private Sub Item(pedido As String, produto As String, qte As Integer, valor As Decimal, flag As String)
         Dados.Consultar("emp01.mdb", "insert into retirada (cliente, pedido, produto, qte, valor, vendedor, flag, desconto, data) values (10, ?, ?, ?, ?, 7, ?, 0, ?)", pedido, produto, qte, valor, flag, Today)
     End Sub
@@ -192,7 +183,7 @@ Public Class RetiraTests
         f.cmdRelatorio.PerformClick()
         Dim pdf As String = IO.Directory.GetFiles(Dados.Pasta & "tmp", "Retira-*.pdf").Single()
         Assert.StartsWith("%PDF", IO.File.ReadAllText(pdf))
-        Assert.EndsWith("/tmp/" & IO.Path.GetFileName(pdf), Abertos().Single())
+        Assert.EndsWith("/tmp/" & IO.Path.GetFileName(pdf), Dados.Abertos().Single())
         f.Close()
     End Sub
 
@@ -202,7 +193,7 @@ Public Class RetiraTests
         IO.File.Delete("RetiraEmAberto.pdf")
         f.cmdRelatorioCupom.PerformClick()
         Assert.StartsWith("%PDF", IO.File.ReadAllText("RetiraEmAberto.pdf"))
-        Assert.EndsWith("RetiraEmAberto.pdf", Abertos().Single())
+        Assert.EndsWith("RetiraEmAberto.pdf", Dados.Abertos().Single())
         f.Close()
     End Sub
 
@@ -219,7 +210,7 @@ Public Class RetiraTests
         f.cmdRelatorioGeral.PerformClick()
         Dim pdf As String = IO.Directory.GetFiles(Dados.Pasta & "Arquivos", "Relatorio-Retira-*.pdf").Single()
         Assert.StartsWith("%PDF", IO.File.ReadAllText(pdf))
-        Assert.EndsWith("/Arquivos/" & IO.Path.GetFileName(pdf), Abertos().Single())
+        Assert.EndsWith("/Arquivos/" & IO.Path.GetFileName(pdf), Dados.Abertos().Single())
         f.Close()
     End Sub
 
@@ -256,7 +247,7 @@ Public Class RetiraTests
             Assert.Contains("E-mail enviado para: ALUNO UM", obs)
             Dim mensagem As String = IO.File.ReadAllText(IO.Directory.GetFiles(pasta).Single())
             Assert.Contains("X-Envelope-To: aluno@exemplo.com.br", mensagem)
-            Assert.EndsWith("/logemail.dat", Abertos().Single())
+            Assert.EndsWith("/logemail.dat", Dados.Abertos().Single())
             Assert.Contains("Ocorrencias de email", IO.File.ReadAllText(Dados.Pasta & "logemail.dat"))
         Finally
             smtp.Kill()

@@ -25,6 +25,15 @@ Public NotInheritable Class Dados
         Setup.Setup.Criar(Pasta)
     End Sub
 
+    ''' <summary>The documents handed to the viewer (stubs/Visualizador, preloaded by tests/run.sh), once there are as many.</summary>
+    Public Shared Function Abertos(Optional quantos As Integer = 1) As String()
+        Dim registro = Pasta & "visualizador.log", fim = Now.AddSeconds(10)
+        While (Not File.Exists(registro) OrElse File.ReadAllLines(registro).Length < quantos) AndAlso Now < fim
+            Caixas.Esperar(100)
+        End While
+        Return If(File.Exists(registro), File.ReadAllLines(registro), {})
+    End Function
+
     ''' <summary>Runs SQL on a database file of the test folder (e.g. "emp01.mdb") and returns the first value.</summary>
     Public Shared Function Consultar(arquivo As String, sql As String, ParamArray valores() As Object) As Object
         Using con As New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.Combine(Pasta, arquivo))
