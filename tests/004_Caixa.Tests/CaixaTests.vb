@@ -412,27 +412,12 @@ Public Class CaixaTests
         Assert.Equal(chave, Dados.Consultar("emp01.mdb", "select chave from pedidos where número=7 and lançamento=0 and cupom=1"))
         Assert.True(File.Exists(Dados.Pasta & "SAT/Autorizadas/" & Format(Today.Month, "00") & "-" & Today.Year & "/AD" & chave & ".xml"))
 
-        Dim porta As Integer
-        Dim livre As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        livre.Start() : porta = CType(livre.LocalEndpoint, Net.IPEndPoint).Port : livre.Stop()
-        Dim mensagens As String = Dados.Pasta & "mensagens"
-        If Directory.Exists(mensagens) Then Directory.Delete(mensagens, True)
-        Directory.CreateDirectory(mensagens)
-        Dim smtp As Process = Process.Start(New ProcessStartInfo("bash", """" & Path.GetFullPath(Dados.Pasta & "../../../stubs/smtp/start.sh") & """ " & porta & " """ & mensagens & """") With {.UseShellExecute = False})
+        Dim porta As Integer, mensagens As String = Dados.Pasta & "mensagens"
+        Dim smtp As Process = Correio.Iniciar(mensagens, porta)
         Try
             Ini("SAT", "smtp", "127.0.0.1")
             Ini("SAT", "porta", CStr(porta))
             Ini("SAT", "email", "caixa@empresa.com.br")
-            Dim fim As Date = Now.AddSeconds(20)
-            Do
-                Try
-                    Using c As New Net.Sockets.TcpClient("127.0.0.1", porta)
-                    End Using
-                    Exit Do
-                Catch ex As Net.Sockets.SocketException
-                    Threading.Thread.Sleep(200)
-                End Try
-            Loop While Now < fim
             Caixas.AoAbrir = Sub(t)
                                  If TypeOf t Is frmSATExplore Then
                                      CType(t, frmSATExplore).cmdEmail.PerformClick()

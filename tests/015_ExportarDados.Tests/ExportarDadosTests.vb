@@ -168,24 +168,11 @@ Public Class ExportarDadosTests
 
     <Fact>
     Public Sub EnviaOArquivoPorEmail()
-        Dim livre As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        livre.Start()
-        Dim porta As Integer = CType(livre.LocalEndpoint, Net.IPEndPoint).Port
-        livre.Stop()
-        Dim pasta As String = Dados.Pasta & "mensagens/"
-        If Directory.Exists(pasta) Then Directory.Delete(pasta, True)
-        Dim smtp = Process.Start(New ProcessStartInfo("bash", Dados.Pasta & "../../../stubs/smtp/start.sh " & porta & " " & pasta) With {.UseShellExecute = False})
+        Dim porta As Integer, pasta As String = Dados.Pasta & "mensagens/"
+        Dim smtp As Process = Correio.Iniciar(pasta, porta)
         Try
             File.WriteAllText(Dados.Pasta & "estoque.ini", "[ExportarDados]" & vbCrLf & "smtp=127.0.0.1" & vbCrLf & "porta=" & porta & vbCrLf & "SSL=N" & vbCrLf &
                 "usuario=loja" & vbCrLf & "senha=x" & vbCrLf & "email=loja@exemplo.com.br" & vbCrLf & "TimeOut=10000" & vbCrLf)
-            For i As Integer = 1 To 50
-                Try
-                    Using c As New Net.Sockets.TcpClient("127.0.0.1", porta) : End Using
-                    Exit For
-                Catch ex As Net.Sockets.SocketException
-                    Threading.Thread.Sleep(100)
-                End Try
-            Next
             Dim f = Abrir()
             Exportar(f, f.CheckProdutos)
             Caixas.AoAbrir = Sub(x As Form)

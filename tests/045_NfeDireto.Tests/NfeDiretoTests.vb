@@ -307,24 +307,9 @@ Public Class NfeDiretoTest
     <Fact>
     Public Sub EnviaOXmlPorEmailAoCliente()
         Dim f = Abrir()
-        Dim porta As Integer
-        Dim livre As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        livre.Start() : porta = CType(livre.LocalEndpoint, Net.IPEndPoint).Port : livre.Stop()
-        Dim mensagens As String = Dados.Pasta & "mensagens"
-        If Directory.Exists(mensagens) Then Directory.Delete(mensagens, True)
-        Directory.CreateDirectory(mensagens)
-        Dim smtp As Process = Process.Start(New ProcessStartInfo("bash", """" & Path.GetFullPath(Dados.Pasta & "../../../stubs/smtp/start.sh") & """ " & porta & " """ & mensagens & """") With {.UseShellExecute = False})
+        Dim porta As Integer, mensagens As String = Dados.Pasta & "mensagens"
+        Dim smtp As Process = Correio.Iniciar(mensagens, porta)
         Try
-            Dim fim As Date = Now.AddSeconds(20)
-            Do
-                Try
-                    Using c As New Net.Sockets.TcpClient("127.0.0.1", porta)
-                    End Using
-                    Exit Do
-                Catch ex As Net.Sockets.SocketException
-                    Threading.Thread.Sleep(200)
-                End Try
-            Loop While Now < fim
             Ini("[email]", "smtp=127.0.0.1", "porta=" & porta, "email=nfe@empresa.com.br", "autenticar=0", "timeout=20000")
             Nota("00000101", status:="100")
             Autorizada()

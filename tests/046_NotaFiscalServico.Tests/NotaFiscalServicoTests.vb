@@ -330,23 +330,10 @@ Public Class NotaFiscalServicoTests
     <Fact>
     Public Sub EnviaNFSePorEmail()
         Nota(1, "Transmitida")
-        Dim livre As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        livre.Start()
-        Dim porta As Integer = CType(livre.LocalEndpoint, Net.IPEndPoint).Port
-        livre.Stop()
-        Dim pasta As String = Dados.Pasta & "mensagens/"
-        If Directory.Exists(pasta) Then Directory.Delete(pasta, True)
-        Dim smtp = Process.Start(New ProcessStartInfo("bash", Dados.Pasta & "../../../stubs/smtp/start.sh " & porta & " " & pasta) With {.UseShellExecute = False})
+        Dim porta As Integer, pasta As String = Dados.Pasta & "mensagens/"
+        Dim smtp As Process = Correio.Iniciar(pasta, porta)
         Try
             Ini("SMTP=127.0.0.1", "porta=" & porta, "SSL=N", "email=nfse@empresa.com.br")
-            For i As Integer = 1 To 50
-                Try
-                    Using c As New Net.Sockets.TcpClient("127.0.0.1", porta) : End Using
-                    Exit For
-                Catch ex As Net.Sockets.SocketException
-                    Threading.Thread.Sleep(100)
-                End Try
-            Next
             Dim f = Abrir()
             Partes.Chamar(f, "dgvNFSe_CellClick", f.dgvNFSe, New DataGridViewCellEventArgs(0, 0))
             f.dgvNFSe.Rows(0).Selected = True

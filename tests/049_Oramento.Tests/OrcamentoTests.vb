@@ -278,21 +278,9 @@ Public Class OrcamentoTests
 
     ''' <summary>The SMTP stand-in on a free port (its messages in mensagens/), once it answers; estoque.ini points at it.</summary>
     Private Function ServidorSmtp() As Process
-        Dim livre As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        livre.Start()
-        Dim porta As Integer = CType(livre.LocalEndpoint, Net.IPEndPoint).Port
-        livre.Stop()
-        If IO.Directory.Exists(Dados.Pasta & "mensagens/") Then IO.Directory.Delete(Dados.Pasta & "mensagens/", True)
-        Dim smtp = Process.Start(New ProcessStartInfo("bash", Dados.Pasta & "../../../stubs/smtp/start.sh " & porta & " " & Dados.Pasta & "mensagens/") With {.UseShellExecute = False})
+        Dim porta As Integer
+        Dim smtp As Process = Correio.Iniciar(Dados.Pasta & "mensagens/", porta)
         IO.File.WriteAllText(Dados.Pasta & "estoque.ini", "[Orcamento]" & vbCrLf & "smtp=127.0.0.1" & vbCrLf & "porta=" & porta & vbCrLf & "SSL=N" & vbCrLf & "email=loja@exemplo.com.br" & vbCrLf & "timeout=10000" & vbCrLf)
-        For i As Integer = 1 To 50
-            Try
-                Using c As New Net.Sockets.TcpClient("127.0.0.1", porta) : End Using
-                Exit For
-            Catch ex As Net.Sockets.SocketException
-                Threading.Thread.Sleep(100)
-            End Try
-        Next
         Return smtp
     End Function
 

@@ -217,24 +217,11 @@ Public Class RetiraTests
     <Fact>
     Public Sub EnviaOExtratoDoPeríodoPorEmail()
         Dim f = Abrir()
-        Dim livre As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        livre.Start()
-        Dim porta As Integer = CType(livre.LocalEndpoint, Net.IPEndPoint).Port
-        livre.Stop()
-        Dim pasta As String = Dados.Pasta & "mensagens/"
-        If IO.Directory.Exists(pasta) Then IO.Directory.Delete(pasta, True)
-        Dim smtp = Process.Start(New ProcessStartInfo("bash", Dados.Pasta & "../../../stubs/smtp/start.sh " & porta & " " & pasta) With {.UseShellExecute = False})
+        Dim porta As Integer, pasta As String = Dados.Pasta & "mensagens/"
+        Dim smtp As Process = Correio.Iniciar(pasta, porta)
         Try
             IO.File.WriteAllText(Dados.Pasta & "estoque.ini", "[Retira]" & vbCrLf & "smtp=127.0.0.1" & vbCrLf & "porta=" & porta & vbCrLf & "SSL=N" & vbCrLf & "email=loja@exemplo.com.br" & vbCrLf & "timeout=10000" & vbCrLf)
             IO.File.WriteAllBytes(Dados.Pasta & "logoEmpresa.jpg", New Byte() {})
-            For i As Integer = 1 To 50
-                Try
-                    Using c As New Net.Sockets.TcpClient("127.0.0.1", porta) : End Using
-                    Exit For
-                Catch ex As Net.Sockets.SocketException
-                    Threading.Thread.Sleep(100)
-                End Try
-            Next
             Dim obs As String = ""
             Caixas.AoAbrir = Sub(x As Form)
                                  Partes.Controle(Of Button)(x, "Button3").PerformClick()
