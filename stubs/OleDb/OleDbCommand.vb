@@ -165,15 +165,7 @@ Namespace Global.System.Data.OleDb
         Private Function Procedure(values As List(Of Object)) As String
             Dim wanted As String() = _text.Trim("["c, "]"c).Replace("Manutencao", "").ToLowerInvariant().Split("_"c)
             Dim action As OleDbParameter = _parameters.Cast(Of OleDbParameter).FirstOrDefault(Function(p) p.ParameterName.TrimStart("@"c).Equals("Action", StringComparison.OrdinalIgnoreCase))
-            Dim tables As New List(Of String)
-            Using c As New SqliteCommand("SELECT name FROM sqlite_master WHERE type='table'", _connection.Inner)
-                Using r = c.ExecuteReader()
-                    While r.Read()
-                        tables.Add(r.GetString(0))
-                    End While
-                End Using
-            End Using
-            Dim table As String = tables.OrderByDescending(Function(t) t.Length).FirstOrDefault(Function(t)
+            Dim table As String = _connection.Tables().OrderByDescending(Function(t) t.Length).FirstOrDefault(Function(t)
                 Dim words As String() = t.ToLowerInvariant().Split("_"c)
                 Return words.Length = wanted.Length AndAlso Enumerable.Range(0, words.Length).All(Function(i) wanted(i).StartsWith(words(i)) OrElse words(i) = wanted(i) & "s")
             End Function)

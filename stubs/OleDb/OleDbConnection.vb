@@ -36,15 +36,7 @@ Namespace Global.System.Data.OleDb
                 If NameCache.TryGetValue(_file, kept) AndAlso kept.Key = version Then Return kept.Value
             End SyncLock
             Dim found As New Dictionary(Of String, String)
-            Dim tables As New List(Of String)
-            Using c As New SqliteCommand("SELECT name FROM sqlite_master WHERE type='table'", Inner)
-                Using r = c.ExecuteReader()
-                    While r.Read()
-                        tables.Add(r.GetString(0))
-                    End While
-                End Using
-            End Using
-            For Each table As String In tables
+            For Each table As String In Tables()
                 found(table.ToLowerInvariant()) = table
                 For Each column As String In ColumnTypes(table).Keys
                     found(column.ToLowerInvariant()) = column
@@ -53,6 +45,19 @@ Namespace Global.System.Data.OleDb
             SyncLock NameCache
                 NameCache(_file) = New KeyValuePair(Of Long, Dictionary(Of String, String))(version, found)
             End SyncLock
+            Return found
+        End Function
+
+        ''' <summary>The file's tables.</summary>
+        Friend Function Tables() As List(Of String)
+            Dim found As New List(Of String)
+            Using c As New SqliteCommand("SELECT name FROM sqlite_master WHERE type='table'", Inner)
+                Using r = c.ExecuteReader()
+                    While r.Read()
+                        found.Add(r.GetString(0))
+                    End While
+                End Using
+            End Using
             Return found
         End Function
 
