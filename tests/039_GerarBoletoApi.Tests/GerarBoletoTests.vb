@@ -102,31 +102,9 @@ Public Class GerarBoletoTests
 
     ' A small stand-in of the Inter API on this machine: a slip's number for a POST, the slip's PDF in base64 for .../pdf.
     Private Shared Function ServidorInter(pedidos As List(Of String)) As HttpListener
-        Dim livre As New Sockets.TcpListener(IPAddress.Loopback, 0)
-        livre.Start()
-        Dim endereço = "http://127.0.0.1:" & CType(livre.LocalEndpoint, IPEndPoint).Port & "/"
-        livre.Stop()
-        Dim servidor As New HttpListener()
-        servidor.Prefixes.Add(endereço)
-        servidor.Start()
+        Dim endereço As String = Nothing
+        Dim servidor As HttpListener = Inter.Servidor(pedidos, endereço)
         BancoInter.EndereçoApi = endereço & "openbanking/v1/certificado/boletos"
-        Dim atender As New Threading.Thread(
-            Sub()
-                While servidor.IsListening
-                    Try
-                        Dim c = servidor.GetContext()
-                        pedidos.Add(c.Request.HttpMethod & " " & c.Request.Url.AbsolutePath & " " & c.Request.Headers("x-inter-conta-corrente") & " " &
-                                    New StreamReader(c.Request.InputStream).ReadToEnd())
-                        Dim resposta = If(c.Request.Url.AbsolutePath.EndsWith("/pdf"), Convert.ToBase64String(Text.Encoding.ASCII.GetBytes("%PDF-1.4 INTER")),
-                                          "{""nossoNumero"":""00012345678"",""linhaDigitavel"":""07790.00116""}")
-                        Dim bytes = Text.Encoding.UTF8.GetBytes(resposta)
-                        c.Response.OutputStream.Write(bytes, 0, bytes.Length)
-                        c.Response.Close()
-                    Catch
-                    End Try
-                End While
-            End Sub) With {.IsBackground = True}
-        atender.Start()
         Return servidor
     End Function
 

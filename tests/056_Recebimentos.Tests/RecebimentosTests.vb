@@ -605,29 +605,9 @@ Public Class RecebimentosTests
 
     ' A local stand-in of the Inter API: a slip's number for a POST, the slip's PDF in base64 for .../pdf.
     Private Shared Function ServidorInter() As Net.HttpListener
-        Dim livre As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        livre.Start()
-        Dim endereço = "http://127.0.0.1:" & CType(livre.LocalEndpoint, Net.IPEndPoint).Port & "/"
-        livre.Stop()
-        Dim servidor As New Net.HttpListener()
-        servidor.Prefixes.Add(endereço)
-        servidor.Start()
+        Dim endereço As String = Nothing
+        Dim servidor As Net.HttpListener = Inter.Servidor(New List(Of String), endereço)
         GerarBoletoApi.BancoInter.EndereçoApi = endereço & "boletos"
-        Dim atender As New Threading.Thread(
-            Sub()
-                While servidor.IsListening
-                    Try
-                        Dim c = servidor.GetContext()
-                        Dim resposta = If(c.Request.Url.AbsolutePath.EndsWith("/pdf"), Convert.ToBase64String(Text.Encoding.ASCII.GetBytes("%PDF-1.4 INTER")),
-                                          "{""nossoNumero"":""00012345678"",""linhaDigitavel"":""07790.00116""}")
-                        Dim bytes = Text.Encoding.UTF8.GetBytes(resposta)
-                        c.Response.OutputStream.Write(bytes, 0, bytes.Length)
-                        c.Response.Close()
-                    Catch
-                    End Try
-                End While
-            End Sub) With {.IsBackground = True}
-        atender.Start()
         Return servidor
     End Function
 
