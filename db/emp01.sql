@@ -170,6 +170,8 @@ CREATE TABLE clitransp (codcli LONG, codtransp LONG);
 CREATE TABLE clicondpagto (cliente LONG, condição LONG);
 CREATE TABLE status (codcli LONG, NúmeroConsumo TEXT(10), PedidoVenda LONG, duplicata LONG,
   NúmeroFatura TEXT(10), NúmeroServiço LONG, CheckOut LONG, retiraseq LONG, NúmeroFaturaIn LONG, CodPro TEXT(20), UltNSU TEXT(20), MaxNSU TEXT(20), pedidocompra LONG);
+INSERT INTO status (codcli, NúmeroConsumo, PedidoVenda, duplicata, NúmeroFatura, NúmeroServiço, CheckOut, retiraseq, NúmeroFaturaIn, UltNSU, MaxNSU, pedidocompra)
+  VALUES (0, '00000000', 0, 0, '0', 0, 0, 0, 0, '0', '0', 0);
 CREATE TABLE orçamentos (número LONG, data DATETIME, cliente LONG, vendedor LONG, condições TEXT(50), Frete CURRENCY, obs TEXT(255), Anotação3 TEXT(100), prazo TEXT(20), Label22 TEXT(20), Valor1 CURRENCY,
   objeto TEXT(50), marca TEXT(50), modêlo TEXT(50), côr TEXT(30), série TEXT(30), ano TEXT(10), flag TEXT(1), Anotação1 TEXT(100), Anotação2 TEXT(100),
   Anotação4 TEXT(100), Anotação5 TEXT(255), Anotação6 TEXT(100), Label14 TEXT(20), Label15 TEXT(20), Valor2 CURRENCY, Valor3 CURRENCY, Valor4 CURRENCY,

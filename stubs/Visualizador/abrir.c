@@ -4,7 +4,9 @@
  * Win32Exception ("Access denied" for a file). Loaded with LD_PRELOAD into mono, this library lets a document (a
  * readable regular file that is not executable and is no script, ELF or PE program) pass Mono's executable check,
  * and turns the execve of such a document into the execve of the viewer: $VISUALIZADOR (default xdg-open) with the
- * document as its argument. Process.Start then returns the viewer's process, as on Windows. */
+ * document as its argument. Process.Start then returns the viewer's process, as on Windows. A web address given to
+ * Process.Start ("https://...") is looked up as a program under the working folder: it passes the same checks and
+ * goes to the viewer as the address alone. */
 #define _GNU_SOURCE
 #include <dlfcn.h>
 #include <fcntl.h>
@@ -29,18 +31,36 @@ static int documento(const char *caminho) {
     return !(cabeca[0] == '#' && cabeca[1] == '!') && memcmp(cabeca, "\177ELF", 4) != 0 && !(cabeca[0] == 'M' && cabeca[1] == 'Z');
 }
 
+/* A web address (Process.Start("https://...")): Mono looks for it as a program under the working folder. */
+static const char *endereco(const char *caminho) {
+    const char *u = strstr(caminho, "http://");
+    return u ? u : strstr(caminho, "https://");
+}
+
 int access(const char *caminho, int modo) {
     if (!access_real) access_real = dlsym(RTLD_NEXT, "access");
     int r = access_real(caminho, modo);
-    if (r != 0 && (modo & X_OK) && documento(caminho)) return 0;
+    if (r != 0 && (((modo & X_OK) && documento(caminho)) || endereco(caminho))) return 0;
+    return r;
+}
+
+int stat(const char *caminho, struct stat *st) {
+    static int (*stat_real)(const char *, struct stat *);
+    if (!stat_real) stat_real = dlsym(RTLD_NEXT, "stat");
+    int r = stat_real(caminho, st);
+    if (r != 0 && endereco(caminho)) {
+        memset(st, 0, sizeof *st);
+        st->st_mode = S_IFREG | 0755;
+        return 0;
+    }
     return r;
 }
 
 int execve(const char *caminho, char *const argv[], char *const envp[]) {
     if (!execve_real) execve_real = dlsym(RTLD_NEXT, "execve");
-    if (documento(caminho)) {
+    if (documento(caminho) || endereco(caminho)) {
         const char *visualizador = getenv("VISUALIZADOR");
-        char *args[] = {(char *)(visualizador && *visualizador ? visualizador : "/usr/bin/xdg-open"), (char *)caminho, NULL};
+        char *args[] = {(char *)(visualizador && *visualizador ? visualizador : "/usr/bin/xdg-open"), (char *)(documento(caminho) ? caminho : endereco(caminho)), NULL};
         return execve_real(args[0], args, envp);
     }
     return execve_real(caminho, argv, envp);

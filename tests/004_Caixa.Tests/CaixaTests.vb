@@ -454,7 +454,7 @@ Public Class CaixaTests
             Dados.Consultar("emp01.mdb", "insert into clientes (CodigoCliente, RazaoSocial, CgcCpf, Pessoa) values ('1', 'CLIENTE TESTE', '123.456.789-09', 'F')")
             Dados.Consultar("emp01.mdb", "insert into Enderecos (codcli, codigo, descricao, rua, numero, complemento, bairro, cidade, cep, estado, codmunicípio) values (1, 1, 'COMERCIAL', 'RUA DOIS', '20', '', 'CENTRO', 'RIO DE JANEIRO', '20000-000', 'RJ', '3304557')")
             Dados.Consultar("emp01.mdb", "insert into Telefones (CodCli, Codigo, Descricao, Telefone) values (1, 1, 'COMERCIAL', '(21) 5555-6666')")
-            Dados.Consultar("emp01.mdb", "insert into status (NúmeroConsumo) values ('00000010')")
+            Dados.Consultar("emp01.mdb", "update status set NúmeroConsumo='00000010'")
             Dados.Consultar("nfe01.mdb", "insert into sittributaria (natureza, estado, pessoa, regime, operacaopropria, sittributaria, sittributarianfe, cfop, codigoNFE, permiteicms, compoetotal, pis, cofins, tipopis, tipocofins, sitTribIpi) " &
                             "values ('NFC-e', 'RJ', 'F', '1', true, '0102 ', '0102', '5102', 1, false, 'S', 'N', 'N', '07', '07', '')")
             ' The folders of an installation that the authorised XML is copied to.

@@ -357,7 +357,6 @@ Public Class ClientesTests
 
     <Fact>
     Public Sub F11GravaÚltimoClienteEmStatus()
-        Dados.Consultar("emp01.mdb", "insert into status (codcli) values (0)")
         Tela()
         Partes.Chamar(f, "OnKeyDown", New KeyEventArgs(Keys.F11))
         Assert.Equal(20, CInt(Dados.Consultar("emp01.mdb", "select codcli from status")))

@@ -28,7 +28,7 @@ Public Class ComprasTests
             Dim c = p.Split("|"c)
             Valor("insert into produtos (estoque_codigo, estoque_descrição, estoque_customédio, ncm, cest, sittributária, estoque_anterior, entradas, saídas, estoque_minimo, estoque_unidade, estoque_codbarras, estoque_ativo, comissionar) values (?, ?, 10, '32091010', '0100100', '000', ?, 0, 0, 5, 'GL', ?, '1', '0')", c(0), c(1), CInt(c(2)), c(3))
         Next
-        Valor("insert into status (pedidocompra) values (40)")
+        Valor("update status set pedidocompra=40")
         Valor("insert into condições (descrição) values ('30 DIAS')")
         Caixas.Responder()
         Dim f = Partes.Formulário(Of Compras)()

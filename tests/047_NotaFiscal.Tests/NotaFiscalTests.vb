@@ -102,7 +102,6 @@ Public Class NotaFiscalTests
         Dados.Consultar("emp01.mdb", "insert into estados (sigla, estado, icms, aliqinterna, FCP, Transporte, margem, Protocolo) values ('SP', 'SAO PAULO', 12, 18, 0, 0, 0, '')")
         Dados.Consultar("emp01.mdb", "insert into syneza (codigo, descricao, ipi, iva) values ('1', '84713012', 10, 0)")
         Dados.Consultar("emp01.mdb", "insert into condições (código, descrição, prazo1) values (1, 'A VISTA', '0')")
-        Dados.Consultar("emp01.mdb", "insert into status (NúmeroFatura, NúmeroConsumo) values ('0', '0')")
         For Each p In {"P1", "P2"}
             Dados.Consultar("emp01.mdb", "insert into produtos (estoque_codigo, estoque_descrição, estoque_unidade, ncm, sittributária, saídas, entradas, estoque_anterior, estoque_ativo, comissionar, estoque_codbarras, estoque_local, moeda, tipoproduto, descANP, combustível) values (?, ?, 'UN', '84713012', '000', 0, 0, 0, '1', '0', '', '', 1, '00', '', '')", p, "PRODUTO " & p)
         Next
@@ -522,13 +521,14 @@ Public Class NotaFiscalTests
     End Sub
 
     ' Abrir XML (Button5) and TXT (Button4): the selected invoice's authorised XML ([Arquivos]PathNFe) and its ACBr INI
-    ' (NFE\<n>.txt) open in the viewer.
+    ' (NFE\<n>.txt) open in the viewer; "Baixar XML (site)" opens the SEFAZ portal's lookup of its key.
     <Fact>
     Public Sub AbrirXmlETxt()
         Dim g = ComMonitor()
         File.WriteAllText(Dados.Pasta & "NFE/00000101.txt", "[infNFe]")
         Assert.Contains("/" & Chave & "-nfe.xml", Aberto(Sub() Partes.Chamar(g, "Button5_Click", Nothing, EventArgs.Empty)))
         Assert.Contains("/00000101.txt", Aberto(Sub() Partes.Chamar(g, "Button4_Click", Nothing, EventArgs.Empty)))
+        Assert.Contains("/consultaRecaptcha.aspx?tipoConsulta=resumo&nfe=" & Chave, Aberto(Sub() Partes.Chamar(g, "BaixarXMLSiteToolStripMenuItem_Click", Nothing, EventArgs.Empty)))
     End Sub
 
     ' Status (BtnStatus): NFE.StatusServico answered by the monitor.

@@ -42,7 +42,7 @@ Public Class NotaFiscalEntradaTests
         E("insert into fornecedores (forn_codigo, forn_razao, forn_fantasia, forn_cgc, forn_usuario) values (5, 'FORNECEDOR CINCO', 'CINCO', '11.111.111/0001-11', '1')")
         Produto("00001", "PARAFUSO")
         E("insert into condições (descrição, prazo1, prazo2) values ('30/60', '30', '60')")
-        E("insert into status (pedidovenda, númerofatura, númeroconsumo, númeroserviço, checkout, retiraseq) values (1, 1, 1, 1, 1, 7)")
+        E("update status set pedidovenda=1, númerofatura='1', númeroconsumo='1', númeroserviço=1, checkout=1, retiraseq=7")
         E("insert into entradas (nfiscal, codfor, natur, emissão, dataentrada, flag, formapagto) values ('100', 5, '1.102', '01/03/2024', '02/03/2024', '0', '30/60')")
         Item("00001", "PARAFUSO", 10, 2)
         Caixas.Responder()

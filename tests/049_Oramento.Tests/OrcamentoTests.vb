@@ -191,7 +191,7 @@ Public Class OrcamentoTests
     <Fact>
     Public Sub GeraOPedidoDosItensSelecionados()
         Dim f = Abrir()
-        Dados.Consultar("emp01.mdb", "insert into status (PedidoVenda) values (100)")
+        Dados.Consultar("emp01.mdb", "update status set PedidoVenda=100")
         Novo(f, "P1", "2", "P2", "5")
         f.Datagriditem.ClearSelection()
         f.Datagriditem.Rows(0).Selected = True
@@ -207,7 +207,7 @@ Public Class OrcamentoTests
     <Fact>
     Public Sub OFreteEntraComoLinhaDoPedido()
         Dim f = Abrir()
-        Dados.Consultar("emp01.mdb", "insert into status (PedidoVenda) values (100)")
+        Dados.Consultar("emp01.mdb", "update status set PedidoVenda=100")
         Dados.Consultar("emp01.mdb", "insert into produtos (estoque_ativo, comissionar, estoque_codigo, estoque_descrição) values ('1', '0', '01000', 'FRETE(MP)')")
         Novo(f, "P1", "2")
         f.txtFrete.Text = "15,00"

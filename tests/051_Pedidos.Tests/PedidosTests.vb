@@ -20,7 +20,7 @@ Public Class PedidosTests
         Next
         File.Copy(Dados.Pasta & "wped.mdb", Windows & "wped.mdb")
         Partes.Definir(GetType(ModuloPedidos), "Terminal", "")
-        E("insert into status (PedidoVenda, codcli) values (100, 50)")
+        E("update status set PedidoVenda=100, codcli=50")
         For Each operação In {"1,'Venda'", "2,'Orçamento'", "4,'Retira'", "5,'Entrada'", "7,'Troca'", "9,'Transferência'"}
             E("insert into operação (códigooperação, descrOperação) values (" & operação & ")")
         Next

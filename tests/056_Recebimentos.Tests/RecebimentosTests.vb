@@ -574,7 +574,7 @@ Public Class RecebimentosTests
 
     ' The Bradesco account of the slips that 039 makes, after the last slip number (41) is stored.
     Private Shared Function ContaBradesco(ParamArray linhas() As String) As String()
-        Dados.Consultar("emp01.mdb", "insert into status (duplicata) values (41)")
+        Dados.Consultar("emp01.mdb", "update status set duplicata=41")
         Return {"[Boleto-padrao]", "boleto=BOLETO-BRADESCO", "[Boleto-Bradesco]", "Banco=237", "Agencia=1234", "DigitoAgencia=5", "Conta=0012345", "DigitoConta=6", "Carteira=09"}.Concat(linhas).ToArray()
     End Function
 

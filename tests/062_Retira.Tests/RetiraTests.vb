@@ -243,7 +243,7 @@ Public Class RetiraTests
     End Sub
 
     <Fact>
-    Public Sub WhatsAppAparecePelaConfiguração()
+    Public Sub EnviaOExtratoPeloWhatsApp()
         Dim f = Abrir()
         IO.File.WriteAllText(Dados.Pasta & "estoque.ini", "[retira]" & vbCrLf & "whatsApp=S" & vbCrLf & "Mensagem1=Extrato da cantina" & vbCrLf)
         Dim visível As Boolean
@@ -251,11 +251,18 @@ Public Class RetiraTests
         Caixas.AoAbrir = Sub(x As Form)
                              visível = Partes.Controle(Of Button)(x, "BtnWhatsApp").Visible
                              mensagem = Partes.Controle(Of TextBox)(x, "txtMensagemAdicional").Text
+                             Partes.Controle(Of Button)(x, "Button3").PerformClick()
+                             Partes.Controle(Of CheckBox)(x, "CheckSelecionar").Checked = True
+                             Partes.Controle(Of Button)(x, "BtnWhatsApp").PerformClick()
                              x.Close()
                          End Sub
         f.Button2.PerformClick()
         Assert.True(visível)
         Assert.Equal("Extrato da cantina", mensagem)
+        ' The address goes to the browser (the viewer stand-in, preloaded by tests/run.sh).
+        Dim endereço As String = Dados.Abertos().Single()
+        Assert.StartsWith("https://wa.me/5511900000000?text=Extrato da cantinaNome do Aluno: ALUNO UM", endereço)
+        Assert.Contains("Atenciosamente, EMPRESA DEMONSTRAÇÃO LTDA", endereço)
         f.Close()
     End Sub
 
