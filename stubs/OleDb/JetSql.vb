@@ -184,8 +184,7 @@ Namespace Global.System.Data.OleDb
                 Dim i As Integer = 4
                 If tokens(3).Text.ToUpperInvariant() = "VALUES" Then
                     ' No column list: the values follow the table's columns in their order.
-                    Dim all As Dictionary(Of String, String) = columnTypes(table.Trim("["c, "]"c))
-                    If all IsNot Nothing Then cols.AddRange(all.Keys)
+                    cols.AddRange(columnTypes(table.Trim("["c, "]"c)).Keys)
                     i = 3
                 Else
                     If tokens(3).Text <> "(" Then Return sql

@@ -58,9 +58,10 @@ int stat(const char *caminho, struct stat *st) {
 
 int execve(const char *caminho, char *const argv[], char *const envp[]) {
     if (!execve_real) execve_real = dlsym(RTLD_NEXT, "execve");
-    if (documento(caminho) || endereco(caminho)) {
+    const char *alvo = documento(caminho) ? caminho : endereco(caminho);
+    if (alvo) {
         const char *visualizador = getenv("VISUALIZADOR");
-        char *args[] = {(char *)(visualizador && *visualizador ? visualizador : "/usr/bin/xdg-open"), (char *)(documento(caminho) ? caminho : endereco(caminho)), NULL};
+        char *args[] = {(char *)(visualizador && *visualizador ? visualizador : "/usr/bin/xdg-open"), (char *)alvo, NULL};
         return execve_real(args[0], args, envp);
     }
     return execve_real(caminho, argv, envp);

@@ -433,15 +433,9 @@ Public Class NotaFiscalTests
 
     ' A job that ends by opening a document: what the viewer got (stubs/Visualizador, preloaded as tests/run.sh does).
     Private Shared Function Aberto(job As Action) As String
-        Dim registro = Dados.Pasta & "visualizador.log"
-        File.Delete(registro)
+        File.Delete(Dados.Pasta & "visualizador.log")
         job()
-        Dim fim As Date = Now.AddSeconds(10)
-        While Not File.Exists(registro) AndAlso Now < fim
-            Threading.Thread.Sleep(100)
-        End While
-        Threading.Thread.Sleep(300)
-        Return If(File.Exists(registro), File.ReadAllText(registro), "")
+        Return String.Join(vbLf, Dados.Abertos())
     End Function
 
     ' Cancelar (ACBr): NFE.CancelarNfe of the authorised note; fatura flagged 'C' and the event 'CAN' recorded.
