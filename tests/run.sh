@@ -37,7 +37,8 @@ for proj in tests/*/*.vbproj tests/*/*.csproj; do
   skip=$(echo "$out" | grep -c "\[SKIP\]")
   started=$(echo "$out" | grep -c "\[STARTING\]")
   if [ "$total" -eq 0 ]; then failed=$((failed+1)); echo "NO RESULT: $name"; echo "$out" | tail -n 20; continue; fi
-  [ "$started" -gt "$total" ] && { echo "UNFINISHED: $name"; failed=$((failed + started - total)); }
+  [ "$started" -gt "$total" ] && { echo "UNFINISHED: $name"; failed=$((failed + started - total))
+    comm -23 <(echo "$out" | grep -oP '\S+(?= \[STARTING\])' | sort) <(echo "$out" | grep -oP '\S+(?= \[FINISHED\])' | sort) | sed 's/^/  did not finish: /'; }
   passed=$((passed + total - bad - skip)); failed=$((failed + bad))
 done
 echo "$passed passed, $failed failed"

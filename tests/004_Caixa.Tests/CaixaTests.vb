@@ -42,14 +42,8 @@ Public Class CaixaTests
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             f.Dispose()
         Next
-        ' The monitors this test started: its own, and those the till started by Shell (F12, and Verificar_ACBR, which
-        ' doesn't find the monitor by process name under Mono).
-        For Each processo As String In Directory.GetDirectories("/proc")
-            Try
-                If File.ReadAllText(processo & "/cmdline").Replace("\", "/").Contains(Dados.Pasta & "ACBrMonitor.exe") Then Process.GetProcessById(CInt(Path.GetFileName(processo))).Kill()
-            Catch ex As Exception
-            End Try
-        Next
+        ' The monitors this test started: its own, and those the till started by Shell (F12, and Verificar_ACBR).
+        Dados.PararMonitores()
     End Sub
 
     ''' <summary>The ACBrMonitor stand-in in this folder (where ACBrMonitor.exe lands), checked at start with the SAT.</summary>

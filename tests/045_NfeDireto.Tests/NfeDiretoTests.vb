@@ -2,13 +2,17 @@ Imports System.IO
 Imports Xunit
 Imports Tela = NfeDireto.NfeDireto
 
-''' <summary>The ACBrMonitor stand-in, in the test's folder (where ACBrMonitor.exe lands), stopped by its id at the end.</summary>
+''' <summary>
+''' The ACBrMonitor stand-in, in the test's folder (where ACBrMonitor.exe lands); every stand-in serving the folder is
+''' stopped before it starts and at the end.
+''' </summary>
 Public Class Monitor
     Implements IDisposable
     Public Shared Processo As Process
 
     Public Shared Sub Iniciar()
         If Processo IsNot Nothing Then Return
+        Dados.PararMonitores()
         File.Delete(Dados.Pasta & "ACBrMonitor.pid")
         Dim info As New ProcessStartInfo("mono", """" & Dados.Pasta & "ACBrMonitor.exe"" """ & Dados.Pasta.TrimEnd("/"c) & """") With {.UseShellExecute = False}
         info.EnvironmentVariables("MONO_IOMAP") = "all"
@@ -20,7 +24,7 @@ Public Class Monitor
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If Processo IsNot Nothing AndAlso Not Processo.HasExited Then Processo.Kill()
+        Dados.PararMonitores()
     End Sub
 End Class
 

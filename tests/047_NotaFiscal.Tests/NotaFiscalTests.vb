@@ -3,17 +3,15 @@ Imports TestSupport
 Imports Xunit
 Imports NotaFiscal
 
-' The ACBrMonitor stand-in in the test's folder (where ACBrMonitor.exe lands), stopped by its id at the end.
+' The ACBrMonitor stand-in in the test's folder (where ACBrMonitor.exe lands); every stand-in serving the folder is
+' stopped before it starts and at the end.
 Public Class Monitor
     Implements IDisposable
     Public Shared Processo As Process
 
     Public Shared Sub Iniciar(Optional programa As String = "mono")
-        If Processo IsNot Nothing AndAlso Not Processo.HasExited Then
-            If File.Exists(Dados.Pasta & "ACBrMonitor.ini") Then Return
-            Processo.Kill()
-            Processo.WaitForExit()
-        End If
+        If Processo IsNot Nothing AndAlso Not Processo.HasExited AndAlso File.Exists(Dados.Pasta & "ACBrMonitor.ini") Then Return
+        Dados.PararMonitores()
         File.Delete(Dados.Pasta & "ACBrMonitor.pid")
         Dim info As New ProcessStartInfo(programa, """" & Dados.Pasta & "ACBrMonitor.exe"" """ & Dados.Pasta.TrimEnd("/"c) & """") With {.UseShellExecute = False}
         info.EnvironmentVariables("MONO_IOMAP") = "all"
@@ -25,7 +23,7 @@ Public Class Monitor
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If Processo IsNot Nothing AndAlso Not Processo.HasExited Then Processo.Kill()
+        Dados.PararMonitores()
     End Sub
 End Class
 

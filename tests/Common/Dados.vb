@@ -34,6 +34,23 @@ Public NotInheritable Class Dados
         Return If(File.Exists(registro), File.ReadAllLines(registro), {})
     End Function
 
+    ''' <summary>
+    ''' Stops every ACBrMonitor stand-in serving the test's folder: the test's own and those the part started by Shell
+    ''' (Verificar_ACBR doesn't find the monitor by its process name under Mono), so no two answer the same command file.
+    ''' </summary>
+    Public Shared Sub PararMonitores()
+        For Each processo As String In Directory.GetDirectories("/proc")
+            Try
+                If File.ReadAllText(processo & "/cmdline").Replace("\", "/").Contains(Pasta & "ACBrMonitor.exe") Then
+                    Dim monitor = Process.GetProcessById(CInt(Path.GetFileName(processo)))
+                    monitor.Kill()
+                    monitor.WaitForExit(5000)
+                End If
+            Catch ex As Exception
+            End Try
+        Next
+    End Sub
+
     ''' <summary>Runs SQL on a database file of the test folder (e.g. "emp01.mdb") and returns the first value.</summary>
     Public Shared Function Consultar(arquivo As String, sql As String, ParamArray valores() As Object) As Object
         Using con As New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.Combine(Pasta, arquivo))
