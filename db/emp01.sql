@@ -134,7 +134,7 @@ CREATE TABLE vendedores (código LONG PRIMARY KEY, nome TEXT(50), nomecompleto T
 CREATE TABLE armazem (código TEXT(20), qte DOUBLE);
 CREATE TABLE kit (codpro TEXT(20), item TEXT(20), qtde DOUBLE,
   referencia TEXT(20), valor CURRENCY);
-CREATE TABLE produtomat (codpro TEXT(20), matprima TEXT(20), qte DOUBLE);
+CREATE TABLE produtomat (codpro TEXT(20), matprima TEXT(20), Qte DOUBLE);
 CREATE TABLE grade (código TEXT(20), id LONG, referência TEXT(20), descrição TEXT(120), Variação TEXT(50), qte DOUBLE, preço CURRENCY);
 CREATE TABLE compras (Número LONG, DataPedido DATETIME, codfor LONG, comprador TEXT(50), Obs MEMO,
   Condições TEXT(50), DataPrevista DATETIME, HoraPrevista TEXT(10), DataRecebida DATETIME, Contato TEXT(50), Situação TEXT(20), frete CURRENCY);

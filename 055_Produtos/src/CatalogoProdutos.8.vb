@@ -118,7 +118,7 @@ Partial Public Class CatalogoProdutos
         DataGridViewMatPrima.RowsDefaultCellStyle.BackColor = Color.Bisque
         DataGridViewMatPrima.AlternatingRowsDefaultCellStyle.BackColor = Color.Beige
         DataGridViewMatPrima.Columns("codpro").Visible = False
-        DataGridViewMatPrima.Columns("Código").Width = 50
+        DataGridViewMatPrima.Columns("código").Width = 50
         DataGridViewMatPrima.Columns("Descrição").Width = 300
         DataGridViewMatPrima.Columns("Qte").Width = 90
         DataGridViewMatPrima.Columns("Qte").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight

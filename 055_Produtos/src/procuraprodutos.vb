@@ -456,12 +456,12 @@ Public Class procuraprodutos
         DataGridViewServiços.AllowUserToResizeColumns = False
         DataGridViewServiços.RowsDefaultCellStyle.BackColor = Color.Bisque
         DataGridViewServiços.AlternatingRowsDefaultCellStyle.BackColor = Color.Beige
-        DataGridViewServiços.Columns(0).Width = 0
+        DataGridViewServiços.Columns(0).Visible = False
         DataGridViewServiços.Columns(1).Width = 500
         DataGridViewServiços.Columns(2).Width = 100
         DataGridViewServiços.Columns(3).Width = 100
         DataGridViewServiços.Columns(4).Width = 100
-        DataGridViewServiços.Columns("uLTIMAaLTERAÇÃO").Width = 100
+        DataGridViewServiços.Columns("UltimaAlteração").Width = 100
 
         DataGridViewServiços.Columns(2).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         DataGridViewServiços.Columns(3).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
@@ -530,15 +530,14 @@ Public Class procuraprodutos
     End Sub
 
     ''' <summary>
-    ''' Sends the code to CatalogoProdutos. The two ENTER keys let that form process the code. Hide
+    ''' Sends the code to CatalogoProdutos, which loads it as its own Enter does. Hide
     ''' keeps this instance, so its filters and grid remain for the next time it is shown.
     ''' </summary>
     Private Sub DataGridViewProcuraProduto_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridViewProcuraProduto.CellDoubleClick
         CatalogoProdutos.txtCodigo.Enabled = True
         If Not IsDBNull(DataGridViewProcuraProduto.SelectedRows(0).Cells(0).Value) Then
             CatalogoProdutos.txtCodigo.Text = DataGridViewProcuraProduto.SelectedRows(0).Cells(0).Value
-            SendKeys.Send("{ENTER}")
-            SendKeys.Send("{ENTER}")
+            CatalogoProdutos.LocalizaProduto(CatalogoProdutos.txtCodigo.Text, "select * from Produtos where estoque_codigo = '" & CatalogoProdutos.txtCodigo.Text & "'")
             CatalogoProdutos.txtCodigo.Select()
             Me.Hide()
         End If
@@ -568,8 +567,7 @@ Public Class procuraprodutos
             CatalogoProdutos.txtCodigo.Enabled = True
             If Not IsDBNull(DataGridViewProcuraProduto.SelectedRows(0).Cells(0).Value) Then
                 CatalogoProdutos.txtCodigo.Text = DataGridViewProcuraProduto.SelectedRows(0).Cells(0).Value
-                SendKeys.Send("{ENTER}")
-                SendKeys.Send("{ENTER}")
+                CatalogoProdutos.LocalizaProduto(CatalogoProdutos.txtCodigo.Text, "select * from Produtos where estoque_codigo = '" & CatalogoProdutos.txtCodigo.Text & "'")
                 CatalogoProdutos.txtCodigo.Select()
                 Me.Hide()
             End If

@@ -263,10 +263,8 @@ Public Class procuraprodutos2
         ' txtCodigo is enabled before its text is set and before it is given focus.
         CatalogoProdutos.txtCodigo.Enabled = True
         CatalogoProdutos.txtCodigo.Text = DataGridViewProcuraProduto.SelectedRows(0).Cells(0).Value
-        ' The two Enter keystrokes are queued after the code is written, so the catalogue receives
-        ' them with the code already in place.
-        SendKeys.Send("{ENTER}")
-        SendKeys.Send("{ENTER}")
+        ' The catalogue loads the code as its own Enter does, with the code already in place.
+        CatalogoProdutos.LocalizaProduto(CatalogoProdutos.txtCodigo.Text, "select * from Produtos where estoque_codigo = '" & CatalogoProdutos.txtCodigo.Text & "'")
         CatalogoProdutos.txtCodigo.Select()
         Me.Close()
     End Sub
@@ -302,8 +300,7 @@ Public Class procuraprodutos2
         If e.KeyCode = Keys.Enter Then
             CatalogoProdutos.txtCodigo.Enabled = True
             CatalogoProdutos.txtCodigo.Text = DataGridViewProcuraProduto.SelectedRows(0).Cells(0).Value
-            SendKeys.Send("{ENTER}")
-            SendKeys.Send("{ENTER}")
+            CatalogoProdutos.LocalizaProduto(CatalogoProdutos.txtCodigo.Text, "select * from Produtos where estoque_codigo = '" & CatalogoProdutos.txtCodigo.Text & "'")
             CatalogoProdutos.txtCodigo.Select()
             Me.Close()
         End If

@@ -215,14 +215,37 @@ Public Class ProdutosTests
         grade.Rows(0).Selected = True
         Chamar(p, "DataGridViewProcuraProduto_CellDoubleClick", grade, New DataGridViewCellEventArgs(0, 0))
         Assert.Equal("00002", Campo(f, "txtCodigo").Text)
+        Assert.Equal("SERROTE", Trim(Campo(f, "txtDescricao").Text))
         p.Dispose()
 
-        ' the price list: typing filters it
+        ' the price list: typing filters it, a double click loads the product
         Botão(f, "Procurar2")
         Dim p2 = Tela("procuraprodutos2")
         Campo(p2, "txtProcurarPor").Text = "MART"
-        Assert.Equal("00001", CType(Campo(p2, "DataGridViewProcuraProduto"), DataGridView).Rows.Cast(Of DataGridViewRow).Single(Function(r) Not r.IsNewRow).Cells(0).Value)
+        Dim grade2 = CType(Campo(p2, "DataGridViewProcuraProduto"), DataGridView)
+        Assert.Equal("00001", grade2.Rows.Cast(Of DataGridViewRow).Single(Function(r) Not r.IsNewRow).Cells(0).Value)
+        grade2.Rows(0).Selected = True
+        Chamar(p2, "DataGridViewProcuraProduto_CellDoubleClick", grade2, New DataGridViewCellEventArgs(0, 0))
+        Assert.Equal("MARTELO", Trim(Campo(f, "txtDescricao").Text))
         p2.Dispose()
+        f.Dispose()
+    End Sub
+
+    ' With servico=S a click on a product of the search lists its services.
+    <Fact>
+    Public Sub ServicosNaPesquisa()
+        Produto("00001", "PORTA")
+        Dados.Consultar("emp01.mdb", "insert into servicos (codpro, servico, valor1, valor2, valor3, UltimaAlteração) values ('00001', 'INSTALAÇÃO', 50, 60, 70, #2024-03-01#)")
+        Ini("servico=S")
+        Dim f = Catalogo()
+        Dim p = Tela("procuraprodutos")
+        p.Show()
+        CType(Campo(p, "btProcurar"), Button).PerformClick()
+        Dim grade = CType(Campo(p, "DataGridViewProcuraProduto"), DataGridView)
+        grade.Rows(0).Selected = True
+        Chamar(p, "DataGridViewProcuraProduto_CellClick", grade, New DataGridViewCellEventArgs(0, 0))
+        Assert.Equal("INSTALAÇÃO", CType(Campo(p, "DataGridViewServiços"), DataGridView).Rows(0).Cells(1).Value)
+        p.Dispose()
         f.Dispose()
     End Sub
 
@@ -287,6 +310,22 @@ Public Class ProdutosTests
         Next
         Assert.Equal("Notas: 2", abas.TabPages("TabNotas").Text)
         Assert.Equal("Total do Kit R$ 8", Campo(f, "SomaKit").Text)
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub MateriasPrimasDoKit()
+        Produto("00001", "MESA")
+        Produto("00002", "TAMPO")
+        Produto("00003", "PE")
+        Dados.Consultar("emp01.mdb", "insert into produtomat (codpro, matprima, qte) values ('00001', '00002', 1)")
+        Dados.Consultar("emp01.mdb", "insert into produtomat (codpro, matprima, qte) values ('00001', '00003', 4)")
+        Dim f = Abrir("1")
+        Dim abas = CType(Campo(f, "TabControl1"), TabControl)
+        abas.SelectedTab = abas.TabPages("MatPrima")
+        Chamar(f, "tabcontrol1_click", abas, EventArgs.Empty)
+        Dim grade = CType(Campo(f, "DataGridViewMatPrima"), DataGridView)
+        Assert.Equal({"00002 TAMPO 1", "00003 PE 4"}, grade.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) r.Cells(1).Value & " " & Trim(r.Cells(2).Value) & " " & r.Cells(3).Value))
         f.Dispose()
     End Sub
 
