@@ -49,7 +49,7 @@ Public Class procuraprodutos
 
         ' The trimmed text is wrapped in wildcards to match anywhere, e.g. "paraf" becomes
         ' "%paraf%".
-        If Trim(txtProcurarPor.Text) <> "" Then
+        If Trim(txtProcurarPor.Text) <> "" And Not CheckProcurarREFCodBarras.Checked Then
             WS_Opção = WS_Opção & " and estoque_descrição  like ? "
             Parametros.Add("%" & Trim(txtProcurarPor.Text) & "%")
         End If

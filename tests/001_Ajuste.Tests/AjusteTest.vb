@@ -79,6 +79,19 @@ Public Class AjusteTest
     End Sub
 
     <Fact>
+    Public Sub ProcuraPeloCódigoDeBarras()
+        Dim f = Abrir()
+        Dados.Consultar("emp01.mdb", "update produtos set estoque_codbarras='7891234567895' where estoque_codigo='P3'")
+        Dim codigos = Procurar(f, Sub(p)
+                                      p.txtProcurarPor.Text = "7891234"
+                                      p.CheckProcurarREFCodBarras.Checked = True
+                                      p.btProcurar.PerformClick()
+                                  End Sub)
+        Assert.Equal({"P3"}, codigos)
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub DevolveOCódigoEscolhido()
         Dim f = Abrir()
         Procurar(f, Sub(p)
