@@ -37,9 +37,9 @@ Public Class ImportarDados
     End Sub
 
     ''' <summary>
-    ''' Lists the state's NCM rules; IncluirNCM clicks it when it goes back.
+    ''' Lists the state's NCM rules; IncluirNCM runs it when it goes back.
     ''' </summary>
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+    Friend Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Mysql = "select Estado, NCM, Nacional, Importada, CFOP, CSON, Protocolo, MVA, ipi from synezapro where estado = ? order by NCM"
         da = New OleDbDataAdapter(Mysql, ConnectionString)
         da.SelectCommand.Parameters.AddWithValue("?", Trim(txtEstado.Text))

@@ -1,6 +1,6 @@
 Public Class IncluirNCM
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-        ImportarDados.Button4.PerformClick()
+        ImportarDados.Button4_Click(sender, e)
         Me.Close()
     End Sub
 

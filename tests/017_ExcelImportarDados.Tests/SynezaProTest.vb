@@ -42,6 +42,8 @@ Public Class SynezaProTest
         Assert.Equal(18.0, CDbl(Regra("Nacional")))
         Assert.Equal(0.0, CDbl(Regra("Importada")))
         Assert.Contains(" - 1 -  - Inclusão/Alteração de NCM: insert into synezapro", IO.File.ReadAllText(Log))
+        ' back from the rule form, the list shows it
+        Assert.Equal("84713012", f.DataGridView1.Rows(0).Cells("NCM").Value)
         f.Close()
     End Sub
 
