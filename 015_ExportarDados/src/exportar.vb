@@ -1243,8 +1243,8 @@ Public Class exportar
                 DataGridView1.RowsDefaultCellStyle.BackColor = Color.Bisque
                 DataGridView1.AlternatingRowsDefaultCellStyle.BackColor = Color.Beige
 
-                DataGridView1.Columns("razaosocial").Width = 300
-                DataGridView1.Columns("cgccpf").Width = 120
+                DataGridView1.Columns("RazaoSocial").Width = 300
+                DataGridView1.Columns("CgcCpf").Width = 120
 
 
             Catch ex As Exception
@@ -1277,8 +1277,8 @@ Public Class exportar
                 DataGridView1.RowsDefaultCellStyle.BackColor = Color.Bisque
                 DataGridView1.AlternatingRowsDefaultCellStyle.BackColor = Color.Beige
 
-                DataGridView1.Columns("Data").Width = 300
-                DataGridView1.Columns("Recebimento").Width = 120
+                DataGridView1.Columns("data").Width = 300
+                DataGridView1.Columns("recebimento").Width = 120
                 DataGridView1.Columns("valor").Width = 70
 
             Catch ex As Exception
@@ -1308,7 +1308,7 @@ Public Class exportar
                 DataGridView1.RowsDefaultCellStyle.BackColor = Color.Bisque
                 DataGridView1.AlternatingRowsDefaultCellStyle.BackColor = Color.Beige
                 DataGridView1.Columns("Número").Width = 300
-                DataGridView1.Columns("Data").Width = 120
+                DataGridView1.Columns("data").Width = 120
                 DataGridView1.Columns("valor").Width = 70
 
             Catch ex As Exception

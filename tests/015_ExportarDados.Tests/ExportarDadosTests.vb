@@ -41,6 +41,7 @@ Public Class ExportarDadosTests
         f.RadioExportar.Checked = True
         marca.Checked = True
         f.Button1.PerformClick()
+        Assert.DoesNotContain(Caixas.Textos, Function(t) t.StartsWith("Erro"))
     End Sub
 
     Private Sub Importar(f As exportar, marca As CheckBox)
@@ -100,6 +101,7 @@ Public Class ExportarDadosTests
         Dim alfa = Linhas("clientes.xml").Select("CodigoCliente = '5'").Single()
         Assert.Equal("alfa@exemplo.com.br", alfa("Email"))
         Assert.Equal("nfe@alfa.com.br", alfa("emailNfe"))
+        Assert.Equal({"CLIENTE ALFA", "CLIENTE BETA"}, f.DataGridView1.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("RazaoSocial").Value)).OrderBy(Function(n) n))
     End Sub
 
     <Fact>
