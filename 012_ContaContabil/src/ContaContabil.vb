@@ -158,6 +158,7 @@ Public Class ContaContabil
         AlterarConta.txtsaldo.Text = MyDR("saldo")
         AlterarConta.txtdata.Text = MyDR("data")
         AlterarConta.txtcódigo.Text = MyDR("código")
+        AlterarConta.CheckAtivo.Checked = MyDR("ativo")
 
         AlterarConta.ShowDialog()
     End Sub

@@ -233,6 +233,10 @@ Public Class CadEstados
                     End If
                 End If
                 If IsDBNull(MyDR.Item("FCP")) = False Then TxtFCP.Text = Trim(MyDR.Item("FCP"))
+                If IsDBNull(MyDR.Item("IEST")) = False Then TextIEST.Text = Trim(MyDR.Item("IEST"))
+                If IsDBNull(MyDR.Item("margem")) = False Then txtMargem.Text = Trim(MyDR.Item("margem"))
+                If IsDBNull(MyDR.Item("Protocolo")) = False Then TxtProtocolo.Text = Trim(MyDR.Item("Protocolo"))
+                If IsDBNull(MyDR.Item("Transporte")) = False Then ComboTransporte.SelectedValue = MyDR.Item("Transporte")
                 Tela = "Editar"
 
             End If

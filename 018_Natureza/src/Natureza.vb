@@ -92,6 +92,7 @@ Public Class Natureza
 
 
         CadastrodeNatureza.ShowDialog()
+        CarregaGrid()
 
     End Sub
 

@@ -280,10 +280,11 @@ Public Class CadastrodeFuncionarios
                 SendKeys.Send("{Tab}")
         End Select
     End Sub
-    Private Sub txttelefone_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txttelefone_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txttelefone.KeyDown
         Select Case e.KeyCode
             Case Keys.Enter
-                SendKeys.Send("{Tab}")
+                ' Mono's MaskedTextBox raises no KeyPress: Enter runs its check and format from here.
+                txttelefone_KeyPress(sender, New KeyPressEventArgs(ChrW(Keys.Enter)))
         End Select
     End Sub
     Private Sub txtrgcargo_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtrgcargo.KeyDown

@@ -44,6 +44,7 @@ Public Class Pagamentos
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If MyDR.Read Then
                 CodEmpresa = MyDR.Item("código")
+                NomeEmpresa = MyDR.Item("empresa")
                 BancoDeDados = MyDR.Item("bancodedados")
                 VerificarNomeDoBancoDados()
                 ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & BancoDeDados & ";User Id=admin;Password=;"

@@ -65,6 +65,7 @@ Public Class frmHome
             TipoBcoDados = "POSTGRESQL"
         End If
         TipoDataSql = empresas.TipoDataSQL
+        NomeDaEmpresa = empresas.Empresa
         Cursor = Cursors.Default
 
     End Sub

@@ -67,4 +67,20 @@ Partial Public Class CadTransportadoras
         End If
     End Sub
 
+    ' Mono's MaskedTextBox raises KeyDown but no KeyPress: Enter runs the box's KeyPress handler from here.
+    Private Sub Mascaras_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCPF.KeyDown, txtTelefone1.KeyDown, txtTelefone2.KeyDown, txtFax.KeyDown
+        If e.KeyCode <> Keys.Enter Then Exit Sub
+        Dim Tecla As New KeyPressEventArgs(ChrW(Keys.Enter))
+        If sender Is txtCPF Then CheckFisica_KeyPress(sender, Tecla)
+        If sender Is txtTelefone1 Then txtTelefone1_KeyPress(sender, Tecla)
+        If sender Is txtTelefone2 Then txtTelefone2_KeyPress(sender, Tecla)
+        If sender Is txtFax Then txtFax_KeyPress(sender, Tecla)
+    End Sub
+
+    ' txtCPF and txtCNPJ lie at the same place: the checked kind's box is shown.
+    Private Sub CheckFisica_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckFisica.CheckedChanged, CheckJuridica.CheckedChanged
+        txtCPF.Visible = CheckFisica.Checked
+        txtCNPJ.Visible = CheckJuridica.Checked
+    End Sub
+
 End Class

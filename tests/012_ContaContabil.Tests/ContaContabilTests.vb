@@ -102,6 +102,17 @@ Public Class ContaContabilTests
     End Sub
 
     <Fact>
+    Public Sub ContaAlteradaContinuaAtiva()
+        Dim lista = Abrir("CONTA MOVIMENTO")
+        NaConta(Sub(f)
+                    f.txtsaldo.Text = "75"
+                    f.btSalvar.PerformClick()
+                End Sub)
+        lista.btAlterar.PerformClick()
+        Assert.Equal(1L, CLng(Dados.Consultar("emp01.mdb", "select count(*) from contacontabil where código=7 and saldo=75 and ativo<>0")))
+    End Sub
+
+    <Fact>
     Public Sub BuscaONomeDoBanco()
         Dim f As New AlterarConta
         f.Show()

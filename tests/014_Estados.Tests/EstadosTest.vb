@@ -88,6 +88,12 @@ Public Class EstadosTest
     <Fact>
     Public Sub SiglaDigitadaPassaAEditar()
         Dim lista = Abrir()
+        ' The state's carrier is the second one: the list is opened again to offer it.
+        Valor("insert into Transportadora (Código, Empresa) values (5, 'RAPIDO NORTE')")
+        Valor("update Estados set Transporte=5, margem=40, Protocolo='ICMS 41/08' where Sigla='RJ'")
+        lista.Close()
+        lista = Partes.Formulário(Of ListaEstados)()
+        lista.Show()
         NoCadastro(lista.btIncluir, Sub(c)
                                         c.txtSigla.Text = "rj"
                                         Partes.Chamar(c, "txtSigla_KeyPress", c.txtSigla, New KeyPressEventArgs(ChrW(13)))
@@ -96,7 +102,7 @@ Public Class EstadosTest
                                         c.btSalvar.PerformClick()
                                     End Sub)
         Assert.Contains("Registro Atualizado Com Sucesso.", Caixas.Textos)
-        Assert.Equal("RIO", Valor("select Estado from Estados where Sigla='RJ'"))
+        Assert.Equal("RIO", Valor("select Estado from Estados where Sigla='RJ' and IEST='123' and margem=40 and Protocolo='ICMS 41/08' and Transporte=5"))
         lista.Close()
     End Sub
 

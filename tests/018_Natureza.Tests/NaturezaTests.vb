@@ -86,6 +86,7 @@ Public Class NaturezaTests
         lista.btAlterar.PerformClick()
         Assert.Equal({"Campo Obrigatório Não Preenchido.", "Registro Atualizado Com Sucesso."}, Caixas.Textos)
         Assert.Equal(10.5, CDbl(Dados.Consultar("emp01.mdb", "select BaseCálculoIpi from Natureza where Código='5102' and Descrição='VENDA DE MERCADORIA' and BaseCálculoIcms=100 and Mensagem='DOCUMENTO EMITIDO POR ME'")))
+        Assert.Equal("VENDA DE MERCADORIA", lista.DataGridView1.Rows(0).Cells(1).Value)
     End Sub
 
     <Fact>

@@ -103,10 +103,10 @@ Public Class FuncionariosTest
     Public Sub FormataOTelefone()
         Dim f = Abrir()
         f.txttelefone.Text = "12345678"
-        Partes.Chamar(f, "txttelefone_KeyPress", f.txttelefone, New KeyPressEventArgs(ChrW(13)))
+        Partes.Chamar(f.txttelefone, "OnKeyDown", New KeyEventArgs(Keys.Enter))
         Assert.Equal("00012345678", f.EliminaPontoseBarras(f.txttelefone.Text))
         f.txttelefone.Text = "1234567"
-        Partes.Chamar(f, "txttelefone_KeyPress", f.txttelefone, New KeyPressEventArgs(ChrW(13)))
+        Partes.Chamar(f.txttelefone, "OnKeyDown", New KeyEventArgs(Keys.Enter))
         Assert.Contains("Número de Telefone Incorreto (Menor que 8 Digitos).", Caixas.Textos)
         f.Close()
     End Sub

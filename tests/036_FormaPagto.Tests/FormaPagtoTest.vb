@@ -117,6 +117,7 @@ Public Class FormaPagtoTest
         End Using
         Assert.Equal(2, CInt(Partes.Membro(f, "paginaAtual")))
         Assert.Equal("Sim", FormaPagtoModulo.Gravar_Pago)
+        Assert.Equal("EMPRESA DEMONSTRAÇÃO LTDA", Partes.Membro(f, "NomeEmpresa"))
         f.Close()
     End Sub
 

@@ -100,6 +100,7 @@ Public Class RelatoriosCaixaTests
     <Fact>
     Public Sub AnaliticoGeraOPdfComItensETotais()
         Dim texto = Analitico(Abrir())
+        Assert.Contains("(EMPRESA DEMONSTRAÇÃO LTDA)", texto)
         Assert.Contains("(CANETA AZUL)", texto)
         Assert.Contains("(Pedido: 102 - 10/03/2026     Cartão - CARTÃO CIELO)", texto)
         ' Total Recebido: 10 + 5 - 3 of expenses; the opening balance is no receipt.

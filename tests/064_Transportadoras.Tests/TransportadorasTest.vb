@@ -57,7 +57,8 @@ Public Class TransportadorasTest
         Dim f = Abrir()
         f.Novo.PerformClick()
         f.txtRazaoSocial.Text = "RAPIDO NORTE LTDA"
-        f.txtCNPJ.Text = "11222333000181"
+        ' Jurídica is checked: the CNPJ goes into the box shown at the document's place.
+        f.GroupBox1.GetChildAtPoint(f.txtCNPJ.Location, GetChildAtPointSkip.Invisible).Text = "11222333000181"
         f.txtSeguimento.Text = "RODOVIARIO"
         f.Salvar.PerformClick()
         Assert.Contains("Registro Salvo Com Sucesso.", Caixas.Textos)
