@@ -69,7 +69,7 @@ Partial Public Class FrmMenu
             ' linha, setor and marca are always in the FROM list here. Every table therefore needs
             ' its join condition, whether or not its filter is checked.
             mysql = mysql & " From movimento, produtos    ,linha,setor,marca"
-            mysql = mysql & " where Data >=#" & DataInicial.Value & "# And data <= #" & DataFinal.Value & "# and codpro=estoque_codigo "
+            mysql = mysql & " where Data >=#" & DataInicial.Value & "# And data <= #" & DataFinal.Value & "# and codpro=estoque_codigo and tipo='S' "
             If CheckLinha.Checked Then
                 mysql = mysql & " And linha_codigo = estoque_linha "
                 mysql = mysql & " And linha_descricao = ? "
@@ -279,9 +279,8 @@ Partial Public Class FrmMenu
                 End If
             End If
 
-            ' The date column's text is assumed to start with yyyy-mm-dd. It is rearranged to
-            ' dd/mm/yyyy.
-            Page1.AddLT_MM(5, N, New RepString(PPFont, Mid(dr2("data"), 9, 2) & "/" & Mid(dr2("data"), 6, 2) & "/" & Mid(dr2("data"), 1, 4)))
+            ' The date, as yyyy-mm-dd text, is rearranged to dd/mm/yyyy.
+            Page1.AddLT_MM(5, N, New RepString(PPFont, FormataData(Format(CDate(dr2("data")), "yyyy-MM-dd"))))
             Page1.AddRT_MM(30, N, New RepString(PPFont, dr2("CodPro")))
             ' The description is cut to 60 characters so it does not reach the Qte column at 150
             ' mm.

@@ -62,13 +62,15 @@ Partial Public Class FrmMenu
             mysql = mysql & " From movimento, produtos,linha,setor,marca   "
             ' This branch delimits dates with #, the Access date literal syntax. The SQL branch
             ' instead passes quoted strings from ConverteDataSQL.
-            mysql = mysql & " where Data >=#" & DataInicial.Value & "# And data <= #" & DataFinal.Value & "# And codpro=estoque_codigo "
+            mysql = mysql & " where Data >=#" & DataInicial.Value & "# And data <= #" & DataFinal.Value & "# And codpro=estoque_codigo and tipo='S' "
 
             If CheckLinha.Checked = True Then
                 mysql = mysql & " And linha_codigo = estoque_linha "
                 mysql = mysql & " And linha_descricao = ? "
                 CmmX.Parameters.AddWithValue("@linha", Combolinha.Text)
                 TítuloRelatório = TítuloRelatório & " - " & Combolinha.Text
+            Else
+                mysql = mysql & " And linha_codigo = estoque_linha "
             End If
             If CheckSetor.Checked = True Then
                 mysql = mysql & " And setor_codigo = estoque_setor "

@@ -81,7 +81,7 @@ Partial Public Class FrmMenu
             ' Access SQL needs the AS keyword for column aliases, so this branch spells it out.
             mysql = " Select codpro as produto,estoque_descrição as descrição,sum(qte) as Qte,sum(qte*valunitário) as Total ,linha_descricao as linha,setor_descricao as setor ,marca.marca as marca "
             mysql = mysql & " From movimento, produtos,linha,setor,marca   "
-            mysql = mysql & " where Data >=#" & DataInicial.Value & "# And data <= #" & DataFinal.Value & "# and codpro=estoque_codigo "
+            mysql = mysql & " where Data >=#" & DataInicial.Value & "# And data <= #" & DataFinal.Value & "# and codpro=estoque_codigo and tipo='S' "
             'verificando linha - Ok 
             If CheckLinha.Checked = True Then
                 mysql = mysql & " And linha_codigo = estoque_linha "
@@ -260,7 +260,7 @@ Partial Public Class FrmMenu
             If CheckMarca.Checked = True Then
                 mysql = mysql & ",marca "
             End If
-            mysql = mysql & " where Data >=#" & ConverteDataSQL(DataInicial.Value) & "# And data <= #" & ConverteDataSQL(DataFinal.Value) & "# and codpro=estoque_codigo "
+            mysql = mysql & " where Data >=#" & ConverteDataSQL(DataInicial.Value) & "# And data <= #" & ConverteDataSQL(DataFinal.Value) & "# and codpro=estoque_codigo and tipo='S' "
             'verificando linha - Ok 
             If CheckLinha.Checked = True Then
                 mysql = mysql & " And linha_codigo = estoque_linha "
@@ -393,9 +393,8 @@ Partial Public Class FrmMenu
         ' figures.
         TotalVendas = 0
         Do While rst.Read()
-            ' Builds dd/mm/yyyy by character position. This needs the text form of data to begin
-            ' yyyy-mm-dd.
-            myPage.AddLT_MM(5, difH, New Root.Reports.RepString(fpDetalhes1, Mid(rst("data"), 9, 2) & "/" & Mid(rst("data"), 6, 2) & "/" & Mid(rst("data"), 1, 4)))
+            ' Builds dd/mm/yyyy by character position from the date as yyyy-mm-dd text.
+            myPage.AddLT_MM(5, difH, New Root.Reports.RepString(fpDetalhes1, FormataData(Format(CDate(rst("data")), "yyyy-MM-dd"))))
             myPage.AddRT_MM(30, difH, New Root.Reports.RepString(fpDetalhes1, rst("CodPro")))
             ' Descriptions are cut to 60 characters so they stay clear of the quantity column,
             ' which is right-aligned at 150 mm.

@@ -129,7 +129,7 @@ Partial Public Class FrmMenu
         ' its number. A new page then repeats the column header at 10 mm, with rows starting at 16
         ' mm.
         While Row.Read
-            Page.AddLT_MM(27, linha, New Root.Reports.RepString(peq2, FormataData(Row("data"))))
+            Page.AddLT_MM(27, linha, New Root.Reports.RepString(peq2, FormataData(Format(CDate(Row("data")), "yyyy-MM-dd"))))
             Page.AddLT_MM(48, linha, New Root.Reports.RepString(peq2, Row("código")))
             ' Mid is 1-based and keeps at most the first 30 characters, so the description stays
             ' clear of the Qtde column at 150 mm.

@@ -218,7 +218,7 @@ Partial Public Class FrmMenu
 
                     wrk("A" & Lin) = New Cell(rsTmp.Item("NumeroTitulo").ToString)
                     wrk("B" & Lin) = New Cell(rsTmp.Item("Fornecedor").ToString)
-                    wrk("C" & Lin) = New Cell(FormataData(rsTmp.Item("vencimento")).ToString)
+                    wrk("C" & Lin) = New Cell(FormataData(Format(CDate(rsTmp.Item("vencimento")), "yyyy-MM-dd")).ToString)
                     ' FormatNumber returns text with two decimals in the current culture, so the
                     ' cell holds text, not a number.
                     wrk("D" & Lin) = New Cell(FormatNumber(rsTmp.Item("Valor"), 2).ToString)
@@ -229,7 +229,7 @@ Partial Public Class FrmMenu
                     If rsTmp.Item("pagamento") = "1900-01-01" Then
                         wrk("H" & Lin) = New Cell("")
                     Else
-                        wrk("H" & Lin) = New Cell(FormataData(rsTmp.Item("pagamento")).ToString)
+                        wrk("H" & Lin) = New Cell(FormataData(Format(CDate(rsTmp.Item("pagamento")), "yyyy-MM-dd")).ToString)
                     End If
 
                     wrk("I" & Lin) = New Cell(rsTmp.Item("obs").ToString)
@@ -284,7 +284,7 @@ Partial Public Class FrmMenu
                     If rsTmp.Item("pagamento") = "1900-01-01" Then
                         wrk("F" & Lin) = New Cell("")
                     Else
-                        wrk("F" & Lin) = New Cell(FormataData(rsTmp.Item("pagamento")).ToString)
+                        wrk("F" & Lin) = New Cell(FormataData(Format(CDate(rsTmp.Item("pagamento")), "yyyy-MM-dd")).ToString)
                     End If
 
                     TotalVendas = TotalVendas + rsTmp.Item("valor")
@@ -354,7 +354,7 @@ Partial Public Class FrmMenu
 
                 Do While rsTmp.Read()
                     Lin = Lin + 1
-                    wrk("A" & Lin) = New Cell(FormataData(rsTmp.Item("vencimento")).ToString)
+                    wrk("A" & Lin) = New Cell(FormataData(Format(CDate(rsTmp.Item("vencimento")), "yyyy-MM-dd")).ToString)
                     ' Each result row holds one branch, so the other branch column shows 0.00. Two
                     ' branches due on the same date take two rows. Names are compared after
                     ' trimming both sides.

@@ -130,27 +130,53 @@ Public Class GeradorRelatorioTests
         f.Close()
     End Sub
 
+    ''' <summary>The text of a PDF's first page.</summary>
+    Private Function TextoPdf(arquivo As String) As String
+        ÉPdf(arquivo)
+        Dim leitor As New iTextSharp.text.pdf.PdfReader(arquivo)
+        TextoPdf = Text.Encoding.GetEncoding(1252).GetString(leitor.GetPageContent(1))
+        leitor.Close()
+    End Function
+
+    ''' <summary>A stock entry of the sold product in the period, which no sales report counts.</summary>
+    Private Sub Entrada()
+        Dados.Consultar("emp01.mdb", "insert into movimento (codpro, data, tipo, qte, valunitário, numdoc, clifor) values ('P1', ?, 'E', 5, 20, '77', 3)", New Date(2026, 1, 12))
+    End Sub
+
     <Fact>
     Public Sub VendasPorLinhaSetorMarca()
         Dim f = Abrir()
+        Entrada()
         f.CheckLinha.Checked = True
         Assert.True(f.Combolinha.Enabled)
-        ÉPdf(Gerar(f, "06", f.Button1, "MovimentoVendas-*.pdf"))
+        Dim texto = TextoPdf(Gerar(f, "06", f.Button1, "MovimentoVendas-*.pdf"))
+        Assert.Contains("(10/01/2026)", texto)
+        Assert.Contains("(100,00)", texto)
+        Assert.DoesNotContain("200,00", texto)
         f.Close()
     End Sub
 
     <Fact>
     Public Sub VendasPorLinhaSetorMarcaSintético()
         Dim f = Abrir()
-        ÉPdf(Gerar(f, "07", f.Button1, "MovimentoVendas-*.pdf"))
-        Assert.Contains("LANCHE", Planilha(Gerar(f, "07", f.ButtonExcel, "MovimentoVendasSintético*.xlsx")))
+        Entrada()
+        Dados.Consultar("emp01.mdb", "insert into linha values (2, 'LINHA B')")
+        Dim texto = TextoPdf(Gerar(f, "07", f.Button1, "MovimentoVendas-*.pdf"))
+        Assert.Single(Text.RegularExpressions.Regex.Matches(texto, "LANCHE"))
+        Assert.DoesNotContain("200,00", texto)
+        Dim linhas As String = Planilha(Gerar(f, "07", f.ButtonExcel, "MovimentoVendasSintético*.xlsx"))
+        Assert.Single(Text.RegularExpressions.Regex.Matches(linhas, "LANCHE"))
+        Assert.DoesNotContain(">200<", linhas)
         f.Close()
     End Sub
 
     <Fact>
     Public Sub VendasComFiltro()
         Dim f = Abrir()
-        ÉPdf(Gerar(f, "04", f.Button1, "MovimentoVendasFiltro-*.pdf"))
+        Entrada()
+        Dim texto = TextoPdf(Gerar(f, "04", f.Button1, "MovimentoVendasFiltro-*.pdf"))
+        Assert.Contains("(10/01/2026)", texto)
+        Assert.DoesNotContain("200,00", texto)
         f.Close()
     End Sub
 
