@@ -563,7 +563,7 @@ Public Class ExplorarAgendamentos
         ' Busca o código do documento em operação.
         MySql = "select Documento from Documentos where Descrição = ?"
         cmd = New OleDbCommand(MySql, Conexao)
-        cmd.Parameters.AddWithValue("?", Convert.ToString(Me.DataGridView1.CurrentRow.Cells(9).Value))
+        cmd.Parameters.AddWithValue("?", If(Me.DataGridView1.CurrentRow Is Nothing, "", Convert.ToString(Me.DataGridView1.CurrentRow.Cells(9).Value)))
         cmd.Connection.Open()
         MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
         If MyDR.Read = True Then

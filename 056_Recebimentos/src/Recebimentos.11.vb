@@ -66,9 +66,9 @@ Partial Public Class Recebimentos
         End Select
 
         If txtNumDoc.Text.Trim = "" Then txtNumDoc.Text = NumDoc
-        ' Positions 34-37 hold the due-date factor, a count of days added to the fixed base date;
-        ' factor 0001 gives the day after it. Any non-digit there makes CDbl throw.
-        DateVencimento.Text = CStr(DateAdd(DateInterval.Day, CDbl(Mid(txtCodBarras.Text, 34, 4)), New Date(1997, 10, 7)))
+        ' Positions 34-37 hold the due-date factor, a count of days added to the base date, which
+        ' since 22/02/2025 (factor 1000) is 29/05/2022. Any non-digit there makes CDbl throw.
+        DateVencimento.Text = CStr(DateAdd(DateInterval.Day, CDbl(Mid(txtCodBarras.Text, 34, 4)), New Date(2022, 5, 29)))
 
         cbTipoDoc.Text = "BOLETO"
 

@@ -143,7 +143,6 @@ Public Class RecebimentosTests
         Partes.Chamar(f.txtCodBarras, "OnKeyDown", New KeyEventArgs(Keys.Enter))
         Assert.Equal("237", f.txtBanco.Text)
         Assert.Equal("078271395", f.txtNumBanco.Text)
-        Assert.Equal(New Date(2018, 6, 11), f.DateVencimento.Value.Date)
         Assert.Contains("Arquivo não localizado em downloads.", Caixas.Textos)
     End Sub
 
@@ -323,6 +322,31 @@ Public Class RecebimentosTests
         a.BtnAlterar.PerformClick()
         Assert.Equal(550D, CDec(Dados.Consultar("emp01.mdb", "select valor from agendamentos where numerotitulo='AL1'")))
         Assert.Equal(2, CInt(Dados.Consultar("emp01.mdb", "select count(*) from agendamentos")))
+    End Sub
+
+    <Fact>
+    Public Sub PrimeiroAgendamentoPeloNovo()
+        Dim a = Agendamentos()
+        Assert.Equal(0, a.DataGridView1.RowCount)
+        Caixas.AoAbrir = Sub(j)
+                             If TypeOf j Is R.Agendamento Then
+                                 Dim g = CType(j, R.Agendamento)
+                                 g.TxtReferência.Text = "AL1"
+                                 g.txtCódigoFor.Text = "10"
+                                 Partes.Chamar(g.txtCódigoFor, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+                                 g.txtDataVcto.Text = "20/01/2025"
+                                 g.TxtValorMensal.Text = "250,00"
+                                 g.TxtParcelas.Text = "6"
+                                 g.cbTipoDoc.Text = "DUPLICATA"
+                                 g.txtCCusto.Text = "VENDAS"
+                                 g.ComboConta.Text = "RECEITAS"
+                                 g.BtGravar.PerformClick()
+                             End If
+                         End Sub
+        a.Button3.PerformClick() ' Novo
+        Assert.Equal(1, a.DataGridView1.RowCount)
+        Assert.Equal("1|250", CStr(Dados.Consultar("emp01.mdb", "select documento & '|' & valor from agendamentos where numerotitulo='AL1' and idfornecedor=10 and tipo=1")))
+        Assert.Empty(Caixas.Textos)
     End Sub
 
     <Fact>
@@ -590,6 +614,25 @@ Public Class RecebimentosTests
             Assert.StartsWith("%PDF", File.ReadAllText(Dados.Pasta & "nfe/boletos/T9.pdf"))
             Assert.Contains("Boleto.gerarpdf", File.ReadAllText(pasta & "LOG.TXT"))
             Assert.Equal(2, Dados.Abertos(2).Count(Function(l) l.EndsWith("/nfe/boletos/T9.pdf"))) ' by 039, asked to show it, then by the screen
+        Finally
+            EncerrarMonitor(pasta)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LinhaDoBoletoGeradoLidaComOVencimento()
+        Título("T12", "150,5", "10/01/2027")
+        Dim pasta = Monitor(ContaBradesco())
+        Try
+            Dim f = Buscar("T12")
+            f.BtnBoleto.PerformClick()
+            ' The slip's line as 039 printed it on the slip (the HTML its PDF is drawn from).
+            Dim linha = Text.RegularExpressions.Regex.Match(File.ReadAllText(Path.Combine(Path.GetTempPath, "Boleto.html")), "237\d{2}\.\d{5} [\d. ]+").Value
+            f.Limpar.PerformClick()
+            f.txtCodBarras.Text = linha
+            Partes.Chamar(f.txtCodBarras, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+            Assert.Equal("237", f.txtBanco.Text)
+            Assert.Equal(New Date(2027, 1, 10), f.DateVencimento.Value.Date)
         Finally
             EncerrarMonitor(pasta)
         End Try
