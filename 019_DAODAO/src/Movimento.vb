@@ -51,7 +51,7 @@ Public Class Movimento
 
     Private Function AtualizaCampos()
         Dim movimento As New Model.Movimento
-        movimento.acrescimo = MyDr("acrescimo")
+        If IsDBNull(MyDr("acrescimo")) Then movimento.acrescimo = 0 Else movimento.acrescimo = MyDr("acrescimo")
         ' Nullable columns get defaults here. The other columns are assigned directly, so a null
         ' in them fails into the error message.
         If IsDBNull(MyDr("atualizado")) Then

@@ -48,60 +48,60 @@ Public Class PedidoSite
 
     Private Function AtualizaCampos()
         Dim pedido As New Model.Pedido
-        pedido.acrescimo = MyDr("acrescimo")
+        If IsDBNull(MyDr("acrescimo")) Then pedido.acrescimo = 0 Else pedido.acrescimo = MyDr("acrescimo")
         ' Concatenating with " " turns a null text column into a single space and adds a trailing
-        ' space to real values. Columns mapped without it fail on null.
+        ' space to real values; with "" a null one is empty. A null number is 0, a null date stays empty.
         pedido.Anotações = MyDr("anotações") & " "
         pedido.BairroEntrega = MyDr("bairroEntrega") & " "
-        pedido.CepEntrega = MyDr("cepentrega")
+        pedido.CepEntrega = MyDr("cepentrega") & ""
         pedido.CidadeEntrega = MyDr("cidadeentrega") & " "
         pedido.cliente = MyDr("cliente")
         pedido.ComplementoEntrega = MyDr("complementoentrega") & " "
         pedido.Condição = MyDr("condição")
         pedido.CPFEntrega = MyDr("cpfentrega") & " "
         pedido.cupom = MyDr("cupom")
-        pedido.custo = MyDr("custo")
+        If IsDBNull(MyDr("custo")) Then pedido.custo = 0 Else pedido.custo = MyDr("custo")
         pedido.data = MyDr("data")
-        pedido.DataAlteração = MyDr("dataalteração")
-        pedido.DatadeEntrega = MyDr("dataentrega")
+        If Not IsDBNull(MyDr("dataalteração")) Then pedido.DataAlteração = MyDr("dataalteração")
+        If Not IsDBNull(MyDr("dataentrega")) Then pedido.DatadeEntrega = MyDr("dataentrega")
         pedido.desconto = MyDr("desconto")
         pedido.Descrição = MyDr("descrição") & " "
         pedido.email = MyDr("email") & " "
         ' This appends rather than assigns, so EndEntrega must already exist when the Pedido is
         ' created.
         pedido.EndEntrega.Append(MyDr("endentrega") & " ")
-        pedido.EstadoEntrega = MyDr("estadoentrega")
+        pedido.EstadoEntrega = MyDr("estadoentrega") & ""
         pedido.EstoqueFalta = MyDr("estoquefalta") & " "
         pedido.EstoqueGarmevio = MyDr("estoquewalleg") & " "
-        pedido.EtiquetaCorreio = MyDr("etiquetacorreio")
+        pedido.EtiquetaCorreio = MyDr("etiquetacorreio") & ""
         pedido.faltaspedidas = MyDr("faltaspedidas") & " "
-        pedido.flag = MyDr("flag")
+        pedido.flag = MyDr("flag") & ""
         pedido.Fone2 = MyDr("fone2") & " "
-        pedido.hora = MyDr("hora")
+        If Not IsDBNull(MyDr("hora")) Then pedido.hora = MyDr("hora")
         pedido.lançamento = MyDr("lançamento")
-        pedido.Lote = MyDr("lote")
+        pedido.Lote = MyDr("lote") & ""
         pedido.nome = MyDr("nome") & " "
         pedido.NomeEntrega = MyDr("nomeentrega") & " "
         pedido.número = MyDr("número")
-        pedido.NumeroEntrega = MyDr("númeroentrega")
+        pedido.NumeroEntrega = MyDr("númeroentrega") & ""
         pedido.obs = MyDr("obs")
-        pedido.Operação = MyDr("operação")
-        pedido.Pagto = MyDr("pagto")
+        If IsDBNull(MyDr("operação")) Then pedido.Operação = 0 Else pedido.Operação = MyDr("operação")
+        If IsDBNull(MyDr("pagto")) Then pedido.Pagto = 0 Else pedido.Pagto = MyDr("pagto")
         pedido.Parcelas = MyDr("parcelas") & " "
-        pedido.PerIcms = MyDr("percicms")
-        pedido.PerIpi = MyDr("peripi")
+        If IsDBNull(MyDr("percicms")) Then pedido.PerIcms = 0 Else pedido.PerIcms = MyDr("percicms")
+        If IsDBNull(MyDr("peripi")) Then pedido.PerIpi = 0 Else pedido.PerIpi = MyDr("peripi")
         pedido.produto = MyDr("produto")
         pedido.qte = MyDr("qte")
-        pedido.referência = MyDr("referência")
-        pedido.Requisição = MyDr("requisição")
+        pedido.referência = MyDr("referência") & ""
+        If IsDBNull(MyDr("requisição")) Then pedido.Requisição = 0 Else pedido.Requisição = MyDr("requisição")
         pedido.RgEntrega = MyDr("rgEntrega") & " "
         pedido.RuaEntrega = MyDr("ruaentrega") & " "
         pedido.SeuPedido = MyDr("seupedido")
         pedido.Situação = MyDr("situação") & " "
         pedido.status = MyDr("status")
         pedido.Transporte = MyDr("transporte")
-        pedido.ValIcms = MyDr("valicms")
-        pedido.ValIpi = MyDr("valipi")
+        If IsDBNull(MyDr("valicms")) Then pedido.ValIcms = 0 Else pedido.ValIcms = MyDr("valicms")
+        If IsDBNull(MyDr("valipi")) Then pedido.ValIpi = 0 Else pedido.ValIpi = MyDr("valipi")
         pedido.valor = MyDr("valor")
         pedido.vendedor = MyDr("vendedor")
 

@@ -77,4 +77,94 @@ Public Class DAODAOTests
         Assert.Empty(linhas)
     End Sub
 
+    ' The order and its stock movement as 051's screen saves a sale: a terminal's item, then Gravar as Venda.
+    <Fact>
+    Public Sub PedidoEMovimentoGravadosPelaTelaDePedidos()
+        Dim windows As String = "/Windows/" ' Kernel32's GetWindowsDirectory, where 051 keeps the terminals' work tables
+        Directory.CreateDirectory(windows)
+        For Each antigo As String In Directory.GetFiles(windows, "wped*")
+            File.Delete(antigo)
+        Next
+        File.Copy(Dados.Pasta & "wped.mdb", windows & "wped.mdb")
+        Partes.Definir(GetType(Pedidos.frmTelaPedidos).Assembly.GetType("Pedidos.ModuloPedidos"), "Terminal", "")
+        File.WriteAllText(Dados.Pasta & "estoque.ini", "[Sistema]" & vbCrLf & "BaixarEstoquePedido=S" & vbCrLf)
+        For Each linha As String In {"update status set PedidoVenda=100", "insert into operação (códigooperação, descrOperação) values (1, 'Venda')",
+                                     "insert into vendedores (código, nome) values (3, 'ANA')", "insert into clientes (codigocliente, razaosocial) values (10, 'ALFA LTDA')",
+                                     "insert into produtos (estoque_codigo, estoque_descrição, estoque_anterior, entradas, saídas) values ('P1', 'ITEM P1', 10, 0, 0)"}
+            Dados.Consultar("emp01.mdb", linha)
+        Next
+        Dados.Consultar(windows & "wped.mdb", "insert into Pedido1 (produto, lançamento, descrição, cliente, qte, valor, desconto, total, custo, pagto, status, tabela, faturar, faturado, faltas, pericms, peripi, valicms, valipi) " &
+                        "values ('P1', 1, 'ITEM P1', 10, 2, 5, 0, 10, 1, 0, '0', '1', 0, 0, 0, 0, 0, 0, 0)")
+        Dim tela = Partes.Formulário(Of Pedidos.frmTelaPedidos)()
+        tela.Show()
+        Caixas.Esperar()
+        Partes.Controle(Of ComboBox)(tela, "cboxOperacaoTB1").SelectedValue = 1
+        Partes.Controle(Of ComboBox)(tela, "cboxVendedorTB1").SelectedValue = 3
+        Partes.Controle(Of TextBox)(tela, "txtCodClienteTB1").Text = "10"
+        Partes.Controle(Of TextBox)(tela, "txtNomeCliTB1").Text = "ALFA LTDA"
+        Partes.Controle(Of Button)(tela, "btnSalvar").PerformClick()
+        Caixas.Esperar()
+        tela.Dispose()
+        Caixas.Textos.Clear()
+
+        Dim dao As New DAO.DAO.PedidoSite
+        dao.connectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.Combine(Dados.Pasta, "emp01.mdb")
+        Dim linhas As List(Of Model.Pedido) = dao.ConsultarPedidoNúmero("101")
+        Assert.Empty(Caixas.Textos)
+        Assert.Equal(2, linhas.Count)
+        Dim item As Model.Pedido = linhas.Single(Function(l) l.lançamento = 1)
+        Assert.Equal("P1", item.produto)
+        Assert.Equal(2D, item.qte)
+        Assert.Equal(0D, item.acrescimo)
+
+        Dim arquivo As String = "/emp01.mdb" ' where 019 reads the movement, e:\emp01.mdb
+        Try
+            For Each sufixo As String In New String() {"", "-wal"} ' with what the open database still keeps in its log
+                If File.Exists(Path.Combine(Dados.Pasta, "emp01.mdb" & sufixo)) Then File.Copy(Path.Combine(Dados.Pasta, "emp01.mdb" & sufixo), arquivo & sufixo, True)
+            Next
+            Dim movimento As Model.Movimento = New DAO.DAO.Movimento().ConsultarMovimentoPorNumDoc("101")
+            Assert.Empty(Caixas.Textos)
+            Assert.Equal("P1", movimento.CodPro)
+            Assert.Equal(2D, movimento.qte)
+        Finally
+            For Each sufixo As String In New String() {"", "-wal", "-shm"}
+                File.Delete(arquivo & sufixo)
+            Next
+        End Try
+    End Sub
+
+    ' The order that 049 makes from a quote's selected line.
+    <Fact>
+    Public Sub PedidoGeradoDoOrçamento()
+        For Each linha As String In {"update status set PedidoVenda=100", "insert into vendedores (código, nome) values (7, 'ANA')",
+                                     "insert into clientes (CodigoCliente, RazaoSocial, pessoa, situação) values (10, 'ALFA LTDA', 'J', 1)",
+                                     "insert into Enderecos (codcli, codigo, rua, estado) values (10, 1, 'RUA A', 'MG')",
+                                     "insert into produtos (estoque_ativo, comissionar, estoque_codigo, estoque_descrição, estoque_avista, estoque_tabela, estoque_promocao) values ('1', '0', 'P1', 'PARAFUSO', 10, 12, 8)"}
+            Dados.Consultar("emp01.mdb", linha)
+        Next
+        Dim f = Partes.Formulário(Of Orçamento.Orcamento)()
+        f.Show()
+        Dim campo = Function(nome As String) Partes.Membro(f, nome) ' the screen's Friend fields
+        campo("bnt_novo").PerformClick()
+        campo("txtcodigo").Text = "10"
+        Partes.Chamar(f, "Códigos_KeyPress", campo("txtcodigo"), New KeyPressEventArgs(ChrW(13)))
+        campo("txtproduto").Text = "P1"
+        Partes.Chamar(f, "txtproduto_KeyPress", campo("txtproduto"), New KeyPressEventArgs(ChrW(13)))
+        campo("txtquantidade").Text = "2"
+        campo("btngrava").PerformClick()
+        campo("Datagriditem").ClearSelection()
+        campo("Datagriditem").Rows(0).Selected = True
+        campo("GerarPedido").PerformClick()
+        f.Close()
+        Assert.Contains("Pedido Gerado: 101", Caixas.Textos)
+        Caixas.Textos.Clear()
+
+        Dim dao As New DAO.DAO.PedidoSite
+        dao.connectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.Combine(Dados.Pasta, "emp01.mdb")
+        Dim linhas As List(Of Model.Pedido) = dao.ConsultarPedidoNúmero("101")
+        Assert.Empty(Caixas.Textos)
+        Assert.Equal(2, linhas.Count)
+        Assert.Equal("P1", linhas.Single(Function(l) l.lançamento = 1).produto)
+    End Sub
+
 End Class
