@@ -193,8 +193,8 @@ Partial Public Class NotaFiscalEntrada
         ' The row template is set before DataSource is assigned, because rows are created from the
         ' template when binding happens.
         Vlin = DataGridView1.RowTemplate
-        Vlin.Height = 15
-        Vlin.MinimumHeight = 15
+        Vlin.Height = 20
+        Vlin.MinimumHeight = 20
         ' The placeholders are positional here too: codfor first, then nfiscal.
         da = New OleDbDataAdapter(MySql, Conexao)
         da.SelectCommand.Parameters.AddWithValue("@codfor", Trim(Códigofor))

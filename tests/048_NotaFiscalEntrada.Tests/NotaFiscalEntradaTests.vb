@@ -130,6 +130,8 @@ Public Class NotaFiscalEntradaTests
         Assert.Equal("FORNECEDOR CINCO", f.NomeFor.Text)
         Assert.Equal(1, f.DataGridView1.Rows.Count)
         Assert.Equal("00001", f.DataGridView1.Rows(0).Cells("Código").Value)
+        ' A row shorter than the grid measures its text draws no text at all (wrapping is on).
+        Assert.InRange(f.DataGridView1.Rows(0).Height, f.DataGridView1.Rows(0).GetPreferredHeight(0, DataGridViewAutoSizeRowMode.AllCells, False), Integer.MaxValue)
         Assert.Equal("20,00", f.TotalNota.Text)
         Assert.True(f.Atualizar.Enabled)
         Assert.Empty(Caixas.Textos)
