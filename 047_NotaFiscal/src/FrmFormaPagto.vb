@@ -75,7 +75,7 @@ Public Class FrmFormaPagto
 
             ' Val reads only leading digits, so an empty or non-numeric result gives 0 and the new
             ' code becomes 1.
-            ws_opção = Val(VerificarUltimoRegistro("códigoPagto", "FormaPagto")) + 1
+            ws_opção = Val(Convert.ToString(VerificarUltimoRegistro("códigoPagto", "FormaPagto"))) + 1
 
             Sql = "insert into FormaPagto(códigoPagto,DescriçãoPagto,valor,cupom,Tipo,InsereRecebimento,ReceberPago,Documento) "
             ' The third placeholder fills Documento, so the description is written there as well.

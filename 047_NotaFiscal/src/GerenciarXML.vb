@@ -48,9 +48,9 @@ Public Class GerenciarXML
         ' A copy of the rows: moving the current cell onto the new row below adds a row to the grid.
         For Each linha As DataGridViewRow In DataGridView1.Rows.Cast(Of DataGridViewRow).ToList()
 
-            ' A null número ends the whole pass, not just this row, so rows below it are never
-            ' checked.
-            If IsDBNull(DataGridView1.Rows(linha.index).Cells("número").Value) Then Exit For
+            ' A null número, or the grid's blank new row, ends the whole pass, not just this row, so
+            ' rows below it are never checked.
+            If linha.IsNewRow OrElse IsDBNull(DataGridView1.Rows(linha.index).Cells("número").Value) Then Exit For
             ' Rows with a null or empty chave are skipped, but contadorNotas still counts them.
             If Not (IsDBNull(DataGridView1.Rows(linha.index).Cells("chave").Value) Or
                 DataGridView1.Rows(linha.index).Cells("chave").Value.ToString = "") Then

@@ -1679,8 +1679,7 @@ Partial Public Class NotaFiscal
 
             End If
 
-            ' When Recriar is off, ListaPedidos must hold at least one order. The buyer line
-            ' further down reads item 0 in both cases.
+            ' When Recriar is off, ListaPedidos must hold at least one order.
             If Recriar = True Then
                 Call VerificarMensagens(ClienteModelX.Obs)
             Else
@@ -2030,7 +2029,7 @@ Partial Public Class NotaFiscal
                 ws_linha = ws_linha & "PEDIDO:OC-" & TxtOrdemCompra.Text.Trim & " "
             End If
 
-            If ListaPedidos.Item(0).Comprador.Trim <> "" Then
+            If Recriar = False AndAlso ListaPedidos.Item(0).Comprador.Trim <> "" Then
                 ws_linha = ws_linha & " Nome do Comprador:" & ListaPedidos.Item(0).Comprador.Trim & "-" & ListaPedidos.Item(0).OCDepartamento.Trim & " "
             End If
 

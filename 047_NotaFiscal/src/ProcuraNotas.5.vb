@@ -322,7 +322,7 @@ Partial Public Class ProcuraNotas
             ' The order is copy the authorized XML, print the document, handle bank slips, then
             ' dispatch the XML.
             CopiaXMLAutorizadosPastaPadraoXMLNFEDireto()
-            ImprimirDanfe()
+            ImprimirDanfeNFEDireto()
 
             ' Creating and printing bank slips are separate flags, so slips can be printed without
             ' being created in this run.

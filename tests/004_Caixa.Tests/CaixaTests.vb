@@ -310,6 +310,26 @@ Public Class CaixaTests
         Assert.Contains(Caixas.Textos, Function(t) t.StartsWith("Atenção!! Foram verificados 1 notas, sendo que 1 XMLs não foram encontrados"))
     End Sub
 
+    ''' <summary>Yes with no NF-e last month: 047's XML check opens on its empty list, finds nothing missing and looks for the packer.</summary>
+    <Fact>
+    Public Sub SimSemNotasNoMêsAnterior()
+        Ini("SAT", "DataEnvioXML", Today.AddMonths(-13).ToShortDateString)
+        File.Delete(Dados.Pasta & "compactarpasta.ex")
+        Caixas.Respostas.Enqueue(DialogResult.Yes)
+        Caixas.Respostas.Enqueue(DialogResult.OK)
+        Caixas.Respostas.Enqueue(DialogResult.Cancel)
+        Dim aberta As Boolean = False
+        Caixas.AoAbrir = Sub(t)
+                             If t.GetType.Name <> "GerenciarXML" Then Return
+                             aberta = True
+                             t.Close()
+                         End Sub
+        Abrir()
+        Assert.True(aberta)
+        Assert.Equal(2, Caixas.Textos.Where(Function(t) t.StartsWith("Deseja enviar os XMLS ref ao SAT Fiscal")).Count())
+        Assert.Contains("Verificar compactarpasta.ex", Caixas.Textos)
+    End Sub
+
     ''' <summary>The payment-method register (036) started from the payment screen by its name, FormaPagto.ex.</summary>
     <Fact>
     Public Sub RecebimentoAbreOCadastroDeFormasDePagamento()

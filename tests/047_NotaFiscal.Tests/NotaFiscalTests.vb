@@ -376,9 +376,6 @@ Public Class NotaFiscalTests
         Item("00000001", "P1", 2, 50)
         File.WriteAllText(Path.Combine(Dados.Pasta, "estoque.ini"), "[NotaFiscal]" & vbCrLf & "NFeDireto=S" & vbCrLf)
         Dim f = Tela()
-        ' The export reads the order last opened on the invoice form (Abrir Nota).
-        C(Of TextBox)(f, "NúmeroDaNota").Text = "1"
-        C(Of Button)(f, "Button10").PerformClick()
         Dim g = Selecionar(f)
         C(Of ToolStrip)(g, "Validar").Items("RecriarTXT").PerformClick()
         Dim txt = File.ReadAllText(Path.Combine(Dados.Pasta, "NFE", "00000001.txt"))
@@ -402,7 +399,10 @@ Public Class NotaFiscalTests
             Dados.Consultar("emp01.mdb", "update itensnota set classificação='84713012', cstpis='01', cstcofins='01', sittrib='000' where númerodanota='00000001'")
             Dados.Consultar("emp01.mdb", "insert into recebimento (numerotitulo, idcliente, emissao, valor, vencimento, numorigem, vendedor) values ('00000001-1', 10, ?, 220, ?, '00000001', 1)", Today, Today.AddDays(30))
             File.WriteAllText(Path.Combine(Dados.Pasta, "estoque.ini"), "[NotaFiscal]" & vbCrLf & "NFeDireto=S" & vbCrLf & "Homologacao=S" & vbCrLf &
-                              "SerialCert=" & ambiente.Certificado.SerialNumber & vbCrLf)
+                              "SerialCert=" & ambiente.Certificado.SerialNumber & vbCrLf & "[Danfe]" & vbCrLf & "CaminhoXml=" & Dados.Pasta & "NFE/Xml/Autorizadas/" & vbCrLf & "ImprimirLogo=N" & vbCrLf)
+            For Each pasta In {"NFE/pdf", "logo", "imgDanfe"}
+                Directory.CreateDirectory(Dados.Pasta & pasta)
+            Next
             Dim f = Tela()
             Dim g = Selecionar(f)
             C(Of ToolStrip)(g, "Validar").Items("Enviar").PerformClick()
@@ -410,6 +410,8 @@ Public Class NotaFiscalTests
             Assert.Equal(1L, CLng(Dados.Consultar("nfe01.mdb", "select count(*) from ocorrencias where númerodanota='00000001' and tipoevento='AUT'")))
             Dim chave = CStr(Dados.Consultar("emp01.mdb", "select chave from fatura where número='00000001'"))
             Assert.True(File.Exists(Path.Combine(Dados.Pasta, "NFE", "Xml", "Autorizadas", chave & "-nfe.xml")))
+            ' The DANFE drawn by 040 from the authorised XML.
+            Assert.True(File.Exists(Path.Combine(Dados.Pasta, "NFE", "pdf", chave & "-nfe.pdf")))
             g.Dispose()
             f.Dispose()
         End Using
@@ -512,6 +514,18 @@ Public Class NotaFiscalTests
         Assert.Contains("PDF/" & Chave & "-nfe.pdf", Aberto(Sub() Partes.Chamar(g, "Button9_Click_1", Nothing, EventArgs.Empty)))
     End Sub
 
+    ' A click on an invoice of the list enables its document buttons (disabled by the designer); DANFE PDF (Button6) then
+    ' opens the PDF.
+    <Fact>
+    Public Sub BotoesDaNotaEscolhida()
+        Dim g = ComMonitor()
+        Dim botões = {"Button1", "Button3", "Button5", "Button6", "Button7", "Button8", "Button9"}.Select(Function(n) C(Of Button)(g, n)).ToList()
+        Assert.DoesNotContain(botões, Function(b) b.Enabled)
+        Partes.Chamar(C(Of DataGridView)(g, "DataGridViewProcuraProduto"), "OnCellClick", New DataGridViewCellEventArgs(0, 0))
+        Assert.All(botões, Sub(b) Assert.True(b.Enabled, b.Name))
+        Assert.Contains("PDF/" & Chave & "-nfe.pdf", Aberto(Sub() C(Of Button)(g, "Button6").PerformClick()))
+    End Sub
+
     ' Abrir XML (Button5) and TXT (Button4): the selected invoice's authorised XML ([Arquivos]PathNFe) and its ACBr INI
     ' (NFE\<n>.txt) open in the viewer; "Baixar XML (site)" opens the SEFAZ portal's lookup of its key.
     <Fact>
@@ -579,6 +593,25 @@ Public Class NotaFiscalTests
                          End Sub
         C(Of Button)(f, "Button31").PerformClick()
         Assert.Equal("90", Dados.Consultar("emp01.mdb", "select prazo3 from condições where descrição='30/60/90'"))
+    End Sub
+
+    ' The first payment form (Button35, FormaPagto still empty): Gravar saves it with code 1.
+    <Fact>
+    Public Sub PrimeiraFormaDePagamento()
+        Dim f = Tela()
+        Caixas.AoAbrir = Sub(x As Form)
+                             If TypeOf x Is FrmFormaPagto Then
+                                 Partes.Controle(Of TextBox)(x, "TxtDescrição").Text = "BOLETO"
+                                 Try
+                                     Partes.Controle(Of Button)(x, "Button1").PerformClick()
+                                 Finally
+                                     x.Close()
+                                 End Try
+                             End If
+                         End Sub
+        C(Of Button)(f, "Button35").PerformClick()
+        Assert.Equal(1, CInt(Dados.Consultar("emp01.mdb", "select códigopagto from formapagto where descriçãopagto='BOLETO'")))
+        Assert.Contains("Operação Concluída.", Caixas.Textos)
     End Sub
 
     ' An item changed on the Item tab (BtnAtualizar) goes back to its grid row and the totals.
