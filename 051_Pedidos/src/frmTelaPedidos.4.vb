@@ -349,8 +349,8 @@ Partial Public Class frmTelaPedidos
                 TotalFaturados = TotalFaturados + DataGridviewPedido1.Rows(item.Index).Cells("faturado").Value
             End If
 
-            If TotalVolumes < DataGridviewPedido1.Rows(item.Index).Cells("volume").Value.ToString Then
-                TotalVolumes = DataGridviewPedido1.Rows(item.Index).Cells("volume").Value
+            If TotalVolumes < Val(DataGridviewPedido1.Rows(item.Index).Cells("volume").Value & "") Then
+                TotalVolumes = Val(DataGridviewPedido1.Rows(item.Index).Cells("volume").Value & "")
             End If
 
         Next

@@ -153,7 +153,7 @@ Partial Public Class frmTelaPedidos
                 ' separators.
                 cmd.Parameters.AddWithValue("?", Format(MyDR("valor"), "###,##0.00"))
                 cmd.Parameters.AddWithValue("?", Format(MyDR("Desconto"), "###,##0.00"))
-                cmd.Parameters.AddWithValue("?", Format(MyDR("Custo"), "###,##0.00"))
+                cmd.Parameters.AddWithValue("?", Format(If(IsDBNull(MyDR("Custo")), 0, MyDR("Custo")), "###,##0.00"))
                 cmd.Parameters.AddWithValue("?", MyDR("Status") & "")
                 cmd.Parameters.AddWithValue("?", NomeClien)
                 cmd.Parameters.AddWithValue("?", txtObsTB1.Text)

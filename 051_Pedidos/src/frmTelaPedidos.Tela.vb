@@ -221,7 +221,7 @@ Partial Public Class frmTelaPedidos
         If Clientes Is Nothing Then Exit Sub
         Situação = Val(Clientes.Situação)
         CodigosUtilitarios.VerificaSituacaoCliente(txtCodClienteTB1.Text)
-        If SitCliente <> "BLOQUEADO" AndAlso cboxTabelaTB1.Items.Contains(SitCliente) Then cboxTabelaTB1.Text = SitCliente
+        If SitCliente <> "BLOQUEADO" AndAlso cboxTabelaTB1.Items.Contains(SitCliente & "") Then cboxTabelaTB1.Text = SitCliente
         CodigosUtilitarios.VerificaTransportadora(txtCodClienteTB1.Text)
         CodigosUtilitarios.VerificaCondicao(txtCodClienteTB1.Text)
     End Sub

@@ -406,10 +406,10 @@ Public Class FrmGerenciar
 
         For Each Linha As DataGridViewRow In Me.DataGridView1.Rows
             If Linha.Selected = True Then
-                ws_email = Me.DataGridView1.Rows(Linha.index).Cells("email").Value.ToString.Trim
-                ws_cliente = Me.DataGridView1.Rows(Linha.index).Cells("cliente").Value.ToString
-                ws_nome = Me.DataGridView1.Rows(Linha.index).Cells("nome").Value.ToString
-                ws_valor = Me.DataGridView1.Rows(Linha.index).Cells("valor").Value.ToString
+                ws_email = (Me.DataGridView1.Rows(Linha.index).Cells("email").Value & "").Trim
+                ws_cliente = Me.DataGridView1.Rows(Linha.index).Cells("cliente").Value & ""
+                ws_nome = Me.DataGridView1.Rows(Linha.index).Cells("nome").Value & ""
+                ws_valor = If(Me.DataGridView1.Rows(Linha.index).Cells("valor").Value, 0)
                 ws_erro = False
 
                 ' Only customers with a non-blank e-mail get a message, even though the

@@ -191,6 +191,22 @@ Public Class PedidosTests
     End Sub
 
     <Fact>
+    Public Sub PrimeiroClienteEscolhidoSemSituaçãoCarrega()
+        E("insert into clientes (codigocliente, razaosocial) values (11, 'BETA ME')")
+        Partes.Definir(GetType(ModuloPedidos), "SitCliente", Nothing)   ' no customer picked yet since the start
+        Tela()
+        Dialogo(Of ExplorarClientes)(Sub(x)
+                                         Dim linha = x.DataGridViewClientes.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = 11)
+                                         x.DataGridViewClientes.ClearSelection()
+                                         linha.Selected = True
+                                         Partes.Chamar(x, "DataGridViewClientes_CellDoubleClick", Nothing, New DataGridViewCellEventArgs(0, linha.Index))
+                                     End Sub)
+        Tecla(Keys.F3)
+        Assert.Equal("11", f.txtCodClienteTB1.Text)
+        Assert.Equal("BETA ME", f.txtNomeCliTB1.Text)
+    End Sub
+
+    <Fact>
     Public Sub ClienteRápidoTomaOPróximoCódigoEOEndereçoDoCep()
         Dim servidor = ServidorCep("<cep>11010-000</cep><logradouro>RUA XV</logradouro><bairro>CENTRO</bairro><localidade>SANTOS</localidade><uf>SP</uf>")
         Tela()
@@ -318,6 +334,35 @@ Public Class PedidosTests
         f.btnSalvar.PerformClick()
         Assert.Contains("Cliente Invalido!", Caixas.Textos)
         Assert.Equal(0, CInt(Q("select count(*) from pedidos")))
+    End Sub
+
+    <Fact>
+    Public Sub PedidoAbertoGravadoComoRetiraGravaRetirada()
+        Pedido(50, "P1", "P2")
+        Tela()
+        Dialogo(Of FrmLembrete)(Sub(x) Return)
+        f.txtPedNumTB1.Text = "50"
+        f.ActiveControl = f.txtPedNumTB1
+        Tecla(Keys.Enter)
+        Gravar(4)
+        Assert.Equal(3, CInt(Q("select count(*) from pedidos where número = 50")))
+        Assert.Equal(4, CInt(Q("select operação from pedidos where número = 50 and lançamento = 0")))
+        Assert.Equal(2, CInt(Q("select count(*) from retirada where pedido = '50'")))
+        Assert.Equal(2.0, CDbl(Q("select qte from retirada where pedido = '50' and produto = 'P2'")))
+    End Sub
+
+    <Fact>
+    Public Sub PedidoAbertoSemVolumeÉGravado()
+        Pedido(50, "P1")   ' its lines with no volume, as 049's Gerar Pedido and 062's grouping write them
+        Tela()
+        Dialogo(Of FrmLembrete)(Sub(x) Return)
+        f.txtPedNumTB1.Text = "50"
+        f.ActiveControl = f.txtPedNumTB1
+        Tecla(Keys.Enter)
+        Gravar(1)
+        Assert.Equal(2, CInt(Q("select count(*) from pedidos where número = 50")))
+        Assert.Equal(10D, CDec(Q("select valor from pedidos where número = 50 and lançamento = 0")))
+        Assert.Equal(0, CInt(W("select count(*) from Pedido1")))
     End Sub
 
     <Fact>

@@ -245,24 +245,37 @@ Public Class RetiraTests
     <Fact>
     Public Sub EnviaOExtratoPeloWhatsApp()
         Dim f = Abrir()
+        ' A second customer with an open pickup: "Selecionar todos" sends both statements.
+        Dados.Consultar("emp01.mdb", "insert into clientes (CodigoCliente, RazaoSocial, Email, situação) values (11, 'ALUNO DOIS', 'dois@exemplo.com.br', 1)")
+        Dados.Consultar("emp01.mdb", "insert into retirada (cliente, pedido, produto, qte, valor, vendedor, flag, desconto, data) values (11, '110', 'P2', 1, 3, 7, '0', 0, ?)", Today)
         IO.File.WriteAllText(Dados.Pasta & "estoque.ini", "[retira]" & vbCrLf & "whatsApp=S" & vbCrLf & "Mensagem1=Extrato da cantina" & vbCrLf)
         Dim visível As Boolean
         Dim mensagem As String = ""
+        Dim erro As Exception = Nothing
         Caixas.AoAbrir = Sub(x As Form)
-                             visível = Partes.Controle(Of Button)(x, "BtnWhatsApp").Visible
-                             mensagem = Partes.Controle(Of TextBox)(x, "txtMensagemAdicional").Text
-                             Partes.Controle(Of Button)(x, "Button3").PerformClick()
-                             Partes.Controle(Of CheckBox)(x, "CheckSelecionar").Checked = True
-                             Partes.Controle(Of Button)(x, "BtnWhatsApp").PerformClick()
+                             If Not TypeOf x Is FrmGerenciar Then Return
+                             Try
+                                 visível = Partes.Controle(Of Button)(x, "BtnWhatsApp").Visible
+                                 mensagem = Partes.Controle(Of TextBox)(x, "txtMensagemAdicional").Text
+                                 Partes.Controle(Of CheckBox)(x, "CheckSelecionar").Checked = False   ' as an earlier opening may leave it
+                                 Partes.Controle(Of Button)(x, "Button3").PerformClick()
+                                 Partes.Controle(Of CheckBox)(x, "CheckSelecionar").Checked = True
+                                 Partes.Controle(Of Button)(x, "BtnWhatsApp").PerformClick()
+                             Catch ex As Exception
+                                 erro = ex
+                             End Try
                              x.Close()
                          End Sub
         f.Button2.PerformClick()
+        Assert.Null(erro)
         Assert.True(visível)
         Assert.Equal("Extrato da cantina", mensagem)
-        ' The address goes to the browser (the viewer stand-in, preloaded by tests/run.sh).
-        Dim endereço As String = Dados.Abertos().Single()
-        Assert.StartsWith("https://wa.me/5511900000000?text=Extrato da cantinaNome do Aluno: ALUNO UM", endereço)
-        Assert.Contains("Atenciosamente, EMPRESA DEMONSTRAÇÃO LTDA", endereço)
+        ' The addresses go to the browser (the viewer stand-in, preloaded by tests/run.sh).
+        Dim endereços As String() = Dados.Abertos(2)
+        Assert.Equal(2, endereços.Length)
+        Assert.StartsWith("https://wa.me/5511900000000?text=Extrato da cantinaNome do Aluno: ALUNO UM", endereços(0))
+        Assert.Contains("Atenciosamente, EMPRESA DEMONSTRAÇÃO LTDA", endereços(0))
+        Assert.StartsWith("https://wa.me/5511900000000?text=Extrato da cantinaNome do Aluno: ALUNO DOIS", endereços(1))
         f.Close()
     End Sub
 
