@@ -4,7 +4,7 @@ Imports System.Data.OleDb
 Public Class AlterarConta
 
     Private Sub btSair_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btSair.Click
-        Me.Dispose()
+        Me.Close()
 
     End Sub
 
@@ -119,7 +119,7 @@ Public Class AlterarConta
 
         ' This runs whether or not the save succeeded.
         ContaContabil.CarregaGrid()
-        Me.Dispose()
+        Me.Close()
 
     End Sub
 
@@ -164,7 +164,7 @@ Public Class AlterarConta
             Conexao.Close()
         End Try
         ContaContabil.CarregaGrid()
-        Me.Dispose()
+        Me.Close()
 
     End Sub
 

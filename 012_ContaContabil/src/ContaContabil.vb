@@ -82,6 +82,8 @@ Public Class ContaContabil
     ''' new record.
     ''' </summary>
     Private Sub btIncluir_Click(sender As Object, e As EventArgs) Handles btIncluir.Click
+        ' AlterarConta closes and keeps the last account's fields: a new account starts from a new, empty form.
+        AlterarConta.Dispose()
 
         '----------------------------------------------------------------------------------
         'Pegando Ultimo Codigo Cadastrado

@@ -14,7 +14,7 @@ Public Class AlterarConta
     Dim idBanco As Int32
 
     Private Sub btSair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btSair.Click
-        Me.Dispose()
+        Me.Close()
 
     End Sub
 
@@ -166,7 +166,7 @@ Public Class AlterarConta
 
         ' This runs whether or not the save succeeded.
         Contas.CarregaGrid()
-        Me.Dispose()
+        Me.Close()
 
     End Sub
 
@@ -218,7 +218,7 @@ Public Class AlterarConta
 
         Contas.CarregaGrid()
 
-        Me.Dispose()
+        Me.Close()
 
     End Sub
 

@@ -61,6 +61,8 @@ Public Class Contas
     End Sub
 
     Private Sub btIncluir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btIncluir.Click
+        ' AlterarConta closes and keeps the last account's fields: a new account starts from a new, empty form.
+        AlterarConta.Dispose()
         With AlterarConta
             .btSalvar.Visible = True
             ' TipoRegistro tells AlterarConta whether to insert or update, so it is set before

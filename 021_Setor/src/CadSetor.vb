@@ -2,7 +2,7 @@ Imports System.Data.OleDb
 Public Class CadSetor
     Private Sub btSair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btSair.Click
         ' The form has no control box, so this button is the only way to close it.
-        Me.Dispose()
+        Me.Close()
     End Sub
     Private Sub CadSetor_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         txtCadSetor.Focus()
@@ -58,7 +58,7 @@ Public Class CadSetor
 
         ' Runs whether the update succeeded or failed.
         Setor.CarregaGrid()
-        Me.Dispose()
+        Me.Close()
     End Sub
     Private Sub btSalvar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btSalvar.Click
         If Trim(txtCadSetor.Text) = "" Then
@@ -101,7 +101,7 @@ Public Class CadSetor
 
         ' Runs whether the insert succeeded or failed.
         Setor.CarregaGrid()
-        Me.Dispose()
+        Me.Close()
     End Sub
     Private Sub txtCadSetor_keypress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCadSetor.KeyPress
         ' Enter (character 13) moves focus on to the next control.

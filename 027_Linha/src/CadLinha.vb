@@ -8,7 +8,7 @@ Public Class CadLinha
 
     Private Sub btSair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btSair.Click
         ' ControlBox is False, so this button is the only way to close the dialog without saving.
-        Me.Dispose()
+        Me.Close()
     End Sub
     Private Sub CarregaGrid()
         Conexao = New OleDb.OleDbConnection(ConnectionString)
@@ -92,7 +92,7 @@ Public Class CadLinha
         End Try
         ' The grid is reloaded even when the insert failed, and then the dialog closes.
         CarregaGrid()
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub btAtualizar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAtualizar.Click
@@ -135,7 +135,7 @@ Public Class CadLinha
             Conexao.Close()
         End Try
         CarregaGrid()
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub txtCadLinha_keypress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCadLinha.KeyPress

@@ -3,7 +3,7 @@ Imports System.Data.OleDb
 Public Class CadSeguimento
 
     Private Sub btSair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btSair.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 
 
@@ -107,7 +107,7 @@ Public Class CadSeguimento
         ' This runs after the Finally block, so the list reloads and the form closes whether the
         ' insert succeeded or not.
         Seguimento.CarregaGrid()
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub btAtualizar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAtualizar.Click
@@ -169,7 +169,7 @@ Public Class CadSeguimento
             Conexao.Close()
         End Try
         Seguimento.CarregaGrid()
-        Me.Dispose()
+        Me.Close()
 
     End Sub
 

@@ -3,7 +3,7 @@ Imports System.Data.OleDb
 Public Class CadLocal
 
     Private Sub btSair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btSair.Click
-        Me.Dispose()
+        Me.Close()
 
 
     End Sub
@@ -110,7 +110,7 @@ Public Class CadLocal
         ' The grid is reloaded and the dialog closed even when the insert failed, because the
         ' Catch only shows a message.
         CarregaGrid()
-        Me.Dispose()
+        Me.Close()
 
 
     End Sub
@@ -163,7 +163,7 @@ Public Class CadLocal
             End Try
 
             CarregaGrid()
-            Me.Dispose()
+            Me.Close()
         End If
 
     End Sub

@@ -8,7 +8,7 @@ Public Class CadMarca
 #End Region
 
     Private Sub btSair_Click(sender As Object, e As EventArgs) Handles btSair.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub txtCadMarca_keypress(sender As Object, e As KeyPressEventArgs) Handles txtCadMarca.KeyPress
@@ -75,7 +75,7 @@ Public Class CadMarca
         End If
 
         Marca.CarregaGrid()
-        Me.Dispose()
+        Me.Close()
 
     End Sub
 

@@ -28,9 +28,9 @@ Public Class FrmPedidosPagos
 
         End Try
 
-        ' Reached after success or error; the form is disposed either way.
+        ' Reached after success or error; the form closes either way.
         If Conexao.State = ConnectionState.Open Then Conexao.Close()
-        MyBase.Dispose()
+        Me.Close()
     End Sub
 
     ''' <summary>

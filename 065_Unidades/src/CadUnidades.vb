@@ -3,7 +3,7 @@ Imports System.Data.OleDb
 Public Class CadUnidades
 
     Private Sub btSair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btSair.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub btSalvar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btSalvar.Click
@@ -61,7 +61,7 @@ Public Class CadUnidades
         ' The grid is reloaded and the form closed even after a failed save.
         Unidades.CarregaGrid()
 
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub btAtualizar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAtualizar.Click
@@ -115,7 +115,7 @@ Public Class CadUnidades
             Conexao.Close()
         End Try
         Unidades.CarregaGrid()
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub CadUnidades_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -16,8 +16,9 @@ Public Class ContaContabilTests
         Caixas.Responder()
     End Sub
 
-    ' Each test ends with its forms and their dialogs gone (Mono also leaves a list disabled after a dialog that disposed itself).
+    ' Each test ends with its forms and their dialogs gone.
     Public Sub Dispose() Implements IDisposable.Dispose
+        Partes.Formulário(Of AlterarConta)().Dispose()
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             For Each d As Form In f.OwnedForms
                 d.Dispose()
@@ -56,7 +57,9 @@ Public Class ContaContabilTests
     <Fact>
     Public Sub IncluiConta()
         Dim lista = Abrir("CONTA MOVIMENTO")
+        Dim contas As New List(Of String)
         NaConta(Sub(f)
+                    contas.Add(f.txtconta.Text)
                     f.txtbanco.Text = "001"
                     f.txtnomebanco.Text = "APLICAÇÃO"
                     f.txtcodagencia.Text = "0001"
@@ -68,6 +71,10 @@ Public Class ContaContabilTests
         Assert.Contains("Registro Salvo Com Sucesso.", Caixas.Textos)
         Assert.Equal(1234.56, CDbl(Dados.Consultar("emp01.mdb", "select saldo from contacontabil where código=8 and descrição='APLICAÇÃO' and ativo<>0")))
         Assert.Equal(2, Linhas(lista))
+        ' the list's button again: a new account opens empty, with the next code
+        lista.btIncluir.PerformClick()
+        Assert.Equal({"", ""}, contas)
+        Assert.Equal(1L, CLng(Dados.Consultar("emp01.mdb", "select count(*) from contacontabil where código=9")))
     End Sub
 
     <Fact>

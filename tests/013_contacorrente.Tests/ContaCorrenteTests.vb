@@ -16,8 +16,9 @@ Public Class ContaCorrenteTests
         Caixas.Responder()
     End Sub
 
-    ' Each test ends with its forms and their dialogs gone (Mono also leaves a list disabled after a dialog that disposed itself).
+    ' Each test ends with its forms and their dialogs gone.
     Public Sub Dispose() Implements IDisposable.Dispose
+        Partes.Formulário(Of AlterarConta)().Dispose()
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             For Each d As Form In f.OwnedForms
                 d.Dispose()
@@ -77,6 +78,16 @@ Public Class ContaCorrenteTests
         Assert.NotNull(agência)
         Assert.Equal("PAGAMENTOS", Dados.Consultar("emp01.mdb", "select apelido from contacorrente where conta='777' and idbanco=1 and idagencia=?", agência))
         Assert.Equal(1, Linhas(lista))
+        ' the list's button again: a new account opens empty
+        Dim conta As String = Nothing
+        NaConta(Sub(f)
+                    conta = f.txtconta.Text
+                    Preencher(f, "RESERVA", "341", "778")
+                    f.btSalvar.PerformClick()
+                End Sub)
+        lista.btIncluir.PerformClick()
+        Assert.Equal("", conta)
+        Assert.Equal(2, Linhas(lista))
     End Sub
 
     <Fact>

@@ -3,17 +3,19 @@ Imports Xunit
 
 <Collection("Serial")>
 Public Class SetorTests
+    Implements IDisposable
 
     Private Shared ReadOnly Modulo As Type = GetType(Setor.Setor).Assembly.GetType("Setor.SetorModulo")
+
+    ' The dialog closes and stays in My.Forms, owned by its list: it goes when the test ends.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Partes.Formulário(Of Setor.CadSetor)().Dispose()
+    End Sub
 
     Private Function Abrir() As Form
         Dados.Criar()
         Dados.Consultar("emp01.mdb", "insert into Setor (Setor_Descricao) values ('BAZAR')")
         Caixas.Responder()
-        ' Mono leaves the list disabled (so Close does not dispose it) after a dialog disposed itself in ShowDialog
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            f.Dispose()
-        Next
         Dim lista = Partes.Formulário(Of Setor.Setor)()
         lista.Show()
         Caixas.Esperar()
@@ -50,6 +52,9 @@ Public Class SetorTests
         Partes.Controle(Of Button)(lista, "btIncluir").PerformClick()
         Assert.Equal(1, CInt(Dados.Consultar("emp01.mdb", "select count(*) from Setor where Setor_Descricao='LIMPEZA'")))
         Assert.Equal(2, Grade(lista).Rows.Count)
+        Dialogo("PAPELARIA", "btSalvar")
+        Partes.Controle(Of Button)(lista, "btIncluir").PerformClick()
+        Assert.Equal(3, Grade(lista).Rows.Count)
         lista.Close()
     End Sub
 

@@ -3,17 +3,19 @@ Imports Xunit
 
 <Collection("Serial")>
 Public Class LinhaTests
+    Implements IDisposable
 
     Private Shared ReadOnly Modulo As Type = GetType(Linha.Linha).Assembly.GetType("Linha.LinhaModulo")
+
+    ' The dialog closes and stays in My.Forms, owned by its list: it goes when the test ends.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Partes.Formulário(Of Linha.CadLinha)().Dispose()
+    End Sub
 
     Private Function Abrir() As Form
         Dados.Criar()
         Dados.Consultar("emp01.mdb", "insert into Linha (Linha_Descricao) values ('BRANCA')")
         Caixas.Responder()
-        ' Mono leaves the list disabled (so Close does not dispose it) after a dialog disposed itself in ShowDialog
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            f.Dispose()
-        Next
         Dim lista = Partes.Formulário(Of Linha.Linha)()
         lista.Show()
         Caixas.Esperar()
@@ -50,6 +52,9 @@ Public Class LinhaTests
         Partes.Controle(Of Button)(lista, "btIncluir").PerformClick()
         Assert.Equal(1, CInt(Dados.Consultar("emp01.mdb", "select count(*) from Linha where Linha_Descricao='MARROM'")))
         Assert.Equal(2, Grade(lista).Rows.Count)
+        Dialogo("CINZA", "btSalvar")
+        Partes.Controle(Of Button)(lista, "btIncluir").PerformClick()
+        Assert.Equal(3, Grade(lista).Rows.Count)
         lista.Close()
     End Sub
 

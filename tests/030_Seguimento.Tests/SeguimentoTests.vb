@@ -60,6 +60,12 @@ Public Class SeguimentoTests
         Assert.Contains("Registro Salvo Com Sucesso.", Caixas.Textos)
         Assert.Equal("VAREJO", Dados.Consultar("emp01.mdb", "select Seg_Descrição from Seguimento where Seg_Codigo=6"))
         Assert.Equal(2, Linhas(lista))
+        NoCadastro(Sub(f)
+                       f.txtCadSeguimento.Text = "INDÚSTRIA"
+                       f.btSalvar.PerformClick()
+                   End Sub)
+        lista.btIncluir.PerformClick()
+        Assert.Equal("INDÚSTRIA", Dados.Consultar("emp01.mdb", "select Seg_Descrição from Seguimento where Seg_Codigo=7"))
     End Sub
 
     <Fact>

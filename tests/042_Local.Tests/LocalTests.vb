@@ -3,12 +3,15 @@ Imports Xunit
 
 <Collection("Serial")>
 Public Class LocalTests
+    Implements IDisposable
+
+    ' The dialog closes and stays in My.Forms, owned by its list: it goes when the test ends.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Partes.Formulário(Of Local.CadLocal)().Dispose()
+    End Sub
 
     Private Function Abrir() As Form
         Caixas.Responder()
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            f.Dispose()
-        Next
         Dim lista = Partes.Formulário(Of Local.Local)()
         lista.Show()
         Caixas.Esperar()
@@ -57,6 +60,9 @@ Public Class LocalTests
         Partes.Controle(Of Button)(lista, "btIncluir").PerformClick()
         Assert.Equal(1, CInt(Dados.Consultar("emp01.mdb", "select count(*) from localização where descrição='GAVETA'")))
         Assert.Equal(2, Grade(lista).Rows.Count)
+        Dialogo("PRATELEIRA B", "btSalvar")
+        Partes.Controle(Of Button)(lista, "btIncluir").PerformClick()
+        Assert.Equal(3, Grade(lista).Rows.Count)
         lista.Close()
     End Sub
 

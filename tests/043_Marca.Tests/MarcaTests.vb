@@ -4,13 +4,16 @@ Imports Xunit
 
 <Collection("Serial")>
 Public Class MarcaTests
+    Implements IDisposable
+
+    ' The dialog closes and stays in My.Forms, owned by its list: it goes when the test ends.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Partes.Formulário(Of Marca.CadMarca)().Dispose()
+    End Sub
 
     ' The list form as the program runs it: My.Forms.Marca, the instance CadMarca refreshes.
     Private Function Abrir() As Form
         Caixas.Responder()
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            f.Dispose()
-        Next
         Dim lista = Partes.Formulário(Of Marca.Marca)()
         lista.Show()
         Caixas.Esperar()
@@ -51,6 +54,9 @@ Public Class MarcaTests
         Partes.Controle(Of Button)(lista, "btIncluir").PerformClick()
         Assert.Equal(1, CInt(Dados.Consultar("emp01.mdb", "select count(*) from Marca where Marca='NOVA'")))
         Assert.Equal(2, Grade(lista).Rows.Count)
+        Dialogo("OUTRA", "btSalvar")
+        Partes.Controle(Of Button)(lista, "btIncluir").PerformClick()
+        Assert.Equal(3, Grade(lista).Rows.Count)
         lista.Close()
     End Sub
 

@@ -386,6 +386,8 @@ Public Class PedidosTests
         Tecla(Keys.F6)
         Assert.Equal("100,00", saldo)
         Assert.Equal(40D, CDec(Q("select sum(valor) from PedidosPagos where número = 50")))
+        Assert.True(f.Enabled)
+        Partes.Formulário(Of FrmPedidosPagos)().Dispose()   ' closed, it stays in My.Forms, owned by f
     End Sub
 
     <Fact>
