@@ -125,7 +125,7 @@ Public Module Monitor
         Dim arq As String = Path.Combine(Pasta, "ACBrMonitor.ini")
         Config = Ini.Ler(If(File.Exists(arq), File.ReadAllText(arq, Utf8), ""))
         Dim padrao As String = "ACBrMonitor|TXT_Entrada|ENT.TXT;ACBrMonitor|TXT_Saida|SAI.TXT;ACBrMonitor|Arquivo_Log|LOG.TXT;" &
-            "Geral|PathSalvar|@Logs;Arquivos|PathNFe|@NFe;Arquivos|PathEvento|@Eventos;DANFE|PathPDF|@PDF;" &
+            "Geral|PathSalvar|@Logs;Arquivos|PathNFe|@NFE;Arquivos|PathEvento|@Eventos;DANFE|PathPDF|@PDF;" &
             "WebService|Ambiente|1;WebService|UF|SP;SAT|PathCFe|@SAT;SATSwH|CNPJ|16716114000172;" &
             "SATSwH|Assinatura|SGR-SAT SISTEMA DE GESTAO E RETAGUARDA DO SAT;BOLETO|DirArquivoRemessa|@Remessa;" &
             "BOLETO|DirArquivoRetorno|@Retorno"

@@ -192,7 +192,31 @@ Namespace Global.System.Data.OleDb
                 End Using
             End If
             Inner = c
+            OpenLinks()
             OnStateChange(New StateChangeEventArgs(ConnectionState.Closed, ConnectionState.Open))
+        End Sub
+
+        ''' <summary>
+        ''' Jet's saved queries over another file (linked tables): the file's MSysObjects rows (Name, Database, SQL) are
+        ''' views of this connection over that file, attached under its own name (SQLite keeps such a view per connection).
+        ''' </summary>
+        Private Sub OpenLinks()
+            If Not Tables().Contains("MSysObjects") Then Return
+            Dim links As New List(Of String())
+            Using c As New SqliteCommand("SELECT Name, [Database], [SQL] FROM MSysObjects", Inner)
+                Using r = c.ExecuteReader()
+                    While r.Read()
+                        links.Add({r.GetString(0), LocalPath(r.GetString(1)), r.GetString(2)})
+                    End While
+                End Using
+            End Using
+            For Each link As String() In links
+                If Not File.Exists(link(1)) Then Continue For
+                Using c As New SqliteCommand("ATTACH DATABASE @f AS [" & Path.GetFileNameWithoutExtension(link(1)) & "]; CREATE TEMP VIEW [" & link(0) & "] AS " & link(2), Inner)
+                    c.Parameters.Add(New SqliteParameter("@f", link(1)))
+                    c.ExecuteNonQuery()
+                End Using
+            Next
         End Sub
 
         ''' <summary>An Excel workbook's sheets as tables (OleDbExcel.vb, in projects that read workbooks).</summary>

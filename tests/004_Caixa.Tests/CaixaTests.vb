@@ -451,8 +451,7 @@ Public Class CaixaTests
             Dados.Consultar("emp01.mdb", "update status set NúmeroConsumo='00000010'")
             Dados.Consultar("nfe01.mdb", "insert into sittributaria (natureza, estado, pessoa, regime, operacaopropria, sittributaria, sittributarianfe, cfop, codigoNFE, permiteicms, compoetotal, pis, cofins, tipopis, tipocofins, sitTribIpi) " &
                             "values ('NFC-e', 'RJ', 'F', '1', true, '0102 ', '0102', '5102', 1, false, 'S', 'N', 'N', '07', '07', '')")
-            ' The folders of an installation that the authorised XML is copied to.
-            Directory.CreateDirectory(Dados.Pasta & "NFE/NFCe/xml/autorizadas")
+            ' The monitor's folder that the authorised XML is copied to.
             Directory.CreateDirectory(Dados.Pasta & "respostasdanfe/Autorizadas")
             Pedido(7, 2, cliente:=1)
             Pedido(8, 1) ' Gerar_NFCe goes on only while the list, refreshed after receiving, still has a row.

@@ -398,7 +398,6 @@ Public Class ClientesTests
         IO.File.Delete(registro)
         If (Environment.GetEnvironmentVariable("LD_PRELOAD") & "").Contains("libabrir.so") Then
             Dados.Consultar("emp01.mdb", "insert into fatura (número, emissão, cliente, chave) values ('900', ?, 10, '3590')", Today)
-            IO.Directory.CreateDirectory(Dados.Pasta & "nfe/pdf")
             IO.File.WriteAllText(Dados.Pasta & "nfe/pdf/3590-nfe.pdf", "%PDF-1.4")
             Buscar(10)
             Aba("TabNotaFiscal")

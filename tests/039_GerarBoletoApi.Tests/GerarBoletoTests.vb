@@ -21,7 +21,6 @@ Public Class GerarBoletoTests
         Dados.Consultar("emp01.mdb", "insert into enderecos (codcli, codigo, descricao, rua, numero, bairro, cidade, estado, cep) values (10, 1, 'COBRANCA', 'RUA UM', '5', 'CENTRO', 'SANTOS', 'SP', '11000-000')")
         Dados.Consultar("emp01.mdb", "insert into recebimento (numerotitulo, idcliente, tipo, emissao, valor, vencimento) values ('A1', 10, 1, '01/03/2024', '150,5', '10/04/2024')")
         Dados.Consultar("emp01.mdb", "update status set duplicata=41")
-        Directory.CreateDirectory(Dados.Pasta & "nfe/boletos")
         File.Delete(Dados.Pasta & "nfe/boletos/A1.pdf")
         File.Delete(Dados.Pasta & "visualizador.log")
     End Sub

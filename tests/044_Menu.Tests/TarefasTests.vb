@@ -195,7 +195,6 @@ Public Class TarefasTests
     Public Sub LogMaiorQue5MBVaiParaArquivos()
         Dim f = NovoMenu("1")
         Dim arquivo As String = Dados.Pasta & "arquivos/LOGBackup-" & Replace(Today, "/", "-") & ".dat"
-        Directory.CreateDirectory(Dados.Pasta & "arquivos")
         File.Delete(arquivo)
         File.WriteAllBytes(Dados.Pasta & "LOGBackup.dat", New Byte(5000000) {})
         Partes.Chamar(f, "VerificarLogs", "LOGBackup")

@@ -45,12 +45,11 @@ Public Class NfeDiretoTest
 
     ''' <summary>Fresh data (company 1 on the main database emp01 through SQLOLEDB) and the console, started once.</summary>
     Private Function Abrir() As Tela
-        Dados.Criar()
-        Ini()
         For Each pasta As String In {"NFE", "NFe", "Eventos", "PDF"}
             If Directory.Exists(Dados.Pasta & pasta) Then Directory.Delete(Dados.Pasta & pasta, True)
         Next
-        Directory.CreateDirectory(Dados.Pasta & "NFE")
+        Dados.Criar()
+        Ini()
         Dados.Consultar("empresa.mdb", "update empresa set NomeDoBanco='emp01', cgc='11.222.333/0001-81', IBGE='3550308' where código='1'")
         Dados.Consultar("emp01.mdb", "insert into clientes (CodigoCliente, RazaoSocial, CgcCpf, pessoa, emailnfe) values (1, 'CLIENTE TESTE', '11.444.777/0001-61', 'J', 'compras@cliente.com.br')")
         Caixas.Responder()
@@ -65,17 +64,15 @@ Public Class NfeDiretoTest
         Return f
     End Function
 
-    ''' <summary>An invoice in the main database and in the list of Nfe01-sefaz.mdb.</summary>
+    ''' <summary>An invoice saved in the main database (as 047 saves it), which Nfe01-sefaz.mdb's list links.</summary>
     Private Shared Sub Nota(numero As String, Optional chaveNfe As String = Chave, Optional status As Object = Nothing, Optional flag As String = "N")
         status = If(status, DBNull.Value)
-        Dados.Consultar("emp01.mdb", "insert into fatura (número, Emissão, cliente, natureza, totalprodutos, totalnota, Chave, Status, flag, pedido, vendedor, tipo) values (?,?,1,'5102',100,100,?,?,?,55,1,'S')", numero, Today, chaveNfe, status, flag)
-        Dados.Consultar("Nfe01-sefaz.mdb", "insert into fatura (Número, Emissão, NomeCliente, Estado, TotalNota, Chave, Status, flag, Pedido) values (?,?,'CLIENTE TESTE','SP',100,?,?,?,55)", numero, Today, chaveNfe, status, flag)
+        Dados.Consultar("emp01.mdb", "insert into fatura (número, Emissão, cliente, estado, natureza, totalprodutos, totalnota, Chave, Status, flag, pedido, vendedor, tipo) values (?,?,1,'SP','5102',100,100,?,?,?,55,1,'S')", numero, Today, chaveNfe, status, flag)
     End Sub
 
     ''' <summary>The authorised NF-e as the monitor keeps it ([Arquivos]PathNFe).</summary>
     Private Shared Sub Autorizada()
-        Directory.CreateDirectory(Dados.Pasta & "NFe")
-        File.WriteAllText(Dados.Pasta & "NFe/" & Chave & "-nfe.xml", "<nfeProc xmlns=""http://www.portalfiscal.inf.br/nfe""><NFe><infNFe Id=""NFe" & Chave &
+        File.WriteAllText(Dados.Pasta & "NFE/" & Chave & "-nfe.xml", "<nfeProc xmlns=""http://www.portalfiscal.inf.br/nfe""><NFe><infNFe Id=""NFe" & Chave &
             """><ide><cUF>35</cUF><mod>55</mod><serie>1</serie><nNF>101</nNF></ide><emit><CNPJ>11222333000181</CNPJ></emit></infNFe></NFe>" &
             "<protNFe><infProt><chNFe>" & Chave & "</chNFe><nProt>135260000000001</nProt><cStat>100</cStat></infProt></protNFe></nfeProc>")
     End Sub
@@ -154,15 +151,20 @@ Public Class NfeDiretoTest
         Assert.Equal("SEGUNDA CORRECAO", f.Justificativas.Text)
     End Sub
 
-    <Fact>
-    Public Sub EnviaANotaPeloMonitorAPartirDoTxt()
-        Dim f = Abrir()
+    ''' <summary>Invoice 00000101, not sent, with its customer's address and one item.</summary>
+    Private Shared Sub NotaAEnviar()
         Nota("00000101", "")
         Dados.Consultar("emp01.mdb", "insert into Enderecos (codcli, codigo, rua, numero, bairro, cidade, cep, estado) values (1, 1, 'RUA A', '10', 'CENTRO', 'SAO PAULO', '01001-000', 'SP')")
         Dados.Consultar("ibge.mdb", "insert into IBGE (UF, Estado, NomeUF, Munic, NomeMunic) values ('35', 'SP', 'SAO PAULO', '3550308', 'SAO PAULO')")
         Dados.Consultar("emp01.mdb", "insert into produtos (estoque_codigo, estoque_descrição, estoque_unidade) values ('P1', 'PARAFUSO', 'UN')")
         Dados.Consultar("emp01.mdb", "insert into ItensNota (númerodanota, código, lançamento, descrição, Qtde, Unitário, Total, cfop, SitTrib) values ('00000101', 'P1', 1, 'PARAFUSO', 2, 50, 100, '5102', '000')")
         Ini("Homologacao=S")
+    End Sub
+
+    <Fact>
+    Public Sub EnviaANotaPeloMonitorAPartirDoTxt()
+        Dim f = Abrir()
+        NotaAEnviar()
         Listar(f, "101", "101")
         f.Enviar.PerformClick()
         Dim txt As String = File.ReadAllText(Dados.Pasta & "NFE/00000101.txt")
@@ -171,6 +173,26 @@ Public Class NfeDiretoTest
         Assert.Contains("NFE.CriarNFeSefaz(" & Dados.Pasta & "NFE\00000101.txt)", Comandos())
         Assert.Equal("100", Dados.Consultar("emp01.mdb", "select Status from fatura where número='00000101'"))
         Assert.Equal(1L, Contar("Nfe01-sefaz.mdb", "Ocorrencias where NúmeroDaNota='00000101' and TipoEvento='AUT'"))
+    End Sub
+
+    ''' <summary>
+    ''' The list is the main database's invoices (Nfe01-sefaz.mdb links them): the invoice is listed with its customer's
+    ''' name, sent, listed again with its key and cancelled.
+    ''' </summary>
+    <Fact>
+    Public Sub ListaEnviaECancelaANotaDoBancoPrincipal()
+        Dim f = Abrir()
+        NotaAEnviar()
+        Listar(f, "101", "101")
+        Assert.Equal("CLIENTE TESTE", f.DataGridView1.Rows(0).Cells("NomeCliente").Value)
+        f.Enviar.PerformClick()
+        Listar(f, "101", "101")
+        Assert.Equal("100", f.DataGridView1.Rows(0).Cells("Status").Value)
+        Dim chaveNfe As String = CStr(f.DataGridView1.Rows(0).Cells("Chave").Value)
+        Assert.Equal(chaveNfe, Dados.Consultar("emp01.mdb", "select Chave from fatura where número='00000101'"))
+        f.Justificativas.Text = Justificativa
+        AtéOPdf(f.Cancelar)
+        Assert.Equal(1L, Contar("Nfe01-sefaz.mdb", "Ocorrencias where NúmeroDaNota='00000101' and TipoEvento='CAN' and Status='135'"))
     End Sub
 
     <Fact>
@@ -281,7 +303,7 @@ Public Class NfeDiretoTest
         Listar(f, "101", "101")
         f.Danfe.PerformClick()
         Assert.Equal({"Operação Concluída."}, Caixas.Textos.ToArray())
-        Assert.Contains("NFE.ImprimirDanfe(" & Dados.Pasta & "NFe\" & Chave & "-nfe.xml)", Comandos())
+        Assert.Contains("NFE.ImprimirDanfe(" & Dados.Pasta & "NFE\" & Chave & "-nfe.xml)", Comandos())
     End Sub
 
     <Fact>

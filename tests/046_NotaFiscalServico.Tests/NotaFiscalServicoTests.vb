@@ -19,9 +19,6 @@ Public Class NotaFiscalServicoTests
         Cert = c.Cert
         Dados.Criar()
         Caixas.Responder()
-        For Each p In {"Temp", "NFSe/Canceladas"}
-            Directory.CreateDirectory(Dados.Pasta & p)
-        Next
         Ini("Homologacao=S")
         Dados.Consultar("empresa.mdb", "update empresa set cgc='12345678000195', CCM='1234567' where código='1'")
         Dados.Consultar("emp01.mdb", "insert into clientes (CodigoCliente, RazaoSocial, CgcCpf, Email, pessoa, sobrenome) values (5, 'CLIENTE ALFA LTDA', '11.222.333/0001-81', 'alfa@exemplo.com.br', 'J', 'ALFA')")

@@ -38,13 +38,9 @@ Public Class NotaFiscalTests
     End Sub
 
     Public Sub New()
+        ' The set-up's folders afresh (NFE and the other spellings the code uses of it, arquivos), none of the monitor's.
+        Executar("rm", "-rf NFE nfe NFe Nfe arquivos Arquivos Eventos PDF Logs")
         Dados.Criar()
-        ' The program's folder NFE (the code also writes nfe and Nfe, and the monitor NFe: one folder on Windows, links here).
-        Executar("rm", "-rf NFE nfe NFe Nfe Eventos PDF Logs")
-        Directory.CreateDirectory(Path.Combine(Dados.Pasta, "NFE", "Xml", "Autorizadas"))
-        Executar("ln", "-s NFE nfe")
-        Executar("ln", "-s NFE NFe")
-        Executar("ln", "-s NFE Nfe")
         Caixas.Responder()
     End Sub
 
@@ -390,19 +386,24 @@ Public Class NotaFiscalTests
 
     ' Enviar with NFeDireto=S: the note is built (026), signed, validated and sent to SEFAZ (066, on its stand-in), and
     ' the authorisation goes to fatura and Ocorrencias.
+    ' Invoice 00000001, not sent, whole for the XML of the direct path (NFeDireto=S, SEFAZ stand-in and test certificate).
+    Private Shared Sub NotaDireta(ambiente As ValvoDorTests.Ambiente, ParamArray ini() As String)
+        Pedido()
+        Dados.Consultar("empresa.mdb", "update empresa set cgc=?, IEstadual=?, Endereço=?, Numero=?, Bairro=?, Cep=?, Fone=?, IBGE=? where código='1'",
+                        "11.222.333/0001-81", "111.222.333.444", "RUA UM", "10", "CENTRO", "01000-000", "(11) 3333-4444", "3550308")
+        Fatura("00000001")
+        Dados.Consultar("emp01.mdb", "update fatura set saída=emissão, transportadora=0, quantidade=1, qtevolume=1, pesobruto=0, espécievolume='', marcavolume='', númerovolume='', endereço='', bairro='', cidade='', cep='', fone='', TranspPlaca='', vICMSUFDest=0, vICMSUFRemet=0, vFCPUFDest=0, finalidade='1', modelo='55', formadepagamento='01', tipofrete='9', consumidorfinal='0', compradorpresente='1', obs='' where número='00000001'")
+        Item("00000001", "P1", 2, 50)
+        Dados.Consultar("emp01.mdb", "update itensnota set classificação='84713012', cstpis='01', cstcofins='01', sittrib='000' where númerodanota='00000001'")
+        Dados.Consultar("emp01.mdb", "insert into recebimento (numerotitulo, idcliente, emissao, valor, vencimento, numorigem, vendedor) values ('00000001-1', 10, ?, 220, ?, '00000001', 1)", Today, Today.AddDays(30))
+        File.WriteAllText(Path.Combine(Dados.Pasta, "estoque.ini"), "[NotaFiscal]" & vbCrLf & "NFeDireto=S" & vbCrLf & "Homologacao=S" & vbCrLf &
+                          "SerialCert=" & ambiente.Certificado.SerialNumber & vbCrLf & String.Join(vbCrLf, ini) & vbCrLf)
+    End Sub
+
     <Fact>
     Public Sub TransmitirDireto()
         Using ambiente As New ValvoDorTests.Ambiente()
-            Pedido()
-            Dados.Consultar("empresa.mdb", "update empresa set cgc=?, IEstadual=?, Endereço=?, Numero=?, Bairro=?, Cep=?, Fone=?, IBGE=? where código='1'",
-                            "11.222.333/0001-81", "111.222.333.444", "RUA UM", "10", "CENTRO", "01000-000", "(11) 3333-4444", "3550308")
-            Fatura("00000001")
-            Dados.Consultar("emp01.mdb", "update fatura set saída=emissão, transportadora=0, quantidade=1, qtevolume=1, pesobruto=0, espécievolume='', marcavolume='', númerovolume='', endereço='', bairro='', cidade='', cep='', fone='', TranspPlaca='', vICMSUFDest=0, vICMSUFRemet=0, vFCPUFDest=0, finalidade='1', modelo='55', formadepagamento='01', tipofrete='9', consumidorfinal='0', compradorpresente='1', obs='' where número='00000001'")
-            Item("00000001", "P1", 2, 50)
-            Dados.Consultar("emp01.mdb", "update itensnota set classificação='84713012', cstpis='01', cstcofins='01', sittrib='000' where númerodanota='00000001'")
-            Dados.Consultar("emp01.mdb", "insert into recebimento (numerotitulo, idcliente, emissao, valor, vencimento, numorigem, vendedor) values ('00000001-1', 10, ?, 220, ?, '00000001', 1)", Today, Today.AddDays(30))
-            File.WriteAllText(Path.Combine(Dados.Pasta, "estoque.ini"), "[NotaFiscal]" & vbCrLf & "NFeDireto=S" & vbCrLf & "Homologacao=S" & vbCrLf &
-                              "SerialCert=" & ambiente.Certificado.SerialNumber & vbCrLf)
+            NotaDireta(ambiente)
             Dim f = Tela()
             Dim g = Selecionar(f)
             C(Of ToolStrip)(g, "Validar").Items("Enviar").PerformClick()
@@ -412,6 +413,38 @@ Public Class NotaFiscalTests
             Assert.True(File.Exists(Path.Combine(Dados.Pasta, "NFE", "Xml", "Autorizadas", chave & "-nfe.xml")))
             g.Dispose()
             f.Dispose()
+        End Using
+    End Sub
+
+    ' On the folders of a fresh set-up, the jobs that use NFE under its other spellings: the direct send copies the XML
+    ' from nfe\ to NFE\Xml\Autorizadas, the correction letter saves in nfe\xml\Correção, Cancel reads
+    ' NFE\XML\Autorizadas and saves in nfe\xml\Canceladas; then, on ACBrMonitor, Conferir XML copies last month's XML,
+    ' found where the monitor keeps notes ([Arquivos]PathNFe, NFE by default), to Nfe\XML\MM-YYYY.
+    <Fact>
+    Public Sub NotaDiretaNasPastasDoSetup()
+        Using ambiente As New ValvoDorTests.Ambiente()
+            NotaDireta(ambiente)
+            Dim f = Tela()
+            Dim g = Selecionar(f)
+            C(Of ToolStrip)(g, "Validar").Items("Enviar").PerformClick()
+            Dim chave = CStr(Dados.Consultar("emp01.mdb", "select chave from fatura where número='00000001'"))
+            Assert.True(File.Exists(Dados.Pasta & "NFE/XML/Autorizadas/" & chave & "-nfe.xml"), String.Join(" | ", Caixas.Textos))
+            C(Of TextBox)(g, "Justificativas").Text = "ALTERAR O ENDERECO DE ENTREGA PARA RUA DOIS"
+            Partes.Chamar(g, "Button9_Click", Nothing, EventArgs.Empty)
+            Assert.True(File.Exists(Dados.Pasta & "NFE/XML/Correção/110110" & chave & "01-procEventoNFe.xml"), String.Join(" | ", Caixas.Textos))
+            C(Of TextBox)(g, "Justificativas").Text = "ERRO NO PESO DOS VOLUMES"
+            Partes.Chamar(g, "BtnCancelar_Click", Nothing, EventArgs.Empty)
+            Assert.True(File.Exists(Dados.Pasta & "NFE/XML/Canceladas/110111" & chave & "-procEventoNFe.xml"), String.Join(" | ", Caixas.Textos))
+            Assert.Equal("C", Dados.Consultar("emp01.mdb", "select flag from fatura where número='00000001'"))
+            ' A month's folder is made by no part (nor by the set-up, which can't know the months to come): made here.
+            Dim mês = Today.AddMonths(-1)
+            Dados.Consultar("emp01.mdb", "update fatura set emissão=? where número='00000001'", New Date(mês.Year, mês.Month, 15))
+            Directory.CreateDirectory(Dados.Pasta & "NFE/XML/" & mês.ToString("MM-yyyy"))
+            File.WriteAllText(Dados.Pasta & "estoque.ini", "[NotaFiscal]" & vbCrLf & "PathAcBrNfeMonitor=" & Dados.Pasta.TrimEnd("/"c) & vbCrLf)
+            Monitor.Iniciar()
+            g.Dispose()
+            C(Of ToolStrip)(Gerenciador(f), "Validar").Items("ConferirXML").PerformClick()
+            Assert.True(File.Exists(Dados.Pasta & "NFE/XML/" & mês.ToString("MM-yyyy") & "/" & chave & "-nfe.xml"), String.Join(" | ", Caixas.Textos))
         End Using
     End Sub
 
@@ -636,8 +669,6 @@ Public Class NotaFiscalTests
         Dados.Consultar("emp01.mdb", "update fatura set transportadora=9, saída=emissão, seupedido='', pesobruto=1, qtevolume=1, cidade='SANTOS', vICMSUFDest=0, vFCPSTRet=0, desconto=0 where número='00000001'")
         Dados.Consultar("emp01.mdb", "insert into transportadora (código, empresa) values (9, 'TRANSPORTES NOVE')")
         File.WriteAllText(Path.Combine(Dados.Pasta, "estoque.ini"), "[NotaFiscal]" & vbCrLf & "NFeDireto=S" & vbCrLf)
-        If Directory.Exists(Dados.Pasta & "Arquivos") Then Directory.Delete(Dados.Pasta & "Arquivos", True)
-        Directory.CreateDirectory(Dados.Pasta & "Arquivos")
         Dim f = Tela()
         Dim g = Gerenciador(f)
         C(Of DateTimePicker)(g, "Data1").Value = Today.AddDays(-1)
@@ -706,7 +737,6 @@ Public Class NotaFiscalTests
         Dados.Consultar("emp01.mdb", "update fatura set emissão=? where número='00000101'", New Date(mês.Year, mês.Month, 15))
         Dim pasta = Dados.Pasta & "NFE/Xml/" & mês.ToString("MM-yyyy") & "/"
         Directory.CreateDirectory(pasta)
-        Executar("ln", "-s Xml NFE/XML")
         File.WriteAllText(Dados.Pasta & "compactarpasta.ex", "#!/bin/sh" & vbLf & "echo ""$1"" > ""$0.iniciado""" & vbLf)
         Executar("chmod", "+x compactarpasta.ex")
         File.Delete(Dados.Pasta & "compactarpasta.ex.iniciado")
@@ -743,7 +773,6 @@ Public Class NotaFiscalTests
         Dados.Consultar("emp01.mdb", "insert into recebimento (numerotitulo, idcliente, tipo, emissao, valor, vencimento, numorigem) values ('00000001-1', 10, 1, ?, 220, ?, '00000001')", Today, Today.AddDays(30))
         Dados.Consultar("emp01.mdb", "update status set duplicata=41")
         Dados.Consultar("empresa.mdb", "update empresa set cgc='12.345.678/0001-95' where código='1'")
-        Directory.CreateDirectory(Dados.Pasta & "NFE/boletos")
         File.WriteAllLines(Dados.Pasta & "estoque.ini", {"[NotaFiscal]", "NFeDireto=S", "[Boleto-Padrao]", "boleto=Boleto-Bradesco", "[Boleto-Bradesco]", "Banco=237",
                            "Agencia=1234", "DigitoAgencia=5", "Conta=0012345", "DigitoConta=6", "Carteira=09"})
         Dim g = Selecionar(Tela())

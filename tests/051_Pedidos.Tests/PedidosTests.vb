@@ -485,7 +485,6 @@ Public Class PedidosTests
     <Fact>
     Public Sub RelatórioDoPeríodoGeraOPdf()
         Pedido(50, "P1")
-        Directory.CreateDirectory(Dados.Pasta & "tmp")
         Dim pdf As String = Dados.Pasta & "pedidos-" & Environment.MachineName & ".pdf"
         File.Delete(pdf)
         Tela()

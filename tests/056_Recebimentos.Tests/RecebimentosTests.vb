@@ -215,7 +215,6 @@ Public Class RecebimentosTests
 
     <Fact>
     Public Sub FichaFinanceiraEmPdf()
-        Directory.CreateDirectory(Dados.Pasta & "arquivos")
         For Each a In Directory.GetFiles(Dados.Pasta & "arquivos") : File.Delete(a) : Next
         Dim ficha = AbrirFicha("Todos")
         ficha.Button4.PerformClick()
@@ -226,7 +225,6 @@ Public Class RecebimentosTests
 
     <Fact>
     Public Sub FichaFinanceiraParaExcel()
-        Directory.CreateDirectory(Dados.Pasta & "arquivos")
         For Each a In Directory.GetFiles(Dados.Pasta & "arquivos") : File.Delete(a) : Next
         Dim ficha = AbrirFicha("Todos")
         ficha.Button3.PerformClick()
@@ -327,7 +325,6 @@ Public Class RecebimentosTests
 
     <Fact>
     Public Sub AgendamentosImpressosEmPdf()
-        Directory.CreateDirectory(Dados.Pasta & "arquivos")
         For Each a In Directory.GetFiles(Dados.Pasta & "arquivos") : File.Delete(a) : Next
         Agendamento("AL1", 1, "500", "12")
         Agendamentos().Button4.PerformClick()

@@ -13,7 +13,6 @@ Public Class RelatorioClientesTest
 
     Private Function Abrir() As RelatorioClientes.relatorioClientes
         Dados.Criar()
-        Directory.CreateDirectory(Arquivos)
         For Each a In Directory.GetFiles(Arquivos) : File.Delete(a) : Next
         File.Delete(Dados.Pasta & "visualizador.log")
         Dados.Consultar("emp01.mdb", "insert into clientes (CodigoCliente, RazaoSocial, Email, classificação, seguimento, situação, regiao) values (1, 'ALFA LTDA', 'a@x.com', 0, 0, 0, 0), (2, 'BETA SA', '', 0, 0, 0, 0)")

@@ -14,9 +14,6 @@ Public Class RetiraTests
         IO.File.Delete(Dados.Pasta & "visualizador.log")
         ' MeuLog writes a bare file name in the working folder, else in c:\log (here relative to it).
         IO.Directory.CreateDirectory("c:/log")
-        For Each pasta As String In {"tmp", "Arquivos"}
-            IO.Directory.CreateDirectory(Dados.Pasta & pasta)
-        Next
         For Each linha As String In {"insert into clientes (CodigoCliente, RazaoSocial, CgcCpf, Email, situação) values (10, 'ALUNO UM', '11122233344', 'aluno@exemplo.com.br', 1)",
                                      "insert into Enderecos (codcli, codigo, rua, numero, cidade, estado) values (10, 1, 'RUA A', '5', 'SAO PAULO', 'SP')",
                                      "insert into Telefones (CodCli, Codigo, Telefone) values (10, 1, '1133334444')",

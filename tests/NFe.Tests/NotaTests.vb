@@ -17,7 +17,6 @@ Public Class NotaTests
     Private Shared Sub CriarNota(Optional chave As String = Nothing, Optional sitTrib As String = "000", Optional cstPis As String = "01")
         Dados.Criar()
         Caixas.Responder()
-        Directory.CreateDirectory(Path.Combine(Dados.Pasta, "NFE"))
         Dados.Consultar("empresa.mdb", "update empresa set cgc=?, IEstadual=?, Endereço=?, Numero=?, Bairro=?, Cep=?, Fone=?, IBGE=? where código='1'",
                         "12.345.678/0001-95", "111.222.333.444", "RUA UM", "10", "CENTRO", "01000-000", "(11) 3333-4444", "3550308")
         Inserir("fatura", "número, controle, Emissão, saída, cliente, transportadora, estado, natureza, quantidade, baseicms, valoricms, basesubst, icmsubst, " &
