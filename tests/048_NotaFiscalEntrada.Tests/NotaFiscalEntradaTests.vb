@@ -351,9 +351,8 @@ Public Class NotaFiscalEntradaTests
     <Fact>
     Public Sub RelatórioDeEntradasEmPdf()
         E("update entradas set flag='1'")
-        ' Linux keeps the XML dialog's arquivos apart from the reports' Arquivos, the folder the PDF is opened from.
-        For Each pasta In IO.Directory.GetDirectories(Dados.Pasta, "?rquivos")
-            IO.Directory.Delete(pasta, True)
+        For Each a In IO.Directory.GetFiles(Dados.Pasta & "Arquivos", "Relatorio-*.pdf")
+            IO.File.Delete(a)
         Next
         Dim f = Tela()
         f.Relatórios.PerformClick()
@@ -362,7 +361,7 @@ Public Class NotaFiscalEntradaTests
         r.ComboRelatório.Text = "Entrada Nota Fiscal - Nota Fiscal"
         r.txtNúmero.Text = "100"
         r.Button1.PerformClick()
-        Dim pdf = IO.Directory.GetFiles(Dados.Pasta, "Relatorio-*.pdf", IO.SearchOption.AllDirectories).Single()
+        Dim pdf = IO.Directory.GetFiles(Dados.Pasta & "Arquivos", "Relatorio-*.pdf").Single()
         Assert.True(New IO.FileInfo(pdf).Length > 500)
         Assert.EndsWith(IO.Path.GetFileName(pdf), Dados.Abertos().Last())
     End Sub
