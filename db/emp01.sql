@@ -32,7 +32,7 @@ CREATE TABLE Entradas (Nfiscal TEXT(10), CodFor LONG, Natur TEXT(10), Emissão D
   DataEntrada DATETIME, Flag TEXT(1), Lançamento LONG, Qte DOUBLE, UF TEXT(2), Vendedor TEXT(10), Transp TEXT(10), FormaPagto TEXT(50), Pedido TEXT(20));
 CREATE TABLE produtos (estoque_codigo TEXT(20) PRIMARY KEY, estoque_descrição TEXT(120), estoque_anterior DOUBLE, entradas DOUBLE, saídas DOUBLE, estoque_customédio CURRENCY, estoque_cadastro DATETIME,
   estoque_referência TEXT(20), estoque_codbarras TEXT(20), estoque_descrição2 TEXT(120), estoque_descrReduzida TEXT(60), substmargem TEXT(10),
-  IcmsSubsttrib DOUBLE, ncm TEXT(10), cest TEXT(10), IcmsBaseCalc DOUBLE, sittributária TEXT(4), estoque_ativo TEXT(1), comissionar TEXT(1),
+  IcmsSubsttrib DOUBLE, ncm TEXT(10), cest TEXT(10), IcmsBaseCalc DOUBLE, sittributária TEXT(4), estoque_ativo YESNO, comissionar YESNO,
   estoque_unidade TEXT(5), estoque_local TEXT(20), moeda DOUBLE, tipoproduto TEXT(2), estoque_ultdata DATETIME, tributo DOUBLE, tributoST DOUBLE,
   descANP TEXT(95), combustível TEXT(10),
   estoque_reserva DOUBLE, estoque_minimo DOUBLE, estoque_pedido DOUBLE, estoque_CustoReposição CURRENCY, estoque_avista CURRENCY,

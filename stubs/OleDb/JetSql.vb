@@ -15,9 +15,9 @@ Namespace Global.System.Data.OleDb
 
         ' Jet's column types as declared in SQLite: the reader turns their values back into Jet's.
         Private Shared ReadOnly DdlTypes As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {
-            {"TEXT", "TEXT COLLATE NOCASE"}, {"VARCHAR", "TEXT COLLATE NOCASE"}, {"NVARCHAR", "TEXT COLLATE NOCASE"},
-            {"CHAR", "TEXT COLLATE NOCASE"}, {"NCHAR", "TEXT COLLATE NOCASE"}, {"STRING", "TEXT COLLATE NOCASE"},
-            {"MEMO", "TEXT COLLATE NOCASE"}, {"LONGTEXT", "TEXT COLLATE NOCASE"}, {"NTEXT", "TEXT COLLATE NOCASE"},
+            {"TEXT", "TEXT COLLATE JETTEXT"}, {"VARCHAR", "TEXT COLLATE JETTEXT"}, {"NVARCHAR", "TEXT COLLATE JETTEXT"},
+            {"CHAR", "TEXT COLLATE JETTEXT"}, {"NCHAR", "TEXT COLLATE JETTEXT"}, {"STRING", "TEXT COLLATE JETTEXT"},
+            {"MEMO", "TEXT COLLATE JETTEXT"}, {"LONGTEXT", "TEXT COLLATE JETTEXT"}, {"NTEXT", "TEXT COLLATE JETTEXT"},
             {"COUNTER", "INTEGER PRIMARY KEY AUTOINCREMENT"}, {"AUTOINCREMENT", "INTEGER PRIMARY KEY AUTOINCREMENT"},
             {"IDENTITY", "INTEGER PRIMARY KEY AUTOINCREMENT"},
             {"DATETIME", "JETDATE"}, {"DATE", "JETDATE"}, {"TIME", "JETDATE"}, {"SMALLDATETIME", "JETDATE"},
@@ -27,6 +27,14 @@ Namespace Global.System.Data.OleDb
             {"LONG", "JETINT"}, {"INTEGER", "JETINT"}, {"INT", "JETINT"}, {"SHORT", "JETINT"}, {"SMALLINT", "JETINT"},
             {"BYTE", "JETINT"}, {"TINYINT", "JETINT"}, {"BIGINT", "JETINT"},
             {"LONGBINARY", "BLOB"}, {"BINARY", "BLOB"}, {"OLEOBJECT", "BLOB"}, {"IMAGE", "BLOB"}}
+
+        ''' <summary>Jet's text comparison: without case, trailing spaces ignored ('REF1 ' = 'ref1').</summary>
+        <SqliteFunction(Name:="JETTEXT", FuncType:=FunctionType.Collation)>
+        Friend Class JetText : Inherits SqliteFunction
+            Public Overrides Function Compare(a As String, b As String) As Integer
+                Return String.Compare(a.TrimEnd(" "c), b.TrimEnd(" "c), StringComparison.OrdinalIgnoreCase)
+            End Function
+        End Class
 
         Friend Shared Sub Register()
             If _registered Then Return
@@ -144,14 +152,16 @@ Namespace Global.System.Data.OleDb
 
         ''' <summary>
         ''' A text value given to a Date, number or Yes/No column of an INSERT or UPDATE, converted as Jet converts it
-        ''' under pt-BR ("14/12/2026", "12,50", "True"); Nothing where it isn't such a text.
+        ''' under pt-BR ("14/12/2026", "12,50", "True"), an empty or blank text for a Date column as no date (Null);
+        ''' Nothing where it isn't such a text.
         ''' </summary>
         Friend Shared Function CoerceText(text As String, declared As String) As Object
             Dim t As String = text.Trim()
             Select Case BaseType(declared)
                 Case "JETDATE"
                     Dim d As Date
-                    If t <> "" AndAlso TryDate(t, d) Then Return d.ToString(DateFormat, Inv)
+                    If t = "" Then Return DBNull.Value
+                    If TryDate(t, d) Then Return d.ToString(DateFormat, Inv)
                 Case "JETCURRENCY", "JETDOUBLE"
                     Dim n As Double
                     If t <> "" AndAlso ParseNumber(t, n) Then Return n
@@ -252,6 +262,8 @@ Namespace Global.System.Data.OleDb
                     Dim v As Object = CoerceText(tokens(k).Text.Substring(1, tokens(k).Text.Length - 2).Replace("''", "'"), declared)
                     If TypeOf v Is String Then
                         tokens(k).Text = "'" & DirectCast(v, String) & "'" : changed = True
+                    ElseIf TypeOf v Is DBNull Then
+                        tokens(k).Text = "NULL" : changed = True
                     ElseIf v IsNot Nothing Then
                         tokens(k).Text = Convert.ToString(v, Inv) : changed = True
                     End If
@@ -537,6 +549,17 @@ Namespace Global.System.Data.OleDb
                                 ' COUNTER PRIMARY KEY: the key is already said
                                 Dim k1 As Integer = NextIndex(tokens, i), k2 As Integer = NextIndex(tokens, k1)
                                 If k2 < tokens.Count AndAlso tokens(k1).Text.ToUpperInvariant() = "PRIMARY" AndAlso tokens(k2).Text.ToUpperInvariant() = "KEY" Then i = k2
+                            ElseIf firstWord = "CREATE" AndAlso {"JETCURRENCY", "JETDOUBLE", "JETINT"}.Contains(DdlTypes(up)) Then
+                                ' A number or currency column of a table takes the default 0, as Access's table designer gives it,
+                                ' unless it has a default or is the key.
+                                Dim words As New List(Of String), d As Integer = 0, j As Integer = i + 1
+                                While j < tokens.Count AndAlso Not (d = 0 AndAlso (tokens(j).Text = "," OrElse tokens(j).Text = ")"))
+                                    If tokens(j).Text = "(" Then d += 1
+                                    If tokens(j).Text = ")" Then d -= 1
+                                    words.Add(tokens(j).Text.ToUpperInvariant())
+                                    j += 1
+                                End While
+                                If Not words.Contains("DEFAULT") AndAlso Not words.Contains("PRIMARY") Then sb.Append(" DEFAULT 0")
                             End If
                         ElseIf up = "TRUE" AndAlso prevText <> "." Then
                             sb.Append("-1")
@@ -570,6 +593,14 @@ Namespace Global.System.Data.OleDb
                             sb.Append(Renamed(up))
                         ElseIf up = "MOD" Then
                             sb.Append("%")
+                        Else
+                            sb.Append(t.Text)
+                        End If
+                    Case "s"c
+                        ' A quoted number in arithmetic ("valor * '0,1'") is read as Jet reads it under pt-BR.
+                        Dim n As Double
+                        If ({"*", "/"}.Contains(prevText) OrElse {"*", "/"}.Contains(nextText)) AndAlso ParseNumber(t.Text.Substring(1, t.Text.Length - 2).Trim(), n) Then
+                            sb.Append(n.ToString("R", Inv))
                         Else
                             sb.Append(t.Text)
                         End If

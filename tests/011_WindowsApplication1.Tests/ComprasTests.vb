@@ -275,6 +275,11 @@ Public Class ComprasTests
         Assert.Equal("00001", Valor("select codproduto from compras2 where número=41"))
         Assert.Equal(3.0, CDbl(Valor("select Quantidade from compras2 where número=41")))
         Assert.Equal(41, CInt(Valor("select pedidocompra from status")))
+        ' the order opens with its items
+        f.txtNumero.Text = "41"
+        Enter(f, "txtNumero_KeyPress", f.txtNumero)
+        Assert.Equal({"00001"}, f.DataGridCompra.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Produto").Value)).ToArray())
+        Assert.Equal("0,00", f.txtTotal.Text)
         f.Close()
     End Sub
 

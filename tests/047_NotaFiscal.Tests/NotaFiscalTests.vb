@@ -562,6 +562,28 @@ Public Class NotaFiscalTests
         Assert.Equal("INUTIL.", Dados.Consultar("emp01.mdb", "select motivo from fatura where número='00000103'"))
     End Sub
 
+    ' After a void (its fatura rows hold only number, key and motive), the next invoice is saved.
+    <Fact>
+    Public Sub GravarNotaAposInutilizar()
+        Dim g = ComMonitor()
+        Dados.Consultar("empresa.mdb", "update empresa set cgc='11222333000181' where código='1'")
+        C(Of TextBox)(g, "TxtNumNota1").Text = "102"
+        C(Of TextBox)(g, "TxtNumNota2").Text = "103"
+        C(Of TextBox)(g, "Justificativas").Text = "NUMERACAO PULADA POR ERRO DO SISTEMA"
+        Aberto(Sub() Partes.Chamar(g, "BtnInutilizar_Click", Nothing, EventArgs.Empty))
+        g.Dispose()
+        Dim f = Partes.Formulário(Of Global.NotaFiscal.NotaFiscal)()
+        Partes.Controle(Of ToolStrip)(f, "ComboMenu").Items("Limpar").PerformClick()
+        Assert.Equal("00000104", C(Of TextBox)(f, "NúmeroDaNota").Text)
+        C(Of ComboBox)(f, "ComboNatureza").Text = "VENDA"
+        C(Of TextBox)(f, "NumPedido").Text = "100"
+        C(Of Button)(f, "AbrirPedido").PerformClick()
+        Partes.Chamar(f, "Gravar_Click", Nothing, EventArgs.Empty)
+        Caixas.Esperar()
+        Assert.Equal(220D, CDec(Dados.Consultar("emp01.mdb", "select totalnota from fatura where número='00000104'")))
+        f.Dispose()
+    End Sub
+
     ' Condições de pagamento (Button31): Gravar adds a condition with its terms.
     <Fact>
     Public Sub CadastrarCondicao()

@@ -101,6 +101,21 @@ Public Class ProdutosTests
         f.Dispose()
     End Sub
 
+    ' A product saved by the catalogue (its reference kept with a trailing space) is found by that reference.
+    <Fact>
+    Public Sub LocalizarPorReferenciaSalva()
+        Dim f = Catalogo()
+        Botão(f, "Novo")
+        Preencher(f)
+        Botão(f, "Salvar")
+        Botão(f, "Novo")
+        Campo(f, "txtCodigo").Text = "REF0001"
+        Teclar(Campo(f, "txtCodigo"), ChrW(13))
+        Assert.Equal("00001", Campo(f, "txtCodigo").Text)
+        Assert.DoesNotContain("Produto não Localizado.", Caixas.Textos)
+        f.Dispose()
+    End Sub
+
     <Fact>
     Public Sub NavegarPrimeiroProximo()
         Produto("00001", "A")
@@ -411,6 +426,27 @@ Public Class ProdutosTests
         Campo(a, "txtEstoqueMinimo").Text = "5"
         CType(Campo(a, "btProcessar"), Button).PerformClick()
         Assert.Equal(2, CInt(Dados.Consultar("emp01.mdb", "select count(*) from produtos where estoque_minimo=5 and estoque_linha=(select linha_codigo from linha)")))
+        a.Dispose()
+        f.Dispose()
+    End Sub
+
+    ' Mass change by percentage: +10 % on the cash price of the listed products.
+    <Fact>
+    Public Sub AlteracaoEmLotePorPercentual()
+        Produto("00001", "MARTELO")
+        Produto("00002", "SERROTE")
+        Dados.Consultar("emp01.mdb", "update produtos set estoque_avista=20")
+        Dim f = Catalogo()
+        CType(Campo(f, "btAtualizacoes"), Button).PerformClick()
+        Dim a = Application.OpenForms.OfType(Of AlteracaoProdutos).First()
+        Campo(a, "txtCodigo1").Text = "00001"
+        Campo(a, "txtCodigo2").Text = "00002"
+        CType(Campo(a, "Button1"), Button).PerformClick()
+        CType(Campo(a, "CheckPrecoAVista"), CheckBox).Checked = True
+        CType(Campo(a, "CheckPorPercentual"), RadioButton).Checked = True
+        Campo(a, "txtPrecoAVista").Text = "10"
+        CType(Campo(a, "btProcessar"), Button).PerformClick()
+        Assert.Equal(2, CInt(Dados.Consultar("emp01.mdb", "select count(*) from produtos where estoque_avista=22")))
         a.Dispose()
         f.Dispose()
     End Sub
