@@ -152,15 +152,15 @@ Namespace Global.System.Data.OleDb
 
         ''' <summary>
         ''' A text value given to a Date, number or Yes/No column of an INSERT or UPDATE, converted as Jet converts it
-        ''' under pt-BR ("14/12/2026", "12,50", "True"), an empty or blank text for a Date column as no date (Null);
-        ''' Nothing where it isn't such a text.
+        ''' under pt-BR ("14/12/2026", "12,50", "True"), an empty or blank text for a Date column as no date (Null; SQL
+        ''' Server's 1900-01-01); Nothing where it isn't such a text.
         ''' </summary>
-        Friend Shared Function CoerceText(text As String, declared As String) As Object
+        Friend Shared Function CoerceText(text As String, declared As String, Optional sqlServer As Boolean = False) As Object
             Dim t As String = text.Trim()
             Select Case BaseType(declared)
                 Case "JETDATE"
                     Dim d As Date
-                    If t = "" Then Return DBNull.Value
+                    If t = "" Then Return If(sqlServer, CObj(New Date(1900, 1, 1).ToString(DateFormat, Inv)), DBNull.Value)
                     If TryDate(t, d) Then Return d.ToString(DateFormat, Inv)
                 Case "JETCURRENCY", "JETDOUBLE"
                     Dim n As Double
@@ -181,7 +181,7 @@ Namespace Global.System.Data.OleDb
         ''' INSERT INTO t [(c, ...)] VALUES (v, ...) and UPDATE t SET c = v, ...: where a value is one text literal or one
         ''' parameter holding text, and its column is a Date, number or Yes/No column, the text is converted (CoerceText).
         ''' </summary>
-        Friend Shared Function Coerce(sql As String, values As List(Of Object), columnTypes As Func(Of String, Dictionary(Of String, String))) As String
+        Friend Shared Function Coerce(sql As String, values As List(Of Object), columnTypes As Func(Of String, Dictionary(Of String, String)), Optional sqlServer As Boolean = False) As String
             Dim tokens As List(Of Token) = Tokenize(sql).Where(Function(x) x.Kind <> " "c).ToList()
             If tokens.Count < 4 Then Return sql
             Dim first As String = tokens(0).Text.ToUpperInvariant()
@@ -255,11 +255,11 @@ Namespace Global.System.Data.OleDb
                 If Not types.TryGetValue(column.Trim("["c, "]"c), declared) Then Continue For
                 If tokens(k).Text = "?" Then
                     If param < values.Count AndAlso TypeOf values(param) Is String Then
-                        Dim v As Object = CoerceText(DirectCast(values(param), String), declared)
+                        Dim v As Object = CoerceText(DirectCast(values(param), String), declared, sqlServer)
                         If v IsNot Nothing Then values(param) = v
                     End If
                 ElseIf tokens(k).Kind = "s"c Then
-                    Dim v As Object = CoerceText(tokens(k).Text.Substring(1, tokens(k).Text.Length - 2).Replace("''", "'"), declared)
+                    Dim v As Object = CoerceText(tokens(k).Text.Substring(1, tokens(k).Text.Length - 2).Replace("''", "'"), declared, sqlServer)
                     If TypeOf v Is String Then
                         tokens(k).Text = "'" & DirectCast(v, String) & "'" : changed = True
                     ElseIf TypeOf v Is DBNull Then

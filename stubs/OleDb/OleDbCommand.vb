@@ -147,7 +147,7 @@ Namespace Global.System.Data.OleDb
             If _type = CommandType.StoredProcedure Then sql = Procedure(values)
             If sql.Any(Function(ch) AscW(ch) > 127) Then sql = JetSql.MatchNames(sql, _connection.Names())
             If sql.IndexOf(" as ", StringComparison.OrdinalIgnoreCase) >= 0 Then sql = JetSql.InlineAliases(sql, AddressOf _connection.ColumnTypes)
-            sql = JetSql.Coerce(sql, values, AddressOf _connection.ColumnTypes)
+            sql = JetSql.Coerce(sql, values, AddressOf _connection.ColumnTypes, _connection.SqlServer())
             Dim t As OleDbTransaction = If(_connection.CurrentTransaction Is Nothing, Nothing, _connection.CurrentTransaction.Running())
             Dim c As New SqliteCommand(sql, If(t Is Nothing, _connection.Inner, t.Connection.Inner))
             If t IsNot Nothing Then c.Transaction = t.Inner

@@ -167,9 +167,14 @@ Namespace Global.System.Data.OleDb
             Return p
         End Function
 
-        Private Function ResolveFile() As String
+        ''' <summary>A SQL Server connection (SQLOLEDB and its successors).</summary>
+        Friend Function SqlServer() As Boolean
             Dim provider As String = Setting("Provider").ToUpperInvariant()
-            If provider.StartsWith("SQLOLEDB") OrElse provider.StartsWith("SQLNCLI") OrElse provider.StartsWith("MSOLEDBSQL") Then
+            Return provider.StartsWith("SQLOLEDB") OrElse provider.StartsWith("SQLNCLI") OrElse provider.StartsWith("MSOLEDBSQL")
+        End Function
+
+        Private Function ResolveFile() As String
+            If SqlServer() Then
                 Return LocalPath(Path.Combine(DataFolder(), Setting("Initial Catalog") & ".mdb"))
             End If
             Return LocalPath(Setting("Data Source"))

@@ -25,7 +25,7 @@ Public Class DAODAOTests
             Assert.Equal("LOJA DOESTE  CIA", cliente.RazaoSocial)
             Assert.Equal("12345678000190", cliente.CgcCpf)
             Assert.Equal("cliente do site", cliente.anotações.ToString())
-            Assert.Equal(1, cliente.seguimento)
+            Assert.Equal(0, cliente.seguimento)
             Assert.Null(dao.ConsultarClientePorCGCCPF("99.999.999/0001-99"))
             Assert.Empty(Caixas.Textos)
         Finally
