@@ -338,7 +338,7 @@ Public Class PedidosTests
 
     <Fact>
     Public Sub PedidoAbertoGravadoComoRetiraGravaRetirada()
-        Pedido(50, "P1", "P2")
+        Pedido(50, "P1", "P2")   ' its lines with no volume, as 049's Gerar Pedido and 062's grouping write them
         Tela()
         Dialogo(Of FrmLembrete)(Sub(x) Return)
         f.txtPedNumTB1.Text = "50"
@@ -349,20 +349,6 @@ Public Class PedidosTests
         Assert.Equal(4, CInt(Q("select operação from pedidos where número = 50 and lançamento = 0")))
         Assert.Equal(2, CInt(Q("select count(*) from retirada where pedido = '50'")))
         Assert.Equal(2.0, CDbl(Q("select qte from retirada where pedido = '50' and produto = 'P2'")))
-    End Sub
-
-    <Fact>
-    Public Sub PedidoAbertoSemVolumeÉGravado()
-        Pedido(50, "P1")   ' its lines with no volume, as 049's Gerar Pedido and 062's grouping write them
-        Tela()
-        Dialogo(Of FrmLembrete)(Sub(x) Return)
-        f.txtPedNumTB1.Text = "50"
-        f.ActiveControl = f.txtPedNumTB1
-        Tecla(Keys.Enter)
-        Gravar(1)
-        Assert.Equal(2, CInt(Q("select count(*) from pedidos where número = 50")))
-        Assert.Equal(10D, CDec(Q("select valor from pedidos where número = 50 and lançamento = 0")))
-        Assert.Equal(0, CInt(W("select count(*) from Pedido1")))
     End Sub
 
     <Fact>

@@ -451,6 +451,7 @@ Public Class ProdutosTests
     Public Sub AlteracaoEmLote()
         Produto("00001", "MARTELO")
         Produto("00002", "SERROTE")
+        Dados.Consultar("emp01.mdb", "update produtos set estoque_avista=20")
         Dados.Consultar("emp01.mdb", "insert into linha (linha_descricao) values ('FERRAGENS')")
         Dim f = Catalogo()
         CType(Campo(f, "btAtualizacoes"), Button).PerformClick()
@@ -463,28 +464,12 @@ Public Class ProdutosTests
         Campo(a, "ComboLinha").Text = "FERRAGENS"
         CType(Campo(a, "CheckEstoqueMinimo"), CheckBox).Checked = True
         Campo(a, "txtEstoqueMinimo").Text = "5"
-        CType(Campo(a, "btProcessar"), Button).PerformClick()
-        Assert.Equal(2, CInt(Dados.Consultar("emp01.mdb", "select count(*) from produtos where estoque_minimo=5 and estoque_linha=(select linha_codigo from linha)")))
-        a.Dispose()
-        f.Dispose()
-    End Sub
-
-    ' Mass change by percentage: +10 % on the cash price of the listed products.
-    <Fact>
-    Public Sub AlteracaoEmLotePorPercentual()
-        Produto("00001", "MARTELO")
-        Produto("00002", "SERROTE")
-        Dados.Consultar("emp01.mdb", "update produtos set estoque_avista=20")
-        Dim f = Catalogo()
-        CType(Campo(f, "btAtualizacoes"), Button).PerformClick()
-        Dim a = Application.OpenForms.OfType(Of AlteracaoProdutos).First()
-        Campo(a, "txtCodigo1").Text = "00001"
-        Campo(a, "txtCodigo2").Text = "00002"
-        CType(Campo(a, "Button1"), Button).PerformClick()
+        ' and +10 % on the cash price
         CType(Campo(a, "CheckPrecoAVista"), CheckBox).Checked = True
         CType(Campo(a, "CheckPorPercentual"), RadioButton).Checked = True
         Campo(a, "txtPrecoAVista").Text = "10"
         CType(Campo(a, "btProcessar"), Button).PerformClick()
+        Assert.Equal(2, CInt(Dados.Consultar("emp01.mdb", "select count(*) from produtos where estoque_minimo=5 and estoque_linha=(select linha_codigo from linha)")))
         Assert.Equal(2, CInt(Dados.Consultar("emp01.mdb", "select count(*) from produtos where estoque_avista=22")))
         a.Dispose()
         f.Dispose()
