@@ -155,7 +155,7 @@ Namespace Global.System.Data.OleDb
         ''' under pt-BR ("14/12/2026", "12,50", "True"), an empty or blank text for a Date column as no date (Null; SQL
         ''' Server's 1900-01-01); Nothing where it isn't such a text.
         ''' </summary>
-        Friend Shared Function CoerceText(text As String, declared As String, Optional sqlServer As Boolean = False) As Object
+        Friend Shared Function CoerceText(text As String, declared As String, sqlServer As Boolean) As Object
             Dim t As String = text.Trim()
             Select Case BaseType(declared)
                 Case "JETDATE"
@@ -181,7 +181,7 @@ Namespace Global.System.Data.OleDb
         ''' INSERT INTO t [(c, ...)] VALUES (v, ...) and UPDATE t SET c = v, ...: where a value is one text literal or one
         ''' parameter holding text, and its column is a Date, number or Yes/No column, the text is converted (CoerceText).
         ''' </summary>
-        Friend Shared Function Coerce(sql As String, values As List(Of Object), columnTypes As Func(Of String, Dictionary(Of String, String)), Optional sqlServer As Boolean = False) As String
+        Friend Shared Function Coerce(sql As String, values As List(Of Object), columnTypes As Func(Of String, Dictionary(Of String, String)), sqlServer As Boolean) As String
             Dim tokens As List(Of Token) = Tokenize(sql).Where(Function(x) x.Kind <> " "c).ToList()
             If tokens.Count < 4 Then Return sql
             Dim first As String = tokens(0).Text.ToUpperInvariant()
