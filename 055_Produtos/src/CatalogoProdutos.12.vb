@@ -467,7 +467,7 @@ Partial Public Class CatalogoProdutos
         End If
     End Sub
 
-    Private Sub txtCodigo_KeyPress1(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCodigo.KeyPress
+    Friend Sub txtCodigo_KeyPress1(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCodigo.KeyPress
         ' A zero from SoNumeros suppresses the key. The checks below still run for the same key.
         Dim KeyAscii As Short = Asc(e.KeyChar)
         KeyAscii = SoNumeros(KeyAscii)

@@ -530,14 +530,14 @@ Public Class procuraprodutos
     End Sub
 
     ''' <summary>
-    ''' Sends the code to CatalogoProdutos, which loads it as its own Enter does. Hide
+    ''' Sends the code to CatalogoProdutos, whose own Enter loads it. Hide
     ''' keeps this instance, so its filters and grid remain for the next time it is shown.
     ''' </summary>
     Private Sub DataGridViewProcuraProduto_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridViewProcuraProduto.CellDoubleClick
         CatalogoProdutos.txtCodigo.Enabled = True
         If Not IsDBNull(DataGridViewProcuraProduto.SelectedRows(0).Cells(0).Value) Then
             CatalogoProdutos.txtCodigo.Text = DataGridViewProcuraProduto.SelectedRows(0).Cells(0).Value
-            CatalogoProdutos.LocalizaProduto(CatalogoProdutos.txtCodigo.Text, "select * from Produtos where estoque_codigo = '" & CatalogoProdutos.txtCodigo.Text & "'")
+            CatalogoProdutos.txtCodigo_KeyPress1(CatalogoProdutos.txtCodigo, New KeyPressEventArgs(ChrW(Keys.Enter)))
             CatalogoProdutos.txtCodigo.Select()
             Me.Hide()
         End If
@@ -567,7 +567,7 @@ Public Class procuraprodutos
             CatalogoProdutos.txtCodigo.Enabled = True
             If Not IsDBNull(DataGridViewProcuraProduto.SelectedRows(0).Cells(0).Value) Then
                 CatalogoProdutos.txtCodigo.Text = DataGridViewProcuraProduto.SelectedRows(0).Cells(0).Value
-                CatalogoProdutos.LocalizaProduto(CatalogoProdutos.txtCodigo.Text, "select * from Produtos where estoque_codigo = '" & CatalogoProdutos.txtCodigo.Text & "'")
+                CatalogoProdutos.txtCodigo_KeyPress1(CatalogoProdutos.txtCodigo, New KeyPressEventArgs(ChrW(Keys.Enter)))
                 CatalogoProdutos.txtCodigo.Select()
                 Me.Hide()
             End If

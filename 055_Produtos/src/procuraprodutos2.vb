@@ -263,8 +263,8 @@ Public Class procuraprodutos2
         ' txtCodigo is enabled before its text is set and before it is given focus.
         CatalogoProdutos.txtCodigo.Enabled = True
         CatalogoProdutos.txtCodigo.Text = DataGridViewProcuraProduto.SelectedRows(0).Cells(0).Value
-        ' The catalogue loads the code as its own Enter does, with the code already in place.
-        CatalogoProdutos.LocalizaProduto(CatalogoProdutos.txtCodigo.Text, "select * from Produtos where estoque_codigo = '" & CatalogoProdutos.txtCodigo.Text & "'")
+        ' The catalogue's own Enter loads the code, already in place.
+        CatalogoProdutos.txtCodigo_KeyPress1(CatalogoProdutos.txtCodigo, New KeyPressEventArgs(ChrW(Keys.Enter)))
         CatalogoProdutos.txtCodigo.Select()
         Me.Close()
     End Sub
@@ -300,7 +300,7 @@ Public Class procuraprodutos2
         If e.KeyCode = Keys.Enter Then
             CatalogoProdutos.txtCodigo.Enabled = True
             CatalogoProdutos.txtCodigo.Text = DataGridViewProcuraProduto.SelectedRows(0).Cells(0).Value
-            CatalogoProdutos.LocalizaProduto(CatalogoProdutos.txtCodigo.Text, "select * from Produtos where estoque_codigo = '" & CatalogoProdutos.txtCodigo.Text & "'")
+            CatalogoProdutos.txtCodigo_KeyPress1(CatalogoProdutos.txtCodigo, New KeyPressEventArgs(ChrW(Keys.Enter)))
             CatalogoProdutos.txtCodigo.Select()
             Me.Close()
         End If
