@@ -27,7 +27,10 @@ for proj in tests/*/*.vbproj tests/*/*.csproj; do
     if [ $finished_at -gt 0 ] && [ $((waited - finished_at)) -ge 30 ]; then break; fi
     sleep 1; waited=$((waited+1))
   done
-  if kill -0 $pid 2>/dev/null; then pgid=$(ps -o pgid= -p "$(pgrep -P $pid | head -1)" 2>/dev/null | tr -d ' '); [ -n "$pgid" ] && kill -- -"$pgid" 2>/dev/null; kill $pid 2>/dev/null; fi
+  if kill -0 $pid 2>/dev/null; then pgid=$(ps -o pgid= -p "$(pgrep -P $pid | head -1)" 2>/dev/null | tr -d ' ')
+    # A runner stopped before it finished first writes each thread's stack (Mono's dump on SIGQUIT), shown below.
+    [ -n "$pgid" ] && ! grep -q "^  Finished: " "$log" && pkill -QUIT -g "$pgid" -f xunit.console && sleep 3
+    [ -n "$pgid" ] && kill -- -"$pgid" 2>/dev/null; kill $pid 2>/dev/null; fi
   wait $pid 2>/dev/null
   out=$(cat "$log"); rm -f "$log"
   echo "$out" | grep -E "\[FAIL\]|Total:" | head -n 40
@@ -38,7 +41,8 @@ for proj in tests/*/*.vbproj tests/*/*.csproj; do
   started=$(echo "$out" | grep -c "\[STARTING\]")
   if [ "$total" -eq 0 ]; then failed=$((failed+1)); echo "NO RESULT: $name"; echo "$out" | tail -n 20; continue; fi
   [ "$started" -gt "$total" ] && { echo "UNFINISHED: $name"; failed=$((failed + started - total))
-    comm -23 <(echo "$out" | grep -oP '\S+(?= \[STARTING\])' | sort) <(echo "$out" | grep -oP '\S+(?= \[FINISHED\])' | sort) | sed 's/^/  did not finish: /'; }
+    comm -23 <(echo "$out" | grep -oP '\S+(?= \[STARTING\])' | sort) <(echo "$out" | grep -oP '\S+(?= \[FINISHED\])' | sort) | sed 's/^/  did not finish: /'
+    echo "$out" | sed -n '/^Full thread dump/,$p' | grep -E "^\s+at " | grep -vE " at (System|Xunit|Microsoft|Mono)\.|<unknown>|wrapper" | head -n 20; }
   passed=$((passed + total - bad - skip)); failed=$((failed + bad))
 done
 echo "$passed passed, $failed failed"
