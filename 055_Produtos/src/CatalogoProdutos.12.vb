@@ -372,6 +372,31 @@ Partial Public Class CatalogoProdutos
 
     End Sub
 
+    Private Sub txtPreçoSite_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles _
+        txtPreçoSite.KeyPress
+        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
+            e.Handled = True
+            ' This applies the same margin rule as the cash price, here to the site price.
+            If (CDbl(txtPreçoSite.Text) > 0) And (CDbl(txtCustoMedio.Text) > 0) Then
+                txtMargemPreçoSite.Text =
+                    FormatNumber(((CDbl(txtPreçoSite.Text)*100)/CDbl(txtCustoMedio.Text))-100, 2)
+            Else
+                txtMargemPreçoSite.Text = 0
+            End If
+            txtPreçoSite.Text = FormatNumber(txtPreçoSite.Text, DecimalValor)
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
+    Private Sub txtÚltimoCusto_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles _
+        txtÚltimoCusto.KeyPress
+        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
+            e.Handled = True
+            txtÚltimoCusto.Text = FormatNumber(txtÚltimoCusto.Text, DecimalValor)
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
     Private Sub txtQteMin_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles _
         txtQteMin.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then

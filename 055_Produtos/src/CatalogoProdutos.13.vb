@@ -144,6 +144,19 @@ Partial Public Class CatalogoProdutos
         End If
     End Sub
 
+    Private Sub txtMargemPreçoSite_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMargemPreçoSite.KeyPress
+        If e.KeyChar = Convert.ToChar(13) Then ' ENTER
+            e.Handled = True
+
+            If Trim(Fu_le_Meuini("produtos", "RecalcularPrecos", 3)) = "S" Then
+                ' Same formula as the cash price, applied to the site margin.
+                txtPreçoSite.Text = FormatNumber(CDbl(txtCustoMedio.Text) + (CDbl(txtCustoMedio.Text) * CDbl(txtMargemPreçoSite.Text) / 100), 2)
+                txtMargemPreçoSite.Text = FormatNumber(txtMargemPreçoSite.Text, 2)
+            End If
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
     Private Sub LocalizarFigura_Click(sender As System.Object, e As System.EventArgs) Handles LocalizarFigura.Click
         ' Clearing FileName first means a cancelled dialog leaves it empty, and nothing is loaded.
         OpenFileDialog1.FileName = ""
@@ -599,6 +612,161 @@ Partial Public Class CatalogoProdutos
     End Sub
 
     Private Sub ComboTipoValidade_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboTipoValidade.SelectedIndexChanged
+
+    End Sub
+
+    Private Sub TxtDescANP_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtDescANP.KeyPress
+        If e.KeyChar = Convert.ToChar(13) Then ' ENTER
+            e.Handled = True
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
+    Private Sub TxtDiasValidade_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtDiasValidade.KeyPress
+        If e.KeyChar = Convert.ToChar(13) Then ' ENTER
+            e.Handled = True
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
+    Private Sub TxtTempoReposição_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtTempoReposição.KeyPress
+        If e.KeyChar = Convert.ToChar(13) Then ' ENTER
+            e.Handled = True
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
+    Private Sub txtCódigoSite_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtCódigoSite.KeyPress
+        If e.KeyChar = Convert.ToChar(13) Then ' ENTER
+            e.Handled = True
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
+    Private Sub txtSKU_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtSKU.KeyPress
+        If e.KeyChar = Convert.ToChar(13) Then ' ENTER
+            e.Handled = True
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
+    ' The box has no KeyPress handler: Enter moves on from its KeyDown.
+    Private Sub txtBarrasCaixa_KeyDown(sender As Object, e As KeyEventArgs) Handles txtBarrasCaixa.KeyDown
+        If e.KeyCode = Keys.Enter Then
+            e.SuppressKeyPress = True
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
+    Private Sub DataGridViewAjuste_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridViewAjuste.CellContentClick
+
+    End Sub
+
+    Private Sub DataGridViewEntradas_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridViewEntradas.CellContentClick
+
+    End Sub
+
+    Private Sub DataGridViewGrade_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridViewGrade.CellContentClick
+
+    End Sub
+
+    Private Sub DataGridViewKit_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridViewKit.CellContentClick
+
+    End Sub
+
+    Private Sub DataGridViewNotas_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridViewNotas.CellContentClick
+
+    End Sub
+
+    Private Sub DataGridViewPedidos_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridViewPedidos.CellContentClick
+
+    End Sub
+
+    Private Sub Estoque_Click(sender As Object, e As EventArgs) Handles Estoque.Click
+
+    End Sub
+
+    Private Sub GroupBox6_Enter(sender As Object, e As EventArgs) Handles GroupBox6.Enter
+
+    End Sub
+
+    Private Sub TxtDescANP_TextChanged(sender As Object, e As EventArgs) Handles TxtDescANP.TextChanged
+
+    End Sub
+
+    Private Sub TxtDiasValidade_TextChanged(sender As Object, e As EventArgs) Handles TxtDiasValidade.TextChanged
+
+    End Sub
+
+    Private Sub TxtTempoReposição_TextChanged(sender As Object, e As EventArgs) Handles TxtTempoReposição.TextChanged
+
+    End Sub
+
+    Private Sub txtBarrasCaixa_TextChanged(sender As Object, e As EventArgs) Handles txtBarrasCaixa.TextChanged
+
+    End Sub
+
+    Private Sub txtCadastro_TextChanged(sender As Object, e As EventArgs) Handles txtCadastro.TextChanged
+
+    End Sub
+
+    Private Sub txtCódigoSite_TextChanged(sender As Object, e As EventArgs) Handles txtCódigoSite.TextChanged
+
+    End Sub
+
+    Private Sub txtDisponível_TextChanged(sender As Object, e As EventArgs) Handles txtDisponível.TextChanged
+
+    End Sub
+
+    Private Sub txtMargemAVista_TextChanged(sender As Object, e As EventArgs) Handles txtMargemAVista.TextChanged
+
+    End Sub
+
+    Private Sub txtMargemPreçoSite_TextChanged(sender As Object, e As EventArgs) Handles txtMargemPreçoSite.TextChanged
+
+    End Sub
+
+    Private Sub txtMargemPromocao_TextChanged(sender As Object, e As EventArgs) Handles txtMargemPromocao.TextChanged
+
+    End Sub
+
+    Private Sub txtPeso_TextChanged(sender As Object, e As EventArgs) Handles txtPeso.TextChanged
+
+    End Sub
+
+    Private Sub txtPreçoSite_TextChanged(sender As Object, e As EventArgs) Handles txtPreçoSite.TextChanged
+
+    End Sub
+
+    Private Sub txtSKU_TextChanged(sender As Object, e As EventArgs) Handles txtSKU.TextChanged
+
+    End Sub
+
+    Private Sub txtÚltimoCusto_TextChanged(sender As Object, e As EventArgs) Handles txtÚltimoCusto.TextChanged
+
+    End Sub
+
+    Private Sub txtCodigo_KeyDown(sender As Object, e As KeyEventArgs) Handles txtCodigo.KeyDown
+
+    End Sub
+
+    Private Sub txtCodigo_KeyUp(sender As Object, e As KeyEventArgs) Handles txtCodigo.KeyUp
+
+    End Sub
+
+    Private Sub txtLocalizacao_KeyDown(sender As Object, e As KeyEventArgs) Handles txtLocalizacao.KeyDown
+
+    End Sub
+
+    Private Sub txtMoeda_KeyDown(sender As Object, e As KeyEventArgs) Handles txtMoeda.KeyDown
+
+    End Sub
+
+    Private Sub txtPreçoSite_Leave(sender As Object, e As EventArgs) Handles txtPreçoSite.Leave
+
+    End Sub
+
+    Private Sub txtSetor_RightToLeftChanged(sender As Object, e As EventArgs) Handles txtSetor.RightToLeftChanged
 
     End Sub
 End Class

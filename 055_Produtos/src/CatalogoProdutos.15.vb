@@ -59,4 +59,30 @@ Partial Public Class CatalogoProdutos
             MsgBox(Err.Description, MsgBoxStyle.Critical)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' "Preço Site": the cash, table and promotion prices take the site price, as the price handlers write them,
+    ''' with their margins over the average cost as the load works them out.
+    ''' </summary>
+    Private Sub Button7_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button7.Click
+        txtAVista.Text = FormatNumber(txtPreçoSite.Text, DecimalValor)
+        txtTabela.Text = txtAVista.Text
+        txtPromocao.Text = txtAVista.Text
+        If CDbl(txtPreçoSite.Text) > 0 And CDbl(txtCustoMedio.Text) > 0 Then
+            txtMargemAVista.Text = FormatNumber(CDbl(txtPreçoSite.Text) * 100 / CDbl(txtCustoMedio.Text) - 100, 2)
+        Else
+            txtMargemAVista.Text = 0
+        End If
+        txtMargemTabela.Text = txtMargemAVista.Text
+        txtMargemPromocao.Text = txtMargemAVista.Text
+    End Sub
+
+    ''' <summary>A size's price: GradeAlterar saves the row's id and price for the product in txtCodigo.</summary>
+    Private Sub DataGridViewGrade_CellDoubleClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles DataGridViewGrade.CellDoubleClick
+        If DataGridViewGrade.SelectedRows.Count > 0 Then
+            GradeAlterar.id.Text = DataGridViewGrade.SelectedRows(0).Cells("id").Value
+            GradeAlterar.Valor.Text = DataGridViewGrade.SelectedRows(0).Cells("preço").Value
+            GradeAlterar.Show()
+        End If
+    End Sub
 End Class
