@@ -364,6 +364,30 @@ Partial Public Class Orcamento
 
     End Sub
 
+    Private Sub cmbtipo_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbtipo.SelectedIndexChanged
+
+    End Sub
+
+    Private Sub txtValor_TextChanged(sender As Object, e As EventArgs) Handles txtValor.TextChanged
+
+    End Sub
+
+    Private Sub txtcodigo_TextChanged(sender As Object, e As EventArgs) Handles txtcodigo.TextChanged
+
+    End Sub
+
+    Private Sub txtdata_TextChanged(sender As Object, e As EventArgs) Handles txtdata.TextChanged
+
+    End Sub
+
+    Private Sub txtnumero_TextChanged(sender As Object, e As EventArgs) Handles txtnumero.TextChanged
+
+    End Sub
+
+    Private Sub txtproduto_TextChanged(sender As Object, e As EventArgs) Handles txtproduto.TextChanged
+
+    End Sub
+
     'Descartar substituições de formulário para limpar a lista de componentes.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)

@@ -211,6 +211,18 @@ Partial Public Class FrmMenu
 
     End Sub
 
+    Private Sub ComboOrdenar_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboOrdenar.SelectedIndexChanged
+
+    End Sub
+
+    Private Sub txtCodcli_TextChanged(sender As Object, e As EventArgs) Handles txtCodcli.TextChanged
+
+    End Sub
+
+    Private Sub txtPedidoInicial_TextChanged(sender As Object, e As EventArgs) Handles txtPedidoInicial.TextChanged
+
+    End Sub
+
     Private Sub txtCodFor_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtCodFor.KeyPress
 
     End Sub

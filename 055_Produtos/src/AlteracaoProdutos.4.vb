@@ -281,4 +281,43 @@ Partial Public Class AlteracaoProdutos
 
     End Sub
 
+    Private Sub TxtFiltroDescrição_KeyDown(sender As Object, e As KeyEventArgs) Handles TxtFiltroDescrição.KeyDown
+        If e.KeyCode = Keys.Enter Then
+            e.SuppressKeyPress = True
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
+    Private Sub TxtFiltroDescrição_TextChanged(sender As Object, e As EventArgs) Handles TxtFiltroDescrição.TextChanged
+
+    End Sub
+
+    Private Sub txtEstoqueMinimo_TextChanged(sender As Object, e As EventArgs) Handles txtEstoqueMinimo.TextChanged
+
+    End Sub
+
+    Private Sub CheckCSTIPI_CheckedChanged(sender As Object, e As EventArgs) Handles CheckCSTIPI.CheckedChanged
+
+    End Sub
+
+    Private Sub CheckVerificarCodBarras_CheckedChanged(sender As Object, e As EventArgs) Handles CheckVerificarCodBarras.CheckedChanged
+
+    End Sub
+
+    Private Sub CheckZerarEstoque_CheckedChanged(sender As Object, e As EventArgs) Handles CheckZerarEstoque.CheckedChanged
+
+    End Sub
+
+    Private Sub ComboCampos_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboCampos.SelectedIndexChanged
+
+    End Sub
+
+    Private Sub txtSetor_SelectedIndexChanged(sender As Object, e As EventArgs) Handles txtSetor.SelectedIndexChanged
+
+    End Sub
+
+    Private Sub GroupBox4_Enter(sender As Object, e As EventArgs) Handles GroupBox4.Enter
+
+    End Sub
+
 End Class

@@ -217,4 +217,70 @@ Partial Public Class AlteracaoProdutos
 
     End Sub
 
+    ' The workbook last written by Button3 or Button4, which Button5 opens.
+    Private PlanilhaExportada As String
+
+    ''' <summary>
+    ''' The products the filter put in DataGridView1, with the grid's columns.
+    ''' </summary>
+    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
+        If DataGridView1.Rows.Count = 0 Then Exit Sub
+        ExportarPlanilha(CType(DataGridView1.DataSource, DataTable), "Produtos")
+    End Sub
+
+    ''' <summary>
+    ''' The same products (ws_filtrados, the filter Button1 last ran) with their stock, computed as
+    ''' VerificarEstoqueMinimo does.
+    ''' </summary>
+    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
+        If DataGridView1.Rows.Count = 0 Then Exit Sub
+        Dim tabela As New DataTable()
+        MySql = " select estoque_codigo as Código,estoque_referência as Referência,estoque_descrição as Descrição,estoque_unidade as UN,estoque_anterior+entradas-saídas as Estoque from produtos " & ws_filtrados
+        da = New OleDbDataAdapter(MySql, New OleDbConnection(ConnectionString))
+        da.Fill(tabela)
+        ExportarPlanilha(tabela, "Estoque")
+    End Sub
+
+    ''' <summary>
+    ''' Writes the table through Excel (late bound, as 056's FichaFinanceira exports its grid): the
+    ''' column names in row 1, then one row a product, saved in arquivos as nome-date-time.xlsx.
+    ''' </summary>
+    Private Sub ExportarPlanilha(tabela As DataTable, nome As String)
+        Cursor = Cursors.WaitCursor
+        Dim ExcelApp = CreateObject("Excel.Application")
+        ExcelApp.Workbooks.Add()
+        Dim ws = ExcelApp.ActiveWorkbook.ActiveSheet
+        For c As Integer = 0 To tabela.Columns.Count - 1
+            ws.Cells(1, c + 1).Value = tabela.Columns(c).ColumnName
+            For l As Integer = 0 To tabela.Rows.Count - 1
+                ws.Cells(l + 2, c + 1).Value = tabela.Rows(l)(c)
+            Next
+        Next
+        If Not IO.Directory.Exists(App_Path() & "\arquivos") Then
+            IO.Directory.CreateDirectory(App_Path() & "\arquivos")
+        End If
+        Dim Arquivo As String = App_Path() & "\arquivos\" & nome & "-" & Replace(Today, "/", "-") & "-" & Replace(TimeOfDay, ":", "") & ".xlsx"
+        Try
+            ws.Columns.AutoFit()
+            ws.SaveAs(Arquivo)
+            ExcelApp.ActiveWorkbook.Close()
+            PlanilhaExportada = Arquivo
+            MsgBox("Operação concluída.", MsgBoxStyle.Information)
+        Catch ex As Exception
+            MsgBox("Erro: " & Err.Description)
+        End Try
+        Cursor = Cursors.Default
+    End Sub
+
+    ''' <summary>
+    ''' Opens the workbook last exported with the program the system links to it.
+    ''' </summary>
+    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
+        If IO.File.Exists(PlanilhaExportada) Then
+            Process.Start(PlanilhaExportada)
+        Else
+            MsgBox("Planilha não encontrada.", MsgBoxStyle.Information)
+        End If
+    End Sub
+
 End Class
