@@ -40,9 +40,9 @@ Public Class GerenciarXML
         contadorNotas = 0
         Me.Cursor = Cursors.WaitCursor
         ' The month is zero-padded and the year is taken as it is, so month 3 gives a folder named
-        ' "03-" followed by the four-digit year. This folder must already exist, because File.Copy
-        ' below does not create it.
+        ' "03-" followed by the four-digit year. It is made here, as File.Copy below does not make it.
         Dim PathColocarXML = App_Path() & "\Nfe\XML\" & Format(Month(Data1.Value), "00") & "-" & Year(Data1.Value) & "\"
+        Directory.CreateDirectory(PathColocarXML)
         Label2.Text = PathColocarXML
 
         ' A copy of the rows: moving the current cell onto the new row below adds a row to the grid.

@@ -435,10 +435,9 @@ Public Class NotaFiscalTests
             Partes.Chamar(g, "BtnCancelar_Click", Nothing, EventArgs.Empty)
             Assert.True(File.Exists(Dados.Pasta & "NFE/XML/Canceladas/110111" & chave & "-procEventoNFe.xml"), String.Join(" | ", Caixas.Textos))
             Assert.Equal("C", Dados.Consultar("emp01.mdb", "select flag from fatura where número='00000001'"))
-            ' A month's folder is made by no part (nor by the set-up, which can't know the months to come): made here.
+            ' The month's folder is left to the check, which makes it.
             Dim mês = Today.AddMonths(-1)
             Dados.Consultar("emp01.mdb", "update fatura set emissão=? where número='00000001'", New Date(mês.Year, mês.Month, 15))
-            Directory.CreateDirectory(Dados.Pasta & "NFE/XML/" & mês.ToString("MM-yyyy"))
             File.WriteAllText(Dados.Pasta & "estoque.ini", "[NotaFiscal]" & vbCrLf & "PathAcBrNfeMonitor=" & Dados.Pasta.TrimEnd("/"c) & vbCrLf)
             Monitor.Iniciar()
             g.Dispose()
