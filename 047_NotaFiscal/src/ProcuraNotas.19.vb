@@ -10,17 +10,10 @@ Partial Public Class ProcuraNotas
 #Region "Relatorio PDF"
 
     ''' <summary>
-    ''' Builds a landscape PDF of the invoices issued between Data1 and Data2 for the model chosen
-    ''' in ComboModeloNFe, with daily subtotals and grand totals, then saves it and opens it.
+    ''' Puts in MySql the query of the invoices issued between Data1 and Data2 for the model chosen
+    ''' in ComboModeloNFe (the PDF and Excel lists).
     ''' </summary>
-    Private Sub RelatórioPDF_Click(sender As Object, e As System.EventArgs) Handles RelatórioPDF.Click
-
-        Dim BancoDados As New Global.NotaFiscal.BLL.Empresa
-        Dim datasetEmpresa As New Global.NotaFiscal.Model.Empresa
-
-        ' The company record fills the report header: name, address line and e-mail.
-        datasetEmpresa = BancoDados.ConsultarEmpresaPorCódigo(CódigoDaEmpresa)
-
+    Private Sub ConsultaDoRelatório()
         Conexao = New OleDbConnection(ConnectionString)
         If TipoBcoDados = "SQL" Then
             MySql = "select f.número,Natureza,p.datarecebida as DataEntrega, f.emissão,c.razaosocial,f.totalnota as Total,p.rastreio,p.fretecobrado,f.qtevolume,f.seupedido as PedCli,f.pedido,f.pesoBruto,f.Frete,f.cidade,f.estado "
@@ -54,6 +47,20 @@ Partial Public Class ProcuraNotas
             MySql += " order by f.emissão,f.número "
 
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Builds a landscape PDF of the invoices issued between Data1 and Data2 for the model chosen
+    ''' in ComboModeloNFe, with daily subtotals and grand totals, then saves it and opens it.
+    ''' </summary>
+    Private Sub RelatórioPDF_Click(sender As Object, e As System.EventArgs) Handles RelatórioPDF.Click
+
+        Dim BancoDados As New Global.NotaFiscal.BLL.Empresa
+        Dim datasetEmpresa As New Global.NotaFiscal.Model.Empresa
+
+        ' The company record fills the report header: name, address line and e-mail.
+        datasetEmpresa = BancoDados.ConsultarEmpresaPorCódigo(CódigoDaEmpresa)
+        ConsultaDoRelatório()
 
         Dim con As New OleDbConnection
         con.ConnectionString = ConnectionString
@@ -344,6 +351,46 @@ Partial Public Class ProcuraNotas
             MsgBox("Erro Durante Visualização do relatório, Verificar Instalação do Adobe Reader: " & Err.Description)
         End Try
 
+        Cursor = Cursors.Default
+    End Sub
+
+    ''' <summary>
+    ''' Lista Excel: the invoices of the PDF list's query, one a row under its column names, written
+    ''' through Excel as NCM's list is, saved in App_Path\Arquivos and opened.
+    ''' </summary>
+    Private Sub RelatórioNfeExcel_Click(sender As Object, e As EventArgs) Handles RelatórioNfeExcel.Click
+        Cursor = Cursors.WaitCursor
+        Dim xls As New Microsoft.Office.Interop.Excel.Application
+        xls.Visible = False
+        Dim xlsOBJ = xls.Workbooks.Add
+        Dim xlsPAG = xlsOBJ.Sheets(1)
+        xlsPAG.Name = "NFe"
+        ConsultaDoRelatório()
+        Dim con As New OleDbConnection(ConnectionString)
+        Dim cmd As New OleDbCommand(MySql, con)
+        con.Open()
+        Dim DadosFatura As OleDbDataReader = cmd.ExecuteReader
+        Dim Arquivo As Integer = 1
+        For Coluna As Integer = 0 To DadosFatura.FieldCount - 1
+            xlsPAG.Cells(Arquivo, Coluna + 1).Value = DadosFatura.GetName(Coluna)
+        Next
+        Do While DadosFatura.Read
+            Arquivo += 1
+            For Coluna As Integer = 0 To DadosFatura.FieldCount - 1
+                xlsPAG.Cells(Arquivo, Coluna + 1).Value = DadosFatura(Coluna)
+            Next
+        Loop
+        con.Close()
+        xlsPAG.Columns("A:Z").AutoFit()
+        Dim cMovtoArquivoDestino As String = App_Path() & "\Arquivos\ListaFatura-" & EliminaPontoseBarras(Today & TimeOfDay) & If(Fu_le_Meuini("produtos", "VersaoExcel", 10).Trim = "2003", ".xls", ".xlsx")
+        Try
+            xlsOBJ.SaveAs(cMovtoArquivoDestino)
+            xlsOBJ.Close()
+            Process.Start(cMovtoArquivoDestino)
+        Catch ex As Exception
+            MsgBox("Erro: " & Err.Description)
+        End Try
+        xls.Quit()
         Cursor = Cursors.Default
     End Sub
 

@@ -2,7 +2,7 @@
 ' web service's (tpAmb 2), computed from the XML and INI files the commands name: authorised notes are kept as
 ' nfeProc in [Arquivos]PathNFe, events in [Arquivos]PathEvento, PDFs (listing what the document holds) in
 ' [DANFE]PathPDF; CF-e in [SAT]PathCFe\vendas\yyyyMM; DF-e distribution serves the kept notes addressed to the CNPJ.
-' Nothing is signed, printed, mailed or transmitted.
+' Signing only puts the digest of infNFe in a Signature, with no certificate; nothing is printed, mailed or transmitted.
 Imports System.Globalization
 Imports System.IO
 Imports System.Security.Cryptography
@@ -31,6 +31,8 @@ Public Module Comandos
             Case "NFE.CRIARNFESEFAZ" : Return CriarNFeSefaz(Arg(a, 0))
             Case "NFE.CRIARNFE" : Return CriarNFe(Arg(a, 0))
             Case "NFE.ENVIARNFE" : Return EnviarNFe(Arg(a, 0))
+            Case "NFE.ASSINARNFE" : Return Assinar(Arg(a, 0))
+            Case "NFE.VALIDARNFE" : Return Validar(Arg(a, 0))
             Case "NFE.CONSULTARNFE" : Return ConsultarNFe(Arg(a, 0))
             Case "NFE.CANCELARNFE" : Return Cancelar(Arg(a, 0), String.Join(",", a.Skip(1)))
             Case "NFE.CARTADECORRECAO" : Return Eventos(LerIni(Arg(a, 0)), "110110")
@@ -225,9 +227,8 @@ Public Module Comandos
         If Not File.Exists(Local(arg)) Then Return "ERRO: Arquivo " & arg & " nao encontrado."
         Dim n As Nota = LerNota(Local(arg))
         Dim cStat As String = "100", motivo As String = "Autorizado o uso da NF-e"
-        If n.Chave.Length <> 44 OrElse DV(n.Chave.Substring(0, 43)) <> n.Chave.Substring(43) OrElse
-           n.Chave.Substring(6, 14) <> n.EmitCNPJ OrElse Val(n.Chave.Substring(25, 9)) <> Val(n.NNF) Then
-            cStat = "502" : motivo = "Rejeicao: Erro na Chave de Acesso - Campo Id nao corresponde a concatenacao dos campos correspondentes"
+        If Not ChaveConfere(n) Then
+            cStat = "502" : motivo = ErroChave
         ElseIf n.TpAmb <> "2" Then
             cStat = "252" : motivo = "Rejeicao: Ambiente informado diverge do Ambiente de recebimento"
         ElseIf Autorizada(n.Chave) IsNot Nothing Then
@@ -255,6 +256,44 @@ Public Module Comandos
             "CUF=" & n.CUF, "",
             "[NFE" & CLng(Val(n.NNF)) & "]", "Versao=4.00", "TpAmb=2", "VerAplic=" & VerAplic, "CStat=" & cStat, "XMotivo=" & motivo,
             "CUF=" & n.CUF, "ChNFe=" & n.Chave, "DhRecbto=" & dh, "NProt=" & prot, "DigVal=" & dig, "")
+    End Function
+
+    Private Const ErroChave As String = "Rejeicao: Erro na Chave de Acesso - Campo Id nao corresponde a concatenacao dos campos correspondentes"
+
+    Private Function ChaveConfere(ByVal n As Nota) As Boolean
+        Return n.Chave.Length = 44 AndAlso DV(n.Chave.Substring(0, 43)) = n.Chave.Substring(43) AndAlso
+               n.Chave.Substring(6, 14) = n.EmitCNPJ AndAlso Val(n.Chave.Substring(25, 9)) = Val(n.NNF)
+    End Function
+
+    ''' <summary>The digest of the note's infNFe (SHA-1 in base 64), as its Signature carries it.</summary>
+    Private Function Digest(ByVal inf As XElement) As String
+        Using sha As SHA1 = SHA1.Create()
+            Return Convert.ToBase64String(sha.ComputeHash(Encoding.UTF8.GetBytes(inf.ToString(SaveOptions.DisableFormatting))))
+        End Using
+    End Function
+
+    ''' <summary>Signs the note's file in place: a Signature after infNFe with its digest.</summary>
+    Private Function Assinar(ByVal arg As String) As String
+        If Not File.Exists(Local(arg)) Then Return "ERRO: Arquivo " & arg & " nao encontrado."
+        Dim n As Nota = LerNota(Local(arg))
+        Dim inf As XElement = n.Doc.Descendants().First(Function(e) e.Name.LocalName = "infNFe")
+        Dim ds As XNamespace = "http://www.w3.org/2000/09/xmldsig#"
+        inf.Parent.Elements(ds + "Signature").Remove()
+        inf.AddAfterSelf(New XElement(ds + "Signature", New XElement(ds + "SignedInfo", New XElement(ds + "Reference",
+            New XAttribute("URI", "#NFe" & n.Chave), New XElement(ds + "DigestValue", Digest(inf))))))
+        n.Doc.Save(Local(arg))
+        Return "OK: " & Local(arg)
+    End Function
+
+    ''' <summary>Validates the note's file: its key against its fields, and its Signature against its infNFe.</summary>
+    Private Function Validar(ByVal arg As String) As String
+        If Not File.Exists(Local(arg)) Then Return "ERRO: Arquivo " & arg & " nao encontrado."
+        Dim n As Nota = LerNota(Local(arg))
+        If Not ChaveConfere(n) Then Return "ERRO: " & ErroChave
+        If Campo(n.Doc, "Signature", "DigestValue") <> Digest(n.Doc.Descendants().First(Function(e) e.Name.LocalName = "infNFe")) Then
+            Return "ERRO: Rejeicao: Assinatura difere do calculado"
+        End If
+        Return "OK: XML da NF-e " & n.Chave & " valido"
     End Function
 
     Private Function ConsultarNFe(ByVal arg As String) As String
