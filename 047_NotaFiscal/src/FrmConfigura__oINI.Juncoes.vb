@@ -133,6 +133,108 @@ Partial Public Class FrmConfiguraçãoINI
         ComboIndicadorPresença.SelectedIndex = ComboIndicadorPresença.FindString(Fu_le_Meuini("NotaFiscal", "IndPres", 3).Trim)
         ComboFrete.Text = Fu_le_Meuini("NotaFiscal", "frete", 3).Trim
         ComboFormaPagto.SelectedIndex = ComboFormaPagto.FindString(Fu_le_Meuini("NotaFiscal", "FormaPagamentoPadrao", 3).Trim)
+        ' Gravar writes both numbers back into status, so they are shown as ">>>" brings them.
+        Button4_Click(sender, e)
+        Button5_Click(sender, e)
+    End Sub
+
+    ''' <summary>
+    ''' The two ">>>" buttons bring the company's counters (status.NúmeroFatura, NúmeroConsumo) into their boxes.
+    ''' </summary>
+    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
+        txtÚltimaNota.Text = LerStatus("NúmeroFatura")
+    End Sub
+
+    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
+        txtUltimoNFCe.Text = LerStatus("NúmeroConsumo")
+    End Sub
+
+    Private Function LerStatus(Campo As String) As String
+        LerStatus = ""
+        Try
+            Conexao = New OleDb.OleDbConnection(ConnectionString)
+            cmd = New OleDb.OleDbCommand("select " & Campo & " from status", Conexao)
+            cmd.Connection.Open()
+            LerStatus = cmd.ExecuteScalar() & ""
+        Catch ex As Exception
+            MsgBox("Erro lendo número em Status. " & Err.Description)
+        Finally
+            Conexao.Close()
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Procurar (Certificado tab): the certificates of the user's store, as ProcuraNotas_Load lists them, in the
+    ''' program's chooser (X509Certificate2UI, as ValvoDor's Certificado.buscaPorSerial); the serial of the one chosen
+    ''' goes to both boxes that Gravar saves (empresa.Serial and [NotaFiscal]SerialCert).
+    ''' </summary>
+    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
+        Dim Loja As New System.Security.Cryptography.X509Certificates.X509Store(System.Security.Cryptography.X509Certificates.StoreName.My, System.Security.Cryptography.X509Certificates.StoreLocation.CurrentUser)
+        Loja.Open(System.Security.Cryptography.X509Certificates.OpenFlags.ReadOnly)
+        Dim Escolhido = System.Security.Cryptography.X509Certificates.X509Certificate2UI.SelectFromCollection(Loja.Certificates, "Certificado(s) Digital(is) disponível(is)", "Selecione o Certificado Digital para uso no aplicativo", System.Security.Cryptography.X509Certificates.X509SelectionFlag.SingleSelection)
+        Loja.Close()
+        If Escolhido.Count > 0 Then
+            TxtNumCertificado.Text = Escolhido(0).SerialNumber
+            rTextCertDigital.Text = Escolhido(0).SerialNumber
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Testar (e-mail tab): a message from the typed address to itself through the typed SMTP settings, sent as
+    ''' ProcuraNotas.EnviaEmail sends the notes (the same test as the other settings screens' Testar).
+    ''' </summary>
+    Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
+        Me.Cursor = Cursors.WaitCursor
+        Dim mail As New System.Net.Mail.MailMessage
+        Try
+            mail.From = New System.Net.Mail.MailAddress(txtemail.Text.Trim)
+            mail.Subject = "Email teste garmevio"
+            mail.Body = "Email teste garmevio"
+            mail.To.Add(txtemail.Text.Trim)
+            Dim smtp As New System.Net.Mail.SmtpClient(TxtSMTP.Text.Trim)
+            smtp.Credentials = New System.Net.NetworkCredential(TxtUsuario.Text.Trim, TxtSenha.Text.Trim)
+            smtp.EnableSsl = CheckSSL.Checked
+            smtp.Port = Val(TxtPorta.Text)
+            smtp.Timeout = Val(TxtTimeOut.Text)
+            smtp.Send(mail)
+            MsgBox("Email enviado com sucesso!", MsgBoxStyle.Information)
+        Catch ex As Exception
+            MsgBox("Erro ao enviar e-mail : " & Err.Description)
+        End Try
+        mail.Dispose()
+        Me.Cursor = Cursors.Default
+    End Sub
+
+    Private Sub CheckImprimirSimplificado_CheckedChanged(sender As Object, e As EventArgs) Handles CheckImprimirSimplificado.CheckedChanged
+
+    End Sub
+
+    Private Sub ComboImpressoraDanfe_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboImpressoraDanfe.SelectedIndexChanged
+
+    End Sub
+
+    Private Sub Label43_Click(sender As Object, e As EventArgs) Handles Label43.Click
+
+    End Sub
+
+    Private Sub Label8_Click(sender As Object, e As EventArgs) Handles Label8.Click
+
+    End Sub
+
+    Private Sub TxtPermiteAprovICMS_TextChanged(sender As Object, e As EventArgs) Handles TxtPermiteAprovICMS.TextChanged
+
+    End Sub
+
+    Private Sub txtCfop2PJ_TextChanged(sender As Object, e As EventArgs) Handles txtCfop2PJ.TextChanged
+
+    End Sub
+
+    Private Sub txtUltimoNFCe_TextChanged(sender As Object, e As EventArgs) Handles txtUltimoNFCe.TextChanged
+
+    End Sub
+
+    Private Sub txtemail_SelectedIndexChanged(sender As Object, e As EventArgs) Handles txtemail.SelectedIndexChanged
+
     End Sub
 
 End Class
