@@ -164,12 +164,12 @@ Partial Public Class FrmConfiguraçãoINI
     End Function
 
     ''' <summary>
-    ''' Procurar (Certificado tab): the certificates of the user's store, as ProcuraNotas_Load lists them, in the
-    ''' program's chooser (X509Certificate2UI, as ValvoDor's Certificado.buscaPorSerial); the serial of the one chosen
-    ''' goes to both boxes that Gravar saves (empresa.Serial and [NotaFiscal]SerialCert).
+    ''' Procurar (Certificado tab): the certificates of the user's store "MY", where ValvoDor's
+    ''' Certificado.buscaPorSerial finds the one the notes are signed with, in the chooser it uses (X509Certificate2UI);
+    ''' the serial of the one chosen goes to both boxes that Gravar saves (empresa.Serial and [NotaFiscal]SerialCert).
     ''' </summary>
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        Dim Loja As New System.Security.Cryptography.X509Certificates.X509Store(System.Security.Cryptography.X509Certificates.StoreName.My, System.Security.Cryptography.X509Certificates.StoreLocation.CurrentUser)
+        Dim Loja As New System.Security.Cryptography.X509Certificates.X509Store("MY", System.Security.Cryptography.X509Certificates.StoreLocation.CurrentUser)
         Loja.Open(System.Security.Cryptography.X509Certificates.OpenFlags.ReadOnly)
         Dim Escolhido = System.Security.Cryptography.X509Certificates.X509Certificate2UI.SelectFromCollection(Loja.Certificates, "Certificado(s) Digital(is) disponível(is)", "Selecione o Certificado Digital para uso no aplicativo", System.Security.Cryptography.X509Certificates.X509SelectionFlag.SingleSelection)
         Loja.Close()
