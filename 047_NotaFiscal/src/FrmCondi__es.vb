@@ -81,7 +81,7 @@ Public Class FrmCondições
             Sql = Sql & " where descrição ='" & SqlTexto(TxtDescrição.Text) & "'"
         Else
             'então faz a inclusão
-            ws_opção = Val(VerificarUltimoRegistro("código", "condições")) + 1
+            ws_opção = Val(Convert.ToString(VerificarUltimoRegistro("código", "condições"))) + 1
             ' Only when this setting reads "S" (trimmed, any case) does the insert carry its own
             ' código; the other branch leaves código out of the column list.
             If Fu_le_Meuini("CondicoesPagamento", "atualizarlancamento", 3).Trim.ToUpper = "S" Then

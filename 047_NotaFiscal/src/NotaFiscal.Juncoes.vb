@@ -572,4 +572,363 @@ Partial Public Class NotaFiscal
         TxtNúmeroRef.Text = ""
     End Sub
 
+    ''' <summary>
+    ''' The type of the referenced document enables its inputs: number and COO for ECF; key, state,
+    ''' CNPJ and number for NFe, SAT and NotaFiscal.
+    ''' </summary>
+    Private Sub cboTipoNotaRef_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboTipoNotaRef.SelectedIndexChanged
+        Dim ecf As Boolean = cboTipoNotaRef.Text = "ECF"
+        TxtChaveRef.Enabled = Not ecf
+        TxtEstadoRef.Enabled = Not ecf
+        TxtCNPJRef.Enabled = Not ecf
+        TxtNúmeroRef.Enabled = Not ecf
+        TxtNúmeroECF.Enabled = ecf
+        txtNúmeroCOO.Enabled = ecf
+    End Sub
+
+    ''' <summary>The referenced document of the row goes back into the fields, for Alterar.</summary>
+    Private Sub DataGridViewNFeRef_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridViewNFeRef.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
+        With DataGridViewNFeRef.Rows(e.RowIndex)
+            cboTipoNotaRef.Text = .Cells("Tipo").Value.ToString
+            TxtChaveRef.Text = .Cells("Chave").Value.ToString
+            If Not IsDBNull(.Cells("Emissão").Value) Then TxtDataRef.Value = .Cells("Emissão").Value
+            TxtEstadoRef.Text = .Cells("UF").Value.ToString
+            TxtCNPJRef.Text = .Cells("CNPJ").Value.ToString
+            TxtNúmeroECF.Text = .Cells("NúmeroECF").Value.ToString
+            txtNúmeroCOO.Text = .Cells("NúmeroCOO").Value.ToString
+            ComboModeloECF.Text = .Cells("ModeloECF").Value.ToString
+            TxtNúmeroRef.Text = .Cells("Nota").Value.ToString
+        End With
+    End Sub
+
+    ''' <summary>Writes the fields over the selected referenced document of this invoice.</summary>
+    Private Sub AlterarNotaReferência_Click(sender As Object, e As EventArgs) Handles Button12.Click
+        If DataGridViewNFeRef.CurrentRow Is Nothing Then Exit Sub
+        Conexao = New OleDbConnection(ConnectionString)
+        MySql = "update FaturaRef set Tipo=?, Chave=?, Emissão=?, Estado=?, CNPJ=?, NúmeroECF=?, NúmeroCOO=?, ModeloECF=?, controle=? where número=? and chave=?"
+        cmd = New OleDbCommand(MySql, Conexao)
+        cmd.Parameters.AddWithValue("?", If(Trim(cboTipoNotaRef.Text) = "", "NFe", Trim(cboTipoNotaRef.Text)))
+        cmd.Parameters.AddWithValue("?", Trim(TxtChaveRef.Text))
+        cmd.Parameters.AddWithValue("?", TxtDataRef.Value.Date)
+        cmd.Parameters.AddWithValue("?", Trim(TxtEstadoRef.Text))
+        cmd.Parameters.AddWithValue("?", Trim(TxtCNPJRef.Text))
+        cmd.Parameters.AddWithValue("?", Trim(TxtNúmeroECF.Text))
+        cmd.Parameters.AddWithValue("?", Trim(txtNúmeroCOO.Text))
+        cmd.Parameters.AddWithValue("?", Trim(ComboModeloECF.Text))
+        cmd.Parameters.AddWithValue("?", Trim(TxtNúmeroRef.Text))
+        cmd.Parameters.AddWithValue("?", Trim(NúmeroDaNota.Text))
+        cmd.Parameters.AddWithValue("?", DataGridViewNFeRef.CurrentRow.Cells("Chave").Value.ToString)
+        Try
+            Conexao.Open()
+            cmd.ExecuteNonQuery()
+        Catch ex As Exception
+            MsgBox("Erro Alterando Nota Referenciada. " & Err.Description, MsgBoxStyle.Critical)
+        Finally
+            Conexao.Close()
+        End Try
+        ExibirNotaReferência()
+    End Sub
+
+    Private Sub AtualizarNotaReferência_Click(sender As Object, e As EventArgs) Handles Button5.Click
+        ExibirNotaReferência()
+    End Sub
+
+    ''' <summary>
+    ''' Notes of credit (5) and debit (6) take their type from the module's lists; the save reads it.
+    ''' Any other purpose leaves the type blank.
+    ''' </summary>
+    Private Sub comboFinalidade_SelectedIndexChanged(sender As Object, e As EventArgs) Handles comboFinalidade.SelectedIndexChanged
+        ComboTipoNfCrédito.Items.Clear()
+        Select Case Mid(comboFinalidade.Text, 1, 1)
+            Case "5"
+                ComboTipoNfCrédito.Items.AddRange(listaTpNfCredito.Values.ToArray)
+            Case "6"
+                ComboTipoNfCrédito.Items.AddRange(listaTpNfDebito.Values.ToArray)
+        End Select
+        ComboTipoNfCrédito.Enabled = ComboTipoNfCrédito.Items.Count > 0
+    End Sub
+
+    ''' <summary>
+    ''' Card payments (03 credit, 04 debit) take the card company and the authorisation number;
+    ''' any other form clears and disables them, as Limpar does.
+    ''' </summary>
+    Private Sub ComboFormaPagto_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboFormaPagto.SelectedIndexChanged
+        Dim cartão As Boolean = Mid(ComboFormaPagto.Text, 1, 2) = "03" Or Mid(ComboFormaPagto.Text, 1, 2) = "04"
+        If Not cartão Then
+            ComboCredenciadora.SelectedIndex = -1
+            TextAutorização.Text = ""
+        End If
+        ComboCredenciadora.Enabled = cartão
+        TextAutorização.Enabled = cartão
+        TextAutorização.Visible = cartão
+        Label236.Visible = cartão
+    End Sub
+
+    ''' <summary>Closing the window ends the program as Sair does.</summary>
+    Private Sub NotaFiscal_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+        EncerrarTela()
+    End Sub
+
+    ''' <summary>
+    ''' Lists the numbers missing between the first and the last invoice of the model (NFC-e apart,
+    ''' as VerificarPróximaNota counts them).
+    ''' </summary>
+    Private Sub Button17_Click(sender As Object, e As EventArgs) Handles Button17.Click
+        Dim puladas As String = ""
+        Dim anterior As Long = 0
+        Conexao = New OleDbConnection(ConnectionString)
+        If ComboModelo.Text = "65 - NFC-e" Then
+            MySql = "select distinct número from fatura where natureza ='NFC-e' order by número"
+        Else
+            MySql = "select distinct número from fatura where natureza <> 'NFC-e' order by número"
+        End If
+        cmd = New OleDbCommand(MySql, Conexao)
+        Try
+            Conexao.Open()
+            MyDR = cmd.ExecuteReader()
+            While MyDR.Read
+                Dim número As Long = Val(MyDR("número").ToString)
+                If anterior > 0 Then
+                    For n As Long = anterior + 1 To número - 1
+                        puladas = puladas & Format(n, "00000000") & vbCrLf
+                    Next
+                End If
+                If número > anterior Then anterior = número
+            End While
+        Catch ex As Exception
+            MsgBox("Erro Durante Leitura da Tabela Fatura: " & Err.Description, MsgBoxStyle.Critical)
+            Exit Sub
+        Finally
+            Conexao.Close()
+        End Try
+        If puladas = "" Then
+            MsgBox("Nenhuma Nota Pulada.", MsgBoxStyle.Information)
+        Else
+            MsgBox("Notas Puladas:" & vbCrLf & puladas, MsgBoxStyle.Information)
+        End If
+    End Sub
+
+    Private Sub Button16_Click(sender As Object, e As EventArgs) Handles Button16.Click
+        ' The same presence check as the other catalogs, for the nature of operation.
+        If Dir(NotaFiscalEletronica.App_Path & "\" & "natureza.ex") = "" Then
+            MsgBox("Catalogo de Natureza Não Encontrado.", MsgBoxStyle.Critical)
+            Exit Sub
+        End If
+        Shell(NotaFiscalEletronica.App_Path() & "\" & "natureza.ex", 1)
+    End Sub
+
+    ''' <summary>A double click on an item shows it on the Item tab, as that tab does.</summary>
+    Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
+        TabControl2.SelectedTab = Item
+        ExibirItemSelecionado()
+    End Sub
+
+    Private Sub DataGridView1_KeyDown(sender As Object, e As KeyEventArgs) Handles DataGridView1.KeyDown
+
+    End Sub
+
+    Private Sub DataGridView1_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellContentClick
+
+    End Sub
+
+    Private Sub ComboAdquirenteUF_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles ComboAdquirenteUF.KeyPress
+        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
+    Private Sub TextBox34_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox34.KeyPress
+        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
+    Private Sub TextBox39_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox39.KeyPress
+        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
+    Private Sub TxtAdquirenteCNPJ_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtAdquirenteCNPJ.KeyPress
+        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
+    Private Sub TxtCNPJRef_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtCNPJRef.KeyPress
+        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
+    Private Sub TxtChaveRef_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtChaveRef.KeyPress
+        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
+    Private Sub TxtCódigoExportador_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtCódigoExportador.KeyPress
+        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
+    Private Sub TxtDataRef_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtDataRef.KeyPress
+        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
+    Private Sub TxtDataRegistro_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtDataRegistro.KeyPress
+        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
+    Private Sub TxtDesembData_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtDesembData.KeyPress
+        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
+    Private Sub TxtDesembLocal_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtDesembLocal.KeyPress
+        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
+    Private Sub TxtEstadoRef_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtEstadoRef.KeyPress
+        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
+    Private Sub TxtNumDI_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtNumDI.KeyPress
+        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
+    Private Sub TxtValorAFRMM_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtValorAFRMM.KeyPress
+        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
+    ' Enter moves on in TextBox39_KeyPress; moving here too would skip a field.
+    Private Sub TextBox39_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox39.KeyDown
+
+    End Sub
+
+    ' Enter moves on in TxtChaveRef_KeyPress; moving here too would skip a field.
+    Private Sub TxtChaveRef_KeyDown(sender As Object, e As KeyEventArgs) Handles TxtChaveRef.KeyDown
+
+    End Sub
+
+    Private Sub TextBox34_TextChanged_1(sender As Object, e As EventArgs) Handles TextBox34.TextChanged
+
+    End Sub
+
+    Private Sub TextBox39_TextChanged(sender As Object, e As EventArgs) Handles TextBox39.TextChanged
+
+    End Sub
+
+    Private Sub TxtAdquirenteCNPJ_TextChanged(sender As Object, e As EventArgs) Handles TxtAdquirenteCNPJ.TextChanged
+
+    End Sub
+
+    Private Sub TxtCNPJRef_TextChanged(sender As Object, e As EventArgs) Handles TxtCNPJRef.TextChanged
+
+    End Sub
+
+    Private Sub TxtChaveRef_TextChanged(sender As Object, e As EventArgs) Handles TxtChaveRef.TextChanged
+
+    End Sub
+
+    Private Sub TxtCódigoExportador_TextChanged(sender As Object, e As EventArgs) Handles TxtCódigoExportador.TextChanged
+
+    End Sub
+
+    Private Sub TxtDataRef_ValueChanged(sender As Object, e As EventArgs) Handles TxtDataRef.ValueChanged
+
+    End Sub
+
+    Private Sub TxtDataRegistro_ValueChanged(sender As Object, e As EventArgs) Handles TxtDataRegistro.ValueChanged
+
+    End Sub
+
+    Private Sub TxtDesembData_ValueChanged(sender As Object, e As EventArgs) Handles TxtDesembData.ValueChanged
+
+    End Sub
+
+    Private Sub TxtDesembLocal_TextChanged(sender As Object, e As EventArgs) Handles TxtDesembLocal.TextChanged
+
+    End Sub
+
+    Private Sub TxtEstadoRef_TextChanged(sender As Object, e As EventArgs) Handles TxtEstadoRef.TextChanged
+
+    End Sub
+
+    Private Sub TxtNumDI_TextChanged(sender As Object, e As EventArgs) Handles TxtNumDI.TextChanged
+
+    End Sub
+
+    Private Sub TxtSinal_LostFocus(sender As Object, e As EventArgs) Handles TxtSinal.LostFocus
+
+    End Sub
+
+    Private Sub TxtSinal_TextChanged(sender As Object, e As EventArgs) Handles TxtSinal.TextChanged
+
+    End Sub
+
+    Private Sub TxtValorAFRMM_TextChanged(sender As Object, e As EventArgs) Handles TxtValorAFRMM.TextChanged
+
+    End Sub
+
+    Private Sub CofinsComboSitTrib_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CofinsComboSitTrib.SelectedIndexChanged
+
+    End Sub
+
+    Private Sub PisSitTrib_SelectedIndexChanged(sender As Object, e As EventArgs) Handles PisSitTrib.SelectedIndexChanged
+
+    End Sub
+
+    Private Sub ComboAdquirenteUF_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboAdquirenteUF.SelectedIndexChanged
+
+    End Sub
+
+    Private Sub ComboDesembUF_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboDesembUF.SelectedIndexChanged
+
+    End Sub
+
+    Private Sub ComboTipoImportação_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboTipoImportação.SelectedIndexChanged
+
+    End Sub
+
+    Private Sub ComboViaTranspInternacional_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboViaTranspInternacional.SelectedIndexChanged
+
+    End Sub
+
+    Private Sub ComboModelo_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboModelo.SelectedIndexChanged
+
+    End Sub
+
+    Private Sub DestinatárioTipoDoc_SelectedIndexChanged(sender As Object, e As EventArgs) Handles DestinatárioTipoDoc.SelectedIndexChanged
+
+    End Sub
+
+    Private Sub TipoDocumento_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TipoDocumento.SelectedIndexChanged
+
+    End Sub
+
+    Private Sub NotaReferência_Click(sender As Object, e As EventArgs) Handles NotaReferência.Click
+
+    End Sub
+
+    Private Sub DataGridViewNFeRef_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridViewNFeRef.CellContentClick
+
+    End Sub
+
 End Class
