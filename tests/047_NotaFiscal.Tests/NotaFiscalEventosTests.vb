@@ -90,6 +90,23 @@ Partial Public Class NotaFiscalTests
         f.Dispose()
     End Sub
 
+    ' A double click on an item of the grid shows it on the Item tab.
+    <Fact>
+    Public Sub ItemAbertoNaGrade()
+        Pedido()
+        Dim f = Tela()
+        C(Of ComboBox)(f, "ComboNatureza").Text = "VENDA"
+        C(Of TextBox)(f, "NumPedido").Text = "100"
+        C(Of Button)(f, "AbrirPedido").PerformClick()
+        Caixas.Esperar()
+        Dim grade = C(Of DataGridView)(f, "DataGridView1")
+        grade.CurrentCell = grade.Rows(1).Cells(1)
+        Partes.Chamar(grade, "OnCellDoubleClick", New DataGridViewCellEventArgs(1, 1))
+        Assert.Equal("Item", C(Of TabControl)(f, "TabControl2").SelectedTab.Name)
+        Assert.Equal("P2", C(Of TextBox)(f, "ItemCodPro").Text)
+        f.Dispose()
+    End Sub
+
     ' Verificar Notas Puladas (Button17): the gaps of the chosen model's sequence; NFC-e numbers count apart.
     <Fact>
     Public Sub NotasPuladasDoModelo()
