@@ -128,6 +128,28 @@ Partial Public Class NotaFiscalTests
         f.Dispose()
     End Sub
 
+    ' Closing the window ends the program as Sair does (EncerrarTela's End): this test reruns itself alone in a second
+    ' runner, which closes the form and records whether the runner went on after it.
+    <Fact>
+    Public Sub FecharEncerraOPrograma()
+        Dim registro = Dados.Pasta & "fechar.log"
+        If Environment.GetEnvironmentVariable("NOTAFISCAL_FECHAR") = "S" Then
+            AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() IO.File.AppendAllText(registro, "fim")
+            Tela().Close()
+            IO.File.AppendAllText(registro, "aberto")
+        Else
+            IO.File.Delete(registro)
+            Dim info As New ProcessStartInfo("mono", """" & Environment.GetCommandLineArgs()(0) & """ NotaFiscalTests.dll -noshadow -method NotaFiscalTests.NotaFiscalTests.FecharEncerraOPrograma") With {
+                .UseShellExecute = False, .RedirectStandardOutput = True, .WorkingDirectory = Dados.Pasta}
+            info.EnvironmentVariables("NOTAFISCAL_FECHAR") = "S"
+            Using p As Process = Process.Start(info)
+                p.StandardOutput.ReadToEndAsync()
+                If Not p.WaitForExit(120000) Then p.Kill()
+            End Using
+            Assert.Equal("fim", IO.File.ReadAllText(registro))
+        End If
+    End Sub
+
     ' The first payment condition (Button31, condições still empty): Gravar saves it.
     <Fact>
     Public Sub PrimeiraCondicao()
