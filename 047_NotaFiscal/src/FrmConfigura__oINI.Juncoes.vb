@@ -139,29 +139,15 @@ Partial Public Class FrmConfiguraçãoINI
     End Sub
 
     ''' <summary>
-    ''' The two ">>>" buttons bring the company's counters (status.NúmeroFatura, NúmeroConsumo) into their boxes.
+    ''' The two ">>>" buttons bring the company's counters (status.NúmeroFatura, NúmeroConsumo: its one row) into their boxes.
     ''' </summary>
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
-        txtÚltimaNota.Text = LerStatus("NúmeroFatura")
+        txtÚltimaNota.Text = VerificarUltimoRegistro("NúmeroFatura", "status") & ""
     End Sub
 
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
-        txtUltimoNFCe.Text = LerStatus("NúmeroConsumo")
+        txtUltimoNFCe.Text = VerificarUltimoRegistro("NúmeroConsumo", "status") & ""
     End Sub
-
-    Private Function LerStatus(Campo As String) As String
-        LerStatus = ""
-        Try
-            Conexao = New OleDb.OleDbConnection(ConnectionString)
-            cmd = New OleDb.OleDbCommand("select " & Campo & " from status", Conexao)
-            cmd.Connection.Open()
-            LerStatus = cmd.ExecuteScalar() & ""
-        Catch ex As Exception
-            MsgBox("Erro lendo número em Status. " & Err.Description)
-        Finally
-            Conexao.Close()
-        End Try
-    End Function
 
     ''' <summary>
     ''' Procurar (Certificado tab): the certificates of the user's store "MY", where ValvoDor's

@@ -733,85 +733,10 @@ Partial Public Class NotaFiscal
 
     End Sub
 
-    Private Sub ComboAdquirenteUF_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles ComboAdquirenteUF.KeyPress
-        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
-            SendKeys.Send("{TAB}")
-        End If
-    End Sub
-
-    Private Sub TextBox34_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox34.KeyPress
-        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
-            SendKeys.Send("{TAB}")
-        End If
-    End Sub
-
-    Private Sub TextBox39_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox39.KeyPress
-        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
-            SendKeys.Send("{TAB}")
-        End If
-    End Sub
-
-    Private Sub TxtAdquirenteCNPJ_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtAdquirenteCNPJ.KeyPress
-        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
-            SendKeys.Send("{TAB}")
-        End If
-    End Sub
-
-    Private Sub TxtCNPJRef_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtCNPJRef.KeyPress
-        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
-            SendKeys.Send("{TAB}")
-        End If
-    End Sub
-
-    Private Sub TxtChaveRef_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtChaveRef.KeyPress
-        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
-            SendKeys.Send("{TAB}")
-        End If
-    End Sub
-
-    Private Sub TxtCódigoExportador_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtCódigoExportador.KeyPress
-        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
-            SendKeys.Send("{TAB}")
-        End If
-    End Sub
-
-    Private Sub TxtDataRef_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtDataRef.KeyPress
-        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
-            SendKeys.Send("{TAB}")
-        End If
-    End Sub
-
-    Private Sub TxtDataRegistro_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtDataRegistro.KeyPress
-        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
-            SendKeys.Send("{TAB}")
-        End If
-    End Sub
-
-    Private Sub TxtDesembData_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtDesembData.KeyPress
-        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
-            SendKeys.Send("{TAB}")
-        End If
-    End Sub
-
-    Private Sub TxtDesembLocal_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtDesembLocal.KeyPress
-        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
-            SendKeys.Send("{TAB}")
-        End If
-    End Sub
-
-    Private Sub TxtEstadoRef_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtEstadoRef.KeyPress
-        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
-            SendKeys.Send("{TAB}")
-        End If
-    End Sub
-
-    Private Sub TxtNumDI_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtNumDI.KeyPress
-        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
-            SendKeys.Send("{TAB}")
-        End If
-    End Sub
-
-    Private Sub TxtValorAFRMM_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtValorAFRMM.KeyPress
+    ' Enter moves on, as the form's other KeyPress handlers do.
+    Private Sub CamposSeguinte_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles _
+        ComboAdquirenteUF.KeyPress, TextBox34.KeyPress, TextBox39.KeyPress, TxtAdquirenteCNPJ.KeyPress, TxtCNPJRef.KeyPress, TxtChaveRef.KeyPress, TxtCódigoExportador.KeyPress, _
+        TxtDataRef.KeyPress, TxtDataRegistro.KeyPress, TxtDesembData.KeyPress, TxtDesembLocal.KeyPress, TxtEstadoRef.KeyPress, TxtNumDI.KeyPress, TxtValorAFRMM.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             SendKeys.Send("{TAB}")
         End If

@@ -615,35 +615,8 @@ Partial Public Class CatalogoProdutos
 
     End Sub
 
-    Private Sub TxtDescANP_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtDescANP.KeyPress
-        If e.KeyChar = Convert.ToChar(13) Then ' ENTER
-            e.Handled = True
-            SendKeys.Send("{TAB}")
-        End If
-    End Sub
-
-    Private Sub TxtDiasValidade_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtDiasValidade.KeyPress
-        If e.KeyChar = Convert.ToChar(13) Then ' ENTER
-            e.Handled = True
-            SendKeys.Send("{TAB}")
-        End If
-    End Sub
-
-    Private Sub TxtTempoReposição_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtTempoReposição.KeyPress
-        If e.KeyChar = Convert.ToChar(13) Then ' ENTER
-            e.Handled = True
-            SendKeys.Send("{TAB}")
-        End If
-    End Sub
-
-    Private Sub txtCódigoSite_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtCódigoSite.KeyPress
-        If e.KeyChar = Convert.ToChar(13) Then ' ENTER
-            e.Handled = True
-            SendKeys.Send("{TAB}")
-        End If
-    End Sub
-
-    Private Sub txtSKU_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtSKU.KeyPress
+    Private Sub CamposSeguinte_KeyPress(sender As Object, e As KeyPressEventArgs) Handles _
+        TxtDescANP.KeyPress, TxtDiasValidade.KeyPress, TxtTempoReposição.KeyPress, txtCódigoSite.KeyPress, txtSKU.KeyPress
         If e.KeyChar = Convert.ToChar(13) Then ' ENTER
             e.Handled = True
             SendKeys.Send("{TAB}")
