@@ -61,20 +61,23 @@ Partial Public Class CatalogoProdutos
     End Sub
 
     ''' <summary>
-    ''' "Preço Site": the cash, table and promotion prices take the site price, as the price handlers write them,
-    ''' with their margins over the average cost as the load works them out.
+    ''' "Preço Site": every size of the product in txtCodigo takes the site price, as GradeAlterar sets one, and the
+    ''' grid of sizes is shown again.
     ''' </summary>
     Private Sub Button7_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button7.Click
-        txtAVista.Text = FormatNumber(txtPreçoSite.Text, DecimalValor)
-        txtTabela.Text = txtAVista.Text
-        txtPromocao.Text = txtAVista.Text
-        If CDbl(txtPreçoSite.Text) > 0 And CDbl(txtCustoMedio.Text) > 0 Then
-            txtMargemAVista.Text = FormatNumber(CDbl(txtPreçoSite.Text) * 100 / CDbl(txtCustoMedio.Text) - 100, 2)
-        Else
-            txtMargemAVista.Text = 0
-        End If
-        txtMargemTabela.Text = txtMargemAVista.Text
-        txtMargemPromocao.Text = txtMargemAVista.Text
+        MySql = "Update grade set preço = ? where código = ?"
+        Try
+            Conexao = New OleDbConnection(ConnectionString)
+            cmd = New OleDbCommand(MySql, Conexao)
+            cmd.Parameters.AddWithValue("@preco", CDbl(txtPreçoSite.Text))
+            cmd.Parameters.AddWithValue("@codigo", txtCodigo.Text)
+            cmd.Connection.Open()
+            cmd.ExecuteNonQuery()
+            Conexao.Close()
+            VerificarDataGridviewGrade()
+        Catch ex As Exception
+            MsgBox("Erro atualizando grade: " & Err.Description)
+        End Try
     End Sub
 
     ''' <summary>A size's price: GradeAlterar saves the row's id and price for the product in txtCodigo.</summary>

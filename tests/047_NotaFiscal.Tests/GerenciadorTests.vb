@@ -54,6 +54,29 @@ Partial Public Class NotaFiscalTests
         Assert.Contains("Assinatura difere do calculado", String.Join(" | ", Caixas.Textos))
     End Sub
 
+    ' Validar on the direct route (NFeDireto=S): a note that passes nfe_v4.00.xsd records 'VAL' and says OK; one that
+    ' fails it (no signature) records nothing and says the schema failed.
+    <Fact>
+    Public Sub ValidarDireto()
+        Pedido()
+        Fatura("00000101", Nothing, Chave)
+        File.WriteAllText(Dados.Pasta & "estoque.ini", "[NotaFiscal]" & vbCrLf & "NFeDireto=S" & vbCrLf)
+        Directory.CreateDirectory(Dados.Pasta & "NFE")
+        Dim xml = Dados.Pasta & "NFE/" & Chave & "-nfe.xml"
+        Dim nota = "<NFe xmlns=""http://www.portalfiscal.inf.br/nfe""><infNFe Id=""NFe" & Chave & """ versao=""4.00""><ide><nNF>101</nNF></ide></infNFe>"
+        File.WriteAllText(xml, nota & "<Signature xmlns=""http://www.w3.org/2000/09/xmldsig#""/></NFe>")
+        Dim g = Selecionar(Tela())
+        Partes.Chamar(C(Of DataGridView)(g, "DataGridViewProcuraProduto"), "OnCellClick", New DataGridViewCellEventArgs(0, 0))
+        Dim eventos = Function() CLng(Dados.Consultar("nfe01.mdb", "select count(*) from ocorrencias where númerodanota='00000101' and tipoevento='VAL'"))
+        C(Of Button)(g, "Button1").PerformClick()
+        Assert.True(eventos() = 1, String.Join(" | ", Caixas.Textos))
+        Assert.Contains("Validar NF-e 00000101: OK", Caixas.Textos)
+        File.WriteAllText(xml, nota & "</NFe>")
+        C(Of Button)(g, "Button1").PerformClick()
+        Assert.Equal(1L, eventos())
+        Assert.Contains("schema", Caixas.Textos.Last())
+    End Sub
+
     ' Lista Excel: the notes of the PDF list's period (Data1..Data2) in a workbook of Arquivos, opened in the viewer.
     <Fact>
     Public Sub ListaExcel()

@@ -16,14 +16,21 @@ Partial Public Class ProdutosTests
         Return Abrir("1")
     End Function
 
+    ' "Preço Site" on the Grade tab: every size of the product takes the site price; another product's sizes keep theirs.
     <Fact>
-    Public Sub PrecoSiteAplicadoAosPrecos()
+    Public Sub PrecoSiteNosTamanhos()
+        Produto("00002", "BERMUDA")
+        For Each tamanho In {"'00001', 1, 'P'", "'00001', 2, 'M'", "'00002', 1, 'P'"}
+            Dados.Consultar("emp01.mdb", "insert into grade (código, id, Variação, qte, preço) values (" & tamanho & ", 1, 9)")
+        Next
         Dim f = ProdutoComSite()
         Dim abas = CType(Campo(f, "TabControl1"), TabControl)
         abas.SelectedTab = abas.TabPages("Grade")
         CType(Campo(f, "Button7"), Button).PerformClick()
-        Assert.Equal({"15,00", "15,00", "15,00"}, {"txtAVista", "txtTabela", "txtPromocao"}.Select(Function(n) Campo(f, n).Text))
-        Assert.Equal({"50,00", "50,00", "50,00"}, {"txtMargemAVista", "txtMargemTabela", "txtMargemPromocao"}.Select(Function(n) Campo(f, n).Text))
+        Assert.Equal(2L, CLng(Dados.Consultar("emp01.mdb", "select count(*) from grade where código='00001' and preço=15")))
+        Assert.Equal(9.0, CDbl(Dados.Consultar("emp01.mdb", "select preço from grade where código='00002'")))
+        Assert.Equal(15.0, CDbl(CType(Campo(f, "DataGridViewGrade"), DataGridView).Rows(1).Cells("preço").Value))
+        Assert.Equal("12,00", Campo(f, "txtAVista").Text)
         f.Dispose()
     End Sub
 
