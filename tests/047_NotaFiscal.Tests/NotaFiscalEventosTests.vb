@@ -41,10 +41,7 @@ Partial Public Class NotaFiscalTests
     <Fact>
     Public Sub NotaDeCreditoPagaComCartao()
         Pedido()
-        Dim f = Tela()
-        C(Of ComboBox)(f, "ComboNatureza").Text = "VENDA"
-        C(Of TextBox)(f, "NumPedido").Text = "100"
-        C(Of Button)(f, "AbrirPedido").PerformClick()
+        Dim f = AbrirPedido100()
         Caixas.Esperar()
         C(Of ComboBox)(f, "comboFinalidade").Text = "5 - Nota de crédito"
         C(Of ComboBox)(f, "ComboTipoNfCrédito").Text = "02 - Apropriação crédito presumido"
@@ -94,10 +91,7 @@ Partial Public Class NotaFiscalTests
     <Fact>
     Public Sub ItemAbertoNaGrade()
         Pedido()
-        Dim f = Tela()
-        C(Of ComboBox)(f, "ComboNatureza").Text = "VENDA"
-        C(Of TextBox)(f, "NumPedido").Text = "100"
-        C(Of Button)(f, "AbrirPedido").PerformClick()
+        Dim f = AbrirPedido100()
         Caixas.Esperar()
         Dim grade = C(Of DataGridView)(f, "DataGridView1")
         grade.CurrentCell = grade.Rows(1).Cells(1)
