@@ -493,12 +493,11 @@ Partial Public Class NotaFiscal
     End Sub
 
     ''' <summary>
-    ''' A new invoice: the form cleared (as Limpar does) and the next invoice number. The start-up
-    ''' and every save end here.
+    ''' A new invoice: the form cleared by Limpar, which ends with the next invoice number. The
+    ''' start-up and every save end here.
     ''' </summary>
     Private Sub Button18_Click(sender As Object, e As EventArgs) Handles Button18.Click
         Limpar_Click(sender, e)
-        VerificarPróximaNota()
     End Sub
 
     Private Sub Localizar_Click(sender As Object, e As EventArgs) Handles Localizar.Click

@@ -254,10 +254,10 @@ Public Class procuraprodutos
             End If
             Conexao = Nothing
 
-            ' Selecting the first cell gives SelectedRows an entry, which the Enter, double-click
+            ' Selecting the first row gives SelectedRows an entry, which the Enter, double-click
             ' and adjustment handlers read.
             If DataGridViewProcuraProduto.Rows.Count > 0 Then
-                DataGridViewProcuraProduto.Rows(0).Cells(0).Selected = True
+                DataGridViewProcuraProduto.Rows(0).Selected = True
             End If
             DataGridViewProcuraProduto.Focus()
         End If

@@ -188,13 +188,20 @@ Public Class NotaFiscalTests
         f.Dispose()
     End Sub
 
-    ' The next number (Button18, run by the start): one after the highest saved NF-e.
+    ' The next number (Button18, run by the start): one after the highest saved NF-e; on model 65 with no NFC-e yet,
+    ' the first, told once a click.
     <Fact>
     Public Sub ProximaNota()
         Pedido()
         Fatura("00000041")
         Dim f = Tela()
         Assert.Equal("00000042", C(Of TextBox)(f, "NúmeroDaNota").Text)
+        C(Of ComboBox)(f, "ComboModelo").Text = "65 - NFC-e"
+        Caixas.Textos.Clear()
+        C(Of Button)(f, "Button18").PerformClick()
+        Caixas.Esperar()
+        Assert.Single(Caixas.Textos, "Nf-e não encontrada.")
+        Assert.Equal("00000001", C(Of TextBox)(f, "NúmeroDaNota").Text)
         f.Dispose()
     End Sub
 

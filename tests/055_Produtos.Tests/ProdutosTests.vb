@@ -227,8 +227,8 @@ Public Class ProdutosTests
         CType(Campo(p, "btProcurar"), Button).PerformClick()
         Dim grade = CType(Campo(p, "DataGridViewProcuraProduto"), DataGridView)
         Assert.Equal(1, grade.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
-        grade.Rows(0).Selected = True
-        Chamar(p, "DataGridViewProcuraProduto_CellDoubleClick", grade, New DataGridViewCellEventArgs(0, 0))
+        ' the search leaves its first row selected, and Enter on the grid picks it
+        Chamar(p, "DataGridViewProcuraProduto_KeyDown", grade, New KeyEventArgs(Keys.Enter))
         Assert.Equal("00002", Campo(f, "txtCodigo").Text)
         Assert.Equal("SERROTE", Trim(Campo(f, "txtDescricao").Text))
         p.Dispose()
