@@ -27,6 +27,7 @@ Public Class ExplorarFornecedores
     ''' </summary>
     Private Sub ValorPesquisaCombo(ByVal strsql As String, Optional ByVal filtro As String = Nothing)
 
+        Conexao = New OleDbConnection(ConnectionString)
         mysql = strsql
 
 

@@ -76,7 +76,7 @@ Public Class procuraprodutos
         DataGridViewProcuraProduto.Columns(5).Width = 600
 
         'Ocultando esse campo para segunda fase
-        DataGridViewProcuraProduto.Columns(6).Width = 0
+        DataGridViewProcuraProduto.Columns(6).Visible = False
 
         DataGridViewProcuraProduto.Columns(3).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         DataGridViewProcuraProduto.Columns(4).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
@@ -84,7 +84,7 @@ Public Class procuraprodutos
 
         ' This needs at least one product row. Selecting the first row gives VisualizarServiços a
         ' SelectedRows entry to read.
-        DataGridViewProcuraProduto.Rows(0).Cells(0).Selected = True
+        DataGridViewProcuraProduto.Rows(0).Selected = True
         VisualizarServiços()
         ' Focus returns to the product grid after VisualizarServiços moved it to the services
         ' grid, so Enter picks a product.
@@ -156,7 +156,7 @@ Public Class procuraprodutos
         DataGridViewServiços.AlternatingRowsDefaultCellStyle.BackColor = Color.Beige
 
         ' codpro is hidden because it only repeats the selected product.
-        DataGridViewServiços.Columns(0).Width = 0
+        DataGridViewServiços.Columns(0).Visible = False
 
         DataGridViewServiços.Columns(1).Width = 500
 
