@@ -229,14 +229,14 @@ Public Class procuraprodutos
 
     ''' <summary>
     ''' Enter on the grid has the same effect as a double-click: code and description go to FrmMenu
-    ''' and the form is hidden.
+    ''' and the form closes.
     ''' </summary>
     Private Sub DataGridViewProcuraProduto_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DataGridViewProcuraProduto.KeyDown
         If e.KeyCode = Keys.Enter Then
             If Not IsDBNull(DataGridViewProcuraProduto.SelectedRows(0).Cells(0).Value) Then
                 FrmMenu.txtCodpro.Text = DataGridViewProcuraProduto.SelectedRows(0).Cells(0).Value
                 FrmMenu.txtDescriçãoProduto.Text = DataGridViewProcuraProduto.SelectedRows(0).Cells(2).Value
-                Me.Hide()
+                Me.Close()
 
             End If
         End If

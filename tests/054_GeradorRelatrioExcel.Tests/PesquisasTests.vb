@@ -2,7 +2,7 @@ Imports Xunit
 
 Partial Public Class GeradorRelatorioTests
 
-    ''' <summary>The menu's product search (Button3) with the services grid on: Procurar, then olhar sees the search before it closes.</summary>
+    ''' <summary>The menu's product search (Button3) with the services grid on: Procurar, olhar sees the search, Enter picks the first row.</summary>
     Private Sub ProcurarProdutos(f As FrmMenu, Optional olhar As Action(Of Form) = Nothing)
         IO.File.WriteAllText(Dados.Pasta & "estoque.ini", "[Produtos]" & vbCrLf & "servico=S" & vbCrLf)
         Dim erro As Exception = Nothing
@@ -11,13 +11,17 @@ Partial Public Class GeradorRelatorioTests
                              Try
                                  Partes.Controle(Of Button)(x, "btProcurar").PerformClick()
                                  If olhar IsNot Nothing Then olhar(x)
+                                 Dim grade = Partes.Controle(Of DataGridView)(x, "DataGridViewProcuraProduto")
+                                 Partes.Chamar(x, "DataGridViewProcuraProduto_KeyDown", grade, New KeyEventArgs(Keys.Enter))
                              Catch ex As Exception
                                  erro = ex
+                                 x.Close()
                              End Try
-                             x.Close()
                          End Sub
         f.Button3.PerformClick()
         Assert.Null(erro)
+        Assert.Equal("P1", f.txtCodpro.Text)
+        Assert.True(f.Enabled)
     End Sub
 
     <Fact>
