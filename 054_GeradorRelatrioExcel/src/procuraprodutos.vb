@@ -76,7 +76,7 @@ Public Class procuraprodutos
         DataGridViewProcuraProduto.Columns(5).Width = 600
 
         'Ocultando esse campo para segunda fase
-        DataGridViewProcuraProduto.Columns(6).Width = 0
+        DataGridViewProcuraProduto.Columns(6).Visible = False
 
         DataGridViewProcuraProduto.Columns(3).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         DataGridViewProcuraProduto.Columns(4).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
@@ -84,7 +84,7 @@ Public Class procuraprodutos
 
         ' This needs at least one product row. Selecting the first row gives VisualizarServiços a
         ' SelectedRows entry to read.
-        DataGridViewProcuraProduto.Rows(0).Cells(0).Selected = True
+        DataGridViewProcuraProduto.Rows(0).Selected = True
         VisualizarServiços()
         ' Focus returns to the product grid after VisualizarServiços moved it to the services
         ' grid, so Enter picks a product.
@@ -156,7 +156,7 @@ Public Class procuraprodutos
         DataGridViewServiços.AlternatingRowsDefaultCellStyle.BackColor = Color.Beige
 
         ' codpro is hidden because it only repeats the selected product.
-        DataGridViewServiços.Columns(0).Width = 0
+        DataGridViewServiços.Columns(0).Visible = False
 
         DataGridViewServiços.Columns(1).Width = 500
 
@@ -229,14 +229,14 @@ Public Class procuraprodutos
 
     ''' <summary>
     ''' Enter on the grid has the same effect as a double-click: code and description go to FrmMenu
-    ''' and the form is hidden.
+    ''' and the form closes.
     ''' </summary>
     Private Sub DataGridViewProcuraProduto_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DataGridViewProcuraProduto.KeyDown
         If e.KeyCode = Keys.Enter Then
             If Not IsDBNull(DataGridViewProcuraProduto.SelectedRows(0).Cells(0).Value) Then
                 FrmMenu.txtCodpro.Text = DataGridViewProcuraProduto.SelectedRows(0).Cells(0).Value
                 FrmMenu.txtDescriçãoProduto.Text = DataGridViewProcuraProduto.SelectedRows(0).Cells(2).Value
-                Me.Hide()
+                Me.Close()
 
             End If
         End If
