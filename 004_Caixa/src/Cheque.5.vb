@@ -109,9 +109,9 @@ Partial Public Class Cheque
          MsgBox("Atenção! Favor Preencher os dados do Cheque.", vbInformation)
          Exit Sub
       Else
-         ' The form is hidden first and AddPagto1xCHE is set only after the stored total and the
-         ' receipt screens have been updated.
-         Visible = False
+         ' The form is closed first (a hidden dialog leaves the value box disabled) and AddPagto1xCHE
+         ' is set only after the stored total and the receipt screens have been updated.
+         Close()
          Call PagtoComCHEParcelado()
          AddPagto1xCHE = 1
          frmTelaValorCheque.Close()
@@ -226,10 +226,12 @@ Partial Public Class Cheque
    End Sub
 
    ''' <summary>
-   ''' Empties every cheque field and also removes the items of CmbCondições, so the list must be
-   ''' filled again before the screen is used next. TxtChValor is left as it is.
+   ''' Empties every cheque field, so none is left to record, and also removes the items of
+   ''' CmbCondições, so the list must be filled again before the screen is used next. TxtChValor is
+   ''' left as it is.
    ''' </summary>
    Public Sub LimparCheque()
+      VezesParcelasCheque = 0
       CmbCondições.Text = ""
       CmbCondições.Items.Clear()
       TxtTotalCh.Text = ""

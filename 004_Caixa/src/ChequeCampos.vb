@@ -73,7 +73,7 @@ Partial Public Class Cheque
       Next
    End Sub
 
-   Private Function Campo(ByVal nome As String, ByVal n As Integer) As Control
+   Friend Function Campo(ByVal nome As String, ByVal n As Integer) As Control
       Return Me.Controls.Find(nome & n, True)(0)
    End Function
 

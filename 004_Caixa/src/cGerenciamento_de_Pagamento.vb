@@ -1,9 +1,9 @@
 Imports System.Data.OleDb
 
 ''' <summary>
-''' Records a received order: a caixa row per payment method given on TelaRecebimento (formapagto.valor), the stock
-''' going out with a movimento row per item, the order's status; and clears the payment screen. The reverse of
-''' Caixa.EstornarEstoque.
+''' Records a received order: a caixa row per payment method given on TelaRecebimento (formapagto.valor; per cheque of
+''' the cheque form), the stock going out with a movimento row per item, the order's status; and clears the payment
+''' screen. The reverse of Caixa.EstornarEstoque.
 ''' </summary>
 Public Class cGerenciamento_de_Pagamento
 
@@ -13,32 +13,40 @@ Public Class cGerenciamento_de_Pagamento
         Conexao = New OleDbConnection(ConnectionString)
         Conexao.Open()
         For Each Forma As Model.FormaPagto In Formas
-            Try
-                If CriarLançamentosCaixa Then
-                    Sql = "INSERT INTO Caixa(Data, DC, Recebimento, Valor, documento, vencto, pedidos, valorrecebido, operador, obs, lançamento) values (?,?,?,?,?,?,?,?,?,?,?)"
-                Else
-                    Sql = "INSERT INTO Caixa(Data, DC, Recebimento, Valor, documento, vencto, pedidos, valorrecebido, operador, obs) values (?,?,?,?,?,?,?,?,?,?)"
-                End If
-                cmd = New OleDbCommand(Sql, Conexao)
-                cmd.Parameters.AddWithValue("?", Caixa.DataDoCaixa.Value.Date)
-                cmd.Parameters.AddWithValue("?", "C")
-                cmd.Parameters.AddWithValue("?", Forma.DescriçãoPagto)
-                cmd.Parameters.AddWithValue("?", Forma.valor)
-                cmd.Parameters.AddWithValue("?", CStr(ListaDePedidos(0).número))
-                cmd.Parameters.AddWithValue("?", Caixa.DataDoCaixa.Value.Date)
-                cmd.Parameters.AddWithValue("?", CStr(ListaDePedidos(0).número))
-                cmd.Parameters.AddWithValue("?", Forma.valor)
-                cmd.Parameters.AddWithValue("?", NomeDoUsuário & "")
-                cmd.Parameters.AddWithValue("?", If(Forma.tipo = "CHE", Mid(ObsCheque & "", 1, 100), " "))
-                If CriarLançamentosCaixa Then
-                    cmd.Parameters.AddWithValue("?", ContadorCaixa)
-                    ContadorCaixa += 1
-                End If
-                cmd.ExecuteNonQuery()
-                Caixa.LInhaLog = Caixa.LInhaLog & Now & " - recebido em " & Forma.DescriçãoPagto & ": " & Forma.valor & vbNewLine
-            Catch ex As Exception
-                MsgBox("Erro gravando recebimento no caixa. " & ex.Message, MsgBoxStyle.Critical)
-            End Try
+            ' The cheques filled on the cheque form (Parcelar) are an entry each: value, date as vencto, bank, agency, note.
+            Dim PorCheque As Boolean = Forma.tipo = "CHE" AndAlso VezesParcelasCheque > 0
+            For ObsChx = 1 To If(PorCheque, VezesParcelasCheque, 1)
+                Try
+                    If PorCheque Then Cheque.ObsChparcelas()
+                    Dim Valor As Decimal = If(PorCheque, CDec(Cheque.Campo("TxtValorCh", ObsChx).Text), Forma.valor)
+                    If CriarLançamentosCaixa Then
+                        Sql = "INSERT INTO Caixa(Data, DC, Recebimento, Valor, documento, vencto, pedidos, valorrecebido, operador, obs, banco, agência, lançamento) values (?,?,?,?,?,?,?,?,?,?,?,?,?)"
+                    Else
+                        Sql = "INSERT INTO Caixa(Data, DC, Recebimento, Valor, documento, vencto, pedidos, valorrecebido, operador, obs, banco, agência) values (?,?,?,?,?,?,?,?,?,?,?,?)"
+                    End If
+                    cmd = New OleDbCommand(Sql, Conexao)
+                    cmd.Parameters.AddWithValue("?", Caixa.DataDoCaixa.Value.Date)
+                    cmd.Parameters.AddWithValue("?", "C")
+                    cmd.Parameters.AddWithValue("?", Forma.DescriçãoPagto)
+                    cmd.Parameters.AddWithValue("?", Valor)
+                    cmd.Parameters.AddWithValue("?", CStr(ListaDePedidos(0).número))
+                    cmd.Parameters.AddWithValue("?", If(PorCheque, CDate(Cheque.Campo("TxtDataCh", ObsChx).Text), Caixa.DataDoCaixa.Value.Date))
+                    cmd.Parameters.AddWithValue("?", CStr(ListaDePedidos(0).número))
+                    cmd.Parameters.AddWithValue("?", Valor)
+                    cmd.Parameters.AddWithValue("?", NomeDoUsuário & "")
+                    cmd.Parameters.AddWithValue("?", If(Forma.tipo = "CHE", Mid(ObsCheque & "", 1, 100), " "))
+                    cmd.Parameters.AddWithValue("?", If(PorCheque, Cheque.Campo("TxtBanco", ObsChx).Text, " "))
+                    cmd.Parameters.AddWithValue("?", If(PorCheque, Cheque.Campo("TxtAgência", ObsChx).Text, " "))
+                    If CriarLançamentosCaixa Then
+                        cmd.Parameters.AddWithValue("?", ContadorCaixa)
+                        ContadorCaixa += 1
+                    End If
+                    cmd.ExecuteNonQuery()
+                    Caixa.LInhaLog = Caixa.LInhaLog & Now & " - recebido em " & Forma.DescriçãoPagto & ": " & Valor & vbNewLine
+                Catch ex As Exception
+                    MsgBox("Erro gravando recebimento no caixa. " & ex.Message, MsgBoxStyle.Critical)
+                End Try
+            Next
         Next
         Conexao.Close()
     End Sub
@@ -116,6 +124,7 @@ Public Class cGerenciamento_de_Pagamento
         troco = 0
         troco2 = 0
         ObsCheque = ""
+        VezesParcelasCheque = 0
         TelaRecebimento.txtRecebido.Text = "0,00"
         TelaRecebimento.txtRecebido.ForeColor = Color.Black
         TelaRecebimento.LabelTituloRecebido.ForeColor = Color.Black

@@ -114,6 +114,8 @@ Public Class frmTelaValorCheque
     End Sub
 
     Private Sub cmdParcelasChe_Click(sender As Object, e As EventArgs) Handles cmdParcelasChe.Click
+        ' Cheque closes and keeps the last sale's cheques: new cheques start from a new, empty form.
+        Cheque.Dispose()
         Cheque.ShowDialog()
     End Sub
 End Class
