@@ -88,8 +88,8 @@ Public Class ExplorarClientes
         ' Cells(0) and Cells(1) are Código and Nome by select order.
         Orcamento.txtcodigo.Text = DataExplorarClientes.CurrentRow.Cells(0).Value
         Orcamento.txtcliente.Text = DataExplorarClientes.CurrentRow.Cells(1).Value
-        ' Focus comes first so the simulated Enter reaches txtcodigo and the quote form runs its
-        ' own client lookup.
+        ' The simulated Enter reaches this modal search, not txtcodigo: the quote form runs its own
+        ' client lookup when the search closes (btProcuraClientes_Click).
         Orcamento.txtcodigo.Focus()
         System.Windows.Forms.SendKeys.Send("{ENTER}")
         Me.Close()

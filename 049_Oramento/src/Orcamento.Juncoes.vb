@@ -275,7 +275,9 @@ Partial Public Class Orcamento
     End Sub
 
     Private Sub btProcuraClientes_Click(sender As Object, e As EventArgs) Handles btProcuraClientes.Click
+        Dim código As String = txtcodigo.Text
         ExplorarClientes.ShowDialog()
+        If txtcodigo.Text <> código Then CarregarCliente()
     End Sub
 
     ''' <summary>The customer of txtcodigo: name, e-mail, price table (its situação) and the state of its address.</summary>
