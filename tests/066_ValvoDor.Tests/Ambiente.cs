@@ -22,7 +22,14 @@ namespace ValvoDorTests
 
         public Ambiente()
         {
-            RSA chave = new RSACryptoServiceProvider(2048);
+            // Mono hands a stored key to its native certificate as DER, which takes no parameter with a leading zero byte
+            RSA chave;
+            RSAParameters p;
+            do
+            {
+                chave = new RSACryptoServiceProvider(2048);
+                p = chave.ExportParameters(true);
+            } while (Array.Exists(new[] { p.D, p.P, p.Q, p.DP, p.DQ, p.InverseQ }, x => x[0] == 0));
             MX.X509CertificateBuilder gerador = new MX.X509CertificateBuilder(3);
             byte[] serie = Guid.NewGuid().ToByteArray();
             serie[0] &= 0x7f;
