@@ -427,8 +427,8 @@ Partial Public Class Caixa
         Totalizar_Pedidos(Tot)
     End Sub
     Private Sub Totalizar_Pedidos(ByVal Tot As Decimal)
-        ' Both values are formatted text, e.g. 1234.5 becomes "1,234.50", with the separators
-        ' taken from the current culture.
+        ' The label shows formatted text, e.g. 1234.5 becomes "1,234.50", with the separators
+        ' taken from the current culture; the receipt screen's total is that text read as a number.
         LabelValorTotal.Text = Format(Tot, "###,##0.00")
         ValorTotalPedidoTelaRecebimento = Format(Tot, "###,##0.00")
     End Sub

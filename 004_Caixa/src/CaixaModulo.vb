@@ -52,7 +52,7 @@ Module CaixaModulo
     Public NumComanda As String
     Public ImpCpfCnpj As String = ""
     Public EscCNPJ As Boolean
-    Public ValorTotalPedidoTelaRecebimento As String
+    Public ValorTotalPedidoTelaRecebimento As Double
     Public ValortextboxRecebimento, ValortextboxTotalFixo, ValorParcelado As Decimal
     Public troco, troco2 As Decimal
     Public x, LinhaGrid, VezesParcelasCheque, ObsChx As Integer

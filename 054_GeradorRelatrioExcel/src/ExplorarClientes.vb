@@ -124,7 +124,7 @@ Public Class ExplorarClientes
             If DataGridViewClientes.SelectedRows.Count = 0 Then Exit Sub
             FrmMenu.txtCodcli.Text = DataGridViewClientes.SelectedRows(0).Cells.Item(0).Value
             FrmMenu.txtDescriçãoCliente.Text = DataGridViewClientes.SelectedRows(0).Cells.Item(1).Value
-            Me.Hide()
+            Me.Close()
         End If
     End Sub
 

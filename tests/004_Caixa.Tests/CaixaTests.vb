@@ -116,6 +116,30 @@ Public Class CaixaTests
         Assert.Empty(Caixas.Textos)
     End Sub
 
+    ''' <summary>Down on the receipt grid carries the total from cash to the card row, and Enter receives it there.</summary>
+    <Fact>
+    Public Sub SetaParaBaixoEEnterRecebemNaFormaSeguinte()
+        Pedido(7, 2)
+        Dim f = Abrir()
+        Dim erro As Exception = Nothing
+        Caixas.AoAbrir = Sub(t)
+                             If TypeOf t IsNot TelaRecebimento Then Return
+                             Dim grade = CType(t, TelaRecebimento).DataGridViewTelaRecebimento
+                             Try
+                                 Partes.Chamar(grade, "OnKeyDown", New KeyEventArgs(Keys.Down))
+                                 Partes.Chamar(grade, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+                             Catch ex As Exception
+                                 erro = ex
+                                 t.Close()
+                             End Try
+                         End Sub
+        f.BtnReceber.PerformClick()
+        Assert.Null(erro)
+        Assert.Equal(20D, CDec(Dados.Consultar("emp01.mdb", "select valor from caixa where documento='7' and recebimento='Cartão Crédito'")))
+        Assert.Equal(1, CInt(Dados.Consultar("emp01.mdb", "select count(*) from caixa where documento='7'")))
+        Assert.Empty(Caixas.Textos)
+    End Sub
+
     <Fact>
     Public Sub AbrirOCaixaGravaOSaldoInicialELiberaOsBotões()
         Dim f = Abrir(caixaAberto:=False)
