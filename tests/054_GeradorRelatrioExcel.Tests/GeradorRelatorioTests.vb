@@ -252,18 +252,27 @@ Public Class GeradorRelatorioTests
         f.Close()
     End Sub
 
+    ''' <summary>The customer search picks with a double click, then with Enter; the menu is enabled after each.</summary>
     <Fact>
     Public Sub EscolheOClienteNaPesquisa()
         Dim f = Abrir()
-        Caixas.AoAbrir = Sub(x As Form)
-                             Dim grade = Partes.Controle(Of DataGridView)(x, "DataGridViewClientes")
-                             grade.Rows(0).Selected = True
-                             Partes.Chamar(x, "DataGridViewClientes_CellDoubleClick", grade, New DataGridViewCellEventArgs(0, 0))
-                         End Sub
-        f.Button4.PerformClick()
-        Assert.Equal("10", f.txtCodcli.Text)
-        Assert.Equal("ALFA LTDA", f.txtDescriçãoCliente.Text)
-        Assert.True(f.Enabled)
+        For Each comEnter As Boolean In {False, True}
+            Caixas.Responder()
+            Caixas.AoAbrir = Sub(x As Form)
+                                 Dim grade = Partes.Controle(Of DataGridView)(x, "DataGridViewClientes")
+                                 grade.Rows(0).Selected = True
+                                 If comEnter Then
+                                     Partes.Chamar(x, "DataGridViewClientes_KeyPress", grade, New KeyPressEventArgs(Chr(13)))
+                                 Else
+                                     Partes.Chamar(x, "DataGridViewClientes_CellDoubleClick", grade, New DataGridViewCellEventArgs(0, 0))
+                                 End If
+                             End Sub
+            f.txtCodcli.Text = ""
+            f.Button4.PerformClick()
+            Assert.Equal("10", f.txtCodcli.Text)
+            Assert.Equal("ALFA LTDA", f.txtDescriçãoCliente.Text)
+            Assert.True(f.Enabled)
+        Next
         f.Close()
     End Sub
 End Class

@@ -52,19 +52,4 @@ Partial Public Class GeradorRelatorioTests
         Assert.Equal({"PAPELARIA BETA"}, razões)
         f.Close()
     End Sub
-
-    ''' <summary>Enter on the customer search's row picks it as the double click does, and the menu is enabled after.</summary>
-    <Fact>
-    Public Sub EscolheOClienteComEnter()
-        Dim f = Abrir()
-        Caixas.AoAbrir = Sub(x As Form)
-                             Dim grade = Partes.Controle(Of DataGridView)(x, "DataGridViewClientes")
-                             grade.Rows(0).Selected = True
-                             Partes.Chamar(x, "DataGridViewClientes_KeyPress", grade, New KeyPressEventArgs(Chr(13)))
-                         End Sub
-        f.Button4.PerformClick()
-        Assert.Equal("10", f.txtCodcli.Text)
-        Assert.True(f.Enabled)
-        f.Close()
-    End Sub
 End Class
