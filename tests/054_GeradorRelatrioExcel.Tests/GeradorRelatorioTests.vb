@@ -257,7 +257,6 @@ Public Class GeradorRelatorioTests
     Public Sub EscolheOClienteNaPesquisa()
         Dim f = Abrir()
         For Each comEnter As Boolean In {False, True}
-            Caixas.Responder()
             Caixas.AoAbrir = Sub(x As Form)
                                  Dim grade = Partes.Controle(Of DataGridView)(x, "DataGridViewClientes")
                                  grade.Rows(0).Selected = True

@@ -49,6 +49,8 @@ Public NotInheritable Class Caixas
             ElseIf AoAbrir IsNot Nothing AndAlso f.Visible AndAlso Not Vistos.Contains(f) Then
                 Vistos.Add(f)
                 AddHandler f.VisibleChanged, AddressOf Escondido
+                ' Mono hides a closed dialog without a VisibleChanged that shows it hidden.
+                AddHandler f.FormClosed, Sub(o, a) Vistos.Remove(DirectCast(o, Form))
                 ' Run after this tick returns: a box the action opens is answered by the next ticks.
                 Dim ação As Action(Of Form) = AoAbrir
                 f.BeginInvoke(ação, f)
