@@ -54,7 +54,7 @@ namespace ValvoDor.BuscaNota.Certificado
 
                 if (expCol != null)
                 {
-                    keyUsage = icpCol.Find(X509FindType.FindByKeyUsage, X509KeyUsageFlags.DigitalSignature, false);
+                    keyUsage = expCol.Find(X509FindType.FindByKeyUsage, X509KeyUsageFlags.DigitalSignature, false);
 
                     return keyUsage;
                 }
@@ -73,7 +73,7 @@ namespace ValvoDor.BuscaNota.Certificado
 
             var col = store.Certificates;
             var colValid = col.Find(X509FindType.FindByTimeValid, DateTime.Now, false);
-            var colKeyUsage = col.Find(X509FindType.FindByKeyUsage, X509KeyUsageFlags.DigitalSignature, false);
+            var colKeyUsage = colValid.Find(X509FindType.FindByKeyUsage, X509KeyUsageFlags.DigitalSignature, false);
 
             if (string.IsNullOrEmpty(serialCert))
             {
