@@ -170,7 +170,7 @@ namespace ValvoDor.BuscaNota.DistribuicaoDFe
             strDocXML.Append("<distDFeInt xmlns=\"http://www.portalfiscal.inf.br/nfe\" versao=\"1.01\">");
             strDocXML.Append("\t\t\t<tpAmb>" + d.tipoAmbiente + "</tpAmb>");
             strDocXML.Append("\t\t\t<cUFAutor>" + d.cUFAutor + "</cUFAutor>");
-            strDocXML.Append("\t\t\t<CNPJ>" + d.CNPJ + "</CNPJ>");
+            strDocXML.Append("\t\t\t<CNPJ>" + d.CNPJ.Replace("/", "").Replace(".", "").Replace("-", "") + "</CNPJ>");
             strDocXML.Append("\t\t\t    <distNSU>");
             strDocXML.Append("\t\t\t        <ultNSU>" + int.Parse(d.ultNSU).ToString("D15") + "</ultNSU>");
             strDocXML.Append("\t\t\t    </distNSU>");
@@ -190,7 +190,7 @@ namespace ValvoDor.BuscaNota.DistribuicaoDFe
             strDocXML.Append("<distDFeInt xmlns=\"http://www.portalfiscal.inf.br/nfe\" versao=\"1.01\">");
             strDocXML.Append("\t\t\t<tpAmb>" + d.tipoAmbiente + "</tpAmb>");
             strDocXML.Append("\t\t\t<cUFAutor>" + d.cUFAutor + "</cUFAutor>");
-            strDocXML.Append("\t\t\t<CNPJ>" + d.CNPJ + "</CNPJ>");
+            strDocXML.Append("\t\t\t<CNPJ>" + d.CNPJ.Replace("/", "").Replace(".", "").Replace("-", "") + "</CNPJ>");
             strDocXML.Append("\t\t\t    <consNSU>");
             strDocXML.Append("\t\t\t        <NSU>" + int.Parse(d.NSU).ToString("D15") + "</NSU>");
             strDocXML.Append("\t\t\t    </consNSU>");
@@ -210,7 +210,7 @@ namespace ValvoDor.BuscaNota.DistribuicaoDFe
             strDocXML.Append("<distDFeInt xmlns=\"http://www.portalfiscal.inf.br/nfe\" versao=\"1.01\">");
             strDocXML.Append("\t\t\t<tpAmb>" + d.tipoAmbiente + "</tpAmb>");
             strDocXML.Append("\t\t\t<cUFAutor>" + d.cUFAutor + "</cUFAutor>");
-            strDocXML.Append("\t\t\t<CNPJ>" + d.CNPJ + "</CNPJ>");
+            strDocXML.Append("\t\t\t<CNPJ>" + d.CNPJ.Replace("/", "").Replace(".", "").Replace("-", "") + "</CNPJ>");
             strDocXML.Append("\t\t\t    <consChNFe>");
             strDocXML.Append("\t\t\t        <chNFe>" + d.chNFe + "</chNFe>");
             strDocXML.Append("\t\t\t    </consChNFe>");
