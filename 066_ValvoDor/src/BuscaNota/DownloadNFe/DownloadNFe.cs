@@ -5,6 +5,14 @@ namespace ValvoDor.BuscaNota.DownloadNFe
 {
     public class DownloadNFe
     {
+        private string cnpj;
+
+        private static string cnpjCertificado(X509Certificate2 certificado)
+        {
+            string nome = certificado.GetNameInfo(X509NameType.SimpleName, false);
+            return nome.Substring(nome.LastIndexOf(':') + 1);
+        }
+
         public void downloadNFe(string chave, string cUF, string versaoNFe, X509Certificate2 certificado)
         {
             XmlNode node = null;
@@ -15,6 +23,7 @@ namespace ValvoDor.BuscaNota.DownloadNFe
             cabec.versaoDados = versaoNFe;
             download.nfeCabecMsgValue = cabec;
             download.ClientCertificates.Add(certificado);
+            cnpj = cnpjCertificado(certificado);
             node = download.nfeDownloadNF(montarXml(chave, versaoNFe).DocumentElement);
         }
 
@@ -24,7 +33,7 @@ namespace ValvoDor.BuscaNota.DownloadNFe
             xml += "<downloadNFe xmlns=\"http://www.portalfiscal.inf.br/nfe\" versao=\"" + versaoNFe + "\">";
             xml += "<tpAmb>2</tpAmb>";
             xml += "<xServ>DOWNLOAD NFE</xServ>";
-            xml += "<CNPJ>11222333000181</CNPJ>";
+            xml += "<CNPJ>" + cnpj + "</CNPJ>";
             xml += "<chNFe>" + chave + "</chNFe>";
             xml += "</downloadNFe>";
             return Bll.Xml.StringToXml(xml);
