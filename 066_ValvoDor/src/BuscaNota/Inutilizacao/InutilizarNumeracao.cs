@@ -414,7 +414,7 @@ namespace ValvoDor.BuscaNota.Inutilizacao
         private void salvarXmlInutilizacao(string xmlString, string caminhoSalvarXml)
         {
             XmlDocument doc = new XmlDocument();
-            doc.LoadXml(xmlString.Replace("&", "&amp;"));
+            doc.LoadXml(xmlString);
             doc.Save(caminhoSalvarXml);
         }
 
@@ -437,7 +437,7 @@ namespace ValvoDor.BuscaNota.Inutilizacao
             xmlString.Append("    <serie>" + 1 + "</serie>");
             xmlString.Append("    <nNFIni>" + Convert.ToInt32(inutilizacao.numeracaoInicial) + "</nNFIni>");
             xmlString.Append("    <nNFFin>" + Convert.ToInt32(inutilizacao.numeracaoFinal) + "</nNFFin>");
-            xmlString.Append("    <xJust>" + inutilizacao.jutificativa + "</xJust>");
+            xmlString.Append("    <xJust>" + System.Security.SecurityElement.Escape(inutilizacao.jutificativa) + "</xJust>");
 
             xmlString.Append("</infInut>");
             xmlString.Append("</inutNFe>");
