@@ -189,6 +189,13 @@ namespace ValvoDorTests
             doc.Load(cancelamento.caminhoSalvarXml);
             Assert.Equal("procEventoNFe", doc.DocumentElement.LocalName);
             Assert.Equal(cancelada.nProt, doc.GetElementsByTagName("nProt")[1].InnerText);
+
+            //a correction text with an ampersand is kept as written in the saved event
+            var comE = Evento<CartaCorrecao>(TipoEvento.CartaCorrecao, "carta-e.xml", "envCCe_v1.00.xsd");
+            comE.jutificativa = "Preco & quantidade do item corrigidos";
+            Assert.Equal("135", new RecepcaoEvento().enviarEvento(comE).status);
+            doc.Load(comE.caminhoSalvarXml);
+            Assert.Equal(comE.jutificativa, doc.GetElementsByTagName("xCorrecao")[0].InnerText);
         }
 
         [Fact]

@@ -188,7 +188,7 @@ namespace ValvoDor.BuscaNota.RecepcaoEvento
         {
             XmlDocument document = new XmlDocument();
             document.XmlResolver = null;
-            document.LoadXml(xmlString.Replace("&", "&amp;"));
+            document.LoadXml(xmlString);
             document.Save(caminho);
         }
 
