@@ -3,7 +3,7 @@ Imports TestSupport
 Imports Xunit
 Imports NotaFiscal
 
-' The invoice manager's search by customer name, its Assinar/Validar buttons and its Excel list (issue 79).
+' The invoice manager's search by customer name, its Assinar/Validar buttons and its Excel list.
 Partial Public Class NotaFiscalTests
 
     ' "Nome do Cliente" shows the filter box in place of the period's dates; the search keeps that customer's notes.

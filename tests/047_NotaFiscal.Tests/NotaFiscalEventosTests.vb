@@ -1,8 +1,7 @@
 Imports TestSupport
 Imports Xunit
 
-' Issue 79: the invoice form's handlers that were missing (reference tab, purpose, payment form, skipped numbers) and
-' the first payment condition.
+' The invoice form's handlers (reference tab, purpose, payment form, skipped numbers) and the first payment condition.
 Partial Public Class NotaFiscalTests
 
     Private Const ChaveRef As String = "35141211222333000181550010000000011000000017"

@@ -3,7 +3,7 @@ Imports TestSupport
 Imports Xunit
 Imports Produtos
 
-' The catalogue's site price and sizes (issue 80): each event raised on its control, as the form wires it.
+' The catalogue's site price and sizes: each event raised on its control, as the form wires it.
 Partial Public Class ProdutosTests
 
     Private Shared Sub Evento(c As Control, metodo As String, args As EventArgs)
