@@ -5,8 +5,6 @@ namespace ValvoDor.BuscaNota.DownloadNFe
 {
     public class DownloadNFe
     {
-        private string cnpj;
-
         private static string cnpjCertificado(X509Certificate2 certificado)
         {
             string nome = certificado.GetNameInfo(X509NameType.SimpleName, false);
@@ -23,11 +21,10 @@ namespace ValvoDor.BuscaNota.DownloadNFe
             cabec.versaoDados = versaoNFe;
             download.nfeCabecMsgValue = cabec;
             download.ClientCertificates.Add(certificado);
-            cnpj = cnpjCertificado(certificado);
-            node = download.nfeDownloadNF(montarXml(chave, versaoNFe).DocumentElement);
+            node = download.nfeDownloadNF(montarXml(chave, versaoNFe, cnpjCertificado(certificado)).DocumentElement);
         }
 
-        private XmlDocument montarXml(string chave, string versaoNFe)
+        private XmlDocument montarXml(string chave, string versaoNFe, string cnpj)
         {
             string xml = "<?xml version=\"1.0\" encoding=\"UTF-8\"?>";
             xml += "<downloadNFe xmlns=\"http://www.portalfiscal.inf.br/nfe\" versao=\"" + versaoNFe + "\">";
