@@ -97,7 +97,9 @@ Public Class Atividades
         MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
         ' Any supplier whose forn_ramo equals this code blocks the deletion.
-        If MyDR.Read = True Then
+        Dim ExisteFornecedor As Boolean = MyDR.Read
+        MyDR.Close()
+        If ExisteFornecedor = True Then
             MsgBox("Esta Atividade Possui Dados Cadastrados em Fornecedores, Não Pode Ser Excluído.", MsgBoxStyle.Information, "Garmevio")
         Else
             Conexao = New OleDb.OleDbConnection(ConnectionString)
@@ -133,7 +135,7 @@ Public Class Atividades
             End
         End Try
         Call defineConnectionString()
-        CarregaGrid()
+        If ConnectionString <> "" Then CarregaGrid()
     End Sub
 
     Sub defineConnectionString()
@@ -181,6 +183,7 @@ Public Class Atividades
         ' empresa.mdb in the application folder holds the company records that point to each
         ' company's data file.
         strProv = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & App_Path() & "\empresa.mdb;User Id=admin;Password=;"
+        ConnectionString = ""
         cn = New OleDb.OleDbConnection(strProv)
         MySql = " select * from empresa where código=" & CódigoDaEmpresa
         cmd = New OleDbCommand(MySql, cn)
@@ -203,8 +206,8 @@ Public Class Atividades
                 cn.Close()
             End If
         End Try
-        ' This only warns; ConnectionString keeps whatever was set above.
-        If Dir(BancoDeDados, vbNormal) = "" Then
+        ' Checked only for a company that was read; this only warns, ConnectionString keeps whatever was set above.
+        If ConnectionString <> "" AndAlso Dir(BancoDeDados, vbNormal) = "" Then
             MsgBox("Atenção! Banco de Dados: " & BancoDeDados & ", Não encontrado, Verificar Endereço na Tabela Empresas.", MsgBoxStyle.Critical, "Garmevio")
         End If
     End Sub
@@ -219,7 +222,7 @@ Public Class Atividades
             Return
         End If
 
-        Dim pdm As New Printing.PrintDocument
+        Dim pdm As Printing.PrintDocument = PrintDocument
         ' The report handlers are attached to pdm, the document the preview renders.
         AddHandler pdm.PrintPage, AddressOf Me.pdRelatorios_PrintPage
         AddHandler pdm.BeginPrint, AddressOf Begin_Print
@@ -318,7 +321,7 @@ Public Class Atividades
         End While
         e.Graphics.DrawLine(myPen, CIMargem, CareMargem, CDMargem, CareMargem)
         e.Graphics.DrawString(DateTime.Now.ToString(), FonteRodaPe, System.Drawing.Brushes.Black, CIMargem, CareMargem, New StringFormat)
-        count = count + FonteItem.GetHeight(e.Graphics)             'Incrementa Y Apenas Uma Vez, 
+        YPos = YPos + FonteItem.GetHeight(e.Graphics)             'Incrementa Y Apenas Uma Vez, 
         count = count + 1
         e.Graphics.DrawString("Página : " & paginaAtual, FonteRodaPe, System.Drawing.Brushes.Black, CDMargem - 50, CareMargem, New StringFormat)
         paginaAtual = paginaAtual + 1
@@ -332,5 +335,7 @@ Public Class Atividades
     Private Sub End_Print(ByVal sender As Object, ByVal byvale As System.Drawing.Printing.PrintEventArgs)
         MyDR.Close()
         Conexao.Close()
+        MyDR2.Close()
+        ConexaoEmpresa.Close()
     End Sub
 End Class
