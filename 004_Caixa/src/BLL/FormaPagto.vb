@@ -9,7 +9,7 @@ Public Class FormaPagto
         Return DAOFormaPagto.ConsultarFormaPagtoPorDescrição(Nome)
     End Function
     Public Function ConsultarFormaPagtoLista(descrição As String) As List(Of Model.FormaPagto)
-        Return DAOFormaPagto.ConsultarFormaPagtoLista("")
+        Return DAOFormaPagto.ConsultarFormaPagtoLista(descrição)
     End Function
 End Class
 End Namespace
