@@ -190,11 +190,11 @@ Partial Public Class Caixa
                 Threading.Thread.Sleep(3000)
                 If File.Exists(PathAcBrNfeMonitor & "\ACBrMonitor.exe") Then
                     Shell(PathAcBrNfeMonitor & "\ACBrMonitor.exe", AppWinStyle.MinimizedFocus, False)
+                    MsgBox("Monitor reiniciado.", MsgBoxStyle.Information)
                 Else
                     Me.Cursor = Cursors.Default
                     MsgBox("Atenção! Monitor não encontrado em : " & PathAcBrNfeMonitor & "\ACBrMonitor.exe, Entrar em Contato com o Suporte.")
                 End If
-                MsgBox("Monitor reiniciado.", MsgBoxStyle.Information)
 
             ' Enter and Escape both open the Comanda screen.
             Case Keys.Enter
@@ -290,6 +290,8 @@ Partial Public Class Caixa
             ' This reuses the last command object and its connection. If the index already exists,
             ' the error is shown and the method goes on.
             cmd.CommandText = Sql
+            If MyDR IsNot Nothing AndAlso Not MyDR.IsClosed Then MyDR.Close()
+            If Conexao.State = ConnectionState.Closed Then Conexao.Open()
             cmd.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox("Erro Cria Novos Campos. " & ex.Message)
@@ -307,6 +309,8 @@ Partial Public Class Caixa
 
         Catch ex As Exception
             MsgBox("Erro Cria Novos Campos (Alter Table) " & ex.Message, MsgBoxStyle.Exclamation, "Atenção")
+        Finally
+            If ConexaoSAT IsNot Nothing AndAlso ConexaoSAT.State = ConnectionState.Open Then ConexaoSAT.Close()
         End Try
 
         Conexao.Close()
@@ -348,6 +352,7 @@ Partial Public Class Caixa
                     PermissãoParaConsultar = True
                 End If
             End If
+            MyDR.Close()
         Catch ex As Exception
             MsgBox("Erro Durante Leitura de Permissões de Usuário: " & Err.Description)
         End Try
@@ -413,6 +418,7 @@ Partial Public Class Caixa
                 btnSair.Enabled = True
 
             End If
+            MyDrVerificar.Close()
         Catch ex As Exception
             ' On an error the controls keep whatever state they had before.
             MsgBox("Erro Verificar Abertura de Caixa. " & Err.Description)
