@@ -96,6 +96,10 @@ Partial Public Class Caixa
 
             MsgBox("erro: " & Err.Description)
 
+        Finally
+
+            If MyDrVerificar IsNot Nothing Then MyDrVerificar.Close()
+
         End Try
 
     End Sub
