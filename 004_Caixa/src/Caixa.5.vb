@@ -14,9 +14,10 @@ Partial Public Class Caixa
             CódigoDaEmpresa = 1
         End If
         Empresa = oempresa.ConsultarEmpresaPorCódigo(CódigoDaEmpresa)
-        ' Only a message is shown; execution goes on with Empresa as found.
+        ' A message is shown and the receipt is not sent when the company is not found.
         If Empresa Is Nothing Then
             MsgBox("Empresa não localizada: " & CódigoDaEmpresa, MsgBoxStyle.Information)
+            GoTo Saida
         End If
         ModuloSAT.cCNPJCPF = cpf
         ModuloSAT.cNomeCli = "Consumidor"
@@ -50,7 +51,7 @@ Partial Public Class Caixa
         For ld As Integer = 1 To (ListaDePedidos.Count - 1)
             If ListaDePedidos.Item(ld).Descrição.Trim = "" Then
                 Produto = oProduto.ConsultarProdutoPorCódigo(ListaDePedidos.Item(ld).produto)
-                ListaDePedidos.Item(ld).Descrição = Produto.estoque_descrição
+                If Not Produto Is Nothing Then ListaDePedidos.Item(ld).Descrição = Produto.estoque_descrição
             End If
             If ListaDePedidos.Item(ld).Descrição.ToUpper.Contains("DESCONTO") Then
                 ItensDesconto += 1
@@ -193,12 +194,12 @@ Partial Public Class Caixa
                 If ListaDePedidos.Item(lin).Descrição.Trim = "" Then
                     ListaDePedidos.Item(lin).Descrição = Produto.estoque_descrição
                 End If
-                ' Only an exact "DESCONTO" description is skipped here, while the first pass
-                ' counts any description containing it. Negative value or quantity lines are
+                ' Any description containing "DESCONTO" is skipped here, as the first pass
+                ' counts it. Negative value or quantity lines are
                 ' skipped too. Skipped lines get no section and do not advance ws_Item.
                 If ListaDePedidos.Item(lin).valor < 0 Or
                         ListaDePedidos.Item(lin).qte < 0 Or
-                        ListaDePedidos.Item(lin).Descrição.Trim.ToUpper = "DESCONTO" Then
+                        ListaDePedidos.Item(lin).Descrição.Trim.ToUpper.Contains("DESCONTO") Then
                 Else
                     ws_Item = ws_Item + 1
                     ' ws_Item numbers emitted products from 001 and also keys their ObsFiscoDet,
@@ -391,25 +392,28 @@ Partial Public Class Caixa
 
                     ws_linha = ws_linha & vbCrLf
                     ' ICMS rates come from PIS/COFINS keys in either the Produto or Produtos
-                    ' section; otherwise zero taxes are written with the product's own CSTs. The
-                    ' name-check branch reads Produto, the others read Produtos. pPIS is the ini
-                    ' rate over 100: 1,65 is written as 0,0165, and vPIS on 60,00 is 0,99.
-                    If Fu_le_Meuini("Produto", "PIS", 10).Trim <> "" Or
-                        Fu_le_Meuini("Produtos", "PIS", 10).Trim <> "" Then
+                    ' section when a tax rule was found; otherwise zero taxes are written with the
+                    ' product's own CSTs. The name-check branch reads Produto, the others read Produtos,
+                    ' each falling back to the other section when its own lacks the PIS key. pPIS is the
+                    ' ini rate over 100: 1,65 is written as 0,0165, and vPIS on 60,00 is 0,99.
+                    Dim ws_SecaoPis As String = If(Fu_le_Meuini("Produto", "PIS", 10).Trim <> "", "Produto", "Produtos")
+                    If ws_Regras AndAlso (Fu_le_Meuini("Produto", "PIS", 10).Trim <> "" Or
+                        Fu_le_Meuini("Produtos", "PIS", 10).Trim <> "") Then
                         If Empresa.h.Contains("FORMOSA") Then
                             ws_linha = ws_linha & "[PIS" & Format(ws_Item, "000") & "]" & vbCrLf
                             ws_linha = ws_linha & "CST =" & Regras.Item(0).tipoPis & vbCrLf
                             ws_linha = ws_linha & "vBC =" & ws_TotItem - ws_DescontoRateado & vbCrLf
-                            ws_linha = ws_linha & "pPIS =" & Fu_le_Meuini("Produto", "PIS", 10) / 100 & vbCrLf
-                            ws_linha = ws_linha & "vPIS =" & FormatNumber(((ws_TotItem - ws_DescontoRateado) * Fu_le_Meuini("Produto", "PIS", 10)) / 100, 2) & vbCrLf
+                            ws_linha = ws_linha & "pPIS =" & Fu_le_Meuini(ws_SecaoPis, "PIS", 10) / 100 & vbCrLf
+                            ws_linha = ws_linha & "vPIS =" & FormatNumber(((ws_TotItem - ws_DescontoRateado) * Fu_le_Meuini(ws_SecaoPis, "PIS", 10)) / 100, 2) & vbCrLf
                             ws_linha = ws_linha & vbCrLf
                             ws_linha = ws_linha & "[COFINS" & Format(ws_Item, "000") & "]" & vbCrLf
                             ws_linha = ws_linha & "CST =" & Regras.Item(0).tipoCofins & vbCrLf
                             ws_linha = ws_linha & "vBC =" & ws_TotItem - ws_DescontoRateado & vbCrLf
-                            ws_linha = ws_linha & "pCOFINS =" & Fu_le_Meuini("Produto", "COFINS", 10) / 100 & vbCrLf
-                            ws_linha = ws_linha & "vCOFINS =" & FormatNumber((ws_TotItem * Fu_le_Meuini("Produto", "COFINS", 10)) / 100, 2) & vbCrLf
+                            ws_linha = ws_linha & "pCOFINS =" & Fu_le_Meuini(ws_SecaoPis, "COFINS", 10) / 100 & vbCrLf
+                            ws_linha = ws_linha & "vCOFINS =" & FormatNumber(((ws_TotItem - ws_DescontoRateado) * Fu_le_Meuini(ws_SecaoPis, "COFINS", 10)) / 100, 2) & vbCrLf
                             ws_linha = ws_linha & vbCrLf
                         Else
+                            If Fu_le_Meuini("Produtos", "PIS", 10).Trim <> "" Then ws_SecaoPis = "Produtos"
 
                             ' Only PIS code "01" is taxed; "06" and every other code write zero
                             ' base, rate and value.
@@ -431,14 +435,14 @@ Partial Public Class Caixa
                                     ws_linha = ws_linha & "[PIS" & Format(ws_Item, "000") & "]" & vbCrLf
                                     ws_linha = ws_linha & "CST =" & Regras.Item(0).tipoPis & vbCrLf
                                     ws_linha = ws_linha & "vBC =" & ws_TotItem & vbCrLf
-                                    ws_linha = ws_linha & "pPIS =" & Fu_le_Meuini("Produtos", "PIS", 10) / 100 & vbCrLf
-                                    ws_linha = ws_linha & "vPIS =" & FormatNumber((ws_TotItem * Fu_le_Meuini("Produtos", "PIS", 10)) / 100, 2) & vbCrLf
+                                    ws_linha = ws_linha & "pPIS =" & Fu_le_Meuini(ws_SecaoPis, "PIS", 10) / 100 & vbCrLf
+                                    ws_linha = ws_linha & "vPIS =" & FormatNumber((ws_TotItem * Fu_le_Meuini(ws_SecaoPis, "PIS", 10)) / 100, 2) & vbCrLf
                                     ws_linha = ws_linha & vbCrLf
                                     ws_linha = ws_linha & "[COFINS" & Format(ws_Item, "000") & "]" & vbCrLf
                                     ws_linha = ws_linha & "CST =" & Regras.Item(0).tipoCofins & vbCrLf
                                     ws_linha = ws_linha & "vBC =" & ws_TotItem & vbCrLf
-                                    ws_linha = ws_linha & "pCOFINS =" & Fu_le_Meuini("Produtos", "COFINS", 10) / 100 & vbCrLf
-                                    ws_linha = ws_linha & "vCOFINS =" & FormatNumber((ws_TotItem * Fu_le_Meuini("Produtos", "COFINS", 10)) / 100, 2) & vbCrLf
+                                    ws_linha = ws_linha & "pCOFINS =" & Fu_le_Meuini(ws_SecaoPis, "COFINS", 10) / 100 & vbCrLf
+                                    ws_linha = ws_linha & "vCOFINS =" & FormatNumber((ws_TotItem * Fu_le_Meuini(ws_SecaoPis, "COFINS", 10)) / 100, 2) & vbCrLf
                                     ws_linha = ws_linha & vbCrLf
                                 Case Else
                                     ws_linha = ws_linha & "[PIS" & Format(ws_Item, "000") & "]" & vbCrLf
@@ -578,12 +582,12 @@ Partial Public Class Caixa
         ws_linha = ws_linha & "xCampo = " & Fu_le_Meuini("SAT", "MensagemFixa", 50).Trim & vbCrLf
         ws_linha = ws_linha & "xTexto = " & vbCrLf
 
-        ' On a write failure the message is shown and the send still goes ahead with whatever
-        ' sat.ini holds.
+        ' On a write failure the message is shown and nothing is sent.
         Try
             LogSefaz.log(ws_linha, App_Path() & "\SAT\sat.ini")
         Catch ex As Exception
             MsgBox("Erro Gerando Arquivo Txt. " & Err.Description)
+            GoTo Saida
         Finally
             ws_erro = 0
         End Try
@@ -641,7 +645,7 @@ Partial Public Class Caixa
                 Rejeição = False
                 ws_função = "ImprimirExtratoVenda"
                 LimparLog.logEvento(PathSaiNfe)
-                MeuLog.log("SAT.ImprimirExtratoVenda(" & NomeArquivoSat, PathEntNfe)
+                MeuLog.log("SAT.ImprimirExtratoVenda(" & NomeArquivoSat & ")", PathEntNfe)
                 Do While Dir(PathSaiNfe) = ""
                 Loop
                 LerLogACBR.log(ws_nota, PathSaiNfe)
@@ -667,9 +671,9 @@ Partial Public Class Caixa
         Catch ex As Exception
             MsgBox("Erro copiando XML Autorizado para a pasta autorizadas." & Err.Description, MsgBoxStyle.Critical)
         End Try
-        Me.Cursor = Cursors.Default
 
 Saida:
+        Me.Cursor = Cursors.Default
     End Function
 
 End Class
