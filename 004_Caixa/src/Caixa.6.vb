@@ -80,6 +80,8 @@ Partial Public Class Caixa
         Catch ex As Exception
             LInhaLog = LInhaLog & Now() & " SAT - Erro durante inserção do pedido cancelado no arquivo SAT, pedido: " & pedido & " erro: " & Err.Description & vbNewLine
             MsgBox("Erro inserindo chave em pedido : " & Err.Description, vbCritical, "Erro")
+        Finally
+            If Conexao IsNot Nothing AndAlso Conexao.State = ConnectionState.Open Then Conexao.Close()
         End Try
 
         ConexaoSAT.Close()
