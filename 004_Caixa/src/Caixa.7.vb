@@ -186,6 +186,7 @@ Saidadeleteitensnota:
                     If Regras Is Nothing Then
                         MsgBox("Regras não encontradas para NFC-e, pessoa & " & Cliente.Pessoa &
                                 ",CST & " & Produto.SitTributária & ".", MsgBoxStyle.Critical)
+                        DesfazerNota(ws_nota)
                         Exit Sub
                     End If
                     If Regras.Count > 1 Then
@@ -244,7 +245,8 @@ Saidadeleteitensnota:
 
                     Catch ex As Exception
                         MsgBox("Erro Inserindo Itens da Nota: " & Err.Description)
-                        GoTo Proximo
+                        DesfazerNota(ws_nota)
+                        Exit Sub
 
                     Finally
                         If Conexao.State = ConnectionState.Open Then
@@ -272,8 +274,34 @@ Proximo:
 
         Conexao.Close()
 
+        If ws_erro = "1" Then
+            DesfazerNota(ws_nota)
+            Exit Sub
+        End If
+
         ProcessarNota(ws_nota)
 
+    End Sub
+
+    ''' <summary>
+    ''' Removes the items and the NFC-e (model 65) invoice written under this number.
+    ''' </summary>
+    Private Sub DesfazerNota(ByVal numero As String)
+        Dim con As New OleDb.OleDbConnection(ConnectionString)
+        Try
+            con.Open()
+            Dim cmdDel As New OleDb.OleDbCommand("delete from itensnota where NúmeroDaNota = ?", con)
+            cmdDel.Parameters.AddWithValue("?", numero)
+            cmdDel.ExecuteNonQuery()
+            cmdDel.CommandText = "delete from Fatura where Número = ? and modelo = '65'"
+            cmdDel.ExecuteNonQuery()
+        Catch ex As Exception
+            MsgBox("Erro Removendo Nota: " & ex.Message)
+        Finally
+            If con.State = ConnectionState.Open Then
+                con.Close()
+            End If
+        End Try
     End Sub
 #End Region
 
