@@ -120,6 +120,7 @@ Partial Public Class Caixa
 
         ' The walk-in "Consumidor" customer has no stored tax ID, so it is asked for. EscCNPJ set
         ' means the operator cancelled.
+        EscCNPJ = False
         If Trim(DataGridView1.CurrentRow.Cells(1).Value.ToString.ToUpper) = "Consumidor".ToUpper Then
             frmCpfCnpj.ShowDialog()
             If EscCNPJ = True Then Exit Sub
@@ -202,7 +203,7 @@ Partial Public Class Caixa
                         Return False
 
                     ElseIf MyDR("flag") = "2" Then
-                        MsgBox("Cupom " & DataGridView1.CurrentRow.Cells(0).Value & " Já Cancelado!", 16, "Atenção!")
+                        MsgBox("Cupom " & Registros & " Já Cancelado!", 16, "Atenção!")
                         Return True
 
                     End If
@@ -214,7 +215,9 @@ Partial Public Class Caixa
                 If ConexaoSAT.State = ConnectionState.Open Then
                     ConexaoSAT.Close()
                 End If
-                MyDR.Close()
+                If MyDR IsNot Nothing Then
+                    MyDR.Close()
+                End If
             End Try
         Next
     End Function
