@@ -47,7 +47,11 @@ Partial Public Class Caixa
                 ' Slashes become dashes and colons are removed, giving
                 ' "Caixa-<Fantasia>-dd-MM-yyyy-<time>".
                 p.DocumentName = "Caixa-" & Empresa.Fantasia & "-" & Format(DataDoCaixa.Value, "dd/MM/yyyy").Replace("/", "-") & "-" & TimeOfDay.ToShortTimeString.Replace(":", "")
-                PrintDialog1.ShowDialog()
+                If PrintDialog1.ShowDialog() <> DialogResult.OK Then
+                    ws_erro = "1"
+                    Me.Cursor = Cursors.Default
+                    Exit Sub
+                End If
                 ' A fixed-width font keeps TAB(33) aligned, leaving 7 columns of the 40 for the
                 ' value.
                 p.FontName = "Courier New"
@@ -90,11 +94,13 @@ Partial Public Class Caixa
                 ' sales print 350.00.
                 p.Print(TAB(0), "Saldo de caixa  : ", TAB(33), FormatNumber(lSaldoInicial + wl_vendas, 2))
                 p.EndDoc()
+            Catch ex As Exception
+                MsgBox("Erro na impressão, verificar impressora padrão: " & Err.Description)
+                ws_erro = "1"
+            Finally
                 If Fu_le_Meuini("pedido", "impressorapadrao", 200).Trim <> "" Then
                     SetDefaultPrinter(ImpressoraPadrão)
                 End If
-            Catch ex As Exception
-                MsgBox("Erro na impressão, verificar impressora padrão: " & Err.Description)
             End Try
         End If
         Me.Cursor = Cursors.Default
@@ -133,6 +139,7 @@ Partial Public Class Caixa
                 If CBool(MyDR("Exclusao")) Then PermissãoParaExcluir = True
                 If CBool(MyDR("Consulta")) Then PermissãoParaConsultar = True
             End If
+            MyDR.Close()
         Catch ex As Exception
             MsgBox("Erro Durante Leitura de Permissões de Usuário: " & Err.Description)
         End Try
@@ -230,10 +237,13 @@ Partial Public Class Caixa
                     Catch ex As Exception
                         LInhaLog = LInhaLog & Now() & " erro ao atualizar estoque(estorno): " & ListaDePedidos.Item(i).produto & " pedido " & NúmeroDoPedido & vbCrLf
                         MsgBox("Erro Baixa de Estoque no produto: " & ListaDePedidos.Item(i).produto & " " & ex.Message)
+                        Conexao.Close()
+                        Exit Sub
                     End Try
                 Next i
                 ' These three steps share one Try, so a failure stops the later ones and the log
                 ' is not written.
+                Conexao.Close()
                 Try
                     Conexao = New OleDb.OleDbConnection(ConnectionString)
                     Conexao.Open()
@@ -275,6 +285,8 @@ Partial Public Class Caixa
                     Atualizar()
                 Catch ex As Exception
                     MsgBox("Erro Durante Exclusão do Pedido: " & Err.Description)
+                Finally
+                    Conexao.Close()
                 End Try
             End If
         Else
@@ -294,6 +306,8 @@ Partial Public Class Caixa
                 LInhaLog = LInhaLog & Now() & " registro excluido do caixa " & NúmeroDoPedido & vbCrLf
             Catch ex As Exception
                 MsgBox("erro ao excluir lançamento caixa. " & Err.Description, MsgBoxStyle.Critical)
+                Conexao.Close()
+                Exit Sub
             End Try
             Try
                 Sql = "update pedidos set status =0  where número =?"
@@ -304,6 +318,9 @@ Partial Public Class Caixa
                 LInhaLog = LInhaLog & Now() & " status do pedido atualizado " & NúmeroDoPedido & vbCrLf
             Catch ex As Exception
                 MsgBox("erro ao atualizar status no pedido. " & Err.Description, MsgBoxStyle.Critical)
+                Exit Sub
+            Finally
+                Conexao.Close()
             End Try
             MsgBox("recebimento Excluído.", MsgBoxStyle.Information)
             log(LInhaLog, ArquivoLog)
