@@ -12,8 +12,8 @@ Public Class CartãoCrédito
         TxtCartão.Text = TelaRecebimento.DataGridViewTelaRecebimento.CurrentRow.Cells(0).Value
         txt1x.Text = frmTelaValorCartao.txtValorCCredito.Text
         txtdata1x.Text = Date.Today.AddMonths(1)
-        ' Until an item is picked, the fields keep the values set here: the full amount in one
-        ' instalment due in one month.
+        ' The fields start with the full amount in one instalment due in one month; the first
+        ' item is selected once the list is filled.
         Cmbvezes.Text = "01x"
         ' The list is refilled on every Load; only confirming clears it.
         Cmbvezes.Items.Add("01x")
@@ -31,6 +31,7 @@ Public Class CartãoCrédito
         Cmbvezes.Items.Add("13x")
         Cmbvezes.Items.Add("14x")
         Cmbvezes.Items.Add("15x")
+        Cmbvezes.SelectedIndex = 0
 
     End Sub
     Public Sub Cmbvezes_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles Cmbvezes.SelectedIndexChanged
@@ -249,6 +250,7 @@ Public Class CartãoCrédito
 
         ' Closing this reader also closes the connection.
         MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+        Try
 
         If MyDR.Read = True Then
 
@@ -291,6 +293,9 @@ Public Class CartãoCrédito
             Conexao.Close()
 
         End If
+        Finally
+            MyDR.Close()
+        End Try
         'Atualiza o Grid de recebimento de pagamento ao Receber.
         TelaRecebimento.GridPagamento()
 
