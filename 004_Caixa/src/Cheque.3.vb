@@ -17,6 +17,7 @@ Partial Public Class Cheque
         ' With CloseConnection, closing the reader also closes Conexao. A new connection is opened
         ' on every selection change.
         MyDrCheque = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+        Try
 
 
         ' When no term matches the description, Read returns False and nothing on the form
@@ -90,10 +91,14 @@ Partial Public Class Cheque
 
                     Lbl1.Visible = True
 
-                    ' Every row shows the same ValorParcelado, rounded to two places in the
-                    ' current culture's format. With a total of 100.00 over three cheques, each
-                    ' row shows 33.33 and the rows add up to 99.99, while TxtTotalCh shows 100.00.
-                    TxtValorCh1.Text = Format(ValorParcelado, "###,##0.00")
+                    ' Later rows show ValorParcelado, rounded to two places in the current
+                    ' culture's format. The first row takes the rounding remainder, so with a total
+                    ' of 100.00 over three cheques the rows show 33.34, 33.33 and 33.33.
+                    Dim nParcelas As Integer = 1
+                    Do While nParcelas < 15 AndAlso Not IsDBNull(MyDrCheque("prazo" & (nParcelas + 1)))
+                        nParcelas += 1
+                    Loop
+                    TxtValorCh1.Text = Format(CDec(frmTelaValorCheque.txtValorCheque.Text) - Math.Round(ValorParcelado, 2, MidpointRounding.AwayFromZero) * (nParcelas - 1), "###,##0.00")
                     ' The due date is today plus the offset in days, counted from when the term is
                     ' picked, not from any stored sale date. Assigning a Date to Text formats it
                     ' with the current culture's short date pattern.
@@ -412,5 +417,8 @@ Partial Public Class Cheque
 
             End If
         End If
+        Finally
+            MyDrCheque.Close()
+        End Try
     End Sub
 End Class
