@@ -138,6 +138,7 @@ Partial Public Class Cheque
       ' amount and the labels below are still increased by the cheque value.
       If MyDR.Read() Then
          Dim ValorAtual As Double = CDbl(MyDR("valor"))
+         MyDR.Close()
          ' The amount added is TxtChValor, not the sum of the per-cheque value fields. An empty or
          ' non-numeric TxtChValor makes CDec throw before the update runs.
          ValorAtual += CDec(TxtChValor.Text)
@@ -152,9 +153,11 @@ Partial Public Class Cheque
          ' the placeholders in the statement: the new total first, then the payment description.
          cmd.Parameters.AddWithValue("?", NovoValor)
          cmd.Parameters.AddWithValue("?", "" & TelaRecebimento.DataGridViewTelaRecebimento.CurrentRow.Cells(0).Value)
+         Conexao.Open()
          cmd.ExecuteNonQuery()
          Conexao.Close()
       End If
+      MyDR.Close()
       TelaRecebimento.GridPagamento()
       ' The fixed total is parsed from the receipt screen's text in the current culture.
       ValortextboxTotalFixo = CDbl(TelaRecebimento.txtValorTotalFixo.Text)
