@@ -41,9 +41,13 @@ Public Class Caixa
     End Function
     Public Function ConsultarCaixaPorLote(ByVal Data As Date)
 
-        ' Data is a Date, so Mid works on its text form in the current culture. This query has no
-        ' SQL branch and always uses # marks.
-        MySql = "select * from caixa where data >= #" & Mid(Data, 1, 10) & "#  and documento is not null and documento <> ''"
+        ' Data is a Date, so Mid works on its text form in the current culture. SQL takes the date
+        ' quoted and the other engine takes it between # marks.
+        If TipoBcoDados = "SQL" Then
+            MySql = "select * from caixa where data >= '" & Mid(Data, 1, 10) & "'  and documento is not null and documento <> ''"
+        Else
+            MySql = "select * from caixa where data >= #" & Mid(Data, 1, 10) & "#  and documento is not null and documento <> ''"
+        End If
         Return Consultar(MySql)
     End Function
     Public Function ConsultarCaixaPorRecebimento(ByVal Data As String)
