@@ -67,9 +67,9 @@ Public Class Regras
             .pis = MyDR("pis")
 
             If IsDBNull(MyDR("regime")) Then
-                .sitTribIpi = ""
+                .regime = ""
             Else
-                .sitTribIpi = MyDR("regime")
+                .regime = MyDR("regime")
             End If
             If IsDBNull(MyDR("sitTribIpi")) Then
                 .sitTribIpi = ""
