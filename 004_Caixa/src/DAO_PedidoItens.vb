@@ -34,7 +34,9 @@ Public Class DAO_PedidoItens
             ' After an error the message is shown and the rows read so far are still returned.
             MsgBox("Ocorreram Erros Durante Leitura dos Itens do Pedido. " & Err.Description)
         Finally
-            MyDr1.Close()
+            If MyDr1 IsNot Nothing Then
+                MyDr1.Close()
+            End If
             If Conexao.State = ConnectionState.Open Then
                 Conexao.Close()
             End If
