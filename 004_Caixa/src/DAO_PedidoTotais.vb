@@ -32,7 +32,9 @@ Public Class DAO_PedidoTotais
         Catch ex As Exception
             MsgBox("Ocorreram Erros Durante Leitura dos Totais do Pedido. " & Err.Description)
         Finally
-            MyDr1.Close()
+            If MyDr1 IsNot Nothing Then
+                MyDr1.Close()
+            End If
             If Conexao.State = ConnectionState.Open Then
                 Conexao.Close()
             End If
