@@ -35,6 +35,7 @@ Public Class DAO_Produtos
         End If
         cmd = New OleDbCommand(mysql, Conexao)
         cmd.Parameters.AddWithValue("@codigo", codigo)
+        MyDr1 = Nothing
 
         Try
             ' With CloseConnection, closing the reader also closes the connection.
@@ -50,7 +51,9 @@ Public Class DAO_Produtos
         Catch ex As Exception
             MsgBox("Ocorreram Erros Durante Leitura dos produtos. " & Err.Description)
         Finally
-            MyDr1.Close()
+            If MyDr1 IsNot Nothing Then
+                MyDr1.Close()
+            End If
 
             If Conexao.State = ConnectionState.Open Then
                 Conexao.Close()
