@@ -47,7 +47,7 @@ Public Class Email
             Else
                 smtpClient.EnableSsl = True
             End If
-            smtpClient.Port = Val(Fu_le_Meuini("sat", "porta", 10))
+            If Val(Fu_le_Meuini("sat", "porta", 10)) > 0 Then smtpClient.Port = Val(Fu_le_Meuini("sat", "porta", 10))
             ' Timeout is in milliseconds, so 100000 is 100 seconds.
             smtpClient.Timeout = 100000
             smtpClient.Send(Mailmsg)
@@ -59,6 +59,10 @@ Public Class Email
             If ws_erro = 0 Then
                 MsgBox("E-mail Enviado Com Sucesso", vbInformation)
             End If
+            For Each ws_anexo As Attachment In Mailmsg.Attachments
+                ws_anexo.Dispose()
+            Next
+            Mailmsg.Attachments.Clear()
         End Try
     End Function
 End Class
