@@ -147,10 +147,10 @@ Public Class cTratamentoXML_Venda
     End Sub
 
     Public Function Verifica_NCM_do_Produto(ByVal NCM As String) As Boolean
-        If Trim(TotalCaracteres) <> 8 Then
-            Return False
-        Else
+        If Not (Trim(NCM) Like "########") Then
             Return True
+        Else
+            Return False
         End If
     End Function
 
