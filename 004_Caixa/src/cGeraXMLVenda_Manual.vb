@@ -49,6 +49,7 @@ Public Class cGeraXMLVenda_Manual
         'Apagando o XML se for encontrado um.
         File.Delete(PastaSistema & "SAT\xmlTempVenda.xml")
         objLogFile = File.CreateText(PastaSistema & "SAT\xmlTempVenda.xml")
+        Try
         '------------------------------------------------------------------
 
         XML = "<?xml version=" & Chr(34) & "1.0" & Chr(34) & "?>"
@@ -82,7 +83,9 @@ Public Class cGeraXMLVenda_Manual
         objLogFile.WriteLine(XML)
 
         objLogFile.Flush()
+        Finally
         objLogFile.Close()
+        End Try
 
         XML = ""
 
@@ -195,9 +198,9 @@ Public Class cGeraXMLVenda_Manual
         objLogFile.WriteLine(XML)
         XML = "<prod>"
         objLogFile.WriteLine(XML)
-        XML = "<cProd>" & Produtos.Codigo & "</cProd>"
+        XML = "<cProd>" & System.Security.SecurityElement.Escape(CStr(Produtos.Codigo)) & "</cProd>"
         objLogFile.WriteLine(XML)
-        XML = "<xProd>" & Produtos.Descricao & "</xProd>"
+        XML = "<xProd>" & System.Security.SecurityElement.Escape(CStr(Produtos.Descricao)) & "</xProd>"
         objLogFile.WriteLine(XML)
         XML = "<NCM>" & Produtos.NCM & "</NCM>"
         objLogFile.WriteLine(XML)
@@ -220,7 +223,7 @@ Public Class cGeraXMLVenda_Manual
 
         ' vDesc is written only for a non-zero discount.
         If PedidoItens.desconto <> 0 Then
-            XML = "<vDesc>" & Replace(Format(PedidoItens.desconto, "##,##0.00"), ",", ".") & "</vDesc>"
+            XML = "<vDesc>" & Replace(Format(PedidoItens.desconto, "##0.00"), ",", ".") & "</vDesc>"
             objLogFile.WriteLine(XML)
 
             'Somando o Desconto para ser Jogado Em Totais, após alguns cálculos.
@@ -311,7 +314,7 @@ Public Class cGeraXMLVenda_Manual
         ' a comma separator and formatted to four decimals.
         If Fu_le_Meuini("Geral", "Pis", 6) <> "" Then
             Pis = Replace(Fu_le_Meuini("Geral", "Pis", 6), ".", ",")
-            Pis = Format(CDec(Pis), "0.###0")
+            Pis = Replace(Format(CDec(Pis), "0.###0"), ",", ".")
         Else
             Pis = "0.0000"
         End If
@@ -333,7 +336,7 @@ Public Class cGeraXMLVenda_Manual
                 objLogFile.WriteLine(XML)
                 XML = "<CST>" & Fu_le_Meuini("Geral", "CSTPis", 3) & "</CST>"
                 objLogFile.WriteLine(XML)
-                XML = "<vBC>" & Replace(Format(PedidoItens.valor, "###,##0.00"), ",", ".") & "</vBC>"
+                XML = "<vBC>" & Replace(Format(PedidoItens.valor, "##0.00"), ",", ".") & "</vBC>"
                 objLogFile.WriteLine(XML)
                 XML = "<pPIS>" & Pis & "</pPIS>"
                 objLogFile.WriteLine(XML)
@@ -345,7 +348,7 @@ Public Class cGeraXMLVenda_Manual
             objLogFile.WriteLine(XML)
             XML = "<CST>" & Fu_le_Meuini("Geral", "CSTPis", 3) & "</CST>"
             objLogFile.WriteLine(XML)
-            XML = "<vBC>" & Replace(Format(PedidoItens.valor, "###,##0.00"), ",", ".") & "</vBC>"
+            XML = "<vBC>" & Replace(Format(PedidoItens.valor, "##0.00"), ",", ".") & "</vBC>"
             objLogFile.WriteLine(XML)
             XML = "<pPIS>" & Pis & "</pPIS>"
             objLogFile.WriteLine(XML)
@@ -359,7 +362,7 @@ Public Class cGeraXMLVenda_Manual
             objLogFile.WriteLine(XML)
             XML = "<CST>" & Fu_le_Meuini("Geral", "CSTPis", 3) & "</CST>"
             objLogFile.WriteLine(XML)
-            XML = "<qBCProd>" & PedidoItens.qte & "</qBCProd>"
+            XML = "<qBCProd>" & Replace(Format(PedidoItens.qte, "0.0000"), ",", ".") & "</qBCProd>"
             objLogFile.WriteLine(XML)
             XML = "<vAliqProd>0</vAliqProd>"
             objLogFile.WriteLine(XML)
@@ -396,7 +399,7 @@ Public Class cGeraXMLVenda_Manual
             objLogFile.WriteLine(XML)
 
             'numeric(14,2)
-            XML = "<vBC>" & Replace(Format(PedidoItens.valor, "###,##0.00"), ",", ".") & "</vBC>"
+            XML = "<vBC>" & Replace(Format(PedidoItens.valor, "##0.00"), ",", ".") & "</vBC>"
             objLogFile.WriteLine(XML)
 
             XML = "<pPIS>" & Pis & "</pPIS>"
@@ -427,7 +430,7 @@ Public Class cGeraXMLVenda_Manual
         ' Same fallback as Pis: an empty entry becomes "0.0000".
         If Fu_le_Meuini("Geral", "Cofins", 6) <> "" Then
             Cofins = Replace(Fu_le_Meuini("Geral", "Cofins", 6), ".", ",")
-            Cofins = Format(CDec(Cofins), "0.###0")
+            Cofins = Replace(Format(CDec(Cofins), "0.###0"), ",", ".")
         Else
             Cofins = "0.0000"
         End If
@@ -448,7 +451,7 @@ Public Class cGeraXMLVenda_Manual
                 objLogFile.WriteLine(XML)
                 XML = "<CST>" & Fu_le_Meuini("Geral", "CSTCofins", 3) & "</CST>"
                 objLogFile.WriteLine(XML)
-                XML = "<vBC>" & Replace(Format(PedidoItens.valor, "###,##0.00"), ",", ".") & "</vBC>"
+                XML = "<vBC>" & Replace(Format(PedidoItens.valor, "##0.00"), ",", ".") & "</vBC>"
                 objLogFile.WriteLine(XML)
                 XML = "<pCOFINS>" & Cofins & "</pCOFINS>"
                 objLogFile.WriteLine(XML)
@@ -459,20 +462,20 @@ Public Class cGeraXMLVenda_Manual
 
         'CONFINS QUANTIDADE
         If Fu_le_Meuini("Geral", "CSTCofins", 3) = "03" Then
-            XML = "<COFINSAliq>"
+            XML = "<COFINSQte>"
             objLogFile.WriteLine(XML)
             XML = "<CST>" & Fu_le_Meuini("Geral", "CSTCofins", 3) & "</CST>"
             objLogFile.WriteLine(XML)
-            XML = "<qBCProd>" & PedidoItens.qte & "</qBCProd>"
+            XML = "<qBCProd>" & Replace(Format(PedidoItens.qte, "0.0000"), ",", ".") & "</qBCProd>"
             objLogFile.WriteLine(XML)
             XML = "<vAliqProd>" & Replace(Trim(Fu_le_Meuini("Geral", "Cofins", 6)), ",", ".") & "</vAliqProd>"
             objLogFile.WriteLine(XML)
-            XML = "</COFINSAliq>"
+            XML = "</COFINSQte>"
             objLogFile.WriteLine(XML)
         End If
 
         'COFINS - NÃO TRIBUTADO
-        If Fu_le_Meuini("Geral", "CSTCofins", 3) = "04" Or Fu_le_Meuini("Geral", "CSTCofins", 3) = "06" Or Fu_le_Meuini("Geral", "CSTCofins", 3) = "07" Or Fu_le_Meuini("Geral", "CSTCofins", 3) = "08" Or Fu_le_Meuini("Geral", "CSTCofins", 3) = "09" Then
+        If Fu_le_Meuini("Geral", "CSTCofins", 3) = "04" Or Fu_le_Meuini("Geral", "CSTCofins", 3) = "05" Or Fu_le_Meuini("Geral", "CSTCofins", 3) = "06" Or Fu_le_Meuini("Geral", "CSTCofins", 3) = "07" Or Fu_le_Meuini("Geral", "CSTCofins", 3) = "08" Or Fu_le_Meuini("Geral", "CSTCofins", 3) = "09" Then
             XML = "<COFINSNT>"
             objLogFile.WriteLine(XML)
             XML = "<CST>" & Fu_le_Meuini("Geral", "CSTCofins", 3) & "</CST>"
@@ -499,7 +502,7 @@ Public Class cGeraXMLVenda_Manual
             objLogFile.WriteLine(XML)
 
             'numeric(14,2)
-            XML = "<vBC>" & Replace(Format(PedidoItens.valor, "###,##0.00"), ",", ".") & "</vBC>"
+            XML = "<vBC>" & Replace(Format(PedidoItens.valor, "##0.00"), ",", ".") & "</vBC>"
             objLogFile.WriteLine(XML)
 
             XML = "<pCOFINS>" & Cofins & "</pCOFINS>"
@@ -518,7 +521,7 @@ Public Class cGeraXMLVenda_Manual
         objLogFile.WriteLine(XML)
 
         'numeric(14,2)
-        XML = "<vBC>" & Replace(Format(PedidoItens.valor, "###,##0.00"), ",", ".") & "</vBC>"
+        XML = "<vBC>" & Replace(Format(PedidoItens.valor, "##0.00"), ",", ".") & "</vBC>"
         objLogFile.WriteLine(XML)
 
         'numeric(3,2)
@@ -534,8 +537,8 @@ Public Class cGeraXMLVenda_Manual
         objLogFile.WriteLine(XML)
         '----------------------------------------------------------
 
-        TotalPIS = TotalPIS + ((PedidoItens.valor / 100) * Trim(Fu_le_Meuini("Geral", "Pis", 6)))
-        TotalCOFINS = TotalCOFINS + ((PedidoItens.valor / 100) * Trim(Fu_le_Meuini("Geral", "Cofins", 6)))
+        TotalPIS = TotalPIS + ((PedidoItens.valor / 100) * Val(Replace(Trim(Fu_le_Meuini("Geral", "Pis", 6)), ",", ".")))
+        TotalCOFINS = TotalCOFINS + ((PedidoItens.valor / 100) * Val(Replace(Trim(Fu_le_Meuini("Geral", "Cofins", 6)), ",", ".")))
 
         ' Rounded to cents at every item. Example: qte 2 × valor 10.00 × TributoST 15 / 100 adds
         ' 3.00.
@@ -581,48 +584,60 @@ Public Class cGeraXMLVenda_Manual
 
         XML = "<pgto>"
         objLogFile.WriteLine(XML)
-        XML = "<MP>"
-        objLogFile.WriteLine(XML)
 
         ' Runs for every order before any of the four totals below is read.
         For i As Integer = 0 To ListaPedidos.Count - 1
             BuscaFormasPagtoTotais.Relaciona_FormasPagto_e_Valores(ListaPedidos.Item(i))
         Next
 
-        ' Each method with a non-zero amount adds a cMP/vMP pair inside the single MP element.
+        ' Each method with a non-zero amount adds its own MP element with a cMP/vMP pair.
         ' Codes: 01 cash, 03 credit card, 02 cheque, 99 other. "#00" pads them to two digits.
         If Dinheiro_SAT <> 0 Then   'DINHEIRO
 
+            XML = "<MP>"
+            objLogFile.WriteLine(XML)
             XML = "<cMP>" & Format(1D, "#00") & "</cMP>"
             objLogFile.WriteLine(XML)
             XML = "<vMP>" & Replace(Format(Dinheiro_SAT, "###0.00"), ",", ".") & "</vMP>"
             objLogFile.WriteLine(XML)
+            XML = "</MP>"
+            objLogFile.WriteLine(XML)
         End If
         If CartaoCredito_SAT <> 0 Then
             'CARTÕES DE CRÉDITO(MASTERCARD, VISA, ALELO)
+            XML = "<MP>"
+            objLogFile.WriteLine(XML)
             XML = "<cMP>" & Format(3D, "#00") & "</cMP>"
             objLogFile.WriteLine(XML)
             XML = "<vMP>" & Replace(Format(CartaoCredito_SAT, "###0.00"), ",", ".") & "</vMP>"
             objLogFile.WriteLine(XML)
+            XML = "</MP>"
+            objLogFile.WriteLine(XML)
         End If
         If Cheque_SAT <> 0 Then
             'CHEQUE
+            XML = "<MP>"
+            objLogFile.WriteLine(XML)
             XML = "<cMP>" & Format(2D, "#00") & "</cMP>"
             objLogFile.WriteLine(XML)
             XML = "<vMP>" & Replace(Format(Cheque_SAT, "###0.00"), ",", ".") & "</vMP>"
             objLogFile.WriteLine(XML)
+            XML = "</MP>"
+            objLogFile.WriteLine(XML)
         End If
         If Outros_SAT <> 0 Then
             'OUTROS
+            XML = "<MP>"
+            objLogFile.WriteLine(XML)
             XML = "<cMP>" & Format(99D, "#00") & "</cMP>"
             objLogFile.WriteLine(XML)
             XML = "<vMP>" & Replace(Format(Outros_SAT, "###0.00"), ",", ".") & "</vMP>"
             objLogFile.WriteLine(XML)
+            XML = "</MP>"
+            objLogFile.WriteLine(XML)
         End If
 
 
-        XML = "</MP>"
-        objLogFile.WriteLine(XML)
         XML = "</pgto>"
         objLogFile.WriteLine(XML)
 
