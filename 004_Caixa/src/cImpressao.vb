@@ -10,6 +10,7 @@ Public Class cImpressao
     Dim produto
     Sub BuscaDadosManual()
         NumPedArray.Clear()
+        impPedidosManual = String.Empty
         For Each row As DataGridViewRow In Caixa.DataGridView1.SelectedRows
             ' Each selected row adds one "?" placeholder. OLE DB binds parameters by position, so
             ' NumPedArray must stay in the same order as these placeholders.
@@ -44,9 +45,13 @@ Public Class cImpressao
                 If MsgBox("Redução Z pendente!" & vbCrLf & "Deseja Realizar a Redução Z agora?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.Critical, "Atenção!") = vbYes Then
                     Dim Data As String = ""
                     Dim Hora As String = ""
-                    Bematech_FI_ReducaoZ(Data, Hora)
-                    MsgBox("Redução Z Realizada com Sucesso!", MsgBoxStyle.Information, "Redução Z Ok")
-                    verificaStatusImpressora = True
+                    Retorno = Bematech_FI_ReducaoZ(Data, Hora)
+                    If VerificaRetornoImpressora("", "", "Redução Z") Then
+                        MsgBox("Redução Z Realizada com Sucesso!", MsgBoxStyle.Information, "Redução Z Ok")
+                        verificaStatusImpressora = True
+                    Else
+                        verificaStatusImpressora = False
+                    End If
                 Else
                     MsgBox("Redução Z não realizada." & vbCrLf & "Cupom não gerado!", MsgBoxStyle.Critical, "Abort")
                     ' If the operator declines the Z reduction, the function returns False and
@@ -140,7 +145,7 @@ Public Class cImpressao
 
                         cmd = New OleDbCommand(MySql, Conexao)
                         cmd.Parameters.AddWithValue("@codigo", Trim(impProduto))
-                        MydrProdutos = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+                        MydrProdutos = cmd.ExecuteReader()
                         If MydrProdutos.Read() Then
                             impCodProduto = MydrProdutos("estoque_codigo")
                             impDescriçãoProduto = Trim(MydrProdutos("estoque_descrição"))
@@ -170,7 +175,7 @@ Public Class cImpressao
                             Try
                                 cmd = New OleDbCommand(Sql, Conexao)
                                 cmd.Parameters.AddWithValue("@codigo", Trim(impProduto))
-                                Dim MydrcICMS As OleDbDataReader = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+                                Dim MydrcICMS As OleDbDataReader = cmd.ExecuteReader()
                                 If MydrcICMS.Read Then
                                     ' A null, blank or single-space cfop falls back to aliquota
                                     ' "II". The product code is also recorded in noAliquota so the
@@ -193,7 +198,8 @@ Public Class cImpressao
                                     ' Commas are removed from the product's ICMS rate before the
                                     ' lookup, so "17,00" is searched as "1700".
                                     cmd.Parameters.AddWithValue("@icms", Replace(impEstICMS, ",", ""))
-                                    MydrcICMS = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+                                    MydrcICMS.Close()
+                                    MydrcICMS = cmd.ExecuteReader()
                                     If MydrcICMS.Read Then
                                         impICMS = MydrcICMS("descrição")
                                     Else
@@ -202,6 +208,7 @@ Public Class cImpressao
                                         noAliquota += impProduto & ", "
                                     End If
                                 End If
+                                MydrcICMS.Close()
                             Catch ex As Exception
                                 MsgBox("Erro Impressora Fiscal Bematech. " & ex.Message)
                             End Try
@@ -271,6 +278,7 @@ Public Class cImpressao
                         Else
                             MsgBox("Produto: " & impProduto & " Não Encontrado No Catálogo de Produtos.")
                         End If
+                        MydrProdutos.Close()
                     End If
                 Loop
                 TipoAcrescimoDesconto = "D"
@@ -320,6 +328,7 @@ Public Class cImpressao
                         Retorno = Bematech_FI_EfetuaFormaPagamento(ValorFormaPagamento, FormaPagamento)
                     End If
                 Loop
+                MyDR.Close()
                 ' Only the return of the last payment call is checked. Earlier payment failures
                 ' are not reported.
                 VerificaRetornoImpressora("", "", "Forma de Pagamento")
@@ -581,10 +590,12 @@ Public Class cImpressao
             cmd.Parameters.AddWithValue("@numero", NumPedArray(i))
             MyDrPedidos = cmd.ExecuteReader
             If MyDrPedidos.Read Then
+                MyDrPedidos.Close()
                 impPermissao = "Não"
                 MsgBox("Por Favor, Faturar o Pedido Antes de Imprimir o Cupom Fiscal!", vbCritical, "Atenção!")
                 Exit Sub
             Else
+                MyDrPedidos.Close()
                 impPermissao = "Sim"
             End If
         Next
@@ -677,7 +688,7 @@ Public Class cImpressao
                     StatusImpressora2 = StatusImpressora2 - 1
                 End If
                 If StatusImpressora3 >= 128 Then
-                    RetornoStatus1 = "Tipo de Parâmetro de comando inválido." & Chr(13)
+                    RetornoStatus1 = RetornoStatus1 & "Tipo de Parâmetro de comando inválido." & Chr(13)
                     StatusImpressora3 = StatusImpressora3 - 128
                 End If
                 If StatusImpressora3 >= 64 Then
