@@ -76,7 +76,7 @@ Public Class cImpressaoManual_CupomFiscal
         Catch ex As Exception
             MsgBox("'Function VerificaPedido' " & ex.Message)
         Finally
-            MyDR.Close()
+            If MyDR IsNot Nothing Then MyDR.Close()
             If Conexao.State = ConnectionState.Open Then
                 Conexao.Close()
             End If
@@ -91,7 +91,7 @@ Public Class cImpressaoManual_CupomFiscal
             Sql = "select * from operação where códigoOperação = ?"
 
             cmd = New OleDbCommand(Sql, Conexao)
-            cmd.Parameters.AddWithValue("@codigo", CodVenda)
+            cmd.Parameters.AddWithValue("@codigo", operacao)
             MyDR = cmd.ExecuteReader
 
             Dim descrOperacao As String = String.Empty
@@ -105,9 +105,9 @@ Public Class cImpressaoManual_CupomFiscal
                 MsgBox("Pedido Cancelado, Ação Não Permitida!", MsgBoxStyle.Critical, "Atenção!")
             End If
 
-            ' An unpaid order (status "0") that is not a "Nota" asks for confirmation; answering
-            ' No blocks printing.
-            If statusPedido = "0" And descrOperacao <> "Nota" Then
+            ' An unpaid order (status "0") that is not a "Nota" and not blocked above asks for
+            ' confirmation; answering No blocks printing.
+            If statusPedido = "0" And descrOperacao <> "Nota" And Not VerificaPedido Then
                 ' The prompt is skipped only when this returns "N", in any letter case.
                 If Fu_le_Meuini("Caixa", "VerificarSeFoiRecebido", 3).ToUpper <> "N" Then
                         If MsgBox("Atenção! Pedido Não Recebido, Confirma Impressão?", MsgBoxStyle.Critical + MsgBoxStyle.YesNo, "Atenção") = MsgBoxResult.No Then
@@ -128,6 +128,10 @@ Public Class cImpressaoManual_CupomFiscal
             MsgBox("'Function VerificaPedido' " & ex.Message)
             ' An error in this block stops printing, while an error in the first lookup only
             ' leaves the status empty.
+            If MyDR IsNot Nothing Then MyDR.Close()
+            If Conexao IsNot Nothing AndAlso Conexao.State = ConnectionState.Open Then
+                Conexao.Close()
+            End If
             Return True
         End Try
     End Function
