@@ -59,6 +59,7 @@ Public Class cProcessaPedidosSelecionados
                     If MyDR.Read Then
                         MaxLan = MyDR("lanc")
                     End If
+                    MyDR.Close()
                 Catch ex As Exception
                     MsgBox("Erro na busca do lançamento,cliente e vendedor - Agrupamento de Pedidos SAT. " & ex.Message, 16, "Erro SUB AMP")
                     wErro = True
@@ -67,6 +68,7 @@ Public Class cProcessaPedidosSelecionados
 
                 If ListaPedidos Is Nothing Then
                     MsgBox("Erro inserindo itens do pedido: " & p & " no agrupamento.", 16)
+                    wErro = True
                     Exit Sub
                 End If
 
@@ -187,6 +189,7 @@ Public Class cProcessaPedidosSelecionados
 
         Catch ex As Exception
             MsgBox("Erro atualizando valor total do pedido: " & maiorNumPed & " no agrupamento.", 16)
+            wErro = True
             Exit Sub
         End Try
 
