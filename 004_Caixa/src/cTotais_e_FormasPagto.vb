@@ -39,7 +39,7 @@ Public Class cTotais_e_FormasPagto
             MsgBox(" Function Relaciona FormasPagto e Valores " & ex.Message)
         Finally
             If Conexao.State = ConnectionState.Open Then Conexao.Close()
-            MyDR.Close()
+            If MyDR IsNot Nothing Then MyDR.Close()
         End Try
     End Sub
 End Class
