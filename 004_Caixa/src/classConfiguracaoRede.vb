@@ -26,19 +26,21 @@ Public Class classConfiguracaoRede
         objLogFile.WriteLine(XmL)
 
         With frmConfigSAT
-            ' Only the Ethernet branch writes a tipoInter element; the Wi-Fi branch writes SSID,
-            ' seg and codigo instead.
+            ' Both branches write a tipoInter element; the Wi-Fi branch also writes SSID,
+            ' seg and codigo.
             If .checkboxRedeSemFio.Checked = True Then
 
                 TipoInternet = "WIFI"
                 NomeRedeWireless = .txtNomeRedeSemFio.Text
                 SegurancaRedeWireless = .cboxTipoSegurancaRede.Text
                 SenhaRedeWireless = .txtSenhaRedeSemFio.Text
-                XmL = "<SSID>" & NomeRedeWireless & "</SSID>"
+                XmL = "<tipoInter>" & TipoInternet & "</tipoInter>"
                 objLogFile.WriteLine(XmL)
-                XmL = "<seg>" & SegurancaRedeWireless & "</seg>"
+                XmL = "<SSID>" & System.Security.SecurityElement.Escape(NomeRedeWireless) & "</SSID>"
                 objLogFile.WriteLine(XmL)
-                XmL = "<codigo>" & SenhaRedeWireless & "</codigo>"
+                XmL = "<seg>" & System.Security.SecurityElement.Escape(SegurancaRedeWireless) & "</seg>"
+                objLogFile.WriteLine(XmL)
+                XmL = "<codigo>" & System.Security.SecurityElement.Escape(SenhaRedeWireless) & "</codigo>"
                 objLogFile.WriteLine(XmL)
 
             Else
