@@ -188,10 +188,10 @@ Public Class classGeraCancelamentoSAT
             MyDR.Close()
         End Try
 
-        ' Flag '2' marks a cancellation row, the same value GravaCFeCancelado writes. If a match
-        ' is found, the method exits before the device is called. numeroCFE stays 0 when the key
-        ' lookup above found nothing.
-        Sql = "select Pedido, Flag from PedidosSAT where Pedido = ? and flag = '2' and nCFE = " & numeroCFE
+        ' Flag '2' marks a cancellation row, the same value GravaCFeCancelado writes. That row
+        ' holds the cancellation's own number, not the sale's, so only the order is matched. If a
+        ' match is found, the method exits before the device is called.
+        Sql = "select Pedido, Flag from PedidosSAT where Pedido = ? and flag = '2'"
         Try
             ConexaoSAT = New OleDbConnection(ConnectionStringSAT)
             If ConexaoSAT.State = ConnectionState.Closed Then
@@ -256,8 +256,8 @@ Public Class classGeraCancelamentoSAT
         Else
 
             RetornoEx = Marshal.PtrToStringAnsi(Retorno)
-            frmSATExplore.rtxtRetorno.Text = Replace(RetornoEx, "RejeiÃ§Ã£o", "Rejeição").Replace("nÃ£o", "não").Replace("validaÃ§Ã£o", "validação").Replace("conteÃºdo", "conteúdo").Replace("emissÃ£o", "emissão").Replace("Ã©", "é")
-            MsgBox(Replace(PIPES(3), "RejeiÃ§Ã£o", "Rejeição").Replace("nÃ£o", "não").Replace("destinatÃ¡rio", "Destinatário").Replace("emissÃ£o", "emissão").Replace("Ã©", "é"), vbCritical, "Atenção!")
+            frmSATExplore.rtxtRetorno.Text = (RetornoEx & "").Replace("RejeiÃ§Ã£o", "Rejeição").Replace("nÃ£o", "não").Replace("validaÃ§Ã£o", "validação").Replace("conteÃºdo", "conteúdo").Replace("emissÃ£o", "emissão").Replace("Ã©", "é")
+            MsgBox(If(PIPES.Length > 3, PIPES(3), RetornoEx & "").Replace("RejeiÃ§Ã£o", "Rejeição").Replace("nÃ£o", "não").Replace("destinatÃ¡rio", "Destinatário").Replace("emissÃ£o", "emissão").Replace("Ã©", "é"), vbCritical, "Atenção!")
             log(Now() & " Rejeição no Cancelameto do Cupom SAT, Pedido: " & NumPedido, App_Path() & "logCaixa.txt")
             log(Now() & Space(1) & frmSATExplore.rtxtRetorno.Text & " - " & NumPedido, App_Path() & "logRetornoSAT.dat")
         End If
