@@ -116,6 +116,9 @@ Public Class classImpressaoCancelamentoSAT
         Preview.Text = "Cancelamento"
 
         Preview.ShowDialog()
+        Preview.Dispose()
+        impr.Dispose()
+        impr2.Dispose()
 
 
     End Sub
@@ -157,6 +160,8 @@ Public Class classImpressaoCancelamentoSAT
 
             eEndereco = (MyDR("Endereço") & " " & MyDR("numero") & " " & MyDR("bairro") & " " & MyDR("cidade"))
         End If
+        MyDR.Close()
+        Conexao.Close()
 
     End Sub
 
@@ -174,6 +179,7 @@ Public Class classImpressaoCancelamentoSAT
             LogoMarca = Image.FromFile(CaminhoLogoMarca)
             ' The logo is stretched to 80x70 at the top centre.
             e.Graphics.DrawImage(LogoMarca, 110, 2, 80, 70)
+            LogoMarca.Dispose()
         End If
 
         'Imprime o Cabeçalho da Empresa
@@ -200,10 +206,10 @@ Public Class classImpressaoCancelamentoSAT
 
 
         'Imrpimir a chave do Cfe 
-        Dim CFeCancelado As String = CaixaModulo.PastaSistema & "\SAT\Autorizadas\" & Format(Today.Month, "#00") & "-" & Today.Year & "\CFe" & ChaveCFeCancelar & ".xml"
+        Dim CFeCancelado As String = LocalizarXml(CaixaModulo.PastaSistema & "\SAT\Autorizadas", CaixaModulo.PastaSistema & "\SAT\Autorizadas\" & Format(Today.Month, "#00") & "-" & Today.Year & "\CFe" & ChaveCFeCancelar & ".xml")
 
-        ' The folder is built from today's month and year (two-digit month, hyphen, year), not
-        ' from the coupon's emission date, and Load throws if no file with this key is there.
+        ' The folder from today's month and year (two-digit month, hyphen, year) is tried first,
+        ' then the other folders are searched, and Load throws if no file with this key is found.
         Dim xmlSAT As XDocument = XDocument.Load(CFeCancelado)
 
         Dim eDataEmissao As String = String.Empty
@@ -268,9 +274,9 @@ Public Class classImpressaoCancelamentoSAT
         Dim imgQRCode As System.Drawing.Bitmap
 
         If CpfCnpjConsumidor <> "" Then
-            ' This strips the dots and dash added by the mask so the QR gets the bare number. The
+            ' This strips the dots, slash and dash added by the mask so the QR gets the bare number. The
             ' change is made on the field itself.
-            CpfCnpjConsumidor = Replace(CpfCnpjConsumidor, ".", "").Replace("-", "")
+            CpfCnpjConsumidor = Replace(CpfCnpjConsumidor, ".", "").Replace("-", "").Replace("/", "")
         End If
 
         ' QR content is key|date and time|total|consumer document|signature, joined with pipes.
@@ -348,6 +354,7 @@ Public Class classImpressaoCancelamentoSAT
             Dim LogoMarca As Bitmap
             LogoMarca = Image.FromFile(CaminhoLogoMarca)
             e.Graphics.DrawImage(LogoMarca, 110, 2, 80, 70)
+            LogoMarca.Dispose()
         End If
 
         'Imprime o Cabeçalho da Empresa
@@ -371,7 +378,7 @@ Public Class classImpressaoCancelamentoSAT
 
 
         'Imrpimir a chave do Cfe 
-        Dim CFeCancelado As String = CaixaModulo.PastaSistema & "\SAT\Canceladas\" & Format(Today.Month, "#00") & "-" & Today.Year & "\CFe" & ChaveCFeCancelar & ".xml"
+        Dim CFeCancelado As String = LocalizarXml(CaixaModulo.PastaSistema & "\SAT\Canceladas", CaixaModulo.PastaSistema & "\SAT\Canceladas\" & Format(Today.Month, "#00") & "-" & Today.Year & "\CFe" & ChaveCFeCancelar & ".xml")
 
         Dim xmlSAT As XDocument = XDocument.Load(CFeCancelado)
 
@@ -487,5 +494,12 @@ Public Class classImpressaoCancelamentoSAT
         e.Graphics.DrawImage(imgQRCode, 70, 700, 150, 150)
 
     End Sub
+
+    Private Function LocalizarXml(Pasta As String, Caminho As String) As String
+        If IO.File.Exists(Caminho) Then Return Caminho
+        Dim Achados As String() = IO.Directory.GetFiles(Pasta, IO.Path.GetFileName(Caminho), IO.SearchOption.AllDirectories)
+        If Achados.Length > 0 Then Return Achados(0)
+        Return Caminho
+    End Function
 
 End Class
