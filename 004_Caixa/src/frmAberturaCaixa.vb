@@ -39,8 +39,11 @@ Public Class frmAberturaCaixa
             Else
                 CodigoMax = 1
             End If
+            MyDR.Close()
         Catch ex As Exception
             MsgBox("Erro Durante Leitura da Tabela: " & Err.Description & "", MsgBoxStyle.Critical)
+            Conexao.Close()
+            Exit Sub
         End Try
 
         If TextSaldo.Text = "" Then
@@ -65,6 +68,7 @@ Public Class frmAberturaCaixa
         End If
 
 
+        If Conexao.State = ConnectionState.Closed Then Conexao.Open()
         Try
             cmd = New OleDb.OleDbCommand(Sql, Conexao)
             cmd.ExecuteNonQuery()
@@ -100,6 +104,11 @@ Public Class frmAberturaCaixa
 
     Private Sub TextSaldo_KeyDown(sender As Object, e As KeyEventArgs) Handles TextSaldo.KeyDown
         If e.KeyCode = Keys.Enter Then
+            My.Forms.Caixa.VerificarAberturaCaixa()
+            If CaixaAberto = True Then
+                MsgBox("Atenção! Caixa para esta data, já esta aberto, operação cancelada.", MsgBoxStyle.Question)
+                Exit Sub
+            End If
             If TextSaldo.Text = "" Then
 
                 If MsgBox("Iniciar o Caixa Com Valor de R$ 0,00 ?", MsgBoxStyle.YesNo, "Abre o Caixa?") = MsgBoxResult.Yes Then
