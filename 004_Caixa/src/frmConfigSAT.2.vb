@@ -32,6 +32,11 @@ Partial Public Class frmConfigSAT
         Me.Cursor = Cursors.WaitCursor
         '-----------------------------------------------------------------------------------------------
         PIPES = Split(Marshal.PtrToStringAnsi(FuncaoSAT.TesteFimAFim(iSessao, SenhaSAT, XML)), "|")
+        If PIPES.Length < 6 Then
+            rtxtRetornoFimAFim.Text = Join(PIPES, "|")
+            Me.Cursor = Cursors.Default
+            Exit Sub
+        End If
         ' The reply is pipe-separated and field 2 holds the message text. On this message only
         ' fields 0 to 4 are shown and field 5 is never decoded.
         If PIPES(2) = "Erro desconhecido" Then
@@ -325,7 +330,9 @@ Partial Public Class frmConfigSAT
             CaminhoLogoMarca = .FileName
             txtCaminhoLogo.Text = .FileName
             ' The preview Bitmap keeps the image file open while it is shown.
+            Dim imagemAnterior As Image = PictureBox1.Image
             PictureBox1.Image = New Bitmap(.FileName)
+            If imagemAnterior IsNot Nothing Then imagemAnterior.Dispose()
         End With
 
     End Sub
