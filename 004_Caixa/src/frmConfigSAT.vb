@@ -42,7 +42,11 @@ Partial Public Class frmConfigSAT
             If ModuloSAT.CaminhoLogoMarca <> "" Then
                 ' New Bitmap keeps the image file open while the bitmap lives and throws if the
                 ' path does not exist.
-                Me.PictureBox1.Image = New Bitmap(ModuloSAT.CaminhoLogoMarca)
+                If File.Exists(ModuloSAT.CaminhoLogoMarca) Then
+                    Using imgLogo As New Bitmap(ModuloSAT.CaminhoLogoMarca)
+                        Me.PictureBox1.Image = New Bitmap(imgLogo)
+                    End Using
+                End If
                 Me.txtCaminhoLogo.Text = ModuloSAT.CaminhoLogoMarca
             Else
                 Me.PictureBox1.Image = Nothing
@@ -81,14 +85,13 @@ Partial Public Class frmConfigSAT
         ' Ser Editada no Arquivo ...\CAIXA.INI trocando a opcao FALSE para TRUE.
         oRetorno = FuncaoSAT.ConsultarStatusOperacional(numCaixaLogado, SenhaSAT)
 
-        ' More than five fields shows the raw reply; three or fewer shows only field 1, the return
-        ' code.
+        ' More than five fields shows the raw reply and then stores the serial of field 5; three
+        ' or fewer shows only field 1, the return code.
         PIPES = Split(Marshal.PtrToStringAnsi(oRetorno), "|")
 
         'Se vier o retorno por completo ele imprimira de forma simples e intacta.
         If PIPES.Count > 5 Then
             Me.rtxtRetornoGeral.Text = Marshal.PtrToStringAnsi(oRetorno)
-            Exit Sub
         End If
 
         'Caso a versão atualizada do SAT não retornar o resto, aqui ele vai tratar para fazer 
@@ -99,7 +102,7 @@ Partial Public Class frmConfigSAT
         Else
             'É retornado para o Software o PIPES(5) N_SERIE de fabricação do equipamento sat, caso este campo venha vazio o Interlacing pode ter ocorrido no fabricante
             'Neste caso deve ser pedido o cadastro do equipamento e enviado por e-mail para o Desenvolvedor, forçando a gravação no Arquivo ...\Caixa.Ini
-            If PIPES(5) <> "" Or IsNothing(PIPES(5)) Then
+            If PIPES.Count > 5 AndAlso Not IsNothing(PIPES(5)) AndAlso PIPES(5) <> "" Then
                 'Como o Número de Série retorna bem a primeira vez, aqui estamos gravando ele de vez no Arquivo INI que é a base do Software.
                 WritePrivateProfileString("SAT", "SerialSAT", PIPES(5), ArquivoIni)
             End If
@@ -163,9 +166,11 @@ Partial Public Class frmConfigSAT
         Dim numSessao As Integer
 
         numCaixaLogado = New Random().Next(100000, 999999)
-        ' The text is converted to Integer implicitly; an empty or non-numeric entry throws
-        ' InvalidCastException.
-        numSessao = txtNumSessao.Text
+        ' The text must be a whole number; an empty or non-numeric entry stops the query here.
+        If Not Integer.TryParse(txtNumSessao.Text, numSessao) Then
+            MsgBox("Favor Verificar o Campo ""Sessão""", vbCritical, "Atenção!")
+            Exit Sub
+        End If
 
         'Parametro SessaoSAT([Integer]) -> Serie Recebida no Pipe do SAT CONSULTAR SESSÂOSAT(5) = [Base64String]
         'Ele faz a consulta e retorna a Log de erros do SAT no formato de Base64String apenas JOGAR EM BASE64TOSTRING
@@ -191,11 +196,15 @@ Partial Public Class frmConfigSAT
 
         PIPES = Split(Marshal.PtrToStringAnsi(oRetorno), "|")
 
-        ' Exactly two fields means only a code came back; otherwise field 5 holds the log as
-        ' Base64 of UTF-8 text.
+        ' Exactly two fields means only a code came back; with six or more, field 5 holds the log as
+        ' Base64 of UTF-8 text; any other reply is shown as it came.
         If PIPES.Count = 2 Then
 
             Me.rtxtRetornoGeral.Text = PIPES(1)
+
+        ElseIf PIPES.Count < 6 Then
+
+            Me.rtxtRetornoGeral.Text = Marshal.PtrToStringAnsi(oRetorno)
 
         Else
 
@@ -222,7 +231,7 @@ Partial Public Class frmConfigSAT
             .FileName = "LogSAT " & Replace(Today, "/", "-") & ".txt"
             .Filter = "txt (*.TXT)|*.TXT|All files (*.*)|*.*"
             .InitialDirectory = "C:\Users\" & Environment.UserName & "\Desktop"
-            .ShowDialog()
+            If .ShowDialog() <> DialogResult.OK Then Exit Sub
         End With
 
 
@@ -236,13 +245,22 @@ Partial Public Class frmConfigSAT
 
         PIPES = Split(Marshal.PtrToStringAnsi(oRetorno), "|")
 
+        If PIPES.Count < 6 Then
+            Cursor.Current = Cursors.Default
+            Me.rtxtRetornoGeral.Text = Marshal.PtrToStringAnsi(oRetorno)
+            Exit Sub
+        End If
+
         ' Grava o Arquivo na Extensão .txt após escolher o caminho na Dialog Salvar
         Dim SW As New StreamWriter(Me.SaveFileDialog1.FileName)
-        ' Despite its name, base64 holds the decoded log text, not the Base64 string.
-        base64 = System.Text.Encoding.UTF8.GetString(System.Convert.FromBase64String(PIPES(5)))
-        SW.Write(base64)
-        SW.Close()
-        SW.Dispose()
+        Try
+            ' Despite its name, base64 holds the decoded log text, not the Base64 string.
+            base64 = System.Text.Encoding.UTF8.GetString(System.Convert.FromBase64String(PIPES(5)))
+            SW.Write(base64)
+        Finally
+            SW.Close()
+            SW.Dispose()
+        End Try
 
         Cursor.Current = Cursors.Default
 
@@ -306,11 +324,12 @@ Partial Public Class frmConfigSAT
             Exit Sub
         End If
 
-        ' BuscaCertificados runs once per call, so the selection dialog opens twice. Both methods
-        ' write rtxtChaveGerada, and AssinaCNPJs runs last, so its value stays unless its
-        ' certificate comes back as Nothing.
-        TESTE(BuscaCertificados)
-        AssinaCNPJs(BuscaCertificados)
+        ' BuscaCertificados runs once, so the selection dialog opens once. Both methods
+        ' write rtxtChaveGerada, and AssinaCNPJs runs last, so its value stays.
+        Dim certSelecionado As X509Certificate2 = TryCast(BuscaCertificados(), X509Certificate2)
+        If IsNothing(certSelecionado) Then Exit Sub
+        TESTE(certSelecionado)
+        AssinaCNPJs(certSelecionado)
 
         labelTotalChars.Text = Len(Me.rtxtChaveGerada.Text)
 
@@ -341,6 +360,8 @@ Partial Public Class frmConfigSAT
                              "Certificado a Assinar...", _
                              X509SelectionFlag.SingleSelection)
 
+        store.Close()
+
         ' Count is 0 when the user cancels the dialog or picks nothing.
         If FilteredCollection.Count = 0 Then
             Return Nothing
@@ -360,9 +381,9 @@ Partial Public Class frmConfigSAT
 
             Dim bytesParaAssinatura() As Byte
 
-            ' The signed text is company CNPJ followed by software-house CNPJ: 28 characters, 28
+            ' The signed text is software-house CNPJ followed by company CNPJ: 28 characters, 28
             ' UTF-8 bytes.
-            bytesParaAssinatura = System.Text.Encoding.UTF8.GetBytes(Me.txtCNPJEmpresa.Text & Me.txtCNPJSoftwareHouse.Text)
+            bytesParaAssinatura = System.Text.Encoding.UTF8.GetBytes(Me.txtCNPJSoftwareHouse.Text & Me.txtCNPJEmpresa.Text)
 
             'Esta linha estará obsoleta em breve, porém até o Software ser trocado para uma versao acima do NET.4.7 ficará assim.
             Dim seguranca As RSACryptoServiceProvider = Certificado.PrivateKey
@@ -396,7 +417,7 @@ Partial Public Class frmConfigSAT
 
         pkcs1Formatter.SetHashAlgorithm("SHA256")
 
-        bytesAssinado = pkcs1Formatter.CreateSignature(bytesASer)
+        bytesAssinado = pkcs1Formatter.CreateSignature(New SHA256Managed().ComputeHash(bytesASer))
 
         ' A linha abaixo coloca a Hash na Txt converto em Base64 para Encriptografar a Hash gerada.
         Me.rtxtChaveGerada.Text = System.Convert.ToBase64String(bytesAssinado)
@@ -411,8 +432,8 @@ Partial Public Class frmConfigSAT
 
         numCaixaLogado = New Random().Next(100000, 999999)
 
-        ' The string sent puts the software-house CNPJ first, while the signed bytes put the
-        ' company CNPJ first.
+        ' The string sent puts the software-house CNPJ first, the same order as the signed
+        ' bytes.
         cnpjSHCNPJE = Me.txtCNPJSoftwareHouse.Text & Me.txtCNPJEmpresa.Text
 
         oRetorno = FuncaoSAT.AssociarAssinatura(numCaixaLogado, SenhaSAT, cnpjSHCNPJE, Me.rtxtChaveGerada.Text)
