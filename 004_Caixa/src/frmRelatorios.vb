@@ -70,6 +70,7 @@ Public Class frmRelatorios
         Catch ex As Exception
             ' On a read failure the cursor is restored and nothing is generated.
             MsgBox("Erro Durante Leitura de Pedidos do Período. " & Err.Description)
+            If Conexao.State = ConnectionState.Open Then Conexao.Close()
             Me.Cursor = Cursors.Default
             Exit Sub
         End Try
@@ -116,22 +117,24 @@ Public Class frmRelatorios
         Dim pagamento As String = ""
         Dim totalValorPedido As Decimal = 0
         Dim totalQuantPedido As Decimal = 0
+        Try
         While MyDr1.Read
             Dim totalValor As Decimal = 0
             Dim totalQuant As Decimal = 0
             ' Each list holds the order header at index 0 (número, data) and its items from index
             ' 1 on, so the item loop below starts at 1.
-            ListadePedidos = Opedidos.ConsultarPedidoItens(MyDr1("número"))
+            ListadePedidos = Opedidos.ConsultarPedidoItens(MyDr1("Pedidos"))
             If ListadePedidos Is Nothing Then
-                MsgBox("Pedido: " & MyDr1("número") & ", Não Encontrado. " & Err.Description)
+                MsgBox("Pedido: " & MyDr1("Pedidos") & ", Não Encontrado. " & Err.Description)
             Else
-                Caixa = ocaixa.ConsultarcaixaPorDocumento(MyDr1("número"))
+                Caixa = ocaixa.ConsultarcaixaPorDocumento(MyDr1("Pedidos"))
                 If Caixa Is Nothing Then
                     line = line + 5
                     page1.AddLT_MM(21, line, New Root.Reports.RepString(font2, "Pedido: " & ListadePedidos(0).número & " - " & ListadePedidos(0).data))
                 Else
+                    pagamento = ""
                     For i = 0 To Caixa.Count - 1
-                        pagamento = Space(5) & Caixa.Item(i).Recebimento & " R$ " & FormatNumber(Caixa.Item(i).valor, 2) & Space(5)
+                        pagamento = pagamento & Space(5) & Caixa.Item(i).Recebimento & " R$ " & FormatNumber(Caixa.Item(i).valor, 2) & Space(5)
                     Next
                     line = line + 5
                     page1.AddLT_MM(21, line, New Root.Reports.RepString(font2, "Pedido: " & ListadePedidos(0).número & " - " & ListadePedidos(0).data & Space(5) & pagamento))
@@ -166,7 +169,7 @@ Public Class frmRelatorios
                     If line > 260 Then
                         page1.AddLT_MM(5, 289, New Root.Reports.RepLineMM(pen, 200, 0))
                         paperPage = paperPage + 1
-                        page1.AddCB_MM(197.0, line + 15, New Root.Reports.RepString(font2, "Página. " & paperPage))
+                        page1.AddCB_MM(197.0, 292, New Root.Reports.RepString(font2, "Página. " & paperPage))
                         page1 = New Root.Reports.Page(rptInst1)
                         line = 6
                     End If
@@ -204,8 +207,10 @@ Public Class frmRelatorios
         Catch ex As Exception
             MsgBox("Erro Durante Visualização do Pedido, Verificar Instalação do Adobe Reader: " & Err.Description)
         End Try
-        If Conexao.State = ConnectionState.Open Then Conexao.Close()
-        Me.Cursor = Cursors.Default
+        Finally
+            If Conexao.State = ConnectionState.Open Then Conexao.Close()
+            Me.Cursor = Cursors.Default
+        End Try
     End Sub
 
 End Class
