@@ -58,6 +58,7 @@ Public Class frmTelaValorCartao
         cmd.Parameters.AddWithValue("?", Convert.ToString(TelaRecebimento.DataGridViewTelaRecebimento.CurrentRow.Cells(0).Value))
         cmd.Connection.Open()
         MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+        Try
 
         ' If no payment method matches the selected description, nothing is written, but the
         ' received total below still grows by the typed amount.
@@ -78,6 +79,10 @@ Public Class frmTelaValorCartao
             cmd.ExecuteNonQuery()
             Conexao.Close()
         End If
+        Finally
+            MyDR.Close()
+            Conexao.Close()
+        End Try
 
         TelaRecebimento.GridPagamento()
 
