@@ -60,19 +60,26 @@ Public Class frmTelaValorCheque
         cmd.Parameters.AddWithValue("?", TelaRecebimento.DataGridViewTelaRecebimento.CurrentRow.Cells(0).Value & "")
         cmd.Connection.Open()
         MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+        Try
         ' When no formapagto row matches that description, no running total is written, but the
         ' received amount below is still increased.
         If MyDR.Read Then
             Dim RecValor As Double = CDbl(MyDR.Item("valor"))
+            MyDR.Close()
             RecValor = RecValor + txtValorCheque.Text
             Sql = "update formapagto set valor = '" & RecValor & "' where descriçãopagto = ?"
             RecValor = 0
             cmd = New OleDb.OleDbCommand(Sql, Conexao)
             cmd.CommandText = Sql
             cmd.Parameters.AddWithValue("?", TelaRecebimento.DataGridViewTelaRecebimento.CurrentRow.Cells(0).Value & "")
+            Conexao.Open()
             cmd.ExecuteNonQuery()
             Conexao.Close()
         End If
+        Finally
+            MyDR.Close()
+            Conexao.Close()
+        End Try
         TelaRecebimento.GridPagamento()
 
         ValortextboxTotalFixo = CDbl(TelaRecebimento.txtValorTotalFixo.Text)
