@@ -8,6 +8,8 @@ Public Class frmTelaValorDinheiro
 
     Private Sub frmTelaValorDinheiro_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         txtValorDinheiro.Text = ""
+        ' The next payment starts again from the first Enter.
+        x = 0
     End Sub
     Private Sub frmTelaValorDinheiro_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
 
@@ -74,6 +76,11 @@ Public Class frmTelaValorDinheiro
     End Sub
     Private Sub cmdConfirmarPagDinheiro_Click(sender As Object, e As EventArgs) Handles cmdConfirmarPagDinheiro.Click
         If txtValorDinheiro.Text <> "" Then
+            ' The change is worked out here unless the first Enter already did it.
+            If x <> 1 Then
+                lblValorTotalTroco.Text = Format(CDbl(lblValorTotalTroco.Text) + CDbl(txtValorDinheiro.Text), "###,##0.00")
+            End If
+            x = 0
             If txtValorDinheiro.Text > Convert.ToDouble(CDec(TelaRecebimento.txtValorTotalFixo.Text)) Then
                 If CDbl(txtValorDinheiro.Text) < 0 Then
                     PagDIN()
@@ -83,7 +90,6 @@ Public Class frmTelaValorDinheiro
                 End If
             Else
 
-                lblValorTotalTroco.Text = Format(CDbl(lblValorTotalTroco.Text) + CDbl(txtValorDinheiro.Text), "###,##0.00")
                 PagDIN()
                 LimparAoDoubleClick = 2
 
@@ -123,9 +129,9 @@ Public Class frmTelaValorDinheiro
                 End If
 
 
-            ElseIf (Rateio + Val(TelaRecebimento.txtRecebido.Text)) > TelaRecebimento.txtValorTotalFixo.Text Then
+            ElseIf (Rateio + If(TelaRecebimento.txtRecebido.Text = "", 0.0, CDbl(TelaRecebimento.txtRecebido.Text))) > TelaRecebimento.txtValorTotalFixo.Text Then
                 VDR = Rateio - ValorTotalTroco
-            ElseIf (Rateio + Val(TelaRecebimento.txtRecebido.Text)) <= TelaRecebimento.txtValorTotalFixo.Text Then
+            ElseIf (Rateio + If(TelaRecebimento.txtRecebido.Text = "", 0.0, CDbl(TelaRecebimento.txtRecebido.Text))) <= TelaRecebimento.txtValorTotalFixo.Text Then
 
                 VDR = Rateio
             End If
@@ -145,6 +151,8 @@ Public Class frmTelaValorDinheiro
                 Conexao.Close()
             Catch ex As Exception
                 MsgBox("Erro PagDin. " & ex.Message)
+                Conexao.Close()
+                Exit Sub
             End Try
 
         End If
@@ -173,7 +181,7 @@ Public Class frmTelaValorDinheiro
 
         TelaRecebimento.txtRecebido.Text = Format(ValortextboxRecebimento + Val(VDR), "###,##0.00")
 
-        Caixa.Labelrecebimento.Text = (ValortextboxRecebimento)
+        Caixa.Labelrecebimento.Text = (ValortextboxRecebimento + Val(VDR))
 
         ' Confirmation is enabled only when the received total exactly equals the bill total.
         If CDbl(TelaRecebimento.txtRecebido.Text) = ValortextboxTotalFixo Then
