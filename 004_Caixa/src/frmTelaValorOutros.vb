@@ -118,6 +118,8 @@ Public Class frmTelaValorOutros
             cmd.ExecuteNonQuery()
             Conexao.Close()
 
+        Else
+            MyDR.Close()
         End If
 
         ' The payment grid is refreshed before the received totals are recalculated.
