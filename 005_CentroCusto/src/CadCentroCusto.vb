@@ -30,10 +30,12 @@ Public Class CadCentroCusto
                 MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
                 If MyDR.Read = True Then
+                    MyDR.Close()
                     MsgBox("Código Já Cadastrado.", MsgBoxStyle.Information, "Garmevio")
                     txtCadCentroCusto.Focus()
                     Exit Sub
                 End If
+                MyDR.Close()
             End If
         End If
 
@@ -50,24 +52,27 @@ Public Class CadCentroCusto
                 MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
                 If MyDR.Read = True Then
+                    MyDR.Close()
                     MsgBox("Centro de Custo Já Cadastrado.", MsgBoxStyle.Information, "Garmevio")
                     txtCadCentroCusto.Focus()
                     Exit Sub
                 End If
+                MyDR.Close()
             End If
         End If
 
 
-        ' OLE DB binds "?" parameters by position, not by name, so the description must be added
-        ' before the code to match this statement.
-        Sql = "update [Centro de Custo] set descrição = ? where código = ?"
+        ' OLE DB binds "?" parameters by position, not by name, so the new code, the description
+        ' and the original code must be added in that order to match this statement.
+        Sql = "update [Centro de Custo] set código = ?, descrição = ? where código = ?"
 
         Conexao = New OleDb.OleDbConnection(ConnectionString)
         Conexao.Open()
 
         cmd = New OleDb.OleDbCommand(Sql, Conexao)
-        cmd.Parameters.AddWithValue("?", Trim(txtCadCentroCusto.Text))
         cmd.Parameters.AddWithValue("?", Trim(txtCodigo.Text))
+        cmd.Parameters.AddWithValue("?", Trim(txtCadCentroCusto.Text))
+        cmd.Parameters.AddWithValue("?", Trim(ComparaCodigo))
 
         Try
             cmd.ExecuteNonQuery()
@@ -109,10 +114,12 @@ Public Class CadCentroCusto
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
             If MyDR.Read = True Then
+                MyDR.Close()
                 MsgBox("Código Já Cadastrado.", MsgBoxStyle.Information, "Garmevio")
                 txtCadCentroCusto.Focus()
                 Exit Sub
             End If
+            MyDR.Close()
         End If
 
       
@@ -127,10 +134,12 @@ Public Class CadCentroCusto
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
             If MyDR.Read = True Then
+                MyDR.Close()
                 MsgBox("Centro de Custo Já Cadastrado.", MsgBoxStyle.Information, "Garmevio")
                 txtCadCentroCusto.Focus()
                 Exit Sub
             End If
+            MyDR.Close()
         End If
 
         ' Parameters follow column order: code first, then description. TextBox MaxLength limits
