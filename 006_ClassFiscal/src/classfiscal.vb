@@ -54,8 +54,10 @@ Public Class ClassFiscal
         ' One matching product is enough to block the deletion, so only the first row is read.
         If MyDR.Read() Then
             MsgBox("Esta Classificação Fiscal Possui Dados Cadastrados em Catalogo de Produtos, Não Pode Ser Excluído.", MsgBoxStyle.Information)
+            MyDR.Close()
             Exit Sub
         Else
+            MyDR.Close()
             '--------------------------------------------
             Conexao = New OleDbConnection(ConnectionString)
             Dim SS2 As String
@@ -629,7 +631,7 @@ Public Class ClassFiscal
         PrintDialog.Document = PrintDocument
         If (PrintDialog.ShowDialog() = DialogResult.OK) Then
 
-            Dim pd As New System.Drawing.Printing.PrintDocument()
+            Dim pd As System.Drawing.Printing.PrintDocument = PrintDocument
             AddHandler pd.PrintPage, AddressOf Me.pdRelatorios_PrintPage
             AddHandler pd.BeginPrint, AddressOf Me.Begin_Print
             AddHandler pd.EndPrint, AddressOf Me.End_Print
@@ -889,7 +891,7 @@ Public Class ClassFiscal
             End If
 
             If IsDBNull(MyDR("RS")) Then
-                RS = "0,0"
+                RS = "0,00"
             Else
                 RS = MyDR("RS")
             End If
@@ -1035,7 +1037,6 @@ Public Class ClassFiscal
         e.Graphics.DrawLine(f1, LeftMargin, BottomMargin + 20, RightMargin + 10, BottomMargin + 20)
         e.Graphics.DrawString(Date.Now.ToString, fMessage, Brushes.Black, LeftMargin, BottomMargin + 20, New StringFormat)
 
-        contador = contador + CInt(fMessage2.GetHeight(e.Graphics))
         contador = contador + 1
 
         e.Graphics.DrawString("Página : " & paginaAtual, fMessage, Brushes.Black, RightMargin - 50, BottomMargin + 20, New StringFormat)
@@ -1049,6 +1050,13 @@ Public Class ClassFiscal
             e.HasMorePages = False
         End If
 
+        f1.Dispose()
+        fFont.Dispose()
+        fFont2.Dispose()
+        fFont3.Dispose()
+        fMessage.Dispose()
+        fMessage2.Dispose()
+
     End Sub
 
     ''' <summary>
@@ -1058,6 +1066,8 @@ Public Class ClassFiscal
     Private Sub End_Print(ByVal sender As Object, ByVal byvale As System.Drawing.Printing.PrintEventArgs)
         MyDR.Close()
         Conexao.Close()
+        MyDR2.Close()
+        ConexaoEmpresa.Close()
     End Sub
 
 
