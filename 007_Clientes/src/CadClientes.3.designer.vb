@@ -343,7 +343,7 @@ Partial Class CadClientes
         '
         'BtnAnterior
         '
-        Me.BtnAnterior.Image = My.Resources.Resources.Primeiro
+        Me.BtnAnterior.Image = My.Resources.Resources.Anterio
         Me.BtnAnterior.Location = New System.Drawing.Point(611, 0)
         Me.BtnAnterior.Name = "BtnAnterior"
         Me.BtnAnterior.Size = New System.Drawing.Size(40, 41)
@@ -352,7 +352,7 @@ Partial Class CadClientes
         '
         'BtnPrimeiro
         '
-        Me.BtnPrimeiro.Image = My.Resources.Resources.Anterio
+        Me.BtnPrimeiro.Image = My.Resources.Resources.Primeiro
         Me.BtnPrimeiro.Location = New System.Drawing.Point(571, 0)
         Me.BtnPrimeiro.Name = "BtnPrimeiro"
         Me.BtnPrimeiro.Size = New System.Drawing.Size(40, 41)
@@ -825,7 +825,7 @@ Partial Class CadClientes
         Me.Label1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.Label1.AutoSize = True
         Me.Label1.ForeColor = System.Drawing.Color.Red
-        Me.Label1.Location = New System.Drawing.Point(170, 310)
+        Me.Label1.Location = New System.Drawing.Point(170, 280)
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(51, 13)
         Me.Label1.TabIndex = 117
