@@ -89,7 +89,7 @@ Partial Public Class CadClientes
                 End If
 
             Case "Sair"
-                If Conexao.State = ConnectionState.Closed Then
+                If Conexao.State = ConnectionState.Open Then
 
                     Conexao.Close()
                 End If
