@@ -2,7 +2,7 @@ Public Class ContatosPeriodo
 
     Private Sub DataGridViewContatos_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridViewContatos.CellContentClick
         ' Cell indexes follow the select list order: 0 Código, 1 Data, 2 Cliente, 3 Detalhes.
-        Me.TxtObs.Text = Me.DataGridViewContatos.SelectedRows.Item(0).Cells(2).Value
+        Me.TxtObs.Text = Me.DataGridViewContatos.SelectedRows.Item(0).Cells(3).Value
     End Sub
 
     Private Sub btOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btOK.Click
@@ -38,15 +38,20 @@ Public Class ContatosPeriodo
             ' The reader only tests whether any row exists; CloseConnection ties the connection's
             ' closing to the reader's.
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
-            ' With no rows the method returns here, so the grid keeps whatever the previous search
-            ' loaded.
+            ' With no rows the grid is emptied and the method returns here.
             If Not MyDR.Read Then
+                MyDR.Close()
                 Conexao = Nothing
+                DataGridViewContatos.DataSource = Nothing
                 MsgBox("Não encontrado contatos no período.", MsgBoxStyle.Information)
                 Me.Cursor = Cursors.Default
                 Exit Sub
             End If
+            MyDR.Close()
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+            Me.Cursor = Cursors.Default
+            Exit Sub
         End Try
         ' The adapter runs the same text as a new command, so the customer parameter has to be
         ' added again.
@@ -84,7 +89,7 @@ Public Class ContatosPeriodo
         Me.DataInicial.Value = Today
         Me.DataFinal.Value = Today
         ' The first search runs on load, for today only.
-        Button1.PerformClick()
+        AtualizarGrid()
 
     End Sub
 
