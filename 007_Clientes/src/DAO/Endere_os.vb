@@ -39,6 +39,8 @@ Public Class Endereços
             MsgBox("Erro: " & Err.Description)
             Return Nothing
         Finally
+            If myDrEndereço IsNot Nothing Then myDrEndereço.Close()
+            Conexao.Close()
         End Try
     End Function
     Private Function ConsultarLIsta(mysql As String, ParamArray valores() As Object) As List(Of Model.Endereços)
@@ -65,6 +67,8 @@ Public Class Endereços
             MsgBox("Erro: " & Err.Description)
             Return Nothing
         Finally
+            If myDrEndereço IsNot Nothing Then myDrEndereço.Close()
+            Conexao.Close()
         End Try
     End Function
     ''' <summary>
