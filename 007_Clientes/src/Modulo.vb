@@ -215,6 +215,8 @@ Module Modulo
                         ConnectionStringMovto = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & BancoDeDados & ";User Id=admin;Password=;"
                         ConnectionStringReceber = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & BancoDeDados & ";User Id=admin;Password=;"
                     End If
+                    If Conexao IsNot Nothing Then Conexao.Close()
+                    If ConexaoMovto IsNot Nothing Then ConexaoMovto.Close()
                     Conexao = New OleDbConnection(ConnectionString)
                     ConexaoMovto = New OleDbConnection(ConnectionStringMovto)
                     Conexao.Open()
@@ -359,11 +361,11 @@ Module Modulo
     Public Function FormataInscrição(ByVal Inscricao As String, ByVal estado As String) As String
 
         If estado = "AC" Then ' 13 digitos 
-            Inscricao = Mid(Inscricao, 1, 2) & "." & Mid(Inscricao, 3, 3) & "." & Mid(Inscricao, 6, 3) & "/" & Mid(Inscricao, 10, 2) & "-" & Mid(Inscricao, 13, 2)
+            Inscricao = Mid(Inscricao, 1, 2) & "." & Mid(Inscricao, 3, 3) & "." & Mid(Inscricao, 6, 3) & "/" & Mid(Inscricao, 9, 3) & "-" & Mid(Inscricao, 12, 2)
         End If
 
         If estado = "AM" Then ' 09 digitos 
-            Inscricao = Mid(Inscricao, 1, 2) & "." & Mid(Inscricao, 3, 3) & "." & Mid(Inscricao, 6, 3) & "-" & Mid(Inscricao, 13, 2)
+            Inscricao = Mid(Inscricao, 1, 2) & "." & Mid(Inscricao, 3, 3) & "." & Mid(Inscricao, 6, 3) & "-" & Mid(Inscricao, 9, 1)
         End If
 
         If estado = "BA" Then ' 09 digitos 
@@ -371,7 +373,7 @@ Module Modulo
         End If
 
         If estado = "CE" Then ' 09 digitos 
-            Inscricao = Mid(Inscricao, 1, 2) & "." & Mid(Inscricao, 3, 3) & "." & Mid(Inscricao, 6, 3) & "-" & Mid(Inscricao, 10, 2)
+            Inscricao = Mid(Inscricao, 1, 2) & "." & Mid(Inscricao, 3, 3) & "." & Mid(Inscricao, 6, 3) & "-" & Mid(Inscricao, 9, 1)
         End If
 
         If estado = "DF" Then ' 13 digitos 
@@ -383,7 +385,7 @@ Module Modulo
         End If
 
         If estado = "GO" Then ' 09 digitos 
-            Inscricao = Mid(Inscricao, 1, 3) & "." & Mid(Inscricao, 4, 3) & "." & Mid(Inscricao, 8, 3) & "-" & Mid(Inscricao, 12, 1)
+            Inscricao = Mid(Inscricao, 1, 2) & "." & Mid(Inscricao, 3, 3) & "." & Mid(Inscricao, 6, 3) & "-" & Mid(Inscricao, 9, 1)
         End If
 
         If estado = "MA" Then ' 09 digitos 
@@ -402,8 +404,8 @@ Module Modulo
             Inscricao = Mid(Inscricao, 1, 10) & "-" & Mid(Inscricao, 11, 1)
         End If
 
-        If estado = "PR" Then ' 10 digitos 
-            Inscricao = Mid(Inscricao, 1, 2) & "-" & Mid(Inscricao, 3, 6) & "-" & Mid(Inscricao, 10, 1)
+        If estado = "PA" Then ' 09 digitos 
+            Inscricao = Mid(Inscricao, 1, 2) & "-" & Mid(Inscricao, 3, 6) & "-" & Mid(Inscricao, 9, 1)
         End If
 
         If estado = "PB" Then ' 09 digitos  
@@ -423,11 +425,11 @@ Module Modulo
         End If
 
         If estado = "RJ" Then ' 08 digitos 
-            Inscricao = Mid(Inscricao, 1, 2) & "." & Mid(Inscricao, 3, 3) & "." & Mid(Inscricao, 6, 2) & "-" & Mid(Inscricao, 9, 1)
+            Inscricao = Mid(Inscricao, 1, 2) & "." & Mid(Inscricao, 3, 3) & "." & Mid(Inscricao, 6, 2) & "-" & Mid(Inscricao, 8, 1)
         End If
 
-        If estado = "RN" Then ' 08 digitos 
-            Inscricao = Mid(Inscricao, 1, 2) & "." & Mid(Inscricao, 3, 3) & "." & Mid(Inscricao, 6, 3) & "-" & Mid(Inscricao, 10, 1)
+        If estado = "RN" Then ' 09 digitos 
+            Inscricao = Mid(Inscricao, 1, 2) & "." & Mid(Inscricao, 3, 3) & "." & Mid(Inscricao, 6, 3) & "-" & Mid(Inscricao, 9, 1)
         End If
 
         If estado = "RS" Then ' 10 digitos 
@@ -447,7 +449,7 @@ Module Modulo
         End If
 
         If estado = "SP" Then ' 12 digitos 
-            Inscricao = Mid(Inscricao, 1, 3) & "." & Mid(Inscricao, 4, 3) & "." & Mid(Inscricao, 8, 3) & "." & Mid(Inscricao, 12, 3)
+            Inscricao = Mid(Inscricao, 1, 3) & "." & Mid(Inscricao, 4, 3) & "." & Mid(Inscricao, 7, 3) & "." & Mid(Inscricao, 10, 3)
         End If
 
         If estado = "SE" Then ' 09 digitos 
@@ -511,7 +513,7 @@ Module Modulo
 
         For I = 1 To UBound(Palavras)
             Dim PosInstr As Integer = InStr(Texto, Palavras(I))
-            If (PosInstr > 0) Then
+            Do While (PosInstr > 0)
                 Dim TempStr As String
                 If I <= 7 Then
                     TempStr = LCase(Mid(Texto, PosInstr, Len(Palavras(I))))
@@ -519,7 +521,8 @@ Module Modulo
                     TempStr = UCase(Mid(Texto, PosInstr, Len(Palavras(I))))
                 End If
                 Mid(Texto, PosInstr, Len(Palavras(I))) = TempStr
-            End If
+                PosInstr = InStr(PosInstr + 1, Texto, Palavras(I))
+            Loop
         Next I
 
         Maiusculas = Trim$(Texto)
