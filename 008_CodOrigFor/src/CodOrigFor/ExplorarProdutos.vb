@@ -36,11 +36,26 @@ Public Class ExplorarProdutos
         If Trim(txtprocurarpor.Text) <> vbNullString Then
             ' Quotes are doubled to stay inside the literal, e.g. a typed 10' gives Descricao like
             ' '%10''%'. Only the test trims; the pattern keeps spaces as typed.
-            montaFiltro = cmbfiltrarpor.Text + " like '%" + Replace(txtprocurarpor.Text, "'", "''") + "%'"
+            montaFiltro = cmbfiltrarpor.Text + " like '%" + escapaLike(txtprocurarpor.Text) + "%'"
         Else
             montaFiltro = cmbfiltrarpor.Text + " like '%'"
         End If
 
+    End Function
+
+    Private Function escapaLike(ByVal texto As String) As String
+        Dim sb As New System.Text.StringBuilder()
+        For Each c As Char In texto
+            Select Case c
+                Case "%"c, "*"c, "["c, "]"c
+                    sb.Append("[").Append(c).Append("]")
+                Case "'"c
+                    sb.Append("''")
+                Case Else
+                    sb.Append(c)
+            End Select
+        Next
+        Return sb.ToString()
     End Function
     Private Sub CarregaGrid()
         Dim cnn As OleDbConnection
@@ -93,6 +108,7 @@ Public Class ExplorarProdutos
     ''' A null cell is skipped, so that field on the main form keeps its earlier text.
     ''' </summary>
     Public Sub preencheCampos()
+        If dgvProdutos.CurrentRow Is Nothing Then Exit Sub
         If Not IsDBNull(dgvProdutos.CurrentRow.Cells(0).Value) Then
             CodOriginalFornecedor.txtcodproduto.Text = dgvProdutos.CurrentRow.Cells(0).Value
         End If
@@ -107,6 +123,7 @@ Public Class ExplorarProdutos
     End Sub
 
     Private Sub dgvProdutos_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvProdutos.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         preencheCampos()
     End Sub
 End Class
