@@ -44,6 +44,7 @@ Public Class Imprimir
     Private Sub btImprimir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btImprimir.Click
         Ws_Filtro = ""
         CodForFiltro = ""
+        FiltrosRelatorio1 = ""
         If Trim(FiltrarcodForn.Text) <> "" Then
             ' OleDb takes positional "?" placeholders. The clause is appended after the join
             ' conditions, so it narrows the listing to one CodFor.
@@ -51,12 +52,13 @@ Public Class Imprimir
             CodForFiltro = Trim(FiltrarcodForn.Text)
             FiltrosRelatorio1 = FiltrosRelatorio1 & "CodFor: '" & FiltrarcodForn.Text & "', "
         End If
-        FiltrosRelatorio1 = ""
         PrintDocument = New PrintDocument
         PrintDialog.Document = PrintDocument
         ' If the print dialog is cancelled, no preview is built and nothing is printed.
         If PrintDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
             Dim MyDoc As New PrintDocument
+            MyDoc.PrinterSettings = PrintDocument.PrinterSettings
+            MyDoc.DefaultPageSettings = PrintDocument.DefaultPageSettings
             ' The handlers go on a new document on every click, so repeated prints never stack
             ' handlers on the same document.
             AddHandler MyDoc.PrintPage, AddressOf pdRelatorios_PrintPage
@@ -74,6 +76,9 @@ Public Class Imprimir
                 End With
             Catch ex As Exception
                 MessageBox.Show(ex.ToString)
+            Finally
+                dlg.Dispose()
+                MyDoc.Dispose()
             End Try
         End If
     End Sub
@@ -212,9 +217,8 @@ Public Class Imprimir
         e.Graphics.DrawLine(pen1, cabeçalhoX, rodapeY, rodapeX, rodapeY)
         e.Graphics.DrawString(DateTime.Now.ToString, fontrodape, Brushes.Black, cabeçalhoX, rodapeY, New StringFormat())
 
-        ' If the loop ran out of rows within about one line height of the limit, this still asks
-        ' for another page, and that page reads no rows.
-        cont = cont + CInt(fontCabecalho.GetHeight(e.Graphics))
+        ' If the rows run out exactly as the page fills, this still asks for another page, and
+        ' that page reads no rows.
         '
         cont = cont + 1 '(Para o final Da Trancricao do Relatorio)
         ' A page ends for one of two reasons. If it ended because it was full, cont is already at
@@ -224,11 +228,19 @@ Public Class Imprimir
         Else
             e.HasMorePages = False
         End If
+        pen1.Dispose()
+        fontBody.Dispose()
+        fontEmpresa.Dispose()
+        fontriduzida.Dispose()
+        fontrodape.Dispose()
+        fontCabecalho.Dispose()
     End Sub
 
     Private Sub End_Print(ByVal sender As Object, ByVal e As PrintEventArgs)
         MyDR.Close()
         Conexao.Close()
+        MyDR2.Close()
+        Conexaoempresa.Close()
     End Sub
 
     Public Function codigo(ByVal FiltrarcodForn As Integer) As Integer
