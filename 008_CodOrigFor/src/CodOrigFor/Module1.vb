@@ -27,11 +27,11 @@ ByVal lpFileName As String) As Int32
 
     Public Declare Function GetSystemDirectory Lib "kernel32" Alias _
                         "GetSystemDirectoryA" (ByVal lpBuffer As String, _
-                        ByVal nSize As Long) As Long
+                        ByVal nSize As Int32) As Int32
 
     Public Declare Function GetWindowsDirectory Lib "kernel32" Alias _
                         "GetWindowsDirectoryA" (ByVal lpBuffer As String, _
-                        ByVal nSize As Long) As Long
+                        ByVal nSize As Int32) As Int32
 
     Public Conexao As OleDbConnection
     Public Conexaoempresa As OleDbConnection
