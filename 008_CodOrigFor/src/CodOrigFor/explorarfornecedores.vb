@@ -47,11 +47,24 @@ Public Class explorarfornecedores
         If Trim(txtProcurarPor.Text) <> vbNullString Then
             ' Quotes are doubled to stay inside the literal, e.g. O'Brien gives Fornecedor like
             ' '%O''Brien%'. Only the test trims; the pattern keeps spaces as typed.
-            montaFiltro = cmbFiltrarPor.Text + " like '%" + Replace(txtProcurarPor.Text, "'", "''") + "%'"
+            montaFiltro = cmbFiltrarPor.Text + " like '%" + Replace(escapaLike(txtProcurarPor.Text), "'", "''") + "%'"
         Else
             montaFiltro = cmbFiltrarPor.Text + " like '%'"
         End If
 
+    End Function
+
+    Private Function escapaLike(ByVal s As String) As String
+        Dim sb As New System.Text.StringBuilder()
+        For Each c As Char In s
+            Select Case c
+                Case "*"c, "%"c, "["c, "]"c
+                    sb.Append("[").Append(c).Append("]")
+                Case Else
+                    sb.Append(c)
+            End Select
+        Next
+        Return sb.ToString()
     End Function
 
     Private Sub CarregaGrid()
@@ -104,6 +117,7 @@ Public Class explorarfornecedores
     End Sub
 
     Private Sub dgvFornecedor_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvFornecedor.CellDoubleClick
+        If e.RowIndex < 0 OrElse dgvFornecedor.CurrentRow Is Nothing Then Exit Sub
         preencheCampos()
     End Sub
 End Class
