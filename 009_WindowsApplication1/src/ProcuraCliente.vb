@@ -9,6 +9,7 @@ Imports System.Data.OleDb
 Public Class ProcuraCliente
     Dim dt As DataTable  '  Tabela 
     Dim dvFiltro As DataView  ' Grid 
+    Dim erroAbertura As Boolean
 
     ''' <summary>
     ''' Runs after every rebind, because the grid builds new columns each time DataSource is set.
@@ -91,10 +92,22 @@ Public Class ProcuraCliente
     ''' </summary>
     Function montaFiltro() As String
         If Trim(txtdescricao.Text) <> Nothing Then
-            montaFiltro = "RazaoSocial like '%" + Replace(txtdescricao.Text, "'", "''") + "%'"
+            montaFiltro = "RazaoSocial like '%" + EscapaLike(Replace(txtdescricao.Text, "'", "''")) + "%'"
         Else
             montaFiltro = "RazaoSocial like '%'"
         End If
+    End Function
+
+    Private Function EscapaLike(ByVal texto As String) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each c As Char In texto
+            If c = "["c OrElse c = "]"c OrElse c = "*"c OrElse c = "%"c Then
+                sb.Append("[").Append(c).Append("]")
+            Else
+                sb.Append(c)
+            End If
+        Next
+        Return sb.ToString()
     End Function
 
     Private Sub Catalagodelocais_Load_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -107,9 +120,15 @@ Public Class ProcuraCliente
         End Try
 
         ' CarregaGrid reads ConnectionString, so for non-SQL types it must be set here first.
-        ' Otherwise it is used as it already stands.
+        ' Otherwise it is used as it already stands. When empresa.mdb cannot be read, the window
+        ' closes instead of loading the grid.
         If Mid(TipoBcoDados, 1, 3) <> "SQL" Then
+            erroAbertura = False
             AbreBancoDados(CódigoDaEmpresa)
+            If erroAbertura Then
+                Me.Close()
+                Exit Sub
+            End If
         End If
         CarregaGrid()
         txtprocurarpor.SelectedIndex = 0
@@ -161,6 +180,7 @@ Public Class ProcuraCliente
             ' Obtém o tipo de erro
             MsgBox(Err.Description)
             MsgBox("Erro Durante Leitura da Tabela Clientes.", MsgBoxStyle.Critical)
+            erroAbertura = True
         Finally
             ' Se conexão estiver aberta...
             If Conexaoempresa.State = ConnectionState.Open Then
