@@ -3,8 +3,8 @@ Imports System.Net.Mail
 Public Class EmailSAT
     Public ws_anexoEmail As Net.Mail.Attachment
     ''' <summary>
-    ''' This message is kept across calls, so the recipients and attachments added by each call
-    ''' accumulate on it.
+    ''' This message is kept across calls; the recipients and attachments of the previous call
+    ''' are removed before each new call adds its own.
     ''' </summary>
     Public Mailmsg As New System.Net.Mail.MailMessage()
     Private ws_erro As Integer
@@ -23,6 +23,9 @@ Public Class EmailSAT
             Exit Function
         End If
 
+        Mailmsg.To.Clear()
+        Mailmsg.Attachments.Clear()
+
         ' An invalid address or a missing attachment file throws here, outside the Try, so the
         ' exception reaches the caller.
         Mailmsg.To.Add(New System.Net.Mail.MailAddress(Destino))
@@ -33,23 +36,28 @@ Public Class EmailSAT
 
         Mailmsg.Body = Mensagem
         Try
-            Dim smtp As New System.Net.Mail.SmtpClient(servidor)
-            smtp.Credentials = New System.Net.NetworkCredential(Fu_le_Meuini("sat", "usuario", 100), Fu_le_Meuini("sat", "senha", 100))
-            If Trim(Fu_le_Meuini("sat", "SSL", 3)) = "S" Then
-                smtp.EnableSsl = True
-            Else : smtp.EnableSsl = False
-            End If
-            ' Val gives 0 for a missing or non-numeric port, which SmtpClient rejects inside the
-            ' Try.
-            smtp.Port = Val(Fu_le_Meuini("sat", "porta", 10))
-            ' The value is in milliseconds: 100000 is 100 seconds.
-            smtp.Timeout = 100000
-            smtp.Send(Mailmsg)
+            Using smtp As New System.Net.Mail.SmtpClient(servidor)
+                smtp.Credentials = New System.Net.NetworkCredential(Fu_le_Meuini("sat", "usuario", 100), Fu_le_Meuini("sat", "senha", 100))
+                If Trim(Fu_le_Meuini("sat", "SSL", 3)) = "S" Then
+                    smtp.EnableSsl = True
+                Else : smtp.EnableSsl = False
+                End If
+                ' Val gives 0 for a missing or non-numeric port, which SmtpClient rejects inside the
+                ' Try.
+                smtp.Port = Val(Fu_le_Meuini("sat", "porta", 10))
+                ' The value is in milliseconds: 100000 is 100 seconds.
+                smtp.Timeout = 100000
+                smtp.Send(Mailmsg)
+            End Using
         Catch excecao As Exception
             MsgBox("Erro Durante Envio de Email. " & Err.Description, MsgBoxStyle.Critical)
             ws_erro = 1
         Finally
             If ws_erro = 0 Then MsgBox("E-mail Enviado Com Sucesso", MsgBoxStyle.Information)
+            For Each anexoEnviado As System.Net.Mail.Attachment In Mailmsg.Attachments
+                anexoEnviado.Dispose()
+            Next
+            Mailmsg.Attachments.Clear()
         End Try
 
     End Function
