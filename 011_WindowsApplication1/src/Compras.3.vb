@@ -191,7 +191,7 @@ Partial Public Class Compras
       txtRazaoFornecedor.Text = Fornecedores.forn_razao
       txtemail.Text = Fornecedores.forn_email.Trim()
       ' Supplier type is read from the Obs text. DISTRIBUIDOR is checked first, so it wins when
-      ' both words appear. If neither appears, ws_TipoFornecedor keeps its previous value.
+      ' both words appear. If neither appears, ws_TipoFornecedor is cleared.
       If Fu_le_Meuini("notafiscal", "RegrasPorEstado", 3).Trim() = "S" Then
         ws_CobrarMVA = True
         If Fornecedores.forn_obs.ToUpper.Contains("DISTRIBUIDOR") Then
@@ -200,6 +200,7 @@ Partial Public Class Compras
           ws_TipoFornecedor = "Fabricante"
         Else
           MsgBox("Verificar informação Fabricante/Distribuidor, no catálogo de Fornecedores/Obs", MsgBoxStyle.Information)
+          ws_TipoFornecedor = ""
         End If
       End If
     End If
@@ -272,8 +273,13 @@ Partial Public Class Compras
         txtIPI.Text = "0"
       End If
       ' Example: 12,50 * 8 * 5 / 100 = 5,00. This screen value uses price times quantity only,
-      ' without freight, unlike CalcularIPI.
-      txtVrIPI.Text = CDbl(txtValor.Text) * CDbl(txtQTE.Text) * CDbl(txtIPI.Text) / 100
+      ' without freight, unlike CalcularIPI. A blank quantity gives 0 and is left blank, so OK
+      ' still asks for it.
+      If Trim(txtQTE.Text) = "" Then
+        txtVrIPI.Text = 0
+      Else
+        txtVrIPI.Text = CDbl(txtValor.Text) * CDbl(txtQTE.Text) * CDbl(txtIPI.Text) / 100
+      End If
       txtVrIPI.Text = Format(Convert.ToDouble(txtVrIPI.Text), "#,##0.00")
       SendKeys.Send("{TAB}") 'emula tecla tab
     End If
@@ -296,6 +302,7 @@ Partial Public Class Compras
   ''' </summary>
   Private Sub Calcular_ICMSST(ByVal unitário As Decimal, ByVal qtde As Decimal, ByVal frete As Decimal, ByVal CodProduto As String)
     ws_valortotal = unitário * qtde + frete
+    ws_PerIPI = 0
 
     Produtos = OProdutos.ConsultarProdutoPorCódigo(CodProduto)
     If Produtos Is Nothing Then
@@ -321,7 +328,7 @@ Partial Public Class Compras
       ' Interstate rate depends on the first digit of SitTributária: 12 or 4. Any other first
       ' digit leaves ws_PercIcms as it was.
       Select Case Mid(Produtos.SitTributária, 1, 1)
-        Case "0", "1", "4", "5", "7"
+        Case "0", "1", "4", "5", "6", "7"
           ws_PercIcms = 12
         Case "2", "3", "8"
           ws_PercIcms = "4"
@@ -424,8 +431,8 @@ Partial Public Class Compras
     ' Only the text box is defaulted; freight already went into ws_valortotal through the frete
     ' parameter.
     If txtFrete.Text.Trim = "" Then txtFrete.Text = 0
-    ' ws_PerIPI is assigned only in CalcularIPI. On paths that skip it (Simples, Distribuidor,
-    ' situation 4), the value left by an earlier call is used.
+    ' ws_PerIPI is reset to 0 in Calcular_ICMSST and set in CalcularIPI. On paths that skip it
+    ' (Simples, Distribuidor, situation 4), it stays 0.
     ws_ValIPI = (ws_PerIPI * ws_valortotal) / 100
     txtVrIPI.Text = ws_ValIPI
 
