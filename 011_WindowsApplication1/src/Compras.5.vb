@@ -38,8 +38,7 @@ Partial Public Class Compras
                 MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
                 If MyDR.Read Then
-                    ' WS_Opção tells GravarCompra whether to insert a new order or rewrite an
-                    ' existing one.
+                    ' WS_Opção tells whether the order is on file to be updated.
                     WS_Opção = "Alterar"
                 Else
                     WS_Opção = "Incluir"
@@ -51,6 +50,12 @@ Partial Public Class Compras
             End Try
         Else
             WS_Opção = "Incluir"
+        End If
+        ' OK saves the header and each item as they are added, so an order that is not on file
+        ' here has nothing to update.
+        If WS_Opção = "Incluir" Then
+            MsgBox("Compra Não Localizada no Bando de Dados.", MsgBoxStyle.Information, "Garmevio")
+            Exit Sub
         End If
 
         ' The placeholders in this statement must stay in the same order as the AddWithValue calls
@@ -160,6 +165,10 @@ Partial Public Class Compras
             ' The order number is drawn before any item is written, so the items and the header
             ' below share the same Número.
             UltimoCodigo() 'busca proximo numero de compra
+            If Trim(txtNumero.Text) = "" Then
+                Me.Cursor = Cursors.Default
+                Exit Sub
+            End If
             Contador = DataGridCompra.RowCount
             ' Rows are written from last to first. contador gets the 1-based row position, so
             ' three rows are written with contador 3, 2 and 1.
@@ -195,6 +204,7 @@ Partial Public Class Compras
                 Catch ex As Exception
                     Me.Cursor = Cursors.Default
                     MsgBox("Erro ao Gravar Dados na Tabela Compras2: " & Err.Description, MsgBoxStyle.Critical, "Garmevio")
+                    Exit Sub
                 Finally
                     If Conexao.State = ConnectionState.Open Then Conexao.Close()
                 End Try
@@ -257,21 +267,23 @@ Partial Public Class Compras
                 'regrava itens
                 While Not Contador = 0
                     Contador = Contador - 1
-                    ' This insert does not set contador or UN, unlike the insert used for a new
+                    ' This insert sets contador and UN, like the insert used for a new
                     ' order.
-                    MySql = "INSERT INTO Compras2 (Número,CodProduto,DataEntrega,Descrição,Quantidade,Valor,ValIPI,ICMSSubst)"
-                    MySql = MySql & " values (?,?,?,"
-                    MySql = MySql & "?,?,"
+                    MySql = "INSERT INTO Compras2 (Número,contador,CodProduto,DataEntrega,Descrição,Quantidade,UN,Valor,ValIPI,ICMSSubst)"
+                    MySql = MySql & " values (?,?,?,?,"
+                    MySql = MySql & "?,?,?,"
                     MySql = MySql & "?,?,?)"
 
                     Conexao = New OleDbConnection(ConnectionString)
                     cmd = New OleDbCommand(MySql, Conexao)
                     cmd.Parameters.AddWithValue("?", Trim(txtNumero.Text))
+                    cmd.Parameters.AddWithValue("?", Contador + 1)
                     ' Cells are read by column name here, so these names must exist in the grid.
                     cmd.Parameters.AddWithValue("?", Trim(DataGridCompra.Rows(Contador).Cells("produto").Value))
                     cmd.Parameters.AddWithValue("?", Trim(DataGridCompra.Rows(Contador).Cells("entrega").Value))
                     cmd.Parameters.AddWithValue("?", Trim(DataGridCompra.Rows(Contador).Cells("descrição").Value))
                     cmd.Parameters.AddWithValue("?", Trim(DataGridCompra.Rows(Contador).Cells("Qte").Value))
+                    cmd.Parameters.AddWithValue("?", Trim(DataGridCompra.Rows(Contador).Cells("UN").Value))
                     cmd.Parameters.AddWithValue("?", Trim(DataGridCompra.Rows(Contador).Cells("valor").Value))
                     cmd.Parameters.AddWithValue("?", Format(Convert.ToDouble(DataGridCompra.Rows(Contador).Cells("ipi").Value), "#,##0.00"))
                     cmd.Parameters.AddWithValue("?", Trim(DataGridCompra.Rows(Contador).Cells("icms").Value))
@@ -279,14 +291,15 @@ Partial Public Class Compras
                     cmd.Connection.Open()
 
                     Try
-                        ' If one row fails, an error is shown and the loop goes on with the
-                        ' remaining rows.
+                        ' If one row fails, an error is shown and the save stops before the
+                        ' header is rewritten.
                         cmd.ExecuteNonQuery()
                         Conexao.Close()
 
                     Catch ex As Exception
                         Me.Cursor = Cursors.Default
                         MsgBox("Erro ao Atualizar Dados na Tabela Compras2: " & Err.Description, MsgBoxStyle.Critical, "Garmevio")
+                        Exit Sub
                     Finally
                         If Conexao.State = ConnectionState.Open Then Conexao.Close()
                     End Try
@@ -358,6 +371,7 @@ Partial Public Class Compras
             End If
         Catch ex As Exception
             MsgBox("Erro Durante Leitura da Tabela Status: " & Err.Description, MsgBoxStyle.Critical, "Garmevio")
+            txtNumero.Text = ""
             ' If the counter cannot be read, it is not written back, but the Finally block still
             ' runs first.
             Exit Sub
@@ -381,6 +395,8 @@ Partial Public Class Compras
             Me.Cursor = Cursors.Default
             MsgBox("Erro ao atualizar status: " & Err.Description, MsgBoxStyle.Critical, "Garmevio")
 
+        Finally
+            If Conexao.State = ConnectionState.Open Then Conexao.Close()
         End Try
 
     End Sub
