@@ -180,6 +180,10 @@ Partial Public Class Compras
             Me.Cursor = System.Windows.Forms.Cursors.Default
             MsgBox("Erro ao excluir Pedido: " & Err.Description, MsgBoxStyle.Critical, "Garmevio")
             Exit Sub
+        Finally
+            If (Conexao.State = ConnectionState.Open) Then
+                Conexao.Close()
+            End If
         End Try
 
         If TipoBcoDados = "SQL" Then
