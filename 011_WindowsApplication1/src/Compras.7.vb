@@ -21,12 +21,13 @@ Partial Public Class Compras
             ' An existing log file is appended to, so earlier messages are kept.
             If File.Exists(nomearquivo) Then
                 oWrite = File.AppendText(nomearquivo)
-            ElseIf Directory.Exists(Path.GetDirectoryName(nomearquivo)) Then
+            ElseIf String.Equals(Path.GetDirectoryName(nomearquivo), String.Empty) OrElse Directory.Exists(Path.GetDirectoryName(nomearquivo)) Then
                 ' A new file is created only when its folder already exists; otherwise the message
                 ' goes to the default log path.
                 oWrite = File.CreateText(nomearquivo)
             Else
                 'fallback to try to resolve the problem with the string!
+                Directory.CreateDirectory(Path.GetDirectoryName(Defaultlogfile))
                 oWrite = File.AppendText(Defaultlogfile)
             End If
 
