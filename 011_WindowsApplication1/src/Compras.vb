@@ -246,7 +246,7 @@ Partial Public Class Compras
         ' The existence check uses the full path in BancoDeDados. A missing file ends the
         ' application.
         If Not File.Exists(BancoDeDados) Then
-            MsgBox("Atenção! Banco de Dados: " & PastaSistema & "\" & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
+            MsgBox("Atenção! Banco de Dados: " & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
             End
 
         End If
