@@ -104,7 +104,7 @@ Partial Public Class Compras
             cmd = New System.Data.OleDb.OleDbCommand(MySql, Conexao)
             ' OleDb binds "?" placeholders by position, not by name, so parameters must be added
             ' in the order of the SQL text.
-            cmd.Parameters.AddWithValue("@quantidade", txtQTE.Text.Trim)
+            cmd.Parameters.AddWithValue("@quantidade", If(TipoBcoDados = "SQL", txtQTE.Text.Trim.Replace(",", "."), txtQTE.Text.Trim))
             cmd.Parameters.AddWithValue("@valor", wsValor)
             cmd.Parameters.AddWithValue("@numero", Trim(txtNumero.Text))
             cmd.Parameters.AddWithValue("@codproduto", txtCodProduto.Text.Trim)
@@ -118,6 +118,10 @@ Partial Public Class Compras
             Catch ex As Exception
                 Me.Cursor = Cursors.Default
                 MsgBox("Erro ao excluir registro: " & Err.Description, MsgBoxStyle.Critical, "Garmevio")
+            Finally
+                If Conexao.State = ConnectionState.Open Then
+                    Conexao.Close()
+                End If
             End Try
 
 
@@ -305,10 +309,14 @@ Partial Public Class Compras
         Catch ex As Exception
             MsgBox("Erro Verificando Lançamento em Compras2. " & Err.Description)
 
+        Finally
+            If myDR IsNot Nothing AndAlso Not myDR.IsClosed Then
+                myDR.Close()
+            End If
+            If Conexao.State = ConnectionState.Open Then
+                Conexao.Close()
+            End If
         End Try
-        If Conexao.State = ConnectionState.Open Then
-            Conexao.Close()
-        End If
 
     End Function
 
