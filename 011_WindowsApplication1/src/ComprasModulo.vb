@@ -88,8 +88,28 @@ Module ComprasModulo
              lpFileName As String) As Int32
 
 
-    Public ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & PastaSistema & NomeDoBancoDados & ";User Id=admin;Password=;"
-    Public ConnectionString2 = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & PastaSistema & NomeDoBancoDados & ";User Id=admin;Password=;"
+    Private mConnectionString As Object
+    Private mConnectionString2 As Object
+
+    Public Property ConnectionString As Object
+        Get
+            If mConnectionString Is Nothing Then Return "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & PastaSistema & NomeDoBancoDados & ";User Id=admin;Password=;"
+            Return mConnectionString
+        End Get
+        Set(ByVal value As Object)
+            mConnectionString = value
+        End Set
+    End Property
+
+    Public Property ConnectionString2 As Object
+        Get
+            If mConnectionString2 Is Nothing Then Return "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & PastaSistema & NomeDoBancoDados & ";User Id=admin;Password=;"
+            Return mConnectionString2
+        End Get
+        Set(ByVal value As Object)
+            mConnectionString2 = value
+        End Set
+    End Property
     Public ConnectionStringEmpresa As String = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source= " & App_Path() & "\empresa.mdb;User Id=admin;Password=;"
 
     'Variáveis para controlar o número de paginas impressas
