@@ -28,6 +28,7 @@ Public Class Compras
             cmd.Parameters.AddWithValue("?", If(valor, ""))
         Next
         Try
+            MyDR = Nothing
             cmd.Connection.Open()
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             '============================================================
@@ -44,6 +45,9 @@ Public Class Compras
             ' not found".
             MsgBox("Erro: " & Err.Description)
             Return Nothing
+        Finally
+            If MyDR IsNot Nothing Then MyDR.Close()
+            Conexao.Close()
         End Try
 
     End Function
