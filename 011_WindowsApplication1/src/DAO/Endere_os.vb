@@ -51,6 +51,9 @@ Public Class Endereços
 
             MsgBox("Erro: " & Err.Description)
             Return Nothing
+        Finally
+            If MyDR IsNot Nothing Then MyDR.Close()
+            Conexao.Close()
         End Try
 
 
