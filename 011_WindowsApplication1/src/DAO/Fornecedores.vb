@@ -38,6 +38,9 @@ Public Class Fornecedores
     Catch ex As Exception
       MsgBox("Erro: " & Err.Description)
       Return Nothing
+    Finally
+      If MyDR IsNot Nothing Then MyDR.Close()
+      Conexao.Close()
     End Try
 
   End Function
