@@ -97,7 +97,7 @@ Public Class Produtos
 
             ' Apresenta o Resultado na tela
 
-            If MyDR.HasRows = True Then
+            If MyDR.Read = True Then
                 Return AtualizaCampos()
             Else
                 Return Nothing
@@ -340,14 +340,14 @@ Public Class Produtos
             End If
 
             ' Only the exact value "1" marks the product active, and any other value gives False.
-            If MyDR("estoque_ativo") = "1" Then
+            If Not IsDBNull(MyDR("estoque_ativo")) AndAlso MyDR("estoque_ativo") = "1" Then
                 .estoque_ativo = True
             Else
                 .estoque_ativo = False
             End If
 
             ' Same rule as estoque_ativo: only "1" enables commission.
-            If MyDR("comissionar") = "1" Then
+            If Not IsDBNull(MyDR("comissionar")) AndAlso MyDR("comissionar") = "1" Then
                 .comissionar = True
             Else
                 .comissionar = False
