@@ -47,6 +47,8 @@ Public Class Syneza
             ' failure from a missing row.
             MsgBox("Erro: " & Err.Description)
             Return Nothing
+        Finally
+            If MyDR IsNot Nothing Then MyDR.Close()
         End Try
 
     End Function
