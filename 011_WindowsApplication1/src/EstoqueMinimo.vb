@@ -121,6 +121,7 @@ Public Class EstoqueMinimo
         End If
         ' The order number must be taken and stored before any insert, because the header and
         ' every item line read it from txtNumeroPed.
+        Try
         VerificarNúmeroCompra()
 
         '1a PARTE, CRIAR DADOS DO PEDIDO E GRAVAR ESTES  ITENS NO BANCO.
@@ -142,6 +143,10 @@ Public Class EstoqueMinimo
         Next
 
         MsgBox("Pedido: " & txtNumeroPed.Text & ", Criado com Sucesso.", MsgBoxStyle.Information)
+        Catch Errex As Exception
+            ' The failing step has already shown its message.
+            Exit Sub
+        End Try
 
 
     End Sub
@@ -163,6 +168,7 @@ Public Class EstoqueMinimo
         Catch Errex As Exception
             Me.Cursor = Cursors.Default
             MsgBox("Erro ao atualizar status: " & sql & " " & Err.Description, MsgBoxStyle.Critical, "Garmevio")
+            Throw
         Finally
             ' State 1 is ConnectionState.Open.
             If Conexao.State = 1 Then Conexao.Close()
@@ -184,8 +190,11 @@ Public Class EstoqueMinimo
                 ' 42. If status has no row, txtNumeroPed keeps whatever it held before.
                 txtNumeroPed.Text = Val(MyDR2("pedidocompra")) + 1
             End If
+            MyDR2.Close()
         Catch Errex As Exception
             MsgBox("Erro Durante Leitura da Tabela Condições: " & Err.Description, MsgBoxStyle.Critical, "Garmevio")
+            If Conexao.State = 1 Then Conexao.Close()
+            Throw
         End Try
 
         ''rotina de atualização para o próximo pedido
@@ -195,6 +204,7 @@ Public Class EstoqueMinimo
         cmd.Parameters.AddWithValue("?", txtNumeroPed.Text)
 
         Try
+            If Conexao.State = ConnectionState.Closed Then Conexao.Open()
             cmd.ExecuteNonQuery()
 
         Catch Errex As Exception
@@ -221,9 +231,9 @@ Public Class EstoqueMinimo
 
         ' Comprar is the shortfall: minimum minus current stock, where current stock is
         ' estoque_anterior+entradas-saídas. For example, minimum 10 with 4+3-2 gives stock 5 and
-        ' Comprar 5. In the notes mode, the stored comprar column is shown instead.
+        ' Comprar 5. In the notes modes, the stored comprar column is shown instead.
         Sql = "select estoque_codigo as Código,  estoque_descrição as Descrição, estoque_unidade as UN , (estoque_anterior+entradas-saídas)  as estoque , estoque_minimo as Minimo "
-        If RadioAnotações.Checked = True Then
+        If RadioAnotações.Checked = True OrElse RadioAnotaçõesDescrição.Checked = True Then
             Sql += " ,  comprar   from produtos  "
         Else
             Sql += ", estoque_minimo -(estoque_anterior+entradas-saídas)   as Comprar from Produtos "
@@ -300,13 +310,15 @@ Public Class EstoqueMinimo
         'Efetue a conexao com o banco de dados
 
         Conexao = New OleDbConnection(ConnectionString)
+        Dim dr As OleDbDataReader = Nothing
+        Try
         If Conexao.State = ConnectionState.Closed Then Conexao.Open()
         Dim cmd As OleDbCommand = New OleDbCommand(Sql, Conexao)
         For Each Parametro As Object In Parametros
             cmd.Parameters.AddWithValue("?", Parametro)
         Next
 
-        Dim dr As OleDbDataReader = cmd.ExecuteReader()
+        dr = cmd.ExecuteReader()
 
         ' There must be exactly six columns to take the six values passed to Rows.Add below.
         DataGridEstoqueMinimo.ColumnCount = 6
@@ -353,7 +365,11 @@ Public Class EstoqueMinimo
             ' this line.
             DataGridEstoqueMinimo.Rows.Add(dr("Código"), dr("descrição"), dr("UN"), dr("Estoque"), dr("Minimo"), dr("Comprar"))
         Loop
-        Cursor = Cursors.Default ' restaura o cursor padrão
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            Conexao.Close()
+            Cursor = Cursors.Default ' restaura o cursor padrão
+        End Try
         Label11.Text = "Foram Encontrados " & Contador & " Registro(s)."
         MsgBox("Operação Concluída.", MsgBoxStyle.Information)
     End Sub
