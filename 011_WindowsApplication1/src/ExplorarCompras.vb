@@ -28,6 +28,7 @@ Public Class ExplorarCompras
         Select Case combo
             Case "Número"
                 OrdemCombo = " order by Número  desc  "
+                filtrar = ""
                 txtProcurar.Visible = True : ComboStatus.Visible = False
             Case "Razão Social"
                 filtrar = ""
@@ -45,10 +46,11 @@ Public Class ExplorarCompras
                 End If
                 ' This ordering is used by the query after the Select, not by the one just run in
                 ' this branch.
-                OrdemCombo = " order by  Forn_Codigo asc"
+                OrdemCombo = " order by  Forn_Razao asc"
             Case "Data da Compra"
 
                 OrdemCombo = " order by  DataPedido desc "
+                filtrar = ""
 
             Case "Contato"
 
@@ -166,9 +168,9 @@ Public Class ExplorarCompras
         Select Case Combo
             Case "Número"
 
-                ' IsNumeric is False for an empty box, so clearing the text while searching by
-                ' Número also shows this message.
-                If IsNumeric(txtProcurar.Text) = False Then
+                ' An empty box is not checked, so clearing the text while searching by Número
+                ' does not show this message and the filter then matches every number.
+                If txtProcurar.Text.Trim <> "" AndAlso IsNumeric(txtProcurar.Text) = False Then
                     MsgBox("Número inválido.", MsgBoxStyle.Critical)
                     txtProcurar.Text = ""
                     txtProcurar.Focus()
