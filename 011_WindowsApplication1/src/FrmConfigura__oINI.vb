@@ -80,18 +80,18 @@ Public Class FrmConfiguraçãoINI
         Dim sFromEmail As String = TxtEmail.Text
         Dim mail As New System.Net.Mail.MailMessage
 
+        Try
         mail.From = New System.Net.Mail.MailAddress(TxtEmail.Text)
         mail.Subject = "Email teste garmevio"
         mail.Body = "Email teste garmevio"
         mail.To.Add(TxtEmail.Text)
 
-        Try
-            Dim smtp As New SmtpClient(sSmtpServer)
-            ' Save trims the password, but this test reads the box untrimmed.
-            smtp.Credentials = New System.Net.NetworkCredential(TxtUsuário.Text.Trim, TxtSenha.Text)
+            Using smtp As New SmtpClient(sSmtpServer)
 
             If CheckAutenticar.Checked = True Then
                 smtp.Host = sSmtpServer
+                ' Save trims the password, but this test reads the box untrimmed.
+                smtp.Credentials = New System.Net.NetworkCredential(TxtUsuário.Text.Trim, TxtSenha.Text)
             End If
 
 
@@ -110,6 +110,7 @@ Public Class FrmConfiguraçãoINI
 
             smtp.Send(mail)
             MsgBox("Email enviado com sucesso!", MsgBoxStyle.Information)
+            End Using
         Catch ex As Exception
             MsgBox("Erro ao enviar e-mail : " & Err.Description)
         End Try
