@@ -91,6 +91,11 @@ Public Class FrmConsultaEstoque
                         ' grid.
                         MsgBox("Filial: " & Listadeempresas(contador).Fantasia & " não esta on-Line.", MsgBoxStyle.Critical)
 
+                    Finally
+
+                        If MyDR IsNot Nothing AndAlso Not MyDR.IsClosed Then MyDR.Close()
+                        ConexaoSQL.Close()
+
                     End Try
 
                 Catch ex As Exception
