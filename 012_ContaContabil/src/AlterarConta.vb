@@ -27,7 +27,9 @@ Public Class AlterarConta
         ' record is inserted.
         MyDR = cmd.ExecuteReader(System.Data.CommandBehavior.CloseConnection)
 
-        If Not MyDR.Read() Then
+        Dim contaExiste As Boolean = MyDR.Read()
+        MyDR.Close()
+        If Not contaExiste Then
             Conexao = New OleDbConnection(ConnectionString)
             MySql = "select * from banco where numero = ?"
             cmd = New OleDbCommand(MySql, Conexao)
@@ -37,7 +39,9 @@ Public Class AlterarConta
 
             ' A new account can only be created for a bank code found in the banco table. Updates
             ' do not check this.
-            If Not MyDR.Read() Then
+            Dim bancoExiste As Boolean = MyDR.Read()
+            MyDR.Close()
+            If Not bancoExiste Then
                 MsgBox("Banco não encontrado.", MsgBoxStyle.Information, "Garmevio")
                 txtnomebanco.Focus()
                 Exit Sub
@@ -204,6 +208,7 @@ Public Class AlterarConta
             ' The name is cleared when the code is not found, so it never shows the name of a
             ' different bank.
             If Not MyDR.Read() Then
+                MyDR.Close()
                 txtnomebanco.Text = ""
                 MsgBox("Banco não encontrado.", MsgBoxStyle.Information, "Garmevio")
 
@@ -211,6 +216,7 @@ Public Class AlterarConta
                 Exit Sub
             End If
             txtnomebanco.Text = MyDR.Item("nome")
+            MyDR.Close()
 
         End If
     End Sub
