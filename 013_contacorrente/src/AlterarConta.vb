@@ -44,6 +44,7 @@ Public Class AlterarConta
         If Not MyDR.Read Then
             MsgBox("Banco não cadastrado.", MsgBoxStyle.Information, "Garmevio")
             txtbanco.Focus()
+            MyDR.Close()
             Exit Sub
         Else
             idBanco = MyDR("idbanco")
@@ -51,9 +52,10 @@ Public Class AlterarConta
 
         'primeiro - testa se a agencia já existe
         Conexao = New OleDbConnection(ConnectionString)
-        MySql = "select * from agencia where codigoagencia  = ?"
+        MySql = "select * from agencia where codigoagencia  = ? and idbanco = ?"
         cmd = New OleDbCommand(MySql, Conexao)
         cmd.Parameters.AddWithValue("?", Me.txtcodagencia.Text.Trim)
+        cmd.Parameters.AddWithValue("?", idBanco)
         If Conexao.State = ConnectionState.Closed Then
             Conexao.Open()
         End If
@@ -62,6 +64,7 @@ Public Class AlterarConta
         ' MyDR from the bank lookup is still open and is read again in the INSERT below, so it
         ' must not be closed before this branch.
         If Not MyDR2.Read Then
+            MyDR2.Close()
             'se nao existe entao crio o registro e pego o id
             MySql = "  INSERT INTO Agencia(IdBanco,CodigoAgencia,nome) " & vbTab & _
                                          "VALUES (" & MyDR("IdBanco") & ",?,' ')"
@@ -78,15 +81,19 @@ Public Class AlterarConta
                 cmd.ExecuteNonQuery()
             Catch ex As Exception
                 MsgBox("Erro ao Gravar agência. " & ex.Message.ToString(), MsgBoxStyle.Critical, "Garmevio")
+                MyDR.Close()
+                Exit Sub
             Finally
+                Conexao.Close()
             End Try
 
             ' The new branch id is read back by code. If no row matches, idAgencia keeps its
             ' earlier value.
             Conexao = New OleDbConnection(ConnectionString)
-            MySql = "select * from agencia where codigoagencia  =  ?"
+            MySql = "select * from agencia where codigoagencia  =  ? and idbanco = ?"
             cmd = New OleDbCommand(MySql, Conexao)
             cmd.Parameters.AddWithValue("?", Me.txtcodagencia.Text.Trim)
+            cmd.Parameters.AddWithValue("?", idBanco)
             If Conexao.State = ConnectionState.Closed Then
                 Conexao.Open()
             End If
@@ -97,6 +104,8 @@ Public Class AlterarConta
         Else
             idAgencia = MyDR2("idagencia")
         End If
+        MyDR2.Close()
+        MyDR.Close()
 
         ' OleDb binds ? by position, so values must be added in the same order as the placeholders
         ' in MySql.
@@ -119,8 +128,10 @@ Public Class AlterarConta
             If MyDR.Read Then
                 MsgBox("Conta Já Cadastrada.", MsgBoxStyle.Information, "Garmevio")
                 txtnomebanco.Focus()
+                MyDR.Close()
                 Exit Sub
             Else
+                MyDR.Close()
                 MySql = "INSERT INTO ContaCorrente(IdBanco,IdAgencia,Conta,Limite,ContaMovimento,CodigoDaEmpresa,NomeDaEmpresa,DigitoConta,RazaoContaCorrente,IdEmpresa,UltimaRemessa"
                 MySql = MySql & ",Lote,Saldo,CodAgencia,DCAgencia,NomeAgencia,Banco,NomeBanco,apelido)"
                 ' Limite, ContaMovimento and Saldo start as '0'. NomeDaEmpresa, RazaoContaCorrente
@@ -132,16 +143,16 @@ Public Class AlterarConta
                 parametros.AddRange(New String() {txtLote.Text.Trim, txtcodagencia.Text.Trim, txtdcagencia.Text.Trim, txtnomeagencia.Text.Trim, txtbanco.Text.Trim, txtnomebanco.Text.Trim, txtapelido.Text.Trim})
             End If
         Else
-            ' An update sets Saldo back to '0' and finds the row by account number alone.
+            ' An update keeps Saldo and finds the row by account number alone.
             MySql = "Update ContaCorrente SET  CodigoDaEmpresa =?,DigitoConta =?"
-            MySql = MySql & ",UltimaRemessa =?,Lote =?,Saldo ='0'"
-            MySql = MySql & ",CodAgencia =?,DCAgencia =?,NomeAgencia =?,Apelido =?,nomebanco=?"
+            MySql = MySql & ",UltimaRemessa =?,Lote =?"
+            MySql = MySql & ",CodAgencia =?,DCAgencia =?,NomeAgencia =?,Apelido =?,nomebanco=?,Banco =?,IdBanco =?,IdAgencia =?"
 
             MySql = MySql & " WHERE conta=?"
             parametros.AddRange(New String() {txtcodempresa.Text.Trim, txtdcconta.Text.Trim, txtremessa.Text.Trim, txtLote.Text.Trim})
             ' The account number goes last because WHERE conta=? is the last placeholder. That
-            ' makes 10 values for 10 ?.
-            parametros.AddRange(New String() {txtcodagencia.Text.Trim, txtdcagencia.Text.Trim, txtnomeagencia.Text.Trim, txtapelido.Text.Trim, txtnomebanco.Text.Trim, Me.txtconta.Text.Trim})
+            ' makes 13 values for 13 ?.
+            parametros.AddRange(New String() {txtcodagencia.Text.Trim, txtdcagencia.Text.Trim, txtnomeagencia.Text.Trim, txtapelido.Text.Trim, txtnomebanco.Text.Trim, txtbanco.Text.Trim, CStr(idBanco), CStr(idAgencia), Me.txtconta.Text.Trim})
 
         End If
 
