@@ -92,6 +92,7 @@ Public Class Contas
 
         If Not MyDR.Read Then
             MsgBox("Conta não localizada.", MsgBoxStyle.Information, "Garmevio")
+            MyDR.Close()
 
         Else
             With AlterarConta
@@ -111,6 +112,7 @@ Public Class Contas
                 .txtLote.Text = MyDR("lote")
                 .txtcodempresa.Text = MyDR("codigodaempresa")
                 .txtremessa.Text = MyDR("ultimaremessa")
+                MyDR.Close()
 
                 TipoRegistro = "Alterar"
                 .ShowDialog()
@@ -129,17 +131,19 @@ Public Class Contas
         End If
         ' Any non-blank UltimaRemessa blocks deletion. This check runs after the user has already
         ' confirmed.
-        If DataGridView1.CurrentRow.Cells("UltimaRemessa").Value.trim.ToString <> "" Then
+        If DataGridView1.CurrentRow.Cells("UltimaRemessa").Value.ToString.Trim <> "" Then
             MsgBox("Conta possui remessa enviada, verificar.", MsgBoxStyle.Critical, "Garmevio")
             Exit Sub
         End If
         Conexao = New OleDbConnection(ConnectionString)
 
-        Dim Sql1 As String = "Delete from contacorrente where conta = ?"
+        Dim Sql1 As String = "Delete from contacorrente where banco = ? and codagencia = ? and conta = ?"
         Dim Atividade As OleDbCommand = New OleDbCommand(Sql1, Conexao)
         Atividade.CommandType = CommandType.Text
         Try
-            ' The delete matches on conta alone, so every row with that account number is removed.
+            ' The delete matches on banco, codagencia and conta, so only the selected account is removed.
+            Atividade.Parameters.Add(New OleDbParameter("banco", DataGridView1.CurrentRow.Cells("banco").Value))
+            Atividade.Parameters.Add(New OleDbParameter("codagencia", DataGridView1.CurrentRow.Cells("Agencia").Value))
             Atividade.Parameters.Add(New OleDbParameter("conta", Trim(DataGridView1.CurrentRow.Cells("conta").Value)))
             If Conexao.State = ConnectionState.Closed Then Conexao.Open()
             Atividade.ExecuteNonQuery()
@@ -264,7 +268,7 @@ Public Class Contas
         ' The preview opens only when the print dialog returns OK.
         If Me.PrintDialog.ShowDialog = DialogResult.OK Then
 
-            Dim pd As New System.Drawing.Printing.PrintDocument
+            Dim pd As System.Drawing.Printing.PrintDocument = Me.PrintDocument
 
             AddHandler pd.PrintPage, AddressOf Me.pdRelatorios_PrintPage
             AddHandler pd.BeginPrint, AddressOf Me.Begin_Print
@@ -388,15 +392,15 @@ Public Class Contas
             'Increment the count of lines printed (line)
             line += 1
         End While
+        Dim paginaCheia As Boolean = line >= linesPerPage
 
         e.Graphics.DrawLine(blackPen, leftMargin, bottonMargin, rightMargin, bottonMargin)
 
         'Desenhando o rodapé
         e.Graphics.DrawString(Date.Now.ToString, fontenormal, Brushes.Black, leftMargin, bottonMargin, New StringFormat)
 
-        ' After the loop, line is raised by the rounded line height plus one, and another page is
-        ' requested when that exceeds linesPerPage. With 58 lines per page and a height of 15, a
-        ' page holding 43 or more rows asks for another page.
+        ' After the loop, line is raised by the rounded line height plus one. Another page is
+        ' requested only when this page was filled before the accounts ran out.
         line = line + CInt(fonte4.GetHeight(e.Graphics))
         line = line + 1
 
@@ -405,20 +409,28 @@ Public Class Contas
         paginaAtual = paginaAtual + 1
 
         'Verificando se irá imprimir outra página
-        If line > linesPerPage Then
+        If paginaCheia Then
             e.HasMorePages = True
         Else
             e.HasMorePages = False
         End If
 
+        blackPen.Dispose()
+        fonte1.Dispose()
+        fonte2.Dispose()
+        fonte3.Dispose()
+        fontenormal.Dispose()
+        fonte4.Dispose()
     End Sub
 
     ''' <summary>
-    ''' This closes the accounts reader and its connection opened in Begin_Print.
+    ''' This closes the readers and connections opened in Begin_Print.
     ''' </summary>
     Private Sub End_Print(ByVal sender As Object, ByVal byvale As System.Drawing.Printing.PrintEventArgs)
         MyDR.Close()
         Conexao.Close()
+        MyDR2.Close()
+        ConexaoEmpresa.Close()
     End Sub
 
 End Class
