@@ -19,6 +19,7 @@ Public Class Endereços
         For Each parametro As String In parametros
             cmd.Parameters.AddWithValue("?", parametro)
         Next
+        mydr = Nothing
         Try
             cmd.Connection.Open()
             mydr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
@@ -31,6 +32,9 @@ Public Class Endereços
         Catch ex As Exception
             MsgBox("Erro: " & Err.Description)
             Return Nothing
+        Finally
+            If mydr IsNot Nothing Then mydr.Close()
+            conexao.Close()
         End Try
     End Function
 
