@@ -331,7 +331,7 @@ Public Class Produtos
         End If
 
         ' "1" means active. Any other value means inactive.
-        If mydr("estoque_ativo") = "1" Then
+        If Not IsDBNull(mydr("estoque_ativo")) AndAlso mydr("estoque_ativo") = "1" Then
             ObjProduto.estoque_ativo = True
         Else
             ObjProduto.estoque_ativo = False
