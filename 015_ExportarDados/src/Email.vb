@@ -5,7 +5,7 @@ Imports ExportarDados.Sub_Geral
 Public Class Email
     Public ws_anexoEmail As System.Net.Mail.Attachment
     ''' <summary>
-    ''' Mailmsg is a field, so each call adds to the same To and Attachments lists.
+    ''' Mailmsg is a field; its To and Attachments lists are emptied at the end of each call.
     ''' </summary>
     Public Mailmsg As New System.Net.Mail.MailMessage()
     Dim ws_erro As Integer
@@ -29,13 +29,13 @@ Public Class Email
             Exit Function
         End If
 
-        Mailmsg.To.Add(New MailAddress(Destino))
-        Mailmsg.From = New MailAddress(myemail)
-        Mailmsg.IsBodyHtml = True
-        Mailmsg.Subject = Assunto
-        Mailmsg.Attachments.Add(New System.Net.Mail.Attachment(Anexo)) ' Adiciona Um Anexo.
-        Mailmsg.Body = Mensagem
         Try
+            Mailmsg.To.Add(New MailAddress(Destino))
+            Mailmsg.From = New MailAddress(myemail)
+            Mailmsg.IsBodyHtml = True
+            Mailmsg.Subject = Assunto
+            Mailmsg.Attachments.Add(New System.Net.Mail.Attachment(Anexo)) ' Adiciona Um Anexo.
+            Mailmsg.Body = Mensagem
             Dim smtp As New SmtpClient(Servidor)
             smtp.Credentials = New System.Net.NetworkCredential(Fu_le_Meuini("exportardados", "usuario", 100), Fu_le_Meuini("exportardados", "senha", 100))
 
@@ -61,6 +61,11 @@ Public Class Email
             ' ws_erro is reset at the start and set only by Catch, so this message shows only when
             ' Send did not throw.
             If ws_erro = 0 Then MsgBox("E-mail Enviado Com Sucesso", MsgBoxStyle.Information)
+            For Each anexoItem As System.Net.Mail.Attachment In Mailmsg.Attachments
+                anexoItem.Dispose()
+            Next
+            Mailmsg.Attachments.Clear()
+            Mailmsg.To.Clear()
         End Try
 
     End Function
