@@ -68,17 +68,17 @@ Public Class EnvioEmail
         ' The cursor is reset on success, in Catch, and again before Close.
         Me.Cursor = Cursors.WaitCursor
 
-        ' These lines run before the Try, so an exception from an address or the attachment is not
+        ' These lines run inside the Try, so an exception from an address or the attachment is
         ' handled by the Catch below.
-        Mailmsg.To.Add(New MailAddress(txtDestino.Text))
-        Mailmsg.From = New MailAddress(Fu_le_Meuini("ExportarDados", "email", 100).Trim)
-        ' The body is HTML, which is why the template in Load uses <br/> and not only vbNewLine
-        ' for line breaks.
-        Mailmsg.IsBodyHtml = True
-        Mailmsg.Subject = txtAssunto.Text
-        Mailmsg.Attachments.Add(New System.Net.Mail.Attachment(caminho)) ' Adiciona Um Anexo.
-        Mailmsg.Body = TxtMensagem.Text
         Try
+            Mailmsg.To.Add(New MailAddress(txtDestino.Text))
+            Mailmsg.From = New MailAddress(Fu_le_Meuini("ExportarDados", "email", 100).Trim)
+            ' The body is HTML, which is why the template in Load uses <br/> and not only vbNewLine
+            ' for line breaks.
+            Mailmsg.IsBodyHtml = True
+            Mailmsg.Subject = txtAssunto.Text
+            Mailmsg.Attachments.Add(New System.Net.Mail.Attachment(caminho)) ' Adiciona Um Anexo.
+            Mailmsg.Body = TxtMensagem.Text
             Dim smtp As New SmtpClient(Fu_le_Meuini("ExportarDados", "smtp", 100))
             smtp.UseDefaultCredentials = False
             smtp.Credentials = New System.Net.NetworkCredential(Fu_le_Meuini("ExportarDados", "usuario", 100).Trim, Fu_le_Meuini("ExportarDados", "senha", 100).Trim)
@@ -105,6 +105,7 @@ Public Class EnvioEmail
             Me.Cursor = Cursors.Default
             MsgBox("Erro Durante Envio de Email. " + Err.Description, MsgBoxStyle.Critical)
         End Try
+        Mailmsg.Dispose()
         Me.Cursor = Cursors.Default
         ' The form closes after every attempt, whether or not the send succeeded.
         Me.Close()
