@@ -13,8 +13,8 @@ Public Class CadastrodeDocumento
             Exit Sub
         End If
 
-        If txtcodigo.Text.Trim.Length > 20 Then
-            MsgBox("Tamanho máximo permitido 20 caracteres.", MsgBoxStyle.Information, "Garmevio")
+        If txtcodigo.Text.Trim.Length > 2 Then
+            MsgBox("Tamanho máximo permitido 2 caracteres.", MsgBoxStyle.Information, "Garmevio")
             Exit Sub
         End If
 
@@ -25,7 +25,7 @@ Public Class CadastrodeDocumento
         Conexao = New OleDbConnection(ConnectionString)
         Conexao.Open()
         cmd = New OleDbCommand(Sql, Conexao)
-        cmd.Parameters.AddWithValue("@Código", Mid(txtcodigo.Text, 1, 2))
+        cmd.Parameters.AddWithValue("@Código", Mid(txtcodigo.Text.Trim, 1, 2))
         cmd.Parameters.AddWithValue("@Descrição", txtdescricao.Text)
         Try
             cmd.ExecuteNonQuery()
