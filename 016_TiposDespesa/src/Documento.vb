@@ -95,6 +95,7 @@ Partial Class Documento
         End If
 
         Dim pdRelatorios As System.Drawing.Printing.PrintDocument = New System.Drawing.Printing.PrintDocument
+        pdRelatorios.PrinterSettings = PrintDialog1.PrinterSettings
         AddHandler pdRelatorios.PrintPage, AddressOf Me.pdRelatorios_PrintPage
         AddHandler pdRelatorios.BeginPrint, AddressOf Me.Begin_Print
         AddHandler pdRelatorios.EndPrint, AddressOf Me.End_Print
@@ -216,8 +217,6 @@ Partial Class Documento
         e.Graphics.DrawString(DateTime.Now.ToString, FontSmall, Brushes.Black, leftMargin, bottomMargin, New StringFormat)
 
         ' Avalia se existem mais páginas
-        conTotalDeLinhas += CInt(FontNormal.GetHeight(e.Graphics))
-
         conTotalDeLinhas = (conTotalDeLinhas + 1)
 
         ' The page number is printed before it is incremented, so page one shows 1.
@@ -229,6 +228,13 @@ Partial Class Documento
         Else
             e.HasMorePages = False
         End If
+
+        pn.Dispose()
+        Fontkey.Dispose()
+        FontCod.Dispose()
+        FontTitle.Dispose()
+        FontSmall.Dispose()
+        FontNormal.Dispose()
     End Sub
 
     Private Sub End_Print(ByVal sender As Object, ByVal byvale As System.Drawing.Printing.PrintEventArgs)
@@ -314,6 +320,7 @@ Partial Class Documento
                 MsgBox("Empresa " & CódigoDaEmpresa & " não localizada.", MsgBoxStyle.Critical)
                 End
             End If
+            CódigoDaEmpresa = 1
         End If
         NomeEmpresa = EMpresas.Empresa
 
