@@ -41,12 +41,11 @@ Public Class IncluirNCM
         Next
         Try
             cmd.ExecuteNonQuery()
+            MsgBox("Registro Concluído.", vbInformation)
         Catch ex As Exception
             MsgBox("Erro Durante Atualização de NCM.  - " & Err.Description, vbCritical)
             ' Leaving here skips the log and the reset, so the typed values stay on screen.
             Exit Sub
-        Finally
-            MsgBox("Registro Concluído.", vbInformation)
         End Try
         ' The log holds the SQL text with its placeholders, not the values.
         MeuLog.log(String.Format(Now & " - " & Trim(CódigoDoUsuário) + " -  - Inclusão/Alteração de NCM: " & Mysql), "LOGSynezaPro.dat")
