@@ -8,7 +8,7 @@ Public Class MeuLog
         ' An existing file is appended to, never truncated.
         If File.Exists(nomearquivo) Then
             sw = File.AppendText(nomearquivo)
-        ElseIf Directory.Exists(Path.GetDirectoryName(nomearquivo)) Then
+        ElseIf String.Equals(Path.GetDirectoryName(nomearquivo), "") OrElse Directory.Exists(Path.GetDirectoryName(nomearquivo)) Then
             sw = File.CreateText(nomearquivo)
         Else
             ' A relative name, so it resolves against the current working directory.
