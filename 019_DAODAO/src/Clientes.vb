@@ -89,6 +89,9 @@ Sai_sub:
                 MyDr.Close()
             End If
             MyDr = Nothing
+            If Conexao IsNot Nothing Then
+                Conexao.Close()
+            End If
         End Try
 
     End Function
@@ -210,7 +213,8 @@ Sai_sub:
     Public Function EliminaAspas(ByVal texto As String)
         Dim Resultado As Object
         Dim i As Integer
-        For i = 1 To Len(Trim(texto))
+        texto = Trim(texto)
+        For i = 1 To Len(texto)
             ' Straight quotes, acute accents and ampersands are dropped. Empty input returns
             ' Nothing, not "", because Resultado starts uninitialized.
             If Mid$(texto, i, 1) = "'" Or Mid$(texto, i, 1) = "´" Or Mid$(texto, i, 1) = "&" Then
