@@ -33,8 +33,8 @@ Public Class Movimento
         Try
             cmd.Connection.Open()
             MyDr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
-            ' Only the first matching row is mapped. No row returns Nothing, and a failure also
-            ' returns Nothing after the message.
+            ' Only the first matching row is mapped. No row returns Nothing, and a failure is
+            ' rethrown after the message.
             If MyDr.Read() Then
                 Return AtualizaCampos()
             Else
@@ -42,6 +42,7 @@ Public Class Movimento
             End If
         Catch ex As Exception
             MsgBox("Ocorreram Erros Durante Leitura do Movimento. " & Err.Description)
+            Throw
         Finally
             ' This runs after AtualizaCampos, so the row is read while the connection is still
             ' open.
