@@ -26,10 +26,12 @@ Public Class CadSetor
             ' CloseConnection makes closing MyDR also close this connection.
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If MyDR.Read Then
+                MyDR.Close()
                 MsgBox("Setor Já Cadastrado.", 64, "Garmevio")
                 txtCadSetor.Focus()
                 Exit Sub
             End If
+            MyDR.Close()
         End If
 
         Sql = "update Setor set Setor_Descricao = ? where Setor_Codigo = ?"
@@ -74,10 +76,12 @@ Public Class CadSetor
         cmd.Connection.Open()
         MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
         If MyDR.Read Then
+            MyDR.Close()
             MsgBox("Setor Já Cadastrado.", 64, "Garmevio")
             txtCadSetor.Focus()
             Exit Sub
         End If
+        MyDR.Close()
 
         Sql = "INSERT INTO Setor(Setor_Descricao)"
         Sql = Sql & " values (?)"
