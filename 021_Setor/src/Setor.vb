@@ -14,6 +14,7 @@ Public Class Setor
 
     Private OEmpresas As New BLL.Empresa
     Private EMpresas As New Model.Empresa
+    Private LinhaPendente As Boolean
 
     ''' <summary>
     ''' End stops the whole application, not only this form.
@@ -42,10 +43,12 @@ Public Class Setor
         ' CloseConnection closes the connection when this reader is closed.
         MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
         If MyDR.Read() = True Then
+            MyDR.Close()
             MsgBox("Esta Setor Possui Dados Cadastrados em Produtos, Não Pode Ser Excluído.", vbInformation, "Garmevio")
             Exit Sub
         End If
-        ' The delete runs on its own new connection, apart from the one held by MyDR.
+        MyDR.Close()
+        ' The delete runs on its own new connection, apart from the one used by MyDR.
         Conexao = New OleDbConnection(ConnectionString)
 
         Dim SqlExclusao As String
@@ -182,6 +185,7 @@ Public Class Setor
                 MsgBox("Empresa " & CódigoDaEmpresa & " não localizada.", vbCritical)
                 End
             End If
+            CódigoDaEmpresa = "1"
         End If
         CodEmpresa = EMpresas.Código
 
@@ -263,7 +267,7 @@ Public Class Setor
             Exit Sub
         End If
 
-        Dim pd As New System.Drawing.Printing.PrintDocument
+        Dim pd As System.Drawing.Printing.PrintDocument = PrintDocument
         AddHandler pd.PrintPage, AddressOf Me.pdRelatorios_PrintPage
         AddHandler pd.BeginPrint, AddressOf Me.Begin_Print
         AddHandler pd.EndPrint, AddressOf Me.End_Print
@@ -310,6 +314,7 @@ Public Class Setor
 
         RelatorioTitulo = "Lista de Setores"
         paginaAtual = 1
+        LinhaPendente = False
 
     End Sub
 
@@ -349,9 +354,10 @@ Public Class Setor
         e.Graphics.DrawLine(ObjPen, LeftMargin, 160 + 30, RightMargin, 160 + 30) 'Linha
 
         Linhastotais = CInt(e.MarginBounds.Height / FonteNormal9.GetHeight(e.Graphics) - 9)
-        ' Linha is tested before Read because AndAlso stops early, so a full page never reads a
-        ' row it cannot draw, and that row starts the next page.
-        While (Linha < Linhastotais) AndAlso MyDR.Read()
+        ' Linha is tested before Read because AndAlso stops early; a row read ahead at the end of
+        ' the previous page is drawn first and starts this page.
+        While (Linha < Linhastotais) AndAlso (LinhaPendente OrElse MyDR.Read())
+            LinhaPendente = False
             yPos = TopMargin + ((Linha) * FonteNormal9.GetHeight(e.Graphics))
 
             e.Graphics.DrawString(MyDR("Setor_Codigo").ToString(), FonteNormal9, Brushes.Black, LeftMargin + 250, yPos, New StringFormat())
@@ -363,25 +369,31 @@ Public Class Setor
         e.Graphics.DrawLine(ObjPen, LeftMargin, BottomMargin, RightMargin, BottomMargin)
         e.Graphics.DrawString(Date.Now.ToString(), Fonte9, Brushes.Black, LeftMargin, BottomMargin, New StringFormat())
 
-        Linha = Linha + CInt(FonteNormal9.GetHeight(e.Graphics))
-
-        Linha = Linha + 1
         e.Graphics.DrawString("Página : " & paginaAtual, Fonte9, Brushes.Black, RightMargin - 50, BottomMargin, New StringFormat())
         paginaAtual = paginaAtual + 1
 
-        If Linha > Linhastotais Then
+        If MyDR.Read() Then
+            LinhaPendente = True
             e.HasMorePages = True
         Else
             e.HasMorePages = False
         End If
+        ObjPen.Dispose()
+        fonte8.Dispose()
+        fonteTitulo.Dispose()
+        FonteNormal.Dispose()
+        Fonte9.Dispose()
+        FonteNormal9.Dispose()
     End Sub
 
     ''' <summary>
-    ''' Closes the Setor reader and its connection from Begin_Print.
+    ''' Closes the Setor and company readers and their connections from Begin_Print.
     ''' </summary>
     Private Sub End_Print(ByVal sender As Object, ByVal byvale As System.Drawing.Printing.PrintEventArgs)
         MyDR.Close()
         Conexao.Close()
+        MyDR2.Close()
+        ConexaoEmpresa.Close()
 
     End Sub
 
