@@ -16,6 +16,7 @@ Public Class ImportarCSV
     Public Recebimentos As List(Of Model.Recebimento) = New List(Of Model.Recebimento)
 
     Dim contador As Integer
+    Dim BaixaConcluida As Boolean
     Dim Qtde As Decimal = 0
     Dim valor As Decimal = 0
 
@@ -80,6 +81,7 @@ Public Class ImportarCSV
                 MsgBox("Empresa " & CódigoDaEmpresa & " não localizada.", MsgBoxStyle.Critical)
                 End
             End If
+            CódigoDaEmpresa = 1
         End If
 
 
@@ -170,7 +172,7 @@ Public Class ImportarCSV
             If DataGridView1.Rows(row.index).Cells(0).Value Is Nothing Then Exit For
             If Convert.ToString(DataGridView1.Rows(row.index).Cells("Num Título").Value) <> "" Then
                 Baixar_registro(DataGridView1.Rows(row.index).Cells("Num Título").Value.ToString)
-                contador += 1
+                If BaixaConcluida Then contador += 1
             End If
         Next
 
@@ -191,11 +193,13 @@ Public Class ImportarCSV
             mysql = " update recebimento set pagamento ='" & Format(Data.Value, "dd/MM/yyyy") & "' where numerotitulo=?"
         End If
 
+        BaixaConcluida = False
         Try
             If conexao.State = ConnectionState.Closed Then conexao.Open()
             cmd = New OleDbCommand(mysql, conexao)
             cmd.Parameters.AddWithValue("@numerotitulo", Convert.ToString(Num))
             cmd.ExecuteNonQuery()
+            BaixaConcluida = True
         Catch ex As Exception
             MsgBox("Erro baixando recebimento. " & Err.Description, MsgBoxStyle.Critical)
         End Try
@@ -208,7 +212,7 @@ Public Class ImportarCSV
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
 
         OpenFileDialog1.InitialDirectory = App_Path() & "\arquivos\"
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         txtNomeArquivo.Text = OpenFileDialog1.FileName
 
         MostrarGrid()
@@ -228,8 +232,9 @@ Public Class ImportarCSV
         contador = 0
 
         'READ FILE
+        Dim reader As StreamReader = Nothing
         Try
-            Dim reader As New StreamReader(filePath)
+            reader = New StreamReader(filePath)
             Dim cabeçalho As String = ""
             cabeçalho = reader.ReadLine()
 
@@ -281,10 +286,10 @@ Public Class ImportarCSV
                 End If
             Loop
 
-            reader.Close()
         Catch ex As Exception
             MsgBox("Erro : " & Err.Description, MsgBoxStyle.Critical)
         Finally
+            If reader IsNot Nothing Then reader.Close()
             ' Runs even after an error and reports deposits found, matched or not.
             MsgBox("Foram Localizados " & contador & " registro(s) ",
                        MsgBoxStyle.Information)
