@@ -111,9 +111,11 @@ Public Class frmRetorno
                 If System.IO.File.Exists(App_Path() & "\Retorno\Processados\" & NomeArquivo) Then
                     System.IO.File.Delete(App_Path() & "\Retorno\Processados\" & NomeArquivo)
                 End If
-                System.IO.File.Move(App_Path() & "\Retorno\" & NomeArquivo, App_Path() & "\Retorno\Processados\" & NomeArquivo)
+                System.IO.File.Move(Arquivo, App_Path() & "\Retorno\Processados\" & NomeArquivo)
             Catch ex As Exception
                 MsgBox("Erro: " & ex.Message, MsgBoxStyle.Information, "Garmevio")
+            Finally
+                If conexao.State = ConnectionState.Open Then conexao.Close()
             End Try
             Me.Cursor = Cursors.Default
         End If
@@ -230,8 +232,8 @@ Public Class frmRetorno
 
                         retorno = fluxoTexto.ReadLine
                         DataCredito = Mid(retorno, 146, 2) & "/" & Mid(retorno, 148, 2) & "/" & Mid(retorno, 150, 4)
-                        If DataCredito = "  /  /  " Then DataCredito = Dataocorrencia
                         Dataocorrencia = Mid(retorno, 138, 2) & "/" & Mid(retorno, 140, 2) & "/" & Mid(retorno, 142, 4)
+                        If DataCredito = "  /  /    " Then DataCredito = Dataocorrencia
                         ValorPago = FormatCurrency((Mid(retorno, 78, 15) / 100))
                         MultaJuros = Mid(retorno, 18, 15) / 100
                         outrosCreditos = Mid(retorno, 123, 15) / 100
@@ -302,8 +304,8 @@ Public Class frmRetorno
 
                 retorno = fluxoTexto.ReadLine
                 DataCredito = Mid(retorno, 146, 2) & "/" & Mid(retorno, 148, 2) & "/" & Mid(retorno, 150, 4)
-                If DataCredito = "  /  /  " Then DataCredito = Dataocorrencia
                 Dataocorrencia = Mid(retorno, 138, 2) & "/" & Mid(retorno, 140, 2) & "/" & Mid(retorno, 142, 4)
+                If DataCredito = "  /  /    " Then DataCredito = Dataocorrencia
                 ValorPago = FormatCurrency((Mid(retorno, 78, 15) / 100))
                 MultaJuros = Mid(retorno, 18, 15) / 100
                 outrosCreditos = Mid(retorno, 123, 15) / 100
@@ -412,7 +414,7 @@ Public Class frmRetorno
 
             For i As Int16 = 0 To ox.Length - 1
                 Try
-                    sqlOcorrencia = "SELECT ocorrenciaDesc FROM ocorrencias where ocorrenciaCod = '" & ox(i) & "' and bancosCod = " & codBanco
+                    cmd.Parameters(0).Value = ox(i)
                     dr = cmd.ExecuteReader
                     If dr.Read Then
                         descOcorrencia &= dr("ocorrenciaDesc")
@@ -434,7 +436,7 @@ Public Class frmRetorno
         Try
             drRec = cmdRec.ExecuteReader
             If drRec.Read Then
-                If IsDBNull(drRec("NumBanco")) = CBool(numeroBanco) Then
+                If Not IsDBNull(drRec("NumBanco")) Then
                     numBanco = numeroBanco
                 End If
             End If
@@ -579,7 +581,7 @@ Public Class frmRetorno
                 cmdRecebimento.Parameters.AddWithValue("?", Trim(NumeroTitulo))
                 'Atualiza recebimento
                 Dim valor As Double = ValorTítulo
-                Dim pagto As Double = ValorPago
+                Dim pagto As Double = If(TipoBcoDados = "SQL", Val(ValorPago), CDbl(ValorPago))
 
                 If valor > pagto And (codOcorrencia = "06" Or codOcorrencia = "07" Or codOcorrencia = "08") Then
                     MsgBox("Valor do Título Maior é que o Valor do Pagamento!!!..." & vbCrLf & _
@@ -626,7 +628,9 @@ Public Class frmRetorno
             End If
         Catch ex As Exception
             MsgBox("Erro: " & ex.Message, MsgBoxStyle.Information, "Garmevio!")
-
+            Return ""
+        Finally
+            cn.Close()
         End Try
     End Function
 
