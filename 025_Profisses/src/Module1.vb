@@ -75,11 +75,11 @@ Fu_le_Erro:
 
     Public Declare Function GetSystemDirectory Lib "kernel32" Alias _
     "GetSystemDirectoryA" (ByVal lpBuffer As String, _
-    ByVal nSize As Long) As Long
+    ByVal nSize As Integer) As Integer
 
 
     Public Declare Function GetWindowsDirectory Lib "kernel32" Alias _
        "GetWindowsDirectoryA" (ByVal lpBuffer As String, _
-       ByVal nSize As Long) As Long
+       ByVal nSize As Integer) As Integer
 
 End Module
