@@ -145,6 +145,7 @@ Public Class Profissões
         Catch ex As Exception
             MsgBox(Err.Description)
             MsgBox("Erro Durante Leitura da Tabela Empresa.", MsgBoxStyle.Critical)
+            End
         Finally
             If Conexao.State = ConnectionState.Open Then
                 Conexao.Close()
@@ -210,9 +211,11 @@ Public Class Profissões
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Me.PrintDocument1 = New PrintDocument
         Me.PrintDialog1.Document = Me.PrintDocument1
-        Me.PrintDialog1.ShowDialog()
+        If Me.PrintDialog1.ShowDialog() <> DialogResult.OK Then
+            Exit Sub
+        End If
 
-        Dim document As New PrintDocument()
+        Dim document As PrintDocument = Me.PrintDocument1
         AddHandler document.PrintPage, AddressOf pdRelatorios_PrintPage
         AddHandler document.BeginPrint, AddressOf Begin_Print
         AddHandler document.EndPrint, AddressOf End_Print
@@ -293,7 +296,6 @@ Public Class Profissões
         e.Graphics.DrawLine(linha, margemEsq, margemInf, margemDir, margemInf)
         e.Graphics.DrawString(DateTime.Now.ToString, fonteSubtitulo2, Brushes.Black, margemEsq, margemInf, New StringFormat())
 
-        LinhaAtual += CInt(fonteNormal.GetHeight(e.Graphics))
         LinhaAtual = LinhaAtual + 1
         e.Graphics.DrawString("Página : " & Me.paginaAtual, fonteSubtitulo2, Brushes.Black, margemDir - 50, margemInf, New StringFormat())
         Me.paginaAtual += 1
