@@ -74,7 +74,7 @@ trata_erro:
     End Function
 
     Public Shared Function FormataNumero(ByVal campo As Decimal, ByVal zeroEsquerda As Integer) As String
-        FormataNumero = FormatNumber(campo, 2).Replace(".", "").Replace(",", ".")
+        FormataNumero = FormatNumber(campo, 2).Replace(".", "").Replace(",", ".").PadLeft(zeroEsquerda, "0"c)
     End Function
 
     Public Shared Function SubstituiAcentos(ByVal strEntrada As String) As String
