@@ -71,10 +71,12 @@ Public Class CadLinha
         ' CloseConnection makes closing the reader also close its connection.
         MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
         If MyDR.Read Then
+            MyDR.Close()
             MsgBox("Linha Já Cadastrada.", vbInformation, "Garmevio")
             txtCadLinha.Focus()
             Exit Sub
         End If
+        MyDR.Close()
         Sql = "INSERT INTO Linha(Linha_Descricao)"
         Sql = Sql & " values (?)"
         Conexao = New OleDb.OleDbConnection(ConnectionString)
@@ -111,10 +113,12 @@ Public Class CadLinha
             cmd.Connection.Open()
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If MyDR.Read Then
+                MyDR.Close()
                 MsgBox("Linha Já Cadastrada.", vbInformation, "Garmevio")
                 txtCadLinha.Focus()
                 Exit Sub
             End If
+            MyDR.Close()
         End If
         Sql = "update Linha set Linha_Descricao = ? where Linha_Codigo = ?"
         Conexao = New OleDb.OleDbConnection(ConnectionString)
