@@ -83,8 +83,10 @@ Public Class Linha
         ' Any product row that still uses this code blocks the delete.
         If MyDR.Read Then
             MsgBox("Esta Linha Possui Dados Cadastrados em Produtos, Não Pode Ser Excluído.", MsgBoxStyle.Information, "Garmevio")
+            MyDR.Close()
             Exit Sub
         End If
+        MyDR.Close()
 
         Conexao = New OleDbConnection(ConnectionString)
         Dim Sql As String = "Delete from Linha where Linha_Codigo = ?"
@@ -176,6 +178,7 @@ Public Class Linha
                 MsgBox("Empresa " & CódigoDaEmpresa & " não localizada.", MsgBoxStyle.Critical)
                 End
             End If
+            CódigoDaEmpresa = 1
         End If
         CodEmpresa = EMpresas.Código
 
@@ -339,9 +342,8 @@ Public Class Linha
 
         e.Graphics.DrawLine(linePen, leftMargin, bottomMargin, rightMargin, bottomMargin)
         e.Graphics.DrawString(Date.Now.ToString, footerFont, Brushes.Black, leftMargin, bottomMargin, New StringFormat)
-        ' A full page ends with count = lines, and these two additions push count above lines so
-        ' that another page is requested.
-        count += bodyFont.GetHeight(e.Graphics)
+        ' A full page ends with count = lines, and this addition pushes count above lines so that
+        ' another page is requested.
         count += 1
 
 
@@ -353,6 +355,12 @@ Public Class Linha
         Else
             e.HasMorePages = False
         End If
+        linePen.Dispose()
+        headerFont.Dispose()
+        headerEmpresa.Dispose()
+        headerRelatorio.Dispose()
+        footerFont.Dispose()
+        bodyFont.Dispose()
 
     End Sub
 
@@ -361,6 +369,8 @@ Public Class Linha
 
         MyDR.Close()
         Conexao.Close()
+        MyDR2.Close()
+        ConexaoEmpresa.Close()
     End Sub
 
     Private Sub btImprimir_Click(sender As System.Object, e As System.EventArgs) Handles btImprimir.Click
@@ -373,7 +383,7 @@ Public Class Linha
 
         ' A new document gets the handlers on every click, so handlers never pile up on one
         ' instance.
-        Dim pd As PrintDocument = New PrintDocument()
+        Dim pd As PrintDocument = PrintDocument
         AddHandler pd.PrintPage, AddressOf pdRelatorios_PrintPage
         AddHandler pd.BeginPrint, AddressOf Begin_Print
         AddHandler pd.EndPrint, AddressOf End_Print
