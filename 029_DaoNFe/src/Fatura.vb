@@ -139,7 +139,7 @@ Public Class Fatura
             If CDbl(dr("pesobruto")) = 0 Then
                 Fatura.PesoBruto = 0
             Else
-                Fatura.PesoBruto = FormatNumber(dr("pesobruto"), 3).Replace(",", ".")
+                Fatura.PesoBruto = FormatNumber(dr("pesobruto"), 3, , , TriState.False).Replace(",", ".")
             End If
             Fatura.TipoFrete = dr("tipofrete")
             If IsDBNull(dr("TranspPlaca")) = True Then
