@@ -210,14 +210,14 @@ Public Class ItensNota
 
             End If
 
-            ' ValCofins has no null test of its own. It follows the ValPis test, so both get zero
-            ' together.
+            ' ValCofins also follows the ValPis test, so both get zero together. Otherwise a null
+            ' ValCofins alone becomes zero.
             If IsDBNull(drow("ValPis")) Then
                 Registro.ValPis = 0
                 Registro.ValCofins = 0
             Else
                 Registro.ValPis = drow("ValPis")
-                Registro.ValCofins = drow("ValCofins")
+                Registro.ValCofins = If(IsDBNull(drow("ValCofins")), 0, drow("ValCofins"))
             End If
             If IsDBNull(drow("IcmsSubstTrib")) Then
                 Registro.IcmsSubstTrib = 0
