@@ -12,7 +12,7 @@ End Sub
 
     ''' <summary>
     ''' Returns the first row found for the order number, or Nothing when the database layer returns
-    ''' no table.
+    ''' no table or no rows.
     ''' </summary>
     Public Function ConsultarPedido(ByVal NumPedido As String)
         Dim Sql As String
@@ -50,13 +50,12 @@ End Sub
     End Function
 
     ''' <summary>
-    ''' Expects a table with at least one row. A Nothing table returns Nothing, but an empty table
-    ''' fails on Rows(0).
+    ''' Maps the first row of the table. A Nothing table or an empty table returns Nothing.
     ''' </summary>
     Private Function DalToModel(ByRef tabela As DataTable) As ModelNFe.Pedidos
         Dim ped As New ModelNFe.Pedidos
         ' This check must stay ahead of any access to tabela.Rows.
-        If tabela Is Nothing Then Return Nothing
+        If tabela Is Nothing OrElse tabela.Rows.Count = 0 Then Return Nothing
         With tabela.Rows(0)
             Dim dal = tabela.Rows(0)
             ped.número = dal("número")
