@@ -34,8 +34,8 @@ Public Class Produtos
     Private Function DalToModel(ByRef tabela As DataTable) As ModelNFe.Produtos
         Dim Prod As New ModelNFe.Produtos
 
-        ' A Nothing table returns Nothing. An empty table fails on Rows(0).
-        If tabela Is Nothing Then Return Nothing
+        ' A Nothing or empty table returns Nothing.
+        If tabela Is Nothing OrElse tabela.Rows.Count = 0 Then Return Nothing
         With tabela.Rows(0)
             Dim dal = tabela.Rows(0)
             Prod.estoque_codigo = dal("estoque_codigo")
