@@ -23,12 +23,12 @@ Public Class Recebimento
     End Function
 
     ''' <summary>
-    ''' Both period bounds are inclusive. The dates are inserted into the SQL through their default
-    ''' string conversion.
+    ''' Both period bounds are inclusive. The dates are inserted into the SQL as month-first
+    ''' invariant-culture literals.
     ''' </summary>
     Public Function ConsultarTitulosEmAberto(ByVal CódigoDoCliente As Integer, ByVal PeríodoInicial As Date, ByVal PeríodoFinal As Date)
         Dim Sql As String
-        Sql = "select * from Recebimento where idcliente=" & CódigoDoCliente & " and vencimento >=#" & PeríodoInicial & "# and vencimento <=#" & PeríodoFinal & "#"
+        Sql = "select * from Recebimento where idcliente=" & CódigoDoCliente & " and vencimento >=#" & PeríodoInicial.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# and vencimento <=#" & PeríodoFinal.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "#"
         ' There is no ORDER BY, so list order is whatever the database returns.
         Dim Prod As Object = DalToModel(BancoDeDados.Consultar(Sql))
         Return Prod
