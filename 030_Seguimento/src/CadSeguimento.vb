@@ -43,6 +43,7 @@ Public Class CadSeguimento
         If (MyDR.Read()) Then 'Verifica se tem conteúdo
             MsgBox("Seguimento Já Cadastrado.", MsgBoxStyle.Information, "Garmevio")
             txtCadSeguimento.Focus()
+            MyDR.Close()
             Exit Sub
         End If
 
@@ -64,6 +65,7 @@ Public Class CadSeguimento
             Else
                 codigo = 1
             End If
+            MyDR.Close()
         Catch ex As Exception
             MsgBox("Get Codigo" & ex.Message)
         End Try
@@ -137,8 +139,10 @@ Public Class CadSeguimento
             If (MyDR.Read()) Then 'Verifica se tem conteúdo
                 MsgBox("Seguimento Já Cadastrado.", MsgBoxStyle.Information, "Garmevio")
                 txtCadSeguimento.Focus()
+                MyDR.Close()
                 Exit Sub
             End If
+            MyDR.Close()
 
 
         End If
