@@ -3,6 +3,8 @@ Imports System.Drawing.Printing
 
 Public Class Seguimento
 
+    Private haMaisLinhas As Boolean
+
     Private Sub btAlterar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAlterar.Click
         ' With no rows, CurrentRow is Nothing, and reading its cells would throw.
         If DataGridView1.Rows.Count = 0 Then
@@ -36,7 +38,7 @@ Public Class Seguimento
         CodEmpresa = GetSetting("Garmevio", "Empresa", "CódigoDaEmpresa", "")
         CodigoDoUsuario = GetSetting("Garmevio", "Usuário", "CódigoDoUsurio", "")
         defineConnectionString()
-        CarregaGrid()
+        If ConnectionString <> "" Then CarregaGrid()
 
     End Sub
     Public Sub defineConnectionString()
@@ -82,6 +84,7 @@ Public Class Seguimento
         MySql = " select * from empresa where código=?"
         cmd = New OleDbCommand(MySql, ConexaoEmpresa)
         cmd.Parameters.Add(New OleDbParameter("código", Empresa))
+        ConnectionString = ""
         Try
             cmd.Connection.Open()
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
@@ -163,10 +166,12 @@ Public Class Seguimento
         MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
         ' A single customer referencing this code is enough to block the delete.
         If MyDR.Read Then
+            MyDR.Close()
             MsgBox("Este Seguimento Possui Dados Cadastrados em Clientes, Não Pode Ser Excluído.", MsgBoxStyle.Information, "Garmevio")
             Exit Sub
         End If
-        ' The delete uses a new connection, separate from the one still held by the customer
+        MyDR.Close()
+        ' The delete uses a new connection, separate from the one used by the customer
         ' reader.
         Conexao = New OleDbConnection(ConnectionString)
         Dim SqlExclusao As String = "Delete from Seguimento where Seg_Codigo = ?"
@@ -198,7 +203,7 @@ Public Class Seguimento
         PrintDocument = New System.Drawing.Printing.PrintDocument
         PrintDialog.Document = PrintDocument
         If PrintDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
-            Dim objPrint As New System.Drawing.Printing.PrintDocument
+            Dim objPrint As System.Drawing.Printing.PrintDocument = PrintDocument
             AddHandler objPrint.PrintPage, New PrintPageEventHandler(AddressOf pdRelatorios_PrintPage)
             AddHandler objPrint.BeginPrint, New PrintEventHandler(AddressOf Begin_Print)
             AddHandler objPrint.EndPrint, New PrintEventHandler(AddressOf End_Print)
@@ -226,6 +231,7 @@ Public Class Seguimento
         cmd = New OleDbCommand(MySql, Conexao)
         cmd.Connection.Open()
         MyDR = cmd.ExecuteReader
+        haMaisLinhas = MyDR.Read()
         ConexaoEmpresa = New OleDbConnection(ConnectionStringEmpresa)
         Mysql2 = "select Empresa from Empresa where código = ? "
         cmd2 = New OleDbCommand(Mysql2, ConexaoEmpresa)
@@ -272,12 +278,13 @@ Public Class Seguimento
         ' calula quantidade de linhas a serem impressas por página
         linesPerPage = CInt(e.MarginBounds.Height / fontItens.GetHeight(e.Graphics) - 9)
         ' The reader opened in Begin_Print stays open across pages, so each page resumes at the
-        ' next unread segment row rather than starting over.
-        While count < linesPerPage AndAlso MyDR.Read()
+        ' next segment row rather than starting over.
+        While count < linesPerPage AndAlso haMaisLinhas
             yPos = marginTop + (count * fontItens.GetHeight(e.Graphics))
             e.Graphics.DrawString(MyDR.Item("Seg_Codigo").ToString, fontItens, Brushes.Black, marginLeft + 250, yPos, New StringFormat)
             e.Graphics.DrawString(MyDR.Item("Seg_Descrição").ToString, fontItens, Brushes.Black, marginLeft + 340, yPos, New StringFormat)
             count += 1
+            haMaisLinhas = MyDR.Read()
         End While
         'Desenhar Rodapé
         e.Graphics.DrawLine(pn, marginLeft, marginBottom, marginRight, marginBottom)
@@ -286,14 +293,22 @@ Public Class Seguimento
         count = count + 1
         e.Graphics.DrawString("Página : " & paginaAtual, fontRodapeDataEHora, Brushes.Black, marginRight - 50, marginBottom, New StringFormat)
         paginaAtual += 1
-        If count > linesPerPage Then
+        If haMaisLinhas Then
             e.HasMorePages = True
         Else
             e.HasMorePages = False
         End If
+        pn.Dispose()
+        fontCabec.Dispose()
+        fontTitulo.Dispose()
+        fontRodape.Dispose()
+        fontRodapeDataEHora.Dispose()
+        fontItens.Dispose()
     End Sub
     Private Sub End_Print(ByVal sender As Object, ByVal byvale As System.Drawing.Printing.PrintEventArgs)
         MyDR.Close()
         Conexao.Close()
+        MyDR2.Close()
+        ConexaoEmpresa.Close()
     End Sub
 End Class
