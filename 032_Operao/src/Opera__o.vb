@@ -40,6 +40,7 @@ Public Class Operação
         CadOperação.txtdescricao.Text = ""
         CadOperação.txtcodigo.Text = ""
         CadOperação.ShowDialog()
+        Call CarregaGrid()
 
     End Sub
 
@@ -262,9 +263,11 @@ Public Class Operação
         MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
         If MyDR.Read Then
+            MyDR.Close()
             MsgBox("Esta Operação Possui Dados Cadastrados em produtos, Não Pode Ser Excluído.", vbInformation, "Garmevio")
             Exit Sub
         End If
+        MyDR.Close()
 
         Conexao = New System.Data.OleDb.OleDbConnection(ConnectionString)
 
@@ -280,12 +283,11 @@ Public Class Operação
 
         End With
 
-        Conexao.Open()
-
-        myCMD.ExecuteNonQuery()
-        MsgBox("Registro Excluido Com Sucesso.", MsgBoxStyle.Information, "Garmevio")
-
         Try
+            Conexao.Open()
+
+            myCMD.ExecuteNonQuery()
+            MsgBox("Registro Excluido Com Sucesso.", MsgBoxStyle.Information, "Garmevio")
 
         Catch ex As Exception
             MsgBox("Erro ao Excluir Registro da Tabela Operação: " & ex.Message.ToString(), vbCritical, "Garmevio")
@@ -309,6 +311,8 @@ Public Class Operação
         End If
 
         Dim printDoc As New PrintDocument
+        printDoc.PrinterSettings = PrintDocument1.PrinterSettings
+        printDoc.DefaultPageSettings = PrintDocument1.DefaultPageSettings
         ' The handlers are attached to a new document on each click, so they are never added twice
         ' to the same document.
         AddHandler printDoc.PrintPage, AddressOf Me.pdRelatorios_PrintPage
@@ -432,12 +436,19 @@ Public Class Operação
         e.Graphics.DrawString("Página : " & paginaAtual, fonteRodape, Brushes.Black, margemDir - 50, margemInferior, New StringFormat())
         paginaAtual += 1
 
-        If qtdeDeLinhasImpressas > numeroDeLinhasPorPagina Then
+        If qtdeDeLinhasImpressas - CInt(fonte.GetHeight(e.Graphics)) - 1 >= numeroDeLinhasPorPagina Then
             e.HasMorePages = True
         Else
             e.HasMorePages = False
 
         End If
+
+        pn.Dispose()
+        fonteTitulo.Dispose()
+        fonteTituloRel.Dispose()
+        Titulos.Dispose()
+        fonteRodape.Dispose()
+        fonte.Dispose()
 
     End Sub
 
