@@ -95,11 +95,13 @@ Public Class Cadastrodemoedas
         MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
         ' One matching product row is enough to block the delete.
         If MyDR.Read Then
+            MyDR.Close()
             MsgBox("Esta Moeda Possui Dados Cadastrados em Produtos, Não Pode Ser Excluído.", MsgBoxStyle.Information, "Garmevio")
             Exit Sub
         Else
+            MyDR.Close()
 
-            ' A new connection is used because the first one stays tied to the open reader.
+            ' A new connection is used for the delete.
             Conexao = New OleDbConnection(ConnectionString)
 
             Dim SqlExclusao As String = "Delete from [Moedas] where código = ?"
@@ -111,12 +113,11 @@ Public Class Cadastrodemoedas
             ' parameter name.
             Comando.Parameters.Add(New OleDbParameter("[Moedas]", DataGridView1.CurrentRow.Cells(0).Value))
 
-            Conexao.Open()
-            Comando.ExecuteNonQuery()
-
-            MsgBox("Registro Excluido Com Sucesso.", MsgBoxStyle.Information, "Garmevio")
-
             Try
+                Conexao.Open()
+                Comando.ExecuteNonQuery()
+
+                MsgBox("Registro Excluido Com Sucesso.", MsgBoxStyle.Information, "Garmevio")
             Catch ex As Exception
                 MsgBox("Erro ao Excluir Registro da Tabela Moedas: " & ex.Message.ToString(), MsgBoxStyle.Critical, "Garmevio")
             Finally
@@ -279,7 +280,7 @@ Public Class Cadastrodemoedas
         PrintDialog1.Document = PrintDocument1
 
         If PrintDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Dim pd As New System.Drawing.Printing.PrintDocument()
+            Dim pd As System.Drawing.Printing.PrintDocument = PrintDocument1
 
             ' BeginPrint opens the reader, PrintPage consumes it and EndPrint closes it.
             AddHandler pd.PrintPage, AddressOf pdRelatorios_PrintPage
@@ -385,19 +386,26 @@ Public Class Cadastrodemoedas
         e.Graphics.DrawLine(cneta, MargemEsquerda, AlturaRodape, MargemDireita, AlturaRodape)
         e.Graphics.DrawString(DateTime.Now.ToString, fonteRodapePagina, Brushes.Black, MargemEsquerda, AlturaRodape, New StringFormat())
         ' Another page is requested whenever rows drawn, plus the rounded line height, plus one
-        ' exceed LinhasPorPagina. With 53 lines and height 14, a page of 53 rows gives 68 and asks
-        ' for more; a page that reads no row gives 15 and ends.
+        ' exceed LinhasPorPagina plus that height, that is, when the page was filled. With 53 lines
+        ' and height 14, a page of 53 rows gives 68 and asks for more; a page of 40 rows gives 55 and ends.
         Contador = Contador + CInt(fonte.GetHeight(e.Graphics))
         Contador = Contador + 1
         e.Graphics.DrawString("Página : " & paginaAtual, fonteRodapePagina, Brushes.Black, MargemDireita - 50, AlturaRodape, New StringFormat())
 
         paginaAtual += 1
 
-        If Contador > LinhasPorPagina Then
+        If Contador > LinhasPorPagina + CInt(fonte.GetHeight(e.Graphics)) Then
             e.HasMorePages = True
         Else
             e.HasMorePages = False
         End If
+
+        cneta.Dispose()
+        fonteCabec.Dispose()
+        fonteTituloPagina.Dispose()
+        FonteSubTitulo.Dispose()
+        fonteRodapePagina.Dispose()
+        fonte.Dispose()
 
     End Sub
 
