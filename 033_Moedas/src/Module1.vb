@@ -94,12 +94,12 @@ Le_Meu_Ini_Err:
     Declare Function GetSystemDirectory Lib "kernel32" _
         Alias "GetSystemDirectoryA" _
         (ByVal lpBuffer As String, _
-                  ByVal nSize As Long) _
-        As Long
+                  ByVal nSize As Integer) _
+        As Integer
     Declare Function GetWindowsDirectory Lib "kernel32" _
         Alias "GetWindowsDirectoryA" _
         (ByVal lpBuffer As String, _
-        ByVal nSize As Long) _
-        As Long
+        ByVal nSize As Integer) _
+        As Integer
 
 End Module
