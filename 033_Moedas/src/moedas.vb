@@ -152,7 +152,7 @@ Public Class moedas
     Private Sub txtcodigo_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtcodigo.TextChanged
         If Tela = "Novo" Then
 
-            Conexao = New OleDbConnection(ConnectionString)
+            Dim Conexao As New OleDbConnection(ConnectionString)
             MySql = "select max(código) as CodigoMaior from Moedas"
 
             cmd = New OleDbCommand(MySql, Conexao)
