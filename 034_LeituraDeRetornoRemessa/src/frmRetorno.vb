@@ -101,11 +101,12 @@ Public Class frmRetorno
 
             txtOcorrencias.Text += vbNewLine & "Operação Concluída, Foram Processados : " & QtdePagos & " Registros, no Valor de R$ " & Format(TotalPago, "##,##0.00")
             rolarBarra()
+        Catch ex As Exception
+            MsgBox("Erro: " & ex.Message, MsgBoxStyle.Information, "Garmevio !1")
+        Finally
             If conOcorrencia.State = ConnectionState.Open Then
                 conOcorrencia.Close()
             End If
-        Catch ex As Exception
-            MsgBox("Erro: " & ex.Message, MsgBoxStyle.Information, "Garmevio !1")
         End Try
         Me.Cursor = Cursors.Default
     End Sub
@@ -230,12 +231,12 @@ Public Class frmRetorno
                     ' so the two lines must be adjacent.
                     retorno = fluxoTexto.ReadLine()
 
+                    Dataocorrencia = Mid(retorno, 138, 2) & "/" & Mid(retorno, 140, 2) & "/" & Mid(retorno, 142, 4)
+
                     DataCredito = Mid(retorno, 146, 2) & "/" & Mid(retorno, 148, 2) & "/" & Mid(retorno, 150, 4)
-                    If DataCredito = "  /  /  " Then
+                    If DataCredito = "  /  /    " Then
                         DataCredito = Dataocorrencia
                     End If
-
-                    Dataocorrencia = Mid(retorno, 138, 2) & "/" & Mid(retorno, 140, 2) & "/" & Mid(retorno, 142, 4)
 
 
                     ValorPago = FormatCurrency(CDbl(Mid(retorno, 78, 15)) / 100)
@@ -399,7 +400,7 @@ Public Class frmRetorno
             If drRec.Read = True Then
 
 
-                If IsDBNull(drRec("NumBanco")) = numeroBanco Then
+                If Not IsDBNull(drRec("NumBanco")) AndAlso drRec("NumBanco").ToString = numeroBanco Then
                     banco = numeroBanco
                 End If
             End If
@@ -437,6 +438,7 @@ Public Class frmRetorno
             If drTmp.Read = True Then
                 retorno = obs & " - " & drTmp("obs").ToString
             End If
+            drTmp.Close()
         Catch ex As Exception
             MsgBox("Erro: (Monta Obs)" & ex.Message, MsgBoxStyle.Information, "Nortetra!")
         End Try
@@ -575,14 +577,17 @@ Public Class frmRetorno
 
                     End If
                 End If
+                drRec.Close()
             Catch ex As Exception
                 MsgBox("Erro: " & ex.Message, MsgBoxStyle.Information, "Garmevio!")
             End Try
         Else
             Dim arr() As String = Split(codOcorrencia, "-")
+            descOcorrencia = ""
             For index As Int16 = 0 To arr.Length - 1
                 Try
                     strSQL = "SELECT ocorrenciaDesc FROM ocorrencias where ocorrenciaCod = ? and bancosCod = ?"
+                    cmdRec.Parameters(0).Value = Trim(arr(index))
 
                     drRec = cmdRec.ExecuteReader
                     If drRec.Read = True Then
@@ -642,9 +647,9 @@ Public Class frmRetorno
             comSql = New OleDbCommand(sqlVal)
             comSql.Connection = conVal
             If op = 3 Then
-                ' Month-first is tried before day-first, so an ambiguous value such as 05/03 is
-                ' read as month 5, day 3.
-                comSql.Parameters.Add("@pagamento", OleDbType.Date).Value = DateTime.ParseExact(Trim(data), New String() {"M/d/yyyy", "d/M/yyyy"}, CultureInfo.InvariantCulture, DateTimeStyles.None)
+                ' Day-first is tried before month-first, so an ambiguous value such as 05/03 is
+                ' read as day 5, month 3.
+                comSql.Parameters.Add("@pagamento", OleDbType.Date).Value = DateTime.ParseExact(Trim(data), New String() {"d/M/yyyy", "M/d/yyyy"}, CultureInfo.InvariantCulture, DateTimeStyles.None)
             End If
             dread = comSql.ExecuteReader
             If dread.Read = True Then
