@@ -25,10 +25,13 @@ Partial Public Class CadFornecedores
                 End If
 
                 txtCodigo.Text = MyDR.Item("codigo")
-                LocalizaFornecedor(MyDR.Item("codigo"))
+                MyDR.Close()
+                LocalizaFornecedor(txtCodigo.Text)
             End If
         Catch ex As Exception
             MsgBox(Err.Description)
+        Finally
+            If MyDR IsNot Nothing Then MyDR.Close()
         End Try
     End Sub
 
@@ -50,11 +53,13 @@ Partial Public Class CadFornecedores
                 ' it.
                 If IsDBNull(MyDR.Item("codigo")) Then Exit Sub
                 txtCodigo.Text = MyDR.Item("codigo")
-
-                LocalizaFornecedor(MyDR.Item("codigo"))
+                MyDR.Close()
+                LocalizaFornecedor(txtCodigo.Text)
             End If
         Catch ex As Exception
             MsgBox(Err.Description)
+        Finally
+            If MyDR IsNot Nothing Then MyDR.Close()
         End Try
     End Sub
 
@@ -75,11 +80,13 @@ Partial Public Class CadFornecedores
             If MyDR.Read() Then
                 If IsDBNull(MyDR.Item("codigo")) Then Exit Sub
                 txtCodigo.Text = MyDR.Item("codigo")
-
-                LocalizaFornecedor(MyDR.Item("codigo"))
+                MyDR.Close()
+                LocalizaFornecedor(txtCodigo.Text)
             End If
         Catch ex As Exception
             MsgBox(Err.Description)
+        Finally
+            If MyDR IsNot Nothing Then MyDR.Close()
         End Try
     End Sub
 
