@@ -37,6 +37,8 @@ Public Class Endereços
             MsgBox("Erro: " & Err.Description)
             Return Nothing
         Finally
+            If mydr IsNot Nothing Then mydr.Close()
+            Conexao.Close()
         End Try
     End Function
     Private Function AtualizaCampos() As Object
