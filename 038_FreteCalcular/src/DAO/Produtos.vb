@@ -246,14 +246,14 @@ Public Class Produtos
             objprodutos.estoque_figura = mydr.Item("estoque_figura")
         End If
         ' Only the value "1" marks the product active; any other value means inactive.
-        If mydr.Item("estoque_ativo") = "1" Then
+        If Not IsDBNull(mydr.Item("estoque_ativo")) AndAlso mydr.Item("estoque_ativo") = "1" Then
             objprodutos.estoque_ativo = True
         Else
             objprodutos.estoque_ativo = False
         End If
 
         ' Same rule as the active flag: only "1" enables commission.
-        If mydr.Item("comissionar") = "1" Then
+        If Not IsDBNull(mydr.Item("comissionar")) AndAlso mydr.Item("comissionar") = "1" Then
             objprodutos.comissionar = True
         Else
             objprodutos.comissionar = False
