@@ -51,9 +51,9 @@ Public Class Email
 
         Try
             Dim mailClient As New Mail.SmtpClient(SmtpEmpresa)
-            mailClient.Credentials = New Net.NetworkCredential(Fu_le_Meuini("compras", "usuario", 100), CripSenha(Fu_le_Meuini("compras", "senha", 100)))
             If Fu_le_Meuini("compras", "autenticar", 3).Trim.ToUpper = "S" Then
                 mailClient.Host = SmtpEmpresa
+                mailClient.Credentials = New Net.NetworkCredential(Fu_le_Meuini("compras", "usuario", 100), CripSenha(Fu_le_Meuini("compras", "senha", 100)))
             End If
 
             ' Only an exact "S" enables SSL; unlike the authentication flag, this value is not
