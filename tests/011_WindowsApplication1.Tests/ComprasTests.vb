@@ -140,6 +140,16 @@ Public Class ComprasTests
     End Sub
 
     <Fact>
+    Public Sub NãoDáComoGravadoUmPedidoQueNãoExiste()
+        Dim f = AbrirPedido()
+        f.txtNumero.Text = ""
+        f.Salvar.PerformClick()
+        Assert.DoesNotContain("Registro Atualizado Com Sucesso.", Caixas.Textos)
+        Assert.Equal(1L, Valor("select count(*) from compras"))
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub RateiaOFreteComICMSST()
         Dim f = AbrirPedido("[notafiscal]", "RegrasPorEstado=S")
         Valor("insert into synezapro (Estado, NCM, MVA, ipi) values ('SP', '32091010', 35, 10)")
@@ -284,6 +294,26 @@ Public Class ComprasTests
     End Sub
 
     <Fact>
+    Public Sub GeraPedidoDasAnotaçõesPorDescrição()
+        Dim f = Abrir()
+        Valor("update produtos set comprar=7 where estoque_codigo='00002'")
+        Caixas.AoAbrir = Sub(j)
+                             If TypeOf j Is EstoqueMinimo Then
+                                 Dim m = CType(j, EstoqueMinimo)
+                                 m.RadioAnotaçõesDescrição.Checked = True
+                                 m.txtdescrição.Text = "AZUL"
+                                 m.btLocalizar.PerformClick()
+                                 m.CheckBox2.Checked = True
+                                 m.btGerarPedido.PerformClick()
+                                 m.btSair.PerformClick()
+                             End If
+                         End Sub
+        f.VerificarEstoqueMinimo.PerformClick()
+        Assert.Equal(7.0, CDbl(Valor("select Quantidade from compras2 where número=41 and codproduto='00002'")))
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub GeraOArquivoEDI()
         Dim f = AbrirPedido("[Compras]", "EDI=sherwin")
         f.EDI.PerformClick()
@@ -307,6 +337,31 @@ Public Class ComprasTests
         ' MVA 35 adjusted to 44,878 for 12% interstate ICMS: ST (1,10 x 1,44878 x 18 - 12)% of 100,00.
         Assert.Equal(16.6858, CDbl(Valor("select IcmsSubst from compras2 where codproduto='00001'")), 4)
         Assert.Equal(10.0, CDbl(Valor("select ValIpi from compras2 where codproduto='00001'")))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ItemDeDistribuidorDepoisDeUmDeFabricanteNãoLevaIPI()
+        Dim f = Abrir("[notafiscal]", "RegrasPorEstado=S")
+        Valor("update fornecedores set forn_estado='MG'")
+        Valor("insert into estados (sigla, estado, icms) values ('MG', 'MINAS GERAIS', 18)")
+        Valor("insert into synezapro (Estado, NCM, MVA, ipi) values ('SP', '32091010', 35, 10)")
+        Item(f, "1", "10", "10")
+        Valor("update fornecedores set forn_obs='DISTRIBUIDOR'")
+        Item(f, "2", "10", "10")
+        ' No IPI: ST (1,00 x 1,44878 x 18 - 12)% of 100,00.
+        Assert.Equal(14.078, CDbl(Valor("select IcmsSubst from compras2 where codproduto='00002'")), 3)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub EnterNoIPISemQuantidade()
+        Dim f = Abrir()
+        f.txtValor.Text = "10"
+        f.txtIPI.Text = "5"
+        Enter(f, "txtIPI_KeyPress", f.txtIPI)
+        Assert.Equal("0,00", f.txtVrIPI.Text)
+        Assert.Equal("", f.txtQTE.Text)
         f.Close()
     End Sub
 
