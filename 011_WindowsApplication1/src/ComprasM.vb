@@ -83,6 +83,7 @@ Partial Public Class Compras
         ' the duplicate check and the item insert, which both filter by txtNumero.
         If Val(txtNumero.Text) = 0 Then
             UltimoCodigo()
+            If Trim(txtNumero.Text) = "" Then Exit Sub
             IncluirCompra()
         End If
 
