@@ -150,6 +150,7 @@ Public Class ContaContabil
         MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
         If MyDR.Read = False Then
             MsgBox("Conta não localizada.", 64, "Garmevio")
+            MyDR.Close()
             Exit Sub
         End If
 
@@ -161,6 +162,7 @@ Public Class ContaContabil
         AlterarConta.txtdata.Text = MyDR("data")
         AlterarConta.txtcódigo.Text = MyDR("código")
         AlterarConta.CheckAtivo.Checked = MyDR("ativo")
+        MyDR.Close()
 
         AlterarConta.ShowDialog()
     End Sub
@@ -362,9 +364,9 @@ Public Class ContaContabil
         End If
 
 
-        Dim documentoAImprimir As New System.Drawing.Printing.PrintDocument()
+        Dim documentoAImprimir As System.Drawing.Printing.PrintDocument = PrintDocument
         ' BeginPrint opens the readers, PrintPage consumes them page by page, and EndPrint closes
-        ' the main reader. The preview raises BeginPrint each time it renders the document, so
+        ' them. The preview raises BeginPrint each time it renders the document, so
         ' every run starts from the first row and from page 1.
         AddHandler documentoAImprimir.PrintPage, AddressOf pdRelatorios_PrintPage
         AddHandler documentoAImprimir.BeginPrint, AddressOf Begin_Print
@@ -522,7 +524,6 @@ Public Class ContaContabil
         e.Graphics.DrawLine(caneta, LeftMargin, BottomMargin, RightMargin, BottomMargin)
         'Data do Relatório
         e.Graphics.DrawString(DateTime.Now.ToString(), printFontRodapeRelatorio, Brushes.Black, LeftMargin, BottomMargin, New StringFormat())
-        count += CInt(printFont.GetHeight(e.Graphics))
         count += 1
         'Codigo da Pagina 
         e.Graphics.DrawString("Página : " & paginaAtual, printFontRodapeRelatorio, Brushes.Black, RightMargin - 50, BottomMargin, New StringFormat())
@@ -534,13 +535,21 @@ Public Class ContaContabil
         Else
             e.HasMorePages = False
         End If
+
+        caneta.Dispose()
+        printFontLinha.Dispose()
+        printFontTitulo.Dispose()
+        printFontTitulo1.Dispose()
+        printFontRodapeRelatorio.Dispose()
+        printFont.Dispose()
     End Sub
     Private Sub End_Print(ByVal sender As Object, ByVal e As Printing.PrintEventArgs)
 
-        ' Closes the account reader left open by Begin_Print once the whole document has been
-        ' printed.
+        ' Closes the readers left open by Begin_Print once the whole document has been printed.
         MyDR.Close()
         Conexao.Close()
+        MyDR2.Close()
+        ConexaoEmpresa.Close()
 
     End Sub
 
