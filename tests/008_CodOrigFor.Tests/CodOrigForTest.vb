@@ -35,6 +35,34 @@ Public Class CodOrigForTest
     End Sub
 
     <Fact>
+    Public Sub ProdutoComColcheteEDuploCliqueSemLinhas()
+        Dim f = Abrir()
+        Dados.Consultar("emp01.mdb", "insert into produtos (estoque_codigo, estoque_descrição, estoque_referência) values ('P3', 'FITA [3M]', 'R3')")
+        Dim linhas As New List(Of Integer)
+        Caixas.AoAbrir = Sub(c)
+                             If TypeOf c Is ExplorarProdutos Then
+                                 Dim p = DirectCast(c, ExplorarProdutos)
+                                 Try
+                                     p.txtprocurarpor.Text = "[3M]"
+                                     linhas.Add(p.dgvProdutos.Rows.Count)
+                                     p.txtprocurarpor.Text = "ARRUELA"
+                                     linhas.Add(p.dgvProdutos.Rows.Count)
+                                     Partes.Chamar(p, "dgvProdutos_CellDoubleClick", Nothing, New DataGridViewCellEventArgs(0, 0))
+                                     linhas.Add(If(p.Visible, 1, 0))
+                                 Catch ex As Exception
+                                     linhas.Add(-1)
+                                 Finally
+                                     p.Close()
+                                 End Try
+                             End If
+                         End Sub
+        f.btProduto.PerformClick()
+        Assert.Equal({1, 0, 1}, linhas)
+        Assert.Equal("", f.txtcodproduto.Text)
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub EscolheUmFornecedorPelaFantasia()
         Dim f = Abrir()
         Caixas.AoAbrir = Sub(c)
@@ -47,6 +75,35 @@ Public Class CodOrigForTest
                          End Sub
         f.btFornecedor.PerformClick()
         Assert.Equal(("7", "FERRAGENS NORTE"), (f.txtcodforn.Text, f.txtfornecedor.Text))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub FornecedorComColcheteEDuploCliqueSemLinhas()
+        Dim f = Abrir()
+        Dados.Consultar("emp01.mdb", "insert into fornecedores (forn_codigo, forn_razao, forn_fantasia) values (9, 'ACOS CENTRO', 'ACO [CENTRO]')")
+        Dim linhas As New List(Of Integer)
+        Caixas.AoAbrir = Sub(c)
+                             If TypeOf c Is explorarfornecedores Then
+                                 Dim p = DirectCast(c, explorarfornecedores)
+                                 Try
+                                     p.cmbFiltrarPor.Text = "Fantasia"
+                                     p.txtProcurarPor.Text = "[CENTRO]"
+                                     linhas.Add(p.dgvFornecedor.Rows.Count)
+                                     p.txtProcurarPor.Text = "OESTE"
+                                     linhas.Add(p.dgvFornecedor.Rows.Count)
+                                     Partes.Chamar(p, "dgvFornecedor_CellDoubleClick", Nothing, New DataGridViewCellEventArgs(0, 0))
+                                     linhas.Add(If(p.Visible, 1, 0))
+                                 Catch ex As Exception
+                                     linhas.Add(-1)
+                                 Finally
+                                     p.Close()
+                                 End Try
+                             End If
+                         End Sub
+        f.btFornecedor.PerformClick()
+        Assert.Equal({1, 0, 1}, linhas)
+        Assert.Equal("", f.txtcodforn.Text)
         f.Close()
     End Sub
 
