@@ -74,6 +74,38 @@ Public Class CompactarPastaTests
     End Sub
 
     <Fact>
+    Public Sub SegundoEmailVaiSóAoSeuDestinoComSeuAnexo()
+        Dim pasta = Dados.Pasta & "mensagens2/"
+        If Directory.Exists(pasta) Then Directory.Delete(pasta, True)
+        File.WriteAllText(Dados.Pasta & "estoque.ini", "[sat]" & vbCrLf & "smtp=127.0.0.1" & vbCrLf & "porta=2528" & vbCrLf & "email=loja@x.com" & vbCrLf & "SSL=N" & vbCrLf)
+        File.WriteAllText(Dados.Pasta & "cfe1.zip", "PK")
+        File.WriteAllText(Dados.Pasta & "cfe2.zip", "PK")
+        Dim smtp = Process.Start("bash", """" & Path.GetFullPath(Dados.Pasta & "../../../stubs/smtp/start.sh") & """ 2528 """ & pasta & """")
+        Try
+            For i = 1 To 50
+                Try
+                    Using c As New Net.Sockets.TcpClient("127.0.0.1", 2528)
+                    End Using
+                    Exit For
+                Catch ex As Net.Sockets.SocketException
+                    Threading.Thread.Sleep(100)
+                End Try
+            Next
+            Dim email As New C.EmailSAT()
+            email.EnviaEmail("contador@x.com", "CF-e", "", Dados.Pasta & "cfe1.zip", "")
+            email.EnviaEmail("fiscal@x.com", "CF-e", "", Dados.Pasta & "cfe2.zip", "")
+            Caixas.Esperar(300)
+            Dim segundo = File.ReadAllText(Directory.GetFiles(pasta).OrderBy(Function(n) n).Last())
+            Assert.Contains("fiscal@x.com", segundo)
+            Assert.DoesNotContain("contador@x.com", segundo)
+            Assert.Contains("cfe2.zip", segundo)
+            Assert.DoesNotContain("cfe1.zip", segundo)
+        Finally
+            smtp.Kill()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SemServidorNoIniNãoEnvia()
         Call New C.EmailSAT().EnviaEmail("contador@x.com", "CF-e", "", Dados.Pasta & "cfe.zip", "")
         Caixas.Esperar(300)
