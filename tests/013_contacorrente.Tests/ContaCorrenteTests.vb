@@ -123,12 +123,36 @@ Public Class ContaCorrenteTests
     End Sub
 
     <Fact>
+    Public Sub AlteraAgênciaEMantémOSaldo()
+        Dim lista = Abrir("")
+        NaConta(Sub(f)
+                    f.txtcodagencia.Text = "0999"
+                    f.btSalvar.PerformClick()
+                End Sub)
+        lista.btAlterar.PerformClick()
+        Dim agência = Dados.Consultar("emp01.mdb", "select idagencia from agencia where codigoagencia='0999' and idbanco=1")
+        Assert.NotNull(agência)
+        Assert.Equal(500D, CDec(Dados.Consultar("emp01.mdb", "select saldo from contacorrente where conta='12345'")))
+        Assert.Equal(CStr(agência), CStr(Dados.Consultar("emp01.mdb", "select idagencia from contacorrente where conta='12345'")))
+    End Sub
+
+    <Fact>
     Public Sub ExcluiConta()
         Dim lista = Abrir("")
         lista.btExcluir.PerformClick()
         Assert.Contains("Registro Excluido Com Sucesso.", Caixas.Textos)
         Assert.Equal(0L, CLng(Dados.Consultar("emp01.mdb", "select count(*) from contacorrente")))
         Assert.Equal(0, Linhas(lista))
+    End Sub
+
+    <Fact>
+    Public Sub ExcluiSóAContaEscolhida()
+        Dados.Consultar("emp01.mdb", "insert into contacorrente (idbanco, idagencia, conta, codagencia, banco, apelido) values (1, 1, '12345', '0123', '341', 'ITAU 1'), (2, 2, '12345', '0456', '237', 'BRADESCO 1')")
+        Dim lista = Abrir()
+        lista.btExcluir.PerformClick()
+        Assert.Contains("Registro Excluido Com Sucesso.", Caixas.Textos)
+        Assert.Equal("BRADESCO 1", Dados.Consultar("emp01.mdb", "select apelido from contacorrente"))
+        Assert.Equal(1, Linhas(lista))
     End Sub
 
     <Fact>
