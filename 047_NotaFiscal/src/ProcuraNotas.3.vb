@@ -207,13 +207,11 @@ Partial Public Class ProcuraNotas
 
             If File.Exists(PathAcBrNfeMonitor & "\ACBrMonitor.exe") = True Then
                 Shell(PathAcBrNfeMonitor & "\ACBrMonitor.exe")
+                MsgBox("Monitor reiniciado.", vbInformation)
             Else
                 Me.Cursor = Cursors.Default
                 MsgBox("Atenção! Monitor de NFe Não Encontrado em : " & PathAcBrNfeMonitor & "\ACBrMonitor.exe, Entrar em Contato com o Suporte.")
             End If
-
-
-            MsgBox("Monitor reiniciado.", vbInformation)
 
         End If
     End Sub
