@@ -321,7 +321,7 @@ Partial Public Class ProcuraNotas
 
         Else    'Impressão DANFE somente.
 
-            Call MeuLog.log("NFE.ImprimirDanfe(" & PathResposta & "\" & ws_chave & "-nfe.xml", PathEntNfe)
+            Call MeuLog.log("NFE.ImprimirDanfe(" & PathResposta & "\" & ws_chave & "-nfe.xml)", PathEntNfe)
 
         End If
 
