@@ -476,6 +476,22 @@ Public Class CaixaTests
         End Try
     End Sub
 
+    ''' <summary>A product with no SAT tax rule while [Produtos]PIS is set: its PIS and COFINS go at zero and the coupon is issued.</summary>
+    <Fact>
+    Public Sub CupomSATSemRegraComPisNoIni()
+        Monitor()
+        Ini("Caixa", "VerificarACBR", "S")
+        Ini("Produtos", "PIS", "0,65")
+        Ini("Produtos", "COFINS", "3,00")
+        Pedido(7, 2, "1")
+        Dados.Consultar("emp01.mdb", "insert into caixa (data, DC, recebimento, valor, documento, pedidos) values (?, 'C', 'dinheiro', 20, '7', '7')", Today)
+        Dim f = Abrir()
+        f.BtnBaixados.PerformClick()
+        Caixas.AoAbrir = Sub(t) If TypeOf t Is frmCpfCnpj Then Partes.Chamar(t, "frmCpfCnpj_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+        f.cmdCFe.PerformClick()
+        Assert.Equal(1, CInt(Dados.Consultar("SAT.mdb", "select count(*) from PedidosSAT where Pedido=7 and Motivo='Emitido com sucesso'")))
+    End Sub
+
     ''' <summary>The NFC-e ([Caixa]NFCe=S): model 65 built (026), signed with an A1 test certificate and sent to the SEFAZ
     ''' stand-in (066's tests), its receipt printed through ACBrMonitor.</summary>
     <Fact>
@@ -508,6 +524,24 @@ Public Class CaixaTests
             Assert.Contains("OK: DANFE da NF-e " & chave, Comandos())
             Assert.Equal(11, CInt(Dados.Consultar("emp01.mdb", "select NúmeroConsumo from status")))
         End Using
+    End Sub
+
+    ''' <summary>An NFC-e whose product has no NFC-e tax rule leaves no part of the invoice in fatura.</summary>
+    <Fact>
+    Public Sub NFCeSemRegraNãoDeixaNotaParcial()
+        Monitor()
+        Ini("Caixa", "NFCe", "S")
+        Dados.Consultar("emp01.mdb", "insert into clientes (CodigoCliente, RazaoSocial, CgcCpf, Pessoa) values ('1', 'CLIENTE TESTE', '123.456.789-09', 'F')")
+        Dados.Consultar("emp01.mdb", "insert into Enderecos (codcli, codigo, descricao, rua, numero, complemento, bairro, cidade, cep, estado, codmunicípio) values (1, 1, 'COMERCIAL', 'RUA DOIS', '20', '', 'CENTRO', 'RIO DE JANEIRO', '20000-000', 'RJ', '3304557')")
+        Dados.Consultar("emp01.mdb", "update status set NúmeroConsumo='00000010'")
+        Pedido(7, 2, cliente:=1)
+        Pedido(8, 1)
+        Dim f = Abrir()
+        f.DataGridView1.CurrentCell = f.DataGridView1.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = 7).Cells(0)
+        Caixas.AoAbrir = Sub(t) If TypeOf t Is TelaRecebimento Then CType(t, TelaRecebimento).cmdConfirmarPagamento.PerformClick()
+        f.cmdCFe.PerformClick()
+        Assert.Contains(Caixas.Textos, Function(t) t.StartsWith("Regras não encontradas para NFC-e"))
+        Assert.Equal(0, CInt(Dados.Consultar("emp01.mdb", "select count(*) from fatura where número='00000011'")))
     End Sub
 
     <Fact>

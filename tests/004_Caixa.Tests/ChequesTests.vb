@@ -94,4 +94,31 @@ Partial Public Class CaixaTests
         Assert.Empty(Caixas.Textos)
     End Sub
 
+    ''' <summary>20,00 in three cheques (term 30/60/90): the first cheque takes the cent the rounding leaves, so the
+    ''' cheques recorded in caixa add up to the order.</summary>
+    <Fact>
+    Public Sub TrêsChequesSomamOValorDoPedido()
+        Dados.Consultar("emp01.mdb", "insert into formapagto (descriçãopagto, valor, cupom, tipo) values ('Cheque', 0, '02', 'CHE')")
+        Dados.Consultar("emp01.mdb", "insert into condições (descrição, prazo1, prazo2, prazo3) values ('30/60/90', '30', '60', '90')")
+        Pedido(7, 2)
+        Dim f = Abrir()
+        Caixas.AoAbrir =
+            Sub(t)
+                If TypeOf t Is TelaRecebimento Then
+                    DuploCliqueEmCheque(CType(t, TelaRecebimento))
+                    CType(t, TelaRecebimento).cmdConfirmarPagamento.PerformClick()
+                ElseIf TypeOf t Is frmTelaValorCheque Then
+                    CType(t, frmTelaValorCheque).cmdParcelasChe.PerformClick()
+                ElseIf TypeOf t Is Cheque Then
+                    Dim c = CType(t, Cheque)
+                    c.CmbCondições.SelectedIndex = 0
+                    c.TxtBanco1.Text = "001" : c.TxtNumCh1.Text = "100" : c.TxtAgência1.Text = "1234" : c.TxtCCorrente1.Text = "55667"
+                    c.BtnChConfirma.PerformClick()
+                End If
+            End Sub
+        f.BtnReceber.PerformClick()
+        Assert.Equal(3, CInt(Dados.Consultar("emp01.mdb", "select count(*) from caixa where documento='7' and recebimento='Cheque'")))
+        Assert.Equal(20D, CDec(Dados.Consultar("emp01.mdb", "select sum(valor) from caixa where documento='7'")))
+    End Sub
+
 End Class
