@@ -405,6 +405,7 @@ Public Class frmRetorno
                         descOcorrencia = descOcorrencia & " - " & DescriçãoRejeição
                     End If
                 End If
+                dr.Close()
 
             Catch ex As Exception
                 MsgBox("Erro: " & ex.Message, MsgBoxStyle.Information, "Garmevio!")
@@ -469,6 +470,7 @@ Public Class frmRetorno
             If drObs.Read() Then
                 texto = obs & " - " & drObs("obs").ToString
             End If
+            drObs.Close()
 
         Catch ex As Exception
             MsgBox("Erro no Título: " & numTitulo & ", (Monta Obs)" & ex.Message, MsgBoxStyle.Information, "Wallleg!")
