@@ -140,6 +140,39 @@ Public Class RetornoTests
         Assert.Equal("16/03/2024", Célula(f, 0, 11))
     End Sub
 
+    ' A return file picked from another folder is posted and then moved to Retorno\Processados.
+    <Fact>
+    Public Sub BaixaArquivoDeOutraPasta()
+        Dim f = Tela()
+        Itaú(f)
+        Directory.CreateDirectory(Dados.Pasta & "Banco")
+        File.Move(Dados.Pasta & "Retorno/itau.ret", Dados.Pasta & "Banco/itau.ret")
+        Caixas.AoAbrir = Sub(d)
+                             If d Is f Then Return
+                             d.Controls.OfType(Of ComboBox).First(Function(c) c.Text = "Nome Arquivo").Text = Dados.Pasta & "Banco/itau.ret"
+                             d.Controls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
+                         End Sub
+        f.btnProcurar.PerformClick()
+        f.btnBaixar.PerformClick()
+        Assert.Contains("Operação Concluída, Foram Processados : 1 Registros, no Valor de R$ 152,50", f.txtOcorrencias.Text)
+        Assert.DoesNotContain(Caixas.Textos, Function(t) t.StartsWith("Erro"))
+        Assert.True(File.Exists(Dados.Pasta & "Retorno/Processados/itau.ret"))
+        Assert.False(File.Exists(Dados.Pasta & "Banco/itau.ret"))
+    End Sub
+
+    ' CNAB 240 without a credit date: the payment is posted on the occurrence date.
+    <Fact>
+    Public Sub RetornoSantanderSemDataDeCrédito()
+        Dim f = Tela()
+        Abrir(f, "santander.ret", Linha(240, 1, "03300000", 143, "2"), Linha(240, 1, "03300011"),
+              Linha(240, 1, "0330001300001", 14, "T", 16, "06", 41, "0000000000888", 70, "10032024", 78, "000000000015000", 144, "BETA SA"),
+              Linha(240, 1, "0330001300002", 14, "U", 18, "000000000000000", 78, "000000000015000", 123, "000000000000000", 138, "15032024"))
+        Assert.Equal("15/03/2024", Célula(f, 0, 11))
+        f.btnBaixar.PerformClick()
+        Assert.Contains("Operação Concluída, Foram Processados : 1 Registros, no Valor de R$ 150,00", f.txtOcorrencias.Text)
+        Assert.Equal(#3/15/2024#, CDate(Dados.Consultar("emp01.mdb", "select pagamento from recebimento where numerotitulo='00000009'")))
+    End Sub
+
     <Fact>
     Public Sub RetornoInterSóDaPrópriaEmpresa()
         Dados.Consultar("empresa.mdb", "update empresa set cgc='11222333000181' where código='1'")
