@@ -49,6 +49,15 @@ Public Class SeguimentoTests
         Assert.Equal("ATACADO", lista.DataGridView1.Rows(0).Cells("Descrição").Value)
     End Sub
 
+    ' A company code that empresa.mdb doesn't hold: the list says so and opens empty.
+    <Fact>
+    Public Sub EmpresaNãoCadastradaAvisaEAbreVazia()
+        Dados.Consultar("empresa.mdb", "delete from empresa")
+        Dim lista = Abrir()
+        Assert.Contains("Erro Durante Leitura do Arquivo Empresa.mdb.", Caixas.Textos)
+        Assert.Equal(0, Linhas(lista))
+    End Sub
+
     <Fact>
     Public Sub CadastraComOPróximoCódigo()
         Dim lista = Abrir()
