@@ -75,6 +75,20 @@ Public Class FreteTests
         Assert.Equal(2D, frete.Municípios.VFreteSedex)
     End Sub
 
+    ' A quote weighs its items by their products; a product without the active or commission flag still counts.
+    <Fact>
+    Public Sub CotaOOrçamentoPeloPesoDosProdutos()
+        Dim frete = Criar("insert into Municípios (Estado, Município, Sedex) values ('SP', 'CAMPINAS', 'Interior')",
+                          "insert into Sedex (Pesode, Pesoaté, [SP-Interior]) values (9001, 10000, 30)")
+        Dados.Consultar("emp01.mdb", "insert into orçamentos (número, cliente, Volumes) values (7, 10, 1)")
+        Dados.Consultar("emp01.mdb", "insert into orça_itens (número, lançamento, produto, qte, valor) values (7, 1, 'P1', 2, 100)")
+        Dados.Consultar("emp01.mdb", "insert into produtos (estoque_codigo, estoque_descrição, estoque_pesoliq, Altura, Largura, Comprimento, estoque_ativo, comissionar) values ('P1', 'PARAFUSO', 5, 10, 10, 10, NULL, NULL)")
+        frete.CalcularFretePedido("1", 7, "Orçamento")
+        Assert.Empty(Caixas.Textos)
+        ' 2 x 5 kg in the 10 kg band, plus the 50% margin.
+        Assert.Equal(45D, frete.Municípios.VFreteSedex)
+    End Sub
+
     <Fact>
     Public Sub CotaPelaTNTNoServiçoWeb()
         Dim frete = Criar()
