@@ -145,11 +145,11 @@ Public Class RetornoTests
     Public Sub BaixaArquivoDeOutraPasta()
         Dim f = Tela()
         Itaú(f)
-        Directory.CreateDirectory(Dados.Pasta & "Banco")
-        File.Move(Dados.Pasta & "Retorno/itau.ret", Dados.Pasta & "Banco/itau.ret")
+        Directory.CreateDirectory(Dados.Pasta & "Retorno/Banco")
+        File.Move(Dados.Pasta & "Retorno/itau.ret", Dados.Pasta & "Retorno/Banco/itau.ret")
         Caixas.AoAbrir = Sub(d)
                              If d Is f Then Return
-                             d.Controls.OfType(Of ComboBox).First(Function(c) c.Text = "Nome Arquivo").Text = Dados.Pasta & "Banco/itau.ret"
+                             d.Controls.OfType(Of ComboBox).First(Function(c) c.Text = "Nome Arquivo").Text = Dados.Pasta & "Retorno/Banco/itau.ret"
                              d.Controls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
                          End Sub
         f.btnProcurar.PerformClick()
@@ -157,7 +157,7 @@ Public Class RetornoTests
         Assert.Contains("Operação Concluída, Foram Processados : 1 Registros, no Valor de R$ 152,50", f.txtOcorrencias.Text)
         Assert.DoesNotContain(Caixas.Textos, Function(t) t.StartsWith("Erro"))
         Assert.True(File.Exists(Dados.Pasta & "Retorno/Processados/itau.ret"))
-        Assert.False(File.Exists(Dados.Pasta & "Banco/itau.ret"))
+        Assert.False(File.Exists(Dados.Pasta & "Retorno/Banco/itau.ret"))
     End Sub
 
     ' CNAB 240 without a credit date: the payment is posted on the occurrence date.
