@@ -57,9 +57,9 @@ Public Class classConfiguracaoRede
                 SenhaIPAuto = .txtSenhaIPAuto.Text
                 XmL = "<tipoLan>" & TipoRede & "</tipoLan>"
                 objLogFile.WriteLine(XmL)
-                XmL = "<usuario>" & UsuarioIPAuto & "</usuario>"
+                XmL = "<usuario>" & System.Security.SecurityElement.Escape(UsuarioIPAuto) & "</usuario>"
                 objLogFile.WriteLine(XmL)
-                XmL = "<senha>" & SenhaIPAuto & "</senha>"
+                XmL = "<senha>" & System.Security.SecurityElement.Escape(SenhaIPAuto) & "</senha>"
                 objLogFile.WriteLine(XmL)
             ElseIf .rdbIPManual.Checked = True Then
 
@@ -114,9 +114,9 @@ Public Class classConfiguracaoRede
                 objLogFile.WriteLine(XmL)
                 XmL = "<proxy_porta>" & ProxyPorta & "</proxy_porta>"
                 objLogFile.WriteLine(XmL)
-                XmL = "<proxy_user>" & ProxyUser & "</proxy_user>"
+                XmL = "<proxy_user>" & System.Security.SecurityElement.Escape(ProxyUser) & "</proxy_user>"
                 objLogFile.WriteLine(XmL)
-                XmL = "<proxy_senha>" & ProxySenha & "</proxy_senha>"
+                XmL = "<proxy_senha>" & System.Security.SecurityElement.Escape(ProxySenha) & "</proxy_senha>"
                 objLogFile.WriteLine(XmL)
             ElseIf .cboxProxySelect.SelectedIndex = 2 Then 'SIM, COM AUTENTICAÇÃO
                 Proxy = CStr(2)
@@ -130,9 +130,9 @@ Public Class classConfiguracaoRede
                 objLogFile.WriteLine(XmL)
                 XmL = "<proxy_porta>" & ProxyPorta & "</proxy_porta>"
                 objLogFile.WriteLine(XmL)
-                XmL = "<proxy_user>" & ProxyUser & "</proxy_user>"
+                XmL = "<proxy_user>" & System.Security.SecurityElement.Escape(ProxyUser) & "</proxy_user>"
                 objLogFile.WriteLine(XmL)
-                XmL = "<proxy_senha>" & ProxySenha & "</proxy_senha>"
+                XmL = "<proxy_senha>" & System.Security.SecurityElement.Escape(ProxySenha) & "</proxy_senha>"
                 objLogFile.WriteLine(XmL)
             End If
         End With
