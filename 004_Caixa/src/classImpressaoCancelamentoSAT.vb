@@ -431,7 +431,7 @@ Public Class classImpressaoCancelamentoSAT
         Dim imgQRCode As System.Drawing.Bitmap
 
         If CpfCnpjConsumidor <> "" Then
-            CpfCnpjConsumidor = Replace(CpfCnpjConsumidor, ".", "").Replace("-", "")
+            CpfCnpjConsumidor = Replace(CpfCnpjConsumidor, ".", "").Replace("-", "").Replace("/", "")
         End If
 
         imgQRCode = QrCode.Encode(ChaveCfeCancelada & "|" &
