@@ -155,6 +155,8 @@ Public Class frmTelaValorDinheiro
                 Exit Sub
             End Try
 
+        Else
+            MyDR.Close()
         End If
 
         Call TelaRecebimento.GridPagamento()
