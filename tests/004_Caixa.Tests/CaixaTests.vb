@@ -140,6 +140,25 @@ Public Class CaixaTests
         Assert.Empty(Caixas.Textos)
     End Sub
 
+    ''' <summary>Cash above the total, confirmed without Enter: the order is paid its total, not the cash plus it.</summary>
+    <Fact>
+    Public Sub DinheiroAcimaDoTotalGravaOTotalDoPedido()
+        Pedido(7, 2)
+        Dim f = Abrir()
+        Caixas.AoAbrir = Sub(t)
+                             If TypeOf t Is frmTelaValorDinheiro Then
+                                 CType(t, frmTelaValorDinheiro).txtValorDinheiro.Text = "50,00"
+                                 CType(t, frmTelaValorDinheiro).cmdConfirmarPagDinheiro.PerformClick()
+                             ElseIf TypeOf t Is TelaRecebimento Then
+                                 CType(t, TelaRecebimento).DataGridViewTelaRecebimento_cellDoubleClick(Nothing, New DataGridViewCellEventArgs(0, 0))
+                                 CType(t, TelaRecebimento).cmdConfirmarPagamento.PerformClick()
+                                 If t.Visible Then t.Close()
+                             End If
+                         End Sub
+        f.BtnReceber.PerformClick()
+        Assert.Equal(20D, CDec(Dados.Consultar("emp01.mdb", "select valor from caixa where documento='7' and recebimento='dinheiro'")))
+    End Sub
+
     <Fact>
     Public Sub AbrirOCaixaGravaOSaldoInicialELiberaOsBotões()
         Dim f = Abrir(caixaAberto:=False)
@@ -155,6 +174,24 @@ Public Class CaixaTests
         Assert.Equal(150D, CDec(Dados.Consultar("emp01.mdb", "select valor from caixa where recebimento='Saldo Inicial'")))
         Assert.True(f.BtnReceber.Enabled)
         Assert.Contains("Operação concluída.", Caixas.Textos)
+    End Sub
+
+    ''' <summary>The day opened on another till while the form is up: Enter in the balance box writes no second balance.</summary>
+    <Fact>
+    Public Sub EnterNoSaldoComOCaixaJáAbertoNãoDuplica()
+        Dim f = Abrir(caixaAberto:=False)
+        Caixas.AoAbrir = Sub(t)
+                             If TypeOf t Is frmAberturaCaixa Then
+                                 Dados.Consultar("emp01.mdb", "insert into caixa (lançamento, data, DC, recebimento, valor, documento, pedidos) values (1, ?, 'C', 'Saldo Inicial', 100, ' ', ' ')", Today)
+                                 CType(t, frmAberturaCaixa).TextSaldo.Text = "15000"
+                                 Partes.Chamar(t, "TextSaldo_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+                                 If t.Visible Then t.Close()
+                             End If
+                         End Sub
+        f.cmdAbreCaixa.PerformClick()
+        Caixas.Esperar(1500)
+        Assert.Equal(1, CInt(Dados.Consultar("emp01.mdb", "select count(*) from caixa where recebimento='Saldo Inicial'")))
+        Assert.Contains("Atenção! Caixa para esta data, já esta aberto, operação cancelada.", Caixas.Textos)
     End Sub
 
     <Fact>
@@ -408,6 +445,22 @@ Public Class CaixaTests
         f.cmdSATCFe.PerformClick()
         Assert.Contains("Cancelar o cupom do pedido 7?", Caixas.Textos)
         Assert.Equal(0, CInt(Dados.Consultar("SAT.mdb", "select count(*) from PedidosSAT where flag='2'")))
+    End Sub
+
+    ''' <summary>A coupon already cancelled (its cancellation row holds the cancellation's own number) is not sent again.</summary>
+    <Fact>
+    Public Sub CupomJáCanceladoNãoVaiAoEquipamento()
+        Dados.Consultar("SAT.mdb", "insert into PedidosSAT (Pedido, contador, Data, Hora, Flag, Motivo, Chave, nCFe, Valor, CPF) values (7, 2, ?, '10:00', '0', 'Emitido com sucesso', '35261211111111111111590000000000010000000017', 1, '20', '')", Today)
+        Dados.Consultar("SAT.mdb", "insert into PedidosSAT (Pedido, contador, Data, Hora, Flag, Motivo, Chave, nCFe, Valor, CPF) values (7, 1, ?, '10:05', '2', 'Cancelado', '35261211111111111111590000000000020000000013', 2, '0', '')", Today)
+        Dim f = Abrir()
+        Caixas.AoAbrir = Sub(t)
+                             If TypeOf t Is frmSATExplore Then
+                                 CType(t, frmSATExplore).cmdCancelarCupom.PerformClick()
+                                 t.Close()
+                             End If
+                         End Sub
+        f.cmdSATCFe.PerformClick()
+        Assert.Contains("Pedido Já Cancelado em SAT.mdb !", Caixas.Textos)
     End Sub
 
     <Fact>
