@@ -423,7 +423,7 @@ Public Class cImpressao
 
                     cmd = New OleDbCommand(MySql, Conexao)
                     cmd.Parameters.AddWithValue("@codigo", Trim(impProduto))
-                    MydrProdutos = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+                    MydrProdutos = cmd.ExecuteReader()
                     If MydrProdutos.Read() Then
                         impCodProduto = MydrProdutos("estoque_codigo")
                         impDescriçãoProduto = Trim(MydrProdutos("estoque_descrição"))
@@ -451,14 +451,15 @@ Public Class cImpressao
                         Try
                             cmd = New OleDbCommand(Sql, Conexao)
                             cmd.Parameters.AddWithValue("@codigo", Trim(impProduto))
-                            Dim MydrcICMS As OleDbDataReader = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+                            Dim MydrcICMS As OleDbDataReader = cmd.ExecuteReader()
                             If MydrcICMS.Read Then
                                 impICMS = MydrcICMS("Cfop")
                             Else
                                 Sql = "select * from icms where icms = ?"
                                 cmd = New OleDbCommand(Sql, Conexao)
                                 cmd.Parameters.AddWithValue("@icms", Replace(impEstICMS, ",", ""))
-                                MydrcICMS = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+                                MydrcICMS.Close()
+                                MydrcICMS = cmd.ExecuteReader()
                                 If MydrcICMS.Read Then
                                     impICMS = MydrcICMS("descrição")
                                 Else
@@ -466,6 +467,7 @@ Public Class cImpressao
                                     impICMS = "II"
                                 End If
                             End If
+                            MydrcICMS.Close()
 
                         Catch ex As Exception
                             MsgBox("Erro Impressora Fiscal Sweda. " & ex.Message)
@@ -519,6 +521,7 @@ Public Class cImpressao
                     Else
                         MsgBox("Produto: " & impProduto & " Não Encontrado No Catálogo de Produtos.")
                     End If
+                    MydrProdutos.Close()
                 End If
             Loop
             TipoacrescimoDesconto = "D"
@@ -560,6 +563,7 @@ Public Class cImpressao
                     retorno = ECF_EfetuaFormaPagamento(TipoacrescimoDesconto, ValorDesconto)
                 End If
             Loop
+            MyDR.Close()
             If ws_totalimposto > 0 Then
                 ' ValorDesconto is reused to hold the closing message.
                 ValorDesconto = " Val Aprox dos Tributos: R$ " & Format(CDec(ws_totalimposto), "0.00") & "(" & Format(ws_totalimposto / Caixa.LabelValorTotal.Text * 100, "0.00") & "%) Fonte: IBPT " & ChaveIBPT
