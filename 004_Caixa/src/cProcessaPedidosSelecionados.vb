@@ -163,6 +163,7 @@ Public Class cProcessaPedidosSelecionados
 
         If ListaPedidos Is Nothing Then
             MsgBox("Erro verificando número do pedido no agrupamento (totalizando): " & maiorNumPed, 16)
+            wErro = True
             Exit Sub
         End If
 
