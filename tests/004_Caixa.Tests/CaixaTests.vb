@@ -260,6 +260,58 @@ Public Class CaixaTests
         Assert.Contains("<CFe>", File.ReadAllText(Dados.Pasta & "SAT/xmlTempVenda.xml"))
     End Sub
 
+    ''' <summary>With no PIS/COFINS rate set, a description with an ampersand: the CF-e is made and its XML loads.</summary>
+    <Fact>
+    Public Sub CupomSATComEComercialNaDescrição()
+        Ini("caixa", "SATEcfAtivo", "S")
+        Dados.Consultar("emp01.mdb", "update produtos set estoque_descrição='PORCA & PARAFUSO'")
+        Pedido(7, 2, "1")
+        Dados.Consultar("emp01.mdb", "insert into caixa (data, DC, recebimento, valor, documento, pedidos) values (?, 'C', 'dinheiro', 20, '7', '7')", Today)
+        Dim f = Abrir()
+        f.BtnBaixados.PerformClick()
+        Caixas.AoAbrir = Sub(t) If TypeOf t Is frmCpfCnpj Then Partes.Chamar(t, "frmCpfCnpj_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+        f.cmdCFe.PerformClick()
+        Assert.Equal("PORCA & PARAFUSO", XDocument.Load(Dados.Pasta & "SAT/xmlTempVenda.xml").Descendants("xProd").Single().Value)
+        Assert.Contains(Caixas.Textos, Function(t) t.Contains("Dispositivo SAT não encontrado"))
+    End Sub
+
+    ''' <summary>A sale of 1.000,00 paid in cash and by card: one MP a method, numbers with a decimal point alone.</summary>
+    <Fact>
+    Public Sub CupomSATDeMilReaisEmDuasFormas()
+        Ini("caixa", "SATEcfAtivo", "S")
+        Ini("Geral", "Pis", "0,65")
+        Ini("Geral", "Cofins", "3,00")
+        Pedido(7, 1, "1")
+        Dados.Consultar("emp01.mdb", "update pedidos set valor=1000 where número=7")
+        Dados.Consultar("emp01.mdb", "insert into caixa (data, DC, recebimento, valor, documento, pedidos) values (?, 'C', 'dinheiro', 400, '7', '7')", Today)
+        Dados.Consultar("emp01.mdb", "insert into caixa (data, DC, recebimento, valor, documento, pedidos) values (?, 'C', 'Cartão Crédito', 600, '7', '7')", Today)
+        Dim f = Abrir()
+        f.BtnBaixados.PerformClick()
+        Caixas.AoAbrir = Sub(t) If TypeOf t Is frmCpfCnpj Then Partes.Chamar(t, "frmCpfCnpj_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+        f.cmdCFe.PerformClick()
+        Dim xml = XDocument.Load(Dados.Pasta & "SAT/xmlTempVenda.xml")
+        Assert.Equal({"01 400.00", "03 600.00"}, xml.Descendants("MP").Select(Function(m) m.Element("cMP").Value & " " & m.Element("vMP").Value))
+        Assert.Equal("1000.00", xml.Descendants("PIS").Descendants("vBC").Single().Value)
+        Assert.Equal("0.6500", xml.Descendants("PIS").Descendants("pPIS").Single().Value)
+    End Sub
+
+    ''' <summary>An order of a return operation (Devolução) gets no coupon.</summary>
+    <Fact>
+    Public Sub CupomNãoSaiParaDevolução()
+        Ini("caixa", "SATEcfAtivo", "S")
+        File.Delete(Dados.Pasta & "SAT/xmlTempVenda.xml")
+        Dados.Consultar("emp01.mdb", "insert into operação (códigooperação, descrOperação) values (2, 'Devolução')")
+        Pedido(7, 2, "1")
+        Dados.Consultar("emp01.mdb", "update pedidos set operação=2 where número=7")
+        Dados.Consultar("emp01.mdb", "insert into caixa (data, DC, recebimento, valor, documento, pedidos) values (?, 'C', 'dinheiro', 20, '7', '7')", Today)
+        Dim f = Abrir()
+        f.BtnBaixados.PerformClick()
+        Caixas.AoAbrir = Sub(t) If TypeOf t Is frmCpfCnpj Then Partes.Chamar(t, "frmCpfCnpj_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+        f.cmdCFe.PerformClick()
+        Assert.Contains("Pedido Cancelado, Ação Não Permitida!", Caixas.Textos)
+        Assert.False(File.Exists(Dados.Pasta & "SAT/xmlTempVenda.xml"))
+    End Sub
+
     <Fact>
     Public Sub CupomPelaImpressoraFiscal()
         Ini("caixa", "ImpressoraFiscal", "Bematech")
