@@ -90,8 +90,8 @@ Public Class Email
 
 
             End If
-            ' A non-numeric port gives 0.
-            smtpGMail.Port = Val(Fu_le_Meuini("Orcamento", "porta", 10))
+            ' A blank or non-numeric port gives 0, which leaves the default port.
+            If Val(Fu_le_Meuini("Orcamento", "porta", 10)) > 0 Then smtpGMail.Port = Val(Fu_le_Meuini("Orcamento", "porta", 10))
 
             ' The value is in milliseconds. A non-numeric value throws inside Try and is reported
             ' as a send failure.
