@@ -39,7 +39,7 @@ Public Class Email
                 Else
                     client.EnableSsl = False
                 End If
-                client.Port = Val(Fu_le_Meuini("recebimentos", "porta", 100))
+                If Val(Fu_le_Meuini("recebimentos", "porta", 100)) > 0 Then client.Port = Val(Fu_le_Meuini("recebimentos", "porta", 100))
                 ' The timeout is in milliseconds. A zero or non-numeric value falls back to 100000
                 ' ms, which is 100 s.
                 If Val(Fu_le_Meuini("recebimentos", "timeout", 10)) > 0 Then
