@@ -64,8 +64,8 @@ Public Class Email
                 mailClient.EnableSsl = False
             End If
 
-            ' Val yields 0 for a missing or non-numeric entry.
-            mailClient.Port = Val(Fu_le_Meuini("compras", "porta", 10))
+            ' Val yields 0 for a missing or non-numeric entry, which leaves the default port.
+            If Val(Fu_le_Meuini("compras", "porta", 10)) > 0 Then mailClient.Port = Val(Fu_le_Meuini("compras", "porta", 10))
 
             ' SmtpClient.Timeout is in milliseconds, e.g. 30000 for 30 seconds.
             mailClient.Timeout = Val(Fu_le_Meuini("compras", "timeout", 10))
