@@ -64,7 +64,7 @@ Public Class EnvioEmail
                 Mailmsg.Attachments.Add(New Attachment(anexo))
 
                 Dim smtp As New SmtpClient(Trim(Fu_le_Meuini("NotaFiscalServico", "SMTP", 100)))
-                smtp.Port = Val(Fu_le_Meuini("NotaFiscalServico", "porta", 10))
+                If Val(Fu_le_Meuini("NotaFiscalServico", "porta", 10)) > 0 Then smtp.Port = Val(Fu_le_Meuini("NotaFiscalServico", "porta", 10))
                 smtp.EnableSsl = (Fu_le_Meuini("NotaFiscalServico", "SSL", 2) = "S")
                 If Fu_le_Meuini("NotaFiscalServico", "Autenticar", 2) = "S" Then
                     smtp.UseDefaultCredentials = False
