@@ -113,6 +113,10 @@ Public Class Email
             MsgBox("E-mail Enviado Com Sucesso", MsgBoxStyle.Information)
 
         End If
+        For Each ws_anexo As Attachment In Mailmsg.Attachments
+            ws_anexo.Dispose()
+        Next
+        Mailmsg.Attachments.Clear()
 
         End Try
 
