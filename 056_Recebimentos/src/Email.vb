@@ -58,6 +58,7 @@ Public Class Email
                 MsgBox("Erro Durante Envio de Email. " & Err.Description, MsgBoxStyle.Critical)
                 ws_erro = 1
             End Try
+            mailMessage.Dispose()
         End If
     End Function
 End Class
