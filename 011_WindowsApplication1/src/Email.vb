@@ -79,6 +79,10 @@ Public Class Email
             If ws_erro = 0 Then
                 MsgBox("E-mail Enviado Com Sucesso", MsgBoxStyle.Information, Nothing)
             End If
+            For Each ws_anexo As Mail.Attachment In Mailmsg.Attachments
+                ws_anexo.Dispose()
+            Next
+            Mailmsg.Attachments.Clear()
         End Try
     End Function
 End Class
