@@ -282,7 +282,7 @@ Partial Public Class Retira
                     Sql = " INSERT INTO Pedidos(Número, Lançamento, Produto, Cliente, Vendedor, qte, Valor, Desconto, Acrescimo, data, Pagto, Operação, "
                     Sql = Sql & " Status, Hora, Transporte, Condição, Obs, SeuPedido, PerIcms, ValIcms, PerIpi, ValIpi,statuspedido,cancelado,cupom) "
                     Sql = Sql & "values ('" & UltNumero & "', 0, '00000',?," & Vendedor & ", '" & TotalProdPed.ToString.Replace(",", ".") & "', "
-                    Sql = Sql & "'" & Format((ValorTotalPed), "###,##0.00").ToString.Replace(".", "").Replace(",", ".") & "', '" & Format((ValorTotalDesc), "###,##0.00").ToString.Replace(",", ".") & "', '0', '" & ConverteDataSQL(Today.ToShortDateString) & "', '0', '" & opNota & "', '0', '" & TimeOfDay & "' , '0', "
+                    Sql = Sql & "'" & Format((ValorTotalPed), "###,##0.00").ToString.Replace(".", "").Replace(",", ".") & "', '" & Format((ValorTotalDesc), "###,##0.00").ToString.Replace(".", "").Replace(",", ".") & "', '0', '" & ConverteDataSQL(Today.ToShortDateString) & "', '0', '" & opNota & "', '0', '" & TimeOfDay & "' , '0', "
                     Sql = Sql & "'0', 'Agrupa Retira: " & abc & "', '0', '0', '0', '0', '0','00','0','0')"
                 Else
 
