@@ -263,7 +263,7 @@ int WritePrivateProfileStringA(char *a, char *k, char *v, char *f) {
     return WritePrivateProfileString(a, k, v, f);
 }
 
-long GetSystemDirectoryA(char *buf, long size) { return copy_out(buf, (int)size, "C:\\Windows\\System32"); }
-long GetSystemDirectory(char *buf, long size) { return GetSystemDirectoryA(buf, size); }
-long GetWindowsDirectoryA(char *buf, long size) { return copy_out(buf, (int)size, "\\Windows"); }
-long GetWindowsDirectory(char *buf, long size) { return GetWindowsDirectoryA(buf, size); }
+unsigned int GetSystemDirectoryA(char *buf, unsigned int size) { return copy_out(buf, (int)size, "C:\\Windows\\System32"); }
+unsigned int GetSystemDirectory(char *buf, unsigned int size) { return GetSystemDirectoryA(buf, size); }
+unsigned int GetWindowsDirectoryA(char *buf, unsigned int size) { return copy_out(buf, (int)size, "\\Windows"); }
+unsigned int GetWindowsDirectory(char *buf, unsigned int size) { return GetWindowsDirectoryA(buf, size); }
