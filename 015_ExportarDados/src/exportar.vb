@@ -1433,6 +1433,7 @@ Public Class exportar
                 MsgBox("Empresa " & códigodaEmpresa & " não localizada.", MsgBoxStyle.Critical)
                 End
             End If
+            códigodaEmpresa = "1"
         End If
 
         ' se sql 
