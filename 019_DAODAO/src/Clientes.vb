@@ -9,11 +9,11 @@ Public Class Clientes
     Public connectionStringGarmevio As String
     Declare Function GetSystemDirectory Lib "kernel32" _
                     Alias "GetSystemDirectoryA" (ByVal lpBuffer _
-                    As String, ByVal nSize As Long) As Long
+                    As String, ByVal nSize As Integer) As Integer
 
     Declare Function GetWindowsDirectory Lib "kernel32" _
                 Alias "GetWindowsDirectoryA" (ByVal lpBuffer _
-                As String, ByVal nSize As Long) As Long
+                As String, ByVal nSize As Integer) As Integer
     Public ArquivoIni As String
     Public MySql As String
     Declare Auto Function GetPrivateProfileString Lib "Kernel32" (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
