@@ -55,10 +55,10 @@ Module LinhaModulo
     ByVal lpFileName As String) As Integer
 
     Public Declare Function GetSystemDirectory Lib "kernel32" Alias _
-    "GetSystemDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Long) As Long
+    "GetSystemDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Integer) As Integer
 
     Public Declare Function GetWindowsDirectory Lib "kernel32" Alias _
-    "GetWindowsDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Long) As Long
+    "GetWindowsDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Integer) As Integer
 
     Function Fu_le_Meuini(VL_Sec As String, VL_Key As String, VL_Size As Integer) As String
 
