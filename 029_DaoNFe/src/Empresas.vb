@@ -23,7 +23,7 @@ Public Class Empresas
         ' Doubling single quotes lets a name that contains an apostrophe stay inside the SQL
         ' string literal.
         sql = "select * from empresa where empresa='" & Replace(NomeDaEmpresa, "'", "''") & "'"
-        Dim Empresas As ModelNFe.Empresas = DalToModel(BancoDeDados.Consultar(sql))
+        Dim Empresas As ModelNFe.Empresas = DalToModel(BancoDeDados.Consultar(sql, "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & System.AppDomain.CurrentDomain.BaseDirectory & "empresa.mdb"))
         Return Empresas
     End Function
 
