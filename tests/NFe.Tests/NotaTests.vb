@@ -14,7 +14,7 @@ Public Class NotaTests
     End Sub
 
     ''' <summary>Fresh files with company 1 filled and invoice 00000123: one item, one customer, one receivable.</summary>
-    Private Shared Sub CriarNota(Optional chave As String = Nothing, Optional sitTrib As String = "000", Optional cstPis As String = "01")
+    Private Shared Sub CriarNota(Optional chave As String = Nothing, Optional sitTrib As String = "000", Optional cstPis As String = "01", Optional pesoBruto As Double = 2.5, Optional valCofins As Object = 7.6)
         Dados.Criar()
         Caixas.Responder()
         Dados.Consultar("empresa.mdb", "update empresa set cgc=?, IEstadual=?, Endereço=?, Numero=?, Bairro=?, Cep=?, Fone=?, IBGE=? where código='1'",
@@ -26,9 +26,9 @@ Public Class NotaTests
                 "00000123", "1", New Date(2024, 3, 5), New Date(2024, 3, 5), 1, 0, "SP", "5102", 2, 100, 18, 0, 0,
                 100, 0, 0, 0, 0, 0, 0, 0, 0, 0, 100, "OBS DA NOTA", "N", 0, 1,
                 "RUA DOIS", "CENTRO", "SAO PAULO", "01000-000", "", "1", "55", "01", 0, 0, 0, "1",
-                "0", 1, "S", "CAIXA", "", "1", 2.5, "0", "", chave)
+                "0", 1, "S", "CAIXA", "", "1", pesoBruto, "0", "", chave)
         Inserir("ItensNota", "númerodanota, código, lançamento, descrição, Qtde, Un, Unitário, Total, PercIcms, BaseIcms, ValIcms, ValPis, ValCofins, cfop, SitTrib, CSTPis, CSTCofins",
-                "00000123", "P1", 1, "PARAFUSO", 2, "UN", 50, 100, 18, 100, 18, 1.65, 7.6, "5102", sitTrib, cstPis, "01")
+                "00000123", "P1", 1, "PARAFUSO", 2, "UN", 50, 100, 18, 100, 18, 1.65, valCofins, "5102", sitTrib, cstPis, "01")
         Inserir("produtos", "estoque_codigo, estoque_descrição, estoque_codbarras, ncm, sittributária, estoque_ativo, comissionar, estoque_unidade, estoque_local, moeda, tipoproduto, descANP, combustível",
                 "P1", "PARAFUSO", "7891234567895", "73181500", "000", "1", "0", "UN", "A1", 1, "00", "GASOLINA", "320102001")
         Inserir("clientes", "CodigoCliente, RazaoSocial, CgcCpf, Rg_inscr, Email", "1", "CLIENTE TESTE LTDA", "98.765.432/0001-98", "555.666.777.888", "cliente@teste")
@@ -76,6 +76,20 @@ Public Class NotaTests
     End Sub
 
     <Fact>
+    Public Sub CriaXmlNfe_peso_bruto_de_mil_quilos_ou_mais()
+        CriarNota(pesoBruto:=1234.5)
+        Assert.Contains("<pesoB>1234.500</pesoB>", Xml(New BllNFe.MontarNota(BllNFe.Util.App_Path()).CriaXmlNfe("00000123")))
+    End Sub
+
+    <Fact>
+    Public Sub CriaXmlNfe_item_com_pis_e_sem_cofins()
+        CriarNota(valCofins:=DBNull.Value)
+        Dim chave As String = New BllNFe.MontarNota(BllNFe.Util.App_Path()).CriaXmlNfe("00000123")
+        Assert.Empty(Caixas.Textos)
+        Assert.Contains("<vCOFINS>0.00</vCOFINS>", Xml(chave))
+    End Sub
+
+    <Fact>
     Public Sub Fu_le_Meuini_le_a_configuracao_da_nota()
         CriarNota()
         Dim ArquivoIni As String = BllNFe.Util.App_Path() & "estoque.ini"
@@ -92,5 +106,6 @@ Public Class NotaTests
         Assert.Equal("320102001", produto.cProdANP)
         Assert.Equal("GASOLINA", produto.descANP)
         Assert.True(produto.estoque_ativo)
+        Assert.Null(New DaoNFe.Produtos(Path.Combine(Dados.Pasta, "emp01.mdb")).ConsultarProdutoPorCódigo("P9"))
     End Sub
 End Class
