@@ -55,7 +55,7 @@ Public Class TiposDespesaTests
     Public Sub CadastraTipoComCódigoDeDoisCaracteres()
         Dim lista = Abrir()
         NoCadastro(Sub(f)
-                       f.txtcodigo.Text = "DPX"
+                       f.txtcodigo.Text = "DP"
                        f.txtdescricao.Text = "DUPLICATA"
                        f.btSalvar.PerformClick()
                    End Sub)
