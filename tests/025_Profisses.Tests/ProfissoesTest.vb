@@ -79,7 +79,7 @@ Public Class ProfissoesTest
                                  prévia = True
                                  f.Close()
                              ElseIf f IsNot lista Then
-                                 f.DialogResult = DialogResult.Cancel
+                                 f.DialogResult = DialogResult.OK
                              End If
                          End Sub
         Partes.Controle(Of Button)(lista, "Button1").PerformClick()
