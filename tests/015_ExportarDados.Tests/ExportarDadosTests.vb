@@ -133,6 +133,16 @@ Public Class ExportarDadosTests
     End Sub
 
     <Fact>
+    Public Sub ImportaProdutoSemIndicadorDeAtivo()
+        Dim f = Abrir()
+        Exportar(f, f.CheckProdutos)
+        Dados.Consultar("emp01.mdb", "update produtos set estoque_ativo=null where estoque_codigo='B2'")
+        Carregar(f, f.CheckProdutos, "Produtos-" & Hoje & ".xml")
+        Assert.Contains("Operação concluída, foram incluídos 0 e alterados  2 registros.", Caixas.Textos)
+        Assert.Equal(1, CInt(Dados.Consultar("emp01.mdb", "select count(*) from produtos where estoque_codigo='B2'")))
+    End Sub
+
+    <Fact>
     Public Sub ImportaClientesIncluiEAtualiza()
         Dim f = Abrir()
         Exportar(f, f.CheckClientes)
