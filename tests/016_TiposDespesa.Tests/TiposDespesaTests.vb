@@ -52,6 +52,19 @@ Public Class TiposDespesaTests
     End Sub
 
     <Fact>
+    Public Sub EmpresaDesconhecidaAbreAEmpresaPadrao()
+        SaveSetting("Garmevio", "Empresa", "CódigoDaEmpresa", "9")
+        Try
+            Dim lista = Abrir()
+            Assert.Contains("Empresa 9 não localizada, configurando empresa padrão(1).", Caixas.Textos)
+            Assert.DoesNotContain("Empresa não localizada.", Caixas.Textos)
+            Assert.Equal(1, Linhas(lista))
+        Finally
+            SaveSetting("Garmevio", "Empresa", "CódigoDaEmpresa", "1")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CadastraTipoComCódigoDeDoisCaracteres()
         Dim lista = Abrir()
         NoCadastro(Sub(f)

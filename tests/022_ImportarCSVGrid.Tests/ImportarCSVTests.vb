@@ -56,6 +56,19 @@ Public Class ImportarCSVTests
     End Sub
 
     <Fact>
+    Public Sub EmpresaDesconhecidaAbreAEmpresaPadrao()
+        SaveSetting("Garmevio", "Empresa", "CódigoDaEmpresa", "9")
+        Try
+            Tela()
+            Assert.Contains("Empresa 9 não localizada, configurando empresa padrão(1).", Caixas.Textos)
+            Assert.DoesNotContain("Empresa não localizada.", Caixas.Textos)
+            Assert.Contains("emp01.mdb", Partes.Membro(GetType(G.ImportarCSVModulo), "connectionstring").ToString)
+        Finally
+            SaveSetting("Garmevio", "Empresa", "CódigoDaEmpresa", "1")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ExtratoLocalizaOsDepósitosDoDia()
         Dim f = Tela()
         Extrato(f)
