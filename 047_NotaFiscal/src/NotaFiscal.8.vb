@@ -294,6 +294,7 @@ Partial Public Class NotaFiscal
                 MsgBox($"Empresa {CódigoDaEmpresa} não localizada.", MsgBoxStyle.Critical)
                 End
             End If
+            CódigoDaEmpresa = "1"
         End If
 
         'somente para controlar a base que não maquinou ainda
