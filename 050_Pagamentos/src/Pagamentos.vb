@@ -51,6 +51,7 @@ Public Class Pagamentos
                 MsgBox("Empresa " & CódigoDaEmpresa & " não localizada.", MsgBoxStyle.Critical)
                 End
             End If
+            CódigoDaEmpresa = "1"
         End If
         NomeDaEmpresa = EMpresas.Empresa
         TipoBcoDados = EMpresas.TipoBcoDados
