@@ -385,6 +385,7 @@ saida:
                 MsgBox("Empresa " & CódigoDaEmpresa & " não localizada.", MsgBoxStyle.Critical)
                 End
             End If
+            CódigoDaEmpresa = "1"
         End If
 
         ' Any other value leaves TipoBcoDados as it was, so the Access branch of AbreBancoDados is
