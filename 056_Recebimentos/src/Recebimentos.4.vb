@@ -93,6 +93,7 @@ Partial Public Class Recebimentos
                 MsgBox("Empresa " & CódigoDaEmpresa & " não localizada.", MsgBoxStyle.Critical)
                 End
             End If
+            CódigoDaEmpresa = "1"
         End If
         ' Only "SQL" and "POSTGRESQL" change TipoBcoDados; any other value keeps whatever was set
         ' before.
