@@ -162,6 +162,7 @@ Public Class Bordero
                 MsgBox("Empresa " & ModuloBordero.CódigoDaEmpresa & " não localizada.", MsgBoxStyle.Critical)
                 End
             End If
+            ModuloBordero.CódigoDaEmpresa = "1"
         End If
 
         If Empresas.TipoBcoDados = "SQL" Then
