@@ -158,6 +158,7 @@ Partial Public Class CadTransportadoras
                 MsgBox("Empresa " & CódigoDaEmpresa & " não localizada.", vbCritical)
                 End
             End If
+            CódigoDaEmpresa = "1"
         End If
 
         ' TipoBcoDados is set only for SQL or POSTGRESQL. Any other value keeps whatever the
