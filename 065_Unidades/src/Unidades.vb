@@ -89,6 +89,7 @@ Public Class Unidades
                 MsgBox("Empresa " & CódigoDaEmpresa & " não localizada.", MsgBoxStyle.Critical)
                 End
             End If
+            CódigoDaEmpresa = "1"
         End If
         CodEmpresa = EMpresas.Código
         ' Any other value leaves TipoBcoDados as it was. AbreBancoDados treats everything but
