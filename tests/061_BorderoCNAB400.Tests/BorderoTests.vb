@@ -18,8 +18,9 @@ Public Class BorderoTests
 
     ''' <summary>Fresh data (banks 237 and 341, the account 12345 at remittance 41, client 1 with two open titles
     ''' issued on Dia) and the form open as the Menu starts it.</summary>
-    Private Function Abrir(banco As String, Optional carteira As String = "Carteira=09") As Bordero
+    Private Function Abrir(banco As String, Optional carteira As String = "Carteira=09", Optional empresa As String = "1") As Bordero
         Dados.Criar()
+        SaveSetting("Garmevio", "Empresa", "CódigoDaEmpresa", empresa)
         If Directory.Exists(Pasta) Then Directory.Delete(Pasta, True)
         Dim nome = If(banco = "237", "Bradesco", "Itau")
         File.WriteAllText(Dados.Pasta & "estoque.ini", "[Boleto-padrao]" & vbCrLf & "Boleto=BOLETO-" & nome.ToUpper() & vbCrLf &
@@ -58,6 +59,20 @@ Public Class BorderoTests
         Assert.Equal(2, f.cmbBancos.Items.Count)
         Assert.True(Directory.Exists(Pasta))
         f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub EmpresaDesconhecidaAbreAEmpresaPadrao()
+        Try
+            Dim f = Abrir("237", empresa:="9")
+            Assert.Contains("Empresa 9 não localizada, configurando empresa padrão(1).", Caixas.Textos)
+            Assert.DoesNotContain("Empresa não localizada.", Caixas.Textos)
+            Assert.Contains("<<< 1 - BETA COMERCIO LTDA >>> ", f.Text)
+            Assert.Equal(2, f.dgvPagamentos.Rows.Count)
+            f.Close()
+        Finally
+            SaveSetting("Garmevio", "Empresa", "CódigoDaEmpresa", "1")
+        End Try
     End Sub
 
     <Fact>

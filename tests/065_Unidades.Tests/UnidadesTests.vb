@@ -12,8 +12,9 @@ Public Class UnidadesTests
         Partes.Formulário(Of Unidades.CadUnidades)().Dispose()
     End Sub
 
-    Private Function Abrir() As Form
+    Private Function Abrir(Optional empresa As String = "1") As Form
         Dados.Criar()
+        SaveSetting("Garmevio", "Empresa", "CódigoDaEmpresa", empresa)
         Dados.Consultar("emp01.mdb", "insert into Unidade (Unidade_Descricao) values ('UN')")
         Caixas.Responder()
         Dim lista = Partes.Formulário(Of Unidades.Unidades)()
@@ -43,6 +44,19 @@ Public Class UnidadesTests
         Assert.Equal(1, Grade(lista).Rows.Count)
         Assert.Equal("UN", Grade(lista).Rows(0).Cells(1).Value)
         lista.Close()
+    End Sub
+
+    <Fact>
+    Public Sub EmpresaDesconhecidaAbreAEmpresaPadrao()
+        Try
+            Dim lista = Abrir(empresa:="9")
+            Assert.Contains("Empresa 9 não localizada, configurando empresa padrão(1).", Caixas.Textos)
+            Assert.DoesNotContain("Empresa não localizada.", Caixas.Textos)
+            Assert.Equal("UN", Grade(lista).Rows(0).Cells(1).Value)
+            lista.Close()
+        Finally
+            SaveSetting("Garmevio", "Empresa", "CódigoDaEmpresa", "1")
+        End Try
     End Sub
 
     <Fact>
