@@ -104,9 +104,9 @@ Module Modulo
             ByVal lpKeyName As String, ByVal lpString As String,
             ByVal lpFileName As String) As Integer
     Declare Function GetSystemDirectory Lib "kernel32" Alias                _
-           "GetSystemDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Long) As Long
+           "GetSystemDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Integer) As Integer
     Declare Function GetWindowsDirectory Lib "kernel32" Alias               _
-           "GetWindowsDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Long) As Long
+           "GetWindowsDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Integer) As Integer
 
 
     Public Function App_Path() As String
