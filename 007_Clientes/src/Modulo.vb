@@ -397,7 +397,7 @@ Module Modulo
         End If
 
         If estado = "MG" Then ' 13 digitos 
-            Inscricao = Mid(Inscricao, 1, 3) & "." & Mid(Inscricao, 4, 3) & "." & Mid(Inscricao, 8, 3) & "/" & Mid(Inscricao, 12, 4)
+            Inscricao = Mid(Inscricao, 1, 3) & "." & Mid(Inscricao, 4, 3) & "." & Mid(Inscricao, 7, 3) & "/" & Mid(Inscricao, 10, 4)
         End If
 
         If estado = "MT" Then ' 11 digitos 
@@ -417,7 +417,7 @@ Module Modulo
         End If
 
         If estado = "PE" Then ' 14 digitos 
-            Inscricao = Mid(Inscricao, 1, 2) & "." & Mid(Inscricao, 3, 1) & "." & Mid(Inscricao, 4, 3) & "." & Mid(Inscricao, 8, 7) & "-" & Mid(Inscricao, 16, 1)
+            Inscricao = Mid(Inscricao, 1, 2) & "." & Mid(Inscricao, 3, 1) & "." & Mid(Inscricao, 4, 3) & "." & Mid(Inscricao, 7, 7) & "-" & Mid(Inscricao, 14, 1)
         End If
 
         If estado = "PI" Then ' 09 digitos 
@@ -445,7 +445,7 @@ Module Modulo
         End If
 
         If estado = "SC" Then ' 09 digitos 
-            Inscricao = Mid(Inscricao, 1, 3) & "." & Mid(Inscricao, 4, 3) & "." & Mid(Inscricao, 8, 3)
+            Inscricao = Mid(Inscricao, 1, 3) & "." & Mid(Inscricao, 4, 3) & "." & Mid(Inscricao, 7, 3)
         End If
 
         If estado = "SP" Then ' 12 digitos 
