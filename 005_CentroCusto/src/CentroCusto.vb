@@ -5,7 +5,7 @@ Public Class CentroCusto
     Private Sub CentroCusto_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         CódigoDaEmpresa = Val(GetSetting("Garmevio", "Empresa", "CódigoDaEmpresa", ""))
         AbreBancoDados()
-        CarregaGrid()
+        If ConnectionString <> "" Then CarregaGrid()
     End Sub
 
     Sub AbreBancoDados()
