@@ -153,7 +153,7 @@ Public Class ClassFiscal
         PathSistema = GetSetting("Garmevio", "Empresa", "PathSistema", "")
         Pathempresa = GetSetting("Garmevio", "Empresa", "Path", "")
         defineConnectionString()
-        CarregaGrid()
+        If ConnectionString <> "" Then CarregaGrid()
     End Sub
 
     ''' <summary>
