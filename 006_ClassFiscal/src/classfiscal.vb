@@ -250,9 +250,9 @@ Public Class ClassFiscal
             End If
         End Try
 
-        ' Dir returns an empty string when the file does not exist. The ConnectionString set above
-        ' is kept either way.
-        If Dir(BancoDeDados) = "" Then
+        ' Dir returns an empty string when the file does not exist; only a company that was read is
+        ' checked. The ConnectionString set above is kept either way.
+        If ConnectionString <> "" AndAlso Dir(BancoDeDados) = "" Then
             MsgBox("Atenção! Banco de Dados: " + BancoDeDados + ", Não encontrado, Verificar Endereço na Tabela Empresas.", MsgBoxStyle.Critical, "Garmevio")
             Exit Sub
         End If
