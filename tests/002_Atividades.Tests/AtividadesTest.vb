@@ -30,6 +30,23 @@ Public Class AtividadesTest
     End Sub
 
     <Fact>
+    Public Sub SemAEmpresaSóAvisa()
+        Dados.Criar()
+        Dados.Consultar("empresa.mdb", "delete from empresa")
+        Caixas.Responder()
+        ConnectionString = ""
+        Dim erros As New List(Of Exception)
+        Dim anotar As Threading.ThreadExceptionEventHandler = Sub(o, a) erros.Add(a.Exception)
+        AddHandler Application.ThreadException, anotar
+        Dim f = Partes.Formulário(Of Atividades.Atividades)()
+        f.Show()
+        RemoveHandler Application.ThreadException, anotar
+        Assert.Contains("Erro Durante Leitura do Arquivo Empresa.mdb.", Caixas.Textos)
+        Assert.Empty(erros)
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub IncluiUmaAtividade()
         Dim f = Abrir()
         Caixas.AoAbrir = Sub(c)
