@@ -63,6 +63,17 @@ Public Class CentroCustoTest
     End Sub
 
     <Fact>
+    Public Sub AlteraOCódigoDoSelecionado()
+        Dim f = Abrir()
+        Preencher("15", "ADMINISTRATIVO", True)
+        f.btAlterar.PerformClick()
+        Assert.Contains("Registro Atualizado Com Sucesso.", Caixas.Textos)
+        Assert.Equal(1L, Contar("Código=15 and Descrição='ADMINISTRATIVO'"))
+        Assert.Equal(0L, Contar("Código=10"))
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub RecusaCódigoOuDescriçãoRepetidos()
         Dim f = Abrir()
         Preencher("10", "OUTRO", False)
