@@ -194,6 +194,7 @@ Partial Public Class Compras
                 MsgBox("Empresa " & CódigoDaEmpresa & " não localizada.", MsgBoxStyle.Critical)
                 End
             End If
+            CódigoDaEmpresa = "1"
         End If
         ' Only "SQL" and "POSTGRESQL" are copied. Any other value leaves TipoBcoDados as it was.
         If Empresas.TipoBcoDados = "SQL" Then
