@@ -290,6 +290,7 @@ Public Class ContaContabil
                 MsgBox("Empresa " & CódigoDaEmpresa & " não localizada.", MsgBoxStyle.Critical)
                 End
             End If
+            CódigoDaEmpresa = "1"
         End If
         CodEmpresa = EMpresas.Código
 
