@@ -191,6 +191,7 @@ Public Class Contas
                 MsgBox("Empresa " & CódigoDaEmpresa & " não localizada.", MsgBoxStyle.Critical)
                 End
             End If
+            CódigoDaEmpresa = "1"
         End If
         CodEmpresa = EMpresas.Código
 
