@@ -284,6 +284,7 @@ Public Class Estados
                 MsgBox("Empresa " & CódigoDaEmpresa & " não localizada.", MsgBoxStyle.Critical)
                 End
             End If
+            CódigoDaEmpresa = "1"
         End If
         NomeEmpresa = EMpresas.Empresa
         ' Only "SQL" and "POSTGRESQL" change TipoBcoDados; any other value leaves it as it was.
