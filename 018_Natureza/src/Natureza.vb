@@ -209,6 +209,7 @@ Public Class Natureza
                 MsgBox("Empresa " & CódigoDaEmpresa & " não localizada.", MsgBoxStyle.Critical)
                 End
             End If
+            CódigoDaEmpresa = "1"
         End If
 
         ' Any other value leaves TipoBcoDados as it was.
