@@ -798,6 +798,7 @@ Public Class frmRetorno
                 MsgBox("Empresa " & ModuloRetorno.CódigoDaEmpresa & " não localizada.", MsgBoxStyle.Critical)
                 End
             End If
+            ModuloRetorno.CódigoDaEmpresa = "1"
         End If
         If EMpresas.TipoBcoDados = "SQL" Then
             TipoBcoDados = "SQL"
