@@ -184,6 +184,7 @@ Public Class CadastrodeFuncionarios
                 MsgBox("Empresa " & CódigoDaEmpresa & " não localizada.", MsgBoxStyle.Critical)
                 End
             End If
+            CódigoDaEmpresa = "1"
         End If
 
         ' TipoBcoDados is only overwritten for these two values, and AbreBancoDados treats
