@@ -55,6 +55,19 @@ Public Class ContaContabilTests
     End Sub
 
     <Fact>
+    Public Sub EmpresaDesconhecidaAbreAEmpresaPadrao()
+        Try
+            SaveSetting("Garmevio", "Empresa", "CódigoDaEmpresa", "9")
+            Dim lista = Abrir("CONTA MOVIMENTO")
+            Assert.Contains("Empresa 9 não localizada, configurando empresa padrão(1).", Caixas.Textos)
+            Assert.DoesNotContain("Empresa não localizada.", Caixas.Textos)
+            Assert.Equal("CONTA MOVIMENTO", Partes.Controle(Of DataGridView)(lista, "DataGridView1").Rows(0).Cells(3).Value)
+        Finally
+            SaveSetting("Garmevio", "Empresa", "CódigoDaEmpresa", "1")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub IncluiConta()
         Dim lista = Abrir("CONTA MOVIMENTO")
         Dim contas As New List(Of String)

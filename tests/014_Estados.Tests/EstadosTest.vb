@@ -9,8 +9,9 @@ Public Class EstadosTest
         Dados.AjustarPasta()
     End Sub
 
-    Private Function Abrir() As ListaEstados
+    Private Function Abrir(Optional empresa As String = "1") As ListaEstados
         Dados.Criar()
+        SaveSetting("Garmevio", "Empresa", "CódigoDaEmpresa", empresa)
         Dados.Consultar("emp01.mdb", "insert into Transportadora (Código, Empresa) values (4, 'EXPRESSO SUL')")
         Dados.Consultar("emp01.mdb", "insert into Estados (Sigla, Estado, ICMS, AliqInterna, FCP, SitTributária, Transporte, IEST) values ('RJ', 'RIO DE JANEIRO', 12, 20, 2, 'S', 4, '123')")
         Caixas.Responder()
@@ -41,6 +42,19 @@ Public Class EstadosTest
         Assert.Equal("EXPRESSO SUL", combo.GetItemText(combo.Items(0)))
         Assert.Equal("RJ", lista.DataEstados.Rows(0).Cells("Sigla").Value)
         lista.Close()
+    End Sub
+
+    <Fact>
+    Public Sub EmpresaDesconhecidaAbreAEmpresaPadrao()
+        Try
+            Dim lista = Abrir(empresa:="9")
+            Assert.Contains("Empresa 9 não localizada, configurando empresa padrão(1).", Caixas.Textos)
+            Assert.DoesNotContain("Empresa não localizada.", Caixas.Textos)
+            Assert.Equal("RJ", lista.DataEstados.Rows(0).Cells("Sigla").Value)
+            lista.Close()
+        Finally
+            SaveSetting("Garmevio", "Empresa", "CódigoDaEmpresa", "1")
+        End Try
     End Sub
 
     <Fact>
