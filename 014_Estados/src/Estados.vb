@@ -450,15 +450,14 @@ Public Class Estados
 
         e.Graphics.DrawLine(caneta, leftMargin, bottomMargin, rightMargin, bottomMargin)
         e.Graphics.DrawString(Date.Now.ToString(), fonteRodape, System.Drawing.Brushes.Black, leftMargin, bottomMargin, New StringFormat())
-        contLinhas = contLinhas + CInt(fontePadrao.GetHeight(e.Graphics))
         contLinhas = contLinhas + 1
         e.Graphics.DrawString("Página : " & paginaAtual, fonteRodape, System.Drawing.Brushes.Black, rightMargin - 50, bottomMargin, New StringFormat())
 
         paginaAtual = paginaAtual + 1
 
-        ' This is decided from contLinhas after the font height and 1 are added, not from whether
-        ' the reader has rows left. For example, with printLinhas 55 and font height 14, a full
-        ' page gives 55+14+1 = 70 > 55, so another page follows.
+        ' This is decided from contLinhas after 1 is added, not from whether the reader has rows
+        ' left. For example, with printLinhas 55, a full page gives 55+1 = 56 > 55, so another
+        ' page follows.
         If contLinhas > printLinhas Then
             e.HasMorePages = True
         Else
