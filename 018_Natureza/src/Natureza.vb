@@ -493,10 +493,9 @@ Public Class Natureza
         e.Graphics.DrawLine(ApenasCursor, Margemdaesquerda, Margemdobaixo, MargemdabDireita, Margemdobaixo) 'rodapé
         e.Graphics.DrawString(System.DateTime.Now.ToString, fonteRodape, Brushes.Black, Margemdaesquerda, Margemdobaixo, New StringFormat) 'data da impressão
 
-        ' A page asks for another only when the slot count, plus one body line height and 1,
-        ' passes the limit. A page that ran out after one record ends near 6 + 14 + 1 = 21, which
-        ' is under 55, so printing stops.
-        i = i + CInt(fonteCorpo.GetHeight(e.Graphics))
+        ' A page asks for another only when the slot count plus 1 passes the limit, that is, when
+        ' the page was filled. A page that ran out after one record ends at 6 + 1 = 7, which is
+        ' under 55, so printing stops.
         i = i + 1
         e.Graphics.DrawString("Página : " & paginaAtual, fonteRodape, Brushes.Black, MargemdabDireita - 50, Margemdobaixo, New StringFormat) 'numero da pagina
         paginaAtual += 1 'variavel para armazenar quantas paginas for necessario
