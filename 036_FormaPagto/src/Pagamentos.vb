@@ -546,7 +546,6 @@ Public Class Pagamentos
         e.Graphics.DrawString(Date.Now.ToString(), littleRodape, Brushes.Black, leftMargin - 50, bottomMargin, _
                                          New StringFormat())
 
-        count = count + litleConteudo.GetHeight(e.Graphics)
         ' Increase the count.
         count = count + 1
         e.Graphics.DrawString("Página : " & paginaAtual, littleRodape, Brushes.Black, rightMargin - 50, bottomMargin, _
