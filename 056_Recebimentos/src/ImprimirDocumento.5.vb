@@ -474,10 +474,6 @@ Partial Public Class ImprimirDocumento
         ' The footer is drawn 38 units below the bottom margin, outside the area used by the rows.
         e.Graphics.DrawLine(myPen, LeftMargin, bMargin + 38, rMargin, bMargin + 38)
         e.Graphics.DrawString(Date.Now.ToString, FontFixo, Brushes.Black, LeftMargin, bMargin + 38, New StringFormat)
-        ' This adds the line height, rounded to a whole number, to the line count before the
-        ' page-end test below.
-        ContPagina = ContPagina + CInt(FontTexto.GetHeight(e.Graphics))
-
         ContPagina = ContPagina + 1
         e.Graphics.DrawString("Página: " & paginaAtual, FontFixo, Brushes.Black, rMargin - 55, bMargin + 38, New StringFormat)
         ' paginaAtual is never reset here, so numbering continues across calls until something
