@@ -370,13 +370,11 @@ Public Class Unidades
 
         e.Graphics.DrawLine(mypen, LeftMargin, BottomMargin, RightMargin, BottomMargin)
         e.Graphics.DrawString(Date.Now.ToString(), drawFont, System.Drawing.Brushes.Black, LeftMargin, BottomMargin, New StringFormat)
-        jth += CInt(drawFontDet.GetHeight(e.Graphics))
         jth += 1
         e.Graphics.DrawString("Página : " & paginaAtual, drawFont, System.Drawing.Brushes.Black, RightMargin - 50, BottomMargin, New StringFormat)
         paginaAtual += 1
-        ' Another page is requested when rows drawn, plus the rounded line height, plus one exceed
-        ' linesPerPage. With 55 lines and a height of 14, any page with more than 40 rows asks for
-        ' one more.
+        ' Another page is requested when rows drawn plus one exceed linesPerPage, that is, only
+        ' when the page was filled.
         If jth > linesPerPage Then
             e.HasMorePages = True
         Else
