@@ -259,7 +259,8 @@ Public Class PedidoSite
         Dim r As String
         Dim x, i As Integer
         i = 1
-        x = Len(Trim(texto))
+        texto = Trim(texto)
+        x = Len(texto)
 
         For i = 1 To x
             If Mid(texto, i, 1) = "'" Or Mid(texto, i, 1) = "´" Or Mid(texto, i, 1) = "&" Then
