@@ -62,7 +62,8 @@ BuraC:
 
         Dim x As Integer
         Dim y As String = ""
-        Dim count As Integer = Len(Trim(texto))
+        texto = Trim(texto)
+        Dim count As Integer = Len(texto)
 
         For x = 1 To count
             If Not (Mid(texto, x, 1) = "'" Or Mid(texto, x, 1) = "´" Or Mid(texto, x, 1) = """") Then
