@@ -28,7 +28,7 @@ Namespace DAO
             If Global.NotaFiscal.NotaFiscalEletronica.TipoBcoDados = "SQL" Then
                 MySql = "select * from Recebimento where idcliente=" & CódigoDoCliente & " and vencimento >='" & PeríodoInicial & "' and vencimento <='" & PeríodoFinal & "' and pagamento is null "
             Else
-                MySql = "select * from Recebimento where idcliente=" & CódigoDoCliente & " and vencimento >=#" & PeríodoInicial & "# and vencimento <=#" & PeríodoFinal & "# and pagamento is null "
+                MySql = "select * from Recebimento where idcliente=" & CódigoDoCliente & " and vencimento >=#" & PeríodoInicial.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# and vencimento <=#" & PeríodoFinal.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# and pagamento is null "
             End If
             Return Consultar(MySql)
         End Function
