@@ -327,15 +327,15 @@ Module RetiraModulo
 
     Public Declare Function GetSystemDirectory Lib "kernel32" Alias "GetSystemDirectoryA" ( _
        ByVal lpBuffer As String, _
-       ByVal nSize As Long) _
-            As Long
+       ByVal nSize As Integer) _
+            As Integer
 
     'Description: Returns the path of the Windows folder.
 
     Public Declare Function GetWindowsDirectory Lib "kernel32" Alias "GetWindowsDirectoryA" ( _
        ByVal lpBuffer As String, _
-       ByVal nSize As Long) _
-            As Long
+       ByVal nSize As Integer) _
+            As Integer
 
     Private negValue As Double = -1234
 
