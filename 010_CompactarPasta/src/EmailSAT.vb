@@ -42,9 +42,9 @@ Public Class EmailSAT
                     smtp.EnableSsl = True
                 Else : smtp.EnableSsl = False
                 End If
-                ' Val gives 0 for a missing or non-numeric port, which SmtpClient rejects inside the
-                ' Try.
-                smtp.Port = Val(Fu_le_Meuini("sat", "porta", 10))
+                ' Val gives 0 for a missing or non-numeric port, which SmtpClient rejects, so the
+                ' default port is kept then.
+                If Val(Fu_le_Meuini("sat", "porta", 10)) > 0 Then smtp.Port = Val(Fu_le_Meuini("sat", "porta", 10))
                 ' The value is in milliseconds: 100000 is 100 seconds.
                 smtp.Timeout = 100000
                 smtp.Send(Mailmsg)
