@@ -47,8 +47,9 @@ Public Class Email
             Else
                 smtp.EnableSsl = False
             End If
-            ' Val reads leading digits only, and returns 0 for empty or non-numeric text.
-            smtp.Port = Val(Fu_le_Meuini("exportardados", "porta", 10))
+            ' Val reads leading digits only, and returns 0 for empty or non-numeric text; the
+            ' default port is kept then.
+            If Val(Fu_le_Meuini("exportardados", "porta", 10)) > 0 Then smtp.Port = Val(Fu_le_Meuini("exportardados", "porta", 10))
             ' 100000 ms is 100 seconds.
             smtp.Timeout = 100000
             smtp.Send(Mailmsg)
