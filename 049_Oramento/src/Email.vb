@@ -45,34 +45,32 @@ Public Class Email
         'Simples modificaçao para alem de enviar o email para o cliente ja enviar uma copia
         'para o departamento comercial
 
-        ' Adiciona destinatário (Email de Nome do Funcionario).
-        Mailmsg.To.Add(New MailAddress(Destino))
-
-        ' A blank copy address skips the hidden copy.
-        If Fu_le_Meuini("orcamento", "emailcopia", 200).Trim <> "" Then
-            ' Adiciona destinatário (Email de Cópia Cadastro de Funcionario).
-            Mailmsg.Bcc.Add(New MailAddress(Fu_le_Meuini("orcamento", "emailcopia", 200).Trim)) ' Email de Cópia Cadastro de tec
-        End If
-
-        ' Adiciona remetente (Email e nome do Tec Seg).
-        Mailmsg.From = New MailAddress(SMTP_Porta) 'Meu Email Tec Seg
-
-        ' Formata o email como HTML.
-        Mailmsg.IsBodyHtml = True
-
-        Mailmsg.Subject = Assunto
-
-        ' Adiciona um anexo
-        Mailmsg.Attachments.Add(New Attachment(Anexo))
-
-        ' Adiciona o texto do corpo do email
-        Mailmsg.Body = Mensagem
-
-        ' Envia o e-mail
-        Dim smtpGMail As SmtpClient
-        ' The addresses and attachment are built above, outside Try, so a bad address or missing
-        ' file throws to the caller.
         Try
+            ' Adiciona destinatário (Email de Nome do Funcionario).
+            Mailmsg.To.Add(New MailAddress(Destino))
+
+            ' A blank copy address skips the hidden copy.
+            If Fu_le_Meuini("orcamento", "emailcopia", 200).Trim <> "" Then
+                ' Adiciona destinatário (Email de Cópia Cadastro de Funcionario).
+                Mailmsg.Bcc.Add(New MailAddress(Fu_le_Meuini("orcamento", "emailcopia", 200).Trim)) ' Email de Cópia Cadastro de tec
+            End If
+
+            ' Adiciona remetente (Email e nome do Tec Seg).
+            Mailmsg.From = New MailAddress(SMTP_Porta) 'Meu Email Tec Seg
+
+            ' Formata o email como HTML.
+            Mailmsg.IsBodyHtml = True
+
+            Mailmsg.Subject = Assunto
+
+            ' Adiciona um anexo
+            Mailmsg.Attachments.Add(New Attachment(Anexo))
+
+            ' Adiciona o texto do corpo do email
+            Mailmsg.Body = Mensagem
+
+            ' Envia o e-mail
+            Dim smtpGMail As SmtpClient
 
             smtpGMail = New SmtpClient(SMTP_Servidor)
 
