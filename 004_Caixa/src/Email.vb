@@ -26,17 +26,17 @@ Public Class Email
             Exit Function
         End If
 
-        Mailmsg.To.Add(New MailAddress(Destino))
-        ' The hidden copy is added only when emailcopia holds a non-blank address.
-        If Fu_le_Meuini("SAT", "emailcopia", 200).Trim <> "" Then Mailmsg.Bcc.Add(New MailAddress(Fu_le_Meuini("SAT", "emailcopia", 200).Trim))
-        Mailmsg.From = New MailAddress(ws_enviarDe)
-        Mailmsg.IsBodyHtml = True
-        Mailmsg.Subject = Assunto
-        Mailmsg.Attachments.Add(New Attachment(Anexo))
-        Mailmsg.Attachments.Add(New Attachment(AnexoPDF))
-
-        Mailmsg.Body = Mensagem
         Try
+            Mailmsg.To.Add(New MailAddress(Destino))
+            ' The hidden copy is added only when emailcopia holds a non-blank address.
+            If Fu_le_Meuini("SAT", "emailcopia", 200).Trim <> "" Then Mailmsg.Bcc.Add(New MailAddress(Fu_le_Meuini("SAT", "emailcopia", 200).Trim))
+            Mailmsg.From = New MailAddress(ws_enviarDe)
+            Mailmsg.IsBodyHtml = True
+            Mailmsg.Subject = Assunto
+            Mailmsg.Attachments.Add(New Attachment(Anexo))
+            Mailmsg.Attachments.Add(New Attachment(AnexoPDF))
+
+            Mailmsg.Body = Mensagem
             Dim smtpClient As SmtpClient = New SmtpClient(ws_smtp)
             ' The password read from the INI goes through CripSenha before it is used as the
             ' credential.
