@@ -16,9 +16,9 @@ Public Class Recebimento
     End Function
 
     Public Function ConsultarTitulosEmAberto(CódigoDoCliente As Integer, PeríodoInicial As Date, PeríodoFinal As Date)
-        ' Both bounds are inclusive. The dates are embedded as #...# literals in their default
-        ' string form. TitulosDAO formats its dates as MM-dd-yyyy instead.
-        mysql = "select * from Recebimento where idcliente=" & CódigoDoCliente & " and vencimento >=#" & PeríodoInicial & "# and vencimento <=#" & PeríodoFinal & "#"
+        ' Both bounds are inclusive. The dates are embedded as #...# month-first invariant-culture
+        ' literals, as TitulosDAO does.
+        mysql = "select * from Recebimento where idcliente=" & CódigoDoCliente & " and vencimento >=#" & PeríodoInicial.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# and vencimento <=#" & PeríodoFinal.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "#"
         Return Consultar(mysql)
     End Function
 
