@@ -189,10 +189,10 @@ trata_erro:
         End If
     End Function
     Declare Function GetSystemDirectory Lib "kernel32" _
-   Alias "GetSystemDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Long) As Long
+   Alias "GetSystemDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Integer) As Integer
 
     Declare Function GetWindowsDirectory Lib "kernel32" _
         Alias "GetWindowsDirectoryA" (ByVal lpBuffer As String, _
-        ByVal nSize As Long) As Long
+        ByVal nSize As Integer) As Integer
 
 End Class

@@ -90,11 +90,11 @@ Trata_Erro:
 
     Public Declare Function GetSystemDirectory Lib "kernel32" _
 Alias "GetSystemDirectoryA" (ByVal lpBuffer As String, _
-ByVal nSize As Long) As Long
+ByVal nSize As Integer) As Integer
 
     Public Declare Function GetWindowsDirectory Lib "kernel32" _
 Alias "GetWindowsDirectoryA" (ByVal lpBuffer As String, _
-ByVal nSize As Long) As Long
+ByVal nSize As Integer) As Integer
 
 
     ''' <summary>

@@ -18,11 +18,11 @@ Module ModuloProduto
 
     Declare Function GetSystemDirectory Lib "kernel32" Alias "GetSystemDirectoryA" _
      (ByVal lpBuffer As String, _
-     ByVal nSize As Long) As Long
+     ByVal nSize As Integer) As Integer
 
     Declare Function GetWindowsDirectory Lib "kernel32" Alias "GetWindowsDirectoryA" _
      (ByVal lpBuffer As String, _
-     ByVal nSize As Long) As Long
+     ByVal nSize As Integer) As Integer
 
 
     Public ConnectionString As String = ("Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & App_Path() & "emp01.mdb")

@@ -18,11 +18,11 @@ Module ModuloBordero
     Public Declare Auto Function WritePrivateProfileString Lib "Kernel32" Alias "WritePrivateProfileString" (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
     Public Declare Function GetSystemDirectory Lib "kernel32" Alias _
         "GetSystemDirectoryA" (ByVal lpBuffer As String, _
-        ByVal nSize As Long) As Long
+        ByVal nSize As Integer) As Integer
 
     Public Declare Function GetWindowsDirectory Lib "kernel32" Alias _
         "GetWindowsDirectoryA" (ByVal lpBuffer As String, _
-        ByVal nSize As Long) As Long
+        ByVal nSize As Integer) As Integer
     Public con As OleDbConnection
     Public conexao As OleDbConnection
     Public cmd As OleDbCommand

@@ -8,8 +8,8 @@ Module TransportadorasModulo
     Public ConnectionString As String = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source= " + Transportadoras.TransportadorasModulo.App_Path + "\emp01.mdb;User Id=admin;Password=;"
     Public ConnectionStringEmpresa2 As String = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" + Transportadoras.TransportadorasModulo.App_Path + "\empresa.mdb;User Id=admin;Password=;"
 
-    Declare Function GetSystemDirectory Lib "kernel32" Alias "GetSystemDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Long) As Long
-    Declare Function GetWindowsDirectory Lib "kernel32" Alias "GetWindowsDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Long) As Long
+    Declare Function GetSystemDirectory Lib "kernel32" Alias "GetSystemDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Integer) As Integer
+    Declare Function GetWindowsDirectory Lib "kernel32" Alias "GetWindowsDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Integer) As Integer
 
 #End Region
 
