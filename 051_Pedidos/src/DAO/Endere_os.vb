@@ -35,6 +35,8 @@ Public Class Endereços
             MsgBox("Erro: " & Err.Description)
             Return Nothing
         Finally
+            If MyDR IsNot Nothing Then MyDR.Close()
+            ConexaoGarmevio.Close()
         End Try
 
     End Function
