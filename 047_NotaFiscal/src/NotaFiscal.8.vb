@@ -336,6 +336,7 @@ Partial Public Class NotaFiscal
             ConnectionStringMovto = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & BancoDeDados & ";User Id=admin;Password=;"
             ConnectionStringReceber = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & BancoDeDados & ";User Id=admin;Password=;"
             Try
+                If ConexaoMovto IsNot Nothing Then ConexaoMovto.Close()
                 ConexaoMovto = New OleDb.OleDbConnection(ConnectionStringMovto)
                 ConexaoMovto.Open()
             Catch ex As Exception
