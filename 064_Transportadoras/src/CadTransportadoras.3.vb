@@ -13,10 +13,10 @@ Partial Public Class CadTransportadoras
             Inscricao = txtIE.Text
             ' Expects digits only. Mid past the end gives "", so short input keeps every
             ' separator. Text that already has punctuation is sliced again.
-            If UCase(estado) = "AC" Then Inscricao = Mid(Inscricao, 1, 2) + "." + Mid(Inscricao, 3, 3) + "." + Mid(Inscricao, 6, 3) + "/" + Mid(Inscricao, 9, 2) + "-" + Mid(Inscricao, 11, 2)
-            If UCase(estado) = "AM" Then Inscricao = Mid(Inscricao, 1, 2) + "." + Mid(Inscricao, 3, 3) + "." + Mid(Inscricao, 6, 3) + "-" + Mid(Inscricao, 8, 2)
+            If UCase(estado) = "AC" Then Inscricao = Mid(Inscricao, 1, 2) + "." + Mid(Inscricao, 3, 3) + "." + Mid(Inscricao, 6, 3) + "/" + Mid(Inscricao, 9, 3) + "-" + Mid(Inscricao, 12, 2)
+            If UCase(estado) = "AM" Then Inscricao = Mid(Inscricao, 1, 2) + "." + Mid(Inscricao, 3, 3) + "." + Mid(Inscricao, 6, 3) + "-" + Mid(Inscricao, 9, 1)
             If UCase(estado) = "BA" Then Inscricao = Mid(Inscricao, 1, 6) + "-" + Mid(Inscricao, 7, 2)
-            If UCase(estado) = "CE" Then Inscricao = Mid(Inscricao, 1, 2) + "." + Mid(Inscricao, 3, 3) + "." + Mid(Inscricao, 6, 3) + "-" + Mid(Inscricao, 8, 2)
+            If UCase(estado) = "CE" Then Inscricao = Mid(Inscricao, 1, 2) + "." + Mid(Inscricao, 3, 3) + "." + Mid(Inscricao, 6, 3) + "-" + Mid(Inscricao, 9, 1)
             If UCase(estado) = "DF" Then Inscricao = Mid(Inscricao, 1, 11) + "-" + Mid(Inscricao, 12, 2)
             ' No separators for this state: anything after the ninth character is dropped.
             If UCase(estado) = "ES" Then Inscricao = Mid(Inscricao, 1, 9)
