@@ -491,7 +491,6 @@ Public Class ListaProdutos
 
         e.Graphics.DrawLine(ObjLapiz, izq, inf, der, inf)                       ' Linha abaixo do relatorio 
         e.Graphics.DrawString(Date.Now.ToString, ObjFuente8, Brushes.Black, izq, inf, New StringFormat())
-        contador = contador + CInt(fuente9.GetHeight(e.Graphics))                    ' Calculando altura da linha de impressao inf
         contador = contador + 1
 
         e.Graphics.DrawString("Página : " & paginaAtual, ObjFuente8, Brushes.Black, der - 50, inf, New StringFormat())
