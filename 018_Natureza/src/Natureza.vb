@@ -310,9 +310,9 @@ Public Class Natureza
         PrintDialog1.Document = PrintDocument1
         ' Cancelling the print dialog skips the report entirely.
         If PrintDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
-        ' pd, not PrintDocument1, is the document that carries the report handlers and goes to the
+        ' pd is PrintDocument1, set up in the dialog; it carries the report handlers and goes to the
         ' preview.
-        Dim pd As New System.Drawing.Printing.PrintDocument
+        Dim pd As System.Drawing.Printing.PrintDocument = PrintDocument1
         AddHandler pd.PrintPage, AddressOf Me.pdRelatorios_PrintPage
         AddHandler pd.BeginPrint, AddressOf Me.Begin_Print
         AddHandler pd.EndPrint, AddressOf Me.End_Print
