@@ -262,13 +262,13 @@ Public Class Produtos
         End If
 
         ' Only the exact value "1" marks the product active. Every other value gives False.
-        If MyDR("estoque_ativo") = "1" Then
+        If Not IsDBNull(MyDR("estoque_ativo")) AndAlso MyDR("estoque_ativo") = "1" Then
             MProd.estoque_ativo = True
 
         Else
             MProd.estoque_ativo = False
         End If
-        If MyDR("comissionar") = "1" Then
+        If Not IsDBNull(MyDR("comissionar")) AndAlso MyDR("comissionar") = "1" Then
             MProd.comissionar = True
 
         Else
