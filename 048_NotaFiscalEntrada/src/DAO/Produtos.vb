@@ -243,12 +243,12 @@ Public Class Produtos
             End If
             ' Only the exact value "1" counts as active. Any other value sets False. The same rule
             ' applies to comissionar.
-            If MyDR("estoque_ativo") = "1" Then
+            If Not IsDBNull(MyDR("estoque_ativo")) AndAlso MyDR("estoque_ativo") = "1" Then
                 pro.estoque_ativo = True
             Else
                 pro.estoque_ativo = False
             End If
-            If MyDR("comissionar") = "1" Then
+            If Not IsDBNull(MyDR("comissionar")) AndAlso MyDR("comissionar") = "1" Then
                 pro.comissionar = True
             Else
                 pro.comissionar = False
