@@ -263,14 +263,14 @@ Public Class Produtos
 
         ' Only a value equal to "1" marks the product active. Any other value, such as "0", leaves
         ' it False.
-        If MyDRPro("estoque_ativo") = "1" Then
+        If Not IsDBNull(MyDRPro("estoque_ativo")) AndAlso MyDRPro("estoque_ativo") = "1" Then
             produto.estoque_ativo = True
         Else
             produto.estoque_ativo = False
         End If
 
         ' Same rule as estoque_ativo: only "1" turns commission on.
-        If MyDRPro("comissionar") = "1" Then
+        If Not IsDBNull(MyDRPro("comissionar")) AndAlso MyDRPro("comissionar") = "1" Then
             produto.comissionar = True
         Else
             produto.comissionar = False
