@@ -326,16 +326,15 @@ Public Class Produtos
         End If
 
         
-        ' Only the value "1" marks the product active, and anything else maps to False. This
-        ' column and comissionar have no null check.
-        If MyDR("estoque_ativo") = "1" Then
+        ' Only the value "1" marks the product active, and anything else, null included, maps to False.
+        If Not IsDBNull(MyDR("estoque_ativo")) AndAlso MyDR("estoque_ativo") = "1" Then
             prod.estoque_ativo = True
         Else
             prod.estoque_ativo = False
         End If
 
 
-        If MyDR("comissionar") = "1" Then
+        If Not IsDBNull(MyDR("comissionar")) AndAlso MyDR("comissionar") = "1" Then
             prod.comissionar = True
         Else
             prod.comissionar = False
