@@ -47,6 +47,9 @@ Public Class Endereços
         Catch ex As Exception
             MsgBox("Erro: " & Err.Description)
             Return Nothing
+        Finally
+            If MyDR IsNot Nothing Then MyDR.Close()
+            Conexao.Close()
         End Try
     End Function
 
