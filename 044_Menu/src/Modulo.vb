@@ -6,10 +6,10 @@ Module Modulo
     Public Declare Auto Function WritePrivateProfileString Lib "Kernel32" (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
 
     'Retorna o Path do Diretório System de Windows
-    Public Declare Function GetSystemDirectory Lib "kernel32" Alias "GetSystemDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Long) As Long
+    Public Declare Function GetSystemDirectory Lib "kernel32" Alias "GetSystemDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Integer) As Integer
 
     ' Retorna o diretório Windows do sistema                     
-    Public Declare Function GetWindowsDirectory Lib "kernel32" Alias "GetWindowsDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Long) As Long
+    Public Declare Function GetWindowsDirectory Lib "kernel32" Alias "GetWindowsDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Integer) As Integer
     Public ArquivoIni, Pathempresa, ResultSenha, Sistema_OffLine, Servidor, NomeDoBanco, UsuarioSql, senhaSQL, TipoDataSql, TipoBcoDados, ws_erro As String
     Public ListaDeProcessos() As String, TelasAtualizadas, ListaTelasAtualizadas As String
     Public DataSis As DateTime, DataDia As String
