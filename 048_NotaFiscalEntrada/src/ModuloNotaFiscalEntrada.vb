@@ -222,8 +222,8 @@ Module ModuloNotaFiscalEntrada
     Public Declare Auto Function WritePrivateProfileString Lib "Kernel32" (ByVal _
         lpAppName As String, ByVal lpKeyName As String, ByVal lpString As _
         String, ByVal lpFileName As String) As Int32
-    Public Declare Function GetSystemDirectory Lib "kernel32" Alias "GetSystemDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Long) As Long
-    Public Declare Function GetWindowsDirectory Lib "kernel32" Alias "GetWindowsDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Long) As Long
+    Public Declare Function GetSystemDirectory Lib "kernel32" Alias "GetSystemDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Integer) As Integer
+    Public Declare Function GetWindowsDirectory Lib "kernel32" Alias "GetWindowsDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Integer) As Integer
 
     'Pega o dir da aplicação'
     Function App_Path() As String
