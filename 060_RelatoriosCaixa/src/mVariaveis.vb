@@ -28,11 +28,11 @@ Module mVariaveis
 
     Public MenorPedido As Integer
     Declare Function GetSystemDirectory Lib "kernel32" Alias "GetSystemDirectoryA" _
-(ByVal lpBuffer As String, ByVal nSize As Long) As Long
+(ByVal lpBuffer As String, ByVal nSize As Integer) As Integer
 
     Declare Function GetWindowsDirectory Lib "kernel32" _
       Alias "GetWindowsDirectoryA" (ByVal lpBuffer As String, _
-      ByVal nSize As Long) As Long
+      ByVal nSize As Integer) As Integer
     Public ArquivoIni As String
 
     Public conexao As New OleDbConnection
