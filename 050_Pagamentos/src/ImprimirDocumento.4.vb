@@ -563,11 +563,8 @@ Partial Public Class ImprimirDocumento
         ' The footer sits 38 units below the margin bottom, with the print time on the left and
         ' the page number on the right.
         e.Graphics.DrawString(DateTime.Now.ToString(), Fonte_Arial8, Brushes.Black, leftMargin, bottomMargin + 38, New StringFormat)
-        ' The footer adds the line height, in units, plus one to count, and the page-break test
-        ' below reads that as extra lines. For example, with linesPerPage 51 and a line height of
-        ' 15, count grows by 16, so any page that leaves count at 36 or more asks for another
-        ' page.
-        count += CInt(Fonte_Arial9.GetHeight(e.Graphics))
+        ' The footer adds one to count, so the page-break test below asks for another page only
+        ' when this page reached linesPerPage.
         count += 1
         e.Graphics.DrawString("Página: " & paginaAtual, Fonte_Arial8, Brushes.Black, rightMargin - 55, (bottomMargin + 38), New StringFormat)
         ' paginaAtual advances once per page printed, after its number has been drawn.

@@ -249,10 +249,10 @@ Partial Public Class ImprimirDocumento
             Exit Sub
         End If
 
+        PrintDocument = New Printing.PrintDocument
+        PrintDialog.Document = PrintDocument
         If PrintDialog.ShowDialog() = DialogResult.OK Then
-            PrintDocument = New Printing.PrintDocument
-            PrintDialog.Document = PrintDocument
-            Dim pd As New System.Drawing.Printing.PrintDocument
+            Dim pd As System.Drawing.Printing.PrintDocument = PrintDocument
             ' The preview shows pd, so these three handlers are what draw the pages.
             AddHandler pd.PrintPage, New System.Drawing.Printing.PrintPageEventHandler(AddressOf pdRelatorios_PrintPage)
             AddHandler pd.BeginPrint, New System.Drawing.Printing.PrintEventHandler(AddressOf Begin_Print)
