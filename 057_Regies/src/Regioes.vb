@@ -292,7 +292,7 @@ Public Class Regioes
         End If
 
         'Declaração de Variaveis para Impressão...
-        Dim pd As New System.Drawing.Printing.PrintDocument()
+        Dim pd As System.Drawing.Printing.PrintDocument = PrintDocument
         Dim dlg As PrintPreviewDialog
 
 
@@ -413,14 +413,13 @@ Public Class Regioes
         e.Graphics.DrawLine(pen1, leftMargin, bottonMargin, rightMargin, bottonMargin)
         e.Graphics.DrawString(DateTime.Now.ToString(), fontRodape, Brushes.Black, leftMargin, bottonMargin, New StringFormat)
 
-        count = count + CInt(fontItens.GetHeight(e.Graphics))
         count += 1
 
         e.Graphics.DrawString("Página : " & paginaAtual, fontRodape, Brushes.Black, rightMargin - 50, bottonMargin, New StringFormat)
         paginaAtual = paginaAtual + 1
 
-        ' More pages are requested only when count, after adding the rounded font height plus one,
-        ' exceeds linesPerPage.
+        ' More pages are requested only when count, after adding one, exceeds linesPerPage, that is
+        ' when the rows filled this page.
         If count > linesPerPage Then
             e.HasMorePages = True
         Else
