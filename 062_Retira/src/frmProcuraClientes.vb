@@ -62,8 +62,9 @@ Public Class frmProcuraClientes
         da.SelectCommand.Parameters.AddWithValue("@Procura", "%" & txtProcuraCli.Text & "%")
         da.Fill(dt)
         Dim dv As DataView
-        ' Quotes are doubled for the RowFilter literal, so O'Brien becomes 'O''Brien'.
-        Dim condicao As String = "Nome like '%" & txtProcuraCli.Text.Replace("'", "''") & "%'"
+        ' Quotes are doubled for the RowFilter literal, so O'Brien becomes 'O''Brien', and
+        ' wildcards and brackets are bracketed so they match as typed.
+        Dim condicao As String = "Nome like '%" & escapaLike(txtProcuraCli.Text.Replace("'", "''")) & "%'"
         ' The first view always filters and sorts by Nome, whatever field was chosen. Typing then
         ' filters and sorts by the chosen field.
         dv = New DataView(dt, condicao, " Nome ASC", DataViewRowState.OriginalRows)
@@ -121,10 +122,22 @@ Public Class frmProcuraClientes
         ElseIf OrdemCombo = "CGCCPF" Then
             OrdemCombo = "CNPJ"
         End If
-        Dim condicao As String = OrdemCombo & " like '%" & txtProcuraCli.Text.Replace("'", "''") & "%'"
+        Dim condicao As String = OrdemCombo & " like '%" & escapaLike(txtProcuraCli.Text.Replace("'", "''")) & "%'"
         Dim dv As DataView = New DataView(dt, condicao, OrdemCombo & " ASC", DataViewRowState.OriginalRows)
         DataExplorarClientes.DataSource = dv
     End Sub
+    Private Function escapaLike(ByVal texto As String) As String
+        Dim sb As New System.Text.StringBuilder()
+        For Each c As Char In texto
+            Select Case c
+                Case "%"c, "*"c, "["c, "]"c
+                    sb.Append("[").Append(c).Append("]")
+                Case Else
+                    sb.Append(c)
+            End Select
+        Next
+        Return sb.ToString()
+    End Function
     Private Sub DataExplorarClientes_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataExplorarClientes.CellContentClick
     End Sub
     Private Sub DataExplorarClientes_CellClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataExplorarClientes.CellClick
