@@ -518,9 +518,10 @@ Module RetiraModulo
             If (File.Exists(nomearquivo)) Then
                 sw = File.AppendText(nomearquivo)
             Else
-                If (Directory.Exists(Path.GetDirectoryName(nomearquivo))) Then
+                If (String.Equals(Path.GetDirectoryName(nomearquivo), String.Empty) OrElse Directory.Exists(Path.GetDirectoryName(nomearquivo))) Then
                     sw = File.CreateText(nomearquivo)
                 Else
+                    Directory.CreateDirectory(Path.GetDirectoryName(Defaultlogfile))
                     sw = File.AppendText(Defaultlogfile)
                 End If
             End If
