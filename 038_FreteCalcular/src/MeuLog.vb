@@ -13,9 +13,8 @@ Public Class MeuLog
         If File.Exists(nomearquivo) Then
             sw = File.AppendText(nomearquivo)
         Else
-            ' A bare file name yields an empty folder and fails this test, so a new bare-named log
-            ' goes to the default file.
-            If Directory.Exists(Path.GetDirectoryName(nomearquivo)) Then
+            ' A bare file name has an empty folder part and is created in the current folder.
+            If String.Equals(Path.GetDirectoryName(nomearquivo), String.Empty) OrElse Directory.Exists(Path.GetDirectoryName(nomearquivo)) Then
                 sw = File.CreateText(nomearquivo)
             Else
                 ' Resolved against the current directory, not the program folder.
