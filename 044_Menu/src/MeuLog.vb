@@ -8,9 +8,8 @@ Public Class MeuLog
         If (File.Exists(nomearquivo)) Then
             sw = File.AppendText(nomearquivo)
         Else
-            ' A bare file name has an empty directory part, which fails this check and falls to
-            ' the default file.
-            If (Directory.Exists(Path.GetDirectoryName(nomearquivo))) Then
+            ' A bare file name has an empty directory part and is created in the current folder.
+            If (String.Equals(Path.GetDirectoryName(nomearquivo), String.Empty) OrElse Directory.Exists(Path.GetDirectoryName(nomearquivo))) Then
                 sw = File.CreateText(nomearquivo)
             Else
                 sw = File.AppendText(Defaultlogfile)
