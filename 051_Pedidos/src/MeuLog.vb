@@ -13,7 +13,7 @@ Public Class MeuLog
         Dim escritor As StreamWriter
         If File.Exists(nomearquivo) Then
             escritor = File.AppendText(nomearquivo)
-        ElseIf Directory.Exists(Path.GetDirectoryName(nomearquivo)) Then
+        ElseIf String.Equals(Path.GetDirectoryName(nomearquivo), String.Empty) OrElse Directory.Exists(Path.GetDirectoryName(nomearquivo)) Then
             escritor = File.CreateText(nomearquivo)
         Else
             escritor = File.AppendText(Defaultlogfile)
