@@ -6,9 +6,10 @@ Public Class MeuLogACBR
         Dim logs As StreamWriter
         If File.Exists(nomearquivo) Then
             logs = File.AppendText(nomearquivo)
-        ElseIf Directory.Exists(Path.GetDirectoryName(nomearquivo)) Then
+        ElseIf String.Equals(Path.GetDirectoryName(nomearquivo), String.Empty) OrElse Directory.Exists(Path.GetDirectoryName(nomearquivo)) Then
             logs = File.CreateText(nomearquivo)
         Else
+            Directory.CreateDirectory(Path.GetDirectoryName(Defaultlogfile))
             logs = File.AppendText(Defaultlogfile)
         End If
 

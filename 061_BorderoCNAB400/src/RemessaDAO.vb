@@ -16,7 +16,7 @@ Public Class RemessaDAO
         If File.Exists(nomearquivo) Then
             sw = File.AppendText(nomearquivo)
         Else
-            If Directory.Exists(Path.GetDirectoryName(nomearquivo)) Then
+            If String.Equals(Path.GetDirectoryName(nomearquivo), String.Empty) OrElse Directory.Exists(Path.GetDirectoryName(nomearquivo)) Then
                 sw = File.CreateText(nomearquivo)
             Else
                 sw = File.AppendText(Defaultlogfile)
