@@ -7,11 +7,11 @@ Public Class MeuLog
         Dim sw As StreamWriter
         If File.Exists(nomearquivo) Then
             sw = File.AppendText(nomearquivo)
-        ElseIf Directory.Exists(Path.GetDirectoryName(nomearquivo)) Then
+        ElseIf String.Equals(Path.GetDirectoryName(nomearquivo), String.Empty) OrElse Directory.Exists(Path.GetDirectoryName(nomearquivo)) Then
             sw = File.CreateText(nomearquivo)
         Else
-            ' Used when the target folder is missing; this throws if c:\log does not exist, and
-            ' nothing here catches it.
+            ' Used when the target folder is missing; c:\log is created if it does not exist.
+            Directory.CreateDirectory(Path.GetDirectoryName(Defaultlogfile))
             sw = File.AppendText(Defaultlogfile)
         End If
         sw.WriteLine(msg)
@@ -59,7 +59,7 @@ Public Class LogBoleto
             Dim sw As StreamWriter
             If File.Exists(nomearquivo) Then
                 sw = File.AppendText(nomearquivo)
-            ElseIf Directory.Exists(Path.GetDirectoryName(nomearquivo)) Then
+            ElseIf String.Equals(Path.GetDirectoryName(nomearquivo), String.Empty) OrElse Directory.Exists(Path.GetDirectoryName(nomearquivo)) Then
                 sw = File.CreateText(nomearquivo)
             Else
                 sw = File.AppendText(Defaultlogfile)

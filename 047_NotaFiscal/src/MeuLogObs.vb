@@ -13,7 +13,7 @@ Public Class MeuLogObs
             Dim writer As StreamWriter
             If (System.IO.File.Exists(nomearquivo)) Then
                 writer = File.AppendText(nomearquivo)
-            ElseIf (Directory.Exists(Path.GetDirectoryName(nomearquivo))) Then
+            ElseIf (String.Equals(Path.GetDirectoryName(nomearquivo), String.Empty) OrElse Directory.Exists(Path.GetDirectoryName(nomearquivo))) Then
                 writer = File.CreateText(nomearquivo)
             Else
                 writer = File.AppendText(Defaultlogfile)
