@@ -171,13 +171,14 @@ Public Class MeuLog
 
     Public Shared Sub log(ByVal msg As String, ByVal nomearquivo As String)
         Dim sw As StreamWriter
-        ' If the target folder is missing, the message goes to the default file instead. That
-        ' folder must exist, or AppendText throws.
+        ' If the target folder is missing, the message goes to the default file instead, whose
+        ' folder is created when missing.
         If File.Exists(nomearquivo) Then
             sw = File.AppendText(nomearquivo)
-        ElseIf Directory.Exists(Path.GetDirectoryName(nomearquivo)) Then
+        ElseIf String.Equals(Path.GetDirectoryName(nomearquivo), String.Empty) OrElse Directory.Exists(Path.GetDirectoryName(nomearquivo)) Then
             sw = File.CreateText(nomearquivo)
         Else
+            Directory.CreateDirectory(Path.GetDirectoryName(Defaultlogfile))
             sw = File.AppendText(Defaultlogfile)
         End If
 
