@@ -137,7 +137,7 @@ Public Class Unidades
             Conexao = New OleDbConnection(ConnectionString)
             ' The existence check uses the full BancoDeDados path.
             If Not System.IO.File.Exists(BancoDeDados) Then
-                MsgBox("Atenção! Banco de Dados: " & PastaSistema & "\" & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
+                MsgBox("Atenção! Banco de Dados: " & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
                 End
             End If
 
