@@ -318,7 +318,7 @@ Partial Public Class Menu
             Conexao = New OleDbConnection(ConnectionString)
 
             If Not IO.File.Exists(BancoDeDados) Then
-                MsgBox("Atenção! Banco de Dados: " & PastaSistema & "\" & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
+                MsgBox("Atenção! Banco de Dados: " & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
                 End
             End If
 
