@@ -157,7 +157,7 @@ Partial Public Class Recebimentos
         Conexao = New OleDb.OleDbConnection(ConnectionString)
 
         If Not File.Exists(BancoDeDados) Then
-            MsgBox("Atenção! Banco de Dados: " & PastaSistema & "\" & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
+            MsgBox("Atenção! Banco de Dados: " & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
             End
         End If
 
