@@ -327,7 +327,7 @@ Public Class Estados
             ' The existence check uses the full BancoDeDados path. A missing file ends the
             ' application.
             If File.Exists(BancoDeDados) = False Then
-                MsgBox("Atenção! Banco de Dados: " & PastaSistema & "\" & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
+                MsgBox("Atenção! Banco de Dados: " & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
                 End
             End If
         End If
