@@ -261,7 +261,7 @@ Public Class Natureza
                 Conexao = New OleDb.OleDbConnection(ConnectionString)
                 ' A missing file ends the application before any query runs.
                 If System.IO.File.Exists(BancoDeDados) = False Then
-                    MsgBox("Atenção! Banco de Dados: " & PastaSistema & "\" & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
+                    MsgBox("Atenção! Banco de Dados: " & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
                     End
                 End If
             End If
