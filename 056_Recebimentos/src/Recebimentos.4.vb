@@ -78,6 +78,7 @@ Partial Public Class Recebimentos
 
         NomeDoUsuário = MyDR("usuario")
         Me.Text = Me.Text & "      - Usuário: " & CódigoDoUsuário & "-" & MyDR("usuario")
+        MyDR.Close()
 
     End Sub
 
