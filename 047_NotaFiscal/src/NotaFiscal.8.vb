@@ -242,6 +242,7 @@ Partial Public Class NotaFiscal
         ' granted only from that row, so MyDR is still open and positioned on it.
         NomeDoUsuário = MyDR("usuario")
         Me.Text = Me.Text & "      - Usuário: " & CódigoDoUsuário & "-" & MyDR("usuario")
+        MyDR.Close()
     End Sub
     Private Sub CarregaCombosImportação()
 
