@@ -155,6 +155,7 @@ Partial Public Class NotaFiscalEntrada
         ' Consult permission only becomes True from a row that was read, so MyDR is on a row at
         ' this point.
         Text = Text & "      - Usuário: " & CódigoDoUsuário & "-" & MyDR("usuario")
+        MyDR.Close()
 
     End Sub
     ''' <summary>
