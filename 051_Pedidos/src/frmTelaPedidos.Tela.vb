@@ -62,6 +62,7 @@ Partial Public Class frmTelaPedidos
                 NomeDoUsuário = MyDR("usuario") & ""
                 If Not IsDBNull(MyDR("alteracao")) AndAlso CBool(MyDR("alteracao")) Then PermissãoParaAlterar = True
             End If
+            MyDR.Close()
         Catch ex As Exception
             MsgBox("Erro Durante Leitura de Permissões de Usuário: " & Err.Description)
         End Try
