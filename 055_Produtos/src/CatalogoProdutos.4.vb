@@ -322,6 +322,7 @@ skipMinimo:
                 End
             End If
             Text = Text & "      - Usuário: " & CódigoDoUsuário & "-" & MyDR("usuario")
+            MyDR.Close()
         End If
 
     End Sub
