@@ -297,6 +297,7 @@ Partial Public Class Menu
 
 
         End While
+        MyDR.Close()
 
     End Sub
 
