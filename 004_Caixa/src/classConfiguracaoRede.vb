@@ -26,19 +26,21 @@ Public Class classConfiguracaoRede
         objLogFile.WriteLine(XmL)
 
         With frmConfigSAT
-            ' Only the Ethernet branch writes a tipoInter element; the Wi-Fi branch writes SSID,
-            ' seg and codigo instead.
+            ' Both branches write a tipoInter element; the Wi-Fi branch also writes SSID,
+            ' seg and codigo.
             If .checkboxRedeSemFio.Checked = True Then
 
                 TipoInternet = "WIFI"
                 NomeRedeWireless = .txtNomeRedeSemFio.Text
                 SegurancaRedeWireless = .cboxTipoSegurancaRede.Text
                 SenhaRedeWireless = .txtSenhaRedeSemFio.Text
-                XmL = "<SSID>" & NomeRedeWireless & "</SSID>"
+                XmL = "<tipoInter>" & TipoInternet & "</tipoInter>"
                 objLogFile.WriteLine(XmL)
-                XmL = "<seg>" & SegurancaRedeWireless & "</seg>"
+                XmL = "<SSID>" & System.Security.SecurityElement.Escape(NomeRedeWireless) & "</SSID>"
                 objLogFile.WriteLine(XmL)
-                XmL = "<codigo>" & SenhaRedeWireless & "</codigo>"
+                XmL = "<seg>" & System.Security.SecurityElement.Escape(SegurancaRedeWireless) & "</seg>"
+                objLogFile.WriteLine(XmL)
+                XmL = "<codigo>" & System.Security.SecurityElement.Escape(SenhaRedeWireless) & "</codigo>"
                 objLogFile.WriteLine(XmL)
 
             Else
@@ -55,9 +57,9 @@ Public Class classConfiguracaoRede
                 SenhaIPAuto = .txtSenhaIPAuto.Text
                 XmL = "<tipoLan>" & TipoRede & "</tipoLan>"
                 objLogFile.WriteLine(XmL)
-                XmL = "<usuario>" & UsuarioIPAuto & "</usuario>"
+                XmL = "<usuario>" & System.Security.SecurityElement.Escape(UsuarioIPAuto) & "</usuario>"
                 objLogFile.WriteLine(XmL)
-                XmL = "<senha>" & SenhaIPAuto & "</senha>"
+                XmL = "<senha>" & System.Security.SecurityElement.Escape(SenhaIPAuto) & "</senha>"
                 objLogFile.WriteLine(XmL)
             ElseIf .rdbIPManual.Checked = True Then
 
@@ -112,9 +114,9 @@ Public Class classConfiguracaoRede
                 objLogFile.WriteLine(XmL)
                 XmL = "<proxy_porta>" & ProxyPorta & "</proxy_porta>"
                 objLogFile.WriteLine(XmL)
-                XmL = "<proxy_user>" & ProxyUser & "</proxy_user>"
+                XmL = "<proxy_user>" & System.Security.SecurityElement.Escape(ProxyUser) & "</proxy_user>"
                 objLogFile.WriteLine(XmL)
-                XmL = "<proxy_senha>" & ProxySenha & "</proxy_senha>"
+                XmL = "<proxy_senha>" & System.Security.SecurityElement.Escape(ProxySenha) & "</proxy_senha>"
                 objLogFile.WriteLine(XmL)
             ElseIf .cboxProxySelect.SelectedIndex = 2 Then 'SIM, COM AUTENTICAÇÃO
                 Proxy = CStr(2)
@@ -128,9 +130,9 @@ Public Class classConfiguracaoRede
                 objLogFile.WriteLine(XmL)
                 XmL = "<proxy_porta>" & ProxyPorta & "</proxy_porta>"
                 objLogFile.WriteLine(XmL)
-                XmL = "<proxy_user>" & ProxyUser & "</proxy_user>"
+                XmL = "<proxy_user>" & System.Security.SecurityElement.Escape(ProxyUser) & "</proxy_user>"
                 objLogFile.WriteLine(XmL)
-                XmL = "<proxy_senha>" & ProxySenha & "</proxy_senha>"
+                XmL = "<proxy_senha>" & System.Security.SecurityElement.Escape(ProxySenha) & "</proxy_senha>"
                 objLogFile.WriteLine(XmL)
             End If
         End With

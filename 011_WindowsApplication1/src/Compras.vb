@@ -194,6 +194,7 @@ Partial Public Class Compras
                 MsgBox("Empresa " & CódigoDaEmpresa & " não localizada.", MsgBoxStyle.Critical)
                 End
             End If
+            CódigoDaEmpresa = "1"
         End If
         ' Only "SQL" and "POSTGRESQL" are copied. Any other value leaves TipoBcoDados as it was.
         If Empresas.TipoBcoDados = "SQL" Then
@@ -246,7 +247,7 @@ Partial Public Class Compras
         ' The existence check uses the full path in BancoDeDados. A missing file ends the
         ' application.
         If Not File.Exists(BancoDeDados) Then
-            MsgBox("Atenção! Banco de Dados: " & PastaSistema & "\" & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
+            MsgBox("Atenção! Banco de Dados: " & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
             End
 
         End If

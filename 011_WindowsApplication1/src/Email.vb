@@ -51,9 +51,9 @@ Public Class Email
 
         Try
             Dim mailClient As New Mail.SmtpClient(SmtpEmpresa)
-            mailClient.Credentials = New Net.NetworkCredential(Fu_le_Meuini("compras", "usuario", 100), CripSenha(Fu_le_Meuini("compras", "senha", 100)))
             If Fu_le_Meuini("compras", "autenticar", 3).Trim.ToUpper = "S" Then
                 mailClient.Host = SmtpEmpresa
+                mailClient.Credentials = New Net.NetworkCredential(Fu_le_Meuini("compras", "usuario", 100), CripSenha(Fu_le_Meuini("compras", "senha", 100)))
             End If
 
             ' Only an exact "S" enables SSL; unlike the authentication flag, this value is not
@@ -64,8 +64,8 @@ Public Class Email
                 mailClient.EnableSsl = False
             End If
 
-            ' Val yields 0 for a missing or non-numeric entry.
-            mailClient.Port = Val(Fu_le_Meuini("compras", "porta", 10))
+            ' Val yields 0 for a missing or non-numeric entry, which leaves the default port.
+            If Val(Fu_le_Meuini("compras", "porta", 10)) > 0 Then mailClient.Port = Val(Fu_le_Meuini("compras", "porta", 10))
 
             ' SmtpClient.Timeout is in milliseconds, e.g. 30000 for 30 seconds.
             mailClient.Timeout = Val(Fu_le_Meuini("compras", "timeout", 10))
@@ -79,6 +79,10 @@ Public Class Email
             If ws_erro = 0 Then
                 MsgBox("E-mail Enviado Com Sucesso", MsgBoxStyle.Information, Nothing)
             End If
+            For Each ws_anexo As Mail.Attachment In Mailmsg.Attachments
+                ws_anexo.Dispose()
+            Next
+            Mailmsg.Attachments.Clear()
         End Try
     End Function
 End Class

@@ -209,6 +209,7 @@ Public Class Natureza
                 MsgBox("Empresa " & CódigoDaEmpresa & " não localizada.", MsgBoxStyle.Critical)
                 End
             End If
+            CódigoDaEmpresa = "1"
         End If
 
         ' Any other value leaves TipoBcoDados as it was.
@@ -260,7 +261,7 @@ Public Class Natureza
                 Conexao = New OleDb.OleDbConnection(ConnectionString)
                 ' A missing file ends the application before any query runs.
                 If System.IO.File.Exists(BancoDeDados) = False Then
-                    MsgBox("Atenção! Banco de Dados: " & PastaSistema & "\" & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
+                    MsgBox("Atenção! Banco de Dados: " & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
                     End
                 End If
             End If
@@ -309,9 +310,9 @@ Public Class Natureza
         PrintDialog1.Document = PrintDocument1
         ' Cancelling the print dialog skips the report entirely.
         If PrintDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
-        ' pd, not PrintDocument1, is the document that carries the report handlers and goes to the
+        ' pd is PrintDocument1, set up in the dialog; it carries the report handlers and goes to the
         ' preview.
-        Dim pd As New System.Drawing.Printing.PrintDocument
+        Dim pd As System.Drawing.Printing.PrintDocument = PrintDocument1
         AddHandler pd.PrintPage, AddressOf Me.pdRelatorios_PrintPage
         AddHandler pd.BeginPrint, AddressOf Me.Begin_Print
         AddHandler pd.EndPrint, AddressOf Me.End_Print
@@ -492,10 +493,9 @@ Public Class Natureza
         e.Graphics.DrawLine(ApenasCursor, Margemdaesquerda, Margemdobaixo, MargemdabDireita, Margemdobaixo) 'rodapé
         e.Graphics.DrawString(System.DateTime.Now.ToString, fonteRodape, Brushes.Black, Margemdaesquerda, Margemdobaixo, New StringFormat) 'data da impressão
 
-        ' A page asks for another only when the slot count, plus one body line height and 1,
-        ' passes the limit. A page that ran out after one record ends near 6 + 14 + 1 = 21, which
-        ' is under 55, so printing stops.
-        i = i + CInt(fonteCorpo.GetHeight(e.Graphics))
+        ' A page asks for another only when the slot count plus 1 passes the limit, that is, when
+        ' the page was filled. A page that ran out after one record ends at 6 + 1 = 7, which is
+        ' under 55, so printing stops.
         i = i + 1
         e.Graphics.DrawString("Página : " & paginaAtual, fonteRodape, Brushes.Black, MargemdabDireita - 50, Margemdobaixo, New StringFormat) 'numero da pagina
         paginaAtual += 1 'variavel para armazenar quantas paginas for necessario

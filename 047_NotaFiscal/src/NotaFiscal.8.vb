@@ -242,6 +242,7 @@ Partial Public Class NotaFiscal
         ' granted only from that row, so MyDR is still open and positioned on it.
         NomeDoUsuário = MyDR("usuario")
         Me.Text = Me.Text & "      - Usuário: " & CódigoDoUsuário & "-" & MyDR("usuario")
+        MyDR.Close()
     End Sub
     Private Sub CarregaCombosImportação()
 
@@ -294,6 +295,7 @@ Partial Public Class NotaFiscal
                 MsgBox($"Empresa {CódigoDaEmpresa} não localizada.", MsgBoxStyle.Critical)
                 End
             End If
+            CódigoDaEmpresa = "1"
         End If
 
         'somente para controlar a base que não maquinou ainda
@@ -335,6 +337,7 @@ Partial Public Class NotaFiscal
             ConnectionStringMovto = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & BancoDeDados & ";User Id=admin;Password=;"
             ConnectionStringReceber = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & BancoDeDados & ";User Id=admin;Password=;"
             Try
+                If ConexaoMovto IsNot Nothing Then ConexaoMovto.Close()
                 ConexaoMovto = New OleDb.OleDbConnection(ConnectionStringMovto)
                 ConexaoMovto.Open()
             Catch ex As Exception

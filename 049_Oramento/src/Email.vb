@@ -45,34 +45,32 @@ Public Class Email
         'Simples modificaçao para alem de enviar o email para o cliente ja enviar uma copia
         'para o departamento comercial
 
-        ' Adiciona destinatário (Email de Nome do Funcionario).
-        Mailmsg.To.Add(New MailAddress(Destino))
-
-        ' A blank copy address skips the hidden copy.
-        If Fu_le_Meuini("orcamento", "emailcopia", 200).Trim <> "" Then
-            ' Adiciona destinatário (Email de Cópia Cadastro de Funcionario).
-            Mailmsg.Bcc.Add(New MailAddress(Fu_le_Meuini("orcamento", "emailcopia", 200).Trim)) ' Email de Cópia Cadastro de tec
-        End If
-
-        ' Adiciona remetente (Email e nome do Tec Seg).
-        Mailmsg.From = New MailAddress(SMTP_Porta) 'Meu Email Tec Seg
-
-        ' Formata o email como HTML.
-        Mailmsg.IsBodyHtml = True
-
-        Mailmsg.Subject = Assunto
-
-        ' Adiciona um anexo
-        Mailmsg.Attachments.Add(New Attachment(Anexo))
-
-        ' Adiciona o texto do corpo do email
-        Mailmsg.Body = Mensagem
-
-        ' Envia o e-mail
-        Dim smtpGMail As SmtpClient
-        ' The addresses and attachment are built above, outside Try, so a bad address or missing
-        ' file throws to the caller.
         Try
+            ' Adiciona destinatário (Email de Nome do Funcionario).
+            Mailmsg.To.Add(New MailAddress(Destino))
+
+            ' A blank copy address skips the hidden copy.
+            If Fu_le_Meuini("orcamento", "emailcopia", 200).Trim <> "" Then
+                ' Adiciona destinatário (Email de Cópia Cadastro de Funcionario).
+                Mailmsg.Bcc.Add(New MailAddress(Fu_le_Meuini("orcamento", "emailcopia", 200).Trim)) ' Email de Cópia Cadastro de tec
+            End If
+
+            ' Adiciona remetente (Email e nome do Tec Seg).
+            Mailmsg.From = New MailAddress(SMTP_Porta) 'Meu Email Tec Seg
+
+            ' Formata o email como HTML.
+            Mailmsg.IsBodyHtml = True
+
+            Mailmsg.Subject = Assunto
+
+            ' Adiciona um anexo
+            Mailmsg.Attachments.Add(New Attachment(Anexo))
+
+            ' Adiciona o texto do corpo do email
+            Mailmsg.Body = Mensagem
+
+            ' Envia o e-mail
+            Dim smtpGMail As SmtpClient
 
             smtpGMail = New SmtpClient(SMTP_Servidor)
 
@@ -90,8 +88,8 @@ Public Class Email
 
 
             End If
-            ' A non-numeric port gives 0.
-            smtpGMail.Port = Val(Fu_le_Meuini("Orcamento", "porta", 10))
+            ' A blank or non-numeric port gives 0, which leaves the default port.
+            If Val(Fu_le_Meuini("Orcamento", "porta", 10)) > 0 Then smtpGMail.Port = Val(Fu_le_Meuini("Orcamento", "porta", 10))
 
             ' The value is in milliseconds. A non-numeric value throws inside Try and is reported
             ' as a send failure.
@@ -113,6 +111,10 @@ Public Class Email
             MsgBox("E-mail Enviado Com Sucesso", MsgBoxStyle.Information)
 
         End If
+        For Each ws_anexo As Attachment In Mailmsg.Attachments
+            ws_anexo.Dispose()
+        Next
+        Mailmsg.Attachments.Clear()
 
         End Try
 

@@ -322,6 +322,7 @@ skipMinimo:
                 End
             End If
             Text = Text & "      - Usuário: " & CódigoDoUsuário & "-" & MyDR("usuario")
+            MyDR.Close()
         End If
 
     End Sub
@@ -385,6 +386,7 @@ saida:
                 MsgBox("Empresa " & CódigoDaEmpresa & " não localizada.", MsgBoxStyle.Critical)
                 End
             End If
+            CódigoDaEmpresa = "1"
         End If
 
         ' Any other value leaves TipoBcoDados as it was, so the Access branch of AbreBancoDados is

@@ -78,6 +78,7 @@ Partial Public Class Recebimentos
 
         NomeDoUsuário = MyDR("usuario")
         Me.Text = Me.Text & "      - Usuário: " & CódigoDoUsuário & "-" & MyDR("usuario")
+        MyDR.Close()
 
     End Sub
 
@@ -93,6 +94,7 @@ Partial Public Class Recebimentos
                 MsgBox("Empresa " & CódigoDaEmpresa & " não localizada.", MsgBoxStyle.Critical)
                 End
             End If
+            CódigoDaEmpresa = "1"
         End If
         ' Only "SQL" and "POSTGRESQL" change TipoBcoDados; any other value keeps whatever was set
         ' before.
@@ -156,7 +158,7 @@ Partial Public Class Recebimentos
         Conexao = New OleDb.OleDbConnection(ConnectionString)
 
         If Not File.Exists(BancoDeDados) Then
-            MsgBox("Atenção! Banco de Dados: " & PastaSistema & "\" & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
+            MsgBox("Atenção! Banco de Dados: " & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
             End
         End If
 

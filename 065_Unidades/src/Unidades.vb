@@ -89,6 +89,7 @@ Public Class Unidades
                 MsgBox("Empresa " & CódigoDaEmpresa & " não localizada.", MsgBoxStyle.Critical)
                 End
             End If
+            CódigoDaEmpresa = "1"
         End If
         CodEmpresa = EMpresas.Código
         ' Any other value leaves TipoBcoDados as it was. AbreBancoDados treats everything but
@@ -136,7 +137,7 @@ Public Class Unidades
             Conexao = New OleDbConnection(ConnectionString)
             ' The existence check uses the full BancoDeDados path.
             If Not System.IO.File.Exists(BancoDeDados) Then
-                MsgBox("Atenção! Banco de Dados: " & PastaSistema & "\" & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
+                MsgBox("Atenção! Banco de Dados: " & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
                 End
             End If
 
@@ -369,13 +370,11 @@ Public Class Unidades
 
         e.Graphics.DrawLine(mypen, LeftMargin, BottomMargin, RightMargin, BottomMargin)
         e.Graphics.DrawString(Date.Now.ToString(), drawFont, System.Drawing.Brushes.Black, LeftMargin, BottomMargin, New StringFormat)
-        jth += CInt(drawFontDet.GetHeight(e.Graphics))
         jth += 1
         e.Graphics.DrawString("Página : " & paginaAtual, drawFont, System.Drawing.Brushes.Black, RightMargin - 50, BottomMargin, New StringFormat)
         paginaAtual += 1
-        ' Another page is requested when rows drawn, plus the rounded line height, plus one exceed
-        ' linesPerPage. With 55 lines and a height of 14, any page with more than 40 rows asks for
-        ' one more.
+        ' Another page is requested when rows drawn plus one exceed linesPerPage, that is, only
+        ' when the page was filled.
         If jth > linesPerPage Then
             e.HasMorePages = True
         Else

@@ -140,6 +140,25 @@ Public Class CaixaTests
         Assert.Empty(Caixas.Textos)
     End Sub
 
+    ''' <summary>Cash above the total, confirmed without Enter: the order is paid its total, not the cash plus it.</summary>
+    <Fact>
+    Public Sub DinheiroAcimaDoTotalGravaOTotalDoPedido()
+        Pedido(7, 2)
+        Dim f = Abrir()
+        Caixas.AoAbrir = Sub(t)
+                             If TypeOf t Is frmTelaValorDinheiro Then
+                                 CType(t, frmTelaValorDinheiro).txtValorDinheiro.Text = "50,00"
+                                 CType(t, frmTelaValorDinheiro).cmdConfirmarPagDinheiro.PerformClick()
+                             ElseIf TypeOf t Is TelaRecebimento Then
+                                 CType(t, TelaRecebimento).DataGridViewTelaRecebimento_cellDoubleClick(Nothing, New DataGridViewCellEventArgs(0, 0))
+                                 CType(t, TelaRecebimento).cmdConfirmarPagamento.PerformClick()
+                                 If t.Visible Then t.Close()
+                             End If
+                         End Sub
+        f.BtnReceber.PerformClick()
+        Assert.Equal(20D, CDec(Dados.Consultar("emp01.mdb", "select valor from caixa where documento='7' and recebimento='dinheiro'")))
+    End Sub
+
     <Fact>
     Public Sub AbrirOCaixaGravaOSaldoInicialELiberaOsBotões()
         Dim f = Abrir(caixaAberto:=False)
@@ -155,6 +174,24 @@ Public Class CaixaTests
         Assert.Equal(150D, CDec(Dados.Consultar("emp01.mdb", "select valor from caixa where recebimento='Saldo Inicial'")))
         Assert.True(f.BtnReceber.Enabled)
         Assert.Contains("Operação concluída.", Caixas.Textos)
+    End Sub
+
+    ''' <summary>The day opened on another till while the form is up: Enter in the balance box writes no second balance.</summary>
+    <Fact>
+    Public Sub EnterNoSaldoComOCaixaJáAbertoNãoDuplica()
+        Dim f = Abrir(caixaAberto:=False)
+        Caixas.AoAbrir = Sub(t)
+                             If TypeOf t Is frmAberturaCaixa Then
+                                 Dados.Consultar("emp01.mdb", "insert into caixa (lançamento, data, DC, recebimento, valor, documento, pedidos) values (1, ?, 'C', 'Saldo Inicial', 100, ' ', ' ')", Today)
+                                 CType(t, frmAberturaCaixa).TextSaldo.Text = "15000"
+                                 Partes.Chamar(t, "TextSaldo_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+                                 If t.Visible Then t.Close()
+                             End If
+                         End Sub
+        f.cmdAbreCaixa.PerformClick()
+        Caixas.Esperar(1500)
+        Assert.Equal(1, CInt(Dados.Consultar("emp01.mdb", "select count(*) from caixa where recebimento='Saldo Inicial'")))
+        Assert.Contains("Atenção! Caixa para esta data, já esta aberto, operação cancelada.", Caixas.Textos)
     End Sub
 
     <Fact>
@@ -221,6 +258,58 @@ Public Class CaixaTests
         f.cmdCFe.PerformClick()
         Assert.Contains(Caixas.Textos, Function(t) t.Contains("Dispositivo SAT não encontrado"))
         Assert.Contains("<CFe>", File.ReadAllText(Dados.Pasta & "SAT/xmlTempVenda.xml"))
+    End Sub
+
+    ''' <summary>With no PIS/COFINS rate set, a description with an ampersand: the CF-e is made and its XML loads.</summary>
+    <Fact>
+    Public Sub CupomSATComEComercialNaDescrição()
+        Ini("caixa", "SATEcfAtivo", "S")
+        Dados.Consultar("emp01.mdb", "update produtos set estoque_descrição='PORCA & PARAFUSO'")
+        Pedido(7, 2, "1")
+        Dados.Consultar("emp01.mdb", "insert into caixa (data, DC, recebimento, valor, documento, pedidos) values (?, 'C', 'dinheiro', 20, '7', '7')", Today)
+        Dim f = Abrir()
+        f.BtnBaixados.PerformClick()
+        Caixas.AoAbrir = Sub(t) If TypeOf t Is frmCpfCnpj Then Partes.Chamar(t, "frmCpfCnpj_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+        f.cmdCFe.PerformClick()
+        Assert.Equal("PORCA & PARAFUSO", XDocument.Load(Dados.Pasta & "SAT/xmlTempVenda.xml").Descendants("xProd").Single().Value)
+        Assert.Contains(Caixas.Textos, Function(t) t.Contains("Dispositivo SAT não encontrado"))
+    End Sub
+
+    ''' <summary>A sale of 1.000,00 paid in cash and by card: one MP a method, numbers with a decimal point alone.</summary>
+    <Fact>
+    Public Sub CupomSATDeMilReaisEmDuasFormas()
+        Ini("caixa", "SATEcfAtivo", "S")
+        Ini("Geral", "Pis", "0,65")
+        Ini("Geral", "Cofins", "3,00")
+        Pedido(7, 1, "1")
+        Dados.Consultar("emp01.mdb", "update pedidos set valor=1000 where número=7")
+        Dados.Consultar("emp01.mdb", "insert into caixa (data, DC, recebimento, valor, documento, pedidos) values (?, 'C', 'dinheiro', 400, '7', '7')", Today)
+        Dados.Consultar("emp01.mdb", "insert into caixa (data, DC, recebimento, valor, documento, pedidos) values (?, 'C', 'Cartão Crédito', 600, '7', '7')", Today)
+        Dim f = Abrir()
+        f.BtnBaixados.PerformClick()
+        Caixas.AoAbrir = Sub(t) If TypeOf t Is frmCpfCnpj Then Partes.Chamar(t, "frmCpfCnpj_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+        f.cmdCFe.PerformClick()
+        Dim xml = XDocument.Load(Dados.Pasta & "SAT/xmlTempVenda.xml")
+        Assert.Equal({"01 400.00", "03 600.00"}, xml.Descendants("MP").Select(Function(m) m.Element("cMP").Value & " " & m.Element("vMP").Value))
+        Assert.Equal("1000.00", xml.Descendants("PIS").Descendants("vBC").Single().Value)
+        Assert.Equal("0.6500", xml.Descendants("PIS").Descendants("pPIS").Single().Value)
+    End Sub
+
+    ''' <summary>An order of a return operation (Devolução) gets no coupon.</summary>
+    <Fact>
+    Public Sub CupomNãoSaiParaDevolução()
+        Ini("caixa", "SATEcfAtivo", "S")
+        File.Delete(Dados.Pasta & "SAT/xmlTempVenda.xml")
+        Dados.Consultar("emp01.mdb", "insert into operação (códigooperação, descrOperação) values (2, 'Devolução')")
+        Pedido(7, 2, "1")
+        Dados.Consultar("emp01.mdb", "update pedidos set operação=2 where número=7")
+        Dados.Consultar("emp01.mdb", "insert into caixa (data, DC, recebimento, valor, documento, pedidos) values (?, 'C', 'dinheiro', 20, '7', '7')", Today)
+        Dim f = Abrir()
+        f.BtnBaixados.PerformClick()
+        Caixas.AoAbrir = Sub(t) If TypeOf t Is frmCpfCnpj Then Partes.Chamar(t, "frmCpfCnpj_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+        f.cmdCFe.PerformClick()
+        Assert.Contains("Pedido Cancelado, Ação Não Permitida!", Caixas.Textos)
+        Assert.False(File.Exists(Dados.Pasta & "SAT/xmlTempVenda.xml"))
     End Sub
 
     <Fact>
@@ -410,6 +499,22 @@ Public Class CaixaTests
         Assert.Equal(0, CInt(Dados.Consultar("SAT.mdb", "select count(*) from PedidosSAT where flag='2'")))
     End Sub
 
+    ''' <summary>A coupon already cancelled (its cancellation row holds the cancellation's own number) is not sent again.</summary>
+    <Fact>
+    Public Sub CupomJáCanceladoNãoVaiAoEquipamento()
+        Dados.Consultar("SAT.mdb", "insert into PedidosSAT (Pedido, contador, Data, Hora, Flag, Motivo, Chave, nCFe, Valor, CPF) values (7, 2, ?, '10:00', '0', 'Emitido com sucesso', '35261211111111111111590000000000010000000017', 1, '20', '')", Today)
+        Dados.Consultar("SAT.mdb", "insert into PedidosSAT (Pedido, contador, Data, Hora, Flag, Motivo, Chave, nCFe, Valor, CPF) values (7, 1, ?, '10:05', '2', 'Cancelado', '35261211111111111111590000000000020000000013', 2, '0', '')", Today)
+        Dim f = Abrir()
+        Caixas.AoAbrir = Sub(t)
+                             If TypeOf t Is frmSATExplore Then
+                                 CType(t, frmSATExplore).cmdCancelarCupom.PerformClick()
+                                 t.Close()
+                             End If
+                         End Sub
+        f.cmdSATCFe.PerformClick()
+        Assert.Contains("Pedido Já Cancelado em SAT.mdb !", Caixas.Textos)
+    End Sub
+
     <Fact>
     Public Sub AberturaVerificaOMonitorEOSAT()
         Monitor()
@@ -476,6 +581,22 @@ Public Class CaixaTests
         End Try
     End Sub
 
+    ''' <summary>A product with no SAT tax rule while [Produtos]PIS is set: its PIS and COFINS go at zero and the coupon is issued.</summary>
+    <Fact>
+    Public Sub CupomSATSemRegraComPisNoIni()
+        Monitor()
+        Ini("Caixa", "VerificarACBR", "S")
+        Ini("Produtos", "PIS", "0,65")
+        Ini("Produtos", "COFINS", "3,00")
+        Pedido(7, 2, "1")
+        Dados.Consultar("emp01.mdb", "insert into caixa (data, DC, recebimento, valor, documento, pedidos) values (?, 'C', 'dinheiro', 20, '7', '7')", Today)
+        Dim f = Abrir()
+        f.BtnBaixados.PerformClick()
+        Caixas.AoAbrir = Sub(t) If TypeOf t Is frmCpfCnpj Then Partes.Chamar(t, "frmCpfCnpj_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+        f.cmdCFe.PerformClick()
+        Assert.Equal(1, CInt(Dados.Consultar("SAT.mdb", "select count(*) from PedidosSAT where Pedido=7 and Motivo='Emitido com sucesso'")))
+    End Sub
+
     ''' <summary>The NFC-e ([Caixa]NFCe=S): model 65 built (026), signed with an A1 test certificate and sent to the SEFAZ
     ''' stand-in (066's tests), its receipt printed through ACBrMonitor.</summary>
     <Fact>
@@ -508,6 +629,24 @@ Public Class CaixaTests
             Assert.Contains("OK: DANFE da NF-e " & chave, Comandos())
             Assert.Equal(11, CInt(Dados.Consultar("emp01.mdb", "select NúmeroConsumo from status")))
         End Using
+    End Sub
+
+    ''' <summary>An NFC-e whose product has no NFC-e tax rule leaves no part of the invoice in fatura.</summary>
+    <Fact>
+    Public Sub NFCeSemRegraNãoDeixaNotaParcial()
+        Monitor()
+        Ini("Caixa", "NFCe", "S")
+        Dados.Consultar("emp01.mdb", "insert into clientes (CodigoCliente, RazaoSocial, CgcCpf, Pessoa) values ('1', 'CLIENTE TESTE', '123.456.789-09', 'F')")
+        Dados.Consultar("emp01.mdb", "insert into Enderecos (codcli, codigo, descricao, rua, numero, complemento, bairro, cidade, cep, estado, codmunicípio) values (1, 1, 'COMERCIAL', 'RUA DOIS', '20', '', 'CENTRO', 'RIO DE JANEIRO', '20000-000', 'RJ', '3304557')")
+        Dados.Consultar("emp01.mdb", "update status set NúmeroConsumo='00000010'")
+        Pedido(7, 2, cliente:=1)
+        Pedido(8, 1)
+        Dim f = Abrir()
+        f.DataGridView1.CurrentCell = f.DataGridView1.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = 7).Cells(0)
+        Caixas.AoAbrir = Sub(t) If TypeOf t Is TelaRecebimento Then CType(t, TelaRecebimento).cmdConfirmarPagamento.PerformClick()
+        f.cmdCFe.PerformClick()
+        Assert.Contains(Caixas.Textos, Function(t) t.StartsWith("Regras não encontradas para NFC-e"))
+        Assert.Equal(0, CInt(Dados.Consultar("emp01.mdb", "select count(*) from fatura where número='00000011'")))
     End Sub
 
     <Fact>

@@ -327,15 +327,15 @@ Module RetiraModulo
 
     Public Declare Function GetSystemDirectory Lib "kernel32" Alias "GetSystemDirectoryA" ( _
        ByVal lpBuffer As String, _
-       ByVal nSize As Long) _
-            As Long
+       ByVal nSize As Integer) _
+            As Integer
 
     'Description: Returns the path of the Windows folder.
 
     Public Declare Function GetWindowsDirectory Lib "kernel32" Alias "GetWindowsDirectoryA" ( _
        ByVal lpBuffer As String, _
-       ByVal nSize As Long) _
-            As Long
+       ByVal nSize As Integer) _
+            As Integer
 
     Private negValue As Double = -1234
 
@@ -518,9 +518,10 @@ Module RetiraModulo
             If (File.Exists(nomearquivo)) Then
                 sw = File.AppendText(nomearquivo)
             Else
-                If (Directory.Exists(Path.GetDirectoryName(nomearquivo))) Then
+                If (String.Equals(Path.GetDirectoryName(nomearquivo), String.Empty) OrElse Directory.Exists(Path.GetDirectoryName(nomearquivo))) Then
                     sw = File.CreateText(nomearquivo)
                 Else
+                    Directory.CreateDirectory(Path.GetDirectoryName(Defaultlogfile))
                     sw = File.AppendText(Defaultlogfile)
                 End If
             End If
