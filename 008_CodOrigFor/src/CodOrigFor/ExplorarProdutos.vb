@@ -36,27 +36,13 @@ Public Class ExplorarProdutos
         If Trim(txtprocurarpor.Text) <> vbNullString Then
             ' Quotes are doubled to stay inside the literal, e.g. a typed 10' gives Descricao like
             ' '%10''%'. Only the test trims; the pattern keeps spaces as typed.
-            montaFiltro = cmbfiltrarpor.Text + " like '%" + escapaLike(txtprocurarpor.Text) + "%'"
+            montaFiltro = cmbfiltrarpor.Text + " like '%" + Replace(escapaLike(txtprocurarpor.Text), "'", "''") + "%'"
         Else
             montaFiltro = cmbfiltrarpor.Text + " like '%'"
         End If
 
     End Function
 
-    Private Function escapaLike(ByVal texto As String) As String
-        Dim sb As New System.Text.StringBuilder()
-        For Each c As Char In texto
-            Select Case c
-                Case "%"c, "*"c, "["c, "]"c
-                    sb.Append("[").Append(c).Append("]")
-                Case "'"c
-                    sb.Append("''")
-                Case Else
-                    sb.Append(c)
-            End Select
-        Next
-        Return sb.ToString()
-    End Function
     Private Sub CarregaGrid()
         Dim cnn As OleDbConnection
         Dim da As OleDbDataAdapter

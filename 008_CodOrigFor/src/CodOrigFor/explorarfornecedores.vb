@@ -54,19 +54,6 @@ Public Class explorarfornecedores
 
     End Function
 
-    Private Function escapaLike(ByVal s As String) As String
-        Dim sb As New System.Text.StringBuilder()
-        For Each c As Char In s
-            Select Case c
-                Case "*"c, "%"c, "["c, "]"c
-                    sb.Append("[").Append(c).Append("]")
-                Case Else
-                    sb.Append(c)
-            End Select
-        Next
-        Return sb.ToString()
-    End Function
-
     Private Sub CarregaGrid()
         Dim cnn As OleDbConnection
         Dim da As OleDbDataAdapter
