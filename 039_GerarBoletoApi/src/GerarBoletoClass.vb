@@ -146,15 +146,20 @@ Public Class GerarBoletoClass
                 Try
                     If MyDrStatus.Read = False Then
                         MsgBox("Erro Lendo Status.", MsgBoxStyle.OkOnly)
+                        MyDrStatus.Close()
+                        Conexao.Close()
                         Exit For
                     End If
                 Catch ex As Exception
                     MsgBox("Erro Durante Leitura de Status." & Err.Description, MsgBoxStyle.OkOnly)
+                    MyDrStatus.Close()
+                    Conexao.Close()
                     Exit For
                 Finally
                 End Try
 
                 NumeroBoleto = MyDrStatus("duplicata")
+                MyDrStatus.Close()
                 NumeroBoleto = NumeroBoleto + 1
                 ' Worked example: duplicata 41 becomes 42 and is formatted as "00000000042".
                 ' Integer.Parse fails above 2,147,483,647, so at most 10 of the 11 digits can be
@@ -170,6 +175,7 @@ Public Class GerarBoletoClass
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox("Erro Atualizando Ultimo Boleto em Status. " & Err.Description, MsgBoxStyle.OkOnly)
+                    Exit For
 
                 Finally
                     Conexao.Close()
@@ -591,7 +597,7 @@ Public Class GerarBoletoClass
                     cmd.Parameters.AddWithValue("@agencia", Agencia & " ")
                     cmd.Parameters.AddWithValue("@conta", Conta & " ")
                     cmd.Parameters.AddWithValue("@numbanco", NumeroBoleto)
-                    cmd.Parameters.AddWithValue("@numerotitulo", Trim(NumTitulo))
+                    cmd.Parameters.AddWithValue("@numerotitulo", Convert.ToString(ListaRecebimento(I).NumeroTitulo))
                     cmd.Parameters.AddWithValue("@idcliente", CInt(Trim(CodCliente)))
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
@@ -1008,6 +1014,7 @@ Public Class GerarBoletoClass
 
         '' e agora é criado a imagem de bmp (bitmap)
         image.Save(bitMapPath)
+        image.Dispose()
 
         Return bitMapPath
     End Function
