@@ -82,6 +82,8 @@ Module GeraPDFModulo
         Finally
             If reader IsNot Nothing Then
                 reader.Close()
+            Else
+                conEmpresa.Close()
             End If
         End Try
 
