@@ -121,6 +121,9 @@ Public Class NFCePDF
                 PD.Print()
             End If
         End With
+        Dialog.Dispose()
+        pagina.Dispose()
+        PD.Dispose()
 
 
     End Sub
@@ -329,6 +332,7 @@ Public Class NFCePDF
 
         Linha += 8
         e.Graphics.DrawImage(imagemQrCode, 70, CDec(Linha), 150, 150)
+        imagemQrCode.Dispose()
 
         ' The QR image is drawn 150 units tall at the current line, so 155 moves past it and
         ' leaves a 5-unit gap.
