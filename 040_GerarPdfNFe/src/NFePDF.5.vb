@@ -64,13 +64,17 @@ Partial Public Class NFePDF
                 Contador = Contador + 1
             Loop
 
-            ' The test notice goes at the very end of the notes, so it lands in the last slice
-            ' drawn.
-            Fatura.Obs = Fatura.Obs & ComNovaAlteracao
+            If Contador > 1 Then
+                ContadorDadosAdicionais = Contador
+            End If
 
-            ' With the counter set to 0 above, eight slices of 67 characters are drawn, starting
-            ' at 1, 68, 135, … 470. Text past character 536, including a trailing test notice, is
-            ' not shown. Slices past the end come out as empty strings.
+            ' The test notice goes at the very end of the notes, cut to what the slices below draw,
+            ' so it lands in the last slice drawn.
+            Dim Cabe As Integer = If(ContadorDadosAdicionais = 3, 330, If(ContadorDadosAdicionais > 3, 65 * (9 - ContadorDadosAdicionais), 536))
+            Fatura.Obs = Mid(LTrim(Fatura.Obs), 1, Math.Max(Cabe - Len(ComNovaAlteracao), 0)) & ComNovaAlteracao
+
+            ' With the counter left at 0 (no instalment or one), eight slices of 67 characters are
+            ' drawn, starting at 1, 68, 135, … 470. Slices past the end come out as empty strings.
             If ContadorDadosAdicionais = 0 Then
 
                 page.AddLT_MM(10, AumentaLinhaValores, New RepString(FonteMédia, Mid(Trim(Fatura.Obs), 1, 67)))
@@ -113,13 +117,13 @@ Partial Public Class NFePDF
                 AumentaLinhaValores = AumentaLinhaValores + 3
                 page.AddLT_MM(10, AumentaLinhaValores, New RepString(FonteMédia, Mid(Trim(Fatura.Obs), 56, 55)))
                 AumentaLinhaValores = AumentaLinhaValores + 3
-                page.AddLT_MM(10, AumentaLinhaValores, New RepString(FonteMédia, Mid(Trim(Fatura.Obs), 121, 55)))
+                page.AddLT_MM(10, AumentaLinhaValores, New RepString(FonteMédia, Mid(Trim(Fatura.Obs), 111, 55)))
                 AumentaLinhaValores = AumentaLinhaValores + 3
-                page.AddLT_MM(10, AumentaLinhaValores, New RepString(FonteMédia, Mid(Trim(Fatura.Obs), 186, 55)))
+                page.AddLT_MM(10, AumentaLinhaValores, New RepString(FonteMédia, Mid(Trim(Fatura.Obs), 166, 55)))
                 AumentaLinhaValores = AumentaLinhaValores + 3
-                page.AddLT_MM(10, AumentaLinhaValores, New RepString(FonteMédia, Mid(Trim(Fatura.Obs), 251, 55)))
+                page.AddLT_MM(10, AumentaLinhaValores, New RepString(FonteMédia, Mid(Trim(Fatura.Obs), 221, 55)))
                 AumentaLinhaValores = AumentaLinhaValores + 3
-                page.AddLT_MM(10, AumentaLinhaValores, New RepString(FonteMédia, Mid(Trim(Fatura.Obs), 316, 55)))
+                page.AddLT_MM(10, AumentaLinhaValores, New RepString(FonteMédia, Mid(Trim(Fatura.Obs), 276, 55)))
 
             ElseIf ContadorDadosAdicionais = 4 Then
 
