@@ -392,11 +392,11 @@ Public Class XMLNfe
 
                     For Each Ipi As XElement In tribut.Descendants(ns + "IPI")
 
-                        If Ipi.Elements.First.Descendants(ns + "vIPI").Value <> Nothing Then it.ValIpi = Ipi.Elements.First.Descendants(ns + "vIPI").Value.Replace(".", ",")
+                        If Ipi.Descendants(ns + "vIPI").Value <> Nothing Then it.ValIpi = Ipi.Descendants(ns + "vIPI").Value.Replace(".", ",")
 
-                        If Ipi.Elements.First.Descendants(ns + "vBC").Value <> Nothing Then it.BaseIpi = Ipi.Elements.First.Descendants(ns + "vBC").Value.Replace(".", ",")
+                        If Ipi.Descendants(ns + "vBC").Value <> Nothing Then it.BaseIpi = Ipi.Descendants(ns + "vBC").Value.Replace(".", ",")
 
-                        If Ipi.Elements.First.Descendants(ns + "pIPI").Value <> Nothing Then it.PerIpi = Ipi.Elements.First.Descendants(ns + "pIPI").Value.Replace(".", ",")
+                        If Ipi.Descendants(ns + "pIPI").Value <> Nothing Then it.PerIpi = Ipi.Descendants(ns + "pIPI").Value.Replace(".", ",")
 
                     Next
 
