@@ -80,10 +80,12 @@ Public Class CadLocal
         MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
         If MyDR.Read Then
+            MyDR.Close()
             MsgBox("Local Já Cadastrado.", MsgBoxStyle.Information, "Garmevio")
             txtCadLinha.Focus()
             Exit Sub
         End If
+        MyDR.Close()
 
 
         '-- EFETUA A GRAVAÇÃO DOS DADOS NA TABELA 
@@ -133,10 +135,12 @@ Public Class CadLocal
                 MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
                 If MyDR.Read Then
+                    MyDR.Close()
                     MsgBox("Local Já Cadastrado.", MsgBoxStyle.Information, "Garmevio")
                     txtCadLinha.Focus()
                     Exit Sub
                 End If
+                MyDR.Close()
             End If
 
 
