@@ -39,10 +39,12 @@ Public Class CadMarca
         MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
         If MyDR.Read() Then
+            MyDR.Close()
             MsgBox("Marca já cadastrada.", vbOKOnly + vbInformation, "Garmevio")
             txtCadMarca.Focus()
             Return
         End If
+        MyDR.Close()
 
         'Definir uma nova conexão com o Banco de Dados!
         Conexao = New OleDbConnection(ConnectionString)
@@ -59,6 +61,7 @@ Public Class CadMarca
 
         If Fu_le_Meuini("Produtos", "AtualizarLojas", 3).Trim.ToUpper = "S" Then
             AtualizarFilial(Sql)
+            Conexao.Close()
         Else
             'GUARDAR as informações de inserção ou atualização no Banco de Dados!
             cmd = New OleDbCommand(Sql, Conexao)
@@ -101,10 +104,12 @@ Public Class CadMarca
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
             If MyDR.Read() Then
+                MyDR.Close()
                 MsgBox("Marca já cadastrada.", vbOKOnly + vbInformation, "Garmevio")
                 txtCadMarca.Focus()
                 Return
             End If
+            MyDR.Close()
         End If
 
         Sql = "update Marca set Marca = '" & Trim(txtCadMarca.Text).Replace("'", "''") & "' " & _
