@@ -64,13 +64,13 @@ Partial Public Class Dados
             Exit Sub
         End If
 
-        If Trim(PedNúmero.Text) = "" Then
+        If Not IsNumeric(PedNúmero.Text) Then
             MsgBox("Favor Informar o Número do Pedido.", 16)
             PedNúmero.Focus()
             Exit Sub
         End If
 
-        ' CDbl throws on non-numeric text; the number is padded to eight digits, e.g. "123"
+        ' The number is padded to eight digits, e.g. "123"
         ' becomes "00000123", and that form feeds both the file name and the query.
         Dim aa As Double = CDbl(PedNúmero.Text)
         PedNúmero.Text = aa.ToString("00000000")
@@ -103,8 +103,11 @@ Partial Public Class Dados
                 IncluiLinha(FS, linhaTexto + vbCrLf)
             End While
         Catch ex As Exception
-            ' Lines written before the error stay in the file.
+            ' The incomplete file is removed after an error.
             MsgBox("Erro Durante Leitura da Tabela Pedidos.", 16)
+            FS.Close()
+            File.Delete(NomeArquivo)
+            Exit Sub
         Finally
             If Conexao.State = ConnectionState.Open Then
                 Conexao.Close()
