@@ -28,9 +28,10 @@ Partial Public Class Dados
             NomeArquivo = Trim(NomeDoArquivo.Text) & "Dados_" + Microsoft.VisualBasic.Mid(Today, 1, 2) & Microsoft.VisualBasic.Mid(Today, 4, 2) & Microsoft.VisualBasic.Mid(Today, 9, 2) & ".DAT"
         End If
 
-        If Not Directory.Exists(NomeArquivo) Then
+        If Not Directory.Exists(Path.GetDirectoryName(Path.GetFullPath(NomeArquivo))) Then
             MsgBox("Arquivo Não Encontrado.", MsgBoxStyle.Critical)
             NomeDoArquivo.Focus()
+            Exit Sub
         End If
 
         ' File.Create replaces an existing file of the same name, so a second export on the same
@@ -87,7 +88,7 @@ Partial Public Class Dados
                 Do While MyDR.Read
                     ' Sector record "09" follows the line layout, with a five-digit code and a
                     ' 50-character description.
-                    linhaTexto = "09 " & Format(MyDR.Item("setor_codigo"), "00000") & " " & Microsoft.VisualBasic.Mid(MyDR.Item("setor_descricao"), 1, 50) & Space(50 - Len(Trim(MyDR.Item("setor_descricao"))))
+                    linhaTexto = "09 " & Format(MyDR.Item("setor_codigo"), "00000") & " " & Microsoft.VisualBasic.Mid(MyDR.Item("setor_descricao"), 1, 50) & Space(50 - Len(Microsoft.VisualBasic.Mid(MyDR.Item("setor_descricao"), 1, 50)))
                     IncluiLinha(arquivo, linhaTexto & vbCrLf)
                     contador += 1
                     contador2 += contador
@@ -115,7 +116,7 @@ Partial Public Class Dados
                 Do While MyDR.Read
                     ' Brand record "10" uses the same code and description widths as lines and
                     ' sectors.
-                    linhaTexto = "10 " & Format(MyDR.Item("código"), "00000") & " " & Microsoft.VisualBasic.Mid(MyDR.Item("marca"), 1, 50) & Space(50 - Len(Trim(MyDR.Item("marca"))))
+                    linhaTexto = "10 " & Format(MyDR.Item("código"), "00000") & " " & Microsoft.VisualBasic.Mid(MyDR.Item("marca"), 1, 50) & Space(50 - Len(Microsoft.VisualBasic.Mid(MyDR.Item("marca"), 1, 50)))
                     IncluiLinha(arquivo, linhaTexto & vbCrLf)
                     contador += 1
                     contador2 += contador
@@ -188,7 +189,7 @@ Partial Public Class Dados
                     linhaTexto = linhaTexto & Format(MyDR.Item("estoque_pesoliq"), "000,000.00") & " " & Trim(MyDR.Item("estoque_unidade")) & Space(10 - Len(Trim(MyDR.Item("estoque_unidade")))) & " "
 
                     linhaTexto = linhaTexto & Format(MyDR.Item("estoque_linha"), "00000") & " " & Format(MyDR.Item("estoque_setor"), "00000") & " " & Format(MyDR.Item("estoque_marca"), "00000") & " "
-                    linhaTexto = linhaTexto & FormatCurrency(MyDR.Item("estoque_icms"), "00.00") & " " & Format(MyDR.Item("moeda"), "000") & " " & Trim(MyDR.Item("estoque_descrição2")) & " " & Space(65 - Len(Trim(MyDR.Item("estoque_descrição2")) & " "))
+                    linhaTexto = linhaTexto & Format(MyDR.Item("estoque_icms"), "00.00") & " " & Format(MyDR.Item("moeda"), "000") & " " & Trim(MyDR.Item("estoque_descrição2")) & " " & Space(65 - Len(Trim(MyDR.Item("estoque_descrição2")) & " "))
                     linhaTexto = linhaTexto & Trim(MyDR.Item("estoque_DescrReduzida")) & " " & Space(50 - Len(Trim(MyDR.Item("estoque_DescrReduzida")) & " "))
                     linhaTexto = linhaTexto & Trim(MyDR.Item("estoque_CodBarras")) & " " & Space(50 - Len(Trim(MyDR.Item("estoque_CodBarras")) & " ")) & " "
                     linhaTexto = linhaTexto & Trim(MyDR.Item("sittributária") & " ") & Space(50 - Len(Trim(MyDR.Item("sitTributária") & " "))) & " "
@@ -236,11 +237,11 @@ proximo:
                     If Trim(MyDR.Item("Data")) = FormatDateTime(DataMovto.Value, DateFormat.ShortDate) Then
                         ' An empty document number is written as ten spaces, so the quantity and
                         ' value columns stay in the same positions as in the other branch.
-                        If Trim(MyDR.Item("NumDoc")) = "" Or IsDBNull(MyDR.Item("NumDoc")) Then
+                        If IsDBNull(MyDR.Item("NumDoc")) OrElse Trim(MyDR.Item("NumDoc")) = "" Then
                             ' The quantity is formatted with three decimals and then cut to eight
                             ' characters, keeping two of them. For example, 12.5 becomes
                             ' "00012.500" and then "00012.50".
-                            linhaTexto = "01 " & Mid(MyDR.Item("CodPro"), 1, 6) & " " & MyDR.Item("Data") & " " & MyDR.Item("tipo") & " " & Format(Trim(MyDR.Item("clifor")), "00000") & " " & Trim(MyDR.Item("NumDoc")) & Space(10) & " " & Mid(Format(MyDR.Item("qte"), "00000.000"), 1, 8) & " " & Format(MyDR.Item("Custo"), "000,000.00") & " " & Format(MyDR.Item("ValUnitário"), "000,000.00") & " " & Format(MyDR.Item("desconto"), "000,000.00") & " " & Format(MyDR.Item("acrescimo"), "000,000.00")
+                            linhaTexto = "01 " & Mid(MyDR.Item("CodPro"), 1, 6) & " " & MyDR.Item("Data") & " " & MyDR.Item("tipo") & " " & Format(Trim(MyDR.Item("clifor")), "00000") & " " & Trim(MyDR.Item("NumDoc") & "") & Space(10) & " " & Mid(Format(MyDR.Item("qte"), "00000.000"), 1, 8) & " " & Format(MyDR.Item("Custo"), "000,000.00") & " " & Format(MyDR.Item("ValUnitário"), "000,000.00") & " " & Format(MyDR.Item("desconto"), "000,000.00") & " " & Format(MyDR.Item("acrescimo"), "000,000.00")
                         Else
                             linhaTexto = "01 " & Mid(MyDR.Item("CodPro"), 1, 6) & " " & MyDR.Item("Data") & " " & MyDR.Item("tipo") & " " & Format(Trim(MyDR.Item("clifor")), "00000") & " " & Trim(MyDR.Item("NumDoc")) & Space(10 - Len(Trim(MyDR.Item("NumDoc")))) & " " & Mid(Format(MyDR.Item("qte"), "00000.000"), 1, 8) & " " & Format(MyDR.Item("Custo"), "000,000.00") & " " & Format(MyDR.Item("ValUnitário"), "000,000.00") & " " & Format(MyDR.Item("desconto"), "000,000.00") & " " & Format(MyDR.Item("acrescimo"), "000,000.00")
                         End If
@@ -279,13 +280,13 @@ proximo:
                     ' Exits use the same "01" layout as entries. The tipo column inside the line
                     ' is the only thing that tells the two apart.
                     If Trim(MyDR.Item("Data")) = FormatDateTime(DataMovto.Value, DateFormat.ShortDate) Then
-                        If Trim(MyDR.Item("NumDoc")) = "" Or IsDBNull(MyDR.Item("NumDoc")) Then
-                            linhaTexto = "01 " & Mid(MyDR.Item("CodPro"), 1, 6) & " " & MyDR.Item("Data") & " " & MyDR.Item("tipo") & " " & Format(Trim(MyDR.Item("clifor")), "00000") & " " & Trim(MyDR.Item("NumDoc")) & Space(10) & " " & Mid(Format(MyDR.Item("qte"), "00000.000"), 1, 8) & " " & Format(MyDR.Item("Custo"), "000,000.00") & " " & Format(MyDR.Item("ValUnitário"), "000,000.00") & " " & Format(MyDR.Item("desconto"), "000,000.00") & " " & Format(MyDR.Item("acrescimo"), "000,000.00")
+                        If IsDBNull(MyDR.Item("NumDoc")) OrElse Trim(MyDR.Item("NumDoc")) = "" Then
+                            linhaTexto = "01 " & Mid(MyDR.Item("CodPro"), 1, 6) & " " & MyDR.Item("Data") & " " & MyDR.Item("tipo") & " " & Format(Trim(MyDR.Item("clifor")), "00000") & " " & Trim(MyDR.Item("NumDoc") & "") & Space(10) & " " & Mid(Format(MyDR.Item("qte"), "00000.000"), 1, 8) & " " & Format(MyDR.Item("Custo"), "000,000.00") & " " & Format(MyDR.Item("ValUnitário"), "000,000.00") & " " & Format(MyDR.Item("desconto"), "000,000.00") & " " & Format(MyDR.Item("acrescimo"), "000,000.00")
                         Else
                             linhaTexto = "01 " & Mid(MyDR.Item("CodPro"), 1, 6) & " " & MyDR.Item("Data") & " " & MyDR.Item("tipo") & " " & Format(Trim(MyDR.Item("clifor")), "00000") & " " & Trim(MyDR.Item("NumDoc")) & Space(10 - Len(Trim(MyDR.Item("NumDoc")))) & " " & Mid(Format(MyDR.Item("qte"), "00000.000"), 1, 8) & " " & Format(MyDR.Item("Custo"), "000,000.00") & " " & Format(MyDR.Item("ValUnitário"), "000,000.00") & " " & Format(MyDR.Item("desconto"), "000,000.00") & " " & Format(MyDR.Item("acrescimo"), "000,000.00")
                         End If
                         IncluiLinha(arquivo, linhaTexto & vbCrLf)
-                        caixa += 1
+                        movimentos += 1
                     End If
 
                     contador2 += contador
@@ -314,11 +315,11 @@ proximo:
                 Do While MyDR.Read
                     If Trim(MyDR.Item("Data")) = FormatDateTime(DataMovto.Value, DateFormat.ShortDate) Then
 
-                        If Trim(MyDR.Item("Documento")) = "" Or IsDBNull(MyDR.Item("Documento")) Then
+                        If IsDBNull(MyDR.Item("Documento")) OrElse Trim(MyDR.Item("Documento")) = "" Then
                             ' The 83 spaces stand in for the document, bank, agency and due-date
                             ' fields of the other branch: 30 + 1 + 4 + 1 + 35 + 1 + 10 + 1 = 83.
                             ' The Valor column only lines up when Vencto is ten characters long.
-                            linhaTexto = "05 " & MyDR.Item("Data") & " " & MyDR.Item("DC") & " " & Trim(MyDR.Item("Recebimento")) & Space(4 - Len(Trim(MyDR.Item("Recebimento")))) & " " & Trim(MyDR.Item("Documento")) & Space(83) & Format(MyDR.Item("Valor"), "000,000.00") & " " & Trim(MyDR.Item("Pedidos")) & Space(20 - Len(Trim(MyDR.Item("Pedidos")))) & " " & Trim(MyDR.Item("Movto"))
+                            linhaTexto = "05 " & MyDR.Item("Data") & " " & MyDR.Item("DC") & " " & Trim(MyDR.Item("Recebimento")) & Space(4 - Len(Trim(MyDR.Item("Recebimento")))) & " " & Trim(MyDR.Item("Documento") & "") & Space(83) & Format(MyDR.Item("Valor"), "000,000.00") & " " & Trim(MyDR.Item("Pedidos")) & Space(20 - Len(Trim(MyDR.Item("Pedidos")))) & " " & Trim(MyDR.Item("Movto"))
                         Else
                             linhaTexto = "05 " & MyDR.Item("Data") & " " & MyDR.Item("DC") & " " & Trim(MyDR.Item("Recebimento")) & Space(4 - Len(Trim(MyDR.Item("Recebimento")))) & " " & Trim(MyDR.Item("Documento")) & Space(30 - Len(Trim(MyDR.Item("Documento")))) & " " & Trim(MyDR.Item("Banco")) & Space(4 - Len(Trim(MyDR.Item("Banco")))) & " " & Trim(MyDR.Item("Agência")) & Space(35 - Len(Trim(MyDR.Item("Agência")))) & " " & Trim(MyDR.Item("Vencto")) & " " & Format(MyDR.Item("Valor"), "000,000.00") & " " & Trim(MyDR.Item("Pedidos")) & Space(20 - Len(Trim(MyDR.Item("Pedidos")))) & " " & Trim(MyDR.Item("Movto"))
                         End If
@@ -366,7 +367,7 @@ proximo:
                         If Not IsDBNull(MyDR.Item("Rg_inscr")) Then
                             linhaTexto = linhaTexto & " " & Format(Trim(MyDR.Item("Rg_inscr")) + Space(20 - Len(Trim(MyDR.Item("Rg_inscr")))), "")
                         Else
-                            linhaTexto = linhaTexto & Space(21) & " "
+                            linhaTexto = linhaTexto & Space(21)
                         End If
 
                         linhaTexto = linhaTexto & Trim(MyDR.Item("RazaoSocial")) & Space(65 - Len(Trim(MyDR.Item("RazaoSocial")))) & " "
