@@ -28,14 +28,14 @@ Partial Public Class Dados
             Directory.CreateDirectory(App_Path() & "arquivos")
         End If
         If Trim(NomeDoArquivo.Text) = "" Then
-            ' The name takes characters 1-2, 4-5 and 8-11 of the current culture's text form of
+            ' The name takes characters 1-2, 4-5 and 9-10 of the current culture's text form of
             ' Today, so it depends on that format. File.Create replaces a file of the same name,
             ' so a second export on the same day overwrites the first.
-            NomeArquivo = App_Path() & "arquivos" & "\" & "Dados_" & Mid(Today, 1, 2) & Mid(Today, 4, 2) & Mid(Today, 8, 4) & ".DAT"
+            NomeArquivo = App_Path() & "arquivos" & "\" & "Dados_" & Mid(Today, 1, 2) & Mid(Today, 4, 2) & Mid(Today, 9, 2) & ".DAT"
         Else
             ' The typed folder is joined with no separator added, so it has to end with a
             ' backslash for the file to go inside it.
-            NomeArquivo = Trim(NomeDoArquivo.Text) & "Dados_" & Mid(Today, 1, 2) & Mid(Today, 4, 2) & Mid(Today, 8, 4) & ".DAT"
+            NomeArquivo = Trim(NomeDoArquivo.Text) & "Dados_" & Mid(Today, 1, 2) & Mid(Today, 4, 2) & Mid(Today, 9, 2) & ".DAT"
         End If
 
         ' The stream stays open for the whole routine and is shared by every section; it is closed
@@ -84,7 +84,7 @@ Partial Public Class Dados
                 contador2 = 0
                 mensagens.Items.Add("Exportando Setores, verificando Registro(s)")
                 Do While MyDR.Read
-                    linhaTexto = "09" & " " & Format(MyDR("setor_codigo"), "00000") & " " & Mid(MyDR("setor_descricao"), 1, 50) & Space(50 - Len(Trim(MyDR("setor_descricao"))))
+                    linhaTexto = "09" & " " & Format(MyDR("setor_codigo"), "00000") & " " & Mid(MyDR("setor_descricao"), 1, 50) & Space(50 - Len(Mid(MyDR("setor_descricao"), 1, 50)))
                     IncluiLinha(Fic, linhaTexto & vbCrLf)
                     contador += 1
                     contador2 += contador
@@ -109,7 +109,7 @@ Partial Public Class Dados
                 contador2 = 0
                 mensagens.Items.Add("Exportando Marcas, verificando Registro(s)")
                 Do While MyDR.Read
-                    linhaTexto = "10" & " " & Format(MyDR("código"), "00000") & " " & Mid(MyDR("marca"), 1, 50) & Space(50 - Len(Trim(MyDR("marca"))))
+                    linhaTexto = "10" & " " & Format(MyDR("código"), "00000") & " " & Mid(MyDR("marca"), 1, 50) & Space(50 - Len(Mid(MyDR("marca"), 1, 50)))
                     IncluiLinha(Fic, linhaTexto & vbCrLf)
                     contador += 1
                     contador2 += contador
@@ -165,7 +165,7 @@ Partial Public Class Dados
                         ' Len(text & " ")) gives exactly 35 characters: reference "AB12" becomes
                         ' "AB12" followed by 31 spaces.
                         linhaTexto = linhaTexto & Mid(MyDR("estoque_codigo"), 1, 6) & Trim(MyDR("estoque_referência")) & " " & Space(35 - Len(Trim(MyDR("estoque_referência")) & " ")) & " "  'limitado a 35 caracteres
-                        linhaTexto = linhaTexto & Trim(MyDR("estoque_descrição")) & Space(65 - Len(Trim(MyDR("estoque_descrição")))) 'limitado a 65 caracteres
+                        linhaTexto = linhaTexto & Mid(Trim(MyDR("estoque_descrição")), 1, 65) & Space(65 - Len(Mid(Trim(MyDR("estoque_descrição")), 1, 65))) 'limitado a 65 caracteres
                         ' "000,000.00" gives ten characters for values under one million, with
                         ' group and decimal signs from the current culture: 1234.5 becomes
                         ' 001,234.50 in an English culture.
@@ -175,9 +175,7 @@ Partial Public Class Dados
                         linhaTexto = linhaTexto & " " & Trim(MyDR("estoque_syneza")) & " " & Space(10 - Len(Trim(MyDR("estoque_syneza")) & " ")) & " " 'limitado a 10 caracteres
                         linhaTexto = linhaTexto & Format(MyDR("estoque_pesoliq"), "000,000.00") & " " & Trim(MyDR("estoque_unidade")) & Space(10 - Len(Trim(MyDR("estoque_unidade")))) & " " 'limitado a 10 caracteres
                         linhaTexto = linhaTexto & Format(MyDR("estoque_linha"), "00000") & " " & Format(MyDR("estoque_setor"), "00000") & " " & Format(MyDR("estoque_marca"), "00000") & " "
-                        ' FormatCurrency adds the culture's currency symbol, so this field's width
-                        ' varies with the culture.
-                        linhaTexto = linhaTexto & FormatCurrency(MyDR("estoque_icms"), "00.00") & " "
+                        linhaTexto = linhaTexto & Format(MyDR("estoque_icms"), "00.00") & " "
                         linhaTexto = linhaTexto & Format(MyDR("moeda"), "000") & " " & Trim(MyDR("estoque_descrição2")) & " " & Space(65 - Len(Trim(MyDR("estoque_descrição2")) & " ")) 'limitado a 65 caracteres
                         linhaTexto = linhaTexto & Trim(MyDR("estoque_DescrReduzida")) & " " & Space(50 - Len(Trim(MyDR("estoque_DescrReduzida")) & " ")) 'limitado a 50 caracteres
                         linhaTexto = linhaTexto & Trim(MyDR("estoque_CodBarras")) & " " & Space(50 - Len(Trim(MyDR("estoque_CodBarras")) & " ")) & " " 'limitada a 50 caracteres
@@ -234,11 +232,11 @@ Partial Public Class Dados
                     If Trim(MyDR("Data")) = FormatDateTime(DataMovto.Value, DateFormat.ShortDate) Then
                         ' A blank document number is replaced by ten spaces so the quantity field
                         ' starts at the same column as in the other branch.
-                        If Trim(MyDR("NumDoc")) = "" Or IsDBNull(MyDR("NumDoc")) Then
+                        If IsDBNull(MyDR("NumDoc")) OrElse Trim(MyDR("NumDoc")) = "" Then
                             ' Entries and exits both use record 01, and the tipo column tells them
                             ' apart. Quantity is formatted with three decimals and cut to 8
                             ' characters: 12.5 gives 00012.500, then 00012.50.
-                            linhaTexto = "01" & " " & Mid(MyDR("CodPro"), 1, 6) & " " & MyDR("Data") & " " & MyDR("tipo") & " " & Format(Trim(MyDR("clifor")), "00000") & " " & Trim(MyDR("NumDoc")) & Space(10) & " " & Mid(Format(MyDR("qte"), "00000.000"), 1, 8) & " " & Format(MyDR("Custo"), "000,000.00") & " " & Format(MyDR("ValUnitário"), "000,000.00") & " " & Format(MyDR("desconto"), "000,000.00") & " " & Format(MyDR("acrescimo"), "000,000.00")
+                            linhaTexto = "01" & " " & Mid(MyDR("CodPro"), 1, 6) & " " & MyDR("Data") & " " & MyDR("tipo") & " " & Format(Trim(MyDR("clifor")), "00000") & " " & Trim(MyDR("NumDoc") & "") & Space(10) & " " & Mid(Format(MyDR("qte"), "00000.000"), 1, 8) & " " & Format(MyDR("Custo"), "000,000.00") & " " & Format(MyDR("ValUnitário"), "000,000.00") & " " & Format(MyDR("desconto"), "000,000.00") & " " & Format(MyDR("acrescimo"), "000,000.00")
                         Else
                             linhaTexto = "01" & " " & Mid(MyDR("CodPro"), 1, 6) & " " & MyDR("Data") & " " & MyDR("tipo") & " " & Format(Trim(MyDR("clifor")), "00000") & " " & Trim(MyDR("NumDoc")) & Space(10 - Len(Trim(MyDR("NumDoc")))) & " " & Mid(Format(MyDR("qte"), "00000.000"), 1, 8) & " " & Format(MyDR("Custo"), "000,000.00") & " " & Format(MyDR("ValUnitário"), "000,000.00") & " " & Format(MyDR("desconto"), "000,000.00") & " " & Format(MyDR("acrescimo"), "000,000.00")
                         End If
@@ -313,12 +311,12 @@ Partial Public Class Dados
                     ' The whole caixa table is read, and only rows whose Data text equals
                     ' DataMovto's short date are written.
                     If Trim(MyDR("Data")) = FormatDateTime(DataMovto.Value, DateFormat.ShortDate) Then
-                        If Trim(MyDR("Documento")) = "" Or IsDBNull(MyDR("Documento")) Then
+                        If IsDBNull(MyDR("Documento")) OrElse Trim(MyDR("Documento")) = "" Then
                             ' The 83 spaces stand for Documento (30), Banco (4) and Agência (35)
                             ' with their separators, plus a 10-character Vencto and its separator:
                             ' 30+1+4+1+35+1+10+1 = 83. This keeps Valor at the same column as in
                             ' the other branch.
-                            linhaTexto = "05 " & MyDR("Data") & " " & MyDR("DC") & " " & Trim(MyDR("Recebimento")) & Space(4 - Len(Trim(MyDR("Recebimento")))) & " " & Trim(MyDR("Documento")) & Space(83) & Format(MyDR("Valor"), "000,000.00") & " " & Trim(MyDR("Pedidos")) & Space(20 - Len(Trim(MyDR("Pedidos")))) & " " & Trim(MyDR("Movto"))
+                            linhaTexto = "05 " & MyDR("Data") & " " & MyDR("DC") & " " & Trim(MyDR("Recebimento")) & Space(4 - Len(Trim(MyDR("Recebimento")))) & " " & Trim(MyDR("Documento") & "") & Space(83) & Format(MyDR("Valor"), "000,000.00") & " " & Trim(MyDR("Pedidos")) & Space(20 - Len(Trim(MyDR("Pedidos")))) & " " & Trim(MyDR("Movto"))
                         Else
                             linhaTexto = "05 " & MyDR("Data") & " " & MyDR("DC") & " " & Trim(MyDR("Recebimento")) & Space(4 - Len(Trim(MyDR("Recebimento")))) & " " & Trim(MyDR("Documento")) & Space(30 - Len(Trim(MyDR("Documento")))) & " " & Trim(MyDR("Banco")) & Space(4 - Len(Trim(MyDR("Banco")))) & " " & Trim(MyDR("Agência")) & Space(35 - Len(Trim(MyDR("Agência")))) & " " & Trim(MyDR("Vencto")) & " " & Format(MyDR("Valor"), "000,000.00") & " " & Trim(MyDR("Pedidos")) & Space(20 - Len(Trim(MyDR("Pedidos")))) & " " & Trim(MyDR("Movto"))
                         End If
@@ -368,7 +366,7 @@ Partial Public Class Dados
                         If Not IsDBNull(MyDR("Rg_inscr")) Then
                             linhaTexto = linhaTexto & " " & Format(Trim(MyDR("Rg_inscr")) & Space(20 - Len(Trim(MyDR("Rg_inscr")))), "")  'limitado a 20 caracteres
                         Else
-                            linhaTexto = linhaTexto & Space(21) & " "
+                            linhaTexto = linhaTexto & Space(21)
                         End If
                         linhaTexto = linhaTexto & Trim(MyDR("RazaoSocial")) & Space(65 - Len(Trim(MyDR("RazaoSocial")))) & " " 'limitado a 65 caracteres
                         linhaTexto = linhaTexto & Trim(Mid(Trim(MyDR("email") & " "), 1, 50)) & Space(50 - Len(Trim(Mid(Trim(MyDR("email") & " "), 1, 50)))) & " "
