@@ -29,11 +29,16 @@ Partial Public Class FrmBarraProgresso
         MySql = "select max(estoque_codigo) as código from produtos "
         Try
             cmd = New OleDbCommand(MySql, ConexaoGarmevio)
-            MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+            MyDR = cmd.ExecuteReader()
             If MyDR.Read Then
 
-                ws_opção = MyDR("código")
+                If IsDBNull(MyDR("código")) Then
+                    ws_opção = 0
+                Else
+                    ws_opção = MyDR("código")
+                End If
             End If
+            MyDR.Close()
         Catch ex As Exception
             MsgBox("Erro verificando último produto. " & Err.Description)
         End Try
@@ -140,11 +145,16 @@ Partial Public Class FrmBarraProgresso
         MySql = "select max(número) as número from fatura "
         Try
             cmd = New OleDbCommand(MySql, ConexaoGarmevio)
-            MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+            MyDR = cmd.ExecuteReader()
             If MyDR.Read Then
 
-                ws_opção = MyDR("número")
+                If IsDBNull(MyDR("número")) Then
+                    ws_opção = 0
+                Else
+                    ws_opção = MyDR("número")
+                End If
             End If
+            MyDR.Close()
         Catch ex As Exception
             MsgBox("Erro verificando última fatura. " & Err.Description)
         End Try
