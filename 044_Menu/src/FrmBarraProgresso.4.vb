@@ -27,8 +27,10 @@ Partial Public Class FrmBarraProgresso
             If MyDR.Read Then
                 ws_opção = MyDR("data")
             End If
+            FecharLeitorBackup()
         Catch ex As Exception
             MsgBox("Erro verificando último duplicatasIn. " & Err.Description)
+            Exit Sub
         End Try
 
         ' Reads from the main connection and keeps only rows newer than the backup's maximum.
@@ -78,16 +80,13 @@ Partial Public Class FrmBarraProgresso
             Try
                 InserirDuplicatasIn(drItem)
                 ws_opção = "Incluindo"
-                incluidos += 1
             Catch ex As Exception
                 erro = 1
                 MsgBox("Erro " + ws_opção + " " + Err.Description)
                 MeuLog.log(String.Format(Now() & " - Sistema - OFF-Line - Erro incluindo movimento: " & drItem("Nfiscal") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                Continue For
             End Try
 
-
-            ' Written once per row with the running total, not once at the end.
-            MeuLog.log(String.Format(Now() & " - Garmevio - OFF-Line - Foram incluídos: " & incluidos) & " DuplicatasIn.", App_Path() & "LOGBackup.dat")
 
             ' Runs whatever MySql holds at this point against the backup connection. Only a
             ' failure here offers the operator the chance to cancel.
@@ -96,6 +95,7 @@ Partial Public Class FrmBarraProgresso
                 ' 0 means no timeout, so a slow statement blocks the window until it finishes.
                 cmd.CommandTimeout = 0
                 cmd.ExecuteNonQuery()
+                incluidos += 1
             Catch ex As Exception
                 erro = 1
                 MsgBox("Erro " + ws_opção + " Nota Fiscal: " & drItem("NFiscal") & " " & Err.Description)
@@ -104,6 +104,9 @@ Partial Public Class FrmBarraProgresso
                 End If
                 MeuLog.log(String.Format(Now() & " - Sistema - OFF-Line - Erro inserindo DuplicatasIn: " & drItem("NFiscal") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
             End Try
+
+            ' Written once per row with the running total, not once at the end.
+            MeuLog.log(String.Format(Now() & " - Garmevio - OFF-Line - Foram incluídos: " & incluidos) & " DuplicatasIn.", App_Path() & "LOGBackup.dat")
         Next
 
         mensagem = mensagem + "Duplicatas de entrada, foram incluídos " & incluidos & " registros" & vbCrLf
@@ -136,6 +139,7 @@ Partial Public Class FrmBarraProgresso
                     ws_opção = MyDR("código")
                 End If
             End If
+            FecharLeitorBackup()
         Catch ex As Exception
             MsgBox("Erro verificando último Fornecedor. " & Err.Description)
         End Try
@@ -228,6 +232,7 @@ Partial Public Class FrmBarraProgresso
             If MyDR.Read Then
                 ws_opção = MyDR("lançamento")
             End If
+            FecharLeitorBackup()
         Catch ex As Exception
             MsgBox("Erro verificando último ajuste. " & Err.Description)
         End Try
@@ -324,11 +329,13 @@ Partial Public Class FrmBarraProgresso
                 ' When the backup has no payments the routine returns here. Nothing is copied and
                 ' no summary line is appended to mensagem.
                 If IsDBNull(MyDR("data")) Then
+                    FecharLeitorBackup()
                     Exit Sub
                 Else
                     ws_opção = MyDR("data")
                 End If
             End If
+            FecharLeitorBackup()
         Catch ex As Exception
             MsgBox("Erro verificando último pagamento. " & Err.Description)
         End Try
@@ -401,6 +408,15 @@ Partial Public Class FrmBarraProgresso
 
         mensagem = mensagem + "Pagamentos, foram incluídos " & incluidos & " registros" & vbCrLf
 
+    End Sub
+
+    ' Closes the max reader, which also closes ConexaoGarmevio, and opens the connection again
+    ' for the inserts that follow.
+    Private Sub FecharLeitorBackup()
+        If MyDR IsNot Nothing AndAlso Not MyDR.IsClosed Then
+            MyDR.Close()
+            ConexaoGarmevio.Open()
+        End If
     End Sub
 
 End Class
