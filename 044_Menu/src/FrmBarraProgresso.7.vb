@@ -18,9 +18,9 @@ Partial Public Class FrmBarraProgresso
         MySql += "cest,combustível,cubagem,TipoValidade,ValidadeDias,TempoReposição,estoque_grade,comprar,descANP,Altura,Largura,Comprimento,DesctoMaximo,CodBarrasCaixa,"
         MySql += "CodBarrasCaixaQtde,cstpis,cstCofins,icmsCompra,sku,códigoSite,MOdelo,composição,validade,cor,tamanho,PreçoSite)"
 
-        MySql += " Values ('" & Registro("estoque_codigo") & "','" & Registro("estoque_referência") & " ','" & Registro("estoque_descrição").replace("'", "") & "','"
-        MySql += Registro("estoque_descrição2") & "','"
-        MySql += Registro("estoque_DescrReduzida") & "','" & Registro("estoque_CodBarras") & "','" & Registro("estoque_anterior") & "','" & Registro("entradas") & "','"
+        MySql += " Values ('" & Registro("estoque_codigo") & "','" & TextoSql(Registro("estoque_referência")) & " ','" & Registro("estoque_descrição").replace("'", "") & "','"
+        MySql += TextoSql(Registro("estoque_descrição2")) & "','"
+        MySql += TextoSql(Registro("estoque_DescrReduzida")) & "','" & TextoSql(Registro("estoque_CodBarras")) & "','" & Registro("estoque_anterior") & "','" & Registro("entradas") & "','"
         MySql += Registro("saídas") & "','" & Registro("estoque_reserva") & "','" & IIf(IsDBNull(Registro("estoque_minimo")), 1, Registro("estoque_minimo")) & "','" & "0" & "','"
         If IsDBNull(Registro("estoque_custoMédio")) Then
             MySql += 0 & "','"
@@ -64,8 +64,8 @@ Partial Public Class FrmBarraProgresso
             MySql += Registro("pacote") & "',"
         End If
         MySql += Registro("estoque_linha") & "," & Registro("estoque_setor") & ",'"
-        MySql += Registro("estoque_figura") & "','" & Registro("estoque_memo") & " " & " " & "','" & IIf(IsDBNull(Registro("estoque_icms")), 0, Registro("estoque_icms"))
-        MySql += "',#" & Today.ToShortDateString & "#,'" & IIf(IsDBNull(Registro("estoque_margem")), 0, Registro("estoque_margem"))
+        MySql += TextoSql(Registro("estoque_figura")) & "','" & TextoSql(Registro("estoque_memo")) & " " & " " & "','" & IIf(IsDBNull(Registro("estoque_icms")), 0, Registro("estoque_icms"))
+        MySql += "',#" & Today.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & IIf(IsDBNull(Registro("estoque_margem")), 0, Registro("estoque_margem"))
         MySql += "','" & IIf(IsDBNull(Registro("estoque_margem2")), 0, Registro("estoque_margem2")) & "','"
         MySql += IIf(IsDBNull(Registro("estoque_margem3")), 0, Registro("estoque_margem3")) & "'," & IIf(IsDBNull(Registro("estoque_marca")), 0, Registro("estoque_marca")) & ","
         MySql += IIf(Registro("estoque_ativo") = True, 1, 0)
@@ -79,7 +79,7 @@ Partial Public Class FrmBarraProgresso
         Else
             MySql += Registro("cubagem") & "',"
         End If
-        MySql += "0,'" & Registro("validadedias") & "','" & Registro("temporeposição") & "',0,'0','" & Registro("descanp") & "','"
+        MySql += "0,'" & Registro("validadedias") & "','" & Registro("temporeposição") & "',0,'0','" & TextoSql(Registro("descanp")) & "','"
         If IsDBNull(Registro("altura")) Then
             MySql += 0 & "','0','0','"
         Else
@@ -92,7 +92,7 @@ Partial Public Class FrmBarraProgresso
             MySql += Registro("CodBarrasCaixaQtde") & "','"
         End If
         MySql += Registro("cstpis") & "','" & Registro("cstcofins") & "','0','"
-        MySql += Registro("sku") & "',' ','" & Registro("modelo") & "','" & Registro("composição") & "','" & Registro("validade") & "','" & Registro("cor") & "','" & Registro("tamanho") & "','"
+        MySql += TextoSql(Registro("sku")) & "',' ','" & TextoSql(Registro("modelo")) & "','" & TextoSql(Registro("composição")) & "','" & TextoSql(Registro("validade")) & "','" & TextoSql(Registro("cor")) & "','" & TextoSql(Registro("tamanho")) & "','"
         If IsDBNull(Registro("PreçoSite")) Then
             MySql += 0 & "'"
         Else
