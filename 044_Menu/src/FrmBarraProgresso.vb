@@ -32,16 +32,17 @@ Partial Public Class FrmBarraProgresso
         MySql = "select max(número) as número from pedidos "
         Try
             cmd = New OleDbCommand(MySql, ConexaoGarmevio)
-            ' CloseConnection closes ConexaoGarmevio whenever this reader is closed, so the inserts
-            ' below on the same connection depend on it being open again by then.
-            MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+            ' The reader is closed before the inserts below, leaving ConexaoGarmevio open for them.
+            MyDR = cmd.ExecuteReader()
             If MyDR.Read = True Then
-                ' On an empty pedidos table MAX returns NULL, CStr throws, the error is shown, and
-                ' ws_opção keeps whatever value it already held.
-                ws_opção = CStr(MyDR.Item("número"))
+                ' On an empty pedidos table MAX returns NULL, taken as 0 so that every order is copied.
+                ws_opção = If(IsDBNull(MyDR.Item("número")), "0", CStr(MyDR.Item("número")))
             End If
         Catch ex As Exception
             MsgBox("Erro verificando pedidos. " & Err.Description)
+            Exit Sub
+        Finally
+            If MyDR IsNot Nothing Then MyDR.Close()
         End Try
         ' Reads from Conexao, not ConexaoGarmevio: only orders numbered above the highest one
         ' already in the offline database are fetched.
