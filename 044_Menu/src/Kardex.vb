@@ -63,7 +63,7 @@ Public Class Kardex
 
         Conexao = New OleDbConnection(ConnectionString)
 
-        ' Reset so the Finally block judges only this run's inserts.
+        ' Reset so the Finally block judges only this run.
         ws_erro = 0
         MySql = "select * from produtos order by estoque_codigo"
         cmd = New OleDbCommand(MySql, Conexao)
@@ -86,9 +86,13 @@ Public Class Kardex
 
         Catch ex As Exception
             MsgBox("Erro durante leitura da tabela produtos ( Kardex ) " & Err.Description, vbCritical)
+            ws_erro = 1
         Finally
             If Conexao.State = ConnectionState.Open Then
                 Conexao.Close()
+            End If
+            If ConexaoEstoque IsNot Nothing AndAlso ConexaoEstoque.State = ConnectionState.Open Then
+                ConexaoEstoque.Close()
             End If
             ' Deleting today's rows on failure lets the next start find none and rerun the whole
             ' ledger.
@@ -122,6 +126,7 @@ Public Class Kardex
             MsgBox("Erro excluindo Kardex: " & Err.Description)
 
         Finally
+            ConexaoEstoque.Close()
             MsgBox("Kardex excluído", vbInformation)
         End Try
 
@@ -163,9 +168,6 @@ Public Class Kardex
             Show()
 
             'Inicializando var
-            If progressamin = 94 Then
-                MsgBox(((MyDR("estoque_anterior")) + (MyDR("entradas"))) - (MyDR("saídas")))
-            End If
             If IsDBNull(MyDR("estoque_anterior")) Then
                 Anterior = 0
             Else
