@@ -483,6 +483,10 @@ Partial Public Class Menu
                     End If
                 Catch ex As Exception
                     MsgBox("Erro Durante Leitura da Tabela usuários: " + Err.Description, MsgBoxStyle.Critical)
+                    Exit Sub
+                Finally
+                    If MyDR IsNot Nothing Then MyDR.Close()
+                    Conexao.Close()
                 End Try
             End If
         End If
