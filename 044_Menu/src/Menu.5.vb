@@ -260,6 +260,7 @@ Partial Public Class Menu
         ' WaitForExit blocks this UI thread until the batch ends, so the menu does not respond
         ' while the script runs. The exit code is not read and no result is shown.
         p.WaitForExit()
+        p.Dispose()
     End Sub
 
     Private Sub Menu_KeyPress(sender As Object, e As KeyPressEventArgs) Handles MyBase.KeyPress
