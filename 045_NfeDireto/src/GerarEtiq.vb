@@ -105,9 +105,15 @@ Public Class GerarEtiq
                     doc.PrinterSettings.PrinterName = Fu_le_Meuini("NotaFiscal", "ImpressoraEtiqueta", 200)
                 End With
 
-                ' Any printing error is dropped here and the loop goes on to the next label.
+                ' A printing error is reported and ends this invoice.
                 doc.Print()
             Catch ex As Exception
+                MsgBox("Erro na Impressão da Etiqueta para NFe: " & Fatura.Número & " " & ex.Message)
+                Exit Sub
+            Finally
+                PPV.Dispose()
+                PrintDoc1.Dispose()
+                doc.Dispose()
             End Try
         Next
     End Sub
@@ -189,15 +195,24 @@ Public Class GerarEtiq
 
             Try
                 ' On failure the text already drawn still prints; only the logo is left out.
-                Dim img As Image = Image.FromFile(ModuloNfeDireto.App_Path & ModuloNfeDireto.Fu_le_Meuini("NotaFiscal", "LogoEtiqueta", 200))
-                ' Page units default to hundredths of an inch: 0.8 x 0.35 inch at the top right.
-                e.Graphics.DrawImage(img, 235, 15, 80, 35)
+                Using img As Image = Image.FromFile(ModuloNfeDireto.App_Path & ModuloNfeDireto.Fu_le_Meuini("NotaFiscal", "LogoEtiqueta", 200))
+                    ' Page units default to hundredths of an inch: 0.8 x 0.35 inch at the top right.
+                    e.Graphics.DrawImage(img, 235, 15, 80, 35)
+                End Using
             Catch ex As Exception
                 MsgBox("Erro Durante Leitura do Logo, Verificar Estoque.ini, [NotaFiscal]LogoEtiqueta " & Err.Description)
+                DescartarRecursos(StringCentro, StringEsquerda, StringDireita, CanetaBorda, FonteNormal, FonteNegrito, FonteNegritoGrande, FonteNormalGrande, FonteTitulo, FonteNormal15, FonteNormal20, FonteNormal30, FonteDescri, FonteCodigoBarra, FonteUGC)
                 Exit Sub
             End Try
 
         End If
+        DescartarRecursos(StringCentro, StringEsquerda, StringDireita, CanetaBorda, FonteNormal, FonteNegrito, FonteNegritoGrande, FonteNormalGrande, FonteTitulo, FonteNormal15, FonteNormal20, FonteNormal30, FonteDescri, FonteCodigoBarra, FonteUGC)
+    End Sub
+
+    Private Sub DescartarRecursos(ByVal ParamArray Recursos() As IDisposable)
+        For Each Recurso As IDisposable In Recursos
+            Recurso.Dispose()
+        Next
     End Sub
 
 End Class
