@@ -15,7 +15,7 @@ Public Class GravaTxt
                 ' Item(7) and Item(4) are strings converted by late binding, read as hundredths,
                 ' so "1250" adds 12.5. The totals are never reset here and keep growing across
                 ' calls.
-                If linha.Item(7) > 0 Then
+                If linha.Count > 7 AndAlso IsNumeric(linha.Item(7)) AndAlso linha.Item(7) > 0 Then
                     ws_ValIcms += linha.Item(7) / 100
                     ws_baseicms += linha.Item(4) / 100
                 End If
