@@ -18,6 +18,7 @@ Public Class LerLog
         If File.Exists(nomearquivo) Then
             Dim sr As New StreamReader(nomearquivo)
             Dim sl As String
+            Try
 
             ' Branches that read one line per pass (Assinar, Certificado, GerarPDF, Imprimir,
             ' Status, Ativo, SetVersao, FormaEmissao) see every line through this loop. So the
@@ -29,10 +30,6 @@ Public Class LerLog
                     ' XMotivo line replaces the OK or ERRO line text kept in Xmotivo.
                     Do
                         sl = sr.ReadLine()
-                        If sr.EndOfStream Then 'verifica se é final de arquivo
-                            sr.Close()
-                            Exit Sub
-                        End If
 
                         If sl.Contains("OK") Then
                             ws_ok = True
@@ -60,6 +57,10 @@ Public Class LerLog
                         If InStr(sl, "ChNFe") Then
                             Chave = Mid(sl, 7, Len(sl))
                         End If
+                        If sr.EndOfStream Then 'verifica se é final de arquivo
+                            sr.Close()
+                            Exit Sub
+                        End If
                     Loop
                 End If
                 ' Teste para rotina CriarSefaz
@@ -70,7 +71,7 @@ Public Class LerLog
                             ' IndexOf is 0-based and Mid is 1-based. With "-nfe.xml" at index 60,
                             ' Mid(sl, 17, 44) returns 0-based characters 16 to 59, the 44
                             ' characters right before it.
-                            ws_chave = Mid(sl, sl.IndexOf("-nfe.xml") - 43, 44)
+                            ws_chave = If(sl.IndexOf("-nfe.xml") >= 44, Mid(sl, sl.IndexOf("-nfe.xml") - 43, 44), "")
 
                             ' ws_ok is set only when a full 44-character key was taken.
                             If Len(ws_chave) = 44 Then
@@ -154,11 +155,6 @@ Public Class LerLog
                         If InStr(sl, "[NFE001]") Then
                             Do
                                 sl = sr.ReadLine()
-                                ' qdo for final de arquivo sai da rotina
-                                If sr.EndOfStream Then
-                                    sr.Close()
-                                    Exit Sub
-                                End If
 
                                 ' This looks for xMotivo in lowercase, unlike XMotivo elsewhere,
                                 ' and Contains is case-sensitive. The whole line is stored and
@@ -166,6 +162,12 @@ Public Class LerLog
                                 If sl.Contains("xMotivo") Then
                                     Xmotivo = sl
                                     ws_ok = True
+                                    Exit Sub
+                                End If
+
+                                ' qdo for final de arquivo sai da rotina
+                                If sr.EndOfStream Then
+                                    sr.Close()
                                     Exit Sub
                                 End If
                             Loop
@@ -361,11 +363,6 @@ Public Class LerLog
                 ' Teste para rotina envia e-mail
                 If ws_função = "e-mail" Then
                     sl = sr.ReadLine()
-                    ' qdo for final de arquivo sai da rotina
-                    If sr.EndOfStream Then
-                        sr.Close()
-                        Exit Sub
-                    End If
 
                     If sl.Contains("ERRO") Then
                         ws_ok = False
@@ -504,6 +501,9 @@ Public Class LerLog
                 End If
             Loop
             sr.Close()
+            Finally
+                sr.Close()
+            End Try
         Else
             ' For a missing file only a message is shown, and no flag other than Xmotivo changes.
             MessageBox.Show("Arquivo não existe")
