@@ -15,17 +15,20 @@ Public Class LerLogCep
                 Else
 
                 End If
-                ' Only the first line is tested for OK. Every later line is shown in a message box
+                ' Every line is tested for OK. Every later line is shown in a message box
                 ' until the file ends, so the outer loop runs once.
                 Do
-                    sl = sr.ReadLine()
-                    MsgBox(sl)
-
                     ' qdo for final de arquivo sai da rotina
                     If sr.EndOfStream = True Then
                         sr.Close()
                         Exit Sub
                     End If
+
+                    sl = sr.ReadLine()
+                    If sl.Contains("OK") Then
+                        ws_ok = True
+                    End If
+                    MsgBox(sl)
                 Loop
             Loop
 
