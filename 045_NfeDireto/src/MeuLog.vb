@@ -13,15 +13,17 @@ Public Class MeuLog
             ElseIf IO.Directory.Exists(IO.Path.GetDirectoryName(nomearquivo)) Then
                 w = IO.File.CreateText(nomearquivo)
             Else
-                w = IO.File.AppendText(Defaultlogfile)
+                w = IO.File.AppendText(App_Path() & "Pedidositelog.dat")
             End If
 
             w.WriteLine(msg)
             w.Flush()
             w.Close()
         Catch ex As Exception
-            ' The failure note goes to Pedidositelog.dat through this same method.
-            log(Now & " - Erro Abrindo Arquivo Log. ", App_Path() & "Pedidositelog.dat")
+            ' The failure note goes to Pedidositelog.dat through this same method, unless that file is the one that failed.
+            If nomearquivo <> App_Path() & "Pedidositelog.dat" Then
+                log(Now & " - Erro Abrindo Arquivo Log. ", App_Path() & "Pedidositelog.dat")
+            End If
         End Try
 
     End Sub
@@ -41,7 +43,7 @@ Public Class MeuLogObs
             ElseIf IO.Directory.Exists(IO.Path.GetDirectoryName(nomearquivo)) Then
                 w = IO.File.CreateText(nomearquivo)
             Else
-                w = IO.File.AppendText(Defaultlogfile)
+                w = IO.File.AppendText(App_Path() & "Pedidositelog.dat")
             End If
 
             w.WriteLine(msg)
@@ -68,7 +70,7 @@ Public Class LogBoleto
             ElseIf IO.Directory.Exists(IO.Path.GetDirectoryName(nomearquivo)) Then
                 w = IO.File.CreateText(nomearquivo)
             Else
-                w = IO.File.AppendText(Defaultlogfile)
+                w = IO.File.AppendText(App_Path() & "Pedidositelog.dat")
             End If
 
             w.WriteLine(msg)
