@@ -632,7 +632,7 @@ L0:
         ConfiguraEmail.Body = vCorpo 'Corpo do email informado no parâmetro
 
         Try
-            Dim SmtpEnvio As New System.Net.Mail.SmtpClient(ServidorSMTP)
+            Using SmtpEnvio As New System.Net.Mail.SmtpClient(ServidorSMTP)
 
             SmtpEnvio.Credentials = New System.Net.NetworkCredential(Fu_le_Meuini("email", "usuario", 100), Fu_le_Meuini("email", "senha", 100))
 
@@ -652,6 +652,7 @@ L0:
             ' ws_erro is a module field; callers read 0 for sent and 1 for failed after this Sub
             ' returns.
             ws_erro = 0
+            End Using
 
         Catch ex As Exception
             MeuLog.log(Now & " - " & "Erro Durante Envio de Email, Nota Fiscal: " & NúmeroDaNota & Err.Description, "LogNFeXML.dat")
