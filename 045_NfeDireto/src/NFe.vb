@@ -71,6 +71,7 @@ Public Class NFe
                 Emit.nro = endereco.Elements(ns + "nro").Value
                 Emit.xCpl = endereco.Elements(ns + "xCpl").Value
                 Emit.xBairro = endereco.Elements(ns + "xBairro").Value
+                Emit.cMun = endereco.Elements(ns + "cMun").Value
                 Emit.xMun = endereco.Elements(ns + "xMun").Value
                 Emit.UF = endereco.Elements(ns + "UF").Value
                 Emit.CEP = endereco.Elements(ns + "CEP").Value
@@ -92,6 +93,7 @@ Public Class NFe
                 conteudo.xProd = conteudoprod.Elements(ns + "xProd").Value
                 conteudo.NCM = conteudoprod.Elements(ns + "NCM").Value
                 conteudo.CFOP = conteudoprod.Elements(ns + "CFOP").Value
+                conteudo.uCom = conteudoprod.Elements(ns + "uCom").Value
                 conteudo.qCom = conteudoprod.Elements(ns + "qCom").Value
                 conteudo.vUnCom = conteudoprod.Elements(ns + "vUnCom").Value
                 conteudo.vProd = conteudoprod.Elements(ns + "vProd").Value
