@@ -195,7 +195,7 @@ Partial Public Class NfeDireto
             IndIEDest = "9"
         End If
 
-        If Len(Cliente.CgcCpf) > 12 Then
+        If Len(EliminaPontoseBarras(Cliente.CgcCpf)) > 12 Then
             If UCase(Cliente.Rg_inscr) = "ISENTO" Or
                          Trim(Cliente.Rg_inscr) = "" Then
                 ' For an exempt or blank state registration the IE field stays empty. The e-mail
@@ -469,7 +469,7 @@ Partial Public Class NfeDireto
         ' Volumes are written only when QteVolume reads as a number above zero. Otherwise an empty
         ' X26 keeps its field count.
         If Val(Fatura.QteVolume) > 0 Then
-            objLogFile.WriteLine("X26|" & Trim(Mid(Fatura.QteVolume, 1, 15)) & "|" & Trim(SubstituiAcentos(Fatura.EspécieVolume)) & "|" & Trim(SubstituiAcentos(Fatura.MarcaVolume)) & "|" & Trim(Fatura.NúmeroVolume) & "||" & TrocaPontoVirgula(Format(Trim(Fatura.PesoBruto), "0,000")))
+            objLogFile.WriteLine("X26|" & Trim(Mid(Fatura.QteVolume, 1, 15)) & "|" & Trim(SubstituiAcentos(Fatura.EspécieVolume)) & "|" & Trim(SubstituiAcentos(Fatura.MarcaVolume)) & "|" & Trim(Fatura.NúmeroVolume) & "||" & TrocaPontoVirgula(Format(Val(TrocaPontoVirgula(Trim(Fatura.PesoBruto))), "0.000")))
         Else
             objLogFile.WriteLine("X26||||||")
         End If
