@@ -67,13 +67,15 @@ Partial Public Class NfeDireto
         LimparLog.logEvento(PathSaiNfe)
         MeuLog.log("NFE.ativo", PathEntNfe)
         ' The output file was cleared and the command written. This loop polls once a second until
-        ' the monitor's reply file exists, with no time limit.
+        ' the monitor's reply file exists, for at most 60 seconds.
+        Dim Espera As Integer = 0
         While True
-            If (Dir$(PathSaiNfe)) <> "" Then Exit While
+            If (Dir$(PathSaiNfe)) <> "" OrElse Espera >= 60 Then Exit While
             Threading.Thread.Sleep(1000)
+            Espera += 1
         End While
         Threading.Thread.Sleep(1000)
-        LerLog.log(ws_nota, PathSaiNfe)
+        If (Dir$(PathSaiNfe)) <> "" Then LerLog.log(ws_nota, PathSaiNfe) Else ws_ok = False
         If ws_ok = False Then
             MsgBox("Monitor Inativo.")
         End If
@@ -84,12 +86,14 @@ Partial Public Class NfeDireto
         LimparLog.logEvento(PathSaiNfe)
         MeuLog.log("NFE.CertificadoDataVencimento", PathEntNfe)
         ws_erro = 0
+        Espera = 0
         While True
-            If (Dir$(PathSaiNfe)) <> "" Then Exit While
+            If (Dir$(PathSaiNfe)) <> "" OrElse Espera >= 60 Then Exit While
             Threading.Thread.Sleep(1000)
+            Espera += 1
         End While
         Threading.Thread.Sleep(1000)
-        LerLog.log(ws_nota, PathSaiNfe)
+        If (Dir$(PathSaiNfe)) <> "" Then LerLog.log(ws_nota, PathSaiNfe)
         If ws_ok = True Then
             Me.Text = Me.Text & Space(20) & " *** Validade do Certificado: " & Xmotivo & " ***"
             Obs.Text = Obs.Text & " -  *** Validade do Certificado: " & Xmotivo & " ***" & vbCrLf
