@@ -22,6 +22,7 @@ Partial Public Class NfeDireto
                 ' Any selected row whose key is shorter than 44 characters stops the whole batch.
                 ' Rows already sent are not reported in the final summary.
                 If Trim(DataGridView1.Rows(row.index).Cells("chave").Value.ToString) = "" Or Len(Trim(DataGridView1.Rows(row.index).Cells("chave").Value.ToString)) < 44 Then
+                    Me.Cursor = Cursors.Default
                     MsgBox("Chave Não Encontrada.")
                     Exit Sub
                 End If
@@ -54,6 +55,9 @@ Partial Public Class NfeDireto
                 Catch ex As Exception
                     MsgBox("Erro na Leitura do Cliente/email." & Err.Description)
                     Exit Sub
+                Finally
+                    MyDrCliente.Close()
+                    ConexaoGarmevio.Close()
                 End Try
 
                 If Trim(email) <> "" Then
@@ -97,7 +101,7 @@ Partial Public Class NfeDireto
                             Obs.Text = Obs.Text & "- Enviando cópia de e-mail: " & email & vbNewLine
                             Me.Refresh()
                             LimparLog.logEvento(PathSaiNfe)
-                            MeuLog.log("NFE.EnviarEmail(" & email & "," & PathLogs & "\" & ws_chave & "-nfe.xml,1", PathEntNfe)
+                            MeuLog.log("NFE.EnviarEmail(" & email & "," & PathResposta & "\" & ws_chave & "-nfe.xml,1", PathEntNfe)
                             System.Threading.Thread.Sleep(1000)
                             Do Until Dir(PathSaiNfe) <> ""
                                 System.Threading.Thread.Sleep(1000)
@@ -300,6 +304,7 @@ Partial Public Class NfeDireto
             Justificativas.Text = ""
             NotaInicial.Text = ""
             NotaInicial.Focus()
+            If MyDr IsNot Nothing Then MyDr.Close()
         End Try
         ' Printing is reached after a stored letter, after ws_ok False and after an exception
         ' caught above. The monitor-error and not-found paths have already left the method.
