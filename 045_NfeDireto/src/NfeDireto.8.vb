@@ -21,10 +21,17 @@ Partial Public Class NfeDireto
             Exit Sub
         End If
 
-        ' Integer.Parse throws on text that is not a number. A valid number is padded to 8 digits,
+        ' Text that is not a number stops the void here. A valid number is padded to 8 digits,
         ' e.g. 123 becomes 00000123.
-        NotaInicial.Text = Format(Integer.Parse(NotaInicial.Text), "00000000")
-        NotaFinal.Text = Format(Integer.Parse(NotaFinal.Text), "00000000")
+        Dim numInicial As Integer
+        Dim numFinal As Integer
+        If Not Integer.TryParse(NotaInicial.Text, numInicial) Or Not Integer.TryParse(NotaFinal.Text, numFinal) Then
+            MsgBox("Favor Preencher Nota Fiscal Inicial e Final com Números.", MsgBoxStyle.Critical)
+            NotaInicial.Focus()
+            Exit Sub
+        End If
+        NotaInicial.Text = Format(numInicial, "00000000")
+        NotaFinal.Text = Format(numFinal, "00000000")
 
         Consulta = False
         mensagem = ""
@@ -265,6 +272,7 @@ Partial Public Class NfeDireto
         ds = New DataSet()
 
         da.Fill(ds, "fatura")
+        ConexaoNfe.Close()
 
         DataGridView1.DataSource = ds.Tables("fatura")
 
@@ -444,6 +452,9 @@ Partial Public Class NfeDireto
 
         Catch ex As Exception
             MsgBox("erro: " + Err.Description)
+        Finally
+            If MyDr IsNot Nothing Then MyDr.Close()
+            ConexaoNfe.Close()
         End Try
 
     End Sub
@@ -472,6 +483,7 @@ Partial Public Class NfeDireto
                 ' the whole loop, so later selected rows are not processed.
                 If Trim(DataGridView1.Rows(row.index).Cells("chave").Value.ToString) = "" Or Len(Trim(DataGridView1.Rows(row.index).Cells("chave").Value.ToString)) < 44 Then
 
+                    Me.Cursor = Cursors.Default
                     MsgBox("Chave Não Encontrada.")
                     Exit Sub
 
