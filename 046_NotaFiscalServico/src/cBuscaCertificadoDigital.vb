@@ -35,9 +35,9 @@ Public Class cBuscaCertificadoDigital
                 Buscar_Certificado_Nome = find_validKey.Item(0)
             End If
 
-            ' This block runs last, so the time-valid serial match decides the result; a
-            ' certificate outside its validity period ends empty.
-            If find_valid.Count = 0 Then
+            ' This block runs last, so the serial must match both the time-valid and the signing
+            ' key-usage lookups; otherwise the result ends empty.
+            If find_valid.Count = 0 OrElse find_validKey.Count = 0 Then
                 Buscar_Certificado_Nome.Reset()
             Else
                 Buscar_Certificado_Nome = find_valid.Item(0)
