@@ -44,6 +44,7 @@ Public Class cGeraXML_EnvioLoteRPS
 
         'Cria o arquivo XML.
         objXML = File.CreateText(App_Path() & "\Temp\RPS_Temp.xml")
+        Try
 
         XML = "<?xml version=" & Chr(34) & "1.0" & Chr(34) & " encoding=" & Chr(34) & "UTF-8" & Chr(34) & "?>"
         objXML.WriteLine(XML)
@@ -63,7 +64,9 @@ Public Class cGeraXML_EnvioLoteRPS
         objXML.WriteLine(XML)
 
         objXML.Flush()
-        objXML.Close()
+        Finally
+            objXML.Close()
+        End Try
 
         Return App_Path() & "\Temp\RPS_Temp.xml"
 
@@ -208,7 +211,7 @@ Public Class cGeraXML_EnvioLoteRPS
         XML = "</CPFCNPJTomador>"
         objXML.WriteLine(XML)
 
-        XML = "<RazaoSocialTomador>" & Clientes.RazaoSocial & "</RazaoSocialTomador>"
+        XML = "<RazaoSocialTomador>" & SecurityElement.Escape(Clientes.RazaoSocial) & "</RazaoSocialTomador>"
         objXML.WriteLine(XML)
 
         ' The address is sent only for a CNPJ, always with street type R.
@@ -219,16 +222,16 @@ Public Class cGeraXML_EnvioLoteRPS
             XML = "<TipoLogradouro>R</TipoLogradouro>"
             objXML.WriteLine(XML)
 
-            XML = "<Logradouro>" & Enderecos.Rua & "</Logradouro>"
+            XML = "<Logradouro>" & SecurityElement.Escape(Enderecos.Rua) & "</Logradouro>"
             objXML.WriteLine(XML)
 
-            XML = "<NumeroEndereco>" & Enderecos.Numero & "</NumeroEndereco>"
+            XML = "<NumeroEndereco>" & SecurityElement.Escape(Enderecos.Numero) & "</NumeroEndereco>"
             objXML.WriteLine(XML)
 
-            XML = "<ComplementoEndereco>" & Enderecos.Complemento & "</ComplementoEndereco>"
+            XML = "<ComplementoEndereco>" & SecurityElement.Escape(Enderecos.Complemento) & "</ComplementoEndereco>"
             objXML.WriteLine(XML)
 
-            XML = "<Bairro>" & Enderecos.Bairro & "</Bairro>"
+            XML = "<Bairro>" & SecurityElement.Escape(Enderecos.Bairro) & "</Bairro>"
             objXML.WriteLine(XML)
 
             XML = "<Cidade>" & Enderecos.CodMunicípio & "</Cidade>"
@@ -244,10 +247,10 @@ Public Class cGeraXML_EnvioLoteRPS
             objXML.WriteLine(XML)
         End If
 
-        XML = "<EmailTomador>" & Clientes.Email & "</EmailTomador>"
+        XML = "<EmailTomador>" & SecurityElement.Escape(Clientes.Email) & "</EmailTomador>"
         objXML.WriteLine(XML)
 
-        XML = "<Discriminacao>" & frmGeraNFSe.txtDescricaoNota.Text & "</Discriminacao>"
+        XML = "<Discriminacao>" & SecurityElement.Escape(frmGeraNFSe.txtDescricaoNota.Text) & "</Discriminacao>"
         objXML.WriteLine(XML)
     End Sub
 
