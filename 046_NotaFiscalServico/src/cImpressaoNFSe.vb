@@ -245,7 +245,7 @@ Public Class cImpressaoNFSe
         Dim resultado As String() = descricao.Split(New [Char]() {vbLf})
 
         Dim linha As Integer = 118
-        For i2 As Integer = 0 To resultado.Length - 1
+        For i2 As Integer = 0 To Math.Min(resultado.Length - 1, 16)
             ' Line n (from 0) is drawn at 123 + 5n mm. For example, n = 16 gives 203, the last
             ' line above the rule at 205.
             linha = linha + 5
