@@ -34,6 +34,9 @@ Public Class cNotaServico_DAO
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            If Mydr IsNot Nothing AndAlso Not Mydr.IsClosed Then Mydr.Close()
+            If ConexaoNFSe.State = ConnectionState.Open Then ConexaoNFSe.Close()
         End Try
 
         Return Nothing
@@ -235,8 +238,10 @@ Public Class cNotaServico_DAO
         Sql &= " ?, ?, ?, '" & valorServico & "', '" & valorDeducoes & "', "
         Sql &= " ?, ?, ?, ?, ?)"
 
+        If ConexaoNFSe IsNot Nothing AndAlso ConexaoNFSe.State = ConnectionState.Open Then ConexaoNFSe.Close()
         ConexaoNFSe = New OleDbConnection(ConnectionStringNFSe)
 
+        Try
         If ConexaoNFSe.State = ConnectionState.Closed Then ConexaoNFSe.Open()
 
         Cmd = New OleDbCommand(Sql, ConexaoNFSe)
@@ -256,7 +261,9 @@ Public Class cNotaServico_DAO
 
         atualizaNumNota()
 
-        If ConexaoNFSe.State = ConnectionState.Open Then ConexaoNFSe.Close()
+        Finally
+            If ConexaoNFSe.State = ConnectionState.Open Then ConexaoNFSe.Close()
+        End Try
 
         Dim log As New cLog
         log.LogNFSeGerada()
