@@ -16,13 +16,18 @@ Public Class cPedido_DAO
             Cmd.Parameters.AddWithValue("?", CInt(Trim(NumeroPedido)))
             Mydr = Cmd.ExecuteReader
 
+            Dim resultado As cPedido_Variaveis = Nothing
             While Mydr.Read
-                Return AtualizaCampoPedido()
+                resultado = AtualizaCampoPedido()
             End While
+            Return resultado
 
 
         Catch ex As Exception
             MsgBox("Ocorreram Erros Durante Leitura dos Pedidos. " & ex.Message)
+        Finally
+            If Mydr IsNot Nothing AndAlso Not Mydr.IsClosed Then Mydr.Close()
+            If Conexao IsNot Nothing AndAlso Conexao.State = ConnectionState.Open Then Conexao.Close()
         End Try
 
         Return Nothing
@@ -31,12 +36,19 @@ Public Class cPedido_DAO
     Private Function AtualizaCampoPedido() As cPedido_Variaveis
 
         Try
-            Pedidos.numPedido.Add(Mydr("número"))
-            Pedidos.codProduto.Add(Mydr("produto"))
-            Pedidos.codCliente.Add(Mydr("cliente"))
-            Pedidos.qte.Add(Mydr("qte"))
-            Pedidos.valor.Add(Mydr("valor"))
-            Pedidos.desconto.Add(Mydr("desconto"))
+            Dim numero As String = Convert.ToString(Mydr("número"))
+            Dim produto As String = Convert.ToString(Mydr("produto"))
+            Dim cliente As String = Convert.ToString(Mydr("cliente"))
+            Dim quantidade As String = Convert.ToString(Mydr("qte"))
+            Dim valor As String = Convert.ToString(Mydr("valor"))
+            Dim desconto As String = Convert.ToString(Mydr("desconto"))
+
+            Pedidos.numPedido.Add(numero)
+            Pedidos.codProduto.Add(produto)
+            Pedidos.codCliente.Add(cliente)
+            Pedidos.qte.Add(quantidade)
+            Pedidos.valor.Add(valor)
+            Pedidos.desconto.Add(desconto)
 
         Catch ex As Exception
             MsgBox(ex.Message)
