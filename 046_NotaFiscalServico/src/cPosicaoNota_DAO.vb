@@ -25,6 +25,13 @@ Public Class cPosicaoNota_DAO
 
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            If Mydr IsNot Nothing AndAlso Not Mydr.IsClosed Then
+                Mydr.Close()
+            End If
+            If ConexaoNFSe.State <> ConnectionState.Closed Then
+                ConexaoNFSe.Close()
+            End If
         End Try
 
         Return Nothing
