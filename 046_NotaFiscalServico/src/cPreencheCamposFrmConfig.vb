@@ -8,7 +8,9 @@ Public Class cPreencheCamposFrmConfig
                 ' Errors from this lookup fall outside the Try and reach the caller.
                 Dim certDigital As X509Certificate2 = configControll.buscaCert(serialCertDigital)
                 Try
-                    certDigital.Verify()
+                    If Not certDigital.Verify() Then
+                        Throw New Exception("Certificado digital inválido ou não confiável.")
+                    End If
                     Dim nome As String = certDigital.SubjectName.Name
                     Dim valido_de As String = certDigital.NotBefore
                     Dim valido_ate As String = certDigital.NotAfter
