@@ -61,7 +61,10 @@ Public Class cServicos_DAO
 
             If Mydr.Read Then
 
-                Return CarregaServicos()
+                Dim servico As cServicos_Variaveis = CarregaServicos()
+                Mydr.Close()
+                ConexaoNFSe.Close()
+                Return servico
 
             End If
 
