@@ -45,11 +45,11 @@ Public Class cSignatureXML
     ''' </summary>
     Public Function AssinaXML(ByVal CaminhoXML As String) As String
 
-        'cria o caminho e nome do arquivo .xml
-        objXML = File.CreateText(PastaLocal + "\NFSe\" + "RPS" + frmGeraNFSe.txtNumNota.Text + ".xml")
-
         'chama o método para gerar o xml das nfse assinadas
         docXmlAssinado = AplicaAssinatura(CaminhoXML, "ns1:PedidoEnvioLoteRPS").InnerXml
+
+        'cria o caminho e nome do arquivo .xml
+        objXML = File.CreateText(PastaLocal + "\NFSe\" + "RPS" + frmGeraNFSe.txtNumNota.Text + ".xml")
 
         objXML.WriteLine(docXmlAssinado)
 
@@ -68,11 +68,11 @@ Public Class cSignatureXML
 
         frmNFSe_Home.rTxtRetorno.Text += "Assinando XML de Cancelamento" & vbNewLine
 
-        'cria o caminho e nome do arquivo .xml final (assinado)
-        objXML = File.CreateText(PastaLocal + "\NFSe\Canceladas\RPSCancel" + numNota + ".xml")
-
         'chama o método para gerar o xml das nfse assinadas
         docXmlAssinado = AplicaAssinatura(caminhoXML, "ns1:PedidoCancelamentoNFe").InnerXml
+
+        'cria o caminho e nome do arquivo .xml final (assinado)
+        objXML = File.CreateText(PastaLocal + "\NFSe\Canceladas\RPSCancel" + numNota + ".xml")
 
         objXML.WriteLine(docXmlAssinado)
 
