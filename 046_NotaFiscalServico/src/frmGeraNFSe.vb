@@ -63,7 +63,8 @@ Public Class frmGeraNFSe
         End If
 
         ' Item lines from column index 1 are added to the description box itself. If saving fails
-        ' they stay there, and the next click adds them again.
+        ' the text typed before is put back.
+        Dim DescricaoOriginal As String = txtDescricaoNota.Text
         txtDescricaoNota.Text = txtDescricaoNota.Text & vbCrLf
 
         For Each row As DataGridViewRow In dgvProdutos.Rows
@@ -77,11 +78,14 @@ Public Class frmGeraNFSe
             TrataNFSe.InsereNFSeDB()
             Me.Close()
         Catch oleEx As OleDbException
-            ' Every OleDbException raised here is reported as a repeated invoice number.
-            MsgBox("NUMERO REPETIDO: NFS-e " & txtNumNota.Text & " ja foi gerada", vbExclamation, "Aviso")
+            ' Database errors raised here are shown with their own message.
+            txtDescricaoNota.Text = DescricaoOriginal
+            MsgBox(oleEx.Message, vbExclamation, "Aviso")
         Catch exI As InvalidCastException
+            txtDescricaoNota.Text = DescricaoOriginal
             MsgBox(exI.Message, vbExclamation, "Aviso")
         Catch ex As Exception
+            txtDescricaoNota.Text = DescricaoOriginal
             MsgBox(ex.Message, vbExclamation, "Aviso")
         End Try
     End Sub
@@ -231,8 +235,13 @@ Public Class frmGeraNFSe
             Mydr = Cmd.ExecuteReader(CommandBehavior.CloseConnection)
             ' Same max-plus-one rule as on load.
             If Mydr.Read Then
-                NumNota = Mydr("numero")
+                If IsDBNull(Mydr("numero")) Then
+                    NumNota = PosicaoNota.NumNotaAtual
+                Else
+                    NumNota = Mydr("numero")
+                End If
             End If
+            Mydr.Close()
 
             txtNumNota.Text = Format(NumNota + 1, "000000000000")
 
@@ -283,8 +292,10 @@ Public Class frmGeraNFSe
             If ChecaCod = 0 Then
                 Sql = "Insert into Discriminacao(Discriminacao_Servico)"
                 Sql = Sql + " Values(?)"
-                ' The insert uses a new connection while the reader above is still open on the
-                ' previous one.
+                ' The reader above and the previous connection are closed before the insert uses a
+                ' new connection.
+                Mydr.Close()
+                ConexaoNFSe.Close()
                 ConexaoNFSe = New OleDbConnection(ConnectionStringNFSe)
                 If ConexaoNFSe.State = ConnectionState.Closed Then
                     ConexaoNFSe.Open()
