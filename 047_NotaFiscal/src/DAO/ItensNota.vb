@@ -121,13 +121,17 @@ Public Class ItensNota
         Else
             dados.ValorIcmsSubst = MyDR("ValIcmsSubst")
         End If
-        ' ValCofins has no null check of its own. Both values are zeroed only when ValPis is null.
+        ' Both values are zeroed when ValPis is null; otherwise a null ValCofins alone gives 0.
         If IsDBNull(MyDR("ValPis")) = True Then
             dados.ValPis = 0
             dados.ValCofins = 0
         Else
             dados.ValPis = MyDR("ValPis")
-            dados.ValCofins = MyDR("ValCofins")
+            If IsDBNull(MyDR("ValCofins")) = True Then
+                dados.ValCofins = 0
+            Else
+                dados.ValCofins = MyDR("ValCofins")
+            End If
         End If
 
         If IsDBNull(MyDR("IcmsSubstTrib")) = True Then
