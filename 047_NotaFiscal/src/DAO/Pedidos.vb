@@ -110,6 +110,7 @@ Public Class Pedidos
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
             Dim Pedido As List(Of Global.NotaFiscal.Model.Pedidos) = New List(Of Global.NotaFiscal.Model.Pedidos)()
+            ws_erro = 0
             If MyDR.HasRows Then
                 Do While MyDR.Read()
                     ' ws_erro is reset on every row read, so a successful read clears the flag a
@@ -265,7 +266,11 @@ Public Class Pedidos
         Else
             Pedido.flag = MyDR("flag")
         End If
-        Pedido.cupom = MyDR("cupom")
+        If IsDBNull(MyDR("cupom")) Then
+            Pedido.cupom = 0
+        Else
+            Pedido.cupom = MyDR("cupom")
+        End If
         If IsDBNull(MyDR("PerIcms")) Then
             Pedido.PerIcms = 0
         Else
