@@ -26,6 +26,7 @@ Namespace DAO
                 cmd.Parameters.AddWithValue("?", If(valor, ""))
             Next
             Try
+                ws_erro = 0
                 cmd.Connection.Open()
                 MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
                 Dim Lista As New List(Of Model.Regras)
@@ -40,6 +41,7 @@ Namespace DAO
                 End If
 
             Catch ex As Exception
+                ws_erro = 1
                 MsgBox("Erro: " & Err.Description)
             Finally
                 If Conexao.State = ConnectionState.Open Then Conexao.Close()
