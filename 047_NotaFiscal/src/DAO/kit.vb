@@ -34,6 +34,7 @@ Public Class kit
             End If
         Catch ex As Exception
             MsgBox("Erro: " & Err.Description)
+            Throw
         Finally
             If Conexao.State = ConnectionState.Open Then
                 Conexao.Close()
