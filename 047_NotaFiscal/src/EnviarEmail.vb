@@ -58,6 +58,13 @@ Public Class EnviarEmail
             If ws_erro = 0 Then
                 MsgBox("E-mail Enviado Com Sucesso", MsgBoxStyle.Information)
             End If
+            For Each ws_anexo As System.Net.Mail.Attachment In Mailmsg.Attachments
+                ws_anexo.Dispose()
+            Next
+            Mailmsg.Attachments.Clear()
+            Mailmsg.To.Clear()
+            Mailmsg.Bcc.Clear()
+            Smtp_Server.Dispose()
         End Try
     End Function
 End Class
