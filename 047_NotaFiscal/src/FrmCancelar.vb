@@ -62,7 +62,7 @@ Public Class FrmCancelar
             Return
         End If
 
-        txtMotivo.Text = SubstituiAcentos(txtMotivo.Text)
+        txtMotivo.Text = SubstituiAcentos(txtMotivo.Text.Replace(vbCr, " ").Replace(vbLf, " ").Replace(vbTab, " ").Replace(",", " "))
         Me.Cursor = Cursors.WaitCursor
 
         For Each row In ProcuraNotas.DataGridViewProcuraProduto.Rows
@@ -160,10 +160,10 @@ Public Class FrmCancelar
                     End Try
                     ConexaoGarmevio.Close()
 
-                    ProcuraNotas.DataGridViewProcuraProduto.SelectedRows.Item(0).Cells("Recibo").Value = Recibo
-                    ProcuraNotas.DataGridViewProcuraProduto.SelectedRows.Item(0).Cells("Status").Value = Status
-                    ProcuraNotas.DataGridViewProcuraProduto.SelectedRows.Item(0).Cells("Motivo").Value = Xmotivo
-                    ProcuraNotas.DataGridViewProcuraProduto.SelectedRows.Item(0).Cells("Protocolo").Value = Protocolo
+                    ProcuraNotas.DataGridViewProcuraProduto.Rows(row.index).Cells("Recibo").Value = Recibo
+                    ProcuraNotas.DataGridViewProcuraProduto.Rows(row.index).Cells("Status").Value = Status
+                    ProcuraNotas.DataGridViewProcuraProduto.Rows(row.index).Cells("Motivo").Value = Xmotivo
+                    ProcuraNotas.DataGridViewProcuraProduto.Rows(row.index).Cells("Protocolo").Value = Protocolo
 
                     Dim ModelOcorrencias As New Model.OcorrenciasNfe
                     Dim BllOcorrencias As New BLL.OcorrenciasNfe
@@ -257,6 +257,7 @@ Public Class FrmCancelar
         ModelEmpresa = BLLEmpresa.ConsultarEmpresaPorCódigo(CódigoDaEmpresa)
         If ModelEmpresa Is Nothing Then
             MsgBox("Erro na Leitura da Empresa.")
+            Return
         End If
 
         If Len(Trim(txtMotivo.Text)) < 15 Then
@@ -275,6 +276,7 @@ Public Class FrmCancelar
         txtMotivo.Text = SubstituiAcentos(txtMotivo.Text)
 
         Dim VariosEventos As String
+        Dim Motivo As String = txtMotivo.Text
         Dim Sequencial As Integer
 
         For Each row In ProcuraNotas.DataGridViewProcuraProduto.Rows
@@ -321,6 +323,7 @@ Public Class FrmCancelar
                     Sequencial = 1
                     VariosEventos = ""
                 Else
+                    VariosEventos = ""
                     For i As Integer = 0 To Ocorrencias.Count - 1
                         ' Each new letter repeats every earlier correction text for this note
                         ' before the new reason. With two earlier letters "A" and "B" this gives "
@@ -344,6 +347,7 @@ Public Class FrmCancelar
                 ws_linha = ws_linha & "CNPJ=" & ModelEmpresa.cgc & vbCrLf
                 ws_linha = ws_linha & "dhEvento=" & Today & " " & TimeOfDay & vbCrLf
                 ws_linha = ws_linha & "nSeqEvento=" & Format(Int32.Parse(Sequencial), "00") & vbCrLf
+                txtMotivo.Text = Motivo
                 ws_linha = ws_linha & "xCorrecao=" & VariosEventos & " " & Trim(txtMotivo.Text)
 
                 consulta = False
@@ -398,7 +402,7 @@ Public Class FrmCancelar
                 End If
 
                 ' This copy runs whether or not the correction succeeded.
-                CopiarXMLEvento("110110" & Trim(ProcuraNotas.DataGridViewProcuraProduto.SelectedRows(0).Cells("chave").Value) & Format(Int32.Parse(Sequencial), "00") & "-procEventoNFe.pdf")
+                CopiarXMLEvento("110110" & Trim(ProcuraNotas.DataGridViewProcuraProduto.Rows(row.index).Cells("chave").Value) & Format(Int32.Parse(Sequencial), "00") & "-procEventoNFe.pdf")
 
             End If
         Next
