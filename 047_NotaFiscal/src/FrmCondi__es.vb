@@ -140,6 +140,7 @@ Public Class FrmCondições
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         ' Deletes by description, not by code, so every row sharing the selected description is
         ' removed.
+        If DataGridView1.CurrentRow Is Nothing Then Exit Sub
         Sql = "delete * from condições where descrição ='" & SqlTexto(Trim(DataGridView1.CurrentRow.Cells("descrição").Value)) & "'"
         Conexao = New OleDb.OleDbConnection(ConnectionString)
         Conexao.Open()
