@@ -77,6 +77,7 @@ Public Class FrmEtiquetas
             Exit Sub
         End If
 
+        If logotipo IsNot Nothing Then logotipo.Dispose()
         If System.IO.File.Exists(App_Path() & "\logotipo.jpg") Then
             logotipo = Image.FromFile(App_Path() & "\logotipo.jpg")
         Else
@@ -135,8 +136,10 @@ Public Class FrmEtiquetas
             End If
 
         Next
-        ' Releases the lock on the last barcode image.
+        ' Releases the locks on the last barcode image and the logo.
         If logo IsNot Nothing Then logo.Dispose()
+        If logotipo IsNot Nothing Then logotipo.Dispose()
+        logotipo = Nothing
 
         Cursor = Cursors.Default
         Me.Close()
@@ -182,7 +185,8 @@ Public Class FrmEtiquetas
 
                 B = Nothing
             Catch ex As Exception
-
+                MsgBox("Erro ao gerar código de barras para NFe: " & Fatura.Número & " - " & ex.Message, MsgBoxStyle.Critical)
+                Exit Sub
             End Try
 
             PrintDocument1.PrinterSettings.PrinterName = Global.NotaFiscal.Fu_le_Meuini("produtos", "ImpressoraCodBarras", 200).Trim
@@ -198,6 +202,7 @@ Public Class FrmEtiquetas
     ''' </summary>
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
 
+        If logotipo IsNot Nothing Then logotipo.Dispose()
         If System.IO.File.Exists(App_Path() & "\logotipo.jpg") Then
             logotipo = Image.FromFile(App_Path() & "\logotipo.jpg")
         Else
