@@ -15,7 +15,7 @@ Public Class FrmEventos
             Dim DadosEventos As New List(Of Model.OcorrenciasNfe)
             DadosEventos = NfeOcQuery.ConsultarOcorrenciaPorNotaEvento(NotaFiscalEletronica.ws_nota, "CCE")
             '--- Monta INSERT 
-            If DadosEventos Is Nothing And Me.txtSeq.Text.Trim > "01" Then
+            If DadosEventos Is Nothing And Val(Me.txtSeq.Text.Trim) > 1 Then
                 ' With no stored events, any sequence above 01 is rejected.
                 MsgBox("Verificar sequência do evento.", MsgBoxStyle.Critical)
                 Exit Sub
@@ -78,11 +78,12 @@ Public Class FrmEventos
                 NotaFiscalEletronica.cmd.Parameters.AddWithValue("?", If(Valor, CObj("")))
             Next
             NotaFiscalEletronica.cmd.ExecuteNonQuery()
+            MsgBox("Operação Concluída.", MsgBoxStyle.Information)
         Catch ex As Exception
             MsgBox("Erro Atualizando Evento em NFe01.mdb. " & Err.Description)
+            Exit Sub
         Finally
-            ' Finally runs on failure too, so this message also follows the error message.
-            MsgBox("Operação Concluída.", MsgBoxStyle.Information)
+            ' Finally runs on failure too, so the connection is always closed.
             NotaFiscalEletronica.ConexaoNfe.Close()
         End Try
         Me.Close()
