@@ -5,6 +5,8 @@ Imports System.Data.OleDb
 
 Public Class FrmFormaPagto
 
+    Private DescriçãoSelecionada As String = ""
+
     Private Sub CentroCusto_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Call VisualizarCentros()
@@ -63,13 +65,13 @@ Public Class FrmFormaPagto
 
         Dim valores As New List(Of String)
 
-        ' An existing description takes the update path; anything else is inserted as a new row.
-        If VerificarSeExisteRegistro("FormaPagto", "DescriçãoPagto", TxtDescrição.Text) = True Then
+        ' A row chosen by double-click, or an existing description, takes the update path; anything else is inserted as a new row.
+        If DescriçãoSelecionada <> "" OrElse VerificarSeExisteRegistro("FormaPagto", "DescriçãoPagto", TxtDescrição.Text) = True Then
 
             Sql = "Update FormaPagto set DescriçãoPagto=?"
             Sql = Sql + " where DescriçãoPagto =?"
             valores.Add(TxtDescrição.Text)
-            valores.Add(TxtDescrição.Text)
+            valores.Add(If(DescriçãoSelecionada <> "", DescriçãoSelecionada, TxtDescrição.Text))
 
         Else
 
@@ -140,6 +142,7 @@ Public Class FrmFormaPagto
     Private Sub Limpar()
 
         Me.TxtDescrição.Text = ""
+        DescriçãoSelecionada = ""
         Me.TxtDescrição.Focus()
     End Sub
 
@@ -155,6 +158,7 @@ Public Class FrmFormaPagto
         ' Rows.Count is used as a Boolean, so zero rows means False.
         If Me.DataGridView1.Rows.Count Then
             TxtDescrição.Text = Trim(Me.DataGridView1.CurrentRow.Cells("descrição").Value)
+            DescriçãoSelecionada = TxtDescrição.Text
 
         End If
 
