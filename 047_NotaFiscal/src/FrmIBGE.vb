@@ -4,10 +4,14 @@ Public Class FrmIBGE
 
     Private Sub FrmIBGE_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Every button handler closes the connection in Finally, so this open lasts only until the
-        ' first database action.
+        ' first database action or until the form closes.
         If ConexaoIbge.State = ConnectionState.Closed Then
             ConexaoIbge.Open()
         End If
+    End Sub
+
+    Private Sub FrmIBGE_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+        CloseConnection()
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
@@ -92,7 +96,7 @@ Public Class FrmIBGE
             OpenConnection()
 
             ' UF is only matched here, never set. All values are sent untrimmed.
-            Sql = "UPDATE IBGE SET Estado = ?, NomeUF = ?, Munic = ?, NomeMunic = ? WHERE UF = ?"
+            Sql = "UPDATE IBGE SET Estado = ?, NomeUF = ?, Munic = ?, NomeMunic = ? WHERE UF = ? AND Munic = ?"
 
             Dim Cmd As New OleDbCommand(Sql, ConexaoIbge)
 
@@ -103,6 +107,7 @@ Public Class FrmIBGE
             Cmd.Parameters.AddWithValue("?", txtMunic.Text)
             Cmd.Parameters.AddWithValue("?", txtNomeMunic.Text)
             Cmd.Parameters.AddWithValue("?", txtUF.Text)
+            Cmd.Parameters.AddWithValue("?", txtMunic.Text)
 
             Cmd.ExecuteNonQuery()
             MessageBox.Show("Dados atualizados com sucesso!")
@@ -118,11 +123,12 @@ Public Class FrmIBGE
         Try
             OpenConnection()
 
-            ' Every row whose UF equals the text box is removed.
-            Sql = "DELETE FROM IBGE WHERE UF = ?"
+            ' Only the row whose UF and Munic equal the text boxes is removed.
+            Sql = "DELETE FROM IBGE WHERE UF = ? AND Munic = ?"
 
             Dim Cmd As New OleDbCommand(Sql, ConexaoIbge)
             Cmd.Parameters.AddWithValue("?", txtUF.Text)
+            Cmd.Parameters.AddWithValue("?", txtMunic.Text)
             Cmd.ExecuteNonQuery()
             MessageBox.Show("Dados excluídos com sucesso!")
 
