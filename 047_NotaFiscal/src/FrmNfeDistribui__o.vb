@@ -107,10 +107,16 @@ Public Class FrmNfeDistribuição
         ' The sequence number is read from the ini file at request time, not from TxtÚltimoNSU.
         MeuLog.log("NFe.DistribuicaoDFe(" & Mid(Empresas.Ibge, 1, 2) & ",11222333000181,0," & Fu_le_Meuini("notafiscal", "ultNSU", 100).Trim() & ")", PathEntNfe)
 
-        ' Checks once a second on the UI thread and keeps waiting for as long as the reply file is
-        ' missing, so the form does not respond meanwhile.
+        ' Checks once a second on the UI thread while the reply file is missing, asking the user
+        ' every 30 seconds whether to keep waiting; the form does not respond meanwhile.
+        Dim espera As Integer = 0
         While (Dir(PathSaiNfe)) = ""
             Threading.Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Cursor = Cursors.Default
+                Exit Sub
+            End If
 
         End While
 
