@@ -65,6 +65,8 @@ Public Class FrmPagamernto
                     ' A failed invoice is reported and skipped, and the loop goes on with the next
                     ' selected row.
                     MsgBox("Erro atualizando Fatura. " & Err.Description)
+                Finally
+                    ConexaoWalleg.Dispose()
                 End Try
 
 
