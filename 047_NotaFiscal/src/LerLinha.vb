@@ -28,11 +28,11 @@ Public Class LerLinha
                             ' characters from position 6.
                             NotaFiscalEletronica.Recibo = Mid(linha, 6, 15)
                         End If
-                    Loop While InStr(linha, "[NFE" & Val(NotaFiscalEletronica.ws_nota) & "]") = False
+                    Loop While InStr(linha, "[NFE" & Val(NotaFiscalEletronica.ws_nota) & "]") = False AndAlso Not Leitura.EndOfStream
                     ' The line right after the invoice header is skipped before fields are read.
                     linha = Leitura.ReadLine
+                    NotaFiscalEletronica.ws_erro = 0
                     Do
-                        NotaFiscalEletronica.ws_erro = 0
 
                         linha = Leitura.ReadLine
                         If InStr(linha, "XMotivo") Then
@@ -58,10 +58,9 @@ Public Class LerLinha
 
                         End If
 
-                        ' DigVal ends the block. Reading stops here and ws_erro is returned as 0.
+                        ' DigVal ends the block. Reading stops here and ws_erro keeps the value set from CStat.
                         If InStr(linha, "DigVal") Then
                             Leitura.Close()
-                            NotaFiscalEletronica.ws_erro = 0
                             Exit Sub
                         End If
 
