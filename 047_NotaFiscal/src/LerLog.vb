@@ -43,6 +43,7 @@ Public Class LerLog
                             NotaFiscalEletronica.Xmotivo = Registro + Chr(13) + Chr(10)
                             Registro = objReader.ReadLine
                             NotaFiscalEletronica.Xmotivo = NotaFiscalEletronica.Xmotivo + Registro
+                            objReader.Close()
                             Exit Sub
                         End If
                         If Registro.ToUpper.Contains("OK") Then
@@ -260,7 +261,7 @@ Public Class LerLog
                             NotaFiscalEletronica.Xmotivo = Mid(Registro, 11, Len(Registro))
                         End If
                         If InStr(Registro, "Protocolo") Then
-                            NotaFiscalEletronica.Protocolo = Mid(Registro, 7, Len(Registro))
+                            NotaFiscalEletronica.Protocolo = Mid(Registro, 11, Len(Registro))
                         End If
                         ' Takes the 14 characters after the seven-character "Recibo=" prefix.
                         If InStr(Registro, "Recibo") Then
@@ -290,11 +291,13 @@ Public Class LerLog
                                         NotaFiscalEletronica.ws_ok = False
                                         Registro = objReader.ReadLine
                                         NotaFiscalEletronica.Xmotivo = Registro
+                                        objReader.Close()
                                         Exit Sub
                                     Else
                                         If Mid(Registro, 7, 3) = "135" Then
                                             NotaFiscalEletronica.ws_ok = True
                                             NotaFiscalEletronica.Xmotivo = Registro
+                                            objReader.Close()
                                             Exit Sub
                                         End If
                                         If objReader.EndOfStream Then
@@ -322,6 +325,7 @@ Public Class LerLog
                         ' Reading stops at the first line containing "XML=", so keys after it are
                         ' not read.
                         If Registro.ToUpper.Contains("XML=") Then
+                            objReader.Close()
                             Exit Sub
                         End If
                         If Registro.ToUpper.Contains("OK") Then
@@ -458,6 +462,7 @@ Public Class LerLog
                     ' Only an OK line changes ws_ok; any other reply leaves it as it was.
                     If Registro.ToUpper.Contains("OK") Then
                         NotaFiscalEletronica.ws_ok = True
+                        objReader.Close()
                         Exit Sub
                     End If
 
@@ -486,6 +491,7 @@ Public Class LerLog
                     Loop While Not Registro.Contains("xMotivo")
                     NotaFiscalEletronica.Xmotivo = Registro
                     NotaFiscalEletronica.ws_ok = True
+                    objReader.Close()
                     Exit Sub
                 End If
 
@@ -494,6 +500,10 @@ Public Class LerLog
                     ' only an ERRO line afterwards clears it.
                     Do
                         Registro = objReader.ReadLine
+                        If Registro Is Nothing Then
+                            objReader.Close()
+                            Exit Sub
+                        End If
                     Loop While InStr(Registro.ToUpper, "[CONSULTA]") = 0
                     NotaFiscalEletronica.ws_ok = True
                     Do
@@ -642,8 +652,8 @@ Public Class LerLog
                                 ' the generic scan below.
                                 If InStr(Registro.ToUpper, "[NFE" & Val(Mid(NotaFiscalEletronica.ws_nota, 3, 6)) & "]") <> 0 Then
                                     Registro = objReader.ReadLine
+                                    NotaFiscalEletronica.ws_erro = 0
                                     Do
-                                        NotaFiscalEletronica.ws_erro = 0
                                         Registro = objReader.ReadLine
                                         If objReader.EndOfStream Then
                                             objReader.Close()
@@ -659,9 +669,9 @@ Public Class LerLog
                                         If InStr(Registro, "CStat") Then
                                             NotaFiscalEletronica.Status = Mid(Registro, 7, 3)
                                             ' Only status 100 sets Autorizado and ws_ok; any other
-                                            ' status sets ws_erro to 1. ws_erro is zeroed at the
-                                            ' top of every pass, so it stays 1 only if the CStat
-                                            ' line is the last one read.
+                                            ' status sets ws_erro to 1. ws_erro is zeroed once
+                                            ' before the loop, so it stays 1 after later lines
+                                            ' are read.
                                             If NotaFiscalEletronica.Status <> "100" Then
                                                 NotaFiscalEletronica.ws_erro = 1
                                             Else
@@ -685,8 +695,8 @@ Public Class LerLog
 
 
                         Loop
+                        NotaFiscalEletronica.ws_erro = 0
                         Do
-                            NotaFiscalEletronica.ws_erro = 0
                             Registro = objReader.ReadLine
                             If objReader.EndOfStream Then
                                 objReader.Close()
@@ -701,8 +711,8 @@ Public Class LerLog
                             End If
                             If InStr(Registro.ToUpper, "CSTAT") <> 0 Then
                                 NotaFiscalEletronica.Status = Mid(Registro, 7, 3)
-                                ' Only status 100 sets Autorizado and ws_ok. ws_erro is zeroed on
-                                ' every pass here as well.
+                                ' Only status 100 sets Autorizado and ws_ok. ws_erro is zeroed once
+                                ' before this loop as well.
                                 If NotaFiscalEletronica.Status <> "100" Then
                                     NotaFiscalEletronica.ws_erro = 1
                                 Else
@@ -767,6 +777,7 @@ Public Class LerLog
                         NotaFiscalEletronica.ws_ok = False
                         NotaFiscalEletronica.Xmotivo = NotaFiscalEletronica.Xmotivo + " " + Registro + Chr(13) + Chr(10)
                     End If
+                    objReader.Close()
                     Exit Sub
                 End If
                 If NotaFiscalEletronica.ws_função = "Cancelar" Then
