@@ -18,10 +18,13 @@ Public Class MeuLogObs
             Else
                 writer = File.AppendText(Defaultlogfile)
             End If
-            writer.WriteLine(msg)
+            Try
+                writer.WriteLine(msg)
 
-            writer.Flush()
-            writer.Close()
+                writer.Flush()
+            Finally
+                writer.Close()
+            End Try
         Catch ex As Exception
             MeuLog.log(Now + " - " + "Erro Abrindo Arquivo Log. ", App_Path() + "Pedidositelog.dat")
         End Try
