@@ -98,6 +98,10 @@ Public Class NCM
             txtCFOP.Text = ""
         Catch ex As Exception
             MsgBox("Erro atualizando NCM: " & Err.Description)
+        Finally
+            If Conexao.State = ConnectionState.Open Then
+                Conexao.Close()
+            End If
         End Try
 
     End Sub
@@ -142,11 +146,17 @@ Public Class NCM
             ' The Boolean compared with 0 is true when the query found no rows.
             If MyDR.HasRows = 0 Then
                 MsgBox("Sem registros", MsgBoxStyle.Information)
+                MyDR.Close()
+                xls.Quit()
                 Me.Cursor = Cursors.Default
                 Exit Sub
 
             End If
         Catch ex As Exception
+            xls.Quit()
+            If Conexao.State = ConnectionState.Open Then
+                Conexao.Close()
+            End If
             Throw ex
         End Try
 
@@ -159,6 +169,7 @@ Public Class NCM
             xlsPAG.Range("C" & Arquivo).Value = MyDR("CST")
             Arquivo += 1
         Loop
+        MyDR.Close()
 
 
         xlsPAG.Columns("A:M").AutoFit()
@@ -178,11 +189,12 @@ Public Class NCM
             End If
             xlsOBJ.SaveAs(cMovtoArquivoDestino)
             xlsOBJ.Close()
+            MsgBox("Operação concluída.", MsgBoxStyle.Information)
         Catch ex As Exception
             MsgBox("Erro: " & Err.Description)
+            xlsOBJ.Close(False)
         End Try
 
-        MsgBox("Operação concluída.", MsgBoxStyle.Information)
         ' If SaveAs failed, no file exists and nothing is opened.
         If System.IO.File.Exists(cMovtoArquivoDestino) Then
             Try

@@ -50,7 +50,7 @@ Namespace Microsoft.Office.Interop.Excel
             pacote.SaveAs(New FileInfo(CStr(Filename)))
         End Sub
 
-        Public Sub Close()
+        Public Sub Close(Optional SaveChanges As Object = Nothing)
             pacote.Dispose()
         End Sub
     End Class
