@@ -72,6 +72,7 @@ Public Class NFe
                 P.xProd = Prod1.Elements(ns + "xProd").Value
                 P.NCM = Prod1.Elements(ns + "NCM").Value
                 P.CFOP = Prod1.Elements(ns + "CFOP").Value
+                P.uCom = Prod1.Elements(ns + "uCom").Value
                 P.qCom = Prod1.Elements(ns + "qCom").Value
                 P.vUnCom = Prod1.Elements(ns + "vUnCom").Value
                 P.vProd = Prod1.Elements(ns + "vProd").Value
