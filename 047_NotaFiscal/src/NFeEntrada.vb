@@ -401,10 +401,13 @@ Public Class NFeEntrada
                             ' date part follows the current culture's date format.
                             dp.nDup = dp.nDup & "-" & dp.dVenc
                         End If
+                        MyDRItens.Close()
                     Catch ex As Exception
                         ' A failed check only warns. The installment is still added under its
                         ' original number.
                         MsgBox("Erro Durante Verificação de Duplicatas. " & Err.Description, vbCritical)
+                    Finally
+                        Conexao.Close()
                     End Try
                     Duplic.Add(dp)
 
