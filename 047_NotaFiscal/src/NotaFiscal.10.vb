@@ -42,6 +42,8 @@ Partial Public Class NotaFiscal
             cmd.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox("Erro Atualizando Wduplitacas. " & Err.Description)
+        Finally
+            If Conexao IsNot Nothing Then Conexao.Close()
         End Try
 
 
