@@ -257,9 +257,9 @@ Partial Public Class NotaFiscal
                         Produto.SitTributária = "600"
                     Case "610"
                         If Irel160 = "S" Then  'Se cod qe => 8532 sem ST 
-                            ' With 8532, this Case maps to "000" rather than "600". It zeroes the
+                            ' With 8532, this Case maps to "600". It zeroes the
                             ' ICMS value and base but leaves ws_PercIcms as it was.
-                            Produto.SitTributária = "000"
+                            Produto.SitTributária = "600"
                             ws_ValIcms = 0
                             ws_BaseIcms = 0
                         Else
