@@ -13,8 +13,9 @@ Partial Public Class NotaFiscal
     Public Sub Calcular_ST(ByVal ValorProduto As Decimal)
 
         Dim MVA, Calculo As Decimal
+        MVA = Estado.Margem
 
-        Calculo = ((((ValorProduto + ws_ValIpi) + ((ValorProduto + ws_ValIpi) * MVA)))) / 100
+        Calculo = (ValorProduto + ws_ValIpi) + (((ValorProduto + ws_ValIpi) * MVA) / 100)
 
         ' Rounds the base to cents before the rate is applied, so the tax is computed on the
         ' rounded base; Format and CDec both use the current culture, so under pt-BR 1234.567
@@ -85,6 +86,9 @@ Partial Public Class NotaFiscal
         Dim MVA As Decimal
         Dim Aliquota_Interna As Decimal
         Dim percEntrada As Decimal
+        MVA = Estado.Margem
+        Aliquota_Interna = Estado.AliqInterna
+        percEntrada = Estado.AliqInterna
 
         ' Adjusted margin is (1 + MVA) * (1 - interstate rate) / (1 - entry rate), rounded to four
         ' decimals; MVA 40, 12% and 18% give 1.5024, so MVA becomes 50.24.
@@ -162,13 +166,15 @@ Partial Public Class NotaFiscal
         aux = FormatNumber(CDbl(Frete.Text) - ws_TotalRateio, 2)
 
 
-        ' A leftover of exactly one cent either way goes to the current item. The running total is
-        ' not updated for it.
+        ' A leftover of exactly one cent either way goes to the current item, and the running total
+        ' is updated for it.
         If CDbl(aux) = 0.01 Then
             ws_rateioFrete += (CDbl(Frete.Text) - ws_TotalRateio)
+            ws_TotalRateio = FormatNumber(CDbl(Frete.Text), 2)
         Else
             If CDbl(aux) = -0.01 Then
                 ws_rateioFrete -= (ws_TotalRateio - CDbl(Frete.Text))
+                ws_TotalRateio = FormatNumber(CDbl(Frete.Text), 2)
             End If
         End If
 
@@ -232,9 +238,10 @@ Partial Public Class NotaFiscal
             End If
         End If
 
-        ' A two-cent gap goes to the current item, and the running total is left as is.
+        ' A two-cent gap goes to the current item, and the running total is updated for it.
         If (ws_TotalDoDesconto - ws_TotalRateioDesconto) = "0,02" Then
             ws_RateioDesconto += "0,02"
+            ws_TotalRateioDesconto += "0,02"
             If ws_RateioDesconto < 0 Then
                 ws_RateioDesconto = 0
             End If
@@ -281,6 +288,7 @@ Partial Public Class NotaFiscal
             NotaFiscalEletronica.da.Fill(NotaFiscalEletronica.ds, "wItensnota")
         Catch ex As Exception
             MsgBox("Erro Exibir Itens da Nota: " & Err.Description)
+            NotaFiscalEletronica.ConexaoWitensNota.Close()
             Exit Sub
         End Try
 
@@ -356,6 +364,7 @@ Partial Public Class NotaFiscal
         DataGridView1.Columns(27).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
 
+        NotaFiscalEletronica.ConexaoWitensNota.Close()
         NotaFiscalEletronica.ConexaoItens = Nothing
 
     End Sub
