@@ -63,7 +63,6 @@ Partial Public Class NotaFiscal
         ds = New DataSet
 
         da.Fill(ds, "wduplicatas")
-        DataGridView2.DataSource = ds.Tables("wduplicatas")
 
         ' altera altura 
         With Me.DataGridView2.RowTemplate
@@ -71,6 +70,8 @@ Partial Public Class NotaFiscal
             .Height = 15
             .MinimumHeight = 15
         End With
+
+        DataGridView2.DataSource = ds.Tables("wduplicatas")
 
         ' altera corgridlines
         Me.DataGridView2.GridColor = Color.Red
