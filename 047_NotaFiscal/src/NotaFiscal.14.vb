@@ -513,10 +513,10 @@ Partial Public Class NotaFiscal
 
                     Wk_valor_duplicata = FormatDateTime(DateAdd("d", Val(CondPagto.prazo1), DataEmissão.Value), DateFormat.ShortDate)
                     ' The cash condition is matched on trimmed, upper-cased text. Its bill keeps
-                    ' the note number exactly as typed and always includes ValorIcmsST, whatever
-                    ' the setting.
+                    ' the note number exactly as typed and adds ValorIcmsST back only when the
+                    ' setting reads "S", since otherwise the ST is already in the amount.
                     If Trim(UCase(ComboCondPagto.Text)) = "A VISTA" Then
-                        GravarDuplicatas(NúmeroDaNota.Text, Wk_valor_duplicata, total_da_nota + ValorIcmsST.Text)
+                        GravarDuplicatas(NúmeroDaNota.Text, Wk_valor_duplicata, total_da_nota + If(Fu_le_Meuini("NotaFiscal", "CobrarIcmsSTNaPrimeiraParcela", 3).Trim.ToUpper = "S", CDbl(ValorIcmsST.Text), 0))
                     Else
                         If Fu_le_Meuini("NotaFiscal", "CobrarIcmsSTNaPrimeiraParcela", 3).Trim.ToUpper = "S" Then
                             If NúmeroDaNota.Text.Contains("A") Then
@@ -546,9 +546,9 @@ Partial Public Class NotaFiscal
                     ' cents from a sum of the raw values.
                     ws_totalDuplicatas += FormatNumber(DataGridView2.Rows(I.index).Cells("valor").Value, 2)
                 Next
-                ' The bills are checked against the invoice total minus returned goods. The
-                ' warning is shown only when ws_cfop2 is Nothing.
-                If ws_totalDuplicatas <> TotalDaNota.Text - ValorRetorno Then
+                ' The bills are checked against the invoice total minus the down payment and
+                ' returned goods. The warning is shown only when ws_cfop2 is Nothing.
+                If ws_totalDuplicatas <> TotalDaNota.Text - TxtSinal.Text - ValorRetorno Then
 
                     If ws_cfop2 = Nothing Then
                         MsgBox("Atenção!! Verificar Total da Nota e Somatória das Duplicatas!", MsgBoxStyle.Critical)
