@@ -44,10 +44,14 @@ Partial Public Class NotaFiscal
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Conexao = New OleDbConnection(ConnectionString)
+        MySql = "  select * from wduplicatas  "
+        MySql = MySql + " where cliente=? and Notafiscal =?"
         da = New OleDbDataAdapter(MySql, Conexao)
+        da.SelectCommand.Parameters.AddWithValue("?", Trim(codcli.Text))
+        da.SelectCommand.Parameters.AddWithValue("?", Trim(NúmeroDaNota.Text))
         ds = New DataSet
         da.Fill(ds, "wduplicatas")
-        DataGridView2.DataSource = Nothing
+        DataGridView2.DataSource = ds.Tables("wduplicatas")
 
         With DataGridView2.RowTemplate
             .Height = 15
@@ -87,7 +91,11 @@ Partial Public Class NotaFiscal
 
             e.Handled = True
 
-            Frete.Text = FormatNumber(Frete.Text, 2)
+            If IsNumeric(Frete.Text) Then
+                Frete.Text = FormatNumber(Frete.Text, 2)
+            Else
+                Frete.Text = FormatNumber(0, 2)
+            End If
             RatearFrete()
             Recalcula_Totais()
             Despesas.Focus()
