@@ -138,7 +138,7 @@ Partial Public Class NotaFiscal
             If ListaPedidosVolume Is Nothing Then
                 ' A missing volume record is only logged and loading goes on. The user name is
                 ' padded to 20 characters to keep the log columns aligned.
-                MeuLog.log(String.Format(Now() & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - " & "Pedido sem volume: " & NumPedido.Text & " - " & MySql), App_Path() & "LogNFeXML.dat")
+                MeuLog.log(String.Format(Now() & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & "Pedido sem volume: " & NumPedido.Text & " - " & MySql), App_Path() & "LogNFeXML.dat")
             End If
         End If
 
@@ -215,6 +215,8 @@ Partial Public Class NotaFiscal
             TranspEstado = OTranspEstado.ConsultarTransportePorEstado(Endereço.Estado)
             If Not TranspEstado Is Nothing Then
                 Transporte = OTransporte.ConsultarTransportePorCódigo(TranspEstado.código)
+            Else
+                Transporte = Nothing
             End If
         Else
             Transporte = OTransporte.ConsultarTransportePorCódigo(ListaPedidos(0).Transporte)
@@ -254,7 +256,7 @@ Partial Public Class NotaFiscal
         cmd = New OleDbCommand(MySql, Conexao)
         cmd.Connection.Open()
         cmd.ExecuteNonQuery()
-        ConexaoWitensNota.Close()
+        Conexao.Close()
         '
         ws_PercIcmsSubst = Nothing
         'verificar itens
@@ -325,7 +327,9 @@ Partial Public Class NotaFiscal
             contador = ListaPedidos.Count - 1
             '
             '
+            Dim movidos As Integer = 0
             For i = 0 To contador
+                If i > contador - movidos Then Exit For
                 ' Moves each line whose description contains "FRETE" to the end of the list,
                 ' renumbered as the last entry with quantity 1, so freight is handled after the
                 ' product lines. Add runs before RemoveAt, so the count ends unchanged. With 3
@@ -357,7 +361,8 @@ Partial Public Class NotaFiscal
                     Try
                         ListaPedidos.Add(Novofrete)
                         ListaPedidos.RemoveAt(i)
-                        i = i + 1
+                        i = i - 1
+                        movidos = movidos + 1
                     Catch ex As Exception
                         MsgBox("Atenção! Erro ao verificar o lançamento Do Frete.", MsgBoxStyle.Critical)
                     End Try
