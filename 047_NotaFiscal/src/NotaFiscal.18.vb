@@ -25,8 +25,9 @@ Partial Public Class NotaFiscal
 
         Catch EX As Exception
             MsgBox("Erro Verificando Código IBGE. " & Err.Description)
+            ws_ibge = 0
         Finally
-            MyDR.Close()
+            If MyDR IsNot Nothing Then MyDR.Close()
         End Try
 
     End Sub
