@@ -85,14 +85,14 @@ Partial Public Class NotaFiscal
 
     Dim P As String = ""
     ''' <summary>
-    ''' CDec parses with the current culture, so "0,10" gives 0.10 only where the comma is the
-    ''' decimal separator, as in pt-BR.
+    ''' Decimal literals do not depend on the current culture, so the rates are 0.10 and 0.90 on
+    ''' any machine.
     ''' </summary>
-    Dim pIBSUF As Decimal = CDec("0,10")
+    Dim pIBSUF As Decimal = 0.10D
     Dim vIBSUF As Decimal = 0
     Dim pIBSMun As Decimal = 0
     Dim vIBSMun As Decimal = 0
-    Dim pCBS As Decimal = CDec("0,90")
+    Dim pCBS As Decimal = 0.90D
     Dim vCBS As Decimal = 0
     Dim vIBSUFTotal As Decimal = 0
     Dim vIBSMunTotal As Decimal = 0
