@@ -269,7 +269,7 @@ Partial Public Class NotaFiscal
         If IsDBNull(DataGridView1.CurrentRow.Cells("pFCPST").Value) = False Then
             TxtPercIcmsRetidoST.Text = FormatNumber(DataGridView1.CurrentRow.Cells("pFCPST").Value, 2)
         End If
-        If IsDBNull(DataGridView1.CurrentRow.Cells("pFCPST").Value) = False Then
+        If IsDBNull(DataGridView1.CurrentRow.Cells("vFCPST").Value) = False Then
             TxtValorIcmsRetidoST.Text = FormatNumber(DataGridView1.CurrentRow.Cells("vFCPST").Value, 2)
         End If
 
