@@ -94,9 +94,9 @@ Partial Public Class NotaFiscal
             ' This runs whether or not the branch above set ws_PercIcms.
             ws_DifIcmsAliq = Estado.AliqInterna - ws_PercIcms
 
-            ' Frete.Text is compared as a number, so empty or non-numeric text fails to convert. A
-            ' zero or negative value skips the sharing.
-            If Frete.Text > 0 Then
+            ' Frete.Text is compared as a number, so non-numeric text fails to convert. Empty text,
+            ' zero or a negative value skips the sharing.
+            If Frete.Text.Trim <> "" AndAlso Frete.Text > 0 Then
                 ' The item's share of the invoice is rounded to two decimals before it is applied.
                 ' For example, 250 / 1000 gives 25.00, and a freight of 40 gives 10.00. If
                 ' Produtos is zero, this throws.
@@ -105,7 +105,7 @@ Partial Public Class NotaFiscal
             Else
                 ws_rateioFrete = 0
             End If
-            If Descontos.Text > 0 Then
+            If Descontos.Text.Trim <> "" AndAlso Descontos.Text > 0 Then
                 ' The discount is shared out the same way as freight, using the same rounded
                 ' percentage.
                 ws_RateioDesconto = Format(((ws_tot / Produtos) * 100), "##0.00")
@@ -122,7 +122,7 @@ Partial Public Class NotaFiscal
             ' The destination base is item value plus its freight share minus its discount share,
             ' without the accumulated text.
             vBCUFDest = Format((CDec(ws_tot) + CDec(ws_rateioFrete)) - CDec(ws_RateioDesconto), "0.00")
-            vICMSUFDest = Format(CDec(ws_dificms), "0.00")
+            vICMSUFDest = Format(CDec(vBCUFDest) * CDec(ws_DifIcmsAliq) / 100, "0.00")
             ' The sender-state share is always zero here.
             vICMSUFRemet = 0
             ' FCP uses the same base. For example, 110 × 2 / 100 gives 2.20.
@@ -166,7 +166,7 @@ Partial Public Class NotaFiscal
             ws_dificms = Format((CDec(ws_tot) + CDec(ws_rateioFrete)) - CDec(ws_RateioDesconto), "0.00")
             ws_dificms = Format(DiferençaICMS.Text + Convert.ToDouble((CDec(ws_dificms) * CDec(ws_DifIcmsAliq)) / 100), "0.00")
             vBCUFDest = Format((CDec(ws_tot) + CDec(ws_rateioFrete)) - CDec(ws_RateioDesconto), "0.00")
-            vICMSUFDest = Format(CDec(ws_dificms), "0.00")
+            vICMSUFDest = Format(CDec(vBCUFDest) * CDec(ws_DifIcmsAliq) / 100, "0.00")
             vICMSUFRemet = 0
             vFCPUFDest = Format(((CDec(ws_tot) + CDec(ws_rateioFrete)) - CDec(ws_RateioDesconto)) * Estado.FCP / 100, "0.00")
         End If
