@@ -25,6 +25,8 @@ Partial Public Class NotaFiscal
             cmd.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox("Erro Atualizando CNPJ/CPF do Cliente. " & Err.Description)
+        Finally
+            If Conexao IsNot Nothing Then Conexao.Close()
         End Try
 
         If Trim(DestinatárioRua.Text) <> "" Then
@@ -54,6 +56,8 @@ Partial Public Class NotaFiscal
                 cmd.ExecuteNonQuery()
             Catch ex As Exception
                 MsgBox("Erro Atualizando Endereço do Cliente. " & Err.Description)
+            Finally
+                If Conexao IsNot Nothing Then Conexao.Close()
             End Try
 
         End If
@@ -81,9 +85,10 @@ Partial Public Class NotaFiscal
                 cmd.Connection.Open()
                 cmd.ExecuteNonQuery()
 
-                MsgBox("Registro Atualizado.", MsgBoxStyle.Information)
             Catch ex As Exception
                 MsgBox("Erro Atualizando Endereço de Entrega do Cliente. " & Err.Description)
+            Finally
+                If Conexao IsNot Nothing Then Conexao.Close()
             End Try
 
         End If
