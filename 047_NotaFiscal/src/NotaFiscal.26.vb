@@ -26,8 +26,8 @@ Partial Public Class NotaFiscal
             DataGridView1.CurrentRow.Cells(5).Value = Trim(ItemVrTrib.Text)
             ' The line total is unit value times quantity, parsed with the current culture. For
             ' example, 2,5 × 4 gives "10" under a comma-decimal culture. Unlike the cells below,
-            ' the result is not rounded to two places. Empty or non-numeric text makes CDbl throw.
-            DataGridView1.CurrentRow.Cells(6).Value = Trim(CStr(CDbl(ItemVrTrib.Text) * CDbl(ItemQteTrib.Text)))
+            ' the result is rounded to two places but not given group separators. Empty or non-numeric text makes CDbl throw.
+            DataGridView1.CurrentRow.Cells(6).Value = Trim(CStr(Math.Round(CDbl(ItemVrTrib.Text) * CDbl(ItemQteTrib.Text), 2)))
             ' FormatNumber with 2 gives two decimals and culture group separators. Empty text
             ' throws, so every field below must hold a number.
             DataGridView1.CurrentRow.Cells(7).Value = FormatNumber(TxtBaseIcms.Text, 2)
@@ -92,10 +92,10 @@ Partial Public Class NotaFiscal
                 DataGridView1.CurrentRow.Cells("CBS_vDevTrib").Value = FormatNumber(txtCBS_vDevTrib.Text, 2)
                 DataGridView1.CurrentRow.Cells("CBS_pRedAliq").Value = FormatNumber(txtCBS_pRedAliq.Text, 2)
                 DataGridView1.CurrentRow.Cells("CBS_pAliqEfet").Value = FormatNumber(txtCBS_pAliqEfet.Text, 2)
-                DataGridView1.CurrentRow.Cells("IBSCredPres_cCredPres").Value = FormatNumber(txtIBS_cCredPres.Text, 2)
+                DataGridView1.CurrentRow.Cells("IBSCredPres_cCredPres").Value = txtIBS_cCredPres.Text.Trim()
                 DataGridView1.CurrentRow.Cells("IBSCredPres_pCredPres").Value = FormatNumber(txtIBS_pCredPres.Text, 2)
                 DataGridView1.CurrentRow.Cells("IBSCredPres_vCredPres").Value = FormatNumber(txtIBS_vCredPres.Text, 2)
-                DataGridView1.CurrentRow.Cells("CBSCredPres_cCredPres").Value = FormatNumber(txtCBS_cCredPres.Text, 2)
+                DataGridView1.CurrentRow.Cells("CBSCredPres_cCredPres").Value = txtCBS_cCredPres.Text.Trim()
                 DataGridView1.CurrentRow.Cells("CBSCredPres_pCredPres").Value = FormatNumber(txtCBS_pCredPres.Text, 2)
                 DataGridView1.CurrentRow.Cells("CBSCredPres_vCredPres").Value = FormatNumber(txtCBS_vCredPres.Text, 2)
                 DataGridView1.CurrentRow.Cells("TribRegular_CSTRe").Value = txtTribRegular_CSTRe.Text.Trim()
