@@ -14,8 +14,8 @@ Partial Public Class NotaFiscal
 
     ''' <summary>
     ''' Rebuilds the ICMS code list for the chosen regime and fills the IPI, PIS and COFINS
-    ''' situation lists. Only ComboCST is emptied first, so a selected CST or CSOSN is lost whenever
-    ''' the regime changes.
+    ''' situation lists. ComboCST and the IPI, PIS and COFINS lists are emptied first, so a selected
+    ''' code is lost whenever the regime changes.
     ''' </summary>
     Private Sub Regime_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Regime.SelectedIndexChanged
         ComboCST.Items.Clear()
@@ -52,13 +52,18 @@ Partial Public Class NotaFiscal
             ComboCST.Items.Add("70 - Com redução da base de cálculo e cobrança do ICMS por substituição tributária")
             ComboCST.Items.Add("90 - Outras")
         End If
+        IPISitTrib.Items.Clear()
+        PisSitTrib.Items.Clear()
+        CofinsComboSitTrib.Items.Clear()
         'IPI
+        IPISitTrib.Items.Add("00 - Entrada com Recuperação de Crédito")
         IPISitTrib.Items.Add("01 - Entrada Tributada com Aliquota Zero")
         IPISitTrib.Items.Add("02 - Entrada Isenta")
         IPISitTrib.Items.Add("03 - Entrada Não Tributada")
         IPISitTrib.Items.Add("04 - Entrada Imune")
         IPISitTrib.Items.Add("05 - Entrada Com Suspensão")
-        ' Codes 01 to 05 are entry situations and 50 to 99 are exit situations, following the text
+        IPISitTrib.Items.Add("49 - Outras Entradas")
+        ' Codes 00 to 49 are entry situations and 50 to 99 are exit situations, following the text
         ' of each item.
         IPISitTrib.Items.Add("50 - Saída Tributada")
         IPISitTrib.Items.Add("51 - Saída Tributada com Aliquota Zero")
@@ -134,8 +139,6 @@ Partial Public Class NotaFiscal
         CofinsComboSitTrib.Items.Add("75 - Operação de Aquisição por Substituição Tributária")
         PisSitTrib.Items.Add("98 - Outras Operações de Entrada")
         CofinsComboSitTrib.Items.Add("98 - Outras Operações de Entrada")
-        PisSitTrib.Items.Add("99 - Outras Operações")
-        CofinsComboSitTrib.Items.Add("99 - Outras Operações")
         PisSitTrib.Items.Add("99 - Outras Operações")
         CofinsComboSitTrib.Items.Add("99 - Outras Operações")
     End Sub
@@ -390,6 +393,7 @@ Partial Public Class NotaFiscal
 
         ' The note is written to the grid row that has focus, not to a saved record, so a row must
         ' be selected. With none, CurrentRow is Nothing. Trim drops leading and trailing spaces.
+        If DataGridView1.CurrentRow Is Nothing Then Exit Sub
         DataGridView1.CurrentRow.Cells("infadicional").Value = Trim(TxtInformaçãoAdicional.Text)
         MsgBox("Operação Concluída", MsgBoxStyle.Information)
         ' Both tab controls return to their first page after the note is stored.
