@@ -40,7 +40,7 @@ Partial Public Class NotaFiscal
 
         ' Numbers containing "A" skip the sequential-number check and, further down, the 8-digit
         ' padding.
-        If Me.NúmeroDaNota.Text.Contains("A") Then
+        If Me.NúmeroDaNota.Text.Contains("A") OrElse Val(Me.NúmeroDaNota.Text) = 0 Then
             GoTo L0
         End If
 
@@ -65,10 +65,10 @@ Partial Public Class NotaFiscal
 L0:
         ' Only the first returned invoice gets the "RETORNO REF NF:" prefix. The others are
         ' appended bare.
-        If NFE_Retorno.TxtNfeRetorno1.Text.Trim <> "" Then Mensagem.Text = Mensagem.Text & " " & "RETORNO REF NF: " & NFE_Retorno.TxtNfeRetorno1.Text.Trim & " DE: " & FormatDateTime(NFE_Retorno.DataRetorno1.Value, DateFormat.ShortDate) & " R$ " & FormatNumber(NFE_Retorno.TxtValorRetorno1.Text.Trim, 2) & " "
-        If NFE_Retorno.TxtNfeRetorno2.Text.Trim <> "" Then Mensagem.Text = Mensagem.Text & " " & NFE_Retorno.TxtNfeRetorno2.Text.Trim & " DE: " & FormatDateTime(NFE_Retorno.DataRetorno2.Value, DateFormat.ShortDate) & " R$ " & FormatNumber(NFE_Retorno.TxtValorRetorno2.Text.Trim, 2) & " "
-        If NFE_Retorno.TxtNfeRetorno3.Text.Trim <> "" Then Mensagem.Text = Mensagem.Text & " " & NFE_Retorno.TxtNfeRetorno3.Text.Trim & " DE: " & FormatDateTime(NFE_Retorno.DataRetorno3.Value, DateFormat.ShortDate) & " R$ " & FormatNumber(NFE_Retorno.TxtValorRetorno3.Text.Trim, 2) & " "
-        If NFE_Retorno.TxtNfeRetorno4.Text.Trim <> "" Then Mensagem.Text = Mensagem.Text & " " & NFE_Retorno.TxtNfeRetorno4.Text.Trim & " DE: " & FormatDateTime(NFE_Retorno.DataRetorno4.Value, DateFormat.ShortDate) & " R$ " & FormatNumber(NFE_Retorno.TxtValorRetorno4.Text.Trim, 2) & " "
+        If NFE_Retorno.TxtNfeRetorno1.Text.Trim <> "" AndAlso Not Mensagem.Text.Contains(NFE_Retorno.TxtNfeRetorno1.Text.Trim & " DE: ") Then Mensagem.Text = Mensagem.Text & " " & "RETORNO REF NF: " & NFE_Retorno.TxtNfeRetorno1.Text.Trim & " DE: " & FormatDateTime(NFE_Retorno.DataRetorno1.Value, DateFormat.ShortDate) & " R$ " & FormatNumber(NFE_Retorno.TxtValorRetorno1.Text.Trim, 2) & " "
+        If NFE_Retorno.TxtNfeRetorno2.Text.Trim <> "" AndAlso Not Mensagem.Text.Contains(NFE_Retorno.TxtNfeRetorno2.Text.Trim & " DE: ") Then Mensagem.Text = Mensagem.Text & " " & NFE_Retorno.TxtNfeRetorno2.Text.Trim & " DE: " & FormatDateTime(NFE_Retorno.DataRetorno2.Value, DateFormat.ShortDate) & " R$ " & FormatNumber(NFE_Retorno.TxtValorRetorno2.Text.Trim, 2) & " "
+        If NFE_Retorno.TxtNfeRetorno3.Text.Trim <> "" AndAlso Not Mensagem.Text.Contains(NFE_Retorno.TxtNfeRetorno3.Text.Trim & " DE: ") Then Mensagem.Text = Mensagem.Text & " " & NFE_Retorno.TxtNfeRetorno3.Text.Trim & " DE: " & FormatDateTime(NFE_Retorno.DataRetorno3.Value, DateFormat.ShortDate) & " R$ " & FormatNumber(NFE_Retorno.TxtValorRetorno3.Text.Trim, 2) & " "
+        If NFE_Retorno.TxtNfeRetorno4.Text.Trim <> "" AndAlso Not Mensagem.Text.Contains(NFE_Retorno.TxtNfeRetorno4.Text.Trim & " DE: ") Then Mensagem.Text = Mensagem.Text & " " & NFE_Retorno.TxtNfeRetorno4.Text.Trim & " DE: " & FormatDateTime(NFE_Retorno.DataRetorno4.Value, DateFormat.ShortDate) & " R$ " & FormatNumber(NFE_Retorno.TxtValorRetorno4.Text.Trim, 2) & " "
 
         If Natureza.FormaPagto.Trim <> "" Then ' Se natureza definir uma forma de fatura verificar se esta correta.
             If ComboFormaPagto.Text <> Natureza.FormaPagto Then
@@ -234,7 +234,11 @@ L0:
                 ws_NúmeroDaNota = CDbl(Me.NúmeroDaNota.Text)
                 Me.NúmeroDaNota.Text = ws_NúmeroDaNota.ToString("00000000")
             End If
-            Fatura = OFatura.ConsultarFaturaPorNúmero(Me.NúmeroDaNota.Text)
+            If Mid(ComboModelo.Text, 1, 2) = "65" Then 'NFC-e
+                Fatura = OFatura.ConsultarFaturaPorNúmeroNFCe(Me.NúmeroDaNota.Text)
+            Else
+                Fatura = OFatura.ConsultarFaturaPorNúmero(Me.NúmeroDaNota.Text)
+            End If
             If Fatura IsNot Nothing Then
                 ' Status "100" is treated as authorised and is never overwritten. Any other status
                 ' may be updated after confirmation.
