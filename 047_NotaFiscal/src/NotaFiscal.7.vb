@@ -93,8 +93,8 @@ Partial Public Class NotaFiscal
         For i = 0 To ListadeDuplicatas.Count - 1
             ' Keeps the 9th character of the stored installment number as the suffix after the
             ' invoice number.
-            ListadeDuplicatas.Item(i).Duplicata = NúmeroDaNota.Text & Mid(ListadeDuplicatas.Item(i).Duplicata, 9, 1)
             ListadeDuplicatas.Item(i).NotaFiscal = NúmeroDaNota.Text & Mid(ListadeDuplicatas.Item(i).Duplicata, 9, 1)
+            ListadeDuplicatas.Item(i).Duplicata = NúmeroDaNota.Text & Mid(ListadeDuplicatas.Item(i).Duplicata, 9, 1)
         Next
     End Sub
 
@@ -105,6 +105,7 @@ Partial Public Class NotaFiscal
         'rateio do desconto
         Dim LinhaMaiorVenda As Integer
         If DataGridView1.Rows.Count = 0 Then Exit Sub
+        If ValorProdutos.Text = 0 Then Exit Sub
         Dim ws_rateioDesconto, ws_somaRateio As Decimal
         ws_rateioDesconto = 0
         ws_somaRateio = 0
@@ -155,6 +156,7 @@ Partial Public Class NotaFiscal
             ' Trims this row so the running freight total never exceeds Frete.
             If ws_TotalRateio > Frete.Text Then
                 ws_rateioFrete -= FormatNumber(ws_TotalRateio - Frete.Text, 2)
+                ws_TotalRateio -= FormatNumber(ws_TotalRateio - Frete.Text, 2)
             End If
             ws_contador = r.index
             DataGridView1.Rows(r.index).Cells(22).Value = ws_rateioFrete
