@@ -128,6 +128,7 @@ Partial Public Class NotaFiscal
                             ws_cfop = "6108"
                         End If
 
+                        If MyDR.HasRows Then
                         ' Caso tenha regra com Venda sem incica do Total da N.F dar prioridade ao sql abaixo 
                         If Trim(MyDR("compoeTotal")) = "" Then
                             ws_CompoeTotalNf = "1"
@@ -161,6 +162,7 @@ Partial Public Class NotaFiscal
                             If MyDR("tipocofins").ToString.Length = 2 Then
                                 ws_CSTCofins = MyDR("tipocofins")
                             End If
+                        End If
                         End If
                         '---------------------------------------------------------------
                         ' Se informado no arquivo de configuração dar prioridade ao CSTIPI
@@ -291,7 +293,7 @@ Partial Public Class NotaFiscal
                     End If
                     'Troca o CFOP caso seja consumidor final ou nao tenha inscriçao estadual do Cliente.
                     '--------------------------------------------------------------------
-                    If CheckConsumidorFinal.Checked And MyDR("cfopisento").trim() <> "" Then
+                    If CheckConsumidorFinal.Checked And Trim(MyDR("cfopisento").ToString) <> "" Then
                         ws_cfop = EliminaPontoseBarras(MyDR("cfopisento"))
                         ws_sitTribNfe = Mid(ws_sitTribNfe, 1, 1) & "00"
                     End If
@@ -326,13 +328,20 @@ Partial Public Class NotaFiscal
                     End If
                     '---------------------------------------------------------------
                 Else
-                    ' When no rule is found, ws_cfop and ws_sitTribNfe keep their previous values.
+                    ' When no rule is found, the item is marked with "0000", "999" and ws_erro = 1.
                     MsgBox("Regra não encontrada.", MsgBoxStyle.Critical)
+                    ws_cfop = "0000"
+                    ws_erro = 1
+                    ws_sitTribNfe = "999"
                 End If
             Catch ex As Exception
-
+                ws_msg = ws_msg & " - Regra Não Encontrada Para ST : " & Trim(Produto.SitTributária) & " - " & ComboNatureza.Text & " Produto: " & Produto.estoque_codigo & vbCr
+                ws_cfop = "0000"
+                ws_sitTribNfe = Produto.SitTributária
+                ws_erro = 1
+                Exit Sub
             End Try
-            ' Runs even when the lookup failed or threw, since the Catch above is empty.
+            ' Runs after the lookup, also when no rule was found.
             Calcular_Icms_ProprioAbastece(valorproduto)
 
 
