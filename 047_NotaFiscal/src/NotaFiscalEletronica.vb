@@ -76,8 +76,8 @@ Module NotaFiscalEletronica
     Public DiretorioDestinoBoletosNãoEnviados As DirectoryInfo = New DirectoryInfo(App_Path() & "\nfe\Boletos\Não Enviados")
     Public ListaErros As List(Of String) = New List(Of String)
     ''' <summary>
-    ''' This is read while the module initializes, so it uses whatever ArquivoIni holds at that
-    ''' moment. Later changes to the INI file are not seen.
+    ''' This is read while the module initializes and again by AbreBancoDados, each time using
+    ''' whatever ArquivoIni holds at that moment. Later changes to the INI file are not seen.
     ''' </summary>
     Public PastaWebNfe As String = Fu_le_Meuini("NotaFiscal", "PastaWebNfe", 20)
     Public winDir As String = Environment.GetEnvironmentVariable("windir")
@@ -272,6 +272,7 @@ L0:
     Public ConnectionStringEmpresa As String = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & App_Path() & "\empresa.mdb"
     Public Sub AbreBancoDados(Empresa As String)
 
+        PastaWebNfe = Fu_le_Meuini("NotaFiscal", "PastaWebNfe", 20)
         My.Forms.NotaFiscal.EmitenteBairro.Text = Empresas.Bairro
         My.Forms.NotaFiscal.EmitenteCep.Text = Empresas.Cep
         My.Forms.NotaFiscal.EmitenteCidade.Text = Empresas.Cidade
@@ -637,10 +638,11 @@ L0:
 
         ' Opens a file stream (System.IO.FileStream) to read the file to be uploaded
         Dim _FileStream As System.IO.FileStream = _FileInfo.OpenRead()
+        Dim _Stream As System.IO.Stream = Nothing
 
         Try
             ' Stream to which the file to be uploaded is written
-            Dim _Stream As System.IO.Stream = _FtpWebRequest.GetRequestStream()
+            _Stream = _FtpWebRequest.GetRequestStream()
 
             ' Read from the file stream 2kb at a time
             Dim contentLen As Integer = _FileStream.Read(buff, 0, buffLength)
@@ -660,6 +662,9 @@ L0:
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Upload Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            _FileStream.Dispose()
+            If _Stream IsNot Nothing Then _Stream.Dispose()
         End Try
     End Sub
 
