@@ -95,7 +95,7 @@ Partial Public Class NotaFiscal
                 ' The divisor takes out both the internal rate and the state's FCP. Example: 18 +
                 ' 2 gives division by 0.80. The ST value uses only AliqInterna, and FCP is
                 ' computed separately below.
-                ws_baseIcmsSubst = FormatNumber(ws_BaseIcms / ((100 - (AliqInterna + Estado.FCP)) / 100), 2)
+                ws_baseIcmsSubst = FormatNumber(ws_BaseIcms / ((100 - (AliqInterna + If(Estado Is Nothing, 0, Estado.FCP))) / 100), 2)
                 ws_valorIcmsSubst = FormatNumber(ws_baseIcmsSubst * AliqInterna / 100, 2)
                 ws_PercIcmsSubst = AliqInterna
                 ws_valorIcmsSubst = FormatNumber(ws_valorIcmsSubst - ws_ICMSOrigem, 2)
@@ -319,7 +319,7 @@ Partial Public Class NotaFiscal
                 Else
                     ' For non-fuel ST, FCP is the state's rate applied to the ST base. Example: ST
                     ' base 110.00 at 2% gives 2.20.
-                    If Estado.FCP > 0 Then
+                    If Estado IsNot Nothing AndAlso Estado.FCP > 0 Then
                         If Mid(ws_sitTribNfe, 2, 2) = "60" Then
                             ' The CST suffix decides which set of FCP fields is filled.
                             vBCFCPSTRet = Format(ws_baseIcmsSubst, "0.00")
