@@ -87,7 +87,7 @@ Partial Public Class ProcuraNotas
                     LerLinha.LerLinhalog(PathSaiNfe)
                     Cursor = Cursors.Default
                     ' Any reason containing "ERRO" counts as a failure. The PDF is still copied
-                    ' and opened afterwards.
+                    ' and opened afterwards when the component produced it.
                     If InStr(Xmotivo, "ERRO") <> 0 Then
                         Cursor = Cursors.Default
                         MsgBox("Erro Nota: " & ws_nota & " " & Xmotivo)
@@ -100,9 +100,13 @@ Partial Public Class ProcuraNotas
                         File.Delete(NomeArquivo)
                     End If
 
-                    FileCopy(PathPDF & "\" & ws_chave & "-nfe.pdf", NomeArquivo)
+                    If File.Exists(PathPDF & "\" & ws_chave & "-nfe.pdf") Then
+                        FileCopy(PathPDF & "\" & ws_chave & "-nfe.pdf", NomeArquivo)
 
-                    Process.Start(NomeArquivo)
+                        Process.Start(NomeArquivo)
+                    Else
+                        MsgBox("PDF não encontrado em: " & PathPDF & "\" & ws_chave & "-nfe.pdf", MsgBoxStyle.Exclamation)
+                    End If
                     Cursor = Cursors.Default
                     Exit Sub
                 Else
