@@ -77,6 +77,9 @@ Partial Public Class ProcuraNotas
                 Catch ex As Exception
                     MsgBox("Erro na Leitura do Cliente/email." & Err.Description)
                     Exit Sub
+                Finally
+                    MyDrCliente.Close()
+                    ConexaoGarmevio.Close()
                 End Try
 
                 If Trim(email) <> "" Then
