@@ -41,6 +41,9 @@ Partial Public Class ProcuraNotas
 
 
         Else
+            If Dir(App_Path() & "\pedidos.ex", vbNormal) = "" Then
+                Exit Sub
+            End If
             If Trim(DataGridViewProcuraProduto.SelectedRows(0).Cells("Pedido").Value) = "" Then
                 Exit Sub
             End If
