@@ -82,9 +82,8 @@ Partial Public Class ProcuraNotas
                         End If
                     End If
                 End If
-                ' This pads the user name to 20 columns. Space raises an error if the trimmed name
-                ' is longer than 20 characters.
-                MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Cancelando Nota: " & faturaColeta.Número), App_Path() & "LogNFeXML.dat")
+                ' This pads the user name to 20 columns; a longer name is written whole.
+                MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Cancelando Nota: " & faturaColeta.Número), App_Path() & "LogNFeXML.dat")
                 ' When NFeDireto is "S", the event is sent directly through ValvoDor; any other
                 ' value uses the file-based exchange.
                 If Fu_le_Meuini("notafiscal", "NFeDireto", 3).Trim.ToUpper = "S" Then
@@ -165,23 +164,23 @@ Partial Public Class ProcuraNotas
                         Obs.Text = Obs.Text & " - Erro Atualizando Informações em Fatura: " & Err.Description & vbCrLf
                         MeuLogObs.log(Now & " - Erro Atualizando Informações em Fatura: " & Err.Description, App_Path() & "LogNfe.dat")
                     End Try
+                    ConexaoWalleg.Close()
                     faturaColeta.Recibo = resultado.nProt
                     faturaColeta.Motivo = resultado.motivo
                     faturaColeta.Protocolo = resultado.nProt
                     faturaColeta.Status = resultado.status
-                    DataGridViewProcuraProduto.SelectedRows(0).Cells("Recibo").Value = faturaColeta.Recibo
-                    DataGridViewProcuraProduto.SelectedRows(0).Cells("Status").Value = faturaColeta.Status
-                    DataGridViewProcuraProduto.SelectedRows(0).Cells("Motivo").Value = faturaColeta.Motivo
-                    DataGridViewProcuraProduto.SelectedRows(0).Cells("Protocolo").Value = faturaColeta.Protocolo
-                    Justificativas.Text = ""
+                    DataGridViewProcuraProduto.Rows(r.index).Cells("Recibo").Value = faturaColeta.Recibo
+                    DataGridViewProcuraProduto.Rows(r.index).Cells("Status").Value = faturaColeta.Status
+                    DataGridViewProcuraProduto.Rows(r.index).Cells("Motivo").Value = faturaColeta.Motivo
+                    DataGridViewProcuraProduto.Rows(r.index).Cells("Protocolo").Value = faturaColeta.Protocolo
                     Try
                         ConexaoWalleg = New OleDbConnection(ConnectionString) 'Conexao com banco
                         If ConexaoWalleg.State = ConnectionState.Closed Then ConexaoWalleg.Open()
                         MySql = " update fatura set flag='C',Motivo=?,Protocolo=?,Status=? where número =? and natureza <> 'NFC-e' "
                         cmd = New OleDbCommand(MySql, ConexaoWalleg)
-                        cmd.Parameters.AddWithValue("@motivo", Xmotivo & "")
-                        cmd.Parameters.AddWithValue("@protocolo", Protocolo & "")
-                        cmd.Parameters.AddWithValue("@status", Status & "")
+                        cmd.Parameters.AddWithValue("@motivo", resultado.motivo & "")
+                        cmd.Parameters.AddWithValue("@protocolo", resultado.nProt & "")
+                        cmd.Parameters.AddWithValue("@status", resultado.status & "")
                         cmd.Parameters.AddWithValue("@numero", ws_nota & "")
                         cmd.ExecuteNonQuery()
                         MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Cancelando em Fatura: " & faturaColeta.Número & " - " & MySql), App_Path() & "LogNFeXML.dat")
@@ -192,10 +191,13 @@ Partial Public Class ProcuraNotas
                     ConexaoWalleg.Close()
 
                     Me.Cursor = Cursors.Default
+                    If UCase(Fu_le_Meuini("Sistema", "BaixarEstoqueNF", 3)) = "S" Then
+                        MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Cancelando nota verificando estorno estoque " & ws_nota), App_Path() & "LogNFeXML.dat")
+                        CancelarEstoqueNfe(ws_nota)
+                    End If
                     MsgBox("Operação Concluída. Enviar e-mail para o Cliente, com as Alterações Efetuadas.")
-                    ' The direct path ends the handler after the first selected row. It also skips
-                    ' the field clearing at the end and never reverses stock.
-                    Exit Sub
+                    ' The direct path goes on to the next selected row.
+                    Continue For
                 Else
                     ' File-based path. The command goes to PathEntNfe and the reply is awaited in
                     ' PathSaiNfe. The wait below ends as soon as any file exists at PathSaiNfe, so
@@ -238,10 +240,10 @@ Partial Public Class ProcuraNotas
                         End Try
 
                         ConexaoWalleg.Close()
-                        DataGridViewProcuraProduto.SelectedRows(0).Cells("Recibo").Value = Recibo
-                        DataGridViewProcuraProduto.SelectedRows(0).Cells("Status").Value = Status
-                        DataGridViewProcuraProduto.SelectedRows(0).Cells("Motivo").Value = Xmotivo
-                        DataGridViewProcuraProduto.SelectedRows(0).Cells("Protocolo").Value = Protocolo
+                        DataGridViewProcuraProduto.Rows(r.index).Cells("Recibo").Value = Recibo
+                        DataGridViewProcuraProduto.Rows(r.index).Cells("Status").Value = Status
+                        DataGridViewProcuraProduto.Rows(r.index).Cells("Motivo").Value = Xmotivo
+                        DataGridViewProcuraProduto.Rows(r.index).Cells("Protocolo").Value = Protocolo
                         Dim modelOcorrenciasNfe As New Model.OcorrenciasNfe
                         Dim bllOcorrenciaNfe As New BLL.OcorrenciasNfe
                         ocorrência = New List(Of Model.OcorrenciasNfe)
@@ -258,7 +260,7 @@ Partial Public Class ProcuraNotas
                         Try
                             MySql = " insert into ocorrencias(númerodanota,tipoevento,númeroevento,seqevento,DataOcorrencia,Ocorrencia,DataRegistro,CodigoEvento,Protocolo,Status,DescricaoEvento) values "
                             MySql = MySql & "(?,'CAN',?,?,'"
-                            MySql = MySql & Today & "',' ','" & Today & "','CAN',?,?,?)"
+                            MySql = MySql & Today & "',?,'" & Today & "','CAN',?,?,?)"
                             cmd = New OleDbCommand(MySql, ConexaoNfe)
                             cmd.Parameters.AddWithValue("@nota", ws_nota & "")
                             ' The same number is stored twice: three digits for númeroevento and
@@ -266,6 +268,7 @@ Partial Public Class ProcuraNotas
                             ' two-digit form also appears in the event file names below.
                             cmd.Parameters.AddWithValue("@numeroevento", Format(Int32.Parse(PróximoEvento), "000"))
                             cmd.Parameters.AddWithValue("@seqevento", Format(Int32.Parse(PróximoEvento), "00"))
+                            cmd.Parameters.AddWithValue("@ocorrencia", Trim(Justificativas.Text))
                             cmd.Parameters.AddWithValue("@protocolo", Protocolo & "")
                             cmd.Parameters.AddWithValue("@status", Status & "")
                             cmd.Parameters.AddWithValue("@descricao", Xmotivo & "")
@@ -290,8 +293,7 @@ Partial Public Class ProcuraNotas
                         End If
 
                         CopiarXMLEvento("110111" & faturaColeta.Chave & Format(Int32.Parse(PróximoEvento), "00") & "-procEventoNFe.pdf")
-                        ' Stock is reversed only on the file-based path, and only when
-                        ' BaixarEstoqueNF is "S" in any case.
+                        ' Stock is reversed only when BaixarEstoqueNF is "S" in any case.
                         If UCase(Fu_le_Meuini("Sistema", "BaixarEstoqueNF", 3)) = "S" Then
                             MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Cancelando nota verificando estorno estoque " & ws_nota), App_Path() & "LogNFeXML.dat")
                             CancelarEstoqueNfe(ws_nota)
@@ -299,13 +301,15 @@ Partial Public Class ProcuraNotas
                         Me.Cursor = Cursors.Default
                         ' The PDF is opened with whatever program Windows associates with the file
                         ' type.
-                        System.Diagnostics.Process.Start(PathPDF & "\110111" & faturaColeta.Chave & Format(Int32.Parse(PróximoEvento), "00") & "-procEventoNFe.pdf")
+                        If Dir(PathPDF & "\110111" & faturaColeta.Chave & Format(Int32.Parse(PróximoEvento), "00") & "-procEventoNFe.pdf") <> "" Then
+                            System.Diagnostics.Process.Start(PathPDF & "\110111" & faturaColeta.Chave & Format(Int32.Parse(PróximoEvento), "00") & "-procEventoNFe.pdf")
+                        End If
                     End If
                     Me.Cursor = Cursors.Default
                 End If
             End If
         Next
-        ' This is reached only when the file-based path finishes every selected row; the fields
+        ' This is reached only when every selected row is processed; the fields
         ' are cleared for the next search.
         Justificativas.Text = ""
         NotaInicial.Text = ""
