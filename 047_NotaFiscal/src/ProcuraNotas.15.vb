@@ -39,6 +39,7 @@ Partial Public Class ProcuraNotas
         Empresa = OEmpresa.ConsultarEmpresaPorCódigo(CódigoDaEmpresa)
         If Empresa Is Nothing Then
             MsgBox("Erro na Leitura da Empresa.")
+            Exit Sub
         End If
 
 #End Region
@@ -54,14 +55,17 @@ Partial Public Class ProcuraNotas
         ' the xCorrecao line of a line-based block, where an embedded break would split the entry.
         Justificativas.Text = Justificativas.Text.Replace(vbCrLf, " ")
         Justificativas.Text = Justificativas.Text.Replace(vbCr, " ")
+        Justificativas.Text = Justificativas.Text.Replace(vbLf, " ")
         Justificativas.Text = Justificativas.Text.Replace(vbTab, " ")
         Justificativas.Text = Justificativas.Text.Replace(",", " ")
         Justificativas.Text = SubstituiAcentos(Justificativas.Text)
         Dim SeqEvento As Integer
         Dim CorrecoesAnteriores As String
+        Dim TextoJustificativa As String = Justificativas.Text
 
         For Each row In DataGridViewProcuraProduto.Rows
             If row.selected = True Then
+                Justificativas.Text = TextoJustificativa
                 ws_nota = Trim(DataGridViewProcuraProduto.Rows(row.index).Cells("número").Value.ToString)
                 ' The access key must be at least 44 characters after trimming, or the handler
                 ' stops.
@@ -114,6 +118,7 @@ Partial Public Class ProcuraNotas
                     ' Earlier correction texts are put in front of the new one, so the letter
                     ' carries every correction made so far. For earlier "A" and "B" the text
                     ' becomes " A -  B -  " followed by the new text.
+                    CorrecoesAnteriores = ""
                     For t As Integer = 0 To ocorrencias.Count - 1
                         CorrecoesAnteriores = CorrecoesAnteriores & " " & SubstituiAcentos(Trim(ocorrencias(t).Ocorrencia)) & " - "
                     Next
@@ -271,7 +276,7 @@ Partial Public Class ProcuraNotas
 
                     Dim ArquivoSaida As String
                     ArquivoSaida = PathEvento & "\" & "110110" & ws_chave & Format(Integer.Parse(SeqEvento), "00") & "-procEventoNFe.xml"
-                    CopiarXMLEvento("110110" & Trim(DataGridViewProcuraProduto.SelectedRows(0).Cells("chave").Value) & Format(Integer.Parse(SeqEvento), "00") & "-procEventoNFe.pdf")
+                    CopiarXMLEvento("110110" & ws_chave & Format(Integer.Parse(SeqEvento), "00") & "-procEventoNFe.pdf")
                 End If
             End If
 
