@@ -57,32 +57,32 @@ Partial Public Class ProcuraNotas
         MyDrFatura = cmd.ExecuteReader
         Try
             ' Only the first row in the range is examined. If its status is empty or null, the
-            ' user may mark it as voided instead of contacting the authority.
+            ' user may mark the range as voided instead of contacting the authority.
             If MyDrFatura.Read Then
                 If (IsDBNull(MyDrFatura("status")) = True OrElse MyDrFatura("status").trim = "") Then
                     If MsgBox("Atenção! Existe nota fiscal emitida na faixa informada, deseja atualizar para inutilizado?.", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                         If Mid(ComboModeloNFe.Text, 1, 2) = "55" Then
-                            ' The update targets only the initial number of the range, not every
-                            ' number in it.
-                            MySql = " update fatura set Motivo ='INUTIL.',status='' where número ='" + TxtNumNota1.Text() + "' and natureza<>'NFC-e' "
+                            ' The update targets every number in the range, from the initial to
+                            ' the final one, that has no status yet.
+                            MySql = " update fatura set Motivo ='INUTIL.',status='' where número >='" + TxtNumNota1.Text() + "' and número <='" + TxtNumNota2.Text() + "' and natureza<>'NFC-e' and (status is null or status='') "
                         Else
-                            MySql = " update fatura set Motivo ='INUTIL.',status='' where número ='" + TxtNumNota1.Text() + "' and natureza='NFC-e' "
+                            MySql = " update fatura set Motivo ='INUTIL.',status='' where número >='" + TxtNumNota1.Text() + "' and número <='" + TxtNumNota2.Text() + "' and natureza='NFC-e' and (status is null or status='') "
                         End If
                         ' A separate connection is opened because the outer one still has
                         ' MyDrFatura open, and an OleDb connection cannot run another command
                         ' while its reader is open.
-                        ConexaoGarmevio = New OleDbConnection(ConnectionString)
-                        If ConexaoGarmevio.State = ConnectionState.Closed Then
-                            ConexaoGarmevio.Open()
+                        Dim ConexaoFaixa As New OleDbConnection(ConnectionString)
+                        If ConexaoFaixa.State = ConnectionState.Closed Then
+                            ConexaoFaixa.Open()
                         End If
                         Try
-                            cmd = New OleDb.OleDbCommand(MySql, ConexaoGarmevio)
+                            cmd = New OleDb.OleDbCommand(MySql, ConexaoFaixa)
                             cmd.ExecuteNonQuery()
                         Catch Ex As Exception
                             MsgBox("Erro Durante Registro da Nota Inutilizada em Fatura: " + TxtNumNota2.Text() + " = " + Err.Description, MsgBoxStyle.OkOnly)
                         Finally
                             MsgBox("Operação concluida.", MsgBoxStyle.Information)
-                            ConexaoGarmevio.Close()
+                            ConexaoFaixa.Close()
                         End Try
                         ' This path ends without sending any request to the authority; the outer
                         ' Finally still closes the first connection.
@@ -254,17 +254,17 @@ Partial Public Class ProcuraNotas
                     Else
                         MySql &= " values ('" + TxtNumNota2.Text() + "','" + Today + "','NFC-e','INUTIL','0','0','0','0','0')"
                     End If
-                    ConexaoGarmevio = New OleDbConnection(ConnectionString)
-                    If ConexaoGarmevio.State = ConnectionState.Closed Then
-                        ConexaoGarmevio.Open()
+                    Dim ConexaoRegistro As New OleDbConnection(ConnectionString)
+                    If ConexaoRegistro.State = ConnectionState.Closed Then
+                        ConexaoRegistro.Open()
                     End If
                     Try
-                        cmd = New OleDb.OleDbCommand(MySql, ConexaoGarmevio)
+                        cmd = New OleDb.OleDbCommand(MySql, ConexaoRegistro)
                         cmd.ExecuteNonQuery()
                     Catch Ex As Exception
                         MsgBox("Erro Durante Registro da Nota Inutilizada em Fatura: " + TxtNumNota2.Text() + " = " + Err.Description, MsgBoxStyle.OkOnly)
                     Finally
-                        ConexaoGarmevio.Close()
+                        ConexaoRegistro.Close()
                     End Try
                 End If
                 ' The rejection path always leaves here, so the print step below runs only after a
