@@ -124,6 +124,7 @@ Partial Public Class ProcuraNotas
                 ' it are not printed.
                 If Trim(DataGridViewProcuraProduto.Rows(r.index).Cells("chave").Value.ToString) = "" Or Len(Trim(DataGridViewProcuraProduto.Rows(r.index).Cells("chave").Value.ToString)) < 44 Then
                     MsgBox("Chave Não Encontrada.")
+                    Me.Cursor = Cursors.Default
                     Exit Sub
                 End If
                 ws_chave = Trim(DataGridViewProcuraProduto.Rows(r.index).Cells("chave").Value.ToString)
@@ -131,6 +132,7 @@ Partial Public Class ProcuraNotas
                 NomeArquivo = PathResposta & "\" & ws_chave & "-nfe.xml"
                 If File.Exists(NomeArquivo) = False Then
                     MsgBox("Arquivo XML não encontrado em: " & NomeArquivo)
+                    Me.Cursor = Cursors.Default
                     Exit Sub
                 End If
 
@@ -169,11 +171,11 @@ Partial Public Class ProcuraNotas
                 LerLog.log(ws_nota, PathSaiNfe)
                 If ws_ok = False Then
                     MsgBox("Erro: " & Xmotivo)
+                Else
+                    ' This line is written only when the response reported no error.
+                    Obs.Text = Obs.Text & Now & " - XML impresso manualmente : " & PathResposta & "\" & ws_chave & "-nfe.xml" & vbNewLine
+                    MeuLogObs.log(Now & " - xml impresso manualmente : " & PathResposta & "\" & ws_chave & "-nfe.xml", App_Path() & "LogNfe.dat")
                 End If
-
-                ' This line is written even when the response reported an error.
-                Obs.Text = Obs.Text & Now & " - XML impresso manualmente : " & PathResposta & "\" & ws_chave & "-nfe.xml" & vbNewLine
-                MeuLogObs.log(Now & " - xml impresso manualmente : " & PathResposta & "\" & ws_chave & "-nfe.xml", App_Path() & "LogNfe.dat")
 
                 Me.Cursor = Cursors.Default
 
@@ -190,9 +192,14 @@ Partial Public Class ProcuraNotas
                 MsgBox("Informar número de nota final.", MsgBoxStyle.Information)
                 Exit Sub
             End If
-            ' Pads to eight digits, for example "123" becomes "00000123". Int32.Parse throws on
-            ' text that is not a whole number.
-            TxtNumNota2.Text = Format(Int32.Parse(TxtNumNota2.Text), "00000000")
+            ' Pads to eight digits, for example "123" becomes "00000123". Text that is not a
+            ' whole number is refused with a message.
+            Dim valorNota As Integer
+            If Not Int32.TryParse(TxtNumNota2.Text, valorNota) Then
+                MsgBox("Número de nota inválido.", MsgBoxStyle.Information)
+                Exit Sub
+            End If
+            TxtNumNota2.Text = Format(valorNota, "00000000")
             BtnInutilizar.Focus()
         End If
     End Sub
@@ -261,8 +268,12 @@ Partial Public Class ProcuraNotas
 
     Private Sub DataGridView1_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles DataGridView1.KeyDown
         ' 46 is Keys.Delete. Unlike the context menu item, this path deletes events of any type,
-        ' not only CCE. It assumes a row is selected.
+        ' not only CCE. Nothing is deleted when no row is selected.
         If e.KeyCode = 46 Then
+            If DataGridView1.SelectedRows.Count = 0 Then
+                MsgBox("Selecionar Evento.", MsgBoxStyle.Critical)
+                Exit Sub
+            End If
             If MsgBox("Confirma Excluir evento?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.No Then
                 Exit Sub
             End If
@@ -289,6 +300,8 @@ Partial Public Class ProcuraNotas
                 MsgBox("Evento excluído", MsgBoxStyle.Information)
             Catch ex As Exception
                 Obs.Text = Obs.Text & "Erro ao excluir evento: " & Err.Description & vbNewLine
+            Finally
+                ConexaoNfe.Close()
             End Try
             ExibirEventos()
             Me.Cursor = Cursors.Default
