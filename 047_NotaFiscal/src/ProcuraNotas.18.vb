@@ -8,8 +8,6 @@ Partial Public Class ProcuraNotas
     ''' Recriar o arquivo TXT de notas selecionadas atualmente.
     ''' </summary>
     Private Sub RecriarTXT_Click(sender As Object, e As EventArgs) Handles RecriarTXT.Click
-        NotaFiscalEletronica.Recriar = True
-
         If DataGridViewProcuraProduto.SelectedRows.Count = 0 Then
             MsgBox("Selecionar Nota Fiscal.", MsgBoxStyle.Critical)
             Exit Sub
@@ -17,6 +15,7 @@ Partial Public Class ProcuraNotas
         If DataGridViewProcuraProduto.RowCount = 0 Then
             Exit Sub
         End If
+        NotaFiscalEletronica.Recriar = True
         ' Reset so the summary counts only this run's invoices.
         NotaFiscalEletronica.contador = 0
         NotaFiscalEletronica.contadorNotas = 0
@@ -33,6 +32,7 @@ Partial Public Class ProcuraNotas
                 If fatura Is Nothing Then
                     Me.Cursor = Cursors.Default
                     MsgBox("Nota Fiscal Não Localizada.", MsgBoxStyle.Critical)
+                    NotaFiscalEletronica.Recriar = False
                     Exit Sub
                 End If
 
@@ -50,7 +50,7 @@ Partial Public Class ProcuraNotas
         Me.Cursor = Cursors.Default
         Obs.Text = Obs.Text & "Processo Concluído, Foram Processadas: " & NotaFiscalEletronica.contadorNotas
         MsgBox("Operação concluída.", MsgBoxStyle.Information)
-        ' Cleared only after the whole selection completes.
+        ' Cleared after the whole selection completes, or when the batch stops early.
         NotaFiscalEletronica.Recriar = False
     End Sub
 
