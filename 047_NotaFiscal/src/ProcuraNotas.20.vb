@@ -60,10 +60,16 @@ Partial Public Class ProcuraNotas
                 ws_função = "Imprimir"
                 LimparLog.logEvento(PathSaiNfe)
                 MeuLog.log("NFE." & "ImprimirDanfepdf(" & NomeArquivo & "," & vImprimir & "," & vVias & ",,,,,1)", PathEntNfe)
-                ' Polls once per second until the response file exists. Clearing it first makes
-                ' this wait for the new reply instead of an earlier one.
+                ' Polls once per second until the response file exists, asking every 30 seconds
+                ' whether to keep waiting. Clearing it first makes this wait for the new reply
+                ' instead of an earlier one.
+                Dim espera As Integer = 0
                 Do While Dir(PathSaiNfe) = ""
                     Sleep(1000)
+                    espera += 1
+                    If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                        Continue For
+                    End If
                 Loop
                 ' Waits one more second after the file appears so it is not read while still being
                 ' written.
@@ -71,6 +77,7 @@ Partial Public Class ProcuraNotas
                 LerLog.log(ws_nota, PathSaiNfe)
                 If ws_ok <> True Then
                     MsgBox("Erro: " & Xmotivo)
+                    Continue For
                 End If
                 Process.Start(PathPDF & "\" & ws_chave & "-nfe.pdf")
                 Obs.Text = Obs.Text & (Now()) & " - XML Simplificado impresso manualmente : " & PathResposta & "\" & ws_chave & "-nfe.xml" & vbCrLf
@@ -88,8 +95,13 @@ Partial Public Class ProcuraNotas
         ws_ok = False
         LimparLog.logEvento(PathSaiNfe)
         MeuLog.log(ws_opção, PathEntNfe)
+        Dim espera As Integer = 0
         Do While Dir(PathSaiNfe) = ""
             Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Exit Sub
+            End If
         Loop
         Sleep(1000)
         LerLog.log(ws_nota, PathSaiNfe)
