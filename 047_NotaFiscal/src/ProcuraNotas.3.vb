@@ -29,6 +29,8 @@ Partial Public Class ProcuraNotas
                     If MyDrCliente.Read() Then
                     Else
                         MsgBox("Cliente Não Encontrado.")
+                        MyDrCliente.Close()
+                        ConexaoGarmevio.Close()
                         Exit Sub
                     End If
                 Catch ex As Exception
@@ -42,6 +44,8 @@ Partial Public Class ProcuraNotas
                 ' below cannot mistake a leftover response from an earlier command for this one.
                 LimparLog.logEvento(PathSaiNfe) 'limpa pasta de saida do nfe monitor 
                 MeuLog.log("CNPJ.consultar(" & MyDrCliente!cgccpf & ")", PathEntNfe)
+                MyDrCliente.Close()
+                ConexaoGarmevio.Close()
 
                 Threading.Thread.Sleep(1000)
 
@@ -97,6 +101,8 @@ Partial Public Class ProcuraNotas
                         MsgBox("Registro Atualizado.")
                     Catch ex As Exception
                         MsgBox("Erro Durante Atualização da NFe: " & DataGridViewProcuraProduto.SelectedRows(0).Cells("número").Value & " = " & Err.Description)
+                    Finally
+                        ConexaoGarmevio.Close()
                     End Try
                 End If
             End If
@@ -157,8 +163,15 @@ Partial Public Class ProcuraNotas
                 End If
             Catch ex As Exception
                 MsgBox("erro: " & Err.Description)
+            Finally
+                If MyDR IsNot Nothing Then MyDR.Close()
+                ConexaoNfe.Close()
             End Try
         ElseIf e.KeyCode = Keys.F8 Then
+            If DataGridViewProcuraProduto.SelectedRows.Count = 0 Then
+                MsgBox("Favor Selecionar Nota Fiscal.", vbCritical)
+                Exit Sub
+            End If
             ws_nota = (DataGridViewProcuraProduto.SelectedRows(0).Cells("número").Value.ToString)
             FrmPagamernto.ShowDialog()
         ElseIf e.KeyCode = Keys.F9 Then
