@@ -41,7 +41,7 @@ Partial Public Class ProcuraNotas
         ws_linha = ws_linha & "nserieSAT = 900001894" & vbCrLf
         ws_linha = ws_linha & "nCFe = 111" & vbCrLf
         ws_linha = ws_linha & "dEmi = 04/07/2018" & vbCrLf
-        ws_linha = ws_linha & "dEmi = 18:00:00" & vbCrLf
+        ws_linha = ws_linha & "hEmi = 18:00:00" & vbCrLf
         ws_linha = ws_linha & "tpAmb = 2" & vbCrLf
         ws_linha = ws_linha & "numeroCaixa = 1" & vbCrLf
         ws_linha = ws_linha & "" & vbCrLf
