@@ -74,7 +74,7 @@ Partial Public Class ProcuraNotas
         ' This is only a provisional value. The [Referencia] block below overwrites ws_imposto
         ' whenever it writes a receita line.
         ws_imposto = (fatura.vICMSUFDest + fatura.IcmSubst)
-        If fatura.vFCPUFDest Or fatura.vICMSUFDest > 0 Then
+        If fatura.vFCPUFDest > 0 Or fatura.vICMSUFDest > 0 Then
             Receita = "100102"
         Else
             If fatura.IcmSubst > 0 Then
@@ -316,7 +316,7 @@ Partial Public Class ProcuraNotas
                 ws_linha = ws_linha & "receita=100099" & vbNewLine
                 ws_imposto = fatura.IcmSubst
             Else
-                If fatura.vFCPUFDest Or fatura.vICMSUFDest > 0 Then
+                If fatura.vFCPUFDest > 0 Or fatura.vICMSUFDest > 0 Then
                     ws_linha = ws_linha & "receita=100102" & vbNewLine
                     ws_imposto = (fatura.vFCPUFDest + fatura.vICMSUFDest)
                 Else
@@ -327,7 +327,7 @@ Partial Public Class ProcuraNotas
                 End If
             End If
         Else
-            If fatura.vFCPUFDest Or fatura.vICMSUFDest > 0 Then
+            If fatura.vFCPUFDest > 0 Or fatura.vICMSUFDest > 0 Then
                 ws_linha = ws_linha & "receita=100102" & vbNewLine
                 ws_imposto = (fatura.vFCPUFDest + fatura.vICMSUFDest)
             Else
@@ -533,12 +533,13 @@ Partial Public Class ProcuraNotas
                 ws_linha = ws_linha & "tipo=T" & vbNewLine
                 ws_linha = ws_linha & "valor=" & fatura.Chave & vbNewLine
         End Select
-        ' A failure to write the .ini file only shows a message and processing continues. The
-        ' component is then pointed at a file that may be missing or stale.
+        ' A failure to write the .ini file shows a message and stops processing of this invoice,
+        ' so the component is never pointed at a missing or stale file.
         Try
-            LogSefaz.log(ws_linha, PathLogs & "\" & ws_nota & "-GNRE.ini")
+            File.WriteAllLines(PathLogs & "\" & ws_nota & "-GNRE.ini", {ws_linha})
         Catch ex As Exception
             MsgBox("Erro Gerando Arquivo Txt. " & Err.Description)
+            Exit Sub
         Finally
             ws_erro = 0
         End Try
@@ -587,9 +588,9 @@ Partial Public Class ProcuraNotas
         Me.Cursor = Cursors.Default
         If Fu_le_Meuini("GNRE", "visualizar", 3).Trim.ToUpper = "S" Then
             ' Val(nota) drops leading zeros, e.g. "000123" becomes 123. Here the viewer looks for
-            ' a name with "00" in front of that number.
-            If File.Exists(PathPDF & "\00" & Val(nota) & "-guia.pdf") Then
-                System.Diagnostics.Process.Start(PathPDF & "\00" & Val(nota) & "-guia.pdf")
+            ' a name made of that number alone.
+            If File.Exists(PathPDF & "\" & Val(nota) & "-guia.pdf") Then
+                System.Diagnostics.Process.Start(PathPDF & "\" & Val(nota) & "-guia.pdf")
             End If
         End If
         ' The guide is filed in a subfolder named after the payment setting with its slashes
