@@ -111,14 +111,14 @@ Partial Public Class ProcuraNotas
             For x = 1 To tam
                 If Mid(EmailCópia, x, 1) = ";" Then
                     aux2 = x - 1
-                    mensagemDestino.CC.Add(New MailAddress(Mid(EmailCópia, aux1, aux2 - aux1 + 1)))
+                    If Trim(Mid(EmailCópia, aux1, aux2 - aux1 + 1)) <> "" Then mensagemDestino.CC.Add(New MailAddress(Mid(EmailCópia, aux1, aux2 - aux1 + 1)))
                     aux1 = aux1 + (aux2 - aux1) + 2
                 End If
                 aux2 = aux2 + 1
             Next
-            ' The text after the last ";" is added as the final copy address, up to 100
+            ' The text after the last ";", unless blank, is added as the final copy address, up to 100
             ' characters. When there is no ";", this is the whole value.
-            mensagemDestino.CC.Add(New MailAddress(Mid(EmailCópia, aux1, 100)))
+            If Trim(Mid(EmailCópia, aux1, 100)) <> "" Then mensagemDestino.CC.Add(New MailAddress(Mid(EmailCópia, aux1, 100)))
         End If
 
         If Trim(Fu_le_Meuini("email", "copia", 100)) <> "" Then
@@ -168,7 +168,7 @@ Partial Public Class ProcuraNotas
         End If
 
         'Envia mensagem ...
-        Dim Servidor As SmtpClient
+        Dim Servidor As SmtpClient = Nothing
         Try
             Servidor = New SmtpClient(vsmtpname)
             Servidor.Credentials = New System.Net.NetworkCredential(Fu_le_Meuini("email", "usuario", 100), Fu_le_Meuini("email", "senha", 100))
@@ -197,6 +197,7 @@ Partial Public Class ProcuraNotas
             mensagemDestino.Dispose()
             mensagemDestino = Nothing
         End Try
+        If Servidor IsNot Nothing Then Servidor.Dispose()
 
     End Sub
 
@@ -232,10 +233,10 @@ Partial Public Class ProcuraNotas
         aux2 = 0
 
         Dim separador As String = ";"
-        ' Each ";"-separated piece of vDestinatario is added as its own To address.
+        ' Each non-blank ";"-separated piece of vDestinatario is added as its own To address.
         Dim lista() As String = Split(vDestinatario, separador)
         For x = 0 To (lista.Count - 1)
-            mensagemDestino.To.Add(lista(x))
+            If Trim(lista(x)) <> "" Then mensagemDestino.To.Add(lista(x))
         Next
         Dim NomeDoArquivo As String = ""
 
@@ -324,7 +325,7 @@ Partial Public Class ProcuraNotas
             mensagemDestino.Body = vCorpo
         End If
         'Envia mensagem ...
-        Dim Servidor As SmtpClient
+        Dim Servidor As SmtpClient = Nothing
         Try
             Servidor = New SmtpClient(vsmtpname)
             Servidor.Credentials = New System.Net.NetworkCredential(Fu_le_Meuini("NotaFiscal", "usuario", 100), Fu_le_Meuini("NotaFiscal", "senha", 100))
@@ -346,6 +347,7 @@ Partial Public Class ProcuraNotas
             MsgBox("Erro ao enviar e-mail : " & Err.Description)
             ws_erro = "1"
         End Try
+        If Servidor IsNot Nothing Then Servidor.Dispose()
         ' The status line is written only after a successful send. A failure has already shown a
         ' message box.
         If ws_erro = "0" Then
@@ -423,7 +425,7 @@ Partial Public Class ProcuraNotas
         mensagemDestino.Body = vAssunto + " " + vbCr + vbLf + vCorpo
 
         'Envia mensagem ...
-        Dim Servidor As SmtpClient
+        Dim Servidor As SmtpClient = Nothing
         Try
             Servidor = New SmtpClient(vsmtpname)
             Servidor.Credentials = New System.Net.NetworkCredential(Fu_le_Meuini("NotaFiscal", "usuario", 100), Fu_le_Meuini("NotaFiscal", "senha", 100))
@@ -443,6 +445,7 @@ Partial Public Class ProcuraNotas
             MsgBox("(Boleto) " & "Erro ao enviar e-mail : " & Err.Description)
             ws_erro = "1"
         End Try
+        If Servidor IsNot Nothing Then Servidor.Dispose()
         ' ws_erro is "0" only when Send returned without throwing.
         If ws_erro = "0" Then
             MeuLog.log("" & Now & " - (Boleto) Email Enviado: " + vDestinatario, "LogNFeXML.dat")
