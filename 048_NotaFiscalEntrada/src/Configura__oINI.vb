@@ -194,6 +194,7 @@ Public Class ConfiguraçãoINI
         If Fu_le_Meuini("notafiscalEntrada", "FixarCSTProduto", 3).Trim.ToUpper = "S" Then
             CheckFixarNCMProduto.Checked = True
             txtCST.Visible = True
+            txtCST.Text = Fu_le_Meuini("notafiscalEntrada", "FixarCSTProdutoDescricao", txtCST.MaxLength).Trim
         Else
             CheckFixarNCMProduto.Checked = False
             ' txtCST must be hidden here as well as in CheckedChanged. When the stored value is
