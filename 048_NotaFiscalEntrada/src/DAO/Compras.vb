@@ -18,8 +18,8 @@ Public Class Compras
 		cmd = New OleDbCommand(mysql, Conexao)
 		Try
 			cmd.Connection.Open()
-			' No Finally block here: the connection is closed only when MyDR is closed, through
-			' CloseConnection.
+			' The Finally block closes MyDR, which closes the connection through CloseConnection,
+			' and closes the connection itself if the reader was never opened.
 			MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
 			If MyDR.Read Then
@@ -30,6 +30,9 @@ Public Class Compras
 		Catch ex As Exception
 			MsgBox("Erro: " & Err.Description)
 			Return Nothing
+		Finally
+			If MyDR IsNot Nothing Then MyDR.Close()
+			Conexao.Close()
 		End Try
 
 	End Function
