@@ -48,6 +48,10 @@ Public Class Fornecedor
 
         Catch ex As Exception
             Throw ex
+        Finally
+            If MyDR IsNot Nothing Then
+                MyDR.Close()
+            End If
         End Try
 
     End Function
