@@ -86,7 +86,7 @@ Public Class Pedidos
 
     Private Function ValorData(ByVal data As String) As Object
         Dim valor As Date
-        If Date.TryParse(data, CultureInfo.InvariantCulture, DateTimeStyles.None, valor) Then
+        If Date.TryParseExact(Trim(data), "d/M/yyyy", CultureInfo.InvariantCulture, DateTimeStyles.None, valor) OrElse Date.TryParse(data, CultureInfo.InvariantCulture, DateTimeStyles.None, valor) Then
             Return valor
         End If
         Return data
@@ -102,9 +102,12 @@ Public Class Pedidos
         Try
             cmd = New OleDbCommand(mysql, Conexao)
             cmd.ExecuteNonQuery()
-            Exit Function
+            Return True
         Catch ex As Exception
             MsgBox("Erro Atualizando Pedido. " + Err.Description, MsgBoxStyle.Critical)
+            Return False
+        Finally
+            Conexao.Close()
         End Try
     End Function
     Public Function ExecutarConsulta(ByVal Mysql As String)
