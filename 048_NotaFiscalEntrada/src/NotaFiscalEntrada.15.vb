@@ -39,7 +39,9 @@ Partial Public Class NotaFiscalEntrada
             Exit Sub
         End If
         NumeroPedido = Status.RetiradaSeq + 1
+        ws_erro = 0
         Status = OStatus.Atualizarstatus(NumeroPedido)
+        If ws_erro = 1 Then Exit Sub
 
         If DataGridView1.SelectedRows.Count > 0 Then
             Contador = 0

@@ -17,8 +17,8 @@ Public Class Status
         Return Atualizar(MySql, ultnsu, MaxNSU)
     End Function
     ''' <summary>
-    ''' The result is Nothing whether the update succeeds or fails, so it tells the caller nothing
-    ''' about the outcome.
+    ''' The result is Nothing whether the update succeeds or fails; a failure is shown and sets
+    ''' ws_erro to 1.
     ''' </summary>
     Private Function Atualizar(ByVal mysql As String, ByVal ParamArray parametros() As Object)
         Conexao = New OleDb.OleDbConnection(ConnectionString)
@@ -32,6 +32,8 @@ Public Class Status
             Next
             cmd3.ExecuteNonQuery()
         Catch ex As Exception
+            MsgBox("Erro Atualizando Status. " & Err.Description, MsgBoxStyle.Critical)
+            ws_erro = 1
             Return Nothing
         Finally
             If Conexao.State = ConnectionState.Open Then
