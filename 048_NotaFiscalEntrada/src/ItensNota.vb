@@ -161,6 +161,7 @@ Public Class ItensNota
             End If
 
             cmd = New OleDb.OleDbCommand(MySql, Conexao)
+            If Conexao.State = ConnectionState.Closed Then Conexao.Open()
             Try
                 ' CloseConnection ties Conexao to this reader, so closing the reader closes the
                 ' shared connection. The insert branch reopens Conexao when it finds it closed.

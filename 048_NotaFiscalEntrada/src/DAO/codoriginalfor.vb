@@ -38,17 +38,22 @@ Public Class CodOriginalFor
 		Catch ex As Exception
 			' Lookup errors reach the caller, unlike insert errors, which only show a message box.
 			Throw ex
+		Finally
+			If MyDR IsNot Nothing Then MyDR.Close()
 		End Try
 
 	End Function
 
 
 	''' <summary>
-	''' Runs on the shared Conexao without opening it, so the connection must already be open.
+	''' Runs on the shared Conexao, opening it only when closed (state 0).
 	''' </summary>
 	Private Function Inserir(mysql As String)
 		Dim affrows As Integer
 		cmd = New OleDbCommand(mysql, Conexao)
+		If Conexao.State = 0 Then
+			Conexao.Open()
+		End If
 		Try
 			affrows = cmd.ExecuteNonQuery()
 		Catch ex As Exception
