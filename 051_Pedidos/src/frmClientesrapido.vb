@@ -97,7 +97,7 @@ Public Class ClientesRápido
             ' Space pads the user name to 20 characters so log columns line up, e.g. "ana" gets 17
             ' spaces. Exit Sub skips phone, address and clearing, so the typed data stays on
             ' screen.
-            log(String.Format(Now & " - Erro em Clientes         - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Salvando Cliente. " & Val(TxtCódigo.Text) & " - Erro: " & Err.Description & " " & MySql), App_Path() & "LOGWALLEG.dat")
+            log(String.Format(Now & " - Erro em Clientes         - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Salvando Cliente. " & Val(TxtCódigo.Text) & " - Erro: " & Err.Description & " " & MySql), App_Path() & "LOGWALLEG.dat")
             Exit Sub
         End Try
 
