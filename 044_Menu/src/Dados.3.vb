@@ -178,7 +178,7 @@ Partial Public Class Dados
                     ' before the extra separator. For example, "AB12" is followed by one space and
                     ' 30 padding spaces.
                     linhaTexto = linhaTexto & Microsoft.VisualBasic.Mid(MyDR.Item("estoque_codigo"), 1, 6) & Trim(MyDR.Item("estoque_referência")) & " " & Space(35 - Len(Trim(MyDR.Item("estoque_referência")) & " ")) & " "
-                    linhaTexto = linhaTexto & Trim(MyDR.Item("estoque_descrição")) & Space(65 - Len(Trim(MyDR.Item("estoque_descrição"))))
+                    linhaTexto = linhaTexto & Microsoft.VisualBasic.Mid(Trim(MyDR.Item("estoque_descrição")), 1, 65) & Space(65 - Len(Microsoft.VisualBasic.Mid(Trim(MyDR.Item("estoque_descrição")), 1, 65)))
                     ' Money fields use six integer digits with a group separator and two decimals,
                     ' so 1234.5 becomes "001,234.50". The separator characters follow the current
                     ' culture.
