@@ -163,6 +163,8 @@ Partial Public Class Menu
             End If
         Catch ex As Exception
             MsgBox("Erro Durante Leitura da Tabela Senhas: " & Err.Description, vbCritical)
+        Finally
+            If MyDR IsNot Nothing AndAlso Not MyDR.IsClosed Then MyDR.Close()
         End Try
 
         'acessa as permissões para acesso de rotinas para o usuário logado
@@ -177,6 +179,7 @@ Partial Public Class Menu
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If Not MyDR.HasRows Then
                 MsgBox("Usuário Não Possui Permissão Para Utilizar o Sistema.", vbCritical)
+                MyDR.Close()
                 Exit Sub
             End If
         Catch ex As Exception
