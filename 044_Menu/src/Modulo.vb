@@ -208,7 +208,7 @@ BuraC:
 
         Try
             ' instancia o objeto de envio, passando o smtp como parâmetro
-            Dim smtp As New System.Net.Mail.SmtpClient(vSMTPprogr)
+            Using smtp As New System.Net.Mail.SmtpClient(vSMTPprogr)
 
             ' Informa as credenciais de acesso ao servidor de e-mail
             Dim User As String
@@ -229,6 +229,7 @@ BuraC:
             smtp.Send(mailMsg)
             ws_erro = 0
             MsgBox("Enviado e-mail pagamentos", MsgBoxStyle.Information)
+            End Using
 
         Catch ex As Exception
             MsgBox("Erro ao enviar e-mail de pagamentos : " & Err.Description)
@@ -261,6 +262,7 @@ BuraC:
 
             Dim Nome_Arquivo As String = strArquivoAtualizacao.Split(" ")(0).Replace(vbLf, "")
             If Nome_Arquivo.Trim = "" Then Exit For
+            If Nome_Arquivo.IndexOfAny(System.IO.Path.GetInvalidFileNameChars()) >= 0 Then Continue For
             Dim Horario_Arquivo As String = strArquivoAtualizacao.Split(" ")(1)
             If System.IO.File.Exists(App_Path() & "\" & Nome_Arquivo & ".ex") = True Then
 
@@ -268,7 +270,8 @@ BuraC:
 
                 If DateDiff("d", DataArquivo, Horario_Arquivo) > 0 Then
 
-                    System.IO.File.Move(App_Path() & "\" & Nome_Arquivo & ".ex", App_Path() & "\backup\" & Nome_Arquivo & "-" & FormatDateTime(Today, DateFormat.ShortDate).Replace("/", "-") & "-" & TimeString.Replace(":", "") & ".ex")
+                    Dim ArquivoBackup As String = App_Path() & "\backup\" & Nome_Arquivo & "-" & FormatDateTime(Today, DateFormat.ShortDate).Replace("/", "-") & "-" & TimeString.Replace(":", "") & ".ex"
+                    System.IO.File.Move(App_Path() & "\" & Nome_Arquivo & ".ex", ArquivoBackup)
 
                     Try
                         Cursor.Current = Cursors.WaitCursor
@@ -278,6 +281,10 @@ BuraC:
                         ListaTelasAtualizadas = ListaTelasAtualizadas & " - " & Nome_Arquivo & vbCrLf
                     Catch ex As Exception
                         MsgBox("Erro durante atualização do aplicativo: " & Nome_Arquivo & " " & Err.Description)
+                        If System.IO.File.Exists(App_Path() & "\" & Nome_Arquivo & ".ex") = True Then
+                            System.IO.File.Delete(App_Path() & "\" & Nome_Arquivo & ".ex")
+                        End If
+                        System.IO.File.Move(ArquivoBackup, App_Path() & "\" & Nome_Arquivo & ".ex")
                     End Try
 
 
