@@ -30,7 +30,7 @@ Partial Public Class FrmBarraProgresso
             ' CloseConnection means closing this reader also closes ConexaoGarmevio.
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If MyDR.Read Then
-                ws_opção = MyDR("data")
+                ws_opção = MyDR("data") & ""
             End If
         Catch ex As Exception
             MsgBox("Erro verificando última data. " + Err.Description)
@@ -149,7 +149,7 @@ Partial Public Class FrmBarraProgresso
             cmd = New OleDbCommand(MySql, ConexaoGarmevio)
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If MyDR.Read Then
-                ws_opção = MyDR("código")
+                ws_opção = MyDR("código") & ""
             End If
         Catch ex As Exception
             MsgBox("Erro verificando último cliente. " + Err.Description)
@@ -238,7 +238,7 @@ Partial Public Class FrmBarraProgresso
             cmd = New OleDbCommand(MySql, ConexaoGarmevio)
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If MyDR.Read Then
-                ws_opção = MyDR("código")
+                ws_opção = MyDR("código") & ""
             End If
         Catch ex As Exception
             MsgBox("Erro verificando último endereco. " + Err.Description)
@@ -328,7 +328,7 @@ Partial Public Class FrmBarraProgresso
             cmd = New OleDbCommand(MySql, ConexaoGarmevio)
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If MyDR.Read Then
-                ws_opção = MyDR("código")
+                ws_opção = MyDR("código") & ""
             End If
         Catch ex As Exception
             MsgBox("Erro verificando último telefone. " + Err.Description)

@@ -344,7 +344,7 @@ Partial Public Class FrmBarraProgresso
             If MyDR.Read Then
                 ' The maximum date is stored in a String. It is therefore converted to text in the
                 ' current culture before being passed as the filter parameter.
-                ws_opção = MyDR("data")
+                ws_opção = MyDR("data") & ""
             End If
 
         Catch ex As Exception

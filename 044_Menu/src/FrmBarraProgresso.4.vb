@@ -25,7 +25,7 @@ Partial Public Class FrmBarraProgresso
             ' CommandBehavior.CloseConnection.
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If MyDR.Read Then
-                ws_opção = MyDR("data")
+                ws_opção = MyDR("data") & ""
             End If
             FecharLeitorBackup()
         Catch ex As Exception
@@ -230,7 +230,7 @@ Partial Public Class FrmBarraProgresso
             cmd = New OleDbCommand(MySql, ConexaoGarmevio)
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If MyDR.Read Then
-                ws_opção = MyDR("lançamento")
+                ws_opção = MyDR("lançamento") & ""
             End If
             FecharLeitorBackup()
         Catch ex As Exception

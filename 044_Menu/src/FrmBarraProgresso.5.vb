@@ -29,7 +29,7 @@ Partial Public Class FrmBarraProgresso
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
             If MyDR.Read = True Then
-                ws_opção = MyDR.Item("data")
+                ws_opção = MyDR.Item("data") & ""
             End If
         Catch ex As Exception
             MsgBox("Erro verificando último recebimento. " & Err.Description)
@@ -126,7 +126,7 @@ End Sub
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
             If MyDR.Read = True Then
-                ws_opção = MyDR.Item("lançamento")
+                ws_opção = MyDR.Item("lançamento") & ""
             End If
         Catch ex As Exception
             MsgBox("Erro verificando último código original. " & Err.Description)
