@@ -32,6 +32,7 @@ Partial Public Class FrmBarraProgresso
             If MyDR.Read Then
                 ws_opção = MyDR("data") & ""
             End If
+            FecharLeitorBackup()
         Catch ex As Exception
             MsgBox("Erro verificando última data. " + Err.Description)
         End Try
@@ -151,6 +152,7 @@ Partial Public Class FrmBarraProgresso
             If MyDR.Read Then
                 ws_opção = MyDR("código") & ""
             End If
+            FecharLeitorBackup()
         Catch ex As Exception
             MsgBox("Erro verificando último cliente. " + Err.Description)
         End Try
@@ -240,6 +242,7 @@ Partial Public Class FrmBarraProgresso
             If MyDR.Read Then
                 ws_opção = MyDR("código") & ""
             End If
+            FecharLeitorBackup()
         Catch ex As Exception
             MsgBox("Erro verificando último endereco. " + Err.Description)
         End Try
@@ -330,6 +333,7 @@ Partial Public Class FrmBarraProgresso
             If MyDR.Read Then
                 ws_opção = MyDR("código") & ""
             End If
+            FecharLeitorBackup()
         Catch ex As Exception
             MsgBox("Erro verificando último telefone. " + Err.Description)
         End Try

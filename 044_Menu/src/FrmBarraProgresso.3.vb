@@ -253,6 +253,7 @@ Partial Public Class FrmBarraProgresso
                 End If
 
             End If
+            FecharLeitorBackup()
         Catch ex As Exception
             MsgBox("Erro verificando último item da nota. " & Err.Description)
         End Try
@@ -346,6 +347,7 @@ Partial Public Class FrmBarraProgresso
                 ' current culture before being passed as the filter parameter.
                 ws_opção = MyDR("data") & ""
             End If
+            FecharLeitorBackup()
 
         Catch ex As Exception
             MsgBox("Erro verificando último movimento. " & Err.Description)

@@ -31,6 +31,7 @@ Partial Public Class FrmBarraProgresso
             If MyDR.Read = True Then
                 ws_opção = MyDR.Item("data") & ""
             End If
+            FecharLeitorBackup()
         Catch ex As Exception
             MsgBox("Erro verificando último recebimento. " & Err.Description)
         End Try
@@ -128,6 +129,7 @@ End Sub
             If MyDR.Read = True Then
                 ws_opção = MyDR.Item("lançamento") & ""
             End If
+            FecharLeitorBackup()
         Catch ex As Exception
             MsgBox("Erro verificando último código original. " & Err.Description)
         End Try
