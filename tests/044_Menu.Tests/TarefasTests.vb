@@ -61,6 +61,18 @@ Public Class TarefasTests
     End Sub
 
     <Fact>
+    Public Sub KardexDeCinquentaProdutosNãoParaEmMensagem()
+        Dim f = NovoMenu("1")
+        For i As Integer = 1 To 50
+            Dados.Consultar("emp01.mdb", "insert into produtos (estoque_codigo, estoque_anterior, entradas, saídas, estoque_customédio) values (?, 10, 5, 3, 2.5)", Format(i, "000"))
+        Next
+        f.AbreBancoDados("1")
+        Call New Global.Menu.Kardex().ShowDialog()
+        Assert.Equal(50, CInt(Dados.Consultar("estoque01.mdb", "select count(*) from estoque where data=?", Today)))
+        Assert.Equal({"Kardex Finalizado."}, Caixas.Textos)
+    End Sub
+
+    <Fact>
     Public Sub AbrirEmpresaAccessFazACópiaDeSegurança()
         Dim f = NovoMenu("1", "[Ferramentas]" & vbLf & "Backup=S" & vbLf)
         f.AbreBancoDados("1")
@@ -89,6 +101,22 @@ Public Class TarefasTests
         Assert.Equal(10.5, CDbl(Dados.Consultar("emp01.mdb", "select valor from caixa where documento='1'")))
         Assert.Contains(Caixas.Textos, Function(t) t.Contains("Clientes, foram incluídos 1 registros") AndAlso t.Contains("Caixa, foram incluídos 1 registros"))
         Assert.Equal(CStr(Today), Modulo.Fu_le_Meuini("Sistema", "DataOffLine", 12))
+    End Sub
+
+    <Fact>
+    Public Sub CópiaOffLineParaUmBancoVazioCopiaSemErros()
+        Dim f = NovoMenu("999")
+        Dados.Consultar("empresa.mdb", "update empresa set TipoBcoDados='SQL', NomeDoBanco='origem', Servidor='servidor', Usuario='sa', Senha=''")
+        File.Copy(Dados.Pasta & "emp01.mdb", Dados.Pasta & "origem.mdb", True)
+        Dados.Consultar("origem.mdb", "insert into caixa (data, DC, recebimento, documento, valor) values (#01/02/2024#, 'C', 'Dinheiro', '1', 10.5)")
+        Modulo.TipoBcoDados = "SQL"
+        Modulo.PastaSistema = Dados.Pasta
+        Modulo.NomeDoBancoDados = "emp01.mdb"
+        f.ComboEmpresas.Items.Add("DEMONSTRAÇÃO")
+        f.ComboEmpresas.SelectedIndex = 0
+        f.BackupToolStripMenuItem.PerformClick()
+        Assert.Equal(10.5, CDbl(Dados.Consultar("emp01.mdb", "select valor from caixa where documento='1'")))
+        Assert.DoesNotContain(Caixas.Textos, Function(t) t.StartsWith("Erro"))
     End Sub
 
     <Fact>
