@@ -38,7 +38,7 @@ Partial Public Class CatalogoProdutos
                         ' Space pads the trimmed user name to 20 columns so log entries line up.
                         ' For example, a 3-letter name gets 17 spaces. MySql holds the last
                         ' statement assigned to it.
-                        MeuLog.log(String.Format(Now & " - " & "Produtos" & " - " & "Filial: " & NomeDaFilial & " não esta on-line" & " - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - " & "Salvando Produto. " & Trim(txtCodigo.Text) & " - " & MySql), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
+                        MeuLog.log(String.Format(Now & " - " & "Produtos" & " - " & "Filial: " & NomeDaFilial & " não esta on-line" & " - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & "Salvando Produto. " & Trim(txtCodigo.Text) & " - " & MySql), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
                     End Try
                 Catch ex As Exception
                     ' Only branches whose connection could not be built are added to Atualizadas.
@@ -63,7 +63,7 @@ Partial Public Class CatalogoProdutos
                         ModuloProduto.ConexaoSQL.Close()
                     Catch ex As Exception
                         MsgBox("Filial: " & NomeDaFilial & " não esta on-Line.", MsgBoxStyle.Critical)
-                        MeuLog.log(String.Format(Now & " - " & "Produtos" & " - " & "Filial: " & NomeDaFilial & " não esta on-line" & " - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - " & "Salvando Produto. " & Trim(txtCodigo.Text) & " - " & MySql), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
+                        MeuLog.log(String.Format(Now & " - " & "Produtos" & " - " & "Filial: " & NomeDaFilial & " não esta on-line" & " - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & "Salvando Produto. " & Trim(txtCodigo.Text) & " - " & MySql), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
                     End Try
                 Catch ex As Exception
                     Atualizadas = Atualizadas & "*** Produto não atualizado em: " & ListaDeEmpresas(NFL).j & vbNewLine
@@ -109,7 +109,7 @@ Partial Public Class CatalogoProdutos
                         FrmImportarCSV.txtMensagem.Text = FrmImportarCSV.txtMensagem.Text & "*** Filial " & NomeDaFilial & " não esta On-Line " & vbNewLine
                         FrmImportarCSV.txtMensagem.SelectionStart = Len(FrmImportarCSV.txtMensagem.Text)
                         Me.Refresh()
-                        MeuLog.log(String.Format(Now & " - " & "Produtos" & " - " & "Filial: " & NomeDaFilial & " não esta on-line" & " - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - " & "Salvando Produto. " & Trim(txtCodigo.Text) & " - " & MySql), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
+                        MeuLog.log(String.Format(Now & " - " & "Produtos" & " - " & "Filial: " & NomeDaFilial & " não esta on-line" & " - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & "Salvando Produto. " & Trim(txtCodigo.Text) & " - " & MySql), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
                     End Try
                 Catch ex As Exception
                     FrmImportarCSV.txtMensagem.Text = FrmImportarCSV.txtMensagem.Text & "*** Filial " & NomeDaFilial & " não esta On-Line " & Err.Description & vbNewLine

@@ -562,7 +562,7 @@ Partial Public Class CatalogoProdutos
             MeuLog.log(
                 String.Format(
                     Now & " - Produtos       - " & Trim(NomeDoUsuário) &
-                    Space(20 - (Len(Trim(NomeDoUsuário)))) &
+                    Space(Math.Max(0, 20 - (Len(Trim(NomeDoUsuário))))) &
                     " - Consultando Produto. " & txtCodBarras.Text & " - " & Sql), App_Path() & "LOGWALLEG.dat")
 
             ' The log line above is written before CamposText runs, so it reads the form fields as

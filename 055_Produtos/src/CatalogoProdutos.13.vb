@@ -41,7 +41,7 @@ Partial Public Class CatalogoProdutos
             Else
                 ' Space pads the user name to 20 columns so the log fields line up. For example, a
                 ' 6-character name gets 14 spaces.
-                MeuLog.log($"{Now} - Produtos       - {Trim(NomeDoUsuário)}{Space(20 - Len(Trim(NomeDoUsuário)))} - Consultando Produto. {txtCodBarras.Text} - {Sql}",
+                MeuLog.log($"{Now} - Produtos       - {Trim(NomeDoUsuário)}{Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário))))} - Consultando Produto. {txtCodBarras.Text} - {Sql}",
                        App_Path() & "LOGWALLEG.dat")
                 CamposText()
                 txtDescricao.Focus()
@@ -275,7 +275,7 @@ Partial Public Class CatalogoProdutos
         ' delete.
         MsgBox("Registro Excluido.", MsgBoxStyle.Information)
         ' This log goes to PastaSistema, while the lookup log above goes to App_Path().
-        MeuLog.log($"{Now} - Produtos       - {Trim(NomeDoUsuário)}{Space(20 - Len(Trim(NomeDoUsuário)))} - Excluindo Produto. {Trim(txtCodigo.Text)} - {MySql}",
+        MeuLog.log($"{Now} - Produtos       - {Trim(NomeDoUsuário)}{Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário))))} - Excluindo Produto. {Trim(txtCodigo.Text)} - {MySql}",
                PastaSistema & "LOGWALLEG.dat")
         LimparCampos()
 

@@ -96,7 +96,7 @@ Partial Public Class CatalogoProdutos
         Else
             ' The user name is padded to 20 characters so log columns line up; a 3-character name
             ' gets 17 spaces.
-            MeuLog.log(String.Format(Now & " - Produtos       - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Consultando Produto. " & Codigo & " - " & Sql), App_Path() & "LOGWALLEG.dat")
+            MeuLog.log(String.Format(Now & " - Produtos       - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Consultando Produto. " & Codigo & " - " & Sql), App_Path() & "LOGWALLEG.dat")
             CamposText()
         End If
 
