@@ -125,6 +125,8 @@ Partial Public Class NotaFiscal
 
         ' Only the first two characters are read. Any unknown or empty IPI code is shown as 53.
         Select Case Mid(Trim(DataGridView1.CurrentRow.Cells("CSTIPI").Value), 1, 2)
+            Case "00"
+                IPISitTrib.Text = "00 - Entrada com Recuperação de Crédito"
             Case "01"
                 IPISitTrib.Text = "01 - Entrada Tributada com Aliquota Zero"
             Case "02"
@@ -135,6 +137,8 @@ Partial Public Class NotaFiscal
                 IPISitTrib.Text = "04 - Entrada Imune"
             Case "05"
                 IPISitTrib.Text = "05 - Entrada Com Suspensão"
+            Case "49"
+                IPISitTrib.Text = "49 - Outras Entradas"
             Case "50"
                 IPISitTrib.Text = "50 - Saída Tributada"
             Case "51"
@@ -263,7 +267,7 @@ Partial Public Class NotaFiscal
         TextBox35.Text = FormatNumber(DataGridView1.CurrentRow.Cells("vICMSUFRemet").Value, 2)
 
         'FCP ST
-        If IsDBNull(DataGridView1.CurrentRow.Cells("vFCPST").Value) = False Then
+        If IsDBNull(DataGridView1.CurrentRow.Cells("vBCFCPST").Value) = False Then
             TxtBaseIcmsRetidoST.Text = FormatNumber(DataGridView1.CurrentRow.Cells("vBCFCPST").Value, 2)
         End If
         If IsDBNull(DataGridView1.CurrentRow.Cells("pFCPST").Value) = False Then
@@ -488,12 +492,12 @@ Partial Public Class NotaFiscal
         txtCBS_pRedAliq.Text = FormatNumber(DataGridView1.CurrentRow.Cells("CBS_pRedAliq").Value, 2)
         txtCBS_pAliqEfet.Text = FormatNumber(DataGridView1.CurrentRow.Cells("CBS_pAliqEfet").Value, 2)
 
-        txtIBS_cCredPres.Text = FormatNumber(DataGridView1.CurrentRow.Cells("IBSCredPres_cCredPres").Value, 2)
+        txtIBS_cCredPres.Text = DataGridView1.CurrentRow.Cells("IBSCredPres_cCredPres").Value.ToString
         txtIBS_pCredPres.Text = FormatNumber(DataGridView1.CurrentRow.Cells("IBSCredPres_pCredPres").Value, 2)
         txtIBS_vCredPres.Text = FormatNumber(DataGridView1.CurrentRow.Cells("IBSCredPres_vCredPres").Value, 2)
 
 
-        txtCBS_cCredPres.Text = FormatNumber(DataGridView1.CurrentRow.Cells("CBSCredPres_cCredPres").Value, 2)
+        txtCBS_cCredPres.Text = DataGridView1.CurrentRow.Cells("CBSCredPres_cCredPres").Value.ToString
         txtCBS_pCredPres.Text = FormatNumber(DataGridView1.CurrentRow.Cells("CBSCredPres_pCredPres").Value, 2)
         txtCBS_vCredPres.Text = FormatNumber(DataGridView1.CurrentRow.Cells("CBSCredPres_vCredPres").Value, 2)
 
