@@ -69,7 +69,7 @@ Partial Public Class NotaFiscal
         TipoImpressão.Items.Add("1 - NF-e Retrato")
         TipoImpressão.Items.Add("2 - NF-e Paisagem")
         TipoImpressão.Items.Add("4 - NFC-e")
-        TipoImpressão.Text = "1 - NF - e Retrato"
+        TipoImpressão.Text = "1 - NF-e Retrato"
         ComboModelo.Items.Add("55 - NF-e")
         ComboModelo.Items.Add("65 - NFC-e")
         ComboModelo.Text = "55 - NF-e"
@@ -112,6 +112,7 @@ Partial Public Class NotaFiscal
             ComboMoedas.Visible = True
             txtValorMoeda.Visible = True
 
+            If Conexao IsNot Nothing Then Conexao.Close()
             Conexao = New OleDb.OleDbConnection(ConnectionString)
             If Conexao.State = ConnectionState.Closed Then Conexao.Open()
             MySql = "select * from moedas "
@@ -129,6 +130,7 @@ Partial Public Class NotaFiscal
             Catch ex As Exception
                 MsgBox("Erro durante leitura da tabela moedas: " & Err.Description, MsgBoxStyle.Critical)
             Finally
+                If MyDR IsNot Nothing Then MyDR.Close()
                 ' Finally always resets to REAL at rate 1,00, even when no currency rows exist or
                 ' the read failed.
                 ComboMoedas.Text = "REAL"
@@ -147,7 +149,7 @@ Partial Public Class NotaFiscal
             ComboDecimal.Text = "0.000000"
             Decimais = "0.000000"
         Else
-            ComboDecimal.Text = "0.00000"
+            ComboDecimal.Text = "0.00"
             Decimais = "0.00"
         End If
         If Trim(Fu_le_Meuini("NotaFiscal", "RPA", 5)) <> "" Then
@@ -329,9 +331,14 @@ Partial Public Class NotaFiscal
 
             ' Movement and receivables below open the same database file as the main connection.
             ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & BancoDeDados & ";User Id=admin;Password=;"
+            If Conexao IsNot Nothing Then Conexao.Close()
             Conexao = New OleDb.OleDbConnection(ConnectionString)
-            ' This Open is outside any Try, so a failure here escapes the handler.
-            Conexao.Open()
+            ' A failure here is reported, and the file check below still runs.
+            Try
+                Conexao.Open()
+            Catch ex As Exception
+                MsgBox("Erro na Abertura do Banco de Dados.", MsgBoxStyle.Critical)
+            End Try
 
 
             ConnectionStringMovto = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & BancoDeDados & ";User Id=admin;Password=;"
@@ -344,6 +351,7 @@ Partial Public Class NotaFiscal
                 MsgBox("Erro na Abertura de Movimento.", MsgBoxStyle.Critical)
             End Try
             Try
+                If ConexaoReceber IsNot Nothing Then ConexaoReceber.Close()
                 ConexaoReceber = New OleDb.OleDbConnection(ConnectionStringReceber)
                 ConexaoReceber.Open()
             Catch ex As Exception
@@ -352,6 +360,7 @@ Partial Public Class NotaFiscal
             End Try
             Try
                 ConnectionStringNfe = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & PastaSistema & "\nfe01.mdb;User Id=admin;Password=;"
+                If ConexaoNfe IsNot Nothing Then ConexaoNfe.Close()
                 ConexaoNfe = New OleDb.OleDbConnection(ConnectionStringNfe)
                 ConexaoNfe.Open()
             Catch ex As Exception
@@ -360,6 +369,7 @@ Partial Public Class NotaFiscal
 
             Try
                 ConnectionStringIbge = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & PastaSistema & "\ibge.mdb;User Id=admin;Password=;"
+                If ConexaoIbge IsNot Nothing Then ConexaoIbge.Close()
                 ConexaoIbge = New OleDb.OleDbConnection(ConnectionStringIbge)
                 ConexaoIbge.Open()
             Catch ex As Exception
