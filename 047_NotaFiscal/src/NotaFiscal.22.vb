@@ -74,10 +74,9 @@ Partial Public Class NotaFiscal
                 .CurrentRow.Cells("pIPIDevolvido").Value = Trim(TxtPercIPIDevolvido.Text)
                 .CurrentRow.Cells("vIPIDevolvido").Value = Trim(TxtVrIPIDevolvido.Text)
 
-                ' The user name is padded to 20 characters so log columns line up. A longer name
-                ' gives Space a negative count, which raises an error. By then the row is already
-                ' changed, and the Catch below reports it.
-                MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NotaFiscalEletronica.NomeDoUsuário) & Space(20 - Len(Trim(NotaFiscalEletronica.NomeDoUsuário))) & " - Alterado Item: " & Trim(ItemCodPro.Text) & " da Nota(detalhe): " & Trim(NúmeroDaNota.Text)), NotaFiscalEletronica.App_Path() & "LogNFeXML.dat")
+                ' The user name is padded to 20 characters so log columns line up; a longer name
+                ' gets no padding.
+                MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NotaFiscalEletronica.NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NotaFiscalEletronica.NomeDoUsuário)))) & " - Alterado Item: " & Trim(ItemCodPro.Text) & " da Nota(detalhe): " & Trim(NúmeroDaNota.Text)), NotaFiscalEletronica.App_Path() & "LogNFeXML.dat")
             End With
 
         Catch ex As Exception

@@ -30,7 +30,7 @@ Partial Public Class NotaFiscal
                 Else
 
                     ' The user name is padded to 20 columns so the log lines stay aligned.
-                    MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - valor do Frete no pedido: " & ws_freteNoPedido & " difere do pedido " & Frete.Text & Trim(Me.NúmeroDaNota.Text) & " - " & MySql),
+                    MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - valor do Frete no pedido: " & ws_freteNoPedido & " difere do pedido " & Frete.Text & Trim(Me.NúmeroDaNota.Text) & " - " & MySql),
                                App_Path() & "LogNFeXML.dat")
                 End If
 
@@ -185,7 +185,7 @@ L0:
             ' returned needs instalments summing to 800.
             If ws_totalDuplicatas <> CDbl(TotalDaNota.Text) - ValorRetorno Then
                 If ws_cfop2 = Nothing Then ' se levou valor de Cfop2 não fazer comparação da somatória dupl. com a nota..
-                    MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - verificar somatória de duplicatas: " & ws_totalDuplicatas & " Vr Nota: " & TotalDaNota.Text & " NF-e: " & Trim(Me.NúmeroDaNota.Text) & " - " & MySql), App_Path() & "LogNFeXML.dat")
+                    MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - verificar somatória de duplicatas: " & ws_totalDuplicatas & " Vr Nota: " & TotalDaNota.Text & " NF-e: " & Trim(Me.NúmeroDaNota.Text) & " - " & MySql), App_Path() & "LogNFeXML.dat")
                     MsgBox("Atenção!! Total da Nota Diferente da Somatória das Duplicatas, Verificar!", vbCritical)
                     Exit Sub
                 End If
@@ -212,7 +212,7 @@ L0:
                 ' 10 = 520. A mismatch is logged and saving continues.
                 If FormatNumber(CDbl(ValorProdutos.Text) + CDbl(Frete.Text) - CDbl(Descontos.Text), 2) <> FormatNumber(CDbl(BaseIcms.Text), 2) Then
                     MsgBox("Atenção! Verificar somatória do valor base icms (valor de produtos + frete). ", vbExclamation)
-                    MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - verificar somatória do valor base de icms: " & BaseIcms.Text & " produto " & ValorProdutos.Text & " frete " & Frete.Text & " Nota de Saída. " & Trim(Me.NúmeroDaNota.Text) & " - " & MySql), App_Path() & "LogNFeXML.dat")
+                    MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - verificar somatória do valor base de icms: " & BaseIcms.Text & " produto " & ValorProdutos.Text & " frete " & Frete.Text & " Nota de Saída. " & Trim(Me.NúmeroDaNota.Text) & " - " & MySql), App_Path() & "LogNFeXML.dat")
                 End If
             End If
         End If

@@ -573,7 +573,7 @@ Partial Public Class NotaFiscal
             'Exportar o INI
             ExportaSimplesINI(Trim(NúmeroDaNota.Text))
             MsgBox("Nota Fiscal Atualizada.", 64, "Garmevio")
-            MeuLog.log(String.Format(CStr(Now) & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Atualizando Nota de Saída. " & Trim(NúmeroDaNota.Text) & " - " & MySql), App_Path() & "LogNFeXML.dat")
+            MeuLog.log(String.Format(CStr(Now) & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Atualizando Nota de Saída. " & Trim(NúmeroDaNota.Text) & " - " & MySql), App_Path() & "LogNFeXML.dat")
         End If
     End Sub
 
