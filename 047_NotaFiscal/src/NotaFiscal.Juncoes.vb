@@ -451,7 +451,7 @@ Partial Public Class NotaFiscal
     ''' is added to ws_icmsSubstTot.
     ''' </summary>
     Sub calcular_Icms_ST_Difal(ByVal valorProduto As Decimal)
-        If CDbl(Frete.Text) > 0 Then
+        If Frete.Text.Trim <> "" AndAlso CDbl(Frete.Text) > 0 Then
             ws_rateioFrete = Format((valorProduto / ws_ValorProdutos * 100), "##0.00")
             ws_rateioFrete = Format((CDbl(Frete.Text) * ws_rateioFrete / 100), "###,##0.00")
         Else

@@ -228,7 +228,7 @@ Partial Public Class NotaFiscal
                             End If
                         End If
 
-                    ElseIf CDbl(Frete.Text) > 0 Then
+                    ElseIf Frete.Text.Trim <> "" AndAlso CDbl(Frete.Text) > 0 Then
                         ' The item's share of the product total is rounded to two decimals, then
                         ' applied to freight. For example, 250 of 1000 gives 25.00%, and freight
                         ' of 80 gives 20.00. Because the share is rounded first, item parts may

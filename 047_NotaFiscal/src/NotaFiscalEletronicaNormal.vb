@@ -69,7 +69,7 @@ Partial Public Class NotaFiscal
             ' Freight is shared out by the item's percentage of the product total, and that
             ' percentage is rounded to two decimals first. Example: item 250 of 1000 is 25.00%, so
             ' freight 40 gives 10.00.
-            If Frete.Text > 0 Then
+            If Frete.Text.Trim <> "" AndAlso Frete.Text > 0 Then
                 ws_rateioFrete = Format((valorProduto / ws_ValorProdutos) * 100, "##0.00")
                 ws_rateioFrete = Format(Frete.Text * ws_rateioFrete / 100, "###,##0.00")
             Else
