@@ -755,6 +755,29 @@ Public Class NotaFiscalTests
         Assert.Equal("6102", CStr(C(Of DataGridView)(f, "DataGridView1").Rows(0).Cells("CFOP").Value))
     End Sub
 
+    ' A consumer (pessoa F) in another state: each item's DIFAL for the destination is its own base times the rate
+    ' difference (RJ 20 - 12 = 8%), not the running total of the invoice.
+    <Fact>
+    Public Sub DifalPorItem()
+        Pedido()
+        Dados.Consultar("emp01.mdb", "update clientes set pessoa='F' where codigocliente=10")
+        Dados.Consultar("emp01.mdb", "update enderecos set estado='RJ' where codcli=10")
+        Dados.Consultar("emp01.mdb", "insert into estados (sigla, estado, icms, aliqinterna, FCP, Transporte, margem, Protocolo) values ('RJ', 'RIO DE JANEIRO', 12, 20, 0, 0, 0, '')")
+        Dados.Consultar("nfe01.mdb", "insert into SitTributaria (natureza, estado, pessoa, operacaopropria, sittributaria, sittributarianfe, cfop, cfopisento, pis, cofins, tipopis, tipocofins, compoetotal) values ('VENDA', 'XX', 'F', false, '000', '000', '6108', '', '1', '1', '01', '01', '')")
+        Dim grade = C(Of DataGridView)(AbrirPedido100(), "DataGridView1")
+        Assert.Equal({8D, 8D}, grade.Rows.Cast(Of DataGridViewRow).Select(Function(r) CDec(r.Cells("vICMSUFDest").Value)).ToArray())
+    End Sub
+
+    ' A sale with no tax rule (SitTributaria) for its nature, state and person is not loaded with a made-up CFOP.
+    <Fact>
+    Public Sub PedidoSemRegra()
+        Pedido()
+        Dados.Consultar("nfe01.mdb", "delete from SitTributaria")
+        Dim f = AbrirPedido100()
+        Assert.Contains("Regra não encontrada.", Caixas.Textos)
+        Assert.Equal(0, C(Of DataGridView)(f, "DataGridView1").Rows.Count)
+    End Sub
+
     ' A cancelled order is not invoiced.
     <Fact>
     Public Sub PedidoCancelado()
