@@ -470,15 +470,20 @@ Public Class GerarBoletoClass
                 Try
                     If MyDrStatus.Read = False Then
                         MsgBox("Erro Lendo Status.", MsgBoxStyle.OkOnly)
+                        MyDrStatus.Close()
+                        Conexao.Close()
                         Exit Function
                     End If
                 Catch ex As Exception
                     MsgBox("Erro Durante Leitura de Status." & Err.Description, MsgBoxStyle.OkOnly)
+                    MyDrStatus.Close()
+                    Conexao.Close()
                     Exit Function
                 Finally
                 End Try
 
                 NumeroBoleto = MyDrStatus("duplicata")
+                MyDrStatus.Close()
                 NumeroBoleto = NumeroBoleto + 1
                 ' Same 11-digit padding as the other methods: 41 in status gives "00000000042".
                 NumeroBoleto = Format(Integer.Parse(NumeroBoleto), "00000000000")
@@ -490,6 +495,7 @@ Public Class GerarBoletoClass
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox("Erro Atualizando Ultimo Boleto em Status. " & Err.Description, MsgBoxStyle.OkOnly)
+                    Exit Function
 
                 Finally
                     Conexao.Close()
@@ -729,15 +735,20 @@ Public Class GerarBoletoClass
                 Try
                     If MyDrStatus.Read = False Then
                         MsgBox("Erro Lendo Status.", MsgBoxStyle.OkOnly)
+                        MyDrStatus.Close()
+                        Conexao.Close()
                         Exit For
                     End If
                 Catch ex As Exception
                     MsgBox("Erro Durante Leitura de Status." & Err.Description, MsgBoxStyle.OkOnly)
+                    MyDrStatus.Close()
+                    Conexao.Close()
                     Exit For
                 Finally
                 End Try
 
                 NumeroBoleto = MyDrStatus("duplicata")
+                MyDrStatus.Close()
                 NumeroBoleto = NumeroBoleto + 1
                 ' Same 11-digit padding as the other methods: 41 in status gives "00000000042".
                 NumeroBoleto = Format(Integer.Parse(NumeroBoleto), "00000000000")
@@ -749,6 +760,7 @@ Public Class GerarBoletoClass
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox("Erro Atualizando Ultimo Boleto em Status. " & Err.Description, MsgBoxStyle.OkOnly)
+                    Exit For
 
                 Finally
                     Conexao.Close()
@@ -1115,10 +1127,14 @@ Public Class GerarBoletoClass
                 Try
                     If MyDrStatus.Read = False Then
                         MsgBox("Erro Lendo Status.", MsgBoxStyle.OkOnly)
+                        MyDrStatus.Close()
+                        Conexao.Close()
                         Exit For
                     End If
                 Catch ex As Exception
                     MsgBox("Erro Durante Leitura de Status." & Err.Description, MsgBoxStyle.OkOnly)
+                    MyDrStatus.Close()
+                    Conexao.Close()
                     Exit For
                 Finally
                 End Try
@@ -1127,6 +1143,7 @@ Public Class GerarBoletoClass
                 contador = contador + 1
 
                 NumeroBoleto = MyDrStatus("duplicata")
+                MyDrStatus.Close()
                 NumeroBoleto = NumeroBoleto + 1
                 ' This bank takes 8 digits: 41 in status gives "00000042".
                 NumeroBoleto = Format(Integer.Parse(NumeroBoleto), "00000000")
@@ -1149,6 +1166,8 @@ Public Class GerarBoletoClass
                     cmd2.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox("Erro Atualizando Ultimo Boleto em Status. " & Err.Description, MsgBoxStyle.OkOnly)
+                    Conexao.Close()
+                    Exit For
 
                 Finally
                 End Try
@@ -1654,15 +1673,20 @@ Public Class GerarBoletoClass
                 Try
                     If MyDrStatus.Read = False Then
                         MsgBox("Erro Lendo Status.", MsgBoxStyle.OkOnly)
+                        MyDrStatus.Close()
+                        Conexao.Close()
                         Exit For
                     End If
                 Catch ex As Exception
                     MsgBox("Erro Durante Leitura de Status." & Err.Description, MsgBoxStyle.OkOnly)
+                    MyDrStatus.Close()
+                    Conexao.Close()
                     Exit For
                 Finally
                 End Try
 
                 NumeroBoleto = MyDrStatus("duplicata")
+                MyDrStatus.Close()
                 NumeroBoleto = NumeroBoleto + 1
                 ' Same 11-digit padding as the other methods: 41 in status gives "00000000042".
                 NumeroBoleto = Format(Integer.Parse(NumeroBoleto), "00000000000")
@@ -1673,6 +1697,8 @@ Public Class GerarBoletoClass
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox("Erro Atualizando Ultimo Boleto em Status. " & Err.Description, MsgBoxStyle.OkOnly)
+                    Conexao.Close()
+                    Exit For
 
                 Finally
                 End Try
