@@ -26,7 +26,8 @@ Public Class GerarPdfTests
     End Sub
 
     ''' <summary>An authorised nfeProc (test environment) with the given number of items, saved as CaminhoXml\chave-nfe.xml.</summary>
-    Private Shared Sub SalvarNota(itens As Integer, Optional qrCode As String = Nothing)
+    Private Shared Sub SalvarNota(itens As Integer, Optional qrCode As String = Nothing, Optional ipi As Boolean = False,
+                                  Optional duplicatas As Integer = 1, Optional infCpl As String = "PEDIDO 77")
         Dim nota = <nfeProc versao="4.00"><NFe><infNFe Id=<%= "NFe" & Chave %>>
                        <ide><cUF>35</cUF><cNF>00000123</cNF><natOp>VENDA DE MERCADORIA</natOp><mod>55</mod><serie>1</serie><nNF>123</nNF>
                            <dhEmi>2024-03-05T10:00:00-03:00</dhEmi><tpNF>1</tpNF><tpAmb>2</tpAmb><finNFe>1</finNFe></ide>
@@ -37,12 +38,13 @@ Public Class GerarPdfTests
                        <%= From i In Enumerable.Range(1, itens) Select
                            <det nItem=<%= i %>><prod><cProd>P<%= i %></cProd><cEAN></cEAN><xProd>ITEM <%= i %></xProd><NCM>73181500</NCM><CFOP>5102</CFOP>
                                <uCom>UN</uCom><qCom>2.0000</qCom><vUnCom>50.00</vUnCom><vProd>100.00</vProd><uTrib>UN</uTrib><indTot>1</indTot></prod>
-                               <imposto><ICMS><ICMS00><orig>0</orig><CST>00</CST><vBC>100.00</vBC><pICMS>18.00</pICMS><vICMS>18.00</vICMS></ICMS00></ICMS></imposto></det> %>
+                               <imposto><ICMS><ICMS00><orig>0</orig><CST>00</CST><vBC>100.00</vBC><pICMS>18.00</pICMS><vICMS>18.00</vICMS></ICMS00></ICMS>
+                               <%= If(ipi, <IPI><cEnq>999</cEnq><IPITrib><CST>50</CST><vBC>100.00</vBC><pIPI>6.50</pIPI><vIPI>6.50</vIPI></IPITrib></IPI>, Nothing) %></imposto></det> %>
                        <total><ICMSTot><vBC>100.00</vBC><vICMS>18.00</vICMS><vProd>1500.00</vProd><vNF>1500.00</vNF></ICMSTot></total>
                        <transp><modFrete>0</modFrete><transporta><CNPJ>11222333000181</CNPJ><xNome>TRANSPORTES RAPIDOS</xNome><xEnder>RUA TRES</xEnder>
                            <xMun>CAMPINAS</xMun><UF>SP</UF></transporta><vol><qVol>1</qVol><esp>CAIXA</esp><pesoB>2.500</pesoB><pesoL>2.500</pesoL></vol></transp>
-                       <cobr><dup><nDup>001</nDup><dVenc>2024-04-05</dVenc><vDup>1500.00</vDup></dup></cobr>
-                       <infAdic><infCpl>PEDIDO 77</infCpl></infAdic></infNFe>
+                       <cobr><%= From d In Enumerable.Range(1, duplicatas) Select <dup><nDup><%= d.ToString("000") %></nDup><dVenc>2024-04-05</dVenc><vDup>1500.00</vDup></dup> %></cobr>
+                       <infAdic><infCpl><%= infCpl %></infCpl></infAdic></infNFe>
                        <%= If(qrCode Is Nothing, Nothing, <infNFeSupl><qrCode><%= qrCode %></qrCode></infNFeSupl>) %></NFe>
                        <protNFe versao="4.00"><infProt><tpAmb>2</tpAmb><chNFe><%= Chave %></chNFe><dhRecbto>2024-03-05T10:01:00-03:00</dhRecbto>
                            <nProt>135240000012345</nProt><cStat>100</cStat><xMotivo>Autorizado o uso da NF-e</xMotivo></infProt></protNFe></nfeProc>
@@ -83,6 +85,38 @@ Public Class GerarPdfTests
         Assert.DoesNotContain("(ITEM 54)", pdf(0))
         Assert.Contains("(ITEM 54)", pdf(1))
         Assert.Contains("(Página 2 de 2)", pdf(1))
+    End Sub
+
+    <Fact>
+    Public Sub Danfe_traz_o_ipi_do_item()
+        Preparar()
+        SalvarNota(1, ipi:=True)
+        Call New GerarPdfNFe.GerarPDF().gerarPDF(Chave, False, False, "")
+        Assert.Contains("(6,50)", Paginas(Dados.Pasta & "nfe/pdf/" & Chave & ".pdf")(0))
+    End Sub
+
+    ' Long notes, as a firm under the Simples Nacional prints them.
+    Private Shared ReadOnly Observação As String = String.Concat(Enumerable.Repeat("DOCUMENTO EMITIDO POR ME OU EPP OPTANTE PELO SIMPLES NACIONAL. ", 10))
+
+    <Fact>
+    Public Sub Danfe_de_homologacao_com_observacao_longa_traz_o_aviso()
+        Preparar()
+        SalvarNota(1, infCpl:=Observação)
+        Call New GerarPdfNFe.GerarPDF().gerarPDF(Chave, False, False, "")
+        Assert.Contains("SEM VALOR FISCAL", Paginas(Dados.Pasta & "nfe/pdf/" & Chave & ".pdf")(0))
+    End Sub
+
+    ' The additional data box ends 290 mm from the top: no text below it (PDF y from the page's foot, in points).
+    <Fact>
+    Public Sub Danfe_com_tres_duplicatas_cabe_no_quadro()
+        Preparar()
+        SalvarNota(1, duplicatas:=3, infCpl:=Observação)
+        Call New GerarPdfNFe.GerarPDF().gerarPDF(Chave, False, False, "")
+        Dim pdf As String = Paginas(Dados.Pasta & "nfe/pdf/" & Chave & ".pdf")(0)
+        Assert.Contains("(Duplicata - Num.: 003", pdf)
+        Dim linhas = Text.RegularExpressions.Regex.Matches(pdf, "([\d.]+) Tm\s*\(([^)]+)\)\s*Tj").Cast(Of Text.RegularExpressions.Match)()
+        Assert.Contains(linhas, Function(m) m.Groups(2).Value.Contains("SIMPLES"))
+        Assert.DoesNotContain(linhas, Function(m) Double.Parse(m.Groups(1).Value, Globalization.CultureInfo.InvariantCulture) < (297 - 290) / 25.4 * 72)
     End Sub
 
     <Fact>
