@@ -63,6 +63,18 @@ Public Class GerarBoletoTests
         Assert.Equal(41, CInt(Dados.Consultar("emp01.mdb", "select duplicata from status")))
     End Sub
 
+    ' Looked up by the origin order, the slips of its titles go in one PDF named by the invoice, each number kept on its title.
+    <Fact>
+    Public Sub BoletosDoPedidoNumaSóFolha()
+        Ini("Boleto-Bradesco", "237", "[NotaFiscal]", "NumOrigemPedido=S")
+        Dados.Consultar("emp01.mdb", "update recebimento set numorigem='P7', notafiscal='123' where numerotitulo='A1'")
+        File.Delete(Dados.Pasta & "boletos/123.pdf")
+        Call New GerarBoletoClass().GerarBoletoBradescoUnico(1, "10", "P7", False, False, False, False, False)
+        Assert.Empty(Caixas.Textos)
+        Assert.Equal("%PDF", File.ReadAllText(Dados.Pasta & "boletos/123.pdf").Substring(0, 4))
+        Assert.Equal("000000000429", CStr(Dados.Consultar("emp01.mdb", "select numbanco from recebimento where numerotitulo='A1'")))
+    End Sub
+
     <Fact>
     Public Sub BoletoBancoDoBrasil()
         Ini("Boleto-Brasil", "001")
