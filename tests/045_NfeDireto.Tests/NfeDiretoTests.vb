@@ -175,6 +175,20 @@ Public Class NfeDiretoTest
         Assert.Equal(1L, Contar("Nfe01-sefaz.mdb", "Ocorrencias where NúmeroDaNota='00000101' and TipoEvento='AUT'"))
     End Sub
 
+    ''' <summary>A person's CPF stored with dots and dash (E03), and the volumes' gross weight with its decimals (X26).</summary>
+    <Fact>
+    Public Sub GravaOTxtDaNotaDePessoaFísicaComOPesoDosVolumes()
+        Dim f = Abrir()
+        NotaAEnviar()
+        Dados.Consultar("emp01.mdb", "update clientes set CgcCpf='123.456.789-09', pessoa='F' where CodigoCliente=1")
+        Dados.Consultar("emp01.mdb", "update fatura set qtevolume='2', espécievolume='CAIXA', pesobruto=2.5 where número='00000101'")
+        f.Gerar_Txt("00000101")
+        Dim txt As String = File.ReadAllText(Dados.Pasta & "NFE/00000101.txt")
+        Assert.Contains("E03|12345678909", txt)
+        Assert.DoesNotContain("E02|", txt)
+        Assert.Contains("X26|2|CAIXA||||2.500", txt)
+    End Sub
+
     ''' <summary>
     ''' The list is the main database's invoices (Nfe01-sefaz.mdb links them): the invoice is listed with its customer's
     ''' name, sent, listed again with its key and cancelled.
@@ -283,6 +297,31 @@ Public Class NfeDiretoTest
         f.Inutilizar.PerformClick()
         Assert.Contains("Inutilizacao de numero homologado Notas: 00000201 a 00000205", CStr(Dados.Consultar("Nfe01-sefaz.mdb", "select DescricaoEvento from Ocorrencias where NúmeroDaNota='00000201' and TipoEvento='INU'")))
         Assert.Contains("NFE.InutilizarNfe(11.222.333/0001-81," & Justificativa & "," & Today.Year & ",55,001,00000201,00000205)", Comandos())
+    End Sub
+
+    <Fact>
+    Public Sub NãoInutilizaNúmeroQueNãoÉNúmero()
+        Dim f = Abrir()
+        f.NotaInicial.Text = "2O1"
+        f.NotaFinal.Text = "205"
+        f.Justificativas.Text = Justificativa
+        f.Inutilizar.PerformClick()
+        Assert.Contains("Favor Preencher Nota Fiscal Inicial e Final com Números.", Caixas.Textos)
+        Assert.Equal(0L, Contar("Nfe01-sefaz.mdb", "Ocorrencias"))
+    End Sub
+
+    ''' <summary>A one-line monitor reply (its only line is also its last) decides the result.</summary>
+    <Theory>
+    <InlineData("Inutilização")>
+    <InlineData("e-mail")>
+    Public Sub LêAÚnicaLinhaDaResposta(função As String)
+        Dim resposta As String = Dados.Pasta & "resposta.txt"
+        File.WriteAllText(resposta, "ERRO: Falha na comunicacao" & vbCrLf)
+        NfeDireto.ModuloNfeDireto.ws_função = função
+        NfeDireto.ModuloNfeDireto.ws_ok = True
+        NfeDireto.LerLog.log("", resposta)
+        Assert.False(NfeDireto.ModuloNfeDireto.ws_ok)
+        Assert.Equal("ERRO: Falha na comunicacao", NfeDireto.ModuloNfeDireto.Xmotivo)
     End Sub
 
     <Fact>
