@@ -240,6 +240,7 @@ Partial Public Class NfeDireto
                 ' A blank key or one shorter than 44 characters after trimming ends the whole
                 ' loop, not just this row.
                 If Trim(DataGridView1.Rows(objeto.index).Cells("chave").Value.ToString) = "" Or Len(Trim(DataGridView1.Rows(objeto.index).Cells("chave").Value.ToString)) < 44 Then
+                    Cursor = Cursors.Default
                     MsgBox("Chave Não Encontrada.")
                     Exit Sub
                 End If
