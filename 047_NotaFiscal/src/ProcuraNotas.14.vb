@@ -183,7 +183,7 @@ Partial Public Class ProcuraNotas
                         cmd.Parameters.AddWithValue("@status", resultado.status & "")
                         cmd.Parameters.AddWithValue("@numero", ws_nota & "")
                         cmd.ExecuteNonQuery()
-                        MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Cancelando em Fatura: " & faturaColeta.Número & " - " & MySql), App_Path() & "LogNFeXML.dat")
+                        MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Cancelando em Fatura: " & faturaColeta.Número & " - " & MySql), App_Path() & "LogNFeXML.dat")
                     Catch ex As Exception
                         MsgBox("erro: " & Err.Description)
                     End Try
@@ -234,7 +234,7 @@ Partial Public Class ProcuraNotas
                             cmd.Parameters.AddWithValue("@status", Status & "")
                             cmd.Parameters.AddWithValue("@numero", ws_nota & "")
                             cmd.ExecuteNonQuery()
-                            MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Cancelando em Fatura: " & faturaColeta.Número & " - " & MySql), App_Path() & "LogNFeXML.dat")
+                            MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Cancelando em Fatura: " & faturaColeta.Número & " - " & MySql), App_Path() & "LogNFeXML.dat")
                         Catch ex As Exception
                             MsgBox("erro: " & Err.Description)
                         End Try
@@ -295,7 +295,7 @@ Partial Public Class ProcuraNotas
                         CopiarXMLEvento("110111" & faturaColeta.Chave & Format(Int32.Parse(PróximoEvento), "00") & "-procEventoNFe.pdf")
                         ' Stock is reversed only when BaixarEstoqueNF is "S" in any case.
                         If UCase(Fu_le_Meuini("Sistema", "BaixarEstoqueNF", 3)) = "S" Then
-                            MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Cancelando nota verificando estorno estoque " & ws_nota), App_Path() & "LogNFeXML.dat")
+                            MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Cancelando nota verificando estorno estoque " & ws_nota), App_Path() & "LogNFeXML.dat")
                             CancelarEstoqueNfe(ws_nota)
                         End If
                         Me.Cursor = Cursors.Default
