@@ -201,9 +201,6 @@ Partial Public Class ProcuraNotas
                         ConexaoNfe.Close()
                         Justificativas.Text = ""
                         MsgBox("Operação Concluída. Enviar e-mail para o Cliente, com as Alterações Efetuadas.")
-                        ' Exit Sub ends the handler here, so in direct mode only the first
-                        ' selected row is sent.
-                        Exit Sub
                     Catch ex As Exception
                         MsgBox("Erro ao enviar carta de correção. " & Err.Description)
                         Exit Sub
