@@ -27,10 +27,15 @@ Partial Public Class ProcuraNotas
             TxtNumNota1.Focus()
             Exit Sub
         End If
-        ' Int32.Parse throws on non-numeric input. Padding to 8 digits makes the text comparisons
-        ' in the SQL below order like numbers, e.g. "123" becomes "00000123".
-        TxtNumNota1.Text = Format(Int32.Parse(TxtNumNota1.Text), "00000000")
-        TxtNumNota2.Text = Format(Int32.Parse(TxtNumNota2.Text), "00000000")
+        ' Text that is not a whole number is refused with a message. Padding to 8 digits makes the
+        ' text comparisons in the SQL below order like numbers, e.g. "123" becomes "00000123".
+        Dim valorNota1, valorNota2 As Integer
+        If Not Int32.TryParse(TxtNumNota1.Text, valorNota1) Or Not Int32.TryParse(TxtNumNota2.Text, valorNota2) Then
+            MsgBox("Número de nota inválido.", MsgBoxStyle.Information)
+            Exit Sub
+        End If
+        TxtNumNota1.Text = Format(valorNota1, "00000000")
+        TxtNumNota2.Text = Format(valorNota2, "00000000")
         If MsgBox("Confirma Inutilização das notas de :" + TxtNumNota1.Text + " a " + TxtNumNota2.Text + "?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.No Then
             Exit Sub
         End If
@@ -340,8 +345,13 @@ Partial Public Class ProcuraNotas
             End If
             ' Pressing Enter copies the initial number into the final one, so voiding a single
             ' number is the default.
-            TxtNumNota1.Text = Format(Int32.Parse(TxtNumNota1.Text), "00000000")
-            TxtNumNota2.Text = Format(Int32.Parse(TxtNumNota1.Text), "00000000")
+            Dim valorNota As Integer
+            If Not Int32.TryParse(TxtNumNota1.Text, valorNota) Then
+                MsgBox("Número de nota inválido.", MsgBoxStyle.Information)
+                Exit Sub
+            End If
+            TxtNumNota1.Text = Format(valorNota, "00000000")
+            TxtNumNota2.Text = Format(valorNota, "00000000")
             TxtNumNota2.Focus()
         End If
     End Sub
