@@ -38,6 +38,7 @@ Partial Public Class ProcuraNotas
                 ' check ends the whole run, not just this row, and any rows after it are not sent.
                 If Trim(DataGridViewProcuraProduto.Rows(linha.index).Cells("chave").Value.ToString) = "" Or Len(Trim(DataGridViewProcuraProduto.Rows(linha.index).Cells("chave").Value.ToString)) < 44 Then
                     MsgBox("Chave Não Encontrada.")
+                    Me.Cursor = Cursors.Default
                     Exit Sub
                 Else
                     ws_chave = Trim(DataGridViewProcuraProduto.Rows(linha.index).Cells("chave").Value.ToString)
@@ -259,6 +260,7 @@ Partial Public Class ProcuraNotas
 
                 If Trim(DataGridViewProcuraProduto.Rows(linha.index).Cells("chave").Value.ToString) = "" Or Len(Trim(DataGridViewProcuraProduto.Rows(linha.index).Cells("chave").Value.ToString)) < 44 Then
                     MsgBox("Chave Não Encontrada.")
+                    Me.Cursor = Cursors.Default
                     Exit Sub
                 Else
                     ws_chave = Trim(DataGridViewProcuraProduto.Rows(linha.index).Cells("chave").Value.ToString)
