@@ -508,6 +508,26 @@ Public Class NotaFiscalTests
         Assert.Equal(1L, CLng(Dados.Consultar("nfe01.mdb", "select count(*) from ocorrencias where númerodanota='00000101' and tipoevento='CCE'")))
     End Sub
 
+    ' Two authorised invoices selected, one with an earlier letter: each letter carries the text typed, the other
+    ' invoice's letter without that invoice's earlier correction.
+    <Fact>
+    Public Sub CartaDeCorrecaoDeDuasNotas()
+        Dim g = ComMonitor()
+        Dim chave2 = Chave.Replace("0000001011000001010", "0000001021000001020")
+        Fatura("00000102", "100", chave2)
+        File.WriteAllText(Dados.Pasta & "NFE/" & chave2 & "-nfe.xml", File.ReadAllText(Dados.Pasta & "NFE/" & Chave & "-nfe.xml").Replace(Chave, chave2))
+        Dados.Consultar("nfe01.mdb", "insert into ocorrencias (númerodanota, tipoevento, númeroevento, seqevento, dataocorrencia, ocorrencia, codigoevento) values ('00000101', 'CCE', '001', '01', ?, 'PESO BRUTO CORRETO 10 KG', '110110')", Now)
+        C(Of ToolStrip)(g, "Validar").Items("btProcurar").PerformClick()
+        Dim grade = C(Of DataGridView)(g, "DataGridViewProcuraProduto")
+        grade.Rows(0).Selected = True
+        grade.Rows(1).Selected = True
+        C(Of TextBox)(g, "Justificativas").Text = "ALTERAR O ENDERECO DE ENTREGA PARA RUA DOIS"
+        Aberto(Sub() Partes.Chamar(g, "Button9_Click", Nothing, EventArgs.Empty))
+        Dim correção = Function(arquivo As String) XDocument.Load(Dados.Pasta & "Eventos/110110" & arquivo).Descendants().First(Function(x) x.Name.LocalName = "xCorrecao").Value.Trim
+        Assert.Equal("PESO BRUTO CORRETO 10 KG -  ALTERAR O ENDERECO DE ENTREGA PARA RUA DOIS", correção(Chave & "02-procEventoNFe.xml"))
+        Assert.Equal("ALTERAR O ENDERECO DE ENTREGA PARA RUA DOIS", correção(chave2 & "01-procEventoNFe.xml"))
+    End Sub
+
     ' Imprimir evento (Button3) on the direct path: GerarPdfNFe reads [Danfe]CaminhoXmlEvento\110111<chave>-procEventoNFe.xml
     ' of the selected 'CAN' event and saves <chave>-procEventoNFe.pdf in [Danfe]caminhoPdfEvento.
     <Fact>
@@ -634,6 +654,23 @@ Public Class NotaFiscalTests
         f.Dispose()
     End Sub
 
+    ' Inutilizar a range whose invoices were saved but never sent: answering Yes marks every one of them INUTIL., and an
+    ' authorised invoice in the range keeps its status.
+    <Fact>
+    Public Sub InutilizarFaixaDeNotasSalvas()
+        Dim g = ComMonitor()
+        Fatura("00000102")
+        Fatura("00000103")
+        Fatura("00000104", "100")
+        C(Of TextBox)(g, "TxtNumNota1").Text = "102"
+        C(Of TextBox)(g, "TxtNumNota2").Text = "104"
+        C(Of TextBox)(g, "Justificativas").Text = "NUMERACAO PULADA POR ERRO DO SISTEMA"
+        Partes.Chamar(g, "BtnInutilizar_Click", Nothing, EventArgs.Empty)
+        Assert.Equal("INUTIL.", Dados.Consultar("emp01.mdb", "select motivo from fatura where número='00000102'"))
+        Assert.Equal("INUTIL.", Dados.Consultar("emp01.mdb", "select motivo from fatura where número='00000103'"))
+        Assert.Equal("100", Dados.Consultar("emp01.mdb", "select status from fatura where número='00000104'"))
+    End Sub
+
     ' Condições de pagamento (Button31): Gravar adds a condition with its terms.
     <Fact>
     Public Sub CadastrarCondicao()
@@ -703,6 +740,24 @@ Public Class NotaFiscalTests
             Dim mensagem = File.ReadAllText(Directory.GetFiles(caixa).Single())
             Assert.Contains("alfa@exemplo.com", mensagem)
             Assert.Contains(Chave & "-nfe.xml", mensagem)
+        Finally
+            servidor.Kill()
+        End Try
+    End Sub
+
+    ' E-mail by SMTP to a customer whose NF-e address ends with the list's separator ("alfa@exemplo.com;"): it is sent.
+    <Fact>
+    Public Sub EnviarEmailComSeparadorNoFim()
+        Dim g = ComMonitor()
+        Dados.Consultar("emp01.mdb", "update clientes set emailnfe='alfa@exemplo.com;' where codigocliente=10")
+        File.AppendAllText(Dados.Pasta & "estoque.ini", "smtp=127.0.0.1" & vbCrLf & "porta=2527" & vbCrLf & "SSL=N" & vbCrLf & "timeout=20000" & vbCrLf & "email=nfe@empresa.com.br" & vbCrLf)
+        Dim caixa = Dados.Pasta & "mensagens"
+        If Directory.Exists(caixa) Then Directory.Delete(caixa, True)
+        Dim servidor = Process.Start(New ProcessStartInfo("bash", """" & Path.GetFullPath(Dados.Pasta & "../../../stubs/smtp/start.sh") & """ 2527 """ & caixa & """") With {.UseShellExecute = False})
+        Try
+            Threading.Thread.Sleep(1500)
+            Partes.Chamar(g, "Button7_Click", Nothing, EventArgs.Empty)
+            Assert.Contains("alfa@exemplo.com", File.ReadAllText(Directory.GetFiles(caixa).Single()))
         Finally
             servidor.Kill()
         End Try
@@ -844,6 +899,19 @@ Public Class NotaFiscalTests
         Assert.Equal({"Lote processado."}, Caixas.Textos)
         Assert.Equal(10, CStr(Dados.Consultar("emp01.mdb", "select gnre from fatura where número='00000101'")).Length)
         Assert.True(File.Exists(Dados.Pasta & "PDF/" & Today.ToString("ddMMyyyy") & "/101-guia.pdf"))
+    End Sub
+
+    ' GNRE of a sale to RS with a DIFAL FCP below one real and ICMS-ST: the guide's INI asks for receita 100102 (DIFAL).
+    <Fact>
+    Public Sub GuiaGnreComFcpMenorQueUm()
+        Dim g = ComMonitor()
+        Dados.Consultar("emp01.mdb", "insert into estados (sigla, estado, icms, aliqinterna, FCP, Transporte, margem, Protocolo) values ('RS', 'RIO GRANDE DO SUL', 12, 17, 0, 0, 0, '')")
+        Dados.Consultar("emp01.mdb", "update fatura set estado='RS', vICMSUFDest=0, vFCPUFDest=0.4, icmsubst=10, gnre='' where número='00000101'")
+        Directory.CreateDirectory(Dados.Pasta & "Logs")
+        C(Of ToolStrip)(g, "Validar").Items("GNRE").PerformClick()
+        Dim guia = File.ReadAllText(Dados.Pasta & "Logs/00000101-GNRE.ini")
+        Assert.Contains("receita=100102", guia)
+        Assert.DoesNotContain("receita=100099", guia)
     End Sub
 
     ' Boletos (Bradesco, 039): one slip per receivable of the invoice; its bank number kept in recebimento.
