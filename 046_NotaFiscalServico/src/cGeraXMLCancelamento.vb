@@ -21,6 +21,7 @@ Public Class cGeraXMLCancelamento
         frmNFSe_Home.rTxtRetorno.Text += "Gerando XML de Cancelamento" & vbCrLf
         File.Delete(App_Path() & "\Temp\RPSCancel_Temp.xml")
         objXML = File.CreateText(App_Path() & "\Temp\RPSCancel_Temp.xml")
+        Try
         XML = "<?xml version=" & Chr(34) & "1.0" & Chr(34) & " encoding=" & Chr(34) & "UTF-8" & Chr(34) & "?>"
         objXML.WriteLine(XML)
         XML = "<ns1:PedidoCancelamentoNFe xmlns:ns1=" & Chr(34) & "http://www.prefeitura.sp.gov.br/nfe" & Chr(34) & " xmlns:xsi=" & Chr(34) & "http://www.w3.org/2001/XMLSchema-instance" & Chr(34) & " xsi:schemaLocation=" & Chr(34) & "http://www.prefeitura.sp.gov.br/nfe/ws/cancelamentoNFe" & Chr(34) & ">"
@@ -30,7 +31,9 @@ Public Class cGeraXMLCancelamento
         XML = "</ns1:PedidoCancelamentoNFe>"
         objXML.WriteLine(XML)
         objXML.Flush()
-        objXML.Close()
+        Finally
+            objXML.Close()
+        End Try
         Return (App_Path() & "\Temp\RPSCancel_Temp.xml")
     End Function
 
