@@ -185,7 +185,7 @@ Public Class cSignatureXML
 
     ''' <summary>
     ''' With an empty serial, the user picks among certificates allowing digital signature, whatever
-    ''' their dates. Otherwise the serial is searched only among certificates valid now that also
+    ''' their dates. Otherwise the serial is searched only among signing certificates valid now that also
     ''' pass chain validation. An empty certificate, not Nothing, comes back when nothing is found.
     ''' </summary>
     Private Function ObtemCertificado(ByVal serialCert As String) As X509Certificate2
@@ -211,7 +211,7 @@ Public Class cSignatureXML
                 objCertificado = objCertSelCollection.Item(0)
             End If
         Else
-            Dim objStoreCollFindCert As X509Certificate2Collection = objStoreCollection2.Find(X509FindType.FindBySerialNumber, serialCert, True)
+            Dim objStoreCollFindCert As X509Certificate2Collection = objStoreCollection2.Find(X509FindType.FindByKeyUsage, X509KeyUsageFlags.DigitalSignature, False).Find(X509FindType.FindBySerialNumber, serialCert, True)
 
             If objStoreCollFindCert.Count = 0 Then
                 objCertificado.Reset()
