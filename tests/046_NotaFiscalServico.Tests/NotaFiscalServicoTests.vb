@@ -158,6 +158,41 @@ Public Class NotaFiscalServicoTests
         Assert.Equal(Format(100, "##,##0.00"), g.txtValorNFSe.Text)
     End Sub
 
+    Private Sub Preencher(g As frmGeraNFSe, descricao As String)
+        g.txtCodCliente.Text = "5"
+        Partes.Chamar(g, "txtCodCliente_KeyDown", g.txtCodCliente, New KeyEventArgs(Keys.Enter))
+        g.cboxCodServicos.SelectedIndex = 0
+        g.cboxTipoTributacao.SelectedIndex = 0
+        g.cboxStatusNota.SelectedIndex = 0
+        g.txtDescricaoNota.Text = descricao
+    End Sub
+
+    <Fact>
+    Public Sub GeraRPSComEComercialNoTexto()
+        Dados.Consultar("emp01.mdb", "update clientes set RazaoSocial=? where CodigoCliente=5", "ALFA & FILHOS LTDA")
+        Dim g = Gerar()
+        Preencher(g, "SUPORTE & MANUTENÇÃO")
+        g.txtValorNFSe.Text = "150,00"
+        g.cmdGravarNFSe.PerformClick()
+        Assert.Empty(Caixas.Textos)
+        Assert.Equal("Gerada", Status(1))
+        Dim doc As New System.Xml.XmlDocument
+        doc.Load(Dados.Pasta & "NFSe/RPS000000000001.xml")
+        Assert.Equal("ALFA & FILHOS LTDA", doc.GetElementsByTagName("RazaoSocialTomador")(0).InnerText)
+        Assert.StartsWith("SUPORTE & MANUTENÇÃO", doc.GetElementsByTagName("Discriminacao")(0).InnerText)
+    End Sub
+
+    <Fact>
+    Public Sub GravaDeNovoSemRepetirADescricao()
+        Dim g = Gerar()
+        Preencher(g, "DESENVOLVIMENTO DE SISTEMA")
+        g.cmdGravarNFSe.PerformClick()
+        Assert.Null(Status(1))
+        g.txtValorNFSe.Text = "150,00"
+        g.cmdGravarNFSe.PerformClick()
+        Assert.Equal("DESENVOLVIMENTO DE SISTEMA" & vbCrLf, Dados.Consultar("NFSe.mdb", "select Descricao from Nota_Servico where Numero_Nota=1"))
+    End Sub
+
     <Fact>
     Public Sub ClienteSemEnderecoNaoEntra()
         Dim g = Gerar()
