@@ -22,11 +22,12 @@ Namespace DAO
         End Function
         Public Function ConsultarTitulosEmAberto(CódigoDoCliente As Integer,
                                                   PeríodoInicial As Date, PeríodoFinal As Date)
-            ' The date literal syntax depends on the backend: quoted strings when TipoBcoDados is
-            ' "SQL", #-delimited literals otherwise. Both bounds are inclusive, and only titles
+            ' The dates go as parameters when TipoBcoDados is "SQL", as invariant month-first
+            ' #-delimited literals otherwise. Both bounds are inclusive, and only titles
             ' with no payment date are returned.
             If Global.NotaFiscal.NotaFiscalEletronica.TipoBcoDados = "SQL" Then
-                MySql = "select * from Recebimento where idcliente=" & CódigoDoCliente & " and vencimento >='" & PeríodoInicial & "' and vencimento <='" & PeríodoFinal & "' and pagamento is null "
+                MySql = "select * from Recebimento where idcliente=" & CódigoDoCliente & " and vencimento >= ? and vencimento <= ? and pagamento is null "
+                Return Consultar(MySql, PeríodoInicial, PeríodoFinal)
             Else
                 MySql = "select * from Recebimento where idcliente=" & CódigoDoCliente & " and vencimento >=#" & PeríodoInicial.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# and vencimento <=#" & PeríodoFinal.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# and pagamento is null "
             End If
