@@ -123,9 +123,15 @@ Public Class FrmCancelar
                 System.Threading.Thread.Sleep(1000)
                 ' Polls once a second for the tool's reply file. The extra second after it appears
                 ' gives the tool time to finish writing before LerLog reads it. The UI thread is
-                ' blocked while it waits.
+                ' blocked while it waits; every 30 seconds the user is asked whether to keep waiting.
+                Dim espera As Integer = 0
                 While Dir(PathSaiNfe, FileAttribute.Normal) = ""
                     System.Threading.Thread.Sleep(1000)
+                    espera += 1
+                    If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                        Me.Cursor = Cursors.Default
+                        Return
+                    End If
                 End While
                 System.Threading.Thread.Sleep(1000)
                 LerLog.log(ws_nota, PathSaiNfe)
@@ -359,8 +365,14 @@ Public Class FrmCancelar
                 NumSeqEvento = Sequencial
                 LimparLog.logEvento(PathSaiNfe)
                 MeuLog.log("NFE.CartadeCorrecao(" & ws_linha & ")", PathEntNfe)
+                Dim espera As Integer = 0
                 While Dir(PathSaiNfe, FileAttribute.Normal) = ""
                     System.Threading.Thread.Sleep(1000)
+                    espera += 1
+                    If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                        Me.Cursor = Cursors.Default
+                        Return
+                    End If
                 End While
                 System.Threading.Thread.Sleep(1000)
                 LerLog.log(ws_nota, PathSaiNfe)
