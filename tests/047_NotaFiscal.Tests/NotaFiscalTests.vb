@@ -1040,4 +1040,46 @@ Public Class NotaFiscalTests
             Assert.Equal("parado", File.ReadAllText(registro))
         End If
     End Sub
+
+    ' Carta de Correção for two selected notes (FrmCancelar): each note's letter carries the reason typed.
+    <Fact>
+    Public Sub CartaDeCorrecaoDeDuasNotasPeloCancelar()
+        Const Chave2 As String = "35261211222333000181550010000001021000001020"
+        Dim g = ComMonitor()
+        Fatura("00000102", "100", Chave2)
+        File.WriteAllText(Dados.Pasta & "NFE/" & Chave2 & "-nfe.xml", File.ReadAllText(Dados.Pasta & "NFE/" & Chave & "-nfe.xml").Replace(Chave, Chave2).Replace("<nNF>101<", "<nNF>102<"))
+        C(Of ToolStrip)(g, "Validar").Items("btProcurar").PerformClick()
+        Dim grade = C(Of DataGridView)(g, "DataGridViewProcuraProduto")
+        grade.Rows(0).Selected = True
+        grade.Rows(1).Selected = True
+        Dim carta = Partes.Formulário(Of FrmCancelar)()
+        C(Of TextBox)(carta, "txtMotivo").Text = "ALTERAR O ENDERECO DE ENTREGA PARA RUA DOIS"
+        carta.Correção()
+        Caixas.Esperar()
+        For Each nota In {"00000101", "00000102"}
+            Assert.Equal("ALTERAR O ENDERECO DE ENTREGA PARA RUA DOIS", Dados.Consultar("nfe01.mdb", "select ocorrencia from ocorrencias where númerodanota=? and tipoevento='CCE'", nota))
+        Next
+    End Sub
+
+    ' Municípios (FrmIBGE): Alterar changes the town chosen in the grid, not every town of its state.
+    <Fact>
+    Public Sub MunicipioAlteradoSozinho()
+        For Each m In {"3548500 SANTOS", "3550308 SAO PAULO"}
+            Dados.Consultar("ibge.mdb", "insert into IBGE (UF, Estado, NomeUF, Munic, NomeMunic) values ('35', 'SP', 'SAO PAULO', ?, ?)", m.Substring(0, 7), m.Substring(8))
+        Next
+        Dim f = Tela()
+        Dim i = Partes.Formulário(Of FrmIBGE)()
+        i.Show()
+        C(Of ComboBox)(i, "txtestado").Text = "SP"
+        C(Of TextBox)(i, "txtNomeMunic").Text = "SANTOS"
+        C(Of Button)(i, "Button4").PerformClick()
+        Partes.Chamar(i, "dgvData_CellContentClick", Nothing, New DataGridViewCellEventArgs(0, 0))
+        C(Of TextBox)(i, "txtNomeMunic").Text = "SANTOS (PORTO)"
+        C(Of Button)(i, "Button2").PerformClick()
+        Caixas.Esperar()
+        Assert.Equal("SANTOS (PORTO)", Dados.Consultar("ibge.mdb", "select NomeMunic from IBGE where Munic='3548500'"))
+        Assert.Equal("SAO PAULO", Dados.Consultar("ibge.mdb", "select NomeMunic from IBGE where Munic='3550308'"))
+        i.Dispose()
+        f.Dispose()
+    End Sub
 End Class
