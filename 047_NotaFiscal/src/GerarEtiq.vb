@@ -265,6 +265,7 @@ Public Class GerarEtiq
                 ' shown and the text part of the label is still printed.
                 Dim img As Image = Image.FromFile(App_Path() + Fu_le_Meuini("NotaFiscal", "LogoEtiqueta", 200))
                 e.Graphics.DrawImage(img, 235, 15, 80, 35)
+                img.Dispose()
             Catch ex As Exception
                 MsgBox("Erro Durante Leitura do Logo, Verificar Estoque.ini, [NotaFiscal]LogoEtiqueta " & Err.Description)
             End Try
@@ -337,7 +338,8 @@ Public Class GerarEtiq
 
             b = Nothing
         Catch ex As Exception
-
+            MsgBox("Erro ao gerar código de barras para NFe: " & Fatura.Número & " - " & ex.Message, MsgBoxStyle.Critical)
+            Exit Sub
         End Try
 
         ' This is the running y position. Content sits at 20 (barcode, 50 high), 30, 50, 75, 95,
@@ -446,7 +448,8 @@ Public Class GerarEtiq
 
             b = Nothing
         Catch ex As Exception
-
+            MsgBox("Erro ao gerar código de barras para NFe: " & Fatura.Número & " - " & ex.Message, MsgBoxStyle.Critical)
+            Exit Sub
         End Try
 
         ' This is the running y position. Content sits at 30 (barcode, 30 high, with Volume beside
