@@ -14,9 +14,12 @@ Public Class MeuLog
             Directory.CreateDirectory(Path.GetDirectoryName(Defaultlogfile))
             sw = File.AppendText(Defaultlogfile)
         End If
-        sw.WriteLine(msg)
-        sw.Flush()
-        sw.Close()
+        Try
+            sw.WriteLine(msg)
+            sw.Flush()
+        Finally
+            sw.Close()
+        End Try
     End Sub
 End Class
 
@@ -64,9 +67,12 @@ Public Class LogBoleto
             Else
                 sw = File.AppendText(Defaultlogfile)
             End If
-            sw.WriteLine(msg)
-            sw.Flush()
-            sw.Close()
+            Try
+                sw.WriteLine(msg)
+                sw.Flush()
+            Finally
+                sw.Close()
+            End Try
         Catch ex As Exception
             ' Open or write failures are logged through MeuLog rather than raised.
             Global.NotaFiscal.MeuLog.log(Now() & " - Erro Abrindo Arquivo Log. ", NotaFiscalEletronica.App_Path() & "Pedidositelog.dat")

@@ -13,9 +13,12 @@ Public Class LogSefaz
 
             Dim mailwriter As IO.StreamWriter
             mailwriter = IO.File.CreateText(nomearquivo)
-            mailwriter.WriteLine(msg)
-            mailwriter.Flush()
-            mailwriter.Close()
+            Try
+                mailwriter.WriteLine(msg)
+                mailwriter.Flush()
+            Finally
+                mailwriter.Close()
+            End Try
         Catch ex As Exception
             MeuLog.log(Now() & " - Erro Abrindo Arquivo Texto Sefaz. ", NotaFiscalEletronica.App_Path() & "Sefaz.dat")
         End Try
