@@ -127,15 +127,20 @@ Partial Public Class Recebimentos
                 Try
                     If MydrStatus.Read() = False Then
                         MsgBox("Erro Lendo Status.")
+                        MydrStatus.Close()
+                        Conexao.Close()
                         Exit For
                     End If
                 Catch ex As Exception
                     MsgBox("Erro Durante Leitura de Status." & Err.Description)
+                    MydrStatus.Close()
+                    Conexao.Close()
                     Exit For
                 End Try
                 ' The counter in status holds the last number issued. For example, duplicata
                 ' 41 becomes 42 and is formatted as "00000042".
                 NumeroBoleto = MydrStatus("duplicata")
+                MydrStatus.Close()
                 NumeroBoleto = NumeroBoleto + 1
                 NumeroBoleto = Format(Integer.Parse(NumeroBoleto), "00000000")
 
@@ -151,6 +156,7 @@ Partial Public Class Recebimentos
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox("Erro Atualizando Ultimo Boleto em Status. " & Err.Description)
+                    Exit For
                 Finally
                     Conexao.Close()
                 End Try

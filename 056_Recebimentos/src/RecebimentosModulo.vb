@@ -246,15 +246,20 @@ L0:
                 If MydrStatus.Read Then
                 Else
                     MsgBox("Erro Lendo Status.")
+                    MydrStatus.Close()
+                    Conexao.Close()
                     Exit Sub
                 End If
             Catch ex As Exception
                 MsgBox("Erro Durante Leitura de Status." & Err.Description)
+                MydrStatus.Close()
+                Conexao.Close()
                 Exit Sub
             End Try
 
 
             NumeroBoleto = MydrStatus.Item("duplicata")
+            MydrStatus.Close()
             NumeroBoleto = NumeroBoleto + 1
             NumeroBoleto = Format(Integer.Parse(NumeroBoleto), "00000000000")
 
@@ -264,6 +269,8 @@ L0:
                 cmd.ExecuteNonQuery()
             Catch ex As Exception
                 MsgBox("Erro Atualizando Ultimo Boleto em Status. " & Err.Description)
+                Conexao.Close()
+                Exit Sub
             End Try
 
 
