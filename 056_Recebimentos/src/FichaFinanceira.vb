@@ -1407,7 +1407,7 @@ Public Class FichaFinanceira
             End Select
             If Trim(Fu_le_Meuini("Boleto-Padrao", "boleto", 20)).ToUpper.StartsWith("BOLETO-INTER") Then
 
-            Else
+            ElseIf dValues IsNot Nothing Then
                 ' For the other banks only the grid is updated here: dValues(0) goes into Banco,
                 ' (1) into Agencia and (3) into numbanco. dValues(2) is not shown.
                 row.Cells(9).Value = dValues(0)
