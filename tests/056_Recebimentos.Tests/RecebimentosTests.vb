@@ -700,6 +700,18 @@ Public Class RecebimentosTests
     End Sub
 
     <Fact>
+    Public Sub BoletoDaFichaNãoGeradoSóComAMensagem()
+        Dim ficha = AbrirFicha("Em Aberto")
+        Ini(ContaBradesco())
+        Dados.Consultar("emp01.mdb", "delete from status") ' no counter to draw the number from: 039 stops the slip
+        ficha.DataFicha.ClearSelection()
+        ficha.DataFicha.Rows(0).Selected = True
+        ficha.GerarBoletoToolStripMenuItem.PerformClick()
+        Assert.Equal({"Confirma emissão dos títulos selecionados?", "Erro Lendo Status.", "Operação Concluída, Foram Processados: 1 Títulos."}, Caixas.Textos.ToArray())
+        Assert.Equal("", Convert.ToString(ficha.DataFicha.Rows(0).Cells(12).Value).Trim())
+    End Sub
+
+    <Fact>
     Public Sub ClienteEscolhidoNaPesquisa()
         Dados.Consultar("emp01.mdb", "insert into telefones (codcli, codigo, telefone) values (10, 1, '1133334444')")
         Dados.Consultar("emp01.mdb", "insert into clientes (codigocliente, razaosocial) values (20, 'BETA SA')")
