@@ -144,10 +144,12 @@ Public Class AlterarConta
             MyDR = cmd.ExecuteReader(System.Data.CommandBehavior.CloseConnection)
 
             If MyDR.Read() Then
+                MyDR.Close()
                 MsgBox("Atividade Já Cadastrada.", MsgBoxStyle.Information, "Garmevio")
                 txtnomebanco.Focus()
                 Exit Sub
             End If
+            MyDR.Close()
         End If
 
         Sql = "update atividade set atividade = ? where código = ?"
