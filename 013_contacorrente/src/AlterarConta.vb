@@ -201,10 +201,12 @@ Public Class AlterarConta
 
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If MyDR.Read Then
+                MyDR.Close()
                 MsgBox("Atividade Já Cadastrada.", MsgBoxStyle.Information, "Garmevio")
                 Me.txtnomebanco.Focus()
                 Exit Sub
             End If
+            MyDR.Close()
         End If
 
         Sql = "update atividade set atividade = ? where código = ?"
