@@ -118,9 +118,9 @@ Public Class clientes
                 If Trim(.Pessoa) = "" Then
                     MsgBox("Verificar Tipo de Pessoa (Física/Jurídica) No Cadastro do Cliente.", MsgBoxStyle.Critical)
                 End If
-                ' This relies on CgcCpf being set above, so keep that order. A value longer than
-                ' 11 characters gives "J", otherwise "F".
-                If Len(.CgcCpf) > 11 Then
+                ' This relies on CgcCpf being set above, so keep that order. A value of more than
+                ' 11 digits gives "J", otherwise "F".
+                If Len(EliminaPontoseBarras(.CgcCpf)) > 11 Then
                     .Pessoa = "J"
                 Else
                     .Pessoa = "F"
