@@ -649,6 +649,22 @@ Public Class CaixaTests
         Assert.Equal(0, CInt(Dados.Consultar("emp01.mdb", "select count(*) from fatura where número='00000011'")))
     End Sub
 
+    ''' <summary>A customer with no Pessoa whose CPF is stored with dots and dash is a person: the NFC-e looks for the rule of "F".</summary>
+    <Fact>
+    Public Sub NFCeDeClienteSemPessoaComCpfFormatado()
+        Monitor()
+        Ini("Caixa", "NFCe", "S")
+        Dados.Consultar("emp01.mdb", "insert into clientes (CodigoCliente, RazaoSocial, CgcCpf) values ('1', 'CLIENTE TESTE', '123.456.789-09')")
+        Dados.Consultar("emp01.mdb", "insert into Enderecos (codcli, codigo, descricao, rua, numero, complemento, bairro, cidade, cep, estado, codmunicípio) values (1, 1, 'COMERCIAL', 'RUA DOIS', '20', '', 'CENTRO', 'RIO DE JANEIRO', '20000-000', 'RJ', '3304557')")
+        Pedido(7, 2, cliente:=1)
+        Pedido(8, 1)
+        Dim f = Abrir()
+        f.DataGridView1.CurrentCell = f.DataGridView1.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = 7).Cells(0)
+        Caixas.AoAbrir = Sub(t) If TypeOf t Is TelaRecebimento Then CType(t, TelaRecebimento).cmdConfirmarPagamento.PerformClick()
+        f.cmdCFe.PerformClick()
+        Assert.Contains(Caixas.Textos, Function(t) t.StartsWith("Regras não encontradas para NFC-e, pessoa & F,"))
+    End Sub
+
     <Fact>
     Public Sub SairFechaOCaixa()
         Dim f = Abrir()
