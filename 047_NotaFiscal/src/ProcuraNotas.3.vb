@@ -49,9 +49,15 @@ Partial Public Class ProcuraNotas
 
                 Threading.Thread.Sleep(1000)
 
-                ' Polls once a second until Dir finds something at PathSaiNfe, with no time limit.
+                ' Polls once a second until Dir finds something at PathSaiNfe, asking every 30
+                ' seconds whether to keep waiting.
+                Dim espera As Integer = 0
                 Do Until Dir(PathSaiNfe) <> ""
                     Threading.Thread.Sleep(1000)
+                    espera += 1
+                    If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                        Exit Sub
+                    End If
                 Loop
 
                 ' This extra pause comes after the response appears and before it is read.
@@ -293,8 +299,13 @@ Partial Public Class ProcuraNotas
             MeuLog.log("NFE.ImprimirEventoPDF(" & nota & ")", PathEntNfe)
 
             ' Waits for the monitor's response, relying on the folder having been emptied above.
+            Dim espera As Integer = 0
             Do Until Dir(PathSaiNfe) <> ""
                 Threading.Thread.Sleep(1000)
+                espera += 1
+                If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                    Exit Sub
+                End If
             Loop
 
             Threading.Thread.Sleep(1000)
