@@ -550,12 +550,19 @@ Partial Public Class ProcuraNotas
         ws_ok = False
         ws_erro = 0
         ' The handshake works like this: clear the reply file, write the command into the
-        ' component's input file, then poll until the reply file reappears. The loop has no limit
-        ' and holds the form thread, so the UI stays frozen until the component answers.
+        ' component's input file, then poll until the reply file reappears. The loop holds the
+        ' form thread, so the UI stays frozen until the component answers; every 30 seconds the
+        ' user is asked whether to keep waiting.
         LimparLog.logEvento(PathSaiNfe)
         MeuLog.log("GNRE.GerarGuia(" & PathLogs & "\" & ws_nota & "-GNRE.ini)", PathEntNfe)
+        Dim espera As Integer = 0
         While Dir(PathSaiNfe) = ""
             Threading.Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Me.Cursor = Cursors.Default
+                Exit Sub
+            End If
         End While
         ' This extra second gives the component time to finish writing the reply before it is
         ' read.
@@ -573,8 +580,14 @@ Partial Public Class ProcuraNotas
         ' The print command names the file by Recibo, which only the generate reply above can have
         ' set. This step must therefore stay after the first round.
         MeuLog.log("GNRE.ImprimirGnrePdf(" & PathLogs & "\" & Recibo & "-pro-rec-soap.xml)", PathEntNfe)
+        espera = 0
         While Dir(PathSaiNfe) = ""
             Threading.Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Me.Cursor = Cursors.Default
+                Exit Sub
+            End If
         End While
         Threading.Thread.Sleep(1000)
         LerLog.log(ws_nota, PathSaiNfe)
