@@ -127,10 +127,17 @@ Partial Public Class ProcuraNotas
 
         MeuLog.log("NFE.EnviarNfe(" & PathLogs & "\" & ws_chave & "-nfe.xml,0,0,0,0,1,0,0)", PathEntNfe)
 
-        ' Any file at PathSaiNfe counts as the reply; this polls every 2 seconds on the UI thread
-        ' with no upper bound, so the form does not respond until it appears.
+        ' Any file at PathSaiNfe counts as the reply; this polls every 2 seconds on the UI thread,
+        ' so the form does not respond until it appears; every 30 seconds the user is asked
+        ' whether to keep waiting.
+        Dim espera As Integer = 0
         While Dir$(PathSaiNfe) = ""
             Sleep(2000)
+            espera += 2
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Cursor = System.Windows.Forms.Cursors.Default
+                Exit Sub
+            End If
         End While
 
         LerLog.log(ws_nota, PathSaiNfe)
