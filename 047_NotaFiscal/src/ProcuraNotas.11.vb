@@ -78,8 +78,14 @@ Partial Public Class ProcuraNotas
 
                     ' Blocks the UI thread, polling once a second, until a file exists at
                     ' PathSaiNfe; the component's reply is expected there.
+                    Dim espera As Integer = 0
                     Do While Dir(PathSaiNfe, FileAttribute.Normal) = ""
                         Threading.Thread.Sleep(1000)
+                        espera += 1
+                        If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                            Cursor = Cursors.Default
+                            Exit Sub
+                        End If
                     Loop
                     ' Reading starts one second after the reply file appears, not at once.
                     Threading.Thread.Sleep(1000)
@@ -150,8 +156,14 @@ Partial Public Class ProcuraNotas
                     End If
                     MeuLog.log(LogArquivoInTarquivo, PathEntNfe)
 
+                    Dim espera As Integer = 0
                     Do While Dir(PathSaiNfe, FileAttribute.Normal) = ""
                         Threading.Thread.Sleep(1000)
+                        espera += 1
+                        If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                            Cursor = Cursors.Default
+                            Exit Sub
+                        End If
                     Loop
                     Threading.Thread.Sleep(1000)
 
