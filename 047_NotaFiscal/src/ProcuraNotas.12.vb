@@ -114,10 +114,16 @@ Partial Public Class ProcuraNotas
                         MeuLog.log("NFE.EnviarEmail(" & email & "," & Global.NotaFiscal.PathResposta & "\" & ws_chave & "-nfe.xml,1", Global.NotaFiscal.PathEntNfe)
                         System.Threading.Thread.Sleep(1000)
                         ' This polls once a second until the monitor's answer file exists in
-                        ' PathSaiNfe. The wait has no time limit, so the screen stays blocked
-                        ' until the monitor replies.
+                        ' PathSaiNfe. The screen stays blocked meanwhile; every 30 seconds the
+                        ' user is asked whether to keep waiting.
+                        Dim espera As Integer = 0
                         Do While Dir(Global.NotaFiscal.PathSaiNfe) = ""
                             System.Threading.Thread.Sleep(1000)
+                            espera += 1
+                            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                                Me.Cursor = Cursors.Default
+                                Exit Sub
+                            End If
                         Loop
                         ' LerLog reads the reply one second after the file first appears, rather
                         ' than the moment it shows up.
@@ -141,8 +147,14 @@ Partial Public Class ProcuraNotas
                             LimparLog.logEvento(Global.NotaFiscal.PathSaiNfe)
                             MeuLog.log("NFE.EnviarEmail(" & email & "," & Global.NotaFiscal.PathResposta & "\" & ws_chave & "-nfe.xml,1", Global.NotaFiscal.PathEntNfe)
                             System.Threading.Thread.Sleep(1000)
+                            espera = 0
                             Do While Dir(Global.NotaFiscal.PathSaiNfe) = ""
                                 System.Threading.Thread.Sleep(1000)
+                                espera += 1
+                                If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                                    Me.Cursor = Cursors.Default
+                                    Exit Sub
+                                End If
                             Loop
                             System.Threading.Thread.Sleep(1000)
                             LerLog.log(ws_nota, Global.NotaFiscal.PathSaiNfe)
