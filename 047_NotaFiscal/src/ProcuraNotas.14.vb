@@ -209,10 +209,16 @@ Partial Public Class ProcuraNotas
                     LimparLog.logEvento(PathSaiNfe)
                     MeuLog.log("NFE.CancelarNfe(" & faturaColeta.Chave & "," & Trim(Justificativas.Text) & ")", PathEntNfe)
                     Thread.Sleep(1000)
-                    ' This waits with no time limit on the UI thread; the form stays frozen until
-                    ' a reply file appears.
+                    ' This waits on the UI thread; the form stays frozen until a reply file
+                    ' appears, and every 30 seconds the user is asked whether to keep waiting.
+                    Dim espera As Integer = 0
                     While Dir(PathSaiNfe) = ""
                         Thread.Sleep(1000)
+                        espera += 1
+                        If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                            Me.Cursor = Cursors.Default
+                            Exit Sub
+                        End If
                     End While
                     Thread.Sleep(1000)
                     ' From here on, ws_ok, Xmotivo, Protocolo, Status and Recibo are read as the
