@@ -221,8 +221,13 @@ Partial Public Class ProcuraNotas
 
                     ' This blocks the UI thread and polls once a second until the emitter creates
                     ' the response file.
+                    Dim espera As Integer = 0
                     While Dir(PathSaiNfe) = ""
                         Thread.Sleep(1000)
+                        espera += 1
+                        If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                            Exit Sub
+                        End If
                     End While
                     ' The extra second gives the emitter time to finish writing the file before it
                     ' is read.
