@@ -121,11 +121,16 @@ Partial Public Class ProcuraNotas
         Else
             MeuLog.log("NFE.InutilizarNfe(" + empresa.cgc + "," + Trim(Justificativas.Text) + "," + CStr(Year(Today)) + ",65,001," + Trim(TxtNumNota1.Text()) + "," + Trim(TxtNumNota2.Text()) + ")", PathEntNfe)
         End If
-        ' Polls once a second until the response file exists. The loop has no other exit, so the
-        ' form stays blocked until the file appears.
+        ' Polls once a second until the response file exists, so the form stays blocked until the
+        ' file appears; every 30 seconds the user is asked whether to keep waiting.
         Thread.Sleep(1000)
+        Dim espera As Integer = 0
         While Dir(PathSaiNfe) = ""
             Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Exit Sub
+            End If
         End While
         ' The extra second after the file appears gives it time to be completed before LerLog
         ' reads it.
@@ -287,8 +292,13 @@ Partial Public Class ProcuraNotas
         ws_função = "Imprimir"
         LimparLog.logEvento(PathSaiNfe)
         MeuLog.log("NFE.ImprimirInutilizacaoPDF(" + PathResposta + Chave + ")", PathEntNfe)
+        espera = 0
         While Dir(PathSaiNfe) = ""
             Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Exit Sub
+            End If
         End While
         Thread.Sleep(1000)
         LerLog.log(ws_nota, PathSaiNfe)
