@@ -23,10 +23,15 @@ Partial Public Class ProcuraNotas
         ' Requests go out as a text command written to PathEntNfe, and the answer comes back as a
         ' file at PathSaiNfe.
         MeuLog.log("GNRE.ImprimirGNRE(" & PathLogs & "\" & fatura.GNRE & "-pro-rec-soap.xml)", PathEntNfe)
-        ' Polls once a second until the response file exists, with no time limit, so the form
-        ' waits on the UI thread the whole time.
+        ' Polls once a second until the response file exists, so the form waits on the UI thread
+        ' the whole time; every 30 seconds the user is asked whether to keep waiting.
+        Dim espera As Integer = 0
         Do Until Dir(PathSaiNfe) <> ""
             Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Exit Sub
+            End If
         Loop
         ' Waits one more second so that reading does not start the moment the file first appears.
         Thread.Sleep(1000)
@@ -164,8 +169,14 @@ Partial Public Class ProcuraNotas
 
                 ' Uses the same file handshake as the GNRE reprint: clear, write the command,
                 ' poll, wait one more second, then read.
+                Dim espera As Integer = 0
                 Do Until Dir(PathSaiNfe) <> ""
                     Thread.Sleep(1000)
+                    espera += 1
+                    If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                        Me.Cursor = Cursors.Default
+                        Exit Sub
+                    End If
                 Loop
                 Thread.Sleep(1000)
                 LerLog.log(ws_nota, PathSaiNfe)
