@@ -39,7 +39,7 @@ Partial Public Class ProcuraNotas
         End If
         ' The accent-free text is written back to the box, so the event, the command file and the
         ' ocorrencias row all get the same text.
-        Justificativas.Text = SubstituiAcentos(Justificativas.Text)
+        Justificativas.Text = SubstituiAcentos(Justificativas.Text.Replace(vbCr, " ").Replace(vbLf, " ").Replace(vbTab, " ").Replace(",", " "))
         Me.Cursor = Cursors.WaitCursor
         ' Every failed check below resets the cursor and leaves the handler. Rows after the
         ' failing one are not processed, while rows already handled stay cancelled.
