@@ -46,6 +46,7 @@ Partial Public Class ProcuraNotas
             Justificativas.Focus()
             Exit Sub
         End If
+        Justificativas.Text = Justificativas.Text.Replace(vbCr, " ").Replace(vbLf, " ").Replace(vbTab, " ").Replace(",", " ")
 
         ConexaoGarmevio = New OleDb.OleDbConnection(ConnectionString)
         If ConexaoGarmevio.State = ConnectionState.Closed Then
