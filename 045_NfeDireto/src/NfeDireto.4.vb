@@ -17,10 +17,15 @@ Partial Public Class NfeDireto
         LimparLog.logEvento(PathSaiNfe)
         MeuLog.log("NFE.STATUSSERVICO", PathEntNfe)
 
-        ' Waits on the UI thread, checking once a second; the loop ends only when the response
-        ' file exists.
+        ' Waits on the UI thread, checking once a second for the response file and asking every
+        ' 30 seconds whether to keep waiting.
+        Dim espera As Integer = 0
         Do While Dir(PathSaiNfe) = ""
             Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Exit Sub
+            End If
         Loop
         ' The file can exist before it is fully written; the extra second comes before reading it.
         Thread.Sleep(1000)
@@ -60,8 +65,14 @@ Partial Public Class NfeDireto
         LimparLog.logEvento(PathSaiNfe)
         MeuLog.log("NFE.ConsultarNfe(" & Fatura.Chave & ")", PathEntNfe)
 
+        Dim espera As Integer = 0
         Do While Dir(PathSaiNfe) = ""
             Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Me.Cursor = Cursors.Default
+                Exit Sub
+            End If
         Loop
         Thread.Sleep(1000)
         LerLog.log(ws_nota, PathSaiNfe)
