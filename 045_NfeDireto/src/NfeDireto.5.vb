@@ -80,10 +80,16 @@ Partial Public Class NfeDireto
                 LimparLog.logEvento(PathSaiNfe)
                 MeuLog.log("NFE.CancelarNfe(" & Fatura.Chave & "," & Trim(Justificativas.Text) & ")", PathEntNfe)
                 System.Threading.Thread.Sleep(1000)
-                ' This loop returns only once a file exists at PathSaiNfe; the UI thread sleeps in
-                ' one-second steps until then.
+                ' This loop returns once a file exists at PathSaiNfe; the UI thread sleeps in
+                ' one-second steps until then, asking every 30 seconds whether to keep waiting.
+                Dim espera As Integer = 0
                 While Dir(PathSaiNfe) = ""
                     System.Threading.Thread.Sleep(1000)
+                    espera += 1
+                    If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                        Cursor = Cursors.Default
+                        Continue For
+                    End If
                 End While
                 System.Threading.Thread.Sleep(1000)
                 LerLog.log(ws_nota, PathSaiNfe)
