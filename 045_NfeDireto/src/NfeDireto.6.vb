@@ -260,10 +260,16 @@ Partial Public Class NfeDireto
                 MeuLog.log("NFE.ImprimirDanfe(" & PathResposta & "\" & ws_chave & "-nfe.xml)", PathEntNfe)
 
 
-                ' Polls once per second with no limit. The UI thread stays blocked until the
-                ' output file exists.
+                ' Polls once per second, asking every 30 seconds whether to keep waiting. The UI
+                ' thread stays blocked until the output file exists or the user stops waiting.
+                Dim espera As Integer = 0
                 While Dir(PathSaiNfe, vbNormal) = ""
                     System.Threading.Thread.Sleep(1000)
+                    espera += 1
+                    If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                        Cursor = Cursors.Default
+                        Continue For
+                    End If
                 End While
 
                 System.Threading.Thread.Sleep(1000)
