@@ -78,11 +78,18 @@ Partial Public Class NfeDireto
                         LimparLog.logEvento(PathSaiNfe)
                         MeuLog.log("NFE.EnviarEmail(" & email & "," & PathResposta & "\" & ws_chave & "-nfe.xml,1", PathEntNfe)
                         ' The response file is cleared just before the command is written, so this
-                        ' loop ends only when the monitor has answered this command. The extra
+                        ' loop ends only when the monitor has answered this command, or when the
+                        ' user, asked every 30 seconds, stops waiting. The extra
                         ' second after it lets the monitor finish writing the file before it is
                         ' read.
+                        Dim espera As Integer = 0
                         Do Until Dir(PathSaiNfe) <> ""
                             System.Threading.Thread.Sleep(1000)
+                            espera += 1
+                            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                                Me.Cursor = Cursors.Default
+                                Exit Sub
+                            End If
                         Loop
                         System.Threading.Thread.Sleep(1000)
                         LerLog.log(ws_nota, PathSaiNfe)
@@ -103,8 +110,14 @@ Partial Public Class NfeDireto
                             LimparLog.logEvento(PathSaiNfe)
                             MeuLog.log("NFE.EnviarEmail(" & email & "," & PathResposta & "\" & ws_chave & "-nfe.xml,1", PathEntNfe)
                             System.Threading.Thread.Sleep(1000)
+                            espera = 0
                             Do Until Dir(PathSaiNfe) <> ""
                                 System.Threading.Thread.Sleep(1000)
+                                espera += 1
+                                If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                                    Me.Cursor = Cursors.Default
+                                    Exit Sub
+                                End If
                             Loop
                             System.Threading.Thread.Sleep(1000)
                             LerLog.log(ws_nota, PathSaiNfe)
@@ -147,6 +160,7 @@ Partial Public Class NfeDireto
         Dim ws_msg As String
         Dim ws_ocorrencias As String
         Dim ws_evento As Integer
+        Dim espera As Integer = 0
         If DataGridView1.SelectedRows.Count = 0 Then
             MsgBox("Favor Selecionar Nota Fiscal.", MsgBoxStyle.Critical)
             Exit Sub
@@ -240,6 +254,11 @@ Partial Public Class NfeDireto
                 MeuLog.log("NFE.CartadeCorrecao(" & ws_linha & ")", PathEntNfe)
                 Do Until Dir(PathSaiNfe) <> ""
                     System.Threading.Thread.Sleep(1000)
+                    espera += 1
+                    If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                        Me.Cursor = Cursors.Default
+                        Return
+                    End If
                 Loop
                 System.Threading.Thread.Sleep(1000)
                 ' PróximoEvento is reset before the correction response is read.
@@ -319,8 +338,13 @@ Partial Public Class NfeDireto
             MsgBox("Evento Não Localizado na Pasta: " & PathCCe)
         Else
             MeuLog.log("NFE.ImprimirEventoPDF(" & PathEvento & "\" & "110110" & Trim(DataGridView1.SelectedRows(0).Cells("chave").Value) & Format(Integer.Parse(ws_evento), "00") & "-procEventoNFe.xml" & ")", PathEntNfe)
+            espera = 0
             Do Until Dir(PathSaiNfe) <> ""
                 System.Threading.Thread.Sleep(1000)
+                espera += 1
+                If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                    Exit Sub
+                End If
             Loop
             System.Threading.Thread.Sleep(1000)
             System.Diagnostics.Process.Start(PathPDF & "\" & "110110" & Trim(DataGridView1.SelectedRows(0).Cells("chave").Value) & Format(Integer.Parse(ws_evento), "00") & "-procEventoNFe.pdf")
