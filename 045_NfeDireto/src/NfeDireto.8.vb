@@ -44,11 +44,16 @@ Partial Public Class NfeDireto
         ' company's cgc and the number range.
         MeuLog.log("NFE.InutilizarNfe(" & Empresas.cgc & "," & Trim(Justificativas.Text) & "," & Year(Today) & "," & "55,001" & "," & Trim(NotaInicial.Text) & "," & Trim(NotaFinal.Text) & ")", PathEntNfe)
 
-        ' The form polls for the reply file once per second with no time limit. The UI thread
-        ' stays blocked until the gateway writes that file.
+        ' The form polls for the reply file once per second, asking every 30 seconds whether to
+        ' keep waiting. The UI thread stays blocked until the gateway writes that file.
         System.Threading.Thread.Sleep(1000)
+        Dim espera As Integer = 0
         While Dir(PathSaiNfe) = ""
             System.Threading.Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Exit Sub
+            End If
         End While
 
         ' After the reply file appears, the form waits one more second before reading it.
@@ -498,8 +503,14 @@ Partial Public Class NfeDireto
                 LimparLog.logEvento(PathSaiNfe)
                 MeuLog.log("NFE.ImprimirDanfePdf(" + PathResposta + "\" + ws_chave + "-nfe.xml)", PathEntNfe)
 
+                Dim espera As Integer = 0
                 While Dir(PathSaiNfe) = ""
                     System.Threading.Thread.Sleep(1000)
+                    espera += 1
+                    If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                        Me.Cursor = Cursors.Default
+                        Exit Sub
+                    End If
                 End While
                 System.Threading.Thread.Sleep(1000)
 
