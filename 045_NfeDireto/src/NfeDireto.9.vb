@@ -74,10 +74,15 @@ Partial Public Class NfeDireto
         LimparLog.logEvento(PathSaiNfe)
         MeuLog.log("NFE.SetFormaEmissao(4)", PathEntNfe)
 
-        ' This waits on the UI thread, with no time limit, until the reply file exists. It only
-        ' works if PathSaiNfe was cleared just before the command was written.
+        ' This waits on the UI thread until the reply file exists, asking every 30 seconds whether to
+        ' keep waiting. It only works if PathSaiNfe was cleared just before the command was written.
+        Dim espera As Integer = 0
         While Dir(PathSaiNfe) = ""
             System.Threading.Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Exit Sub
+            End If
         End While
         System.Threading.Thread.Sleep(1000)
         LerLog.log(ws_nota, PathSaiNfe)
@@ -151,8 +156,14 @@ Partial Public Class NfeDireto
         LimparLog.logEvento(PathSaiNfe)
         MeuLog.log("NFE.EnviarDpecNfe(100, 1, 1, 1)", PathEntNfe)
 
+        espera = 0
         While Dir(PathSaiNfe) = ""
             System.Threading.Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Me.Cursor = Cursors.Default
+                Exit Sub
+            End If
         End While
 
         LerLinha.LerLinhalog(PathSaiNfe)
@@ -313,8 +324,14 @@ Partial Public Class NfeDireto
 
         MeuLog.log("NFE.ImprimirEventoPDF(" & Variável & ")", PathEntNfe)
 
+        Dim espera As Integer = 0
         While Dir(PathSaiNfe) = ""
             System.Threading.Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Me.Cursor = Cursors.Default
+                Exit Sub
+            End If
         End While
 
         System.Threading.Thread.Sleep(1000)
