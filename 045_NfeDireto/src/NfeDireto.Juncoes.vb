@@ -29,8 +29,13 @@ Partial Public Class NfeDireto
         Obs.Text = Obs.Text & "- Gerando XML..." & vbCrLf
         LimparLog.logEvento(PathSaiNfe)
         MeuLog.log("NFE.CriarNFeSefaz(" & App_Path() & "NFE\" & Trim(Nota) & ".txt)", PathEntNfe)
+        Dim espera As Integer = 0
         While Dir(PathSaiNfe) = ""
             Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Exit Sub
+            End If
         End While
         Thread.Sleep(1000)
         LerLog.log(ws_nota, PathSaiNfe)
@@ -47,8 +52,13 @@ Partial Public Class NfeDireto
         Obs.Text = Obs.Text & "- Enviando XML para Autorização..." & vbCrLf
         LimparLog.logEvento(PathSaiNfe)
         MeuLog.log("NFE.EnviarNfe(" & PathLogs & "\" & ws_chave & "-nfe.xml,0,0,0,0,1,0,0)", PathEntNfe)
+        espera = 0
         While Dir(PathSaiNfe) = ""
             Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Exit Sub
+            End If
         End While
         Thread.Sleep(1000)
         LerLog.log(ws_nota, PathSaiNfe)
