@@ -25,8 +25,9 @@ Partial Public Class NfeDireto
             MsgBox("Dados da Empresa Não Encontrados.", MsgBoxStyle.Critical)
             Exit Sub
         End If
-        ' Accents are replaced before the reason is placed in the bridge command.
-        Justificativas.Text = SubstituiAcentos(Justificativas.Text)
+        ' Accents are replaced, and line breaks, tabs and commas become spaces, before the reason
+        ' is placed in the bridge command, whose arguments are separated by commas.
+        Justificativas.Text = SubstituiAcentos(Justificativas.Text.Replace(vbCr, " ").Replace(vbLf, " ").Replace(vbTab, " ").Replace(",", " "))
         Cursor = Cursors.WaitCursor
         ' Selected rows are processed in order; any check that fails leaves the whole method, and
         ' notes already cancelled in this run stay cancelled.
