@@ -46,9 +46,12 @@ Public Class MeuLogObs
                 w = IO.File.AppendText(App_Path() & "Pedidositelog.dat")
             End If
 
-            w.WriteLine(msg)
-            w.Flush()
-            w.Close()
+            Try
+                w.WriteLine(msg)
+                w.Flush()
+            Finally
+                w.Close()
+            End Try
         Catch ex As Exception
             MeuLog.log(Now & " - Erro Abrindo Arquivo Log. ", App_Path() & "Pedidositelog.dat")
         End Try
