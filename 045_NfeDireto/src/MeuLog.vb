@@ -16,9 +16,12 @@ Public Class MeuLog
                 w = IO.File.AppendText(App_Path() & "Pedidositelog.dat")
             End If
 
-            w.WriteLine(msg)
-            w.Flush()
-            w.Close()
+            Try
+                w.WriteLine(msg)
+                w.Flush()
+            Finally
+                w.Close()
+            End Try
         Catch ex As Exception
             ' The failure note goes to Pedidositelog.dat through this same method, unless that file is the one that failed.
             If nomearquivo <> App_Path() & "Pedidositelog.dat" Then
@@ -76,9 +79,12 @@ Public Class LogBoleto
                 w = IO.File.AppendText(App_Path() & "Pedidositelog.dat")
             End If
 
-            w.WriteLine(msg)
-            w.Flush()
-            w.Close()
+            Try
+                w.WriteLine(msg)
+                w.Flush()
+            Finally
+                w.Close()
+            End Try
         Catch ex As Exception
             MeuLog.log(Now & " - Erro Abrindo Arquivo Log. ", App_Path() & "Pedidositelog.dat")
         End Try
@@ -116,9 +122,12 @@ Public Class LogSefaz
         Try
             w = IO.File.CreateText(nomearquivo)
 
-            w.WriteLine(msg)
-            w.Flush()
-            w.Close()
+            Try
+                w.WriteLine(msg)
+                w.Flush()
+            Finally
+                w.Close()
+            End Try
         Catch ex As Exception
             ' Failures are noted in Sefaz.dat, not in the file being written.
             MeuLog.log(Now & " - Erro Abrindo Arquivo Texto Sefaz. ", App_Path() & "Sefaz.dat")
