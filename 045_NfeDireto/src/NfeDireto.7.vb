@@ -173,14 +173,14 @@ Partial Public Class NfeDireto
         ws_msg = ws_msg & "III – a data de emissão ou de saída da mercadoria." & vbNewLine
         MsgBox(ws_msg)
 
-        ' The justification must have at least 15 characters after trimming. Accents are replaced
-        ' afterwards, before it is sent and stored.
+        ' The justification must have at least 15 characters after trimming. Accents are replaced,
+        ' and line breaks, tabs and commas become spaces, afterwards, before it is sent and stored.
         If Len(Trim(Justificativas.Text)) < 15 Then
             MsgBox("Favor Prrencher Justificativa da Correção ( min. 15 caracteres).")
             Justificativas.Focus()
             Return
         End If
-        Justificativas.Text = SubstituiAcentos(Justificativas.Text)
+        Justificativas.Text = SubstituiAcentos(Justificativas.Text.Replace(vbCr, " ").Replace(vbLf, " ").Replace(vbTab, " ").Replace(",", " "))
         ' Only the first selected row is corrected.
         ws_nota = Trim(DataGridView1.SelectedRows(0).Cells("número").Value.ToString)
         ' The number is padded to eight digits to match fatura.número, so "123" becomes

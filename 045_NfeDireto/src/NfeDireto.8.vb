@@ -41,8 +41,9 @@ Partial Public Class NfeDireto
         LimparLog.logEvento(PathSaiNfe)
 
         ' The request carries the current year and the fixed values 55 and 001 alongside the
-        ' company's cgc and the number range.
-        MeuLog.log("NFE.InutilizarNfe(" & Empresas.cgc & "," & Trim(Justificativas.Text) & "," & Year(Today) & "," & "55,001" & "," & Trim(NotaInicial.Text) & "," & Trim(NotaFinal.Text) & ")", PathEntNfe)
+        ' company's cgc and the number range. Line breaks, tabs and commas in the justification
+        ' become spaces, as commas separate the arguments.
+        MeuLog.log("NFE.InutilizarNfe(" & Empresas.cgc & "," & Trim(Justificativas.Text.Replace(vbCr, " ").Replace(vbLf, " ").Replace(vbTab, " ").Replace(",", " ")) & "," & Year(Today) & "," & "55,001" & "," & Trim(NotaInicial.Text) & "," & Trim(NotaFinal.Text) & ")", PathEntNfe)
 
         ' The form polls for the reply file once per second, asking every 30 seconds whether to
         ' keep waiting. The UI thread stays blocked until the gateway writes that file.
