@@ -38,15 +38,17 @@ Public Class Produtos
         cmd.Parameters.Add(parametro)
         If Conexao.State = ConnectionState.Closed Then Conexao.Open()
         Try
-            ' CloseConnection ties the connection's lifetime to MyDR. AtualizaCampos reads the
-            ' current row from MyDR, so it must run while this reader is still open.
-            MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+            ' AtualizaCampos reads the current row from MyDR, so it must run while this reader is
+            ' still open. Closing it leaves the shared Conexao open for the callers.
+            MyDR = cmd.ExecuteReader()
             If MyDR.Read Then
                 Return AtualizaCampos()
             End If
             Return Nothing
         Catch ex As Exception
             Throw ex
+        Finally
+            If MyDR IsNot Nothing Then MyDR.Close()
         End Try
 
     End Function
@@ -95,7 +97,7 @@ Public Class Produtos
                     ' example, "12.500" becomes "12,500". Other database types keep the text as
                     ' FormatNumber produced it.
                     If TipoBcoDados = "SQL" Then
-                        pro.estoque_avista = FormatNumber(MyDR("estoque_avista"), Fu_le_Meuini("Sistema", "DecimalValor", 10)).Replace(".", ",")
+                        pro.estoque_avista = FormatNumber(MyDR("estoque_avista"), Fu_le_Meuini("Sistema", "DecimalValor", 10), , , TriState.False).Replace(".", ",")
                     Else
                         pro.estoque_avista = FormatNumber(MyDR("estoque_avista"), Fu_le_Meuini("Sistema", "DecimalValor", 10))
                     End If
@@ -104,7 +106,7 @@ Public Class Produtos
                     pro.estoque_tabela = 0.0
                 Else
                     If TipoBcoDados = "SQL" Then
-                        pro.estoque_tabela = FormatNumber(MyDR("estoque_tabela"), Fu_le_Meuini("Sistema", "DecimalValor", 10)).Replace(".", ",")
+                        pro.estoque_tabela = FormatNumber(MyDR("estoque_tabela"), Fu_le_Meuini("Sistema", "DecimalValor", 10), , , TriState.False).Replace(".", ",")
                     Else
                         pro.estoque_tabela = FormatNumber(MyDR("estoque_tabela"), Fu_le_Meuini("Sistema", "DecimalValor", 10))
                     End If
@@ -113,7 +115,7 @@ Public Class Produtos
                     pro.estoque_promocao = 0.0
                 Else
                     If TipoBcoDados = "SQL" Then
-                        pro.estoque_promocao = FormatNumber(MyDR("estoque_promocao"), Fu_le_Meuini("Sistema", "DecimalValor", 10)).Replace(".", ",")
+                        pro.estoque_promocao = FormatNumber(MyDR("estoque_promocao"), Fu_le_Meuini("Sistema", "DecimalValor", 10), , , TriState.False).Replace(".", ",")
                     Else
                         pro.estoque_promocao = FormatNumber(MyDR("estoque_promocao"), Fu_le_Meuini("Sistema", "DecimalValor", 10))
                     End If
