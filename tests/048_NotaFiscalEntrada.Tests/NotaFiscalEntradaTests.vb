@@ -388,6 +388,27 @@ Public Class NotaFiscalEntradaTests
     End Sub
 
     <Fact>
+    Public Sub ConfigurarComCstFixadoMantémOCódigoEGravaOResto()
+        Dim f = Tela()
+        N.ModuloNotaFiscalEntrada.EscreveIni("notafiscalEntrada", "FixarCSTProduto", "S")
+        N.ModuloNotaFiscalEntrada.EscreveIni("notafiscalEntrada", "FixarCSTProdutoDescricao", "0101")
+        Caixas.AoAbrir = Sub(x)
+                             If TypeOf x Is N.frmsenha Then
+                                 DirectCast(x, N.frmsenha).TxtSenha.Text = "SenhaNova"
+                                 DirectCast(x, N.frmsenha).Button1.PerformClick()
+                             ElseIf TypeOf x Is N.ConfiguraçãoINI Then
+                                 Dim c = DirectCast(x, N.ConfiguraçãoINI)
+                                 c.CheckAtualizarLançamento.Checked = True
+                                 c.Button1.PerformClick()
+                                 If c.Visible Then c.Button2.PerformClick()
+                             End If
+                         End Sub
+        f.configurar.PerformClick()
+        Assert.Equal("0101", N.ModuloNotaFiscalEntrada.Fu_le_Meuini("notafiscalEntrada", "FixarCSTProdutoDescricao", 10))
+        Assert.Equal("S", N.ModuloNotaFiscalEntrada.Fu_le_Meuini("notafiscalEntrada", "atualizarlancamento", 3))
+    End Sub
+
+    <Fact>
     Public Sub CriarProdutosParaItensSemCódigo()
         Item("", "ARRUELA", 3, 1)
         E("update itens_in set codorigfor='X-9', classificação='73181500', sittributaria2='000', codbarras='789' where coditem=''")
