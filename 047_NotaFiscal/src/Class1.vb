@@ -65,7 +65,7 @@ Public Class LogBoleto
             ElseIf String.Equals(Path.GetDirectoryName(nomearquivo), String.Empty) OrElse Directory.Exists(Path.GetDirectoryName(nomearquivo)) Then
                 sw = File.CreateText(nomearquivo)
             Else
-                sw = File.AppendText(Defaultlogfile)
+                sw = File.AppendText(NotaFiscalEletronica.App_Path() & "Pedidositelog.dat")
             End If
             Try
                 sw.WriteLine(msg)
