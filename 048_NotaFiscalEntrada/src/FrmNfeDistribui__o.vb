@@ -1023,7 +1023,7 @@ Public Class FrmNfeDistribuição
                 ElseIf IO.Directory.Exists(IO.Path.GetDirectoryName(nomearquivo)) Then
                     logfile = File.CreateText(nomearquivo)
                 Else
-                    logfile = File.AppendText(Defaultlogfile) 'grava no arquivo padrão
+                    logfile = File.AppendText(App_Path() & "Pedidositelog.dat") 'grava no arquivo padrão
                 End If
 
                 logfile.WriteLine(msg)
