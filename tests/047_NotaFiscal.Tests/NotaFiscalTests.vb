@@ -131,6 +131,22 @@ Public Class NotaFiscalTests
         f.Dispose()
     End Sub
 
+    ' A user name longer than the log's 20-character column (the usuario column holds 50) pads with no spaces.
+    <Fact>
+    Public Sub FaturarComUsuárioDeNomeLongo()
+        Pedido()
+        Dados.Consultar("emp01.mdb", "update usuario set usuario='OPERADOR DE FATURAMENTO' where idusuario=1")
+        Dim f = Tela()
+        C(Of ComboBox)(f, "ComboNatureza").Text = "VENDA"
+        C(Of TextBox)(f, "NumPedido").Text = "100"
+        C(Of Button)(f, "AbrirPedido").PerformClick()
+        Caixas.Esperar()
+        Partes.Chamar(f, "Gravar_Click", Nothing, EventArgs.Empty)
+        Caixas.Esperar()
+        Assert.Equal(220D, CDec(Dados.Consultar("emp01.mdb", "select totalnota from fatura where número='00000001'")))
+        f.Dispose()
+    End Sub
+
     ' An invoice already saved (fatura row) for customer 10.
     Private Shared Sub Fatura(número As String, Optional status As String = Nothing, Optional chave As String = "")
         Dados.Consultar("emp01.mdb", "insert into fatura (número, controle, emissão, cliente, estado, natureza, totalprodutos, totalnota, flag, pedido, vendedor, tipo, status, chave, " &
