@@ -91,7 +91,7 @@ namespace ValvoDor.BuscaNota.Certificado
             }
             else
             {
-                X509Certificate2Collection filtro = colValid.Find(X509FindType.FindBySerialNumber, serialCert, true);
+                X509Certificate2Collection filtro = colKeyUsage.Find(X509FindType.FindBySerialNumber, serialCert, true);
 
                 if (filtro.Count == 0)
                 {
