@@ -313,6 +313,7 @@ Public Class FrmEtiquetas
             ' Releases the lock taken by Image.FromFile on the barcode JPG.
             logo.Dispose()
         End If
+        If logotipo IsNot Nothing Then logotipo.Dispose()
         Cursor = Cursors.Default
         Me.Close()
     End Sub
