@@ -1026,9 +1026,12 @@ Public Class FrmNfeDistribuição
                     logfile = File.AppendText(App_Path() & "Pedidositelog.dat") 'grava no arquivo padrão
                 End If
 
-                logfile.WriteLine(msg)
-                logfile.Flush()
-                logfile.Close()
+                Try
+                    logfile.WriteLine(msg)
+                    logfile.Flush()
+                Finally
+                    logfile.Close()
+                End Try
             Catch ex As Exception                                                        'ou, não achou nem o arquivo nem o caminho?
                 MeuLog.log(Now & " - Erro Abrindo Arquivo Log. ", App_Path() & "Pedidositelog.dat") 'grava no arquivo padrão
             End Try
