@@ -37,6 +37,7 @@ Public Class LerLog
                             Xmotivo = resultado & vbCrLf
                             resultado = objReader.ReadLine
                             Xmotivo = Xmotivo + resultado
+                            objReader.Close()
                             Exit Sub
                         End If
                         If resultado.ToUpper.Contains("OK") Then
@@ -222,6 +223,7 @@ Public Class LerLog
                             Xmotivo = resultado & vbCrLf
                             resultado = objReader.ReadLine
                             Xmotivo = Xmotivo + resultado
+                            objReader.Close()
                             Exit Sub
                         End If
                     Loop Until objReader.EndOfStream
@@ -259,6 +261,7 @@ Public Class LerLog
                     ' Only success is recorded. A reply without OK leaves ws_ok as it was.
                     If resultado.ToUpper.Contains("OK") Then
                         ws_ok = True
+                        objReader.Close()
                         Exit Sub
                     End If
                 End If
@@ -278,18 +281,23 @@ Public Class LerLog
 
                         resultado = objReader.ReadLine
 
-                        If objReader.EndOfStream Then
+                        If objReader.EndOfStream And Not resultado.Contains("xMotivo") Then
                             objReader.Close()
                             Exit Sub
                         End If
                     Loop Until resultado.Contains("xMotivo")
                     Xmotivo = resultado
                     ws_ok = True
+                    objReader.Close()
                     Exit Sub
                 End If
                 If ws_função = "Consultar" Then
                     Do
                         resultado = objReader.ReadLine
+                        If resultado Is Nothing Then
+                            objReader.Close()
+                            Exit Sub
+                        End If
                     Loop Until InStr(resultado.ToUpper, "[CONSULTA]", CompareMethod.Binary) <> 0
                     ' Success is assumed until a later line contains ERRO.
                     ws_ok = True
@@ -328,10 +336,12 @@ Public Class LerLog
                     If resultado.Contains("OK") Then
                         Xmotivo = resultado
                         ws_ok = True
+                        objReader.Close()
                         Exit Sub
                     Else
                         ws_ok = False
                         Xmotivo = Xmotivo + " " + resultado + vbCrLf
+                        objReader.Close()
                         Exit Sub
                     End If
                 End If
