@@ -33,6 +33,7 @@ Public Class LerLog
                     linha = leitor.ReadLine()
                     If linha.Contains("OK") Then
                         ws_ok = True
+                        leitor.Close()
                         Exit Sub
                     End If
                 End If
@@ -104,16 +105,13 @@ Public Class LerLog
 
                 If ws_função = "Limpar" Then
                     linha = leitor.ReadLine()
-                    If leitor.EndOfStream Then
-                        leitor.Close()
-                        Exit Sub
-                    End If
                     If linha.Contains("OK") Then
                         Xmotivo = linha
                         ws_ok = True
                     Else
                         ws_ok = False
                         Xmotivo = Xmotivo & " " & linha & vbCrLf
+                        leitor.Close()
                         Exit Sub
                     End If
                 End If
