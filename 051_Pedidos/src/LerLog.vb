@@ -44,21 +44,15 @@ Public Class LerLog
                 If ws_função = "CriarEnviarCFe" Then
                     Do
                         Linha = leitor.ReadLine()
-                        ' The end check follows the read, so in this branch the file's last line
-                        ' is read but never tested.
-                        If leitor.EndOfStream Then
-                            leitor.Close()
-                            Exit Sub
-                        End If
                         ' The first line picks the section: OK for the success fields, ERRO for
                         ' the error text. Any other line is skipped and the next one tried.
                         If Linha.Contains("OK") Then
                             Do
-                                Linha = leitor.ReadLine()
                                 If leitor.EndOfStream Then
                                     leitor.Close()
                                     Exit Sub
                                 End If
+                                Linha = leitor.ReadLine()
                                 ' Capped at 64 characters. A later CodigoDeRetorno line can
                                 ' replace it.
                                 If Linha.Contains("Emitido com sucesso") Then
@@ -73,9 +67,8 @@ Public Class LerLog
                                         ' The key is the 44 characters just before ".xml", because
                                         ' IndexOf is zero-based and Mid is one-based. If ".xml"
                                         ' starts at index 100, Mid starts at 57 and takes indexes
-                                        ' 56–99. ".xml" must sit at index 44 or later, or Mid's
-                                        ' start falls below 1 and it throws.
-                                        ws_chave = Mid(Linha, Linha.IndexOf(".xml") - 43, 44)
+                                        ' 56–99. Without ".xml" at index 44 or later the key is empty.
+                                        ws_chave = If(Linha.IndexOf(".xml") >= 44, Mid(Linha, Linha.IndexOf(".xml") - 43, 44), "")
                                     End If
                                 End If
                                 If Linha.Contains("CodigoDeRetorno") Then
@@ -124,31 +117,27 @@ Public Class LerLog
                 If ws_função = "CancelarCFe" Then
                     Do
                         Linha = leitor.ReadLine()
-                        If leitor.EndOfStream Then
-                            leitor.Close()
-                            Exit Sub
-                        End If
                         If Linha.Contains("OK") Then
                             Do
-                                Linha = leitor.ReadLine()
                                 If leitor.EndOfStream Then
                                     leitor.Close()
                                     Exit Sub
                                 End If
+                                Linha = leitor.ReadLine()
                                 ' This loop ends only at end of file, so everything after the
                                 ' marker counts as part of the section.
                                 If Linha.Contains("[CANCELAMENTO]") Then
                                     Do
-                                        Linha = leitor.ReadLine()
 
                                         If leitor.EndOfStream Then
                                             leitor.Close()
                                             Exit Sub
                                         End If
+                                        Linha = leitor.ReadLine()
                                         If Linha.Contains("Arquivo") Then
                                             If Len(Linha) > 20 Then
                                                 NomearquivoSATcancel = Mid(Linha, 9)
-                                                ws_chave = Mid(Linha, Linha.IndexOf(".xml") - 43, 44)
+                                                ws_chave = If(Linha.IndexOf(".xml") >= 44, Mid(Linha, Linha.IndexOf(".xml") - 43, 44), "")
                                             End If
                                         End If
                                         If Linha.Contains("Resultado") Then
@@ -256,11 +245,13 @@ Public Class LerLog
                     Linha = leitor.ReadLine()
                     If Linha.Contains("OK") Then
                         ws_ok = True
+                        leitor.Close()
                         Exit Sub
                     ElseIf Linha.Contains("ERRO") Then
                         rejeição = True
                         ws_ok = False
                         Xmotivo = Linha
+                        leitor.Close()
                         Exit Sub
                     End If
                 End If
@@ -271,6 +262,7 @@ Public Class LerLog
                     Linha = leitor.ReadLine()
                     If Linha.Contains("OK") Then
                         ws_ok = True
+                        leitor.Close()
                         Exit Sub
                     End If
                 End If
@@ -310,11 +302,11 @@ Public Class LerLog
                             ' Only lines after the first OK line are checked. This branch sets
                             ' ws_ok only to False, and a later warning overwrites an earlier one.
                             Do
-                                Linha = leitor.ReadLine()
                                 If leitor.EndOfStream Then
                                     leitor.Close()
                                     Exit Sub
                                 End If
+                                Linha = leitor.ReadLine()
                                 If Linha.ToUpper.Contains("CERT_VENCIMENTO") Then
                                     ' Reads the last ten characters as a date in the current
                                     ' culture and warns when it is under sixty days away,
@@ -354,17 +346,16 @@ Public Class LerLog
 
                 If ws_função = "GerarPDFExtratoVenda" Then
                     Linha = leitor.ReadLine()
-                    ' A single-line file exits here before the OK test, leaving ws_ok as it was.
-                    If leitor.EndOfStream Then
-                        leitor.Close()
-                        Exit Sub
-                    End If
 
                     If Linha.Contains("OK") Then
                         ws_ok = True
                     Else
                         ws_ok = False
 
+                    End If
+                    If leitor.EndOfStream Then
+                        leitor.Close()
+                        Exit Sub
                     End If
                     Do
                         Linha = leitor.ReadLine()
@@ -470,10 +461,12 @@ Public Class LerLog
                     If Linha.Contains("OK") Then
                         Xmotivo = Linha
                         ws_ok = True
+                        leitor.Close()
                         Exit Sub
                     Else
                         ws_ok = False
                         Xmotivo = Xmotivo & " " & Linha & Chr(13) + Chr(10)
+                        leitor.Close()
                         Exit Sub
                     End If
 
@@ -532,6 +525,7 @@ Public Class LerLogBalança
 
                 Loop
             Loop
+            leitor.Close()
 
         End If
     End Sub
