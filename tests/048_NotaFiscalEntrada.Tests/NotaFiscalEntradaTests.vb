@@ -560,4 +560,15 @@ Public Class NotaFiscalEntradaTests
         Assert.Equal("XML", Partes.Formulário(Of N.NotaFiscalEntrada)().Condição.Text)
     End Sub
 
+    ''' <summary>A monitor reply with no [CONSULTA] section (an error reply) ends the reading at its last line.</summary>
+    <Fact>
+    Public Sub ConsultaSemSeçãoDeRespostaTerminaALeitura()
+        Dim resposta As String = Dados.Pasta & "resposta.txt"
+        IO.File.WriteAllText(resposta, "ERRO: Falha na comunicacao" & vbCrLf)
+        N.ws_função = "Consultar"
+        N.ws_ok = False
+        N.LerLog.log("", resposta)
+        Assert.False(N.ws_ok)
+    End Sub
+
 End Class
