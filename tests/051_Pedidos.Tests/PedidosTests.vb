@@ -678,4 +678,18 @@ Public Class PedidosTests
         Assert.Equal(100.0, CDbl(Dados.Consultar("Transporte.mdb", "select [RJ - Interior] from TNT")))
         Assert.Equal(20.0, CDbl(Dados.Consultar("Transporte.mdb", "select [MG - Interior] from TNT")))
     End Sub
+
+    ''' <summary>A one-line ERRO reply of the SAT (its only line is also its last) is read as the error.</summary>
+    <Theory>
+    <InlineData("CriarEnviarCFe")>
+    <InlineData("CancelarCFe")>
+    Public Sub LêAÚnicaLinhaDaRespostaDoSat(função As String)
+        Dim resposta As String = Dados.Pasta & "resposta.txt"
+        File.WriteAllText(resposta, "ERRO: SAT nao inicializado" & vbCrLf)
+        ModuloPedidos.ws_função = função
+        ModuloPedidos.ws_erro = "0"
+        LerLog.log("", resposta)
+        Assert.Equal("ERRO: SAT nao inicializado" & vbCrLf, ModuloPedidos.Xmotivo)
+        Assert.Equal("1", ModuloPedidos.ws_erro)
+    End Sub
 End Class
