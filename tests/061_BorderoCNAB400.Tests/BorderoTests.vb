@@ -138,4 +138,16 @@ Public Class BorderoTests
         Assert.Equal("09", ModuloBordero.carteira)
         f.Close()
     End Sub
+
+    ''' <summary>The monitor's one-line OK reply to BOLETO.LimparLista (its only line is also its last) is read.</summary>
+    <Fact>
+    Public Sub LêAÚnicaLinhaDaRespostaAoLimparALista()
+        Dim resposta As String = Dados.Pasta & "resposta.txt"
+        File.WriteAllText(resposta, "OK: Lista de titulos limpa" & vbCrLf)
+        ModuloBordero.ws_função = "Limpar"
+        ModuloBordero.ws_ok = False
+        LerLog.log("", resposta)
+        Assert.True(ModuloBordero.ws_ok)
+        Assert.Equal("OK: Lista de titulos limpa", ModuloBordero.Xmotivo)
+    End Sub
 End Class
