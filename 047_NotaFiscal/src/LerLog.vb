@@ -313,6 +313,7 @@ Public Class LerLog
                             NotaFiscalEletronica.Xmotivo = Registro + Chr(13) + Chr(10)
                             Registro = objReader.ReadLine
                             NotaFiscalEletronica.Xmotivo = NotaFiscalEletronica.Xmotivo + Registro
+                            objReader.Close()
                             Exit Sub
                         End If
                     Loop While objReader.EndOfStream = False
@@ -484,7 +485,7 @@ Public Class LerLog
                     Loop While InStr(Registro.ToUpper, "[NFE001]") = 0
                     Do
                         Registro = objReader.ReadLine
-                        If objReader.EndOfStream Then
+                        If objReader.EndOfStream And Not Registro.Contains("xMotivo") Then
                             objReader.Close()
                             Exit Sub
                         End If
@@ -785,6 +786,7 @@ Public Class LerLog
                     If Registro.ToUpper.Contains("ERRO") Then
                         NotaFiscalEletronica.ws_ok = False
                         NotaFiscalEletronica.Xmotivo = Registro
+                        objReader.Close()
                         Exit Sub
                     Else
                         Do
