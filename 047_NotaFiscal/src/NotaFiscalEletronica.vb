@@ -733,10 +733,15 @@ L0:
         End Try
         ' The PDF print command is handed to the monitor by writing it into PathEntNfe.
         MeuLog.log("NFE.ImprimirEventoPDF(" & PathEvento & "\" & ArquivoXML & ")", PathEntNfe)
-        ' This waits with no timeout, polling once a second until a file appears at PathSaiNfe. If
-        ' the monitor never answers, the calling thread and the UI hang.
+        ' This polls once a second until a file appears at PathSaiNfe, asking every 30 seconds
+        ' whether to keep waiting; the calling thread and the UI are blocked meanwhile.
+        Dim espera As Integer = 0
         Do While Dir(PathSaiNfe, FileAttribute.Normal) = ""
             System.Threading.Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Exit Function
+            End If
         Loop
         MeuLogObs.log(ws_nota, PathSaiNfe)
         ' ws_ok and Xmotivo are read as they stand; this routine does not set them.
