@@ -306,8 +306,14 @@ Public Class FrmNfeDistribuição
                 MeuLog.log("NFe.EnviarEvento(" & ws_texto & ")", PathEntNfe)
 
                 '----------------- arquivo de resposta
+                Dim espera As Integer = 0
                 Do While Dir(PathSaiNfe) = ""
                     Threading.Thread.Sleep(1000)
+                    espera += 1
+                    If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                        Cursor = Cursors.Default
+                        Continue For
+                    End If
                 Loop
 
                 Threading.Thread.Sleep(1000)
@@ -402,8 +408,14 @@ Public Class FrmNfeDistribuição
                 MeuLog.log("NFe.DistribuicaoDFePorChaveNFe(" & Mid(Empresas.CodMunicipio, 1, 2) & "," & Empresas.cgc & "," & DataGridView1.Rows(row.index).Cells("chave").Value.ToString.Trim & ")", PathEntNfe)
 
                 '----------------- arquivo de resposta
+                Dim espera As Integer = 0
                 Do While Dir(PathSaiNfe) = ""
                     Threading.Thread.Sleep(1000)
+                    espera += 1
+                    If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                        Cursor = Cursors.Default
+                        Exit Sub
+                    End If
                 Loop
 
                 Threading.Thread.Sleep(1000)
