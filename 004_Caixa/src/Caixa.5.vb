@@ -601,10 +601,15 @@ Partial Public Class Caixa
         ' pick up the previous answer.
         LimparLog.logEvento(PathSaiNfe)
         MeuLog.log("SAT.CriarEnviarCFe(" & App_Path() & "\SAT\sat.ini)", PathEntNfe)
-        ' Dir returns "" while the response file is missing. The loop has no exit other than that
-        ' file appearing, and it runs on the form's thread.
+        ' Dir returns "" while the response file is missing. The loop runs on the form's thread
+        ' and asks every 30 seconds whether to keep waiting.
+        Dim espera As Integer = 0
         Do While Dir(PathSaiNfe) = ""
             Threading.Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                GoTo Saida
+            End If
         Loop
         ' ws_ok was cleared before sending, so it is True here only if reading the response set
         ' it. Xmotivo and ws_chave are read after this call.

@@ -265,8 +265,13 @@ Partial Public Class Caixa
         MeuLog.log("SAT.Inicializar", PathEntNfe)
 
         ' Aguardar o arquivo ser criado.
+        Dim espera As Integer = 0
         While Dir(PathSaiNfe) = ""
             System.Threading.Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Exit Function
+            End If
         End While
         System.Threading.Thread.Sleep(1000)
 
@@ -286,8 +291,13 @@ Partial Public Class Caixa
         MeuLog.log("SAT.ConsultarSAT", PathEntNfe)
 
         ' Aguardar o arquivo ser criado.
+        espera = 0
         While Dir(PathSaiNfe) = ""
             System.Threading.Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Exit Function
+            End If
         End While
         System.Threading.Thread.Sleep(1000)
 
@@ -311,8 +321,13 @@ Partial Public Class Caixa
             MeuLog.log("SAT.ConsultarStatusOperacional", PathEntNfe)
 
             ' Aguardar o arquivo ser criado.
+            espera = 0
             While Dir(PathSaiNfe) = ""
                 System.Threading.Thread.Sleep(1000)
+                espera += 1
+                If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                    Exit Function
+                End If
             End While
             System.Threading.Thread.Sleep(1000)
 

@@ -38,8 +38,13 @@ Public Class frmSATExplore
         ' The extract's PDF comes from ACBrMonitor, as the coupon did (Caixa.ImprimirSATACBR).
         LimparLog.logEvento(Caixa.PathSaiNfe)
         MeuLog.log("SAT.GerarPDFExtratoVenda(" & nomearquivosat & "," & nomearquivoPdf & ")", Caixa.PathEntNfe)
+        Dim espera As Integer = 0
         Do While Dir(Caixa.PathSaiNfe) = ""
             Threading.Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Exit Sub
+            End If
         Loop
         LerLogACBR.log(chave, Caixa.PathSaiNfe)
         If ws_ok = False Then
