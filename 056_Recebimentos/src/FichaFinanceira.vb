@@ -752,8 +752,7 @@ Public Class FichaFinanceira
     ''' <summary>
     ''' Talks to the ACBr monitor through files. A command is written to PathEntNfe, the code polls
     ''' once a second until a file exists at PathSaiNfe, and LerLog then sets ws_ok and xmotivo from
-    ''' it. The polls have no timeout and run on the UI thread, so the form stays frozen until the
-    ''' monitor answers.
+    ''' it. The polls run on the UI thread and ask every 30 seconds whether to keep waiting.
     ''' </summary>
     Sub Gerar_Boleto_Inter_Lote()
         Dim txt_notas As String
@@ -781,8 +780,14 @@ Public Class FichaFinanceira
         MeuLog.log("Boleto.limparlista", PathEntNfe)
 
 
+        Dim espera As Integer = 0
         Do While (Dir(PathSaiNfe, FileAttribute.Normal) = "")
             System.Threading.Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Cursor = Cursors.Default
+                Exit Sub
+            End If
         Loop
         System.Threading.Thread.Sleep(1000)
 
@@ -948,8 +953,13 @@ Public Class FichaFinanceira
         Threading.Thread.Sleep(1000)
         MeuLog.log("Boleto.IncluirTitulos(" & PathAcBrNfeMonitor & "\arqs\titulos.ini)", PathEntNfe)
         Threading.Thread.Sleep(1000)
+        espera = 0
         Do While (Dir(PathSaiNfe, FileAttribute.Normal) = "")
             System.Threading.Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Exit Sub
+            End If
         Loop
         System.Threading.Thread.Sleep(1000)
 
@@ -979,8 +989,13 @@ Public Class FichaFinanceira
             ' Remessa is both the remittance number and the file name, so 15 gives 15.rem.
             MeuLog.log("BOLETO.GerarRemessa(" & PathAcBrNfeMonitor & "\remessa\," & Remessa & "," & Remessa & ".rem)", PathEntNfe)
 
+            espera = 0
             Do While (Dir(PathSaiNfe, FileAttribute.Normal) = "")
                 Threading.Thread.Sleep(1000)
+                espera += 1
+                If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                    Exit Sub
+                End If
             Loop
             System.Threading.Thread.Sleep(1000)
 

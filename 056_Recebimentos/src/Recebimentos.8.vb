@@ -396,11 +396,15 @@ Partial Public Class Recebimentos
 
             ' The exchange with the monitor runs in a fixed order: clear the response file, write
             ' the "Boleto.gerarpdf" command, wait until the response file exists, then read it.
-            ' The wait has no limit and runs on the UI thread, so the form stays blocked until a
-            ' response appears.
+            ' The wait runs on the UI thread and asks every 30 seconds whether to keep waiting.
             System.Threading.Thread.Sleep(1000)
+            Dim espera As Integer = 0
             Do While Dir(PathSaiNfe) = ""
                 System.Threading.Thread.Sleep(1000)
+                espera += 1
+                If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                    Exit Sub
+                End If
             Loop
             ' This pause comes after the response file appears, before it is read, so it is not
             ' read while still being written.

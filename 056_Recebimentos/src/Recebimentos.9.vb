@@ -139,10 +139,15 @@ Partial Public Class Recebimentos
         ws_função = "limpar"
         LimparLog.log(PathSaiNfe)
         MeuLog.log("Boleto.limparlista", PathEntNfe)
-        ' Polls once a second until a file exists at PathSaiNfe. There is no timeout, so the form
-        ' waits as long as the monitor takes to answer.
+        ' Polls once a second until a file exists at PathSaiNfe, asking every 30 seconds whether
+        ' to keep waiting.
+        Dim espera As Integer = 0
         While Dir(PathSaiNfe) = ""
             Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Exit Sub
+            End If
         End While
         Thread.Sleep(1000)
         LerLog.log("", PathSaiNfe)
@@ -284,8 +289,13 @@ Partial Public Class Recebimentos
         ' titulos.ini written above under PathAcBrNfeMonitor.
         MeuLog.log("Boleto.IncluirTitulos(" & PathAcBrNfeMonitor & "\arqs\titulos.ini)", PathEntNfe)
         Thread.Sleep(1000)
+        espera = 0
         While Dir(PathSaiNfe) = ""
             Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Exit Sub
+            End If
         End While
         Thread.Sleep(1000)
         LerLog.log("", PathSaiNfe)
@@ -298,8 +308,13 @@ Partial Public Class Recebimentos
         LimparLog.log(PathSaiNfe)
         MeuLog.log("Boleto.gerarpdf", PathEntNfe)
         Thread.Sleep(1000)
+        espera = 0
         While Dir(PathSaiNfe) = ""
             Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Exit Sub
+            End If
         End While
         Thread.Sleep(1000)
         LerLog.log("", PathSaiNfe)
