@@ -146,15 +146,20 @@ Public Class GerarBoletoClass
                 Try
                     If MyDrStatus.Read = False Then
                         MsgBox("Erro Lendo Status.", MsgBoxStyle.OkOnly)
+                        MyDrStatus.Close()
+                        Conexao.Close()
                         Exit For
                     End If
                 Catch ex As Exception
                     MsgBox("Erro Durante Leitura de Status." & Err.Description, MsgBoxStyle.OkOnly)
+                    MyDrStatus.Close()
+                    Conexao.Close()
                     Exit For
                 Finally
                 End Try
 
                 NumeroBoleto = MyDrStatus("duplicata")
+                MyDrStatus.Close()
                 NumeroBoleto = NumeroBoleto + 1
                 ' Worked example: duplicata 41 becomes 42 and is formatted as "00000000042".
                 ' Integer.Parse fails above 2,147,483,647, so at most 10 of the 11 digits can be
@@ -170,6 +175,7 @@ Public Class GerarBoletoClass
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox("Erro Atualizando Ultimo Boleto em Status. " & Err.Description, MsgBoxStyle.OkOnly)
+                    Exit For
 
                 Finally
                     Conexao.Close()
@@ -464,15 +470,20 @@ Public Class GerarBoletoClass
                 Try
                     If MyDrStatus.Read = False Then
                         MsgBox("Erro Lendo Status.", MsgBoxStyle.OkOnly)
+                        MyDrStatus.Close()
+                        Conexao.Close()
                         Exit Function
                     End If
                 Catch ex As Exception
                     MsgBox("Erro Durante Leitura de Status." & Err.Description, MsgBoxStyle.OkOnly)
+                    MyDrStatus.Close()
+                    Conexao.Close()
                     Exit Function
                 Finally
                 End Try
 
                 NumeroBoleto = MyDrStatus("duplicata")
+                MyDrStatus.Close()
                 NumeroBoleto = NumeroBoleto + 1
                 ' Same 11-digit padding as the other methods: 41 in status gives "00000000042".
                 NumeroBoleto = Format(Integer.Parse(NumeroBoleto), "00000000000")
@@ -484,6 +495,7 @@ Public Class GerarBoletoClass
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox("Erro Atualizando Ultimo Boleto em Status. " & Err.Description, MsgBoxStyle.OkOnly)
+                    Exit Function
 
                 Finally
                     Conexao.Close()
@@ -591,7 +603,7 @@ Public Class GerarBoletoClass
                     cmd.Parameters.AddWithValue("@agencia", Agencia & " ")
                     cmd.Parameters.AddWithValue("@conta", Conta & " ")
                     cmd.Parameters.AddWithValue("@numbanco", NumeroBoleto)
-                    cmd.Parameters.AddWithValue("@numerotitulo", Trim(NumTitulo))
+                    cmd.Parameters.AddWithValue("@numerotitulo", Convert.ToString(ListaRecebimento(I).NumeroTitulo))
                     cmd.Parameters.AddWithValue("@idcliente", CInt(Trim(CodCliente)))
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
@@ -723,15 +735,20 @@ Public Class GerarBoletoClass
                 Try
                     If MyDrStatus.Read = False Then
                         MsgBox("Erro Lendo Status.", MsgBoxStyle.OkOnly)
+                        MyDrStatus.Close()
+                        Conexao.Close()
                         Exit For
                     End If
                 Catch ex As Exception
                     MsgBox("Erro Durante Leitura de Status." & Err.Description, MsgBoxStyle.OkOnly)
+                    MyDrStatus.Close()
+                    Conexao.Close()
                     Exit For
                 Finally
                 End Try
 
                 NumeroBoleto = MyDrStatus("duplicata")
+                MyDrStatus.Close()
                 NumeroBoleto = NumeroBoleto + 1
                 ' Same 11-digit padding as the other methods: 41 in status gives "00000000042".
                 NumeroBoleto = Format(Integer.Parse(NumeroBoleto), "00000000000")
@@ -743,6 +760,7 @@ Public Class GerarBoletoClass
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox("Erro Atualizando Ultimo Boleto em Status. " & Err.Description, MsgBoxStyle.OkOnly)
+                    Exit For
 
                 Finally
                     Conexao.Close()
@@ -1008,6 +1026,7 @@ Public Class GerarBoletoClass
 
         '' e agora é criado a imagem de bmp (bitmap)
         image.Save(bitMapPath)
+        image.Dispose()
 
         Return bitMapPath
     End Function
@@ -1108,10 +1127,14 @@ Public Class GerarBoletoClass
                 Try
                     If MyDrStatus.Read = False Then
                         MsgBox("Erro Lendo Status.", MsgBoxStyle.OkOnly)
+                        MyDrStatus.Close()
+                        Conexao.Close()
                         Exit For
                     End If
                 Catch ex As Exception
                     MsgBox("Erro Durante Leitura de Status." & Err.Description, MsgBoxStyle.OkOnly)
+                    MyDrStatus.Close()
+                    Conexao.Close()
                     Exit For
                 Finally
                 End Try
@@ -1120,6 +1143,7 @@ Public Class GerarBoletoClass
                 contador = contador + 1
 
                 NumeroBoleto = MyDrStatus("duplicata")
+                MyDrStatus.Close()
                 NumeroBoleto = NumeroBoleto + 1
                 ' This bank takes 8 digits: 41 in status gives "00000042".
                 NumeroBoleto = Format(Integer.Parse(NumeroBoleto), "00000000")
@@ -1142,6 +1166,8 @@ Public Class GerarBoletoClass
                     cmd2.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox("Erro Atualizando Ultimo Boleto em Status. " & Err.Description, MsgBoxStyle.OkOnly)
+                    Conexao.Close()
+                    Exit For
 
                 Finally
                 End Try
@@ -1647,15 +1673,20 @@ Public Class GerarBoletoClass
                 Try
                     If MyDrStatus.Read = False Then
                         MsgBox("Erro Lendo Status.", MsgBoxStyle.OkOnly)
+                        MyDrStatus.Close()
+                        Conexao.Close()
                         Exit For
                     End If
                 Catch ex As Exception
                     MsgBox("Erro Durante Leitura de Status." & Err.Description, MsgBoxStyle.OkOnly)
+                    MyDrStatus.Close()
+                    Conexao.Close()
                     Exit For
                 Finally
                 End Try
 
                 NumeroBoleto = MyDrStatus("duplicata")
+                MyDrStatus.Close()
                 NumeroBoleto = NumeroBoleto + 1
                 ' Same 11-digit padding as the other methods: 41 in status gives "00000000042".
                 NumeroBoleto = Format(Integer.Parse(NumeroBoleto), "00000000000")
@@ -1666,6 +1697,8 @@ Public Class GerarBoletoClass
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox("Erro Atualizando Ultimo Boleto em Status. " & Err.Description, MsgBoxStyle.OkOnly)
+                    Conexao.Close()
+                    Exit For
 
                 Finally
                 End Try

@@ -30,8 +30,9 @@ Partial Public Class FrmBarraProgresso
             ' CloseConnection means closing this reader also closes ConexaoGarmevio.
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If MyDR.Read Then
-                ws_opção = MyDR("data")
+                ws_opção = MyDR("data") & ""
             End If
+            FecharLeitorBackup()
         Catch ex As Exception
             MsgBox("Erro verificando última data. " + Err.Description)
         End Try
@@ -149,8 +150,9 @@ Partial Public Class FrmBarraProgresso
             cmd = New OleDbCommand(MySql, ConexaoGarmevio)
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If MyDR.Read Then
-                ws_opção = MyDR("código")
+                ws_opção = MyDR("código") & ""
             End If
+            FecharLeitorBackup()
         Catch ex As Exception
             MsgBox("Erro verificando último cliente. " + Err.Description)
         End Try
@@ -238,8 +240,9 @@ Partial Public Class FrmBarraProgresso
             cmd = New OleDbCommand(MySql, ConexaoGarmevio)
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If MyDR.Read Then
-                ws_opção = MyDR("código")
+                ws_opção = MyDR("código") & ""
             End If
+            FecharLeitorBackup()
         Catch ex As Exception
             MsgBox("Erro verificando último endereco. " + Err.Description)
         End Try
@@ -328,8 +331,9 @@ Partial Public Class FrmBarraProgresso
             cmd = New OleDbCommand(MySql, ConexaoGarmevio)
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If MyDR.Read Then
-                ws_opção = MyDR("código")
+                ws_opção = MyDR("código") & ""
             End If
+            FecharLeitorBackup()
         Catch ex As Exception
             MsgBox("Erro verificando último telefone. " + Err.Description)
         End Try

@@ -29,8 +29,9 @@ Partial Public Class FrmBarraProgresso
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
             If MyDR.Read = True Then
-                ws_opção = MyDR.Item("data")
+                ws_opção = MyDR.Item("data") & ""
             End If
+            FecharLeitorBackup()
         Catch ex As Exception
             MsgBox("Erro verificando último recebimento. " & Err.Description)
         End Try
@@ -126,8 +127,9 @@ End Sub
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
             If MyDR.Read = True Then
-                ws_opção = MyDR.Item("lançamento")
+                ws_opção = MyDR.Item("lançamento") & ""
             End If
+            FecharLeitorBackup()
         Catch ex As Exception
             MsgBox("Erro verificando último código original. " & Err.Description)
         End Try

@@ -13,15 +13,20 @@ Public Class MeuLog
             ElseIf IO.Directory.Exists(IO.Path.GetDirectoryName(nomearquivo)) Then
                 w = IO.File.CreateText(nomearquivo)
             Else
-                w = IO.File.AppendText(Defaultlogfile)
+                w = IO.File.AppendText(App_Path() & "Pedidositelog.dat")
             End If
 
-            w.WriteLine(msg)
-            w.Flush()
-            w.Close()
+            Try
+                w.WriteLine(msg)
+                w.Flush()
+            Finally
+                w.Close()
+            End Try
         Catch ex As Exception
-            ' The failure note goes to Pedidositelog.dat through this same method.
-            log(Now & " - Erro Abrindo Arquivo Log. ", App_Path() & "Pedidositelog.dat")
+            ' The failure note goes to Pedidositelog.dat through this same method, unless that file is the one that failed.
+            If nomearquivo <> App_Path() & "Pedidositelog.dat" Then
+                log(Now & " - Erro Abrindo Arquivo Log. ", App_Path() & "Pedidositelog.dat")
+            End If
         End Try
 
     End Sub
@@ -41,12 +46,15 @@ Public Class MeuLogObs
             ElseIf IO.Directory.Exists(IO.Path.GetDirectoryName(nomearquivo)) Then
                 w = IO.File.CreateText(nomearquivo)
             Else
-                w = IO.File.AppendText(Defaultlogfile)
+                w = IO.File.AppendText(App_Path() & "Pedidositelog.dat")
             End If
 
-            w.WriteLine(msg)
-            w.Flush()
-            w.Close()
+            Try
+                w.WriteLine(msg)
+                w.Flush()
+            Finally
+                w.Close()
+            End Try
         Catch ex As Exception
             MeuLog.log(Now & " - Erro Abrindo Arquivo Log. ", App_Path() & "Pedidositelog.dat")
         End Try
@@ -68,12 +76,15 @@ Public Class LogBoleto
             ElseIf IO.Directory.Exists(IO.Path.GetDirectoryName(nomearquivo)) Then
                 w = IO.File.CreateText(nomearquivo)
             Else
-                w = IO.File.AppendText(Defaultlogfile)
+                w = IO.File.AppendText(App_Path() & "Pedidositelog.dat")
             End If
 
-            w.WriteLine(msg)
-            w.Flush()
-            w.Close()
+            Try
+                w.WriteLine(msg)
+                w.Flush()
+            Finally
+                w.Close()
+            End Try
         Catch ex As Exception
             MeuLog.log(Now & " - Erro Abrindo Arquivo Log. ", App_Path() & "Pedidositelog.dat")
         End Try
@@ -111,9 +122,12 @@ Public Class LogSefaz
         Try
             w = IO.File.CreateText(nomearquivo)
 
-            w.WriteLine(msg)
-            w.Flush()
-            w.Close()
+            Try
+                w.WriteLine(msg)
+                w.Flush()
+            Finally
+                w.Close()
+            End Try
         Catch ex As Exception
             ' Failures are noted in Sefaz.dat, not in the file being written.
             MeuLog.log(Now & " - Erro Abrindo Arquivo Texto Sefaz. ", App_Path() & "Sefaz.dat")

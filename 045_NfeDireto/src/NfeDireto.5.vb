@@ -25,8 +25,9 @@ Partial Public Class NfeDireto
             MsgBox("Dados da Empresa Não Encontrados.", MsgBoxStyle.Critical)
             Exit Sub
         End If
-        ' Accents are replaced before the reason is placed in the bridge command.
-        Justificativas.Text = SubstituiAcentos(Justificativas.Text)
+        ' Accents are replaced, and line breaks, tabs and commas become spaces, before the reason
+        ' is placed in the bridge command, whose arguments are separated by commas.
+        Justificativas.Text = SubstituiAcentos(Justificativas.Text.Replace(vbCr, " ").Replace(vbLf, " ").Replace(vbTab, " ").Replace(",", " "))
         Cursor = Cursors.WaitCursor
         ' Selected rows are processed in order; any check that fails leaves the whole method, and
         ' notes already cancelled in this run stay cancelled.
@@ -80,10 +81,16 @@ Partial Public Class NfeDireto
                 LimparLog.logEvento(PathSaiNfe)
                 MeuLog.log("NFE.CancelarNfe(" & Fatura.Chave & "," & Trim(Justificativas.Text) & ")", PathEntNfe)
                 System.Threading.Thread.Sleep(1000)
-                ' This loop returns only once a file exists at PathSaiNfe; the UI thread sleeps in
-                ' one-second steps until then.
+                ' This loop returns once a file exists at PathSaiNfe; the UI thread sleeps in
+                ' one-second steps until then, asking every 30 seconds whether to keep waiting.
+                Dim espera As Integer = 0
                 While Dir(PathSaiNfe) = ""
                     System.Threading.Thread.Sleep(1000)
+                    espera += 1
+                    If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                        Cursor = Cursors.Default
+                        Continue For
+                    End If
                 End While
                 System.Threading.Thread.Sleep(1000)
                 LerLog.log(ws_nota, PathSaiNfe)

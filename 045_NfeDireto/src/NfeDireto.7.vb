@@ -22,6 +22,7 @@ Partial Public Class NfeDireto
                 ' Any selected row whose key is shorter than 44 characters stops the whole batch.
                 ' Rows already sent are not reported in the final summary.
                 If Trim(DataGridView1.Rows(row.index).Cells("chave").Value.ToString) = "" Or Len(Trim(DataGridView1.Rows(row.index).Cells("chave").Value.ToString)) < 44 Then
+                    Me.Cursor = Cursors.Default
                     MsgBox("Chave Não Encontrada.")
                     Exit Sub
                 End If
@@ -54,6 +55,9 @@ Partial Public Class NfeDireto
                 Catch ex As Exception
                     MsgBox("Erro na Leitura do Cliente/email." & Err.Description)
                     Exit Sub
+                Finally
+                    MyDrCliente.Close()
+                    ConexaoGarmevio.Close()
                 End Try
 
                 If Trim(email) <> "" Then
@@ -74,11 +78,18 @@ Partial Public Class NfeDireto
                         LimparLog.logEvento(PathSaiNfe)
                         MeuLog.log("NFE.EnviarEmail(" & email & "," & PathResposta & "\" & ws_chave & "-nfe.xml,1", PathEntNfe)
                         ' The response file is cleared just before the command is written, so this
-                        ' loop ends only when the monitor has answered this command. The extra
+                        ' loop ends only when the monitor has answered this command, or when the
+                        ' user, asked every 30 seconds, stops waiting. The extra
                         ' second after it lets the monitor finish writing the file before it is
                         ' read.
+                        Dim espera As Integer = 0
                         Do Until Dir(PathSaiNfe) <> ""
                             System.Threading.Thread.Sleep(1000)
+                            espera += 1
+                            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                                Me.Cursor = Cursors.Default
+                                Exit Sub
+                            End If
                         Loop
                         System.Threading.Thread.Sleep(1000)
                         LerLog.log(ws_nota, PathSaiNfe)
@@ -97,10 +108,16 @@ Partial Public Class NfeDireto
                             Obs.Text = Obs.Text & "- Enviando cópia de e-mail: " & email & vbNewLine
                             Me.Refresh()
                             LimparLog.logEvento(PathSaiNfe)
-                            MeuLog.log("NFE.EnviarEmail(" & email & "," & PathLogs & "\" & ws_chave & "-nfe.xml,1", PathEntNfe)
+                            MeuLog.log("NFE.EnviarEmail(" & email & "," & PathResposta & "\" & ws_chave & "-nfe.xml,1", PathEntNfe)
                             System.Threading.Thread.Sleep(1000)
+                            espera = 0
                             Do Until Dir(PathSaiNfe) <> ""
                                 System.Threading.Thread.Sleep(1000)
+                                espera += 1
+                                If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                                    Me.Cursor = Cursors.Default
+                                    Exit Sub
+                                End If
                             Loop
                             System.Threading.Thread.Sleep(1000)
                             LerLog.log(ws_nota, PathSaiNfe)
@@ -143,6 +160,7 @@ Partial Public Class NfeDireto
         Dim ws_msg As String
         Dim ws_ocorrencias As String
         Dim ws_evento As Integer
+        Dim espera As Integer = 0
         If DataGridView1.SelectedRows.Count = 0 Then
             MsgBox("Favor Selecionar Nota Fiscal.", MsgBoxStyle.Critical)
             Exit Sub
@@ -155,14 +173,14 @@ Partial Public Class NfeDireto
         ws_msg = ws_msg & "III – a data de emissão ou de saída da mercadoria." & vbNewLine
         MsgBox(ws_msg)
 
-        ' The justification must have at least 15 characters after trimming. Accents are replaced
-        ' afterwards, before it is sent and stored.
+        ' The justification must have at least 15 characters after trimming. Accents are replaced,
+        ' and line breaks, tabs and commas become spaces, afterwards, before it is sent and stored.
         If Len(Trim(Justificativas.Text)) < 15 Then
             MsgBox("Favor Prrencher Justificativa da Correção ( min. 15 caracteres).")
             Justificativas.Focus()
             Return
         End If
-        Justificativas.Text = SubstituiAcentos(Justificativas.Text)
+        Justificativas.Text = SubstituiAcentos(Justificativas.Text.Replace(vbCr, " ").Replace(vbLf, " ").Replace(vbTab, " ").Replace(",", " "))
         ' Only the first selected row is corrected.
         ws_nota = Trim(DataGridView1.SelectedRows(0).Cells("número").Value.ToString)
         ' The number is padded to eight digits to match fatura.número, so "123" becomes
@@ -236,6 +254,11 @@ Partial Public Class NfeDireto
                 MeuLog.log("NFE.CartadeCorrecao(" & ws_linha & ")", PathEntNfe)
                 Do Until Dir(PathSaiNfe) <> ""
                     System.Threading.Thread.Sleep(1000)
+                    espera += 1
+                    If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                        Me.Cursor = Cursors.Default
+                        Return
+                    End If
                 Loop
                 System.Threading.Thread.Sleep(1000)
                 ' PróximoEvento is reset before the correction response is read.
@@ -300,6 +323,7 @@ Partial Public Class NfeDireto
             Justificativas.Text = ""
             NotaInicial.Text = ""
             NotaInicial.Focus()
+            If MyDr IsNot Nothing Then MyDr.Close()
         End Try
         ' Printing is reached after a stored letter, after ws_ok False and after an exception
         ' caught above. The monitor-error and not-found paths have already left the method.
@@ -314,8 +338,13 @@ Partial Public Class NfeDireto
             MsgBox("Evento Não Localizado na Pasta: " & PathCCe)
         Else
             MeuLog.log("NFE.ImprimirEventoPDF(" & PathEvento & "\" & "110110" & Trim(DataGridView1.SelectedRows(0).Cells("chave").Value) & Format(Integer.Parse(ws_evento), "00") & "-procEventoNFe.xml" & ")", PathEntNfe)
+            espera = 0
             Do Until Dir(PathSaiNfe) <> ""
                 System.Threading.Thread.Sleep(1000)
+                espera += 1
+                If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                    Exit Sub
+                End If
             Loop
             System.Threading.Thread.Sleep(1000)
             System.Diagnostics.Process.Start(PathPDF & "\" & "110110" & Trim(DataGridView1.SelectedRows(0).Cells("chave").Value) & Format(Integer.Parse(ws_evento), "00") & "-procEventoNFe.pdf")

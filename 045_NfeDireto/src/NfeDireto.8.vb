@@ -21,10 +21,17 @@ Partial Public Class NfeDireto
             Exit Sub
         End If
 
-        ' Integer.Parse throws on text that is not a number. A valid number is padded to 8 digits,
+        ' Text that is not a number stops the void here. A valid number is padded to 8 digits,
         ' e.g. 123 becomes 00000123.
-        NotaInicial.Text = Format(Integer.Parse(NotaInicial.Text), "00000000")
-        NotaFinal.Text = Format(Integer.Parse(NotaFinal.Text), "00000000")
+        Dim numInicial As Integer
+        Dim numFinal As Integer
+        If Not Integer.TryParse(NotaInicial.Text, numInicial) Or Not Integer.TryParse(NotaFinal.Text, numFinal) Then
+            MsgBox("Favor Preencher Nota Fiscal Inicial e Final com Números.", MsgBoxStyle.Critical)
+            NotaInicial.Focus()
+            Exit Sub
+        End If
+        NotaInicial.Text = Format(numInicial, "00000000")
+        NotaFinal.Text = Format(numFinal, "00000000")
 
         Consulta = False
         mensagem = ""
@@ -34,14 +41,20 @@ Partial Public Class NfeDireto
         LimparLog.logEvento(PathSaiNfe)
 
         ' The request carries the current year and the fixed values 55 and 001 alongside the
-        ' company's cgc and the number range.
-        MeuLog.log("NFE.InutilizarNfe(" & Empresas.cgc & "," & Trim(Justificativas.Text) & "," & Year(Today) & "," & "55,001" & "," & Trim(NotaInicial.Text) & "," & Trim(NotaFinal.Text) & ")", PathEntNfe)
+        ' company's cgc and the number range. Line breaks, tabs and commas in the justification
+        ' become spaces, as commas separate the arguments.
+        MeuLog.log("NFE.InutilizarNfe(" & Empresas.cgc & "," & Trim(Justificativas.Text.Replace(vbCr, " ").Replace(vbLf, " ").Replace(vbTab, " ").Replace(",", " ")) & "," & Year(Today) & "," & "55,001" & "," & Trim(NotaInicial.Text) & "," & Trim(NotaFinal.Text) & ")", PathEntNfe)
 
-        ' The form polls for the reply file once per second with no time limit. The UI thread
-        ' stays blocked until the gateway writes that file.
+        ' The form polls for the reply file once per second, asking every 30 seconds whether to
+        ' keep waiting. The UI thread stays blocked until the gateway writes that file.
         System.Threading.Thread.Sleep(1000)
+        Dim espera As Integer = 0
         While Dir(PathSaiNfe) = ""
             System.Threading.Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Exit Sub
+            End If
         End While
 
         ' After the reply file appears, the form waits one more second before reading it.
@@ -265,6 +278,7 @@ Partial Public Class NfeDireto
         ds = New DataSet()
 
         da.Fill(ds, "fatura")
+        ConexaoNfe.Close()
 
         DataGridView1.DataSource = ds.Tables("fatura")
 
@@ -444,6 +458,9 @@ Partial Public Class NfeDireto
 
         Catch ex As Exception
             MsgBox("erro: " + Err.Description)
+        Finally
+            If MyDr IsNot Nothing Then MyDr.Close()
+            ConexaoNfe.Close()
         End Try
 
     End Sub
@@ -472,6 +489,7 @@ Partial Public Class NfeDireto
                 ' the whole loop, so later selected rows are not processed.
                 If Trim(DataGridView1.Rows(row.index).Cells("chave").Value.ToString) = "" Or Len(Trim(DataGridView1.Rows(row.index).Cells("chave").Value.ToString)) < 44 Then
 
+                    Me.Cursor = Cursors.Default
                     MsgBox("Chave Não Encontrada.")
                     Exit Sub
 
@@ -486,8 +504,14 @@ Partial Public Class NfeDireto
                 LimparLog.logEvento(PathSaiNfe)
                 MeuLog.log("NFE.ImprimirDanfePdf(" + PathResposta + "\" + ws_chave + "-nfe.xml)", PathEntNfe)
 
+                Dim espera As Integer = 0
                 While Dir(PathSaiNfe) = ""
                     System.Threading.Thread.Sleep(1000)
+                    espera += 1
+                    If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                        Me.Cursor = Cursors.Default
+                        Exit Sub
+                    End If
                 End While
                 System.Threading.Thread.Sleep(1000)
 

@@ -14,9 +14,12 @@ Public Class MeuLog
             Directory.CreateDirectory(Path.GetDirectoryName(Defaultlogfile))
             sw = File.AppendText(Defaultlogfile)
         End If
-        sw.WriteLine(msg)
-        sw.Flush()
-        sw.Close()
+        Try
+            sw.WriteLine(msg)
+            sw.Flush()
+        Finally
+            sw.Close()
+        End Try
     End Sub
 End Class
 
@@ -62,11 +65,14 @@ Public Class LogBoleto
             ElseIf String.Equals(Path.GetDirectoryName(nomearquivo), String.Empty) OrElse Directory.Exists(Path.GetDirectoryName(nomearquivo)) Then
                 sw = File.CreateText(nomearquivo)
             Else
-                sw = File.AppendText(Defaultlogfile)
+                sw = File.AppendText(NotaFiscalEletronica.App_Path() & "Pedidositelog.dat")
             End If
-            sw.WriteLine(msg)
-            sw.Flush()
-            sw.Close()
+            Try
+                sw.WriteLine(msg)
+                sw.Flush()
+            Finally
+                sw.Close()
+            End Try
         Catch ex As Exception
             ' Open or write failures are logged through MeuLog rather than raised.
             Global.NotaFiscal.MeuLog.log(Now() & " - Erro Abrindo Arquivo Log. ", NotaFiscalEletronica.App_Path() & "Pedidositelog.dat")

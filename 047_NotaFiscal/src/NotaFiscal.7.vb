@@ -32,13 +32,13 @@ Partial Public Class NotaFiscal
                 cmd.Connection.Open()
                 cmd.ExecuteNonQuery()
                 'salvar log com detalhes da venda
-                MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - " & "Atualizando Pedido Faturado, Produto: " & ListaPedidos.Item(i).produto & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
+                MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & "Atualizando Pedido Faturado, Produto: " & ListaPedidos.Item(i).produto & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
             Catch ex As Exception
                 ' Errors pile up in P as one line each, so the caller can show every failure at
                 ' once.
                 P += "Erro Atualizando Pedido Faturado, Produto: " & ListaPedidos.Item(i).produto & " " & Err.Description & vbCrLf
                 'salvar log com detalhes da venda
-                MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - " & "Erro Atualizando Pedido Faturado, Produto: " & ListaPedidos.Item(i).produto & " " & Err.Description & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
+                MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & "Erro Atualizando Pedido Faturado, Produto: " & ListaPedidos.Item(i).produto & " " & Err.Description & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
             Finally
                 ' The connection is closed on every pass, whether or not the update succeeded.
                 If Conexao.State = ConnectionState.Open Then
@@ -67,7 +67,7 @@ Partial Public Class NotaFiscal
         Catch ex As Exception
             P += "Erro Atualizando Pedido Faturado(Header) " & Err.Description & vbCrLf
             'salvar log com detalhes da venda
-            MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - " & "Erro Atualizando Pedido Faturado(Header)  " & Err.Description & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
+            MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & "Erro Atualizando Pedido Faturado(Header)  " & Err.Description & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
         Finally
             If Conexao.State = ConnectionState.Open Then
                 Conexao.Close()
@@ -93,8 +93,8 @@ Partial Public Class NotaFiscal
         For i = 0 To ListadeDuplicatas.Count - 1
             ' Keeps the 9th character of the stored installment number as the suffix after the
             ' invoice number.
-            ListadeDuplicatas.Item(i).Duplicata = NúmeroDaNota.Text & Mid(ListadeDuplicatas.Item(i).Duplicata, 9, 1)
             ListadeDuplicatas.Item(i).NotaFiscal = NúmeroDaNota.Text & Mid(ListadeDuplicatas.Item(i).Duplicata, 9, 1)
+            ListadeDuplicatas.Item(i).Duplicata = NúmeroDaNota.Text & Mid(ListadeDuplicatas.Item(i).Duplicata, 9, 1)
         Next
     End Sub
 
@@ -105,6 +105,7 @@ Partial Public Class NotaFiscal
         'rateio do desconto
         Dim LinhaMaiorVenda As Integer
         If DataGridView1.Rows.Count = 0 Then Exit Sub
+        If ValorProdutos.Text = 0 Then Exit Sub
         Dim ws_rateioDesconto, ws_somaRateio As Decimal
         ws_rateioDesconto = 0
         ws_somaRateio = 0
@@ -155,6 +156,7 @@ Partial Public Class NotaFiscal
             ' Trims this row so the running freight total never exceeds Frete.
             If ws_TotalRateio > Frete.Text Then
                 ws_rateioFrete -= FormatNumber(ws_TotalRateio - Frete.Text, 2)
+                ws_TotalRateio -= FormatNumber(ws_TotalRateio - Frete.Text, 2)
             End If
             ws_contador = r.index
             DataGridView1.Rows(r.index).Cells(22).Value = ws_rateioFrete

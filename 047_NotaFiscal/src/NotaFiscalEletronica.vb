@@ -76,8 +76,8 @@ Module NotaFiscalEletronica
     Public DiretorioDestinoBoletosNãoEnviados As DirectoryInfo = New DirectoryInfo(App_Path() & "\nfe\Boletos\Não Enviados")
     Public ListaErros As List(Of String) = New List(Of String)
     ''' <summary>
-    ''' This is read while the module initializes, so it uses whatever ArquivoIni holds at that
-    ''' moment. Later changes to the INI file are not seen.
+    ''' This is read while the module initializes and again by AbreBancoDados, each time using
+    ''' whatever ArquivoIni holds at that moment. Later changes to the INI file are not seen.
     ''' </summary>
     Public PastaWebNfe As String = Fu_le_Meuini("NotaFiscal", "PastaWebNfe", 20)
     Public winDir As String = Environment.GetEnvironmentVariable("windir")
@@ -272,6 +272,7 @@ L0:
     Public ConnectionStringEmpresa As String = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & App_Path() & "\empresa.mdb"
     Public Sub AbreBancoDados(Empresa As String)
 
+        PastaWebNfe = Fu_le_Meuini("NotaFiscal", "PastaWebNfe", 20)
         My.Forms.NotaFiscal.EmitenteBairro.Text = Empresas.Bairro
         My.Forms.NotaFiscal.EmitenteCep.Text = Empresas.Cep
         My.Forms.NotaFiscal.EmitenteCidade.Text = Empresas.Cidade
@@ -637,10 +638,11 @@ L0:
 
         ' Opens a file stream (System.IO.FileStream) to read the file to be uploaded
         Dim _FileStream As System.IO.FileStream = _FileInfo.OpenRead()
+        Dim _Stream As System.IO.Stream = Nothing
 
         Try
             ' Stream to which the file to be uploaded is written
-            Dim _Stream As System.IO.Stream = _FtpWebRequest.GetRequestStream()
+            _Stream = _FtpWebRequest.GetRequestStream()
 
             ' Read from the file stream 2kb at a time
             Dim contentLen As Integer = _FileStream.Read(buff, 0, buffLength)
@@ -660,6 +662,9 @@ L0:
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Upload Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            _FileStream.Dispose()
+            If _Stream IsNot Nothing Then _Stream.Dispose()
         End Try
     End Sub
 
@@ -728,10 +733,15 @@ L0:
         End Try
         ' The PDF print command is handed to the monitor by writing it into PathEntNfe.
         MeuLog.log("NFE.ImprimirEventoPDF(" & PathEvento & "\" & ArquivoXML & ")", PathEntNfe)
-        ' This waits with no timeout, polling once a second until a file appears at PathSaiNfe. If
-        ' the monitor never answers, the calling thread and the UI hang.
+        ' This polls once a second until a file appears at PathSaiNfe, asking every 30 seconds
+        ' whether to keep waiting; the calling thread and the UI are blocked meanwhile.
+        Dim espera As Integer = 0
         Do While Dir(PathSaiNfe, FileAttribute.Normal) = ""
             System.Threading.Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Exit Function
+            End If
         Loop
         MeuLogObs.log(ws_nota, PathSaiNfe)
         ' ws_ok and Xmotivo are read as they stand; this routine does not set them.

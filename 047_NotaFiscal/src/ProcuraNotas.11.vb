@@ -78,8 +78,14 @@ Partial Public Class ProcuraNotas
 
                     ' Blocks the UI thread, polling once a second, until a file exists at
                     ' PathSaiNfe; the component's reply is expected there.
+                    Dim espera As Integer = 0
                     Do While Dir(PathSaiNfe, FileAttribute.Normal) = ""
                         Threading.Thread.Sleep(1000)
+                        espera += 1
+                        If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                            Cursor = Cursors.Default
+                            Exit Sub
+                        End If
                     Loop
                     ' Reading starts one second after the reply file appears, not at once.
                     Threading.Thread.Sleep(1000)
@@ -87,7 +93,7 @@ Partial Public Class ProcuraNotas
                     LerLinha.LerLinhalog(PathSaiNfe)
                     Cursor = Cursors.Default
                     ' Any reason containing "ERRO" counts as a failure. The PDF is still copied
-                    ' and opened afterwards.
+                    ' and opened afterwards when the component produced it.
                     If InStr(Xmotivo, "ERRO") <> 0 Then
                         Cursor = Cursors.Default
                         MsgBox("Erro Nota: " & ws_nota & " " & Xmotivo)
@@ -100,9 +106,13 @@ Partial Public Class ProcuraNotas
                         File.Delete(NomeArquivo)
                     End If
 
-                    FileCopy(PathPDF & "\" & ws_chave & "-nfe.pdf", NomeArquivo)
+                    If File.Exists(PathPDF & "\" & ws_chave & "-nfe.pdf") Then
+                        FileCopy(PathPDF & "\" & ws_chave & "-nfe.pdf", NomeArquivo)
 
-                    Process.Start(NomeArquivo)
+                        Process.Start(NomeArquivo)
+                    Else
+                        MsgBox("PDF não encontrado em: " & PathPDF & "\" & ws_chave & "-nfe.pdf", MsgBoxStyle.Exclamation)
+                    End If
                     Cursor = Cursors.Default
                     Exit Sub
                 Else
@@ -146,8 +156,14 @@ Partial Public Class ProcuraNotas
                     End If
                     MeuLog.log(LogArquivoInTarquivo, PathEntNfe)
 
+                    Dim espera As Integer = 0
                     Do While Dir(PathSaiNfe, FileAttribute.Normal) = ""
                         Threading.Thread.Sleep(1000)
+                        espera += 1
+                        If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                            Cursor = Cursors.Default
+                            Exit Sub
+                        End If
                     Loop
                     Threading.Thread.Sleep(1000)
 

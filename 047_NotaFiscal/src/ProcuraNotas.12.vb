@@ -38,6 +38,7 @@ Partial Public Class ProcuraNotas
                 ' check ends the whole run, not just this row, and any rows after it are not sent.
                 If Trim(DataGridViewProcuraProduto.Rows(linha.index).Cells("chave").Value.ToString) = "" Or Len(Trim(DataGridViewProcuraProduto.Rows(linha.index).Cells("chave").Value.ToString)) < 44 Then
                     MsgBox("Chave Não Encontrada.")
+                    Me.Cursor = Cursors.Default
                     Exit Sub
                 Else
                     ws_chave = Trim(DataGridViewProcuraProduto.Rows(linha.index).Cells("chave").Value.ToString)
@@ -77,6 +78,9 @@ Partial Public Class ProcuraNotas
                 Catch ex As Exception
                     MsgBox("Erro na Leitura do Cliente/email." & Err.Description)
                     Exit Sub
+                Finally
+                    MyDrCliente.Close()
+                    ConexaoGarmevio.Close()
                 End Try
 
                 If Trim(email) <> "" Then
@@ -110,10 +114,16 @@ Partial Public Class ProcuraNotas
                         MeuLog.log("NFE.EnviarEmail(" & email & "," & Global.NotaFiscal.PathResposta & "\" & ws_chave & "-nfe.xml,1", Global.NotaFiscal.PathEntNfe)
                         System.Threading.Thread.Sleep(1000)
                         ' This polls once a second until the monitor's answer file exists in
-                        ' PathSaiNfe. The wait has no time limit, so the screen stays blocked
-                        ' until the monitor replies.
+                        ' PathSaiNfe. The screen stays blocked meanwhile; every 30 seconds the
+                        ' user is asked whether to keep waiting.
+                        Dim espera As Integer = 0
                         Do While Dir(Global.NotaFiscal.PathSaiNfe) = ""
                             System.Threading.Thread.Sleep(1000)
+                            espera += 1
+                            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                                Me.Cursor = Cursors.Default
+                                Exit Sub
+                            End If
                         Loop
                         ' LerLog reads the reply one second after the file first appears, rather
                         ' than the moment it shows up.
@@ -137,8 +147,14 @@ Partial Public Class ProcuraNotas
                             LimparLog.logEvento(Global.NotaFiscal.PathSaiNfe)
                             MeuLog.log("NFE.EnviarEmail(" & email & "," & Global.NotaFiscal.PathResposta & "\" & ws_chave & "-nfe.xml,1", Global.NotaFiscal.PathEntNfe)
                             System.Threading.Thread.Sleep(1000)
+                            espera = 0
                             Do While Dir(Global.NotaFiscal.PathSaiNfe) = ""
                                 System.Threading.Thread.Sleep(1000)
+                                espera += 1
+                                If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                                    Me.Cursor = Cursors.Default
+                                    Exit Sub
+                                End If
                             Loop
                             System.Threading.Thread.Sleep(1000)
                             LerLog.log(ws_nota, Global.NotaFiscal.PathSaiNfe)
@@ -256,6 +272,7 @@ Partial Public Class ProcuraNotas
 
                 If Trim(DataGridViewProcuraProduto.Rows(linha.index).Cells("chave").Value.ToString) = "" Or Len(Trim(DataGridViewProcuraProduto.Rows(linha.index).Cells("chave").Value.ToString)) < 44 Then
                     MsgBox("Chave Não Encontrada.")
+                    Me.Cursor = Cursors.Default
                     Exit Sub
                 Else
                     ws_chave = Trim(DataGridViewProcuraProduto.Rows(linha.index).Cells("chave").Value.ToString)

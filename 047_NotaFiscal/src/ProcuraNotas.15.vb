@@ -39,6 +39,7 @@ Partial Public Class ProcuraNotas
         Empresa = OEmpresa.ConsultarEmpresaPorCódigo(CódigoDaEmpresa)
         If Empresa Is Nothing Then
             MsgBox("Erro na Leitura da Empresa.")
+            Exit Sub
         End If
 
 #End Region
@@ -54,14 +55,17 @@ Partial Public Class ProcuraNotas
         ' the xCorrecao line of a line-based block, where an embedded break would split the entry.
         Justificativas.Text = Justificativas.Text.Replace(vbCrLf, " ")
         Justificativas.Text = Justificativas.Text.Replace(vbCr, " ")
+        Justificativas.Text = Justificativas.Text.Replace(vbLf, " ")
         Justificativas.Text = Justificativas.Text.Replace(vbTab, " ")
         Justificativas.Text = Justificativas.Text.Replace(",", " ")
         Justificativas.Text = SubstituiAcentos(Justificativas.Text)
         Dim SeqEvento As Integer
         Dim CorrecoesAnteriores As String
+        Dim TextoJustificativa As String = Justificativas.Text
 
         For Each row In DataGridViewProcuraProduto.Rows
             If row.selected = True Then
+                Justificativas.Text = TextoJustificativa
                 ws_nota = Trim(DataGridViewProcuraProduto.Rows(row.index).Cells("número").Value.ToString)
                 ' The access key must be at least 44 characters after trimming, or the handler
                 ' stops.
@@ -114,6 +118,7 @@ Partial Public Class ProcuraNotas
                     ' Earlier correction texts are put in front of the new one, so the letter
                     ' carries every correction made so far. For earlier "A" and "B" the text
                     ' becomes " A -  B -  " followed by the new text.
+                    CorrecoesAnteriores = ""
                     For t As Integer = 0 To ocorrencias.Count - 1
                         CorrecoesAnteriores = CorrecoesAnteriores & " " & SubstituiAcentos(Trim(ocorrencias(t).Ocorrencia)) & " - "
                     Next
@@ -196,9 +201,6 @@ Partial Public Class ProcuraNotas
                         ConexaoNfe.Close()
                         Justificativas.Text = ""
                         MsgBox("Operação Concluída. Enviar e-mail para o Cliente, com as Alterações Efetuadas.")
-                        ' Exit Sub ends the handler here, so in direct mode only the first
-                        ' selected row is sent.
-                        Exit Sub
                     Catch ex As Exception
                         MsgBox("Erro ao enviar carta de correção. " & Err.Description)
                         Exit Sub
@@ -219,8 +221,13 @@ Partial Public Class ProcuraNotas
 
                     ' This blocks the UI thread and polls once a second until the emitter creates
                     ' the response file.
+                    Dim espera As Integer = 0
                     While Dir(PathSaiNfe) = ""
                         Thread.Sleep(1000)
+                        espera += 1
+                        If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                            Exit Sub
+                        End If
                     End While
                     ' The extra second gives the emitter time to finish writing the file before it
                     ' is read.
@@ -271,7 +278,7 @@ Partial Public Class ProcuraNotas
 
                     Dim ArquivoSaida As String
                     ArquivoSaida = PathEvento & "\" & "110110" & ws_chave & Format(Integer.Parse(SeqEvento), "00") & "-procEventoNFe.xml"
-                    CopiarXMLEvento("110110" & Trim(DataGridViewProcuraProduto.SelectedRows(0).Cells("chave").Value) & Format(Integer.Parse(SeqEvento), "00") & "-procEventoNFe.pdf")
+                    CopiarXMLEvento("110110" & ws_chave & Format(Integer.Parse(SeqEvento), "00") & "-procEventoNFe.pdf")
                 End If
             End If
 

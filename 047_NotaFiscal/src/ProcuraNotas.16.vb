@@ -27,10 +27,15 @@ Partial Public Class ProcuraNotas
             TxtNumNota1.Focus()
             Exit Sub
         End If
-        ' Int32.Parse throws on non-numeric input. Padding to 8 digits makes the text comparisons
-        ' in the SQL below order like numbers, e.g. "123" becomes "00000123".
-        TxtNumNota1.Text = Format(Int32.Parse(TxtNumNota1.Text), "00000000")
-        TxtNumNota2.Text = Format(Int32.Parse(TxtNumNota2.Text), "00000000")
+        ' Text that is not a whole number is refused with a message. Padding to 8 digits makes the
+        ' text comparisons in the SQL below order like numbers, e.g. "123" becomes "00000123".
+        Dim valorNota1, valorNota2 As Integer
+        If Not Int32.TryParse(TxtNumNota1.Text, valorNota1) Or Not Int32.TryParse(TxtNumNota2.Text, valorNota2) Then
+            MsgBox("Número de nota inválido.", MsgBoxStyle.Information)
+            Exit Sub
+        End If
+        TxtNumNota1.Text = Format(valorNota1, "00000000")
+        TxtNumNota2.Text = Format(valorNota2, "00000000")
         If MsgBox("Confirma Inutilização das notas de :" + TxtNumNota1.Text + " a " + TxtNumNota2.Text + "?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.No Then
             Exit Sub
         End If
@@ -41,6 +46,7 @@ Partial Public Class ProcuraNotas
             Justificativas.Focus()
             Exit Sub
         End If
+        Justificativas.Text = Justificativas.Text.Replace(vbCr, " ").Replace(vbLf, " ").Replace(vbTab, " ").Replace(",", " ")
 
         ConexaoGarmevio = New OleDb.OleDbConnection(ConnectionString)
         If ConexaoGarmevio.State = ConnectionState.Closed Then
@@ -57,32 +63,32 @@ Partial Public Class ProcuraNotas
         MyDrFatura = cmd.ExecuteReader
         Try
             ' Only the first row in the range is examined. If its status is empty or null, the
-            ' user may mark it as voided instead of contacting the authority.
+            ' user may mark the range as voided instead of contacting the authority.
             If MyDrFatura.Read Then
                 If (IsDBNull(MyDrFatura("status")) = True OrElse MyDrFatura("status").trim = "") Then
                     If MsgBox("Atenção! Existe nota fiscal emitida na faixa informada, deseja atualizar para inutilizado?.", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                         If Mid(ComboModeloNFe.Text, 1, 2) = "55" Then
-                            ' The update targets only the initial number of the range, not every
-                            ' number in it.
-                            MySql = " update fatura set Motivo ='INUTIL.',status='' where número ='" + TxtNumNota1.Text() + "' and natureza<>'NFC-e' "
+                            ' The update targets every number in the range, from the initial to
+                            ' the final one, that has no status yet.
+                            MySql = " update fatura set Motivo ='INUTIL.',status='' where número >='" + TxtNumNota1.Text() + "' and número <='" + TxtNumNota2.Text() + "' and natureza<>'NFC-e' and (status is null or status='') "
                         Else
-                            MySql = " update fatura set Motivo ='INUTIL.',status='' where número ='" + TxtNumNota1.Text() + "' and natureza='NFC-e' "
+                            MySql = " update fatura set Motivo ='INUTIL.',status='' where número >='" + TxtNumNota1.Text() + "' and número <='" + TxtNumNota2.Text() + "' and natureza='NFC-e' and (status is null or status='') "
                         End If
                         ' A separate connection is opened because the outer one still has
                         ' MyDrFatura open, and an OleDb connection cannot run another command
                         ' while its reader is open.
-                        ConexaoGarmevio = New OleDbConnection(ConnectionString)
-                        If ConexaoGarmevio.State = ConnectionState.Closed Then
-                            ConexaoGarmevio.Open()
+                        Dim ConexaoFaixa As New OleDbConnection(ConnectionString)
+                        If ConexaoFaixa.State = ConnectionState.Closed Then
+                            ConexaoFaixa.Open()
                         End If
                         Try
-                            cmd = New OleDb.OleDbCommand(MySql, ConexaoGarmevio)
+                            cmd = New OleDb.OleDbCommand(MySql, ConexaoFaixa)
                             cmd.ExecuteNonQuery()
                         Catch Ex As Exception
                             MsgBox("Erro Durante Registro da Nota Inutilizada em Fatura: " + TxtNumNota2.Text() + " = " + Err.Description, MsgBoxStyle.OkOnly)
                         Finally
                             MsgBox("Operação concluida.", MsgBoxStyle.Information)
-                            ConexaoGarmevio.Close()
+                            ConexaoFaixa.Close()
                         End Try
                         ' This path ends without sending any request to the authority; the outer
                         ' Finally still closes the first connection.
@@ -116,11 +122,16 @@ Partial Public Class ProcuraNotas
         Else
             MeuLog.log("NFE.InutilizarNfe(" + empresa.cgc + "," + Trim(Justificativas.Text) + "," + CStr(Year(Today)) + ",65,001," + Trim(TxtNumNota1.Text()) + "," + Trim(TxtNumNota2.Text()) + ")", PathEntNfe)
         End If
-        ' Polls once a second until the response file exists. The loop has no other exit, so the
-        ' form stays blocked until the file appears.
+        ' Polls once a second until the response file exists, so the form stays blocked until the
+        ' file appears; every 30 seconds the user is asked whether to keep waiting.
         Thread.Sleep(1000)
+        Dim espera As Integer = 0
         While Dir(PathSaiNfe) = ""
             Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Exit Sub
+            End If
         End While
         ' The extra second after the file appears gives it time to be completed before LerLog
         ' reads it.
@@ -254,17 +265,17 @@ Partial Public Class ProcuraNotas
                     Else
                         MySql &= " values ('" + TxtNumNota2.Text() + "','" + Today + "','NFC-e','INUTIL','0','0','0','0','0')"
                     End If
-                    ConexaoGarmevio = New OleDbConnection(ConnectionString)
-                    If ConexaoGarmevio.State = ConnectionState.Closed Then
-                        ConexaoGarmevio.Open()
+                    Dim ConexaoRegistro As New OleDbConnection(ConnectionString)
+                    If ConexaoRegistro.State = ConnectionState.Closed Then
+                        ConexaoRegistro.Open()
                     End If
                     Try
-                        cmd = New OleDb.OleDbCommand(MySql, ConexaoGarmevio)
+                        cmd = New OleDb.OleDbCommand(MySql, ConexaoRegistro)
                         cmd.ExecuteNonQuery()
                     Catch Ex As Exception
                         MsgBox("Erro Durante Registro da Nota Inutilizada em Fatura: " + TxtNumNota2.Text() + " = " + Err.Description, MsgBoxStyle.OkOnly)
                     Finally
-                        ConexaoGarmevio.Close()
+                        ConexaoRegistro.Close()
                     End Try
                 End If
                 ' The rejection path always leaves here, so the print step below runs only after a
@@ -282,8 +293,13 @@ Partial Public Class ProcuraNotas
         ws_função = "Imprimir"
         LimparLog.logEvento(PathSaiNfe)
         MeuLog.log("NFE.ImprimirInutilizacaoPDF(" + PathResposta + Chave + ")", PathEntNfe)
+        espera = 0
         While Dir(PathSaiNfe) = ""
             Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Exit Sub
+            End If
         End While
         Thread.Sleep(1000)
         LerLog.log(ws_nota, PathSaiNfe)
@@ -340,8 +356,13 @@ Partial Public Class ProcuraNotas
             End If
             ' Pressing Enter copies the initial number into the final one, so voiding a single
             ' number is the default.
-            TxtNumNota1.Text = Format(Int32.Parse(TxtNumNota1.Text), "00000000")
-            TxtNumNota2.Text = Format(Int32.Parse(TxtNumNota1.Text), "00000000")
+            Dim valorNota As Integer
+            If Not Int32.TryParse(TxtNumNota1.Text, valorNota) Then
+                MsgBox("Número de nota inválido.", MsgBoxStyle.Information)
+                Exit Sub
+            End If
+            TxtNumNota1.Text = Format(valorNota, "00000000")
+            TxtNumNota2.Text = Format(valorNota, "00000000")
             TxtNumNota2.Focus()
         End If
     End Sub

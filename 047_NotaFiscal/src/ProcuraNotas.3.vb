@@ -29,6 +29,8 @@ Partial Public Class ProcuraNotas
                     If MyDrCliente.Read() Then
                     Else
                         MsgBox("Cliente Não Encontrado.")
+                        MyDrCliente.Close()
+                        ConexaoGarmevio.Close()
                         Exit Sub
                     End If
                 Catch ex As Exception
@@ -42,12 +44,20 @@ Partial Public Class ProcuraNotas
                 ' below cannot mistake a leftover response from an earlier command for this one.
                 LimparLog.logEvento(PathSaiNfe) 'limpa pasta de saida do nfe monitor 
                 MeuLog.log("CNPJ.consultar(" & MyDrCliente!cgccpf & ")", PathEntNfe)
+                MyDrCliente.Close()
+                ConexaoGarmevio.Close()
 
                 Threading.Thread.Sleep(1000)
 
-                ' Polls once a second until Dir finds something at PathSaiNfe, with no time limit.
+                ' Polls once a second until Dir finds something at PathSaiNfe, asking every 30
+                ' seconds whether to keep waiting.
+                Dim espera As Integer = 0
                 Do Until Dir(PathSaiNfe) <> ""
                     Threading.Thread.Sleep(1000)
+                    espera += 1
+                    If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                        Exit Sub
+                    End If
                 Loop
 
                 ' This extra pause comes after the response appears and before it is read.
@@ -97,6 +107,8 @@ Partial Public Class ProcuraNotas
                         MsgBox("Registro Atualizado.")
                     Catch ex As Exception
                         MsgBox("Erro Durante Atualização da NFe: " & DataGridViewProcuraProduto.SelectedRows(0).Cells("número").Value & " = " & Err.Description)
+                    Finally
+                        ConexaoGarmevio.Close()
                     End Try
                 End If
             End If
@@ -157,8 +169,15 @@ Partial Public Class ProcuraNotas
                 End If
             Catch ex As Exception
                 MsgBox("erro: " & Err.Description)
+            Finally
+                If MyDR IsNot Nothing Then MyDR.Close()
+                ConexaoNfe.Close()
             End Try
         ElseIf e.KeyCode = Keys.F8 Then
+            If DataGridViewProcuraProduto.SelectedRows.Count = 0 Then
+                MsgBox("Favor Selecionar Nota Fiscal.", vbCritical)
+                Exit Sub
+            End If
             ws_nota = (DataGridViewProcuraProduto.SelectedRows(0).Cells("número").Value.ToString)
             FrmPagamernto.ShowDialog()
         ElseIf e.KeyCode = Keys.F9 Then
@@ -280,8 +299,13 @@ Partial Public Class ProcuraNotas
             MeuLog.log("NFE.ImprimirEventoPDF(" & nota & ")", PathEntNfe)
 
             ' Waits for the monitor's response, relying on the folder having been emptied above.
+            Dim espera As Integer = 0
             Do Until Dir(PathSaiNfe) <> ""
                 Threading.Thread.Sleep(1000)
+                espera += 1
+                If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                    Exit Sub
+                End If
             Loop
 
             Threading.Thread.Sleep(1000)

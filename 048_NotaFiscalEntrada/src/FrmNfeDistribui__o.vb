@@ -306,8 +306,14 @@ Public Class FrmNfeDistribuição
                 MeuLog.log("NFe.EnviarEvento(" & ws_texto & ")", PathEntNfe)
 
                 '----------------- arquivo de resposta
+                Dim espera As Integer = 0
                 Do While Dir(PathSaiNfe) = ""
                     Threading.Thread.Sleep(1000)
+                    espera += 1
+                    If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                        Cursor = Cursors.Default
+                        Continue For
+                    End If
                 Loop
 
                 Threading.Thread.Sleep(1000)
@@ -402,8 +408,14 @@ Public Class FrmNfeDistribuição
                 MeuLog.log("NFe.DistribuicaoDFePorChaveNFe(" & Mid(Empresas.CodMunicipio, 1, 2) & "," & Empresas.cgc & "," & DataGridView1.Rows(row.index).Cells("chave").Value.ToString.Trim & ")", PathEntNfe)
 
                 '----------------- arquivo de resposta
+                Dim espera As Integer = 0
                 Do While Dir(PathSaiNfe) = ""
                     Threading.Thread.Sleep(1000)
+                    espera += 1
+                    If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                        Cursor = Cursors.Default
+                        Exit Sub
+                    End If
                 Loop
 
                 Threading.Thread.Sleep(1000)
@@ -1023,12 +1035,15 @@ Public Class FrmNfeDistribuição
                 ElseIf IO.Directory.Exists(IO.Path.GetDirectoryName(nomearquivo)) Then
                     logfile = File.CreateText(nomearquivo)
                 Else
-                    logfile = File.AppendText(Defaultlogfile) 'grava no arquivo padrão
+                    logfile = File.AppendText(App_Path() & "Pedidositelog.dat") 'grava no arquivo padrão
                 End If
 
-                logfile.WriteLine(msg)
-                logfile.Flush()
-                logfile.Close()
+                Try
+                    logfile.WriteLine(msg)
+                    logfile.Flush()
+                Finally
+                    logfile.Close()
+                End Try
             Catch ex As Exception                                                        'ou, não achou nem o arquivo nem o caminho?
                 MeuLog.log(Now & " - Erro Abrindo Arquivo Log. ", App_Path() & "Pedidositelog.dat") 'grava no arquivo padrão
             End Try

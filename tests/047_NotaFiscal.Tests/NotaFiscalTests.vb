@@ -131,6 +131,22 @@ Public Class NotaFiscalTests
         f.Dispose()
     End Sub
 
+    ' A user name longer than the log's 20-character column (the usuario column holds 50) pads with no spaces.
+    <Fact>
+    Public Sub FaturarComUsuárioDeNomeLongo()
+        Pedido()
+        Dados.Consultar("emp01.mdb", "update usuario set usuario='OPERADOR DE FATURAMENTO' where idusuario=1")
+        Dim f = Tela()
+        C(Of ComboBox)(f, "ComboNatureza").Text = "VENDA"
+        C(Of TextBox)(f, "NumPedido").Text = "100"
+        C(Of Button)(f, "AbrirPedido").PerformClick()
+        Caixas.Esperar()
+        Partes.Chamar(f, "Gravar_Click", Nothing, EventArgs.Empty)
+        Caixas.Esperar()
+        Assert.Equal(220D, CDec(Dados.Consultar("emp01.mdb", "select totalnota from fatura where número='00000001'")))
+        f.Dispose()
+    End Sub
+
     ' An invoice already saved (fatura row) for customer 10.
     Private Shared Sub Fatura(número As String, Optional status As String = Nothing, Optional chave As String = "")
         Dados.Consultar("emp01.mdb", "insert into fatura (número, controle, emissão, cliente, estado, natureza, totalprodutos, totalnota, flag, pedido, vendedor, tipo, status, chave, " &
@@ -508,6 +524,26 @@ Public Class NotaFiscalTests
         Assert.Equal(1L, CLng(Dados.Consultar("nfe01.mdb", "select count(*) from ocorrencias where númerodanota='00000101' and tipoevento='CCE'")))
     End Sub
 
+    ' Two authorised invoices selected, one with an earlier letter: each letter carries the text typed, the other
+    ' invoice's letter without that invoice's earlier correction.
+    <Fact>
+    Public Sub CartaDeCorrecaoDeDuasNotas()
+        Dim g = ComMonitor()
+        Dim chave2 = Chave.Replace("0000001011000001010", "0000001021000001020")
+        Fatura("00000102", "100", chave2)
+        File.WriteAllText(Dados.Pasta & "NFE/" & chave2 & "-nfe.xml", File.ReadAllText(Dados.Pasta & "NFE/" & Chave & "-nfe.xml").Replace(Chave, chave2))
+        Dados.Consultar("nfe01.mdb", "insert into ocorrencias (númerodanota, tipoevento, númeroevento, seqevento, dataocorrencia, ocorrencia, codigoevento) values ('00000101', 'CCE', '001', '01', ?, 'PESO BRUTO CORRETO 10 KG', '110110')", Now)
+        C(Of ToolStrip)(g, "Validar").Items("btProcurar").PerformClick()
+        Dim grade = C(Of DataGridView)(g, "DataGridViewProcuraProduto")
+        grade.Rows(0).Selected = True
+        grade.Rows(1).Selected = True
+        C(Of TextBox)(g, "Justificativas").Text = "ALTERAR O ENDERECO DE ENTREGA PARA RUA DOIS"
+        Aberto(Sub() Partes.Chamar(g, "Button9_Click", Nothing, EventArgs.Empty))
+        Dim correção = Function(arquivo As String) XDocument.Load(Dados.Pasta & "Eventos/110110" & arquivo).Descendants().First(Function(x) x.Name.LocalName = "xCorrecao").Value.Trim
+        Assert.Equal("PESO BRUTO CORRETO 10 KG -  ALTERAR O ENDERECO DE ENTREGA PARA RUA DOIS", correção(Chave & "02-procEventoNFe.xml"))
+        Assert.Equal("ALTERAR O ENDERECO DE ENTREGA PARA RUA DOIS", correção(chave2 & "01-procEventoNFe.xml"))
+    End Sub
+
     ' Imprimir evento (Button3) on the direct path: GerarPdfNFe reads [Danfe]CaminhoXmlEvento\110111<chave>-procEventoNFe.xml
     ' of the selected 'CAN' event and saves <chave>-procEventoNFe.pdf in [Danfe]caminhoPdfEvento.
     <Fact>
@@ -634,6 +670,23 @@ Public Class NotaFiscalTests
         f.Dispose()
     End Sub
 
+    ' Inutilizar a range whose invoices were saved but never sent: answering Yes marks every one of them INUTIL., and an
+    ' authorised invoice in the range keeps its status.
+    <Fact>
+    Public Sub InutilizarFaixaDeNotasSalvas()
+        Dim g = ComMonitor()
+        Fatura("00000102")
+        Fatura("00000103")
+        Fatura("00000104", "100")
+        C(Of TextBox)(g, "TxtNumNota1").Text = "102"
+        C(Of TextBox)(g, "TxtNumNota2").Text = "104"
+        C(Of TextBox)(g, "Justificativas").Text = "NUMERACAO PULADA POR ERRO DO SISTEMA"
+        Partes.Chamar(g, "BtnInutilizar_Click", Nothing, EventArgs.Empty)
+        Assert.Equal("INUTIL.", Dados.Consultar("emp01.mdb", "select motivo from fatura where número='00000102'"))
+        Assert.Equal("INUTIL.", Dados.Consultar("emp01.mdb", "select motivo from fatura where número='00000103'"))
+        Assert.Equal("100", Dados.Consultar("emp01.mdb", "select status from fatura where número='00000104'"))
+    End Sub
+
     ' Condições de pagamento (Button31): Gravar adds a condition with its terms.
     <Fact>
     Public Sub CadastrarCondicao()
@@ -708,6 +761,24 @@ Public Class NotaFiscalTests
         End Try
     End Sub
 
+    ' E-mail by SMTP to a customer whose NF-e address ends with the list's separator ("alfa@exemplo.com;"): it is sent.
+    <Fact>
+    Public Sub EnviarEmailComSeparadorNoFim()
+        Dim g = ComMonitor()
+        Dados.Consultar("emp01.mdb", "update clientes set emailnfe='alfa@exemplo.com;' where codigocliente=10")
+        File.AppendAllText(Dados.Pasta & "estoque.ini", "smtp=127.0.0.1" & vbCrLf & "porta=2527" & vbCrLf & "SSL=N" & vbCrLf & "timeout=20000" & vbCrLf & "email=nfe@empresa.com.br" & vbCrLf)
+        Dim caixa = Dados.Pasta & "mensagens"
+        If Directory.Exists(caixa) Then Directory.Delete(caixa, True)
+        Dim servidor = Process.Start(New ProcessStartInfo("bash", """" & Path.GetFullPath(Dados.Pasta & "../../../stubs/smtp/start.sh") & """ 2527 """ & caixa & """") With {.UseShellExecute = False})
+        Try
+            Threading.Thread.Sleep(1500)
+            Partes.Chamar(g, "Button7_Click", Nothing, EventArgs.Empty)
+            Assert.Contains("alfa@exemplo.com", File.ReadAllText(Directory.GetFiles(caixa).Single()))
+        Finally
+            servidor.Kill()
+        End Try
+    End Sub
+
     ' Distribuição DF-e (F3, Verificar): NFe.DistribuicaoDFe; each document found is kept in DistribuiçãoDFE.
     <Fact>
     Public Sub DistribuicaoDFe()
@@ -753,6 +824,29 @@ Public Class NotaFiscalTests
         Dim f = AbrirPedido100()
         Assert.Equal("24,00", C(Of TextBox)(f, "ValorIcms").Text)
         Assert.Equal("6102", CStr(C(Of DataGridView)(f, "DataGridView1").Rows(0).Cells("CFOP").Value))
+    End Sub
+
+    ' A consumer (pessoa F) in another state: each item's DIFAL for the destination is its own base times the rate
+    ' difference (RJ 20 - 12 = 8%), not the running total of the invoice.
+    <Fact>
+    Public Sub DifalPorItem()
+        Pedido()
+        Dados.Consultar("emp01.mdb", "update clientes set pessoa='F' where codigocliente=10")
+        Dados.Consultar("emp01.mdb", "update enderecos set estado='RJ' where codcli=10")
+        Dados.Consultar("emp01.mdb", "insert into estados (sigla, estado, icms, aliqinterna, FCP, Transporte, margem, Protocolo) values ('RJ', 'RIO DE JANEIRO', 12, 20, 0, 0, 0, '')")
+        Dados.Consultar("nfe01.mdb", "insert into SitTributaria (natureza, estado, pessoa, operacaopropria, sittributaria, sittributarianfe, cfop, cfopisento, pis, cofins, tipopis, tipocofins, compoetotal) values ('VENDA', 'XX', 'F', false, '000', '000', '6108', '', '1', '1', '01', '01', '')")
+        Dim grade = C(Of DataGridView)(AbrirPedido100(), "DataGridView1")
+        Assert.Equal({8D, 8D}, grade.Rows.Cast(Of DataGridViewRow).Select(Function(r) CDec(r.Cells("vICMSUFDest").Value)).ToArray())
+    End Sub
+
+    ' A sale with no tax rule (SitTributaria) for its nature, state and person is not loaded with a made-up CFOP.
+    <Fact>
+    Public Sub PedidoSemRegra()
+        Pedido()
+        Dados.Consultar("nfe01.mdb", "delete from SitTributaria")
+        Dim f = AbrirPedido100()
+        Assert.Contains("Regra não encontrada.", Caixas.Textos)
+        Assert.Equal(0, C(Of DataGridView)(f, "DataGridView1").Rows.Count)
     End Sub
 
     ' A cancelled order is not invoiced.
@@ -821,6 +915,19 @@ Public Class NotaFiscalTests
         Assert.Equal({"Lote processado."}, Caixas.Textos)
         Assert.Equal(10, CStr(Dados.Consultar("emp01.mdb", "select gnre from fatura where número='00000101'")).Length)
         Assert.True(File.Exists(Dados.Pasta & "PDF/" & Today.ToString("ddMMyyyy") & "/101-guia.pdf"))
+    End Sub
+
+    ' GNRE of a sale to RS with a DIFAL FCP below one real and ICMS-ST: the guide's INI asks for receita 100102 (DIFAL).
+    <Fact>
+    Public Sub GuiaGnreComFcpMenorQueUm()
+        Dim g = ComMonitor()
+        Dados.Consultar("emp01.mdb", "insert into estados (sigla, estado, icms, aliqinterna, FCP, Transporte, margem, Protocolo) values ('RS', 'RIO GRANDE DO SUL', 12, 17, 0, 0, 0, '')")
+        Dados.Consultar("emp01.mdb", "update fatura set estado='RS', vICMSUFDest=0, vFCPUFDest=0.4, icmsubst=10, gnre='' where número='00000101'")
+        Directory.CreateDirectory(Dados.Pasta & "Logs")
+        C(Of ToolStrip)(g, "Validar").Items("GNRE").PerformClick()
+        Dim guia = File.ReadAllText(Dados.Pasta & "Logs/00000101-GNRE.ini")
+        Assert.Contains("receita=100102", guia)
+        Assert.DoesNotContain("receita=100099", guia)
     End Sub
 
     ' Boletos (Bradesco, 039): one slip per receivable of the invoice; its bank number kept in recebimento.
@@ -948,5 +1055,47 @@ Public Class NotaFiscalTests
             End Using
             Assert.Equal("parado", File.ReadAllText(registro))
         End If
+    End Sub
+
+    ' Carta de Correção for two selected notes (FrmCancelar): each note's letter carries the reason typed.
+    <Fact>
+    Public Sub CartaDeCorrecaoDeDuasNotasPeloCancelar()
+        Const Chave2 As String = "35261211222333000181550010000001021000001020"
+        Dim g = ComMonitor()
+        Fatura("00000102", "100", Chave2)
+        File.WriteAllText(Dados.Pasta & "NFE/" & Chave2 & "-nfe.xml", File.ReadAllText(Dados.Pasta & "NFE/" & Chave & "-nfe.xml").Replace(Chave, Chave2).Replace("<nNF>101<", "<nNF>102<"))
+        C(Of ToolStrip)(g, "Validar").Items("btProcurar").PerformClick()
+        Dim grade = C(Of DataGridView)(g, "DataGridViewProcuraProduto")
+        grade.Rows(0).Selected = True
+        grade.Rows(1).Selected = True
+        Dim carta = Partes.Formulário(Of FrmCancelar)()
+        C(Of TextBox)(carta, "txtMotivo").Text = "ALTERAR O ENDERECO DE ENTREGA PARA RUA DOIS"
+        carta.Correção()
+        Caixas.Esperar()
+        For Each nota In {"00000101", "00000102"}
+            Assert.Equal("ALTERAR O ENDERECO DE ENTREGA PARA RUA DOIS", Dados.Consultar("nfe01.mdb", "select ocorrencia from ocorrencias where númerodanota=? and tipoevento='CCE'", nota))
+        Next
+    End Sub
+
+    ' Municípios (FrmIBGE): Alterar changes the town chosen in the grid, not every town of its state.
+    <Fact>
+    Public Sub MunicipioAlteradoSozinho()
+        For Each m In {"3548500 SANTOS", "3550308 SAO PAULO"}
+            Dados.Consultar("ibge.mdb", "insert into IBGE (UF, Estado, NomeUF, Munic, NomeMunic) values ('35', 'SP', 'SAO PAULO', ?, ?)", m.Substring(0, 7), m.Substring(8))
+        Next
+        Dim f = Tela()
+        Dim i = Partes.Formulário(Of FrmIBGE)()
+        i.Show()
+        C(Of ComboBox)(i, "txtestado").Text = "SP"
+        C(Of TextBox)(i, "txtNomeMunic").Text = "SANTOS"
+        C(Of Button)(i, "Button4").PerformClick()
+        Partes.Chamar(i, "dgvData_CellContentClick", Nothing, New DataGridViewCellEventArgs(0, 0))
+        C(Of TextBox)(i, "txtNomeMunic").Text = "SANTOS (PORTO)"
+        C(Of Button)(i, "Button2").PerformClick()
+        Caixas.Esperar()
+        Assert.Equal("SANTOS (PORTO)", Dados.Consultar("ibge.mdb", "select NomeMunic from IBGE where Munic='3548500'"))
+        Assert.Equal("SAO PAULO", Dados.Consultar("ibge.mdb", "select NomeMunic from IBGE where Munic='3550308'"))
+        i.Dispose()
+        f.Dispose()
     End Sub
 End Class
