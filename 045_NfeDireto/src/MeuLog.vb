@@ -39,26 +39,7 @@ Public Class MeuLogObs
     Const Defaultlogfile As String = ""
 
     Public Shared Sub log(ByVal msg As String, ByVal nomearquivo As String)
-        Dim w As IO.StreamWriter
-        Try
-            If IO.File.Exists(nomearquivo) Then
-                w = IO.File.AppendText(nomearquivo)
-            ElseIf IO.Directory.Exists(IO.Path.GetDirectoryName(nomearquivo)) Then
-                w = IO.File.CreateText(nomearquivo)
-            Else
-                w = IO.File.AppendText(App_Path() & "Pedidositelog.dat")
-            End If
-
-            Try
-                w.WriteLine(msg)
-                w.Flush()
-            Finally
-                w.Close()
-            End Try
-        Catch ex As Exception
-            MeuLog.log(Now & " - Erro Abrindo Arquivo Log. ", App_Path() & "Pedidositelog.dat")
-        End Try
-
+        MeuLog.log(msg, nomearquivo)
     End Sub
 End Class
 
@@ -69,26 +50,7 @@ Public Class LogBoleto
     Const Defaultlogfile As String = ""
 
     Public Shared Sub log(ByVal msg As String, ByVal nomearquivo As String)
-        Dim w As IO.StreamWriter
-        Try
-            If IO.File.Exists(nomearquivo) Then
-                w = IO.File.AppendText(nomearquivo)
-            ElseIf IO.Directory.Exists(IO.Path.GetDirectoryName(nomearquivo)) Then
-                w = IO.File.CreateText(nomearquivo)
-            Else
-                w = IO.File.AppendText(App_Path() & "Pedidositelog.dat")
-            End If
-
-            Try
-                w.WriteLine(msg)
-                w.Flush()
-            Finally
-                w.Close()
-            End Try
-        Catch ex As Exception
-            MeuLog.log(Now & " - Erro Abrindo Arquivo Log. ", App_Path() & "Pedidositelog.dat")
-        End Try
-
+        MeuLog.log(msg, nomearquivo)
     End Sub
 End Class
 
