@@ -185,6 +185,9 @@ Public Class ExplorarFornecedores
         '================================================================
         ' Verifica Se a Conexão está aberta, se não estiver, abre.
         '================================================================
+        If DataGridView1.CurrentRow Is Nothing Then
+            Exit Sub
+        End If
         If Conexao.State = ConnectionState.Closed Then
             Conexao.Open()
         End If
@@ -240,6 +243,10 @@ Public Class ExplorarFornecedores
             End If
         Catch ex As Exception
             MsgBox("Erro Durante Leitura da Tabela Fornecedores: " & Err.Description, MsgBoxStyle.Critical, "Garmevio")
+        Finally
+            If MyDR IsNot Nothing AndAlso Not MyDR.IsClosed Then
+                MyDR.Close()
+            End If
         End Try
 
     End Sub
