@@ -113,7 +113,7 @@ Public Class FrmMenu
     End Sub
 
     Public Sub AbreBancoDados(ByVal CodEmpresa As String)
-        Empresa = CType(Oempresas.ConsultarEmpresaPorCódigo(Empresa.Código), Model.Empresa)
+        Empresa = CType(Oempresas.ConsultarEmpresaPorCódigo(CodEmpresa), Model.Empresa)
         If Empresa Is Nothing Then
             MsgBox("Empresa Não Catalogada.", 16)
             Exit Sub
@@ -136,14 +136,14 @@ Public Class FrmMenu
             VerificarNomeDoBancoDados()
 
             ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Empresa.BancoDeDados & ";User Id=admin;Password=;"
-            Conexao = New OleDbConnection(ConnectionString)
-            Conexao.Open()
-            VerificarNomeDoBancoDados()
-
             If Dir(Empresa.BancoDeDados) = "" Then
                 MsgBox("Atenção! Banco de Dados: " & Empresa.BancoDeDados & ", Não Encontrado em " & PastaSistema & " " & ConnectionString, 16 & Err.Description, "ATENÇÃO!")
                 End
             End If
+            Conexao = New OleDbConnection(ConnectionString)
+            Conexao.Open()
+            Conexao.Close()
+            VerificarNomeDoBancoDados()
         End If
 
     End Sub
@@ -292,7 +292,7 @@ Public Class FrmMenu
         ' and each invoice's items together.
         MySql = MySql & " order by e.codfor ,e.emissão, e.nfiscal "
 
-        Dim Cn As New OleDbConnection
+        Using Cn As New OleDbConnection
         Cn.ConnectionString = ConnectionString
         Dim Cmd As OleDbCommand = Cn.CreateCommand
         For Each Valor As Object In Parâmetros
@@ -301,7 +301,7 @@ Public Class FrmMenu
 
         Cn.Open()
         Cmd.CommandText = MySql
-        Dim dr As OleDbDataReader = Cmd.ExecuteReader
+        Using dr As OleDbDataReader = Cmd.ExecuteReader
         ' Without rows no PDF is built; the user only gets the message.
         If dr.HasRows Then
         Else
@@ -549,6 +549,8 @@ Public Class FrmMenu
             MsgBox("Erro Durante Visualização do Pedido, Verificar Instalação do Adobe Reader: " & Err.Description)
         End Try
         Me.Cursor = Cursors.Default
+        End Using
+        End Using
     End Sub
 
 
