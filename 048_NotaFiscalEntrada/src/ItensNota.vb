@@ -166,7 +166,12 @@ Public Class ItensNota
                 ' CloseConnection ties Conexao to this reader, so closing the reader closes the
                 ' shared connection. The insert branch reopens Conexao when it finds it closed.
                 MyDRItens = cmd.ExecuteReader(CommandBehavior.CloseConnection)
-                If MyDRItens.Read() Then
+                Dim achouItem As Boolean = MyDRItens.Read()
+                MyDRItens.Close()
+                If Conexao.State = ConnectionState.Closed Then
+                    Conexao.Open()
+                End If
+                If achouItem Then
                     ' update
                     If Fu_le_Meuini("notafiscalentrada", "AgruparItens", 3).Trim.ToUpper = "N" Then
                         ' nunca vai agrupar e caso o produto esteja repetido deve atualizar apenar o registro com o mesmo lançamento
@@ -300,7 +305,7 @@ Public Class ItensNota
                         Sql = "Select max(lançamento) as lançamento from itens_in "
                         Try
                             cmd = New OleDb.OleDbCommand(Sql, Conexao)
-                            MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+                            MyDR = cmd.ExecuteReader()
                             If MyDR.Read() Then
                                 ' An aggregate query always returns one row, so Read is true here.
                                 ' On an empty table MAX gives NULL, the addition throws, and the
@@ -311,6 +316,8 @@ Public Class ItensNota
                                 lançamento = 1
                             End If
                         Catch ex As Exception
+                        Finally
+                            If MyDR IsNot Nothing AndAlso Not MyDR.IsClosed Then MyDR.Close()
                         End Try
                     End If
 
@@ -329,17 +336,17 @@ Public Class ItensNota
                         End If
 
                         MySql = MySql & " values(" & CStr(Val(NotaFiscalEntrada.CodFor.Text)) & ",'" & SqlTexto(Trim(NotaFiscalEntrada.NotaFiscal.Text)) & "','"
-                        ' Unlike the update, this insert drops thousands dots only from totitem.
-                        ' qte, unitário and the other values only swap the comma, so they must
+                        ' Like the update, this insert drops thousands dots from the money values.
+                        ' qte, the percentages and frete only swap the comma, so they must
                         ' arrive without grouping dots: "1234,5" becomes "1234.5".
                         MySql = MySql & SqlTexto(Trim(Codpro.Text)) & "',' ','" & SqlTexto(Trim(Descrição.Text)) & " ','" & SqlTexto((Trim(Quantidade.Text)).Replace(",", ".")) & "','"
-                        MySql = MySql & SqlTexto((Trim(Unitário.Text)).Replace(",", ".")) & "','" & SqlTexto(Trim(ClassFiscalPro.Text)) & " ','" & SqlTexto((Trim(PercIcms.Text)).Replace(",", ".")) & "','" & SqlTexto((Trim(PercIPI.Text)).Replace(",", ".")) & "','"
-                        MySql = MySql & SqlTexto((Trim(ValorIpi.Text)).Replace(",", ".")) & "','" & SqlTexto((Trim(ValIcms.Text)).Replace(",", ".")) & "',"
+                        MySql = MySql & SqlTexto((Trim(Unitário.Text)).Replace(".", "").Replace(",", ".")) & "','" & SqlTexto(Trim(ClassFiscalPro.Text)) & " ','" & SqlTexto((Trim(PercIcms.Text)).Replace(",", ".")) & "','" & SqlTexto((Trim(PercIPI.Text)).Replace(",", ".")) & "','"
+                        MySql = MySql & SqlTexto((Trim(ValorIpi.Text)).Replace(".", "").Replace(",", ".")) & "','" & SqlTexto((Trim(ValIcms.Text)).Replace(".", "").Replace(",", ".")) & "',"
                         MySql = MySql & "'" & ConverteDataSQL(Today.ToShortDateString) & "',"
-                        MySql = MySql & "'0','" & SqlTexto((Trim(ValorAvista.Text)).Replace(",", ".")) & "','"
-                        MySql = MySql & SqlTexto((Trim(ValorTabela.Text)).Replace(",", ".")) & "','" & SqlTexto((Trim(ValorPromoção.Text)).Replace(",", ".")) & "','" & SqlTexto(Mid(Trim(AtacadoQte.Text), 1, 5)) & "','" & SqlTexto((Trim(AtacadoValor.Text)).Replace(",", ".")) & "','"
-                        MySql = MySql & SqlTexto(Trim(SitTribEntrada.Text)) & "','" & SqlTexto(Trim(ValorIcmsSubst.Text).Replace(",", ".")) & "','" & SqlTexto(Trim(SitTribPro.Text)) & "','" & SqlTexto(Trim(CfopEntrada.Text)) & "','"
-                        MySql = MySql & SqlTexto((Trim(BaseIcms.Text)).Replace(",", ".")) & "','" & SqlTexto((Trim(BaseIcmsSubst.Text)).Replace(",", ".")) & "','" & SqlTexto((Trim(TotalItem.Text)).Replace(".", "").Replace(",", ".")) & "','" & SqlTexto((Trim(Encargos.Text)).Replace(",", ".")) & "','"
+                        MySql = MySql & "'0','" & SqlTexto((Trim(ValorAvista.Text)).Replace(".", "").Replace(",", ".")) & "','"
+                        MySql = MySql & SqlTexto((Trim(ValorTabela.Text)).Replace(".", "").Replace(",", ".")) & "','" & SqlTexto((Trim(ValorPromoção.Text)).Replace(".", "").Replace(",", ".")) & "','" & SqlTexto(Mid(Trim(AtacadoQte.Text), 1, 5)) & "','" & SqlTexto((Trim(AtacadoValor.Text)).Replace(".", "").Replace(",", ".")) & "','"
+                        MySql = MySql & SqlTexto(Trim(SitTribEntrada.Text)) & "','" & SqlTexto(Trim(ValorIcmsSubst.Text).Replace(".", "").Replace(",", ".")) & "','" & SqlTexto(Trim(SitTribPro.Text)) & "','" & SqlTexto(Trim(CfopEntrada.Text)) & "','"
+                        MySql = MySql & SqlTexto((Trim(BaseIcms.Text)).Replace(".", "").Replace(",", ".")) & "','" & SqlTexto((Trim(BaseIcmsSubst.Text)).Replace(".", "").Replace(",", ".")) & "','" & SqlTexto((Trim(TotalItem.Text)).Replace(".", "").Replace(",", ".")) & "','" & SqlTexto((Trim(Encargos.Text)).Replace(",", ".")) & "','"
                         MySql = MySql & SqlTexto(TxtUnidade.Text) & "','" & SqlTexto(TxtDesconto.Text.Replace(",", ".")) & "','" & SqlTexto(PercIcmsSubst.Text.Replace(",", "."))
 
                         ' The closing quote of the percicmsst value is written here in both
@@ -356,9 +363,9 @@ Public Class ItensNota
                         MySql = MySql & SqlTexto(Trim(Codpro.Text)) & "',' ','" & SqlTexto(Trim(Descrição.Text)) & " ','" & SqlTexto(Trim(Quantidade.Text)) & "','"
                         MySql = MySql & SqlTexto(Trim(Unitário.Text)) & "','" & SqlTexto(Trim(ClassFiscalPro.Text)) & " ','" & SqlTexto(Trim(PercIcms.Text)) & "','" & SqlTexto(Trim(PercIPI.Text)) & "','"
                         MySql = MySql & SqlTexto(Trim(ValorIpi.Text)) & "','" & SqlTexto(Trim(ValIcms.Text)) & "',"
-                        ' The Access date literal is Today's default string form between # signs.
+                        ' The Access date literal is Today in month/day/year form between # signs.
                         ' SQL Server goes through ConverteDataSQL instead.
-                        MySql = MySql & "#" & (Today) & "#,"
+                        MySql = MySql & "#" & Today.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#,"
                         MySql = MySql & "'0','" & SqlTexto(Trim(ValorAvista.Text)) & "','"
                         MySql = MySql & SqlTexto(Trim(ValorTabela.Text)) & "','" & SqlTexto(Trim(ValorPromoção.Text)) & "','" & SqlTexto(Mid(Trim(AtacadoQte.Text), 1, 5)) & "','" & SqlTexto(Trim(AtacadoValor.Text)) & "','"
                         MySql = MySql & SqlTexto(Trim(SitTribEntrada.Text)) & "','" & SqlTexto(Trim(ValorIcmsSubst.Text)) & "','" & SqlTexto(Trim(SitTribPro.Text)) & "','" & SqlTexto(Trim(CfopEntrada.Text)) & "','"
@@ -980,7 +987,7 @@ Public Class ItensNota
             cmd = New OleDb.OleDbCommand(MySql, Conexao)
             cmd.Parameters.AddWithValue("?", Trim(ClassFiscalPro.Text))
             Try
-                MydrSyneza = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+                MydrSyneza = cmd.ExecuteReader()
                 If MydrSyneza.Read() Then
                     ClassFiscalPro.Text = Trim(MydrSyneza.Item("descricao"))
                 Else
@@ -988,6 +995,8 @@ Public Class ItensNota
                 End If
             Catch ex As Exception
                 MsgBox("Erro Durante Leitura da Tabela Syneza. " & Err.Description, MsgBoxStyle.Critical)
+            Finally
+                If MydrSyneza IsNot Nothing AndAlso Not MydrSyneza.IsClosed Then MydrSyneza.Close()
             End Try
         End If
 
