@@ -18,6 +18,7 @@ Public Class MeuLog
 
         Else
             ' Create a StreamWriter to append the string to default logFile file. 
+            Directory.CreateDirectory(Path.GetDirectoryName(Defaultlogfile))
             w = File.AppendText(Defaultlogfile)
 
         End If
