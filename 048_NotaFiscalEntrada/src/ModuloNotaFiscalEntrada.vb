@@ -444,6 +444,7 @@ Trata_Erro:    'Retorna Sem Alteração
     End Sub
 
     Public Sub FecharConexoes()
+        If Conexao IsNot Nothing Then Conexao.Close()
         Conexao = Nothing
     End Sub
 
@@ -707,9 +708,9 @@ Trata_Erro:    'Retorna Sem Alteração
 
     ''' <summary>
     ''' Returns the column's maximum plus one, or 1 when the table is empty or holds only nulls; a
-    ''' maximum of 41 gives 42. The module-wide Conexao is replaced by a new connection that
-    ''' CloseConnection closes along with the reader. An exception inside the Try makes the function
-    ''' return 0; a failure in Open is not caught.
+    ''' maximum of 41 gives 42. The module-wide Conexao is replaced by a new connection, which stays
+    ''' open after the reader is closed, as the callers run their insert on it. An exception inside
+    ''' the Try makes the function return 0; a failure in Open is not caught.
     ''' </summary>
     Public Function VerificarLançamento(ByVal campo As String, ByVal tabela As String) As Integer
 
@@ -720,14 +721,18 @@ Trata_Erro:    'Retorna Sem Alteração
 
         Try
             cmd = New OleDbCommand(Sql, Conexao)
-            MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+            MyDR = cmd.ExecuteReader()
 
-            If MyDR.Read AndAlso Not IsDBNull(MyDR("lançamento")) Then
+            Try
+                If MyDR.Read AndAlso Not IsDBNull(MyDR("lançamento")) Then
 
-                Return MyDR("lançamento") + 1
-            Else
-                Return 1
-            End If
+                    Return MyDR("lançamento") + 1
+                Else
+                    Return 1
+                End If
+            Finally
+                MyDR.Close()
+            End Try
         Catch ex As Exception
         End Try
     End Function
