@@ -36,6 +36,7 @@ Partial Public Class NotaFiscalEntrada
         Catch ex As Exception
             MsgBox("Erro Durante Atualização da Tabela DuplicatasIn. " & Err.Description, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical)
             ws_erro = 1
+            Exit Sub
         End Try
         Dim wnumpc As String
         Dim wvencto As Date
@@ -70,6 +71,8 @@ Partial Public Class NotaFiscalEntrada
         Catch ex As Exception
             MsgBox("Erro Durante Leitura de Condições de Pagamento." & Err.Description, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical)
             ws_erro = 1
+        Finally
+            If MyDrCondições IsNot Nothing Then MyDrCondições.Close()
         End Try
 
         ' Instalments are written only when the payment condition row was found and read.
@@ -90,6 +93,7 @@ Partial Public Class NotaFiscalEntrada
             ' example, invoice 123 gives "00000123A".
             wnumpc = CDbl(NotaFiscal.Text).ToString("00000000") & Chr(ws_suti1)
             MySql = "  select * from condições where descrição=?"
+            If Conexao.State = ConnectionState.Closed Then Conexao.Open()
             cmd = New OleDbCommand(MySql, Conexao)
             cmd.Parameters.AddWithValue("@descricao", Trim(Condição.Text))
             Try
@@ -135,6 +139,7 @@ Partial Public Class NotaFiscalEntrada
                 wvencto = FormatDateTime(DateAdd("d", CDbl(MyDrCondições("prazo" & ws_suti)), Emissão.Value), DateFormat.ShortDate)
                 Call GravarDuplicatas(wnumpc, wvencto, ws_valor1 + ws_valor2)
             End If
+            If MyDrCondições IsNot Nothing Then MyDrCondições.Close()
             Call VisualizarCondiçãoPagto()
         End If
     End Sub
@@ -228,7 +233,9 @@ Partial Public Class NotaFiscalEntrada
     Private Sub Button3_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button3.Click
 
         ' dispara a leitura
-        da = New OleDbDataAdapter(MySql, Conexao)
+        da = New OleDbDataAdapter("select * from duplicatasin where codfor = ? and nfiscal=?", Conexao)
+        da.SelectCommand.Parameters.AddWithValue("@codfor", Trim(CodFor.Text))
+        da.SelectCommand.Parameters.AddWithValue("@nfiscal", Trim(NotaFiscal.Text))
         ds = New DataSet()
         da.Fill(ds, "duplicatasin")
         DataGridView2.DataSource = Nothing
@@ -375,7 +382,7 @@ Partial Public Class NotaFiscalEntrada
             End If
 
             If reader.Name = "enderEmit" Then
-                reader.ReadElementString()
+                Exit Sub
             End If
 
             If reader.Name = "enderEmit" Then
