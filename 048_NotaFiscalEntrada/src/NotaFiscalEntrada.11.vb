@@ -25,8 +25,8 @@ Partial Public Class NotaFiscalEntrada
         ' The XmlTextReader is forward-only, so the checks below must follow the element order in
         ' the file: prod, then imposto with ICMS10, IPI, PIS and COFINS. A block whose element is
         ' not current when its check runs is skipped, because the reader cannot go back for it.
-        Do While ReadXml.Name = "nItem"
-            MsgBox("Item " & ReadXml.Value)
+        Do While ReadXml.ReadToFollowing("det")
+            MsgBox("Item " & ReadXml.GetAttribute("nItem"))
             ReadXml.Read()
 
             If ReadXml.Name = "prod" Then
@@ -97,6 +97,7 @@ Partial Public Class NotaFiscalEntrada
 
             If ReadXml.Name = "imposto" Then
                 ReadXml.Read()
+                If ReadXml.Name = "ICMS" Then ReadXml.Read()
 
                 If ReadXml.Name = "ICMS10" Then
                     Do While ReadXml.Read
@@ -146,6 +147,7 @@ Partial Public Class NotaFiscalEntrada
                 End If
 
                 If ReadXml.Name = "IPI" Then
+                    ReadXml.Read()
 
                     If ReadXml.Name = "cEnq" Then
                         MsgBox(ReadXml.ReadElementString())
@@ -253,6 +255,8 @@ Partial Public Class NotaFiscalEntrada
 
         Loop
 
+        ReadXml.Close()
+
     End Sub
 
     Private Sub Localizar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Localizar.Click
@@ -330,7 +334,7 @@ Partial Public Class NotaFiscalEntrada
                     ws_erro = 1
                 End Try
                 'exclui Contas a pagar daquela Nota
-                If DataGridView2.Rows.Count > 0 Then
+                If ws_erro = 0 AndAlso DataGridView2.Rows.Count > 0 Then
                     For j = 0 To DataGridView2.Rows.Count - 1
                         ' TipoBcoDados selects the DELETE syntax: "delete * from" is the
                         ' Access/Jet form, and plain "delete from" is used for SQL.
@@ -353,26 +357,29 @@ Partial Public Class NotaFiscalEntrada
                             End If
                         End If
 
+                        cmd = New OleDbCommand(MySql, Conexao)
+                        Try
+                            ws_erro = 0
+                            If Conexao.State = ConnectionState.Closed Then Conexao.Open()
+                            cmd.ExecuteNonQuery()
+                        Catch ex As Exception
+                            MsgBox("Erro Durante Estorno Da Nota Fiscal, excluindo Pagamentos. " & Err.Description, MsgBoxStyle.Critical)
+                            ws_erro = 1
+                            Exit For
+                        End Try
                     Next j
                 End If
 
             End If
 
-            cmd = New OleDbCommand(MySql, Conexao)
-            Try
-                ws_erro = 0
-                If Conexao.State = ConnectionState.Closed Then Conexao.Open()
-                cmd.ExecuteNonQuery()
+            If ws_erro = 0 Then
                 Limpar.PerformClick()
                 Atualizar.Enabled = True
                 Estornar.Enabled = False
-            Catch ex As Exception
-                MsgBox("Erro Durante Estorno Da Nota Fiscal, excluindo Pagamentos. " & Err.Description, MsgBoxStyle.Critical)
-                ws_erro = 1
-            End Try
+            End If
             ' The form is cleared whether the payables delete succeeded or failed.
             Limpar.PerformClick()
-            MsgBox("Operação Concluída.", MsgBoxStyle.OkOnly + MsgBoxStyle.Information)
+            If ws_erro = 0 Then MsgBox("Operação Concluída.", MsgBoxStyle.OkOnly + MsgBoxStyle.Information)
             Exit Sub
 
 
