@@ -26,6 +26,7 @@ Partial Public Class NotaFiscalEntrada
             Else
                 ws_codigo = "00000"
             End If
+            MyDR.Close()
         Catch ex As Exception
             MsgBox("Erro verificando próximo produto.", MsgBoxStyle.Critical)
             Exit Sub
@@ -176,8 +177,8 @@ Partial Public Class NotaFiscalEntrada
                         cmd.Parameters.AddWithValue("?", "1")
                         If Conexao.State = 0 Then cmd.Connection.Open()
                         cmd.ExecuteNonQuery()
-                        ' The connection is closed only here. The next row's insert opens a fresh
-                        ' one.
+                        ' The connection is closed here and again at the end of the row. The next
+                        ' row's insert opens a fresh one.
                         Conexao.Close()
                         MeuLog.log(String.Format(Now & " - Codigo original incluido no Produtos       - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Criando Produto. " & Trim(ws_codigo) & " - " & MySql), PastaSistema & "LOGWALLEG.dat")
                     Catch ex As Exception
@@ -185,6 +186,7 @@ Partial Public Class NotaFiscalEntrada
                         MeuLog.log(String.Format(Now & " - Erro ao inserir cod original do Produto       - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Erro Criando Produto. " & Trim(ws_codigo) & " - " & MySql), PastaSistema & "LOGWALLEG.dat")
                     End Try
                 End If
+                Conexao.Close()
 
             End If
 
