@@ -54,7 +54,8 @@ Partial Public Class NotaFiscalEntrada
                 MsgBox("Erro: " & Err.Description)
             End Try
 
-            MyDR.Close()
+            If MyDR IsNot Nothing Then MyDR.Close()
+            ConexaoImposto.Close()
         End If
     End Sub
 
