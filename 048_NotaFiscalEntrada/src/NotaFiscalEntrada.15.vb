@@ -82,7 +82,7 @@ Partial Public Class NotaFiscalEntrada
                     MySql = MySql & " values(" & NovoPedido.número & "," & NovoPedido.lançamento
                     MySql = MySql & ",'" & Replace(NovoPedido.produto, "'", "''") & "'," & Cliente.CodigoCliente & "," & NovoPedido.vendedor & ",'"
                     If TipoBcoDados = "SQL" Then
-                        MySql = MySql & Replace(CStr(NovoPedido.qte), "'", "''") & "','" & Replace(NovoPedido.valor.ToString.Replace(",", "."), "'", "''") & "','0','0','" & 0 & "','" & NovoPedido.data & "',"
+                        MySql = MySql & Replace(NovoPedido.qte.ToString.Replace(",", "."), "'", "''") & "','" & Replace(NovoPedido.valor.ToString.Replace(",", "."), "'", "''") & "','0','0','" & 0 & "','" & NovoPedido.data & "',"
                     Else
                         MySql = MySql & Replace(CStr(NovoPedido.qte), "'", "''") & "','" & Replace(CStr(NovoPedido.valor), "'", "''") & "','0','0','" & 0 & "','" & NovoPedido.data & "',"
                     End If
@@ -209,6 +209,10 @@ Partial Public Class NotaFiscalEntrada
 
         Catch ex As Exception
             MsgBox("Erro ao criar status do pedido. " + CStr(Err.Description), vbCritical)
+        Finally
+            If Conexao IsNot Nothing Then
+                Conexao.Close()
+            End If
         End Try
         MsgBox("Pedido gerado : " & NumeroPedido, vbInformation)
     End Sub
@@ -234,12 +238,14 @@ Partial Public Class NotaFiscalEntrada
             End If
 
         Else
+            MyDR.Close()
             MsgBox("Erro: Código Inválido para Criação de Clientes")
             If Conexao.State = ConnectionState.Open Then
                 Conexao.Close()
             End If
             Exit Sub
         End If
+        MyDR.Close()
 
         NovoCliente.CodigoCliente = CodigoMaximo
         NovoCliente.RazaoSocial = Fornecedor.forn_razao
