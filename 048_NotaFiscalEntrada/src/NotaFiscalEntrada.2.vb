@@ -120,7 +120,7 @@ Partial Public Class NotaFiscalEntrada
             BaseIcmsSubst.Text = FormatNumber(MyDRNota.Item("baseicmSsubst"), 2)
         End If
 
-        If IsDBNull(MyDRNota.Item("baseicmSsubst")) Then
+        If IsDBNull(MyDRNota.Item("ValorIcmsSubst")) Then
             ValorIcmsSubst.Text = FormatNumber(0, 2)
         Else
             ValorIcmsSubst.Text = FormatNumber(MyDRNota.Item("ValorIcmsSubst"), 2)
