@@ -34,9 +34,13 @@ Partial Public Class NotaFiscalEntrada
                 Exit Sub
             End If
 
-            ' Unlike the toolbar button, F3 opens the item screen modeless, with no permission
-            ' check and without clearing it first.
+            ' Unlike the toolbar button, F3 opens the item screen modeless and without clearing
+            ' it first.
             If Itens.Enabled Then ' inlcuir itens da nota
+                If PermissãoParaAlterar = False Then
+                    MsgBox("Usuário Não tem Permissão Para alterar.", MsgBoxStyle.Critical)
+                    Exit Sub
+                End If
                 ItensNota.codfor.Text = Trim(CodFor.Text)
                 ItensNota.Notafiscal.Text = Trim(NotaFiscal.Text)
                 ItensNota.Show()
@@ -201,6 +205,7 @@ Partial Public Class NotaFiscalEntrada
         Dim dc As New DataSet
 
         da.Fill(dc, "Empresas")
+        RsEmp.Dispose()
 
         comboEmpresas.ValueMember = "código"
         comboEmpresas.DisplayMember = "Fantasia"
@@ -258,7 +263,10 @@ Partial Public Class NotaFiscalEntrada
                 BancoDeDados = MyDR("bancodedados")
                 EmpresaCNPJ = IIf(IsDBNull(MyDR("cgc")), "", MyDR("cgc"))
                 VerificarNomeDoBancoDados()
+                PastaSistema = Mid(BancoDeDados, 1, InStrRev(BancoDeDados, "\"))
+                NomeDoBancoDados = Mid(BancoDeDados, InStrRev(BancoDeDados, "\") + 1)
                 ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & BancoDeDados & ";User Id=admin;Password=;"
+                If Conexao IsNot Nothing Then Conexao.Close()
                 Conexao = New OleDb.OleDbConnection(ConnectionString)
                 If Conexao.State = ConnectionState.Closed Then Conexao.Open()
 
@@ -274,6 +282,7 @@ Partial Public Class NotaFiscalEntrada
 
                 If Dir(PastaSistema & "\nfe0" & CodEmpresa & ".mdb", FileAttribute.Normal) <> "" Then
                     ConnectionStringNfe = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & PastaSistema & "nfe0" & CodEmpresa & ".mdb" & ";User Id=admin;Password=;"
+                    If ConexaoNfe IsNot Nothing Then ConexaoNfe.Close()
                     ConexaoNfe = New OleDb.OleDbConnection(ConnectionStringNfe)
                     If ConexaoNfe.State = ConnectionState.Closed Then ConexaoNfe.Open()
                 Else
@@ -293,6 +302,9 @@ Partial Public Class NotaFiscalEntrada
             MsgBox(Err.Description)
             MsgBox("Erro Durante Leitura da Tabela Empresa.", MsgBoxStyle.Critical)
 
+        Finally
+            If MyDR IsNot Nothing Then MyDR.Close()
+            RsEmp.Close()
         End Try
 
         ' This check runs even after a read error above. A missing database file ends the
