@@ -210,6 +210,9 @@ Handles TotalNota.KeyPress
                 MsgBox("Nota Fiscal Já Atualizada, Item Não Pode Ser Alterado.", MsgBoxStyle.Critical)
                 Exit Sub
             End If
+            If DataGridView1.SelectedRows.Count = 0 Then
+                Exit Sub
+            End If
             ws_ItemAtual = DataGridView1.SelectedRows(0).Cells(26).Value
 
             EditarItens()
