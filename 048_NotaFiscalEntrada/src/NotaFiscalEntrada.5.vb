@@ -60,18 +60,20 @@ Partial Public Class NotaFiscalEntrada
                     If DataGridView2.Rows.Count > 0 Then
                         For count As Integer = 0 To DataGridView2.Rows.Count - 1
                             If TipoBcoDados = "SQL" Then
-                                If DataGridView2.Rows.Item(0).Cells(2).Value.ToString = "001" Then
+                                If DataGridView2.Rows.Item(count).Cells(2).Value.ToString = "001" Then
                                     MySql = " delete  from pagamento where NumeroTitulo='" & Trim(NotaFiscal.Text) & DataGridView2.Rows.Item(count).Cells(3).Value.ToString & "' and IdFornecedor =" & Trim(CodFor.Text)
                                 Else
-                                    MySql = " delete  from pagamento where NumeroTitulo='" & Trim(NotaFiscal.Text) & " and IdFornecedor =" & Trim(CodFor.Text) & "'"
+                                    MySql = " delete  from pagamento where NumeroTitulo='" & Trim(NotaFiscal.Text) & "' and IdFornecedor =" & Trim(CodFor.Text)
                                 End If
                             Else
-                                If DataGridView2.Rows.Item(0).Cells(2).Value.ToString = "001" Then
+                                If DataGridView2.Rows.Item(count).Cells(2).Value.ToString = "001" Then
                                     MySql = " delete * from pagamento where NumeroTitulo='" & Trim(NotaFiscal.Text) & DataGridView2.Rows.Item(count).Cells(3).Value.ToString & "' and IdFornecedor =" & Trim(CodFor.Text)
                                 Else
-                                    MySql = " delete * from pagamento where NumeroTitulo='" & Trim(NotaFiscal.Text) & " and IdFornecedor =" & Trim(CodFor.Text) & "'"
+                                    MySql = " delete * from pagamento where NumeroTitulo='" & Trim(NotaFiscal.Text) & "' and IdFornecedor =" & Trim(CodFor.Text)
                                 End If
                             End If
+                            cmd = New OleDbCommand(MySql, Conexao)
+                            cmd.ExecuteNonQuery()
                         Next
                     End If
                 End If
@@ -80,6 +82,8 @@ Partial Public Class NotaFiscalEntrada
             End If
         Catch ex As System.Exception
             MsgBox("Erro Durante Leitura da Tabela Entradas. " & Err.Description, vbCritical)
+        Finally
+            If MyDRNota IsNot Nothing AndAlso Not MyDRNota.IsClosed Then MyDRNota.Close()
         End Try
     End Sub
     Private Sub ExcluirNotaEntrada()
@@ -135,6 +139,8 @@ Partial Public Class NotaFiscalEntrada
             Catch ex As System.Exception
                 MsgBox("Erro Durante Atualização de Cadastro do Produto - Situação Tributária: " & ws_sittrib & " " & Err.Description, vbCritical)
                 ws_erro = 1
+            Finally
+                If MyDRNfe IsNot Nothing AndAlso Not MyDRNfe.IsClosed Then MyDRNfe.Close()
             End Try
         End If
     End Sub
