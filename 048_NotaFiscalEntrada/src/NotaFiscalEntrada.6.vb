@@ -48,6 +48,7 @@ Partial Public Class NotaFiscalEntrada
 
             ' Leitura Nota Fiscal Digitada.....  
             If Fu_le_Meuini("Produtos", "AtualizarLojas", 3).Trim.ToUpper <> "S" Then
+                If Conexao.State = ConnectionState.Closed Then Conexao.Open()
                 ' CloseConnection makes closing this reader also close Conexao.
                 MyDRItens = cmd.ExecuteReader(CommandBehavior.CloseConnection)
                 If Not MyDRItens.Read() Then
@@ -60,6 +61,8 @@ Partial Public Class NotaFiscalEntrada
 
         Catch ex As Exception
             MsgBox("Erro Durante Verificação de Duplicatas. " & Err.Description, MsgBoxStyle.Critical)
+        Finally
+            If MyDRItens IsNot Nothing Then MyDRItens.Close()
         End Try
 
         ' atualiza itens
@@ -120,9 +123,12 @@ Partial Public Class NotaFiscalEntrada
                 cmd.Parameters.AddWithValue("@tipodespesa", Convert.ToString(ComboTipoDespesa.SelectedValue))
                 cmd.Parameters.AddWithValue("@nfiscal", Trim(NotaFiscal.Text))
                 Try
+                    If Conexao.State = ConnectionState.Closed Then Conexao.Open()
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox("Erro Durante Atualização de Duplicatas. " & Err.Description, MsgBoxStyle.Critical)
+                    ws_erro = 1
+                    Exit Sub
                 End Try
             End If
 
@@ -151,7 +157,7 @@ Partial Public Class NotaFiscalEntrada
             End If
 
             ' File.Move throws if the target already exists, so an earlier copy is removed first.
-            If System.IO.File.Exists(App_Path() & "\NFe_Entrada\Atualizadas\" & Format(Month(Today), "00") & "-" & Year(Today) & "\" & arquivox) Then
+            If System.IO.File.Exists(App_Path() & "\NFe_Entrada\Atualizadas\" & Format(Month(Today), "00") & "-" & Year(Today) & "\" & arquivox) AndAlso System.IO.File.Exists(App_Path() & "\NFe_Entrada\" & arquivox) Then
                 ' Arquivo Já Existe - Apaga Para Mover Novamente. 
                 System.IO.File.Delete(App_Path() & "\NFe_Entrada\Atualizadas\" & Format(Month(Today), "00") & "-" & Year(Today) & "\" & arquivox)
             End If
@@ -182,6 +188,7 @@ Partial Public Class NotaFiscalEntrada
 
         cmd = New System.Data.OleDb.OleDbCommand(MySql, Conexao)
         cmd.Parameters.AddWithValue("@nfiscal", NotaFiscal.Text)
+        If Conexao.State = ConnectionState.Closed Then Conexao.Open()
         Try
             MyDRItens = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
@@ -193,6 +200,8 @@ Partial Public Class NotaFiscalEntrada
             End If
         Catch ex As Exception
             MsgBox("Erro Durante Leitura da Tabela Itens, Verificando Códigos de Produto. " & Err.Description, MsgBoxStyle.Critical)
+        Finally
+            If MyDRItens IsNot Nothing Then MyDRItens.Close()
         End Try
     End Sub
 
@@ -206,6 +215,7 @@ Partial Public Class NotaFiscalEntrada
 
         Try
 
+            If Conexao.State = ConnectionState.Closed Then Conexao.Open()
             MyDrPro = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
             If Not MyDrPro.Read() Then 'Lê Dados Na Coleção MyDRpro
@@ -216,6 +226,8 @@ Partial Public Class NotaFiscalEntrada
             End If
         Catch ex As Exception
             MsgBox("Erro Durante Leitura da Tabela Produtos." & Err.Description, MsgBoxStyle.Critical)
+        Finally
+            If MyDrPro IsNot Nothing Then MyDrPro.Close()
         End Try
     End Sub
 
@@ -254,6 +266,9 @@ Partial Public Class NotaFiscalEntrada
             End If
         Catch ex As Exception
             MsgBox("Erro Durante Leitura da Tabela Entradas. " & Err.Description, MsgBoxStyle.Critical)
+            ws_erro = 1
+        Finally
+            If MyDRNota IsNot Nothing Then MyDRNota.Close()
         End Try
     End Sub
 
@@ -277,11 +292,11 @@ Partial Public Class NotaFiscalEntrada
             ' Items flagged "A" are skipped here and are the only ones EstornarItensDaNota
             ' reverses.
             If Not listaItensNota(I).flag = "A" Then
-                If ws_erro = 0 Then ws_ItensAtualizados += 1
                 ' Cleared per item so one failing product does not stop the remaining items.
                 ws_erro = 0
                 AtualizarEstoque(listaItensNota(I).coditem)
                 AtualizarCadastroProduto(listaItensNota(I).coditem)
+                If ws_erro = 0 Then ws_ItensAtualizados += 1
             End If
 
         Next
@@ -308,9 +323,9 @@ Partial Public Class NotaFiscalEntrada
             Exit Sub
         End If
 
-        For I = 0 To listaItensNota.Count - 1
+        ws_ItensAtualizados = 0
 
-            ws_ItensAtualizados = 0
+        For I = 0 To listaItensNota.Count - 1
 
             IndexItendaNota = I
 
