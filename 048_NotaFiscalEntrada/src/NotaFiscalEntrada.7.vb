@@ -99,7 +99,7 @@ Inherits System.Windows.Forms.Form
                 End If
             Else
                 ' The freight share is added to the cost only in this branch.
-                ModuloNotaFiscalEntrada.ws_CustoMédio = ((ModuloNotaFiscalEntrada.ws_CustoB) / listaItensNota(IndexItendaNota).qte) + ModuloNotaFiscalEntrada.ws_Frete
+                ModuloNotaFiscalEntrada.ws_CustoMédio = ((ModuloNotaFiscalEntrada.ws_CustoB + ModuloNotaFiscalEntrada.ws_Frete) / listaItensNota(IndexItendaNota).qte)
             End If
         Else
             ModuloNotaFiscalEntrada.ws_CustoMédio = ((ModuloNotaFiscalEntrada.ws_CustoB) / listaItensNota(IndexItendaNota).qte)
@@ -111,17 +111,17 @@ Inherits System.Windows.Forms.Form
             If listaItensNota(IndexItendaNota).AVista > 0 And ModuloNotaFiscalEntrada.ws_CustoB > 0 Then
                 ' Markup over cost in percent, rounded to 2 places. A price of 4.50 over a cost of
                 ' 3.60 gives 25.00. A zero price or cost gives a margin of 0 instead of dividing.
-                ModuloNotaFiscalEntrada.ws_margem = Format(((listaItensNota(IndexItendaNota).AVista * 100) / ws_CustoB - 100), "##0.00")
+                ModuloNotaFiscalEntrada.ws_margem = Format(((listaItensNota(IndexItendaNota).AVista * 100) / (ws_CustoB / listaItensNota(IndexItendaNota).qte) - 100), "##0.00")
             Else
                 ModuloNotaFiscalEntrada.ws_margem = 0
             End If
             If listaItensNota(IndexItendaNota).Tabela > 0 And ModuloNotaFiscalEntrada.ws_CustoB > 0 Then
-                ModuloNotaFiscalEntrada.ws_margem2 = Format(((listaItensNota(IndexItendaNota).Tabela * 100) / ws_CustoB - 100), "##0.00")
+                ModuloNotaFiscalEntrada.ws_margem2 = Format(((listaItensNota(IndexItendaNota).Tabela * 100) / (ws_CustoB / listaItensNota(IndexItendaNota).qte) - 100), "##0.00")
             Else
                 ModuloNotaFiscalEntrada.ws_margem2 = 0
             End If
             If listaItensNota(IndexItendaNota).Promoção > 0 And ModuloNotaFiscalEntrada.ws_CustoB > 0 Then
-                ModuloNotaFiscalEntrada.ws_margem3 = Format(((listaItensNota(IndexItendaNota).Promoção * 100) / ws_CustoB - 100), "##0.00")
+                ModuloNotaFiscalEntrada.ws_margem3 = Format(((listaItensNota(IndexItendaNota).Promoção * 100) / (ws_CustoB / listaItensNota(IndexItendaNota).qte) - 100), "##0.00")
             Else
                 ModuloNotaFiscalEntrada.ws_margem3 = 0
             End If
