@@ -16,7 +16,7 @@ Partial Public Class NotaFiscalEntrada
         End If
 
         Try
-            MyDrPro = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+            MyDrPro = cmd.ExecuteReader()
 
             If MyDrPro.Read Then
                 Dim transaction As OleDbTransaction = Conexao.BeginTransaction
@@ -55,7 +55,10 @@ Partial Public Class NotaFiscalEntrada
                         MySql = MySql & "'" & listaItensNota(IndexItendaNota).unitário & "',"
                     End If
 
-                    MySql = MySql & "'0','0','S','0','" & FormatDateTime(TimeOfDay, DateFormat.LongTime) & "','" & NomeFor.Text & "')"
+                    MySql = MySql & "'0','0','S','0','" & FormatDateTime(TimeOfDay, DateFormat.LongTime) & "','" & Replace(NomeFor.Text, "'", "''") & "')"
+                    cmdEstoque.Parameters.Clear()
+                    cmdEstoque.CommandText = MySql
+                    cmdEstoque.ExecuteNonQuery()
 
                     cmdEstoque.Parameters.Clear()
                     If TipoBcoDados = "SQL" Then
@@ -87,6 +90,8 @@ Partial Public Class NotaFiscalEntrada
             MsgBox("Erro Durante Estorno do Item: " & codpro & Err.Description, vbCritical)
             ws_erro = 1
 
+        Finally
+            If MyDrPro IsNot Nothing Then MyDrPro.Close()
         End Try
 
     End Sub
