@@ -95,8 +95,8 @@ Partial Public Class NotaFiscalEntrada
                 MsgBox("Tamanho Máximo do Número da Nota = 10 digitos.", MsgBoxStyle.Critical)
                 Exit Sub
             End If
-            ' IncluirNovaNota sets ws_erro to 1 only when the insert throws. Its early return for
-            ' a missing supplier name leaves ws_erro at 0.
+            ' IncluirNovaNota sets ws_erro to 1 when the number query or the insert throws, or
+            ' when it returns early for a missing supplier name.
             ws_erro = 0
             IncluirNovaNota()
             If ws_erro <> 1 Then
@@ -121,8 +121,7 @@ Partial Public Class NotaFiscalEntrada
         ' The setting is read again at each use. Any value other than "S", after trimming and
         ' upper-casing, leaves lançamento out of the insert.
         If Fu_le_Meuini("NotaFiscalEntrada", "atualizarlancamento", 3).Trim.ToUpper = "S" Then
-            ' This 0 is what gets inserted if the query below fails, because the catch block is
-            ' empty.
+            ' This 0 is only a starting value. If the query below fails, nothing is inserted.
             lançamento = 0
 
             ' The next number is the current maximum plus one. For example, a maximum of 41 gives
@@ -137,13 +136,18 @@ Partial Public Class NotaFiscalEntrada
                 cmd = New OleDbCommand(Sql, Conexao)
                 MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
-                If MyDR.Read Then
+                If MyDR.Read AndAlso Not IsDBNull(MyDR("contador")) Then
                     lançamento = MyDR("contador") + 1
                 Else
-                    ' This branch is reached only if the query returns no row.
+                    ' This branch is reached if the query returns no row or a null maximum.
                     lançamento = 1
                 End If
+                MyDR.Close()
             Catch ex As Exception
+                Conexao.Close()
+                MsgBox("Erro Durante Inclusão Da Nota Fiscal. " & Err.Description, MsgBoxStyle.Critical)
+                ws_erro = 1
+                Exit Sub
             End Try
         End If
 
@@ -153,6 +157,7 @@ Partial Public Class NotaFiscalEntrada
         If Trim(NotaFiscal.Text) = "" Or CodFor.Text.Trim = "" Or NomeFor.Text.Trim = "" Then
             MsgBox("Favor Informar Número da Nota e Código do Fornecedor.", vbCritical)
             NotaFiscal.Focus()
+            ws_erro = 1
             Exit Sub
         End If
         If Fu_le_Meuini("NotaFiscalEntrada", "atualizarlancamento", 3).Trim.ToUpper = "S" Then
