@@ -48,10 +48,17 @@ Partial Public Class NotaFiscalEntrada
         Dim C As Integer = 1
         For Linha As Integer = 0 To DataGridView1.Rows.Count - 1
             I = Linha
+            If DataGridView1.Rows(I).IsNewRow Then
+                Exit For
+            End If
             ' Each field's column index comes from its own key in the Entradas section, so the
             ' spreadsheet's column order is set by configuration rather than fixed here.
             C = Val(Fu_le_Meuini("Entradas", "ExcelColQTde", 3))
-            Quantidade = DataGridView1.Rows(I).Cells(C).Value.ToString
+            If Trim(Convert.ToString(DataGridView1.Rows(I).Cells(C).Value)) = "" Then
+                Quantidade = 0
+            Else
+                Quantidade = DataGridView1.Rows(I).Cells(C).Value.ToString
+            End If
 
             C = Val(Fu_le_Meuini("Entradas", "ExcelColCodigo", 3))
             ws_CodPro = DataGridView1.Rows(I).Cells(C).Value.ToString
@@ -79,7 +86,7 @@ Partial Public Class NotaFiscalEntrada
             C = Val(Fu_le_Meuini("Entradas", "ExcelColPerIpi", 3))
             ' The sheet holds the rate as a fraction, which is stored as a percentage, so 0.15
             ' becomes 15.
-            PerIpi = Format(DataGridView1.Rows(I).Cells(C).Value, "#0.00") * 100
+            PerIpi = Format(DataGridView1.Rows(I).Cells(C).Value * 100, "#0.00")
             If Trim(PerIpi) = "" Then
                 PerIpi = 0
             End If
@@ -96,7 +103,7 @@ Partial Public Class NotaFiscalEntrada
             End If
             C = Val(Fu_le_Meuini("Entradas", "ExcelColPerIcms", 3))
             ' Same conversion as the IPI rate: 0.18 is stored as 18.
-            PerIcms = Format(DataGridView1.Rows(I).Cells(C).Value, "##0.00") * 100
+            PerIcms = Format(DataGridView1.Rows(I).Cells(C).Value * 100, "##0.00")
             If Trim(PerIcms) = "" Then
                 PerIcms = 0
             End If
@@ -164,6 +171,9 @@ Partial Public Class NotaFiscalEntrada
                 End If
             Catch Mens As Exception
                 MsgBox("Erro Durante Leitura da Tabela Produtos." & Err.Description, MsgBoxStyle.Critical)
+            Finally
+                If MyDrPro IsNot Nothing Then MyDrPro.Close()
+                Conexao.Close()
             End Try
 
         Next
@@ -180,10 +190,13 @@ Partial Public Class NotaFiscalEntrada
         cmd = New OleDb.OleDbCommand(MySql, Conexao)
         cmd.Parameters.AddWithValue("?", NotaFiscal.Text)
         Try
+            If Conexao.State = ConnectionState.Closed Then cmd.Connection.Open()
             cmd.ExecuteNonQuery()
 
         Catch Mens As Exception
             MsgBox("Erro Durante Inclusão Da Nota Fiscal. " & Err.Description, MsgBoxStyle.Critical)
+        Finally
+            cmd.Connection.Close()
         End Try
 
         ' The grid is unbound so MostrarItens can bind the saved items in place of the spreadsheet
@@ -259,6 +272,10 @@ Partial Public Class NotaFiscalEntrada
             Exit Sub
         End If
 
+        If DataGridView1.SelectedRows.Count = 0 Then
+            Exit Sub
+        End If
+
         ' This is set before EditarItens runs.
         ws_ItemAtual = DataGridView1.SelectedRows(0).Cells(26).Value
 
@@ -287,6 +304,7 @@ Partial Public Class NotaFiscalEntrada
         cmd = New OleDb.OleDbCommand(MySql, Conexao)
         cmd.Parameters.AddWithValue("?", Val(Trim(CodFor.Text)))
         cmd.Parameters.AddWithValue("?", Trim(NotaFiscal.Text))
+        MyDRItens = Nothing
         Try
             MyDRItens = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If MyDRItens.HasRows Then
@@ -328,9 +346,14 @@ Partial Public Class NotaFiscalEntrada
                 ws_erro = 1
             End If
         Catch Mens As Exception
-            MsgBox("Erro Durante Atualização do Item: " & MyDRItens("coditem") & " " & Err.Description, MsgBoxStyle.Critical)
+            If MyDRItens Is Nothing OrElse MyDRItens.IsClosed Then
+                MsgBox("Erro Durante Atualização do Item: " & Err.Description, MsgBoxStyle.Critical)
+            Else
+                MsgBox("Erro Durante Atualização do Item: " & MyDRItens("coditem") & " " & Err.Description, MsgBoxStyle.Critical)
+            End If
             ws_erro = 1
         Finally
+            If MyDRItens IsNot Nothing Then MyDRItens.Close()
             ' This always runs, so a summary is shown even after an error. The branch summary
             ' appears only when AtualizarLojas is S.
             If Fu_le_Meuini("Produtos", "AtualizarLojas", 3).Trim.ToUpper = "S" Then
