@@ -120,15 +120,16 @@ Public Class explorarItens
                             ' The balance is read from the last line in lançamento order.
                             ' ComprasLançamento counts the existing lines and becomes the new
                             ' line's lançamento.
-                            MyDRItens = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+                            MyDRItens = cmd.ExecuteReader()
+                            ComprasLançamento = 0
+                            ComprasSaldo = 0
                             If MyDRItens.HasRows = True Then
-                                ComprasLançamento = 0
-                                ComprasSaldo = 0
                                 While MyDRItens.Read
                                     ComprasLançamento = ComprasLançamento + 1
                                     ComprasSaldo = MyDRItens!quantidade - MyDRItens!QtdeRecebida
                                 End While
                             End If
+                            MyDRItens.Close()
                         Catch ex As Exception
                             MsgBox("Erro Processando Registro de Compras, Não Atualizado: " & Err.Description)
                             ' Exit Sub leaves the remaining selected rows unprocessed and skips
@@ -138,7 +139,6 @@ Public Class explorarItens
                         End Try
 
                         If ComprasLançamento > 0 Then
-                            Contador = Contador + 1
                             MySql = " INSERT INTO compras3 (Número,lançamento,CodProduto,DataEntrega,Quantidade,QtdeRecebida)"
                             MySql = MySql & " VALUES(?,?,?,?,?,?)"
                             cmd = New OleDbCommand(MySql, Conexao)
@@ -154,6 +154,7 @@ Public Class explorarItens
                             cmd.Parameters.AddWithValue("?", "" & row.Cells(7).Value)
                             Try
                                 cmd.ExecuteNonQuery()
+                                Contador = Contador + 1
                                 MsgBox("Operação Concluída!", MsgBoxStyle.Information + MsgBoxStyle.OkOnly)
                             Catch ex As Exception
                                 MsgBox("Erro Durante Atualização de Itens de entrada. " & Err.Description, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly)
