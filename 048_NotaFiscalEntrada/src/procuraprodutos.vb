@@ -26,7 +26,7 @@ Public Class procuraprodutos
         ws_opção = ""
 
         If CheckNaoListarZero.Checked = True Then
-            ws_opção = " where estoque_codigo > '0' "
+            ws_opção = " where estoque_anterior+entradas-saídas <> 0 "
         End If
         If txtLinha.Text <> "" Then
             ' VerificarCombos returns the code through ws_codigocombo, so that value must be read
@@ -67,7 +67,7 @@ Public Class procuraprodutos
         End If
         If CheckProcurarREFCodBarras.Checked = True Then
             ' This adds two placeholders, so filtro is added twice.
-            ws_opção = ws_opção & "  and estoque_codbarras like ? or estoque_referência like ?"
+            ws_opção = ws_opção & "  and (estoque_codbarras like ? or estoque_referência like ?)"
             parametros.Add(filtro)
             parametros.Add(filtro)
 
@@ -155,9 +155,9 @@ Public Class procuraprodutos
         ' The empty first item lets the user choose no filter; btProcurar skips a combo whose Text
         ' is "".
         NomeCombo.Items.Add("")
-        Conexao = New OleDb.OleDbConnection(ConnectionString)
+        Dim ConexaoCombo As New OleDb.OleDbConnection(ConnectionString)
         MySql = Sql
-        cmd = New OleDb.OleDbCommand(MySql, Conexao)
+        cmd = New OleDb.OleDbCommand(MySql, ConexaoCombo)
         Try
             cmd.Connection.Open()
             ' Closing the reader also closes the connection opened above.
@@ -168,6 +168,7 @@ Public Class procuraprodutos
                     NomeCombo.Items.Add(MyDrCombo(NomeCampo))
                 Loop
             End If
+            MyDrCombo.Close()
         Catch ex As Exception
             MsgBox("Erro Durante Leitura da Tabela " & NomeCampo & ".", MsgBoxStyle.Critical)
         End Try
@@ -178,12 +179,12 @@ Public Class procuraprodutos
         cmd = New OleDb.OleDbCommand(MySql, Conexao)
         cmd.Parameters.AddWithValue("?", Chave)
         Try
+            If Conexao.State <> ConnectionState.Open Then Conexao.Open()
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If MyDR.Read = True Then
                 ws_codigocombo = MyDR(CódigoRetorno)
             Else
-                ws_opção = "Incluir"
-                MySql = " select max(codigoCliente) as [CodigoMax] from clientes "
+                MySql = " select max(" & CódigoRetorno & ") as [CodigoMax] from " & Nome
                 cmd = New OleDb.OleDbCommand(MySql, Conexao)
                 MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
                 If MyDR.Read = True Then
@@ -224,6 +225,7 @@ Public Class procuraprodutos
     Private Sub DataGridViewProcuraProduto_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridViewProcuraProduto.CellDoubleClick
         ' SelectedRows only fills when a whole row is selected, which depends on the FullRowSelect
         ' set after each search.
+        If DataGridViewProcuraProduto.SelectedRows.Count = 0 Then Exit Sub
         If ws_tela = "Relatórios" Then
             FrmMenu.txtCodpro.Text = DataGridViewProcuraProduto.SelectedRows(0).Cells(0).Value
             FrmMenu.txtDescriçãoProduto.Text = DataGridViewProcuraProduto.SelectedRows(0).Cells(2).Value
