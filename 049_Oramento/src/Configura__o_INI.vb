@@ -28,6 +28,11 @@ Public Class FrmConfiguraçãoINI
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
 
+        If ckbPermitirDesconto.Checked = True And txtDescontoMax.Text = Nothing Then
+            MsgBox("Preencha o desconto máximo", MsgBoxStyle.Information, "Garmevio")
+            Exit Sub
+        End If
+
         'Grava email e senha o envio de email
         EscreveIni("Orcamento", "email", Trim(TxtEmail.Text))
         EscreveIni("Orcamento", "porta", Trim(TxtPorta.Text))
@@ -109,10 +114,6 @@ Public Class FrmConfiguraçãoINI
         ' still run on every path.
         If ckbPermitirDesconto.Checked = True And txtDescontoMax.Text <> Nothing Then
             Me.Close()
-        End If
-
-        If ckbPermitirDesconto.Checked = True And txtDescontoMax.Text = Nothing Then
-            MsgBox("Preencha o desconto máximo", MsgBoxStyle.Information, "Garmevio")
         End If
 
         EscreveIni("Orcamento", "ImpressoraPadrao", ComboImpressoras.Text)
@@ -264,37 +265,37 @@ Public Class FrmConfiguraçãoINI
 
         ' Objeto do email com as informações do email
         Dim objEmail As System.Net.Mail.MailMessage = New System.Net.Mail.MailMessage()
-        ' MailAddress throws on an empty or malformed address. This line is outside the Try, so
-        ' the sender field must hold a valid address before testing.
-        objEmail.From = New System.Net.Mail.MailAddress(TxtEmail.Text)
-        objEmail.Subject = "Email teste garmevio"
-        objEmail.Body = "Email teste garmevio"
-        ' The test message is sent from and to the same address.
-        objEmail.To.Add(TxtEmail.Text)
         Try
+            ' MailAddress throws on an empty or malformed address; the Catch below reports it.
+            objEmail.From = New System.Net.Mail.MailAddress(TxtEmail.Text)
+            objEmail.Subject = "Email teste garmevio"
+            objEmail.Body = "Email teste garmevio"
+            ' The test message is sent from and to the same address.
+            objEmail.To.Add(TxtEmail.Text)
             ' Determina qual o servidor smtp que sera utilizado para o envio de email
-            Dim objSMTP As New SmtpClient(Smtp)
-            ' Login no servidor smtp
-            objSMTP.Credentials = New System.Net.NetworkCredential(TxtUsuário.Text.Trim(), TxtSenha.Text)
-            ' Faz a verificação do servidor se precisa de autenticação
-            If CheckAutenticar.Checked = True Then
-                objSMTP.Host = Smtp
-            End If
-            If CheckSSL.Checked = True Then
-                objSMTP.EnableSsl = True
-            Else
-                objSMTP.EnableSsl = False
-            End If
-            ' Verifica qual a porta utilizada pelo servidor
-            objSMTP.Port = CInt(TxtPorta.Text.Trim())
-            ' SmtpClient.Timeout is in milliseconds, so "10000" waits 10 seconds.
-            objSMTP.Timeout = CInt(txtTimeOut.Text.Trim())
-            ' Thread para o sistema ate o servidor enviar o email
-            System.Threading.Thread.Sleep(3000)
-            ' Função que envia o email
-            objSMTP.Send(objEmail)
-            ' Emite msg que foi efetuado o envio com sucesso
-            MsgBox("Email enviado com sucesso!", MsgBoxStyle.Information)
+            Using objSMTP As New SmtpClient(Smtp)
+                ' Faz a verificação do servidor se precisa de autenticação
+                If CheckAutenticar.Checked = True Then
+                    ' Login no servidor smtp
+                    objSMTP.Credentials = New System.Net.NetworkCredential(TxtUsuário.Text.Trim(), TxtSenha.Text)
+                    objSMTP.Host = Smtp
+                End If
+                If CheckSSL.Checked = True Then
+                    objSMTP.EnableSsl = True
+                Else
+                    objSMTP.EnableSsl = False
+                End If
+                ' Verifica qual a porta utilizada pelo servidor
+                objSMTP.Port = CInt(TxtPorta.Text.Trim())
+                ' SmtpClient.Timeout is in milliseconds, so "10000" waits 10 seconds.
+                objSMTP.Timeout = CInt(txtTimeOut.Text.Trim())
+                ' Thread para o sistema ate o servidor enviar o email
+                System.Threading.Thread.Sleep(3000)
+                ' Função que envia o email
+                objSMTP.Send(objEmail)
+                ' Emite msg que foi efetuado o envio com sucesso
+                MsgBox("Email enviado com sucesso!", MsgBoxStyle.Information)
+            End Using
         Catch ex As Exception
             ' Em caso se erro emite a msg do erro que ocorreu no envio do email
             MsgBox("Erro ao enviar e-mail : " & Err.Description)
