@@ -41,6 +41,8 @@ Public Class Syneza
             MsgBox("Erro: " & Err.Description)
             Return Nothing
         Finally
+            If MyDR IsNot Nothing Then MyDR.Close()
+            Conexao.Close()
         End Try
     End Function
     ''' <summary>
