@@ -45,6 +45,8 @@ Public Class Email
         'Simples modificaçao para alem de enviar o email para o cliente ja enviar uma copia
         'para o departamento comercial
 
+        Dim smtpGMail As SmtpClient = Nothing
+
         Try
             ' Adiciona destinatário (Email de Nome do Funcionario).
             Mailmsg.To.Add(New MailAddress(Destino))
@@ -70,8 +72,6 @@ Public Class Email
             Mailmsg.Body = Mensagem
 
             ' Envia o e-mail
-            Dim smtpGMail As SmtpClient
-
             smtpGMail = New SmtpClient(SMTP_Servidor)
 
 
@@ -103,6 +103,10 @@ Public Class Email
             ws_erro = 1
             Exit Function
         Finally
+
+        If smtpGMail IsNot Nothing Then
+            smtpGMail.Dispose()
+        End If
 
         ' Finally also runs after Exit Function. ws_erro keeps the success box from showing after
         ' an error.
