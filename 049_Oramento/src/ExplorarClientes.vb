@@ -171,6 +171,7 @@ Public Class ExplorarClientes
                 MyDR.Close()
                 If Conexao.State = ConnectionState.Closed Then Conexao.Open()
                 ' Every selected client gets a copy of all the item rows of the open quote.
+                Dim itensOk As Boolean = True
                 For Each itens In Orcamento.Datagriditem.Rows
                     sql = "insert into orça_itens (número,produto,Original,descricao,qte,valor,descto,DataEntrega,Referência,pedido) "
                     sql &= " values(?,?,?,?,?,?,?,?,'0','0')"
@@ -207,8 +208,13 @@ Public Class ExplorarClientes
                         cmd.ExecuteNonQuery()
                     Catch ex As Exception
                         MsgBox("erro ao criar itens do orçamento: " & maximo, 16 + 0)
+                        itensOk = False
                     End Try
                 Next
+                If Not itensOk Then
+                    ApagarItens(maximo)
+                    Continue For
+                End If
                 sql = "insert into orçamentos (número,data,cliente,vendedor,condições,Anotação1,Anotação5,Anotação3,Label14,Anotação2, Frete) "
                 sql &= "values (?,?,?,?,?,?,?,?,?,?,?)"
                 Dim dataOrc As String = Orcamento.txtdata.Text
@@ -252,9 +258,22 @@ Public Class ExplorarClientes
                     orcas += 1
                 Catch ex As Exception
                     MsgBox("erro ao criar header de orçamento: " & maximo & " " & Err.Description, 16 + 0)
+                    ApagarItens(maximo)
                 End Try
             End If
         Next
+        Conexao.Close()
         MsgBox("Operação concluída, foram gerados " & orcas & " orçamentos.", 64 + 0)
+    End Sub
+
+    Private Sub ApagarItens(ByVal numero As Object)
+        Try
+            If Conexao.State = ConnectionState.Closed Then Conexao.Open()
+            cmd = New OleDbCommand("delete from orça_itens where número = ?", Conexao)
+            cmd.Parameters.AddWithValue("@numero", numero)
+            cmd.ExecuteNonQuery()
+        Catch ex As Exception
+            MsgBox("erro ao remover itens do orçamento: " & numero & " " & ex.Message, 16 + 0)
+        End Try
     End Sub
 End Class
