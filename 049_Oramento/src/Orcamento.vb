@@ -91,10 +91,10 @@ Partial Public Class Orcamento
                 vFCPUFDest = 0
             End If
         Else
-            If txtFrete.Text > 0 Then
-                ' Unlike calcular_Icms_ST_Difal, the share uses the whole total, with freight not
-                ' deducted.
-                ws_rateioFrete = Format((valorProduto / lbltotal.Text * 100), "##0.00")
+            If Val(txtFrete.Text) > 0 Then
+                ' As in calcular_Icms_ST_Difal, the share is taken against the total minus
+                ' freight.
+                ws_rateioFrete = Format((valorProduto / (lbltotal.Text - txtFrete.Text) * 100), "##0.00")
                 ws_rateioFrete = Format((txtFrete.Text * ws_rateioFrete / 100), "###,##0.00")
             Else
                 ws_rateioFrete = 0
@@ -105,8 +105,9 @@ Partial Public Class Orcamento
                 ws_PercIcms = 4
             End If
             ' And binds tighter than Or: this skips every "200" and "000" only for "J". When
-            ' skipped, ws_valorIcmsSubst keeps its prior value and is still added below.
+            ' skipped, ws_valorIcmsSubst is zeroed, so nothing is added below.
             If Mid(ws_sitTribNfe, 1, 3) = "200" Or Mid(ws_sitTribNfe, 1, 3) = "000" And Clientes.Pessoa = "J" Then
+                ws_valorIcmsSubst = 0
             Else
                 ws_ICMSOrigem = FormatNumber((valorProduto + ws_rateioFrete) * ws_PercIcms / 100, 2)
                 ws_baseIcms = FormatNumber(valorProduto + ws_rateioFrete - ws_ICMSOrigem, 2)
