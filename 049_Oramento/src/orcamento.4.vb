@@ -23,9 +23,11 @@ Partial Public Class Orcamento
         If MsgBox("Confirma Abertura do Kit, referente ao Produto:" & Datagriditem.CurrentRow.Cells("produto").Value & " ?", MsgBoxStyle.Information + MsgBoxStyle.YesNo) = vbNo Then Exit Sub
 
         Me.Cursor = Cursors.WaitCursor
-        AbrirItemKit(Datagriditem.CurrentRow.Cells("produto").Value)
+        Dim xProdutoKit As String = Datagriditem.CurrentRow.Cells("produto").Value
+        Dim xKitAberto As Boolean = Trim(txtnumero.Text) <> "" AndAlso (New BLL.Kit).ConsultarKitPorCódigo(xProdutoKit) IsNot Nothing
+        AbrirItemKit(xProdutoKit)
         Me.Cursor = Cursors.Default
-        LogErro(String.Format(Now & " - Kit do Produto Aberto : " & Datagriditem.CurrentRow.Cells("produto").Value) & " pedido: " & txtnumero.Text)
+        If xKitAberto Then LogErro(String.Format(Now & " - Kit do Produto Aberto : " & xProdutoKit) & " pedido: " & txtnumero.Text)
 
     End Sub
 
@@ -183,7 +185,7 @@ Partial Public Class Orcamento
 
     Function FormataData(data As String) As Date
         ' Takes characters 9-10, 6-7 and 1-4 and joins them as day/month/year.
-        Return (Mid(MyDR.Item("data"), 9, 2) & "/" & Mid(MyDR.Item("data"), 6, 2) & "/" & Mid(MyDR.Item("data"), 1, 4))
+        Return (Mid(data, 9, 2) & "/" & Mid(data, 6, 2) & "/" & Mid(data, 1, 4))
     End Function
 
     Private Sub AtualizarPreços_Click(sender As Object, e As EventArgs) Handles AtualizarPreços.Click
@@ -211,6 +213,7 @@ Partial Public Class Orcamento
 
         ConexaoNfe = New OleDbConnection(ConnectionString)
         If ConexaoNfe.State = ConnectionState.Closed Then ConexaoNfe.Open()
+        Try
 
         For Each X In Datagriditem.Rows
 
@@ -228,13 +231,13 @@ Partial Public Class Orcamento
                     If TipoBcoDados = "SQL" Then
                         ' For the SQL backend the decimal comma is changed to a dot, e.g. 12,50
                         ' becomes 12.50; other backends store the formatted text as is.
-                        sql = " update orça_itens set valor='" & FormatNumber(Produtos.estoque_avista, 2).Replace(",", ".") & "'" & " where produto='" & Replace(Produtos.estoque_codigo, "'", "''") & "' and número = ?"
+                        sql = " update orça_itens set valor='" & FormatNumber(Produtos.estoque_avista, 2, , , TriState.False).Replace(",", ".") & "'" & " where produto='" & Replace(Produtos.estoque_codigo, "'", "''") & "' and número = ?"
                     Else
                         sql = " update orça_itens set valor='" & FormatNumber(Produtos.estoque_avista, 2) & "'" & " where produto='" & Replace(Produtos.estoque_codigo, "'", "''") & "' and número = ?"
                     End If
                 Case "PROMOÇÃO"
                     If TipoBcoDados = "SQL" Then
-                        sql = " update orça_itens set valor='" & FormatNumber(Produtos.estoque_promocao, 2).Replace(",", ".") & "'" & " where produto='" & Replace(Produtos.estoque_codigo, "'", "''") & "' and número = ?"
+                        sql = " update orça_itens set valor='" & FormatNumber(Produtos.estoque_promocao, 2, , , TriState.False).Replace(",", ".") & "'" & " where produto='" & Replace(Produtos.estoque_codigo, "'", "''") & "' and número = ?"
                     Else
                         sql = " update orça_itens set valor='" & FormatNumber(Produtos.estoque_promocao, 2) & "'" & " where produto='" & Replace(Produtos.estoque_codigo, "'", "''") & "' and número = ?"
                     End If
@@ -242,7 +245,7 @@ Partial Public Class Orcamento
                 Case "TABELA"
 
                     If TipoBcoDados = "SQL" Then
-                        sql = " update orça_itens set valor='" & FormatNumber(Produtos.estoque_tabela, 2).Replace(",", ".") & "'" & " where produto='" & Replace(Produtos.estoque_codigo, "'", "''") & "' and número = ?"
+                        sql = " update orça_itens set valor='" & FormatNumber(Produtos.estoque_tabela, 2, , , TriState.False).Replace(",", ".") & "'" & " where produto='" & Replace(Produtos.estoque_codigo, "'", "''") & "' and número = ?"
                     Else
                         sql = " update orça_itens set valor='" & FormatNumber(Produtos.estoque_tabela, 2) & "'" & " where produto='" & Replace(Produtos.estoque_codigo, "'", "''") & "' and número = ?"
                     End If
@@ -261,6 +264,9 @@ Partial Public Class Orcamento
             LogAlteracao(sql)
 
         Next
+        Finally
+            ConexaoNfe.Dispose()
+        End Try
 
         calcula_total()
 
@@ -345,6 +351,7 @@ Partial Public Class Orcamento
             End If
 
         Next
+        Conexao2.Dispose()
 
         calcula_total()
 
