@@ -178,6 +178,7 @@ Partial Public Class FrmTributos
                 ' "1234567" becomes "34567". A code shorter than three characters gives an empty
                 ' string. The IPVA branch copies the full code instead.
                 TxtDPVATCodMun.Text = Mid(empresas.CodMunicipio, 3, 5)
+                ComboCodTributo.Enabled = False
 
             ElseIf InStr(Pagamentos.ComboFormaDepagamento.Text.Trim.ToUpper, "FGTS") <> 0 Then
 
@@ -193,6 +194,7 @@ Partial Public Class FrmTributos
                 comboFGTSCodReceita.Enabled = True
 
                 txtFGTSValorPrincipal.Text = Pagamentos.txtValor.Text
+                txtFGTSValorTotal.Text = Pagamentos.txtValor.Text
                 txtFGTSMulta.Text = "0,00"
                 txtFGTSJuros.Text = "0,00"
                 txtFGTSNome.Text = empresas.Empresa
@@ -203,7 +205,7 @@ Partial Public Class FrmTributos
             Else
                 ' Exiting here leaves every group as the designer set it, and no tax code is
                 ' chosen.
-                MsgBox("Tipo de Tributo Não Identificado: " & Pagamentos.cbTipoDoc.Text.Trim.ToUpper, MsgBoxStyle.Critical)
+                MsgBox("Tipo de Tributo Não Identificado: " & Pagamentos.ComboFormaDepagamento.Text.Trim.ToUpper, MsgBoxStyle.Critical)
                 Exit Sub
             End If
 
@@ -387,7 +389,7 @@ Partial Public Class FrmTributos
                 txtGNREVencimento.Text = Tributos.Vencimento
 
             Else
-                MsgBox("Tipo de Tributo Não Identificado: " & Pagamentos.cbTipoDoc.Text.Trim.ToUpper, MsgBoxStyle.Critical)
+                MsgBox("Tipo de Tributo Não Identificado: " & Pagamentos.ComboFormaDepagamento.Text.Trim.ToUpper, MsgBoxStyle.Critical)
                 Exit Sub
             End If
 
