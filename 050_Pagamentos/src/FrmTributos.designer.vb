@@ -1337,7 +1337,7 @@ Partial Class FrmTributos
         '
         'txtGAREParcelaNotificação
         '
-        Me.txtGAREParcelaNotificação.Location = New System.Drawing.Point(11, 34)
+        Me.txtGAREParcelaNotificação.Location = New System.Drawing.Point(220, 153)
         Me.txtGAREParcelaNotificação.Name = "txtGAREParcelaNotificação"
         Me.txtGAREParcelaNotificação.Size = New System.Drawing.Size(163, 20)
         Me.txtGAREParcelaNotificação.TabIndex = 36
@@ -1514,7 +1514,7 @@ Partial Class FrmTributos
         'txtGAREVencimento
         '
         Me.txtGAREVencimento.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
-        Me.txtGAREVencimento.Location = New System.Drawing.Point(500, 94)
+        Me.txtGAREVencimento.Location = New System.Drawing.Point(277, 177)
         Me.txtGAREVencimento.Name = "txtGAREVencimento"
         Me.txtGAREVencimento.Size = New System.Drawing.Size(106, 20)
         Me.txtGAREVencimento.TabIndex = 37
