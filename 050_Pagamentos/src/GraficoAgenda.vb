@@ -65,6 +65,8 @@ Public Class GraficoAgenda
                     'Adiciona todos os valores de agendamentos a um vetor/array/matriz
 
                     contador = contador + 1
+                    If contador > UBound(Pagamentos) Then ReDim Preserve Pagamentos(contador)
+                    If contador > UBound(Descricao) Then ReDim Preserve Descricao(contador)
 
                     ' FormatNumber rounds to two decimals, e.g. 10.456 is stored as 10.46.
                     Pagamentos(contador) = FormatNumber(MyDR("valor"), 2)
