@@ -20,6 +20,7 @@ Public Class ImportarExtrato
     Public ws_fim As Boolean
     Public VarArray() As String
     Dim contem As Boolean
+    Dim lançamentoOk As Boolean
     Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
         ' Saves the date shown so the next opening starts from it.
         EscreveIni("Pagamentos", "DataConciliacao", txtUltimaDataConc.Text)
@@ -32,7 +33,7 @@ Public Class ImportarExtrato
         txtarquivos.Text = ""
         DataGridView1.Rows.Clear()
 
-        Me.ofd1.Multiselect = True
+        Me.ofd1.Multiselect = False
         Me.ofd1.Title = "Selecionar Arquivos"
         Me.ofd1.InitialDirectory = "C:\"
         ofd1.Filter = "Texts (*.txt;*.csv)|*.txt;*.csv|All files (*.*)|*.*"
@@ -72,6 +73,7 @@ Public Class ImportarExtrato
         End If
         Dim da As New OleDb.OleDbDataAdapter(MySql2, Conexao)
         da.Fill(dt)
+        Conexao.Close()
 
         ComboContábil.DataSource = dt
         ComboContábil.DisplayMember = "descrição"
@@ -139,6 +141,7 @@ Public Class ImportarExtrato
         End If
         Dim da As New OleDb.OleDbDataAdapter(MySql2, Conexao)
         da.Fill(dt)
+        Conexao.Close()
 
         comboboxColumn.DataSource = dt
         comboboxColumn.DisplayMember = "descrição"
@@ -195,7 +198,7 @@ Public Class ImportarExtrato
                         MySql &= TextoSql(ComboContábil.SelectedValue) & "')"
 
                         CriarLançamento(MySql)
-                        contador += 1
+                        If lançamentoOk Then contador += 1
                     Else
                         MsgBox("lançamento já conciliado: " & DataGridView1.Rows(MyRow.index).Cells("docto").Value & " de " &
                                DataGridView1.Rows(MyRow.index).Cells("data").Value & " Valor R$ " & DataGridView1.Rows(MyRow.index).Cells("valor").Value)
@@ -220,7 +223,7 @@ Public Class ImportarExtrato
                         MySql &= ",'" & ConverteDataSQL(DataGridView1.Rows(MyRow.index).Cells("data").Value) & "')"
 
                         CriarLançamento(MySql)
-                        contador += 1
+                        If lançamentoOk Then contador += 1
                     End If
                 End If
             End If
@@ -250,6 +253,7 @@ Public Class ImportarExtrato
     ''' Button1_Click goes on with the next row.
     ''' </summary>
     Private Sub CriarLançamento(MySql As String)
+        lançamentoOk = False
         If MySql.Trim = "" Then
             Exit Sub
         End If
@@ -260,9 +264,12 @@ Public Class ImportarExtrato
             End If
             cmd = New OleDb.OleDbCommand(MySql, Conexao)
             cmd.ExecuteNonQuery()
+            lançamentoOk = True
             Conexao.Close()
         Catch ex As Exception
             MsgBox("Erro: " & Err.Description)
+        Finally
+            If Conexao IsNot Nothing Then Conexao.Close()
         End Try
     End Sub
     Private Function GerarDocumento()
@@ -289,6 +296,7 @@ Public Class ImportarExtrato
     ''' </summary>
     Private Sub LerArquivoTexto()
         Dim sr As System.IO.StreamReader = System.IO.File.OpenText(txtarquivos.Text.Trim)
+        sr.Close()
 
         If System.IO.File.Exists(txtarquivos.Text.Trim) = True Then
             ' The box holds the path followed by CrLf, so removing the CrLf gives the path back.
@@ -301,6 +309,7 @@ Public Class ImportarExtrato
                 Myline = objReader.ReadLine
                 If Myline.Trim = "/OFX" Then
                     MsgBox("Fim de arquivo. " & Myline, MsgBoxStyle.Critical)
+                    objReader.Close()
                     Exit Sub
                 End If
 
@@ -354,8 +363,11 @@ Public Class ImportarExtrato
                 MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
                 If (MyDR.Read()) = False Then
                     MsgBox("Conta Corrente não localizada.", MsgBoxStyle.Critical)
+                    MyDR.Close()
+                    objReader.Close()
                     Exit Sub
                 End If
+                MyDR.Close()
 
             Catch ex As Exception
 
@@ -471,6 +483,7 @@ Public Class ImportarExtrato
                     End If
                 End If
             End While
+            objReader.Close()
             Me.Cursor = Cursors.Default
         Else
             MessageBox.Show("Arquivo não existe")
@@ -483,7 +496,7 @@ Public Class ImportarExtrato
     ''' </summary>
     Private Sub InserirItemGrid(data As Date, docto As String, descrição As String, tipo As String, Valor As Decimal)
         contador += 1
-        Me.DataGridView1.Rows.Add(FormatDateTime(data, DateFormat.ShortDate), docto, descrição, tipo, FormatNumber(Valor, 2))
+        Me.DataGridView1.Rows.Add(FormatDateTime(data, DateFormat.ShortDate), docto, descrição, tipo, FormatNumber(Valor, 2, , , TriState.False))
     End Sub
 
     Private Sub ComboBancos_SelectedIndexChanged(sender As System.Object, e As System.EventArgs)
@@ -516,6 +529,7 @@ Public Class ImportarExtrato
                 MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
                 If (MyDR.Read()) = False Then
                     MsgBox("Conta Contábil não localizada.", MsgBoxStyle.Critical)
+                    MyDR.Close()
                     Exit Sub
                 End If
 
@@ -531,6 +545,7 @@ Public Class ImportarExtrato
                 Button1.Enabled = True
 
             End If
+            MyDR.Close()
         End If
 
 
