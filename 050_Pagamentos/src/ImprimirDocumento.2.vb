@@ -9,12 +9,15 @@ Partial Public Class ImprimirDocumento
         Me.Cursor = Cursors.WaitCursor
 
         Conexao = New OleDb.OleDbConnection(ConnectionString)
+        Dim ws_dataAtual As String
         ' SQL-type databases get quoted date strings from ConverteDataSQL. Otherwise dates are
         ' written as #MM-dd-yyyy# literals, month first whatever the machine's locale.
         If TipoBcoDados = "SQL" Then
             ws_filtro = PeriodoRPT & " between '" & ConverteDataSQL(DateInicial.Value) & "' and '" & ConverteDataSQL(DateFinal.Value) & "'"
+            ws_dataAtual = "'" & ConverteDataSQL(DataAtual.Value) & "'"
         Else
             ws_filtro = PeriodoRPT & " between #" & Format(DateInicial.Value, "MM-dd-yyyy") & "# and #" & Format(DateFinal.Value, "MM-dd-yyyy") & "#"
+            ws_dataAtual = "#" & Format(DataAtual.Value, "MM-dd-yyyy") & "#"
         End If
 
         'imprimir todos os titulos pago em aberto
@@ -67,13 +70,13 @@ Partial Public Class ImprimirDocumento
             If txtCod.Text <> "" And LinhaTitulo <> "" Then
                 ' Due dates on or after DataAtual are kept. A title due exactly on DataAtual also
                 ' appears under the overdue option, because both comparisons include that day.
-                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & "  and Vencimento >= #" & Format(DataAtual.Value, "MM-dd-yyyy") & "# and " & LinhaTitulo & " and IDFornecedor = ? order by " & OrdemRPT & ", NumeroTitulo asc"
+                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & "  and Vencimento >= " & ws_dataAtual & " and " & LinhaTitulo & " and IDFornecedor = ? order by " & OrdemRPT & ", NumeroTitulo asc"
             ElseIf txtCod.Text <> "" And LinhaTitulo = "" Then
-                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & " and Vencimento >= #" & Format(DataAtual.Value, "MM-dd-yyyy") & "# and IDFornecedor = ? order by " & OrdemRPT & ", NumeroTitulo asc"
+                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & " and Vencimento >= " & ws_dataAtual & " and IDFornecedor = ? order by " & OrdemRPT & ", NumeroTitulo asc"
             ElseIf Trim(LinhaTitulo) <> "" Then
-                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & " and Vencimento >= #" & Format(DataAtual.Value, "MM-dd-yyyy") & "# and " & LinhaTitulo & " order by " & OrdemRPT & ", NumeroTitulo asc"
+                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & " and Vencimento >= " & ws_dataAtual & " and " & LinhaTitulo & " order by " & OrdemRPT & ", NumeroTitulo asc"
             Else
-                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & " and Vencimento >= #" & Format(DataAtual.Value, "MM-dd-yyyy") & "# order by " & OrdemRPT & ", NumeroTitulo asc"
+                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & " and Vencimento >= " & ws_dataAtual & " order by " & OrdemRPT & ", NumeroTitulo asc"
             End If
         End If
 
@@ -81,13 +84,13 @@ Partial Public Class ImprimirDocumento
         If CheckVencidos.Checked = True Then
             If txtCod.Text <> "" And LinhaTitulo <> "" Then
                 ' Due dates on or before DataAtual are kept, DataAtual itself included.
-                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & " and Vencimento <= #" & Format(DataAtual.Value, "MM-dd-yyyy") & "# and " & LinhaTitulo & " and IDFornecedor = ? order by " & OrdemRPT & ", NumeroTitulo asc"
+                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & " and Vencimento <= " & ws_dataAtual & " and " & LinhaTitulo & " and IDFornecedor = ? order by " & OrdemRPT & ", NumeroTitulo asc"
             ElseIf txtCod.Text <> "" And LinhaTitulo = "" Then
-                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & " and Vencimento <= #" & Format(DataAtual.Value, "MM-dd-yyyy") & "# and IDFornecedor = ? order by " & OrdemRPT & ", NumeroTitulo asc"
+                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & " and Vencimento <= " & ws_dataAtual & " and IDFornecedor = ? order by " & OrdemRPT & ", NumeroTitulo asc"
             ElseIf Trim(LinhaTitulo) <> "" Then
-                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & " and Vencimento <= #" & Format(DataAtual.Value, "MM-dd-yyyy") & "# and " & LinhaTitulo & " order by " & OrdemRPT & ", NumeroTitulo asc"
+                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & " and Vencimento <= " & ws_dataAtual & " and " & LinhaTitulo & " order by " & OrdemRPT & ", NumeroTitulo asc"
             Else
-                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & " and Vencimento <= #" & Format(DataAtual.Value, "MM-dd-yyyy") & "# order by " & OrdemRPT & ", NumeroTitulo asc"
+                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & " and Vencimento <= " & ws_dataAtual & " order by " & OrdemRPT & ", NumeroTitulo asc"
             End If
         End If
 
