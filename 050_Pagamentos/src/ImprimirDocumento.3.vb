@@ -49,13 +49,13 @@ Partial Public Class ImprimirDocumento
             If TipoBcoDados = "SQL" Then
                 If txtCod.Text <> "" And LinhaTitulo <> "" Then
                     ' Paid rows are those whose Pagamento column holds a value.
-                    MySql = "select count (*) as Total from Pagamento where " & PeriodoRPT & " between '" & ConverteDataSQL(DateInicial.Value) & "' and '" & ConverteDataSQL(DateFinal.Value) & "' and not Pagamento=null and " & LinhaTitulo & " and IDFornecedor = ?"
+                    MySql = "select count (*) as Total from Pagamento where " & PeriodoRPT & " between '" & ConverteDataSQL(DateInicial.Value) & "' and '" & ConverteDataSQL(DateFinal.Value) & "' and Pagamento is not null and " & LinhaTitulo & " and IDFornecedor = ?"
                 ElseIf txtCod.Text <> "" And LinhaTitulo = "" Then
-                    MySql = "select count (*) as Total from Pagamento where " & PeriodoRPT & " between '" & ConverteDataSQL(DateInicial.Value) & "' and '" & ConverteDataSQL(DateFinal.Value) & "' and not Pagamento=null and IDFornecedor = ?"
+                    MySql = "select count (*) as Total from Pagamento where " & PeriodoRPT & " between '" & ConverteDataSQL(DateInicial.Value) & "' and '" & ConverteDataSQL(DateFinal.Value) & "' and Pagamento is not null and IDFornecedor = ?"
                 ElseIf Trim(LinhaTitulo) <> "" Then
-                    MySql = "select count (*) as Total from Pagamento where " & PeriodoRPT & " between '" & ConverteDataSQL(DateInicial.Value) & "' and '" & ConverteDataSQL(DateFinal.Value) & "' and not Pagamento=null and " & LinhaTitulo & ""
+                    MySql = "select count (*) as Total from Pagamento where " & PeriodoRPT & " between '" & ConverteDataSQL(DateInicial.Value) & "' and '" & ConverteDataSQL(DateFinal.Value) & "' and Pagamento is not null and " & LinhaTitulo & ""
                 Else
-                    MySql = "select count (*) as Total from Pagamento where " & PeriodoRPT & " between '" & ConverteDataSQL(DateInicial.Value) & "' and '" & ConverteDataSQL(DateFinal.Value) & "' and not pagamento = null "
+                    MySql = "select count (*) as Total from Pagamento where " & PeriodoRPT & " between '" & ConverteDataSQL(DateInicial.Value) & "' and '" & ConverteDataSQL(DateFinal.Value) & "' and Pagamento is not null "
                 End If
             Else
                 If txtCod.Text <> "" And LinhaTitulo <> "" Then
@@ -104,7 +104,7 @@ Partial Public Class ImprimirDocumento
         If CheckEmAberto.Checked Then
             '
             If TipoBcoDados <> "SQL" Then
-                ' This block runs only when the database is not SQL Server. Its condition is the
+                ' This branch runs when the database is not SQL Server. Its condition is the
                 ' same Vencimento >= DataAtual test used for coming due.
                 If txtCod.Text <> "" And LinhaTitulo <> "" Then
                     MySql = "select count (*) as Total from Pagamento where " + PeriodoRPT + " between #" + Format(DateInicial.Value, "MM-dd-yyyy") + "# and #" + Format(DateFinal.Value, "MM-dd-yyyy") + "# and Vencimento >= #" + Format(DataAtual.Value, "MM-dd-yyyy") + "# and " + LinhaTitulo + " and IDFornecedor = ?"
@@ -114,6 +114,16 @@ Partial Public Class ImprimirDocumento
                     MySql = "select count (*) as Total from Pagamento where " + PeriodoRPT + " between #" + Format(DateInicial.Value, "MM-dd-yyyy") + "# and #" + Format(DateFinal.Value, "MM-dd-yyyy") + "# and Vencimento >= #" + Format(DataAtual.Value, "MM-dd-yyyy") + "# and " + LinhaTitulo + ""
                 Else
                     MySql = "select count (*) as Total from Pagamento where " + PeriodoRPT + " between #" + Format(DateInicial.Value, "MM-dd-yyyy") + "# and #" + Format(DateFinal.Value, "MM-dd-yyyy") + "# and Vencimento >= #" + Format(DataAtual.Value, "MM-dd-yyyy") + "#"
+                End If
+            Else
+                If txtCod.Text <> "" And LinhaTitulo <> "" Then
+                    MySql = "select count (*) as Total from Pagamento where " & PeriodoRPT & " between '" & ConverteDataSQL(DateInicial.Value) & "' and '" & ConverteDataSQL(DateFinal.Value) & "' and Vencimento >= '" & ConverteDataSQL(DataAtual.Value) & "' and " & LinhaTitulo & " and IDFornecedor = ?"
+                ElseIf txtCod.Text <> "" And LinhaTitulo = "" Then
+                    MySql = "select count (*) as Total from Pagamento where " & PeriodoRPT & " between '" & ConverteDataSQL(DateInicial.Value) & "' and '" & ConverteDataSQL(DateFinal.Value) & "' and Vencimento >= '" & ConverteDataSQL(DataAtual.Value) & "' and IDFornecedor = ?"
+                ElseIf Trim(LinhaTitulo) <> "" Then
+                    MySql = "select count (*) as Total from Pagamento where " & PeriodoRPT & " between '" & ConverteDataSQL(DateInicial.Value) & "' and '" & ConverteDataSQL(DateFinal.Value) & "' and Vencimento >= '" & ConverteDataSQL(DataAtual.Value) & "' and " & LinhaTitulo & ""
+                Else
+                    MySql = "select count (*) as Total from Pagamento where " & PeriodoRPT & " between '" & ConverteDataSQL(DateInicial.Value) & "' and '" & ConverteDataSQL(DateFinal.Value) & "' and Vencimento >= '" & ConverteDataSQL(DataAtual.Value) & "'"
                 End If
             End If
         End If
