@@ -442,8 +442,8 @@ Partial Public Class ImprimirDocumento
     End Sub
     Private Sub cbAgencia_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbAgencia.SelectedIndexChanged
 
-        ' Changing the selected branch also fills the branch list again.
-        EncheAgencia()
+        ' Changing the selected branch fills the account list again.
+        EncheConta()
     End Sub
     Private Sub cbConta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbConta.Click
         EncheConta()
