@@ -13,7 +13,7 @@ Public Class MeuLog
 
             s = File.AppendText(nomearquivo)
 
-        ElseIf Directory.Exists(System.IO.Path.GetDirectoryName(nomearquivo)) Then
+        ElseIf String.Equals(System.IO.Path.GetDirectoryName(nomearquivo), String.Empty) OrElse Directory.Exists(System.IO.Path.GetDirectoryName(nomearquivo)) Then
 
             s = File.CreateText(nomearquivo)
 
