@@ -63,13 +63,18 @@ Public Class TipoDespesa
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
 
+        If DataGridView1.CurrentRow Is Nothing Then
+            MsgBox("Selecionar um registro.", vbCritical + vbOKOnly)
+            Exit Sub
+        End If
+
         Conexao = New OleDb.OleDbConnection(ConnectionString)
 
-        ' The usage check compares pagamento.TipoDespesa with the description typed in
-        ' TxtDescrição; a single matching row blocks the delete.
+        ' The usage check compares pagamento.TipoDespesa with the código of the grid's
+        ' current row, the key deleted below; a single matching row blocks the delete.
         MySql = "select *  from pagamento where TipoDespesa = ?"
         cmd = New OleDb.OleDbCommand(MySql, Conexao)
-        cmd.Parameters.AddWithValue("?", TxtDescrição.Text.Trim)
+        cmd.Parameters.AddWithValue("?", Trim(DataGridView1.CurrentRow.Cells("código").Value))
 
         Try
 
@@ -93,6 +98,9 @@ Public Class TipoDespesa
 
 
         Finally
+
+            If MyDR IsNot Nothing Then MyDR.Close()
+            Conexao.Close()
 
         End Try
 
