@@ -356,9 +356,11 @@ Public Class CalcularFrete
                 Else
                     MsgBox("Cidade não localizada: " & Endereços.Cidade, MsgBoxStyle.Critical)
                 End If
+                MyDR.Close()
             Catch ex As Exception
                 MsgBox(Err.Description, MsgBoxStyle.Critical)
             End Try
+            ConexaoTransporte.Close()
         ElseIf ComboTipoTransporte.Text = "Terrestre - Rodomax" Then
             Dim cidadeRodomax As String = SubstituiAcentos(Endereços.Cidade)
             Sql = "select * from Rodomax where cidade=?"
@@ -379,9 +381,11 @@ Public Class CalcularFrete
                 Else
                     MsgBox("Cidade não localizada: " & Endereços.Cidade, MsgBoxStyle.Critical)
                 End If
+                MyDR.Close()
             Catch ex As Exception
                 MsgBox(Err.Description, MsgBoxStyle.Critical)
             End Try
+            ConexaoTransporte.Close()
         ElseIf ComboTipoTransporte.Text.Contains("Correio") Then
             ' The text must match the designer item exactly. Items 1 and 2 use an en dash, while
             ' item 3 uses a hyphen.
@@ -548,9 +552,11 @@ Public Class CalcularFrete
             Else
                 Lançamento = 0
             End If
+            MyDR.Close()
         Catch ex As Exception
 
         End Try
+        Conexao.Close()
     End Sub
 
     ''' <summary>
@@ -738,7 +744,7 @@ Public Class CalcularFrete
     End Sub
 
     ''' <summary>
-    ''' Deletes each selected volume with its own statement and reloads the grid after each delete.
+    ''' Deletes each selected volume with its own statement and reloads the grid once afterwards.
     ''' The keys are concatenated into the SQL as text.
     ''' </summary>
     Private Sub Button8_Click_1(sender As Object, e As EventArgs) Handles Button8.Click
@@ -761,10 +767,10 @@ Public Class CalcularFrete
                     MsgBox("Erro excluindo volume. " & Err.Description)
                 End Try
                 Conexao.Close()
-                CarregaGridVolumes()
             End If
 
         Next
+        CarregaGridVolumes()
 
     End Sub
 
@@ -813,8 +819,8 @@ Public Class CalcularFrete
             Catch ex As Exception
                 MsgBox("Erro criando volumes. " & Err.Description)
             End Try
+            Conexao.Close()
         Next
-        Conexao.Close()
         txtAltura.Text = ""
         txtLargura.Text = ""
         txtComprimento.Text = ""
@@ -922,7 +928,7 @@ Public Class CalcularFrete
             End Try
             ' Eight bare digits such as 12345678 become 12345-678, and input already typed as
             ' 12345-678 comes out unchanged.
-            txtCep.Text = Mid(txtCep.Text, 1, 5) & "-" & Mid(txtCep.Text, 6, 3)
+            txtCep.Text = Mid(txtCep.Text.Replace("-", ""), 1, 5) & "-" & Mid(txtCep.Text.Replace("-", ""), 6, 3)
             ' The command is built before Sql is reassigned. CommandText is set again before it
             ' runs, so the earlier text is never executed.
             cmd = New OleDb.OleDbCommand(Sql, Conexao)
