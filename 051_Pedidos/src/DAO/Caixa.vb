@@ -11,10 +11,9 @@ Public Class Caixa
         Return Consultar(mysql, If(Documento, ""))
     End Function
     Function ConsultarCaixaPorLote(Data As Date)
-        ' The date is turned into text and inlined between # delimiters instead of being bound as
-        ' a parameter. Only rows with a non-empty documento count.
-        mysql = "select * from caixa where data >= #" & Mid(Data, 1, 10) & "#  and documento is not null and documento <> ''"
-        Return Consultar(mysql)
+        ' The date part is bound as a parameter. Only rows with a non-empty documento count.
+        mysql = "select * from caixa where data >= ?  and documento is not null and documento <> ''"
+        Return Consultar(mysql, Data.Date)
     End Function
     Function ConsultarCaixaPorRecebimento(Data As String)
        
@@ -96,10 +95,10 @@ Public Class Caixa
         Caixa.data = MyDR("data")
         Caixa.DC = MyDR("DC")
         Caixa.Recebimento = MyDR("recebimento")
-        Caixa.documento = MyDR("documento")
+        Caixa.documento = If(IsDBNull(MyDR("documento")), "", MyDR("documento"))
         Caixa.valor = MyDR("valor")
-        Caixa.pedidos = MyDR("pedidos")
-        ' Only obs is turned from Null into an empty string.
+        Caixa.pedidos = If(IsDBNull(MyDR("pedidos")), "", MyDR("pedidos"))
+        ' documento, pedidos and obs are turned from Null into an empty string.
         If IsDBNull(MyDR("obs")) Then
             Caixa.Obs = ""
         Else
