@@ -68,6 +68,8 @@ Public Class Pedidos
             cmd.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox("Erro Atualizando Pedido. " & Err.Description, MsgBoxStyle.Critical)
+        Finally
+            ConexaoGarmevio.Close()
         End Try
     End Function
     Private Function Consultar(ByVal mysql As String) As List(Of Model.Pedidos)
