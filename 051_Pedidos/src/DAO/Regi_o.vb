@@ -15,10 +15,10 @@ Public Class Região
     End Function
 
 
-    Public Function consultarRegiãoPorDescricao(DescriçãodaRegião As Double)
+    Public Function consultarRegiãoPorDescricao(DescriçãodaRegião As String)
 
-        MySql = "select * from Regiao where descricao =" & DescriçãodaRegião
-        Return Consultar(MySql)
+        MySql = "select * from Regiao where descricao = ?"
+        Return Consultar(MySql, DescriçãodaRegião)
 
     End Function
 
@@ -26,10 +26,13 @@ Public Class Região
     ''' AtualizaCampos runs before Finally, so the fields are read while the connection is still
     ''' open.
     ''' </summary>
-    Private Function Consultar(mysql As String)
+    Private Function Consultar(mysql As String, ParamArray parametros() As Object)
 
         ConexaoGarmevio = New OleDb.OleDbConnection(ConnectionString)
         cmd = New OleDb.OleDbCommand(mysql, ConexaoGarmevio)
+        For Each parametro As Object In parametros
+            cmd.Parameters.AddWithValue("?", parametro)
+        Next
 
         Try
             cmd.Connection.Open()
