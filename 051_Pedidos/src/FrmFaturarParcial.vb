@@ -3,6 +3,8 @@
 ''' line, or cancels the line with a reason. Each step is logged to LOGwalleg.dat.
 ''' </summary>
 Public Class FrmFaturarParcial
+    Private lançamentoLido As Boolean
+
     Private Sub Button2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button2.Click
         Me.Close()
 
@@ -36,6 +38,12 @@ Public Class FrmFaturarParcial
         Return "" & valor
     End Function
 
+    Private Function Numero(ByVal texto As String) As Double
+        Dim valor As Double = 0
+        Double.TryParse(texto, valor)
+        Return valor
+    End Function
+
     ''' <summary>
     ''' Order matters here. Cancel is checked first, then quantities, then stock, then the split,
     ''' then the update of the original line.
@@ -46,9 +54,10 @@ Public Class FrmFaturarParcial
         Dim Diferença As Decimal = 0
         Dim Fatu As Decimal = 0
         ' Cancelling skips every quantity and stock check below and closes the window after
-        ' CancelarItem returns.
+        ' CancelarItem returns, unless it refused the cancellation.
         If Me.CheckBox1.Checked = True Then
             CancelarItem()
+            If Trim(Me.TxtObsCancelar.Text) = "" OrElse CDbl(Me.TxtFaturado.Text) > 0 Then Exit Sub
             frmTelaPedidos.AtualizaTela_TB1()
             Me.Close()
             Exit Sub
@@ -68,9 +77,9 @@ Public Class FrmFaturarParcial
 
         End If
 
-        ' Val reads only the leading number and gives 0 for empty text, so blank Faturado counts
-        ' as 0 in these checks.
-        If Val(Me.TxtFaturar.Text) > Val(Me.TxtQtde.Text) Then
+        ' Numero reads the number in the current culture and gives 0 for empty text, so blank
+        ' Faturado counts as 0 in these checks.
+        If Numero(Me.TxtFaturar.Text) > Numero(Me.TxtQtde.Text) Then
             MsgBox("Quantidade a Faturar Inválida.", 16)
             Me.TxtFaturar.Focus()
             Exit Sub
@@ -79,7 +88,7 @@ Public Class FrmFaturarParcial
 
         ' Example: Qtde 10, Faturar 6, Faturado 3 leaves 1 and passes. With Faturado 5 it would be
         ' -1 and is rejected.
-        If Val(Me.TxtQtde.Text) - Val(Me.TxtFaturar.Text) - Val(Me.TxtFaturado.Text) < 0 Then
+        If Numero(Me.TxtQtde.Text) - Numero(Me.TxtFaturar.Text) - Numero(Me.TxtFaturado.Text) < 0 Then
             MsgBox("Quantidade a Faturar Inválida.", 16)
             Me.TxtFaturar.Focus()
             Exit Sub
@@ -136,6 +145,11 @@ Public Class FrmFaturarParcial
                 ' Must run before the INSERT. It replaces ConexaoWped and sets Lançamento, and the
                 ' INSERT uses both.
                 VerificarLançamento()
+                If Not lançamentoLido Then
+                    ConexaoWped.Close()
+                    Me.TxtQtde.Text = CDbl(Me.TxtQtde.Text) + Diferença
+                    Exit Sub
+                End If
                 '*******MÓDULO PARA ARMAZENAR OS ITENS NA PEDIDO1*******
                 ModuloPedidos.Desconto1 = 0
                 ModuloPedidos.SubTotal1 = 0
@@ -190,10 +204,13 @@ Public Class FrmFaturarParcial
                     log(String.Format(Now() & "- Erro: Faturamento Parcial, Duplicando Item: " & estoques.estoque_codigo & ", do Pedido : " & frmTelaPedidos.txtPedNumTB1.Text), App_Path() & "LOGwalleg.dat")
 
                     MsgBox("Erro. " & Err.Description, 16)
+                    ConexaoWped.Close()
+                    Me.TxtQtde.Text = CDbl(Me.TxtQtde.Text) + Diferença
+                    Exit Sub
 
                 End Try
-                ' The connection is closed whether the INSERT succeeded or failed, and is reopened
-                ' below for the UPDATE.
+                ' The connection is closed whether the INSERT succeeded or failed, and after a
+                ' success is reopened below for the UPDATE.
                 ConexaoWped.Close()
 
             End If
@@ -230,11 +247,10 @@ Public Class FrmFaturarParcial
 
                 log(String.Format(Now() & "- Faturamento Parcial, Alterando Faltas do produto: " & estoques.estoque_codigo & ", do Pedido : " & frmTelaPedidos.txtPedNumTB1.Text) & " " & MySql, App_Path() & "LOGwalleg.dat")
 
+                MsgBox("Registro Atualizado.", 64)
             Catch ex As Exception
                 MsgBox("Erro Atualizando Item. " & Err.Description, 16)
-
-            Finally
-                MsgBox("Registro Atualizado.", 64)
+                Exit Sub
             End Try
 
         Else
@@ -266,10 +282,10 @@ Public Class FrmFaturarParcial
                 cmd.ExecuteNonQuery()
                 ConexaoWped.Close()
                 log(String.Format(Now() & "- Faturamento Parcial, Alterando Faltas do produto: " & estoques.estoque_codigo & ", do Pedido : " & frmTelaPedidos.txtPedNumTB1.Text) & " " & MySql, App_Path() & "LOGwalleg.dat")
+                MsgBox("Registro Atualizado.", 64)
             Catch ex As Exception
                 MsgBox("Erro Atualizando Item. " & Err.Description, 16)
-            Finally
-                MsgBox("Registro Atualizado.", 64)
+                Exit Sub
             End Try
         End If
 
@@ -338,6 +354,7 @@ Public Class FrmFaturarParcial
     ''' </summary>
     Sub VerificarLançamento()
         Sql = "Select max(lançamento) as Lançamento from pedido1 "
+        lançamentoLido = False
 
         ' A new connection object replaces ConexaoWped. CloseConnection ties that connection's
         ' closing to the reader.
@@ -355,6 +372,7 @@ Public Class FrmFaturarParcial
                 Else
                     Lançamento = MyDR("lançamento") + 1
                 End If
+                lançamentoLido = True
             End If
 
         Catch ex As Exception
