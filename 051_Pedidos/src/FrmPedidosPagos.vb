@@ -58,9 +58,12 @@ Public Class FrmPedidosPagos
             Else
                 Me.txtSaldoAPagar.Text = FormatNumber(Me.TxtValorPedido.Text, 2)
             End If
+            MyDR.Close()
 
         Catch ex As Exception
             MsgBox("Erro na Leitura do Pedido Pago. " & ex.Message.ToString, MsgBoxStyle.Critical)
+        Finally
+            If Conexao.State = ConnectionState.Open Then Conexao.Close()
         End Try
         Me.txtPagamento.Focus()
     End Sub
