@@ -27,6 +27,7 @@ Public Class FrmStatusPedido
         da.SelectCommand.Parameters.AddWithValue("notafiscal", ComboNotaFiscal.Text)
         ds = New DataSet
         da.Fill(ds, "ocorrências")
+        ConexaoPedidosWelranex.Close()
         DataGridView1.DataSource = ds.Tables("ocorrências")
 
         With DataGridView1.RowTemplate
