@@ -60,6 +60,7 @@ Public Class FrmTransferirEstoque
         Dim DA As New OleDbDataAdapter(MySql, cn3)
         Dim Combos As New DataSet
         DA.Fill(Combos, "Empresas")
+        cn3.Close()
         ComboFilial.ValueMember = "código"
         ComboFilial.DisplayMember = "Fantasia"
         ComboFilial.DataSource = Combos.Tables("empresas")
@@ -100,15 +101,17 @@ Public Class FrmTransferirEstoque
         If Conexao.State = ConnectionState.Closed Then
             cmd.Connection.Open()
         End If
-        MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+        MyDR = cmd.ExecuteReader()
         If MyDR.Read = True And Not IsDBNull(MyDR.Item("CodigoMax")) = True Then
             lançamento = MyDR.Item("CodigoMax") + 1
         End If
+        MyDR.Close()
 
 
         If Empresa.TipoBcoDados = "SQL" Then
             'conectar sql 
             ConnectionString2 = "Provider=SQLOLEDB.1;Persist Security Info=False;Connect Timeout=900; User ID=" & Empresa.Usuario & ";Password=" & CripSenha(Empresa.Senha) & ";Initial Catalog=" & Empresa.NomeDoBanco & ";Data Source=" & Empresa.Servidor
+            If conexaoSQL IsNot Nothing Then conexaoSQL.Close()
             conexaoSQL = New OleDbConnection(ConnectionString2)
             Try
                 If conexaoSQL.State = ConnectionState.Closed Then
@@ -126,6 +129,7 @@ Public Class FrmTransferirEstoque
             If ListaDePedidos Is Nothing Then
                 ws_erro = "1"
                 MsgBox("Pedido Não encontrado, Transferindo Estoque.", MsgBoxStyle.Critical)
+                conexaoSQL.Close()
                 Exit Sub
             End If
 
@@ -141,6 +145,7 @@ Public Class FrmTransferirEstoque
             End If
 
 
+            Dim falhouDestino As Boolean = False
             For x = 1 To ListaDePedidos.Count - 1
                 Produto = oProduto.ConsultarProdutoPorCódigo(ListaDePedidos.Item(x).produto)
                 If Produto Is Nothing Then Produto = New Model.Produtos
@@ -165,10 +170,13 @@ Public Class FrmTransferirEstoque
                     cmd4.ExecuteNonQuery()
                 Catch ex As Exception
                     trx1.Rollback()
+                    trx2.Rollback()
+                    falhouDestino = True
 
                     MsgBox("Erro durante transferência do produto (Origem): " & ListaDePedidos.Item(x).produto & "  para Filial: " & Empresa.b & " " & Err.Description & "", MsgBoxStyle.OkOnly)
                     ws_erro = "1"
-                    Logx = Now & " - Filial: " & Empresa.b & " - " & "Erro durante a Transferência Estoque/Ajuste. " & ListaDePedidos.Item(x).produto & vbCrLf
+                    Logx &= Now & " - Filial: " & Empresa.b & " - " & "Erro durante a Transferência Estoque/Ajuste. " & ListaDePedidos.Item(x).produto & vbCrLf
+                    Exit For
                 End Try
 
 
@@ -178,7 +186,7 @@ Public Class FrmTransferirEstoque
                     cmd5.Parameters.AddWithValue("?", ListaDePedidos.Item(x).qte.ToString.Replace(",", "."))
                     cmd5.Parameters.AddWithValue("?", ListaDePedidos.Item(x).produto & "")
                     cmd5.ExecuteNonQuery()
-                    Logx = Now & " - Filial: " & Empresa.b & " - " & "Transferência Estoque realizada - Produto. " & ListaDePedidos.Item(x).produto & vbCrLf
+                    Logx &= Now & " - Filial: " & Empresa.b & " - " & "Transferência Estoque realizada - Produto. " & ListaDePedidos.Item(x).produto & vbCrLf
                     lançamento = lançamento + 1
                     cmd5.CommandText = " insert into ajuste (Código,Data,anterior,qte,Usuario,obs,lançamento" &
                 ") VALUES(?,?,?,?,?,?,?)"
@@ -188,21 +196,23 @@ Public Class FrmTransferirEstoque
                     cmd5.Parameters.AddWithValue("?", Replace(Produto.Estoque_Anterior, ",", ".") & "")
                     cmd5.Parameters.AddWithValue("?", ListaDePedidos.Item(x).qte.ToString.Replace(",", "."))
                     cmd5.Parameters.AddWithValue("?", CódigoDoUsuário)
-                    cmd5.Parameters.AddWithValue("?", "Transferência de: " & Empresa.Fantasia & ", pedido:" & NumPedido)
+                    cmd5.Parameters.AddWithValue("?", "Transferência para: " & Empresa.Fantasia & ", pedido:" & NumPedido)
                     cmd5.Parameters.AddWithValue("?", lançamento)
                     cmd5.ExecuteNonQuery()
-                    Logx = Now & " - Filial: " & Empresa.b & " - " & "Transferência Estoque realizada - Ajuste. " & ListaDePedidos.Item(x).produto & vbCrLf
+                    Logx &= Now & " - Filial: " & Empresa.b & " - " & "Transferência Estoque realizada - Ajuste. " & ListaDePedidos.Item(x).produto & vbCrLf
                 Catch ex As Exception
                     trx2.Rollback()
 
                     MsgBox("Erro durante transferência do produto (Origem): " & ListaDePedidos.Item(x).produto & "  para Filial: " & Empresa.b & " " & Err.Description & "", MsgBoxStyle.OkOnly)
                     ws_erro = "1"
-                    Logx = Now & " - Filial: " & Empresa.b & " - " & "Erro durante a Transferência Estoque/Ajuste. " & ListaDePedidos.Item(x).produto & vbCrLf
+                    Logx &= Now & " - Filial: " & Empresa.b & " - " & "Erro durante a Transferência Estoque/Ajuste. " & ListaDePedidos.Item(x).produto & vbCrLf
                 End Try
 
             Next
-            trx1.Commit()
-            trx2.Commit()
+            If Not falhouDestino Then
+                trx1.Commit()
+                trx2.Commit()
+            End If
             MsgBox("Operação concluída.", MsgBoxStyle.Information, "Garmevio")
         End If
         conexaoSQL.Close()
@@ -264,6 +274,7 @@ Public Class FrmTransferirEstoque
             btnOffLine.Visible = False
             Me.Cursor = Cursors.WaitCursor
             ConnectionString2 = "Provider=SQLOLEDB.1;Persist Security Info=False;Connect Timeout=2; User ID=" & Empresa.Usuario & ";Password=" & CripSenha(Empresa.Senha) & ";Initial Catalog=" & Empresa.NomeDoBanco & ";Data Source=" & Empresa.Servidor
+            If conexaoSQL IsNot Nothing Then conexaoSQL.Close()
             conexaoSQL = New OleDbConnection(ConnectionString2)
             Try
                 If conexaoSQL.State = ConnectionState.Closed Then
