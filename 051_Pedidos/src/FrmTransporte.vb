@@ -113,7 +113,7 @@ Public Class FrmTransporte
         ' An empty TextBox also fails this check and shows the message.
         If File.Exists(TxtNomeArquivo.Text) Then
 
-            Dim Arquivo As New StreamReader(TxtNomeArquivo.Text)
+            Using Arquivo As New StreamReader(TxtNomeArquivo.Text)
             Dim LinhaAtual As String = Arquivo.ReadLine
 
             ' VB treats Nothing as equal to "", so reading stops at the first blank line as well
@@ -128,6 +128,7 @@ Public Class FrmTransporte
                 LinhaAtual = Arquivo.ReadLine()
             Loop
             Arquivo.Close()
+            End Using
 
         Else
             MsgBox("Arquivo não existe.", MsgBoxStyle.Critical)
