@@ -55,7 +55,11 @@ Public Class FrmVolume
 
         ' CDbl parses with the current culture and throws on non-numeric text. Example: 40, 30 and
         ' 20 give 24000 / 1000000 = 0.024.
-        txtResultado.Text = CDbl(txtLargura.Text) * CDbl(txtAltura.Text) * CDbl(txtProfundidade.Text) / 1000000
+        Try
+            txtResultado.Text = CDbl(txtLargura.Text) * CDbl(txtAltura.Text) * CDbl(txtProfundidade.Text) / 1000000
+        Catch ex As InvalidCastException
+            txtResultado.Text = ""
+        End Try
 
     End Sub
 
