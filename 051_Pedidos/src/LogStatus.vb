@@ -7,9 +7,9 @@ Public Class LogStatus
     End Sub
 
     Private Sub LogStatus_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        ' Only an empty column set is caught; the form then opens with an empty grid and no query
-        ' runs.
-        If frmProcurarPedido.DataGridProcuraPed.Columns.Count = 0 Then
+        ' An empty column set or a missing current row is caught; the form then opens with an
+        ' empty grid and no query runs.
+        If frmProcurarPedido.DataGridProcuraPed.Columns.Count = 0 OrElse frmProcurarPedido.DataGridProcuraPed.CurrentRow Is Nothing Then
             MsgBox("Selecionar Pedido.", MsgBoxStyle.OkOnly, Nothing)
             Exit Sub
         End If
