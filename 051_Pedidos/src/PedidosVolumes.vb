@@ -171,9 +171,9 @@ Public Class PedidosVolumes
             MsgBox("Balança Não Configurada.", MsgBoxStyle.Critical)
             Exit Sub
         End If
-        ' Shell starts the program and returns without waiting for it, so the file checked below
-        ' is whatever exists at that moment.
-        Shell(App_Path() & "\Balanca.jar")
+        ' Shell starts the program and waits for it to finish, so the file checked below
+        ' is the one it has just written.
+        Shell(App_Path() & "\Balanca.jar", AppWinStyle.MinimizedFocus, True)
         If System.IO.File.Exists(App_Path() & "\Peso.txt") = True Then
             Dim Arq As New System.IO.StreamReader(App_Path() & "\Peso.txt")
             Dim Texto As String = Arq.ReadLine
@@ -190,7 +190,7 @@ Public Class PedidosVolumes
             ' Each line overwrites the field, so only the last non-empty line of the file is kept.
             ' The value is divided by 1000, so "2500" becomes 2.5.
             While Texto <> Nothing
-                txtPesoTotal.Text = Texto / 1000 & vbNewLine
+                txtPesoTotal.Text = Texto / 1000
 
                 Texto = Arq.ReadLine()
             End While
