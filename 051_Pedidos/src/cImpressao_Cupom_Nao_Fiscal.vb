@@ -149,6 +149,8 @@ Public Class cImpressao_Cupom_Nao_Fiscal
         ' the same reader.
         If xXx = "1" Then
 
+            If Conexao.State = ConnectionState.Open Then Conexao.Close()
+
             Conexao = New OleDbConnection(ConnectionString)
 
             If Conexao.State = ConnectionState.Closed Then Conexao.Open()
@@ -195,6 +197,8 @@ Public Class cImpressao_Cupom_Nao_Fiscal
         Dim fonteCabeçalho As New Font("Arial", 7)
         Dim fonteTermica As New Font("Lucida Sans Unicode", 8)
         Dim fonteTermicaCab As New Font("Lucida Sans Unicode", 10)
+        Dim fonteSubTotal As New Font("Lucida Sans Unicode", 9, FontStyle.Regular)
+        Dim fonteTotal As New Font("Lucida Sans Unicode", 11, FontStyle.Regular)
 
         Dim linha As String = "--------------------------------------------"
 
@@ -317,16 +321,23 @@ Public Class cImpressao_Cupom_Nao_Fiscal
 
         Loop
 
+        If ContaLinha >= qtdeDeLinhasPorPagina Then
+            DbReader.Close()
+            Liberar(caneta, fonteTitulo, fonteDados, fonteTotais, fonteTraços, fonteCabeçalho, fonteTermica, fonteTermicaCab, fonteSubTotal, fonteTotal)
+            e.HasMorePages = True
+            Exit Sub
+        End If
+
         e.Graphics.DrawString(linha, fonteTermica, Brushes.Black, 144.0F, PosicaoDaLinha + 5, centerFormat)
 
         If TDesconto <> "0,00" Then
 
-            e.Graphics.DrawString("Sub Total", New Font("Lucida Sans Unicode", 10, FontStyle.Regular), Brushes.Black, 5, PosicaoDaLinha + 13, New StringFormat())
+            e.Graphics.DrawString("Sub Total", fonteTermicaCab, Brushes.Black, 5, PosicaoDaLinha + 13, New StringFormat())
             ' Sub Total adds the discounts back to the net total to get the gross value. Example:
             ' 18.50 + 1.50 = 20.00, then Desconto shows -1.50 and TOTAL shows 18.50.
-            e.Graphics.DrawString(Format((TCompra + TDesconto), "###,##0.00"), New Font("Lucida Sans Unicode", 9, FontStyle.Regular), Brushes.Black, 284, PosicaoDaLinha + 13, RightFormat)
-            e.Graphics.DrawString("Desconto", New Font("Lucida Sans Unicode", 10, FontStyle.Regular), Brushes.Black, 5, PosicaoDaLinha + 28, New StringFormat())
-            e.Graphics.DrawString(Format(-TDesconto, "###,##0.00"), New Font("Lucida Sans Unicode", 9, FontStyle.Regular), Brushes.Black, 284, PosicaoDaLinha + 28, RightFormat)
+            e.Graphics.DrawString(Format((TCompra + TDesconto), "###,##0.00"), fonteSubTotal, Brushes.Black, 284, PosicaoDaLinha + 13, RightFormat)
+            e.Graphics.DrawString("Desconto", fonteTermicaCab, Brushes.Black, 5, PosicaoDaLinha + 28, New StringFormat())
+            e.Graphics.DrawString(Format(-TDesconto, "###,##0.00"), fonteSubTotal, Brushes.Black, 284, PosicaoDaLinha + 28, RightFormat)
             e.Graphics.DrawLine(caneta, marginLeft + 50, PosicaoDaLinha + 45, marginRight + 93, PosicaoDaLinha + 45)
             ' With a discount block the next line moves down 48, below the Sub Total and Desconto
             ' rows and the rule under them. Without one it moves down 15.
@@ -339,8 +350,8 @@ Public Class cImpressao_Cupom_Nao_Fiscal
         End If
 
 
-        e.Graphics.DrawString("TOTAL", New Font("Lucida Sans Unicode", 11, FontStyle.Regular), Brushes.Black, 5, PosicaoDaLinha, New StringFormat())
-        e.Graphics.DrawString(Format(TCompra, "###,##0.00"), New Font("Lucida Sans Unicode", 11, FontStyle.Regular), Brushes.Black, 286, PosicaoDaLinha, RightFormat)
+        e.Graphics.DrawString("TOTAL", fonteTotal, Brushes.Black, 5, PosicaoDaLinha, New StringFormat())
+        e.Graphics.DrawString(Format(TCompra, "###,##0.00"), fonteTotal, Brushes.Black, 286, PosicaoDaLinha, RightFormat)
         TCompra = 0
 
         e.Graphics.DrawString(linha, fonteTermica, Brushes.Black, 144.0F, PosicaoDaLinha + 33, centerFormat)
@@ -373,6 +384,8 @@ Public Class cImpressao_Cupom_Nao_Fiscal
         TCompra = 0
 
         If Conexao.State = ConnectionState.Open Then Conexao.Close()
+
+        Liberar(caneta, fonteTitulo, fonteDados, fonteTotais, fonteTraços, fonteCabeçalho, fonteTermica, fonteTermicaCab, fonteSubTotal, fonteTotal)
 
     End Sub
 
@@ -481,6 +494,8 @@ Public Class cImpressao_Cupom_Nao_Fiscal
         Dim fonteCabeçalho As New Font("Arial", 7)
         Dim fonteTermica As New Font("Lucida Sans Unicode", 8)
         Dim fonteTermicaCab As New Font("Lucida Sans Unicode", 10)
+        Dim fonteSubTotal As New Font("Lucida Sans Unicode", 9, FontStyle.Regular)
+        Dim fonteTotal As New Font("Lucida Sans Unicode", 11, FontStyle.Regular)
 
         Dim linha As String = "--------------------------------------------"
 
@@ -565,14 +580,21 @@ Public Class cImpressao_Cupom_Nao_Fiscal
 
         Loop
 
+        If ContaLinha >= qtdeDeLinhasPorPagina Then
+            DbReader.Close()
+            Liberar(caneta, fonteTitulo, fonteDados, fonteTotais, fonteTraços, fonteCabeçalho, fonteTermica, fonteTermicaCab, fonteSubTotal, fonteTotal)
+            e.HasMorePages = True
+            Exit Sub
+        End If
+
         e.Graphics.DrawString(linha, fonteTermica, Brushes.Black, 144.0F, qtdeDeLinhas, centerFormat)
 
         If TDesconto <> "0,00" Then
 
-            e.Graphics.DrawString("Sub Total", New Font("Lucida Sans Unicode", 10, FontStyle.Regular), Brushes.Black, 5, (qtdeDeLinhas + 13), New StringFormat())
-            e.Graphics.DrawString(Format((TCompra + TDesconto), "###,##0.00"), New Font("Lucida Sans Unicode", 9, FontStyle.Regular), Brushes.Black, 284, (qtdeDeLinhas + 13), RightFormat)
-            e.Graphics.DrawString("Desconto", New Font("Lucida Sans Unicode", 10, FontStyle.Regular), Brushes.Black, 5, qtdeDeLinhas + 28, New StringFormat())
-            e.Graphics.DrawString(Format(-TDesconto, "###,##0.00"), New Font("Lucida Sans Unicode", 9, FontStyle.Regular), Brushes.Black, 284, (qtdeDeLinhas + 28), RightFormat)
+            e.Graphics.DrawString("Sub Total", fonteTermicaCab, Brushes.Black, 5, (qtdeDeLinhas + 13), New StringFormat())
+            e.Graphics.DrawString(Format((TCompra + TDesconto), "###,##0.00"), fonteSubTotal, Brushes.Black, 284, (qtdeDeLinhas + 13), RightFormat)
+            e.Graphics.DrawString("Desconto", fonteTermicaCab, Brushes.Black, 5, qtdeDeLinhas + 28, New StringFormat())
+            e.Graphics.DrawString(Format(-TDesconto, "###,##0.00"), fonteSubTotal, Brushes.Black, 284, (qtdeDeLinhas + 28), RightFormat)
             e.Graphics.DrawLine(caneta, marginLeft + 50, (qtdeDeLinhas + 45), marginRight + 93, (qtdeDeLinhas + 45))
             qtdeDeLinhas = qtdeDeLinhas + 48
 
@@ -582,8 +604,8 @@ Public Class cImpressao_Cupom_Nao_Fiscal
 
         End If
 
-        e.Graphics.DrawString("TOTAL", New Font("Lucida Sans Unicode", 11, FontStyle.Regular), Brushes.Black, 5, qtdeDeLinhas, New StringFormat())
-        e.Graphics.DrawString(Format(TCompra, "###,##0.00"), New Font("Lucida Sans Unicode", 11, FontStyle.Regular), Brushes.Black, 286, qtdeDeLinhas, RightFormat)
+        e.Graphics.DrawString("TOTAL", fonteTotal, Brushes.Black, 5, qtdeDeLinhas, New StringFormat())
+        e.Graphics.DrawString(Format(TCompra, "###,##0.00"), fonteTotal, Brushes.Black, 286, qtdeDeLinhas, RightFormat)
 
         TCompra = 0
 
@@ -616,6 +638,8 @@ Public Class cImpressao_Cupom_Nao_Fiscal
 
         If Conexao.State = ConnectionState.Open Then Conexao.Close()
 
+        Liberar(caneta, fonteTitulo, fonteDados, fonteTotais, fonteTraços, fonteCabeçalho, fonteTermica, fonteTermicaCab, fonteSubTotal, fonteTotal)
+
     End Sub
 
     ''' <summary>
@@ -630,6 +654,12 @@ Public Class cImpressao_Cupom_Nao_Fiscal
         Vendedor = ""
         Cliente = ""
         If Conexao.State = ConnectionState.Open Then Conexao.Close()
+    End Sub
+
+    Private Sub Liberar(ByVal ParamArray objetos() As IDisposable)
+        For Each o As IDisposable In objetos
+            o.Dispose()
+        Next
     End Sub
 
 
