@@ -14,6 +14,7 @@ Public Class frmPermissao
                 SenhaMaster = SenhaDescontoINI
             End If
         End If
+        MyDR.Close()
 
         masktxtSenha.Text = "*****"
         masktxtSenha.Select()
