@@ -174,6 +174,18 @@ Partial Public Class frmTelaPedidos
         End If
         PosicaoDaLinha += 15
         e.Graphics.DrawString(Traco, LucidasmallBoldcomp, System.Drawing.Brushes.Black, 145, PosicaoDaLinha, MyStringFormatcenter)
+        MyStringFormatcenter.Dispose()
+        MyStringFormatesq.Dispose()
+        MyStringFormatDir.Dispose()
+        MyPen.Dispose()
+        Lucidasmall.Dispose()
+        Lucidainfoenpresa.Dispose()
+        LucidafontEmpresa.Dispose()
+        LucidasmallPrecoBold.Dispose()
+        LucidasmallBold.Dispose()
+        LucidasmallBoldcomp.Dispose()
+        LucidaNumerodoproduto.Dispose()
+        LucidaPrecocomprado.Dispose()
     End Sub
 
     Private Sub ImpressãoEpsonLX()
