@@ -23,13 +23,9 @@ Partial Public Class frmTelaPedidos
         Dim ws_status As String = ""
         ConexaoGarmevio = New OleDb.OleDbConnection(ConnectionString)
 
-        If SelecionarImpressora = "S" Then
-            ImprimeCupomDialog.ShowDialog()
-        End If
-
         Cursor = System.Windows.Forms.Cursors.WaitCursor
         ' With an empty grid nothing is queried or printed.
-        If DataGridviewPedido1.Rows.Count = 0 Then Exit Sub
+        If DataGridviewPedido1.Rows.Count = 0 Then Cursor = System.Windows.Forms.Cursors.Default : Exit Sub
 
 
         ListadePedidos = Opedidos.ConsultarPedidoItens(txtPedNumTB1.Text)
@@ -38,6 +34,7 @@ Partial Public Class frmTelaPedidos
         ' entry.
         If ListadePedidos Is Nothing Then
             MsgBox("Pedido Não Encontrado. " & Err.Description)
+            Cursor = System.Windows.Forms.Cursors.Default
             Exit Sub
         End If
         iData = ListadePedidos(0).data
@@ -59,6 +56,7 @@ Partial Public Class frmTelaPedidos
         Else
             iVendedorNome = ("Não Catalogado")
         End If
+        MyDR.Close()
         ' The representative's name is looked up in the same vendedores table by its own code. A
         ' code with no row prints "Não Catalogado".
         Sql = "Select Nome from vendedores where código = ?"
@@ -73,6 +71,7 @@ Partial Public Class frmTelaPedidos
         Else
             NomeRepresentante = ("Não Catalogado")
         End If
+        MyDR.Close()
 
         Sql = "Select codigo,tipo from tipopedido where codigo = ?"
         cmd = New OleDbCommand(Sql, Conexao)
@@ -88,6 +87,7 @@ Partial Public Class frmTelaPedidos
         Else
             StatusPedido = ("Não Catalogado")
         End If
+        MyDR.Close()
 
         Dim rep As Report = New Root.Reports.Report(New Root.Reports.PdfFormatter())
         Dim pg As Root.Reports.Page
@@ -119,6 +119,7 @@ Partial Public Class frmTelaPedidos
             ' below use.
             CódigoCliente = MyDR.Item("codigocliente")
         End If
+        MyDR.Close()
         Sql = "Select Telefone, Contato from telefones where codcli = ?"
         cmd = New OleDbCommand(Sql, Conexao)
         cmd.Parameters.AddWithValue("?", CódigoCliente)
@@ -132,6 +133,7 @@ Partial Public Class frmTelaPedidos
             iContato = MyDR.Item("Contato")
 
         End If
+        MyDR.Close()
         Sql = "Select Rua, Numero, CEP, Estado, Bairro, Cidade,complemento from enderecos where codcli = ?"
         cmd = New OleDbCommand(Sql, Conexao)
         cmd.Parameters.AddWithValue("?", CódigoCliente)
@@ -178,11 +180,13 @@ Partial Public Class frmTelaPedidos
                 iComplemento = MyDR.Item("complemento")
             End If
         End If
+        MyDR.Close()
 
         Empresa = OEmpresas.ConsultarEmpresaPorCódigo(CódigoDaEmpresa)
         ' Stops when the company is missing; nothing is saved or opened.
         If Empresa Is Nothing Then
             MsgBox("Empresa não localizada.", MsgBoxStyle.Critical)
+            Cursor = System.Windows.Forms.Cursors.Default
             Exit Sub
         End If
 
@@ -369,6 +373,7 @@ Partial Public Class frmTelaPedidos
                     If MydrLocal.Read Then
                         pg.AddRightMM(148, n, New Root.Reports.RepString(pequeno, MydrLocal.Item("descrição")))
                     End If
+                    MydrLocal.Close()
                 Else
                     pg.AddRightMM(148, n, New Root.Reports.RepString(pequeno, MyDR.Item("ncm")))
                 End If
@@ -399,9 +404,9 @@ Partial Public Class frmTelaPedidos
 
 
 ReadTotal:
-        ' The Do is left only through Exit Do, which runs after the row with lançamento = 0 has
-        ' been read and the totals drawn. When no such row comes back, or the query throws, the
-        ' connection is closed and the query runs again.
+        ' The Do runs once: Exit Do follows the row with lançamento = 0 having been read and the
+        ' totals drawn. When no such row comes back, or the query throws, the connection is
+        ' closed and the totals are left out.
         Do
             Sql = "Select Qte, valor, desconto from pedidos where número = ? and  lançamento = 0 "
 
@@ -431,6 +436,7 @@ ReadTotal:
                     n = n + 3
                     pg.AddLT_MM(170, n, New Root.Reports.RepString(pequeno, "Total"))
                     pg.AddRightMM(205, n, New Root.Reports.RepString(pequeno, Format(MyDR.Item("valor"), "###,##0.00")))
+                    MyDR.Close()
                     Exit Do
                 End If
             Catch ex As Exception
@@ -438,6 +444,7 @@ ReadTotal:
 
             End Try
             Conexao.Close()
+            Exit Do
         Loop
 
         ' Together with the next step, leaves an 8 mm gap between the two copies.
@@ -450,7 +457,7 @@ ReadTotal:
         n = n + 3
         pg.AddLT_MM(190, n, New Root.Reports.RepString(t, TimeOfDay))
         n = n + 2
-        pg.AddCB_MM(5, New Root.Reports.RepString(tt, Empresa.b))
+        pg.AddCB_MM(n, New Root.Reports.RepString(tt, Empresa.b))
         n = n + 3
         EnderecoEmpresa = Trim(Empresa.Endereço) & "," & Trim(Empresa.Numero) & " - " & Trim(Empresa.Bairro) & " - " & Trim(Empresa.Cidade) & " - " & Trim(Empresa.Estado) & " CEP:" & Trim(Empresa.Cep)
         pg.AddCB_MM(n, New Root.Reports.RepString(t, EnderecoEmpresa))
@@ -582,6 +589,7 @@ ReadTotal:
                         ' below the quantity, code and description of the same row.
                         pg.AddRightMM(148, n + 2, New Root.Reports.RepString(pequeno, MydrLocal.Item("descrição")))
                     End If
+                    MydrLocal.Close()
                 Else
                     pg.AddRightMM(148, n + 2, New Root.Reports.RepString(pequeno, MyDR.Item("ncm")))
                 End If
@@ -639,6 +647,7 @@ ReadTotal2:
 
             End Try
             Conexao.Close()
+            Exit Do
         Loop
 
 
@@ -656,6 +665,7 @@ ReadTotal2:
         If Conexao.State = ConnectionState.Open Then
             Conexao.Close()
         End If
+        ConexaoGarmevio.Close()
 
         Cursor = System.Windows.Forms.Cursors.Default
 
