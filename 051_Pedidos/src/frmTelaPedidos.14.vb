@@ -108,6 +108,7 @@ Partial Public Class frmTelaPedidos
             ModuloPedidos.ConexaoEmpresa.Open()
         End If
 
+        Try
         For cont = 0 To ListadePedidos.Count - 1
             Dim page1 As New Root.Reports.Page(objImpressao)
             Dim paginas As Integer
@@ -194,6 +195,7 @@ Partial Public Class frmTelaPedidos
             Else
                 iVendedorNome = "Não Catalogado"
             End If
+            MyDR.Close()
 
             ' The representative's name comes from the same vendedores table as the seller's name,
             ' looked up by a different code.
@@ -208,6 +210,7 @@ Partial Public Class frmTelaPedidos
             Else
                 NomeRepresentante = "Não Catalogado"
             End If
+            MyDR.Close()
 
             ' StatusPedido holds the order's type code until it is replaced by the type
             ' description, or by "Não Catalogado" when no type matches. Appending "" turns Nothing
@@ -224,6 +227,7 @@ Partial Public Class frmTelaPedidos
             Else
                 StatusPedido = "Não Catalogado"
             End If
+            MyDR.Close()
 
 
             Sql = "Select codigocliente,RazaoSocial,CgcCpf,Rg_inscr,Email,classificação from clientes where CodigoCliente = " & iCodCliente & ""
@@ -240,7 +244,14 @@ Partial Public Class frmTelaPedidos
                 iEmail = MyDR("email")
 
                 CódigoCliente = MyDR("codigocliente")
+            Else
+                iRazaoSocial = ""
+                iCgcCpf = ""
+                iRgInscr = ""
+                iEmail = ""
+                CódigoCliente = iCodCliente
             End If
+            MyDR.Close()
 
             Sql = "Select Telefone, Contato from telefones where codcli = " & iCodCliente & ""
             cmd = New OleDbCommand(Sql, Conexao)
@@ -253,7 +264,11 @@ Partial Public Class frmTelaPedidos
                 iTelefone = MyDR("Telefone")
                 iContato = MyDR("Contato")
 
+            Else
+                iTelefone = "(xxx)xxxx-xxxx"
+                iContato = ""
             End If
+            MyDR.Close()
 
             Sql = "Select Rua, Numero, CEP, Estado, Bairro, Cidade,complemento from enderecos where codcli = " & iCodCliente & ""
             cmd = New OleDbCommand(Sql, Conexao)
@@ -306,7 +321,16 @@ Partial Public Class frmTelaPedidos
                     iComplemento = MyDR("complemento")
                 End If
 
+            Else
+                iRua = " "
+                iNumero = 0
+                iCEP = " "
+                iEstado = " "
+                iBairro = " "
+                iCidade = " "
+                iComplemento = " "
             End If
+            MyDR.Close()
 
             page1.AddLT_MM(21, 22, (New Root.Reports.RepString(fpTitulo, CStr(ListadePedidos(cont).número))))
             page1.AddLT_MM(123, 22, (New Root.Reports.RepString(fpTitulo, CStr(iVendedorNome))))
@@ -371,7 +395,7 @@ Partial Public Class frmTelaPedidos
                 page1.AddLT_MM(120, 34, (New Root.Reports.RepString(fp1, CStr(iCidade))))
             End If
 
-            page1.AddLT_MM(21, 38, (New Root.Reports.RepString(fp1, CStr(iCgcCpf))))
+            page1.AddLT_MM(21, 38, (New Root.Reports.RepString(fp1, If(IsDBNull(iCgcCpf), "", CStr(iCgcCpf)))))
             If IsDBNull(iRgInscr) Then
                 page1.AddLT_MM(122, 38, (New Root.Reports.RepString(fp1, "xx.xxx.xxx-x")))
             Else
@@ -407,6 +431,7 @@ Partial Public Class frmTelaPedidos
 
                 page1.AddLT_MM(150, 51, (New Root.Reports.RepString(fpTitulo, ("Região: " & MyDR("descricao")))))
             End If
+            MyDR.Close()
 
             page1.AddLT_MM(4, 56, (New Root.Reports.RepString(fpTitulo, "Tipo de Operação:")))
             page1.AddLT_MM(4, 61, (New Root.Reports.RepString(fpTitulo, "Transportadora:")))
@@ -419,6 +444,7 @@ Partial Public Class frmTelaPedidos
             If MyDR.Read Then
                 page1.AddLT_MM(30, 51, (New Root.Reports.RepString(fpTitulo, MyDR("descrição"))))
             End If
+            MyDR.Close()
 
             Sql = "SELECT DISTINCT operação.descroperação, pedidos.operação FROM operação, pedidos  "
             Sql = Sql + "WHERE  pedidos.operação = operação.códigooperação And Pedidos.número = " & ListadePedidos(cont).número & ""
@@ -427,6 +453,7 @@ Partial Public Class frmTelaPedidos
             If MyDR.Read Then
                 page1.AddLT_MM(31, 56, (New Root.Reports.RepString(fpTitulo, (MyDR("DescrOperação")))))
             End If
+            MyDR.Close()
 
             Sql = "SELECT DISTINCT transportadora.empresa, transportadora.fone1, pedidos.transporte FROM transportadora, pedidos "
             Sql = Sql + "WHERE pedidos.transporte = transportadora.código And Pedidos.número = " & ListadePedidos(cont).número & ""
@@ -441,6 +468,7 @@ Partial Public Class frmTelaPedidos
                 page1.AddLT_MM(29, 61, (New Root.Reports.RepString(fpTitulo, "xxxxxx")))
                 page1.AddLT_MM(161, 61, (New Root.Reports.RepString(fpTitulo, "(xxx)xxxx-xxxx")))
             End If
+            MyDR.Close()
 
             ' DISPLAY LINHA SEPARADOR
             page1.AddLT_MM(5, 66, (New Root.Reports.RepLineMM(ppEspLinha, 200.0, 0.0)))
@@ -543,7 +571,7 @@ Partial Public Class frmTelaPedidos
                         End If
                         MydrLocal.Close()
                     Else
-                        page1.AddLT_MM(120, Detalhe, (New Root.Reports.RepString(fp1, MyDR("ncm"))))
+                        page1.AddLT_MM(120, Detalhe, (New Root.Reports.RepString(fp1, If(IsDBNull(MyDR("ncm")), "", CStr(MyDR("ncm"))))))
                     End If
 
                     ' Line weight is the product's net weight times the quantity, so 0.5 × 12
@@ -573,6 +601,7 @@ Partial Public Class frmTelaPedidos
                     End If
                 End If
             End While
+            MyDR.Close()
 
 
             ' The connection is closed after each order. The State checks before the next order's
@@ -599,7 +628,7 @@ Partial Public Class frmTelaPedidos
             page1.AddLT_MM(5, Detalhe + 26, (New Root.Reports.RepString(fp2, Mid(ObsPedido, 301, 300))))
 
 
-            page1.AddLT_MM(5, Detalhe + 32, (New Root.Reports.RepString(fp2, "Cliente: " & txtNomeCliTB1.Text)))
+            page1.AddLT_MM(5, Detalhe + 32, (New Root.Reports.RepString(fp2, "Cliente: " & iRazaoSocial)))
 
             page1.AddLT_MM(5, Detalhe + 50, (New Root.Reports.RepLineMM(ppEspLinha, 80.0, 0.0)))
             page1.AddLT_MM(5, Detalhe + 52, (New Root.Reports.RepString(fp2, "ASSINATURA E NOME LEGÍVEL DO CLIENTE")))
@@ -609,6 +638,13 @@ Partial Public Class frmTelaPedidos
             page1.AddCB_MM(197, 292, (New Root.Reports.RepString(fpTitulo, "Página. " & paginas)))
             page1.AddCB_MM(18, 292, (New Root.Reports.RepString(fpTitulo, "Pedido: " & ListadePedidos(cont).número)))
         Next
+        Catch
+            If Conexao.State = ConnectionState.Open Then
+                Conexao.Close()
+            End If
+            Me.Cursor = Cursors.Default
+            Throw
+        End Try
 
         Try
             ' The file name includes the machine name, so each workstation writes its own PDF.
