@@ -63,12 +63,14 @@ Partial Public Class frmTelaPedidos
                 ' Any status other than "0" needs the permission dialog before the order can be
                 ' changed. An order number with no row shows no dialog.
                 If MyDR("Status") <> "0" Then
+                    MyDR.Close()
                     frmPermissao.ShowDialog()
                 End If
             End If
         Catch ex As Exception
             MsgBox("Erro Verificando Status do Pedido: " & Err.Description)
         End Try
+        MyDR.Close()
 
     End Sub
 
@@ -262,6 +264,9 @@ Partial Public Class frmTelaPedidos
 
         ' ConexaoWped is always replaced by a new connection here, while Conexao is reused when it
         ' is already open.
+        If ConexaoWped IsNot Nothing AndAlso ConexaoWped.State <> ConnectionState.Closed Then
+            ConexaoWped.Close()
+        End If
         ConexaoWped = New OleDbConnection(ConnectionStringWped)
         If ConexaoWped.State = ConnectionState.Closed Then
             ConexaoWped.Open()
