@@ -9,18 +9,20 @@ Partial Public Class frmTelaPedidos
         'PEGANDO O ULTIMO NUMERO DO PEDIDO
         Sql = "Select PedidoVenda from status"
         cmd = New OleDbCommand(Sql, Conexao)
-        MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+        MyDR = cmd.ExecuteReader()
 
         Try
             If MyDR.Read Then
                 ' The status row holds the last order number used. It is raised by one and written
                 ' back before any line of this order is inserted.
                 UltimoPedido1 = MyDR("PedidoVenda") + 1
+                MyDR.Close()
 
                 Sql = "update status set PedidoVenda = " & UltimoPedido1
                 cmd = New OleDbCommand(Sql, Conexao)
                 cmd.ExecuteNonQuery()
             End If
+            MyDR.Close()
 
         Catch ex As Exception
             MsgBox("Erro: " & ex.Message, MsgBoxStyle.Information)
@@ -137,7 +139,7 @@ Partial Public Class frmTelaPedidos
                 MySql += " Values(?, " & CodLancamento & ", ?, ?, " & CodigoVendedorTB1 & ",?,"
                 ' Pagto 2 and operação '4' are fixed for every pickup line. The date goes in as a
                 ' #...# literal.
-                MySql += "?,?,?,#" & Today & "#, 2, '4',?,'" & TimeOfDay & "',"
+                MySql += "?,?,?,#" & Today.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#, 2, '4',?,'" & TimeOfDay & "',"
                 MySql += "?," & CodigoTransportadoraTB1 & "," & CondigoCondicaoPagtoTB1 & ",?,?,?, ?,"
                 MySql += "?,?, " & dta & ",?,?," & CodigoDoRepresetante & ",?,?)"
 
@@ -193,7 +195,7 @@ Partial Public Class frmTelaPedidos
 
                 'gravando na tabela Pedidos para calcular comissao do vendedor
                 MySql += "Values(?, 00000, 00000, ?,"
-                MySql += "" & CodigoVendedorTB1 & ", " & QteTotal & ",?,?,#" & Today & "#,2, '4',?,'" & TimeOfDay & "',"
+                MySql += "" & CodigoVendedorTB1 & ", " & QteTotal & ",?,?,#" & Today.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,2, '4',?,'" & TimeOfDay & "',"
                 MySql += "?," & CodigoTransportadoraTB1 & "," & CondigoCondicaoPagtoTB1 & ",?,?, 0, 0,"
                 MySql += " 0, 0, " & dta & ",?,?," & CodigoDoRepresetante & ",?,?)"
 
