@@ -53,7 +53,7 @@ Partial Public Class frmTelaPedidos
 
             If TipoBcoDados = "SQL" Then
                 If ws_troca = "S" Then
-                    Sql = Sql & ",'" & (TrocaPontoVirgula(ListadePedidos(contador).qte) * -1) & "'"
+                    Sql = Sql & ",'" & TrocaPontoVirgula(ListadePedidos(contador).qte * -1) & "'"
 
                 Else
                     Sql = Sql & ",'" & TrocaPontoVirgula(ListadePedidos(contador).qte) & "'"
@@ -119,7 +119,7 @@ Partial Public Class frmTelaPedidos
                 cmd.Parameters.AddWithValue("?", ListadePedidos(contador).produto & "")
                 cmd.ExecuteNonQuery()
             Catch ex As Exception
-
+                MsgBox("Erro atualizando estoque do Produto: " & ListadePedidos(contador).produto & " Estoque Não Atualizado. " & Err.Description)
             End Try
 
         Next
@@ -208,9 +208,13 @@ Partial Public Class frmTelaPedidos
                     cmd.ExecuteNonQuery()
                 Else
                     MsgBox("Atenção! Retira já agrupada ou baixada, não pode ser substituída! Operação Cancelada.", MsgBoxStyle.Critical)
+                    Conexao.Close()
                     Exit Sub
                 End If
 
+            Else
+                Conexao.Close()
+                Exit Sub
             End If
 
 
@@ -253,7 +257,8 @@ Partial Public Class frmTelaPedidos
 
             Catch ex As Exception
                 MsgBox(Err.Description, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Erro")
-
+            Finally
+                MyDR.Close()
             End Try
 
 
