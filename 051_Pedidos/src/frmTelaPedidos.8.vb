@@ -23,6 +23,7 @@ Partial Public Class frmTelaPedidos
             Exit Sub
         End If
         Dim printer = New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer()
+        Try
         ' A blank font name ignores the size and bold settings and uses the fixed defaults below.
         If Fu_le_Meuini("pedido", "FontePedido", 100).Trim <> "" Then
             printer.FontName = Fu_le_Meuini("pedido", "FontePedido", 100).Trim
@@ -153,7 +154,7 @@ Partial Public Class frmTelaPedidos
                         End If
                     Else
                         If ListadePedidos(Ab).valor < 0 Then
-                            TotalDesconto += ListadePedidos(Ab).valor
+                            TotalDesconto += ListadePedidos(Ab).valor * -1
                             printer.Print(TAB(0), "Desconto", TAB(69), Support.Format(ListadePedidos(Ab).valor, "Standard"))
                             TotalPedido += FormatNumber(ListadePedidos(Ab).valor, 2)
                         Else
@@ -167,7 +168,7 @@ Partial Public Class frmTelaPedidos
                         Produtos = OProdutos.ConsultarProdutoPorCódigo(ListadePedidos(Ab).produto)
                         ' A blank description is filled from the product record, and the fetched
                         ' text is written back into the in-memory row.
-                        ListadePedidos(Ab).Descrição = Produtos.estoque_descrição
+                        If Produtos IsNot Nothing Then ListadePedidos(Ab).Descrição = Produtos.estoque_descrição
                     End If
                     ' Text is wrapped at 40 columns onto at most two lines, so anything past 80
                     ' characters is not printed.
@@ -271,6 +272,10 @@ Partial Public Class frmTelaPedidos
         End If
 
         printer.EndDoc()
+        Catch
+            printer.KillDoc()
+            Throw
+        End Try
         ' The log entry is written only after EndDoc, so it marks a document that was sent to the
         ' printer.
         MeuLog.log(String.Format(Now & " - Pedido Impresso " & txtPedNumTB1.Text), App_Path() & "LOGwalleg.dat")

@@ -1,6 +1,6 @@
 ' Stand-in for Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer (the PowerPacks, not to be had):
 ' Print collects lines of text, TAB(n) moving to column n as VB6 does, each line in the font set when it was printed;
-' EndDoc sends them to the default printer through a PrintDocument named DocumentName.
+' EndDoc sends them to the default printer through a PrintDocument named DocumentName; KillDoc drops them unprinted.
 Imports System.Drawing.Printing
 
 Namespace Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6
@@ -60,6 +60,12 @@ Namespace Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6
                     End Sub
                 documento.Print()
             End Using
+            linhas.Clear()
+        End Sub
+
+        ''' <summary>Ends the document without printing it: the lines collected so far are dropped.</summary>
+        Public Sub KillDoc()
+            linha.Clear()
             linhas.Clear()
         End Sub
     End Class
