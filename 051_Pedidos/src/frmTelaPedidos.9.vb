@@ -119,6 +119,7 @@ Partial Public Class frmTelaPedidos
                         e.Graphics.DrawString("Fone: " & MyDr1("Telefone"), textos, Brushes.Black, 5, PosicaoDaLinha, New StringFormat())
                     End If
                 End If
+                MyDr1.Close()
             End If
 
         End If
@@ -169,6 +170,7 @@ Partial Public Class frmTelaPedidos
                     End If
 
                 End If
+                MyDr1.Close()
 
                 
             End If
@@ -217,14 +219,19 @@ Partial Public Class frmTelaPedidos
         ' The discount total restarts at zero on each page.
         TDesconto = 0  'Variavel total do desconto na pagina 
 
+        cabecalho.Dispose()
         cabecalho = New Font("Arial", 7, FontStyle.Bold) 'Fontes
 
+        fonteProduto.Dispose()
         fonteProduto = New Font("Arial", 10, FontStyle.Bold)   'Fontes
 
+        cabecalho1.Dispose()
         cabecalho1 = New Font("Arial", 7, FontStyle.Bold)   'Fontes
 
+        Outros.Dispose()
         Outros = New Font("Arial", 6)  'Fontes
 
+        titulos.Dispose()
         titulos = New Font("Arial", 7) 'Fontes
 
         ' The line budget is tested before MyDR.Read, so when the page is full no row is consumed.
@@ -239,13 +246,13 @@ Partial Public Class frmTelaPedidos
 
             If cboxOperacaoTB1.Text.Trim.ToUpper = "ORÇAMENTO" Then
                 ' An empty quote or order description falls back to the product's own description.
-                If MyDR("descriçãoOrçamento") = "" Then
+                If IsDBNull(MyDR("descriçãoOrçamento")) OrElse MyDR("descriçãoOrçamento") = "" Then
                     Descrição = MyDR("descriçãoProduto")
                 Else
                     Descrição = MyDR("descriçãoOrçamento")
                 End If
             Else
-                If MyDR("descriçãoPedido") = "" Then
+                If IsDBNull(MyDR("descriçãoPedido")) OrElse MyDR("descriçãoPedido") = "" Then
                     Descrição = MyDR("descriçãoProduto")
                 Else
                     Descrição = MyDR("descriçãoPedido")
@@ -350,6 +357,20 @@ Partial Public Class frmTelaPedidos
         ' Another page is requested only when the line budget ran out. If the reader runs out of
         ' rows first, printing ends on this page.
         If LinhaAtual >= LinhasPorPagina Then e.HasMorePages = True Else e.HasMorePages = False
+
+        centro.Dispose()
+        esquerda.Dispose()
+        direita.Dispose()
+        cuschpen.Dispose()
+        cabecalho.Dispose()
+        fonteProduto.Dispose()
+        cabecalho1.Dispose()
+        Outros.Dispose()
+        titulos.Dispose()
+        textos.Dispose()
+        Textos1.Dispose()
+        fonteCliente.Dispose()
+        minhafonte.Dispose()
 
     End Sub
 
