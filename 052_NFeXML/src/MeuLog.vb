@@ -19,7 +19,7 @@ Public Class MeuLog
                 If Directory.Exists(path) Then
                     w = File.CreateText(nomearquivo)
                 Else
-                    w = File.AppendText(Defaultlogfile)
+                    w = File.AppendText(App_Path() & "LogFenraNo.dat")
                 End If
             End If
 
@@ -30,7 +30,10 @@ Public Class MeuLog
         Catch ex As Exception
             ' Any failure while writing logs a timestamped notice to LogFenraNo.dat under
             ' App_Path() instead of msg.
-            MeuLog.log(Now() & " - Erro Abrindo Arquivo Log. ", App_Path() & "LogFenraNo.dat")
+            Try
+                File.AppendAllText(App_Path() & "LogFenraNo.dat", Now() & " - Erro Abrindo Arquivo Log. " & Environment.NewLine)
+            Catch
+            End Try
         End Try
 
     End Sub
