@@ -51,6 +51,7 @@ Public Class NFe
                 Emit.nro = Emit2A.Elements(xNS + "nro").Value
                 Emit.xCpl = Emit2A.Elements(xNS + "xCpl").Value
                 Emit.xBairro = Emit2A.Elements(xNS + "xBairro").Value
+                Emit.cMun = Emit2A.Elements(xNS + "cMun").Value
                 Emit.xMun = Emit2A.Elements(xNS + "xMun").Value
                 Emit.UF = Emit2A.Elements(xNS + "UF").Value
                 Emit.CEP = Emit2A.Elements(xNS + "CEP").Value
@@ -71,6 +72,7 @@ Public Class NFe
                 Prod.xProd = Prod2.Elements(xNS + "xProd").Value
                 Prod.NCM = Prod2.Elements(xNS + "NCM").Value
                 Prod.CFOP = Prod2.Elements(xNS + "CFOP").Value
+                Prod.uCom = Prod2.Elements(xNS + "uCom").Value
                 Prod.qCom = Prod2.Elements(xNS + "qCom").Value
                 Prod.vUnCom = Prod2.Elements(xNS + "vUnCom").Value
                 Prod.vProd = Prod2.Elements(xNS + "vProd").Value
