@@ -39,7 +39,8 @@ Public Class Endereços
             MsgBox("Erro: " & Err.Description)
             Return Nothing
         Finally
-
+            If MyDR IsNot Nothing Then MyDR.Close()
+            Conexao.Close()
         End Try
 
     End Function
