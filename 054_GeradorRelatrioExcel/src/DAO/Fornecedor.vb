@@ -46,7 +46,8 @@ Public Class Fornecedor
             ' Every failure is rethrown to the caller, which must handle it.
             Throw ex
         Finally
-
+            If MyDR IsNot Nothing Then MyDR.Close()
+            If Conexao.State <> ConnectionState.Closed Then Conexao.Close()
         End Try
 
     End Function
