@@ -12,11 +12,11 @@ Public Class ExplorarClientes
         ' The address and phone subqueries each take one row on their own, so clients with no
         ' address or phone still appear, with Null in those columns.
         mysql = " SELECT clientes.codigoCliente as Código, clientes.RazaoSocial as Nome, clientes.Sobrenome, cgccpf as CNPJ, RG_inscr as RG_Inscr"
-        mysql += ",(SELECT TOP 1 Enderecos.Rua FROM Enderecos WHERE codcli = codigoCliente) as Rua  , "
-        mysql += "(SELECT TOP 1 Enderecos.Numero FROM Enderecos WHERE codcli = codigoCliente) as Numero,"
-        mysql += "(SELECT TOP 1 Enderecos.bairro FROM Enderecos WHERE codcli = codigoCliente) as Bairro,"
-        mysql += "(SELECT TOP 1 Enderecos.Cidade FROM Enderecos WHERE codcli = codigoCliente) as Cidade,"
-        mysql += "(SELECT TOP 1 Enderecos.Estado FROM Enderecos WHERE codcli = codigoCliente) as Estado,"
+        mysql += ",(SELECT TOP 1 Enderecos.Rua FROM Enderecos WHERE codcli = codigoCliente ORDER BY Enderecos.codigo) as Rua  , "
+        mysql += "(SELECT TOP 1 Enderecos.Numero FROM Enderecos WHERE codcli = codigoCliente ORDER BY Enderecos.codigo) as Numero,"
+        mysql += "(SELECT TOP 1 Enderecos.bairro FROM Enderecos WHERE codcli = codigoCliente ORDER BY Enderecos.codigo) as Bairro,"
+        mysql += "(SELECT TOP 1 Enderecos.Cidade FROM Enderecos WHERE codcli = codigoCliente ORDER BY Enderecos.codigo) as Cidade,"
+        mysql += "(SELECT TOP 1 Enderecos.Estado FROM Enderecos WHERE codcli = codigoCliente ORDER BY Enderecos.codigo) as Estado,"
         mysql += "clientes.email,clientes.situação,clientes.Anotações, "
         mysql += "(SELECT TOP 1 telefone FROM Telefones WHERE codcli = codigoCliente ) as Telefone "
         ' The Parametro1 setting decides both aliases. Each setting text is used unbracketed as a
