@@ -88,8 +88,8 @@ Public Class ExplorarFornecedores
         If DataGridView1.RowCount = 0 Then Exit Sub
         ' passar o valor do codigo do fornecedor para o menu Frmmenu
         FrmMenu.txtCodFor.Focus()
-        FrmMenu.txtCodFor.Text = DataGridView1.CurrentRow.Cells(0).Value
-        FrmMenu.txtNomeFor.Text = DataGridView1.CurrentRow.Cells(1).Value
+        FrmMenu.txtCodFor.Text = Convert.ToString(DataGridView1.CurrentRow.Cells(0).Value)
+        FrmMenu.txtNomeFor.Text = Convert.ToString(DataGridView1.CurrentRow.Cells(1).Value)
         ' Closes, unlike the client lookup, which only hides.
         Me.Close()
 
