@@ -119,6 +119,8 @@ Partial Public Class FrmMenu
             i += 1
 
         End While
+        dr.Close()
+        Conexão.Close()
 
         ' Slashes and colons are not allowed in Windows file names, so they are replaced. For
         ' example, the time 14:30:15 becomes 143015. The date part follows the current culture's
@@ -168,6 +170,8 @@ Partial Public Class FrmMenu
             ' Stops before any drawing, so no empty report is produced.
             If dr.HasRows = False Then
                 MsgBox("Registro não encontrado.", MsgBoxStyle.Information)
+                dr.Close()
+                ConexaoEstoque.Close()
                 Exit Sub
             End If
 
@@ -328,6 +332,8 @@ Partial Public Class FrmMenu
         dr = cmd.ExecuteReader
         If dr.HasRows = False Then
             MsgBox("Registro não encontrado.", MsgBoxStyle.Information)
+            dr.Close()
+            ConexaoEstoque.Close()
             Exit Sub
         End If
         TotalQtde = 0
