@@ -78,6 +78,7 @@ Partial Public Class FrmMenu
                     MovimentodeVendasFiltroExcel()
                 Case "05"
                     MsgBox("Não disponível.", vbInformation)
+                    Me.ButtonExcel.Enabled = True
                     Exit Sub
                 Case "06"
                     MovimentodeVendasLinhaSetorMarcaExcel()
@@ -230,7 +231,11 @@ Partial Public Class FrmMenu
     Private Sub txtCodFor_KeyDown(sender As Object, e As KeyEventArgs) Handles txtCodFor.KeyDown
         If e.KeyCode = Keys.Enter Then
 
-            ' CDbl needs a numeric code, so empty or non-numeric text raises an exception here.
+            ' CDbl needs a numeric code, so empty or non-numeric text is reported and skipped.
+            If Not IsNumeric(txtCodFor.Text.Trim()) Then
+                MsgBox("Fornecedor não encontrado.", vbInformation)
+                Exit Sub
+            End If
             Fornecedor = OFornecedor.ConsultarFornecedorPorCódigo(CDbl(txtCodFor.Text.Trim()))
             If Fornecedor Is Nothing Then
                 MsgBox("Fornecedor não encontrado.", vbInformation)
@@ -271,11 +276,14 @@ Partial Public Class FrmMenu
                     ' a code.
                     CodStatus = "99"
                 End If
+                MyDR2.Close()
 
 
             Catch EX As Exception
                 ' After an error, CodStatus keeps whatever value it held before.
                 MsgBox("erro: " & Err.Description)
+            Finally
+                Conexao.Close()
             End Try
 
         End If
