@@ -47,10 +47,13 @@ Partial Public Class FrmMenu
             ' This return comes before the wait cursor is set, so the cursor is left as it was.
             If Not Row.HasRows Then
                 MsgBox("Sem registros no período.", vbInformation)
+                Row.Close()
+                If Conexao.State = ConnectionState.Open Then Conexao.Close()
                 Exit Sub
             End If
         Catch ex As Exception
             MsgBox("ERRO: " & Err.Description)
+            If Conexao.State = ConnectionState.Open Then Conexao.Close()
             Exit Sub
         End Try
 
@@ -234,10 +237,14 @@ Partial Public Class FrmMenu
         mysql = "select f.número,p.datarecebida as DataEntrega, f.emissão,c.razaosocial,p.faturaEntrega as fatura,p.rastreio,p.fretecobrado,f.qtevolume,f.seupedido as PedCli,f.pedido,f.pesoBruto,f.Frete,f.cidade,f.estado "
         mysql = mysql & ",r.descricao as Regiao ,T.EMpresa as Transportadora,f.icmsubst as ICMSST,f.obs "
         mysql = mysql & " from fatura f,clientes c,regiao R ,transportadora t,pedidos p "
-        ' Dates always use the #...# literal here, whatever TipoBcoDados holds. The joins are
+        ' Dates are quoted strings when TipoBcoDados is "SQL" and #...# literals otherwise. The joins are
         ' inner, so an invoice without a matching client, region, carrier or order is left out of
         ' the sheet.
-        mysql = mysql & " where f.emissão >=#" & ConverteData(DataInicial.Value) & "# And f.emissão <= #" & ConverteData(DataFinal.Value) & "# And f.cliente = c.codigocliente And c.regiao = r.codigo And t.código = f.transportadora And f.pedido = p.número And p.lançamento = 0 and f.flag='0' "
+        If TipoBcoDados = "SQL" Then
+            mysql = mysql & " where f.emissão >='" & ConverteDataSQL(DataInicial.Value) & "' And f.emissão <= '" & ConverteDataSQL(DataFinal.Value) & "' And f.cliente = c.codigocliente And c.regiao = r.codigo And t.código = f.transportadora And f.pedido = p.número And p.lançamento = 0 and f.flag='0' "
+        Else
+            mysql = mysql & " where f.emissão >=#" & ConverteData(DataInicial.Value) & "# And f.emissão <= #" & ConverteData(DataFinal.Value) & "# And f.cliente = c.codigocliente And c.regiao = r.codigo And t.código = f.transportadora And f.pedido = p.número And p.lançamento = 0 and f.flag='0' "
+        End If
         mysql = mysql & " order by f.número "
 
         cmd = New OleDb.OleDbCommand(mysql, Conexao)
@@ -307,6 +314,9 @@ Partial Public Class FrmMenu
             End If
         Catch ex As Exception
             MsgBox("Erro: " & Err.Description)
+        Finally
+            If MyDR IsNot Nothing Then MyDR.Close()
+            If Conexao.State = ConnectionState.Open Then Conexao.Close()
         End Try
 
         Me.Cursor = Cursors.Default
