@@ -36,8 +36,7 @@ Partial Public Class FrmMenu
         cmd.Parameters.AddWithValue("@DataFinal", CStr(DataFinal.Value))
         Try
             cmd.Connection.Open()
-            ' CloseConnection closes the connection when the reader is closed, so the connection
-            ' is not closed separately here.
+            ' CloseConnection closes the connection when the reader is closed.
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             ' With no rows, no file is saved and no message is shown.
             If MyDR.HasRows Then
@@ -98,6 +97,9 @@ Partial Public Class FrmMenu
             End If
         Catch ex As Exception
             MsgBox("Erro: " & Err.Description)
+        Finally
+            If MyDR IsNot Nothing Then MyDR.Close()
+            Conexao.Close()
         End Try
         Cursor = Cursors.Default
     End Sub
@@ -157,6 +159,9 @@ Partial Public Class FrmMenu
             End If
         Catch ex As Exception
             MsgBox("Erro: " & Err.Description)
+        Finally
+            If MyDR IsNot Nothing Then MyDR.Close()
+            Conexao.Close()
         End Try
         Cursor = Cursors.Default
         ' Shown even when there were no rows or an error was reported.
@@ -211,7 +216,8 @@ Partial Public Class FrmMenu
                 Conexao.Open()
                 ' The SAT database path is the company database path with "emp01" replaced.
                 ConnectionStringSAT = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Empresa.BancoDeDados.Replace("emp01", "SAT") & ";User Id=admin;Password=;"
-                ConnectionStringEstoque = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Empresa.BancoDeDados.Replace("emp", "estoque") & ";User Id=admin;Password=;"
+                Dim posicaoPasta As Integer = InStrRev(Empresa.BancoDeDados, "\")
+                ConnectionStringEstoque = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Mid(Empresa.BancoDeDados, 1, posicaoPasta) & Mid(Empresa.BancoDeDados, posicaoPasta + 1).Replace("emp", "estoque") & ";User Id=admin;Password=;"
 
             Catch ex As Exception
                 MsgBox(Err.Description)
@@ -230,16 +236,17 @@ Partial Public Class FrmMenu
         ConnectionStringFenraNo = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Empresa.BancoDeDados.Replace("emp01", "fenraNo") & ";User Id=admin;Password=;"
         ConnectionStringSAT = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Empresa.BancoDeDados.Replace("emp01", "SAT") & ";User Id=admin;Password=;"
 
-        Conexao = New OleDbConnection(ConnectionString)
-        Conexao.Open()
-        VerificarNomeDoBancoDados()
-
         ' Dir returns "" when the file does not exist. The application then ends after the
         ' message.
         If Dir(Empresa.BancoDeDados) = "" Then
             MsgBox("Atenção! Banco de Dados: " & Empresa.BancoDeDados & ", Não Encontrado em " & PastaSistema & " " & ConnectionString, 16 & Err.Description, "ATENÇÃO!")
             End
         End If
+
+        Conexao = New OleDbConnection(ConnectionString)
+        Conexao.Open()
+        Conexao.Close()
+        VerificarNomeDoBancoDados()
 
     End Sub
 
