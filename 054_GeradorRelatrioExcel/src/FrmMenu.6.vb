@@ -17,6 +17,7 @@ Partial Public Class FrmMenu
         LabelTipoRelatório.Visible = False
         ComboTipoRelatório.Visible = False
 
+        ComboFiltro1.DataSource = Nothing
         ComboFiltro1.Items.Clear()
         ' The cost-center, expense and document filters start hidden. Only report 22 in the last
         ' branch shows them again.
@@ -105,6 +106,7 @@ Partial Public Class FrmMenu
                     Dim oAdapter As New OleDb.OleDbDataAdapter(mysql, conSQL)
                     Dim dset As New DataSet()
                     oAdapter.Fill(dset, "vendedores")
+                    conSQL.Close()
                     Me.ComboFiltro1.Items.Clear()
                     Me.ComboFiltro1.ValueMember = "código"
                     Me.ComboFiltro1.DisplayMember = "Nome"
@@ -215,6 +217,7 @@ Partial Public Class FrmMenu
                     Dim oAdapter As New OleDb.OleDbDataAdapter(mysql, conSQL)
                     Dim oDataTable As New DataTable()
                     oAdapter.Fill(oDataTable)
+                    conSQL.Close()
                     ComboFiltro1.DataSource = Nothing
                     ComboFiltro1.DataSource = oDataTable
                     ComboFiltro1.DisplayMember = "fantasia"
@@ -229,7 +232,7 @@ Partial Public Class FrmMenu
                     ComboFiltro1.Items.Clear()
                     CheckLinha.Enabled = True
                     CheckSetor.Enabled = True
-                    CheckMarca.Visible = True
+                    CheckMarca.Enabled = True
 
                 Case "02"
                     Label4.Visible = False
@@ -254,6 +257,7 @@ Partial Public Class FrmMenu
                     ' "1" to "4".
                     LabelTipoRelatório.Visible = True
                     ComboTipoRelatório.Visible = True
+                    ComboTipoRelatório.Items.Clear()
                     ComboTipoRelatório.Items.Add("1 - Listar por vencimento")
                     ComboTipoRelatório.Items.Add("2 - Listar por documento")
                     ComboTipoRelatório.Items.Add("3 - Totalizar por documentos")
