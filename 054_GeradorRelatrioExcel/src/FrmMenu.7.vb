@@ -116,7 +116,7 @@ Partial Public Class FrmMenu
                         ' value's text, so this depends on that text's layout.
                         If TipoBcoDados = "SQL" Then
                             'reformatar datas
-                            Sheet1("C" & Linha) = New Independentsoft.Office.Spreadsheet.Cell(Mid(MyDRMOV("data").ToString, 8, 2) & "/" & Mid(MyDRMOV("data").ToString, 5, 2) & "/" & Mid(MyDRMOV("data").ToString, 1, 4))
+                            Sheet1("C" & Linha) = New Independentsoft.Office.Spreadsheet.Cell(Mid(MyDRMOV("data").ToString, 9, 2) & "/" & Mid(MyDRMOV("data").ToString, 6, 2) & "/" & Mid(MyDRMOV("data").ToString, 1, 4))
                         Else
                             Sheet1("C" & Linha) = New Independentsoft.Office.Spreadsheet.Cell(MyDRMOV("data").ToString)
                         End If
@@ -171,6 +171,9 @@ Partial Public Class FrmMenu
 
         Catch ex As Exception
             MsgBox("Erro: " & Err.Description)
+        Finally
+            If MyDRMOV IsNot Nothing Then MyDRMOV.Close()
+            Conexao.Close()
         End Try
 
         ' This is reached after either error message too, since both handlers only show the error.
