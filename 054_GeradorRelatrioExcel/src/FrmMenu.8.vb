@@ -13,7 +13,7 @@ Partial Public Class FrmMenu
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Clears parpagamento in every branch, copies the filtered payables of each SQL branch into
+    ''' Clears parpagamento in every SQL branch, copies the filtered payables of each SQL branch into
     ''' parpagamento through Conexao, then writes the chosen report to a workbook and opens it.
     ''' </summary>
     Private Sub PagamentosAgrupandoFiliais_Excel()
@@ -38,6 +38,7 @@ Partial Public Class FrmMenu
         'apaga registros
 
         For f As Integer = 0 To ListaDeEmpresas.Count - 1
+            If ListaDeEmpresas(f).TipoBcoDados <> "SQL" Then Continue For
             ' The clearing step uses a 10-second connect timeout, while the copy step uses 900.
             strConnString = "Provider=SQLOLEDB.1;Persist Security Info=False;Connect Timeout=10; User ID=" + ListaDeEmpresas(f).Usuario + ";" + "Password=" + CripSenha(ListaDeEmpresas(f).Senha) + ";" + "Initial Catalog=" + ListaDeEmpresas(f).NomeDoBanco + ";" + "Data Source=" + ListaDeEmpresas(f).Servidor
             sqlcnx = New OleDb.OleDbConnection(strConnString)
@@ -52,6 +53,7 @@ Partial Public Class FrmMenu
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox("erro excluindo vendas do período." + Err.Description, vbCritical)
+                    sqlcnx.Close()
                     Exit Sub
                 End Try
 
@@ -82,11 +84,12 @@ Partial Public Class FrmMenu
                     End If
                 Catch ex As Exception
                     MsgBox("erro ao conectar com a loja: " + ListaDeEmpresas(f).Fantasia + " " + Err.Description, vbCritical)
+                    Continue For
                 End Try
                 Dim parametros As New List(Of Object)
                 ' The branch name is selected as a literal, so every copied row carries its branch
                 ' in filial. Report 4 matches on that value.
-                mysql = "select Numerotitulo,idfornecedor,tipo,forn_razao, emissao, vencimento, valor,'" + ListaDeEmpresas(f).Fantasia + "' as filial,ccusto,tipodespesa,pagamento,obs "
+                mysql = "select Numerotitulo,idfornecedor,tipo,forn_razao, emissao, vencimento, valor,'" + ListaDeEmpresas(f).Fantasia.Replace("'", "''") + "' as filial,ccusto,tipodespesa,pagamento,obs "
                 mysql += " from pagamento,fornecedores "
                 ' Both ends of the due-date range are inclusive.
                 mysql &= " where vencimento >='" & ConverteDataSQL(DataInicial.Value) & "' And vencimento <= '" & ConverteDataSQL(DataFinal.Value) & "'"
@@ -182,6 +185,9 @@ Partial Public Class FrmMenu
                     rsTmp = cmd.ExecuteReader
                 Catch ex As Exception
                     MsgBox("erro verificando parpagamentos." + Err.Description, vbCritical)
+                    Conexao.Close()
+                    Cursor = Cursors.Default
+                    Exit Sub
 
                 End Try
 
@@ -253,6 +259,9 @@ Partial Public Class FrmMenu
                     rsTmp = cmd.ExecuteReader
                 Catch ex As Exception
                     MsgBox("erro verificando parpagamentos(Resumo)." + Err.Description, vbCritical)
+                    Conexao.Close()
+                    Cursor = Cursors.Default
+                    Exit Sub
                 End Try
 
 
@@ -305,6 +314,9 @@ Partial Public Class FrmMenu
                     rsTmp = cmd.ExecuteReader
                 Catch ex As Exception
                     MsgBox("erro verificando parpagamentos(Resumo)." + Err.Description, vbCritical)
+                    Conexao.Close()
+                    Cursor = Cursors.Default
+                    Exit Sub
                 End Try
                 TotalGeral = 0
                 TotalVendas = 0
@@ -334,6 +346,9 @@ Partial Public Class FrmMenu
                     rsTmp = cmd.ExecuteReader
                 Catch ex As Exception
                     MsgBox("erro verificando parpagamentos(Resumo)." + Err.Description, vbCritical)
+                    Conexao.Close()
+                    Cursor = Cursors.Default
+                    Exit Sub
                 End Try
                 TotalGeral = 0
                 TotalVendas = 0
@@ -377,6 +392,9 @@ Partial Public Class FrmMenu
                 Loop
 
         End Select
+        If Conexao.State = ConnectionState.Open Then
+            Conexao.Close()
+        End If
 
 
         ' Slashes and colons are removed from the date and time because they cannot appear in a
