@@ -15,8 +15,9 @@ Partial Public Class FrmMenu
         ' match this text. The parameter names are not used for binding. The inner join lists an
         ' order once for each telefones row of its client and leaves out clients with no such row.
         command.CommandText = "Select cliente, Nome,data,número,valor,telefone from pedidos,telefones where data  >=? and data <=? and lançamento = 0 and cliente = telefones.codcli  order by cliente "
-        command.Parameters.AddWithValue("@DataInicial", CStr(DataInicial.Value))
-        command.Parameters.AddWithValue("@DataFinal", CStr(DataFinal.Value))
+        command.Parameters.AddWithValue("@DataInicial", DataInicial.Value.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture))
+        command.Parameters.AddWithValue("@DataFinal", DataFinal.Value.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture))
+        Try
         connection.Open()
         Dim reader As OleDbDataReader = command.ExecuteReader()
 
@@ -194,6 +195,11 @@ Partial Public Class FrmMenu
         End Try
 
         Cursor = Cursors.Default
+
+        Finally
+            If connection.State = ConnectionState.Open Then connection.Close()
+            Cursor = Cursors.Default
+        End Try
 
     End Sub
 
