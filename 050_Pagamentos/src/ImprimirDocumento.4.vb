@@ -231,10 +231,10 @@ Partial Public Class ImprimirDocumento
                     format1.FormatFlags = StringFormatFlags.DirectionRightToLeft
                     If SomaValorDia <> "0" Then
                         If yPos >= 0 And yPos <= 100 Then
-                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & FormatDateTime(DataComparação, DateFormat.ShortDate) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 450, yPos + 205, New StringFormat)
+                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & If(DiaFornecedor = "Fornecedor", CStr(DataComparação), FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 450, yPos + 205, New StringFormat)
                             e.Graphics.DrawString(Format(SomaValorDia, "###,##0.00").ToString(), Fonte_Arial9, Brushes.Black, leftMargin + 760, yPos + 205, format1)
                         Else
-                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & FormatDateTime(DataComparação, DateFormat.ShortDate) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 450, yPos + 30, New StringFormat)
+                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & If(DiaFornecedor = "Fornecedor", CStr(DataComparação), FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 450, yPos + 30, New StringFormat)
                             e.Graphics.DrawString(Format(SomaValorDia, "###,##0.00").ToString(), Fonte_Arial9, Brushes.Black, leftMargin + 760, yPos + 30, format1)
                         End If
                         If yPos >= 200 Then
@@ -342,10 +342,10 @@ Partial Public Class ImprimirDocumento
                     format1.FormatFlags = StringFormatFlags.DirectionRightToLeft
                     If SomaValorDia <> "0" Then
                         If yPos >= 0 And yPos <= 100 Then
-                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & FormatDateTime(DataComparação, DateFormat.ShortDate) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 560, yPos + 205, New StringFormat)
+                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & If(DiaFornecedor = "Fornecedor", CStr(DataComparação), FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 560, yPos + 205, New StringFormat)
                             e.Graphics.DrawString(Format(SomaValorDia, "###,##0.00").ToString(), Fonte_Arial9, Brushes.Black, leftMargin + 750, yPos + 205, format1)
                         Else
-                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & FormatDateTime(DataComparação, DateFormat.ShortDate) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 560, yPos + 30, New StringFormat)
+                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & If(DiaFornecedor = "Fornecedor", CStr(DataComparação), FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 560, yPos + 30, New StringFormat)
                             e.Graphics.DrawString(Format(SomaValorDia, "###,##0.00").ToString(), Fonte_Arial9, Brushes.Black, leftMargin + 750, yPos + 30, format1)
                         End If
                     End If
@@ -390,10 +390,10 @@ Partial Public Class ImprimirDocumento
                     format1.FormatFlags = StringFormatFlags.DirectionRightToLeft
                     If SomaValorDia <> "0" Then
                         If yPos >= 0 And yPos <= 100 Then
-                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & FormatDateTime(DataComparação, DateFormat.ShortDate) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 560, yPos + 205, New StringFormat)
+                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & If(DiaFornecedor = "Fornecedor", CStr(DataComparação), FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 560, yPos + 205, New StringFormat)
                             e.Graphics.DrawString(Format(SomaValorDia, "###,##0.00").ToString(), Fonte_Arial9, Brushes.Black, leftMargin + 750, yPos + 205, format1)
                         Else
-                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & FormatDateTime(DataComparação, DateFormat.ShortDate) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 560, yPos + 30, New StringFormat)
+                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & If(DiaFornecedor = "Fornecedor", CStr(DataComparação), FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 560, yPos + 30, New StringFormat)
                             e.Graphics.DrawString(Format(SomaValorDia, "###,##0.00").ToString(), Fonte_Arial9, Brushes.Black, leftMargin + 750, yPos + 30, format1)
                         End If
                     End If
@@ -472,10 +472,10 @@ Partial Public Class ImprimirDocumento
                     format1.FormatFlags = StringFormatFlags.DirectionRightToLeft
                     If SomaValorDia <> "0" Then
                         If yPos >= 0 And yPos <= 100 Then
-                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & FormatDateTime(DataComparação, DateFormat.ShortDate) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 560, yPos + 205, New StringFormat)
+                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & CStr(DataComparação) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 560, yPos + 205, New StringFormat)
                             e.Graphics.DrawString(Format(SomaValorDia, "###,##0.00").ToString(), Fonte_Arial9, Brushes.Black, leftMargin + 770, yPos + 205, format1)
                         Else
-                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & FormatDateTime(DataComparação, DateFormat.ShortDate) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 560, yPos + 30, New StringFormat)
+                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & CStr(DataComparação) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 560, yPos + 30, New StringFormat)
                             e.Graphics.DrawString(Format(SomaValorDia, "###,##0.00").ToString(), Fonte_Arial9, Brushes.Black, leftMargin + 770, yPos + 30, format1)
                         End If
                     End If
