@@ -42,26 +42,26 @@ Partial Public Class ImprimirDocumento
         'imprimir todos os titulos pago 
         If CheckPagos.Checked = True Then
             If txtCod.Text <> "" And LinhaTitulo <> "" Then
-                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & " and not isnull(Pagamento) and " & LinhaTitulo & " and IDFornecedor = ? order by " & OrdemRPT & ", NumeroTitulo asc"
+                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & " and Pagamento is not null and " & LinhaTitulo & " and IDFornecedor = ? order by " & OrdemRPT & ", NumeroTitulo asc"
             ElseIf txtCod.Text <> "" And LinhaTitulo = "" Then
-                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & "  and not isnull(Pagamento) and IDFornecedor = ? order by " & OrdemRPT & ", NumeroTitulo asc"
+                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & "  and Pagamento is not null and IDFornecedor = ? order by " & OrdemRPT & ", NumeroTitulo asc"
             ElseIf Trim(LinhaTitulo) <> "" Then
-                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & " and not isnull(Pagamento) and " & LinhaTitulo & " order by " & OrdemRPT & ", NumeroTitulo asc"
+                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & " and Pagamento is not null and " & LinhaTitulo & " order by " & OrdemRPT & ", NumeroTitulo asc"
             Else
-                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & " and not isnull(Pagamento) order by " & OrdemRPT & ", NumeroTitulo asc"
+                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & " and Pagamento is not null order by " & OrdemRPT & ", NumeroTitulo asc"
             End If
         End If
 
         'imprimir todos os titulos em aberto
         If CheckEmAberto.Checked = True Then
             If txtCod.Text <> "" And LinhaTitulo <> "" Then
-                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & " and  isnull(Pagamento) and " & LinhaTitulo & " and IDFornecedor = ? order by " & OrdemRPT & ", NumeroTitulo asc"
+                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & " and Pagamento is null and " & LinhaTitulo & " and IDFornecedor = ? order by " & OrdemRPT & ", NumeroTitulo asc"
             ElseIf txtCod.Text <> "" And LinhaTitulo = "" Then
-                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & "  and  isnull(Pagamento) and IDFornecedor = ? order by " & OrdemRPT & ", NumeroTitulo asc"
+                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & "  and Pagamento is null and IDFornecedor = ? order by " & OrdemRPT & ", NumeroTitulo asc"
             ElseIf Trim(LinhaTitulo) <> "" Then
-                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & " and  isnull(Pagamento) and " & LinhaTitulo & " order by " & OrdemRPT & ", NumeroTitulo asc"
+                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & " and Pagamento is null and " & LinhaTitulo & " order by " & OrdemRPT & ", NumeroTitulo asc"
             Else
-                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & " and  isnull(Pagamento) order by " & OrdemRPT & ", NumeroTitulo asc"
+                MySql = "select CCusto, IDFornecedor, OBS, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumTitulo, Banco, Agencia, Conta from Pagamento where " & ws_filtro & " and Pagamento is null order by " & OrdemRPT & ", NumeroTitulo asc"
             End If
         End If
 
