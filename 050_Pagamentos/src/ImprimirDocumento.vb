@@ -277,6 +277,8 @@ Partial Public Class ImprimirDocumento
             Catch ex As Exception
                 ' The full exception text, stack included, is shown to the user.
                 MessageBox.Show((ex.ToString))
+            Finally
+                ppd.Dispose()
             End Try
 
         End If
