@@ -442,4 +442,74 @@ Public Class PagamentosTests
         Assert.Contains("smtp=smtp.local", IO.File.ReadAllText(Dados.Pasta & "estoque.ini"))
         f.Close()
     End Sub
+
+    <Fact>
+    Public Sub ListaPorFornecedorTotalizaCadaFornecedor()
+        Dim f = Abrir()
+        Valor("insert into fornecedores (forn_codigo, forn_razao, forn_datacadastro) values (6, 'FORNECEDOR 6', #01/01/2020#)")
+        Título("A", #12/3/2026#, 100)
+        For Each número In {"C", "D"}
+            Valor("insert into Pagamento (NumeroTitulo, IdFornecedor, Tipo, Emissao, Valor, Vencimento) values (?, 6, 1, #11/20/2026#, 300, #12/5/2026#)", número)
+        Next
+        Caixas.AoAbrir = Sub(c)
+                             If TypeOf c Is PrintPreviewDialog Then
+                                 Caixas.Esperar(500)
+                                 c.Close()
+                             ElseIf c IsNot f AndAlso Not TypeOf c Is ImprimirDocumento Then
+                                 c.DialogResult = DialogResult.OK
+                             End If
+                         End Sub
+        f.Imprimir.PerformClick()
+        Dim imp = Partes.Formulário(Of ImprimirDocumento)()
+        imp.DateInicial.Value = #11/1/2026#
+        imp.DateFinal.Value = #12/31/2026#
+        For Each tipo In {"Completo", "Simples"}
+            imp.cbTipoRelatorio.Text = tipo
+            imp.CheckFornecedorOrdem.Checked = True
+            imp.btImprimir.PerformClick()
+            Assert.Equal(0, ContadorMax)
+        Next
+        Assert.DoesNotContain(Caixas.Textos, Function(t) t.Contains("Exception"))
+        imp.btSair.PerformClick()
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ExtratoComValorAcimaDeMil()
+        Abrir()
+        Valor("insert into contacorrente (banco, conta) values ('237', '12345')")
+        Dim ofx = Dados.Pasta & "extrato.ofx"
+        IO.File.WriteAllLines(ofx, {"OFXHEADER:100", "<OFX>", "<BANKACCTFROM>", "<BANKID>0237", "<ACCTID>12345", "</BANKACCTFROM>",
+            "<BANKTRANLIST>", "<DTSTART>20261201", "<DTEND>20261210",
+            "<STMTTRN>", "<TRNTYPE>DEBIT", "<DTPOSTED>20261205", "<TRNAMT>-1500.00", "<FITID>123456", "<CHECKNUM>1", "<MEMO>ALUGUEL", "</STMTTRN>",
+            "</BANKTRANLIST>", "</OFX>"})
+        IO.File.WriteAllText(Dados.Pasta & "estoque.ini", "[Pagamentos]" & vbCrLf & "FornecedorPadrao=5" & vbCrLf)
+        Dim imp = Partes.Formulário(Of ImportarExtrato)()
+        imp.Show()
+        imp.txtarquivos.Text = ofx & vbCrLf
+        Partes.Chamar(imp, "LerArquivoTexto")
+        imp.ComboContábil.SelectedIndex = 0
+        imp.DataGridView1.Rows(0).Cells(6).Value = "1"
+        imp.DataGridView1.Rows(0).Selected = True
+        imp.Button1.PerformClick()
+        Assert.Equal(1500D, CDec(Valor("select valor from Pagamento where NumeroTitulo='123456-05-12-2026'")))
+        imp.Close()
+    End Sub
+
+    <Fact>
+    Public Sub TipoDeDocumentoEmUsoNãoSeExclui()
+        Abrir()
+        Valor("insert into [Tipo de Documento] (Código, Descrição) values ('01', 'ALUGUEL')")
+        Valor("insert into [Tipo de Documento] (Código, Descrição) values ('02', 'ENERGIA')")
+        Valor("insert into Pagamento (NumeroTitulo, IdFornecedor, Valor, TipoDespesa) values ('T1', 5, 10, '01')")
+        Dim t = Partes.Formulário(Of TipoDespesa)()
+        t.Show()
+        For Each linha In {1, 0}
+            t.DataGridView1.CurrentCell = t.DataGridView1.Rows(linha).Cells(0)
+            t.Button3.PerformClick()
+        Next
+        Assert.Equal("01", CStr(Valor("select Código from [Tipo de Documento]")))
+        Assert.Contains(Caixas.Textos, Function(x) x.StartsWith("Existem pagamentos vinculados"))
+        t.Close()
+    End Sub
 End Class
