@@ -512,4 +512,12 @@ Public Class PagamentosTests
         Assert.Contains(Caixas.Textos, Function(x) x.StartsWith("Existem pagamentos vinculados"))
         t.Close()
     End Sub
+
+    <Fact>
+    Public Sub GuiaFgtsGuardaOTotal()
+        Dim f = Abrir()
+        Tributo(f, "FGTS", Sub(g) g.Button1.PerformClick())
+        Assert.Equal("11/250", Slip("CódigoTributo") & "/" & CDec(Slip("ValorTotal")))
+        f.Close()
+    End Sub
 End Class
