@@ -19,7 +19,7 @@ Public Class LerLog
         ' previous call's value.
         Xmotivo = ""
         If File.Exists(nomearquivo) Then
-            Dim objReader As New StreamReader(nomearquivo)
+            Using objReader As New StreamReader(nomearquivo)
             Dim resultado As String
             Do While objReader.EndOfStream = False
                 If ws_função = "DistribuicaoDFe" Then
@@ -392,6 +392,7 @@ Public Class LerLog
                 End If
             Loop
             objReader.Close()
+            End Using
         Else
             ' ws_ok is left unchanged when the file is missing.
             MessageBox.Show("Arquivo não existe")
