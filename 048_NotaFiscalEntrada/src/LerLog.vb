@@ -27,7 +27,7 @@ Public Class LerLog
                     Dim ConsNSU As New Model.ACBR
                     Do
                         resultado = objReader.ReadLine
-                        If objReader.EndOfStream Then
+                        If resultado Is Nothing Then
                             objReader.Close()
                             Exit Sub
                         End If
@@ -142,6 +142,8 @@ Public Class LerLog
                     Do
                         resultado = objReader.ReadLine
                         If objReader.EndOfStream Then
+                            ws_ok = False
+                            Xmotivo = resultado
                             objReader.Close()
                             Exit Sub
                         End If
@@ -184,6 +186,10 @@ Public Class LerLog
                             ' Only the result block of the first event, [EVENTO001], is examined.
                             Do
                                 resultado = objReader.ReadLine
+                                If resultado Is Nothing Then
+                                    ws_ok = False
+                                    Exit Sub
+                                End If
                                 If resultado.ToUpper.Contains("[EVENTO001]") Then
                                     Exit Do
                                 End If
@@ -258,11 +264,12 @@ Public Class LerLog
                 End If
                 If ws_função = "Encerrar" Then
                     resultado = objReader.ReadLine
-                    ' Only success is recorded. A reply without OK leaves ws_ok as it was.
                     If resultado.ToUpper.Contains("OK") Then
                         ws_ok = True
                         objReader.Close()
                         Exit Sub
+                    Else
+                        ws_ok = False
                     End If
                 End If
                 If ws_função = "BaixarXML" Then
@@ -348,7 +355,7 @@ Public Class LerLog
                 If ws_função = "ConsultaCadastro" Then
                     resultado = objReader.ReadLine
                     ' On OK, every remaining line is gathered into Xmotivo, each followed by CRLF.
-                    ' Otherwise control falls through to the end-of-file check.
+                    ' Otherwise ws_ok is False and control falls through to the end-of-file check.
                     If InStr(resultado, "OK", CompareMethod.Binary) <> 0 Then
                         ws_ok = True
                         Do
@@ -357,6 +364,8 @@ Public Class LerLog
                         Loop Until objReader.EndOfStream
                         objReader.Close()
                         Exit Sub
+                    Else
+                        ws_ok = False
                     End If
                 End If
                 If ws_função = "Ativo" Then
