@@ -92,14 +92,15 @@ Public Class LerLog
                                     ' Takes 8 characters starting at position 27 of the key. A key
                                     ' shorter than 27 characters yields an empty string.
                                     ConsNSU.cOrgao = Mid(Fu_le_MeuiniTxtACBR("RESNFE" & Format(Index, "000"), "chNFe", 300).Trim, 27, 8)
-                                    ' When a section has no vNF, the value from the previous
-                                    ' section remains on the reused object.
+                                    ' When a section has no vNF, its value is 0.
                                     If Fu_le_MeuiniTxtACBR("RESNFE" & Format(Index, "000"), "vNF", 100).Trim <> "" Then
                                         If TipoBcoDados = "SQL" Then
                                             ConsNSU.vNF = Fu_le_MeuiniTxtACBR("RESNFE" & Format(Index, "000"), "vNF", 100).Trim
                                         Else
                                             ConsNSU.vNF = Fu_le_MeuiniTxtACBR("RESNFE" & Format(Index, "000"), "vNF", 100).Trim
                                         End If
+                                    Else
+                                        ConsNSU.vNF = 0
                                     End If
                                     ConsNSU.dhRecbto = Fu_le_MeuiniTxtACBR("RESNFE" & Format(Index, "000"), "dhRecbto", 300).Trim
                                     ConsNSU.digVal = Fu_le_MeuiniTxtACBR("RESNFE" & Format(Index, "000"), "digVal", 300).Trim
