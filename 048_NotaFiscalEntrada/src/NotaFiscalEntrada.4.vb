@@ -237,6 +237,9 @@ Handles TotalNota.KeyPress
                 MsgBox("Nota Fiscal Já Atualizada, Item Não Pode Ser Alterado.", MsgBoxStyle.Critical)
                 Exit Sub
             End If
+            If DataGridView1.SelectedRows.Count = 0 Then
+                Exit Sub
+            End If
             ws_Resposta = MsgBox("Confirma Exclusão do Produto: " & DataGridView1.SelectedRows(0).Cells(2).Value & "?", MsgBoxStyle.Question + MsgBoxStyle.YesNo)
             ' 6 is the Yes answer of MsgBox.
             If ws_Resposta = 6 Then
