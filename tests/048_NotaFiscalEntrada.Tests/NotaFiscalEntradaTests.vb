@@ -571,4 +571,64 @@ Public Class NotaFiscalEntradaTests
         Assert.False(N.ws_ok)
     End Sub
 
+    ' Issue 99, helper B: mends of NotaFiscalEntrada.3.vb, NotaFiscalEntrada.9.vb and LerLog.vb.
+
+    <Fact>
+    Public Sub B99_EstornoLançaOMovimentoDoItem()
+        Dim f = Buscar()
+        Partes.Chamar(f, "Calcular_Click")
+        f.Atualizar.PerformClick()
+        f = Buscar()
+        f.Estornar.PerformClick()
+        Assert.Equal(-10.0, CDbl(V("select qte from movimento where codpro='00001' and tipo='E' and numdoc='100'")))
+    End Sub
+
+    <Fact>
+    Public Sub B99_EmpresaEmOutraPastaAbreONfeDaSuaPasta()
+        IO.Directory.CreateDirectory(Dados.Pasta & "filial")
+        IO.File.Copy(Dados.Pasta & "emp01.mdb", Dados.Pasta & "filial/emp02.mdb", True)
+        IO.File.Copy(Dados.Pasta & "nfe01.mdb", Dados.Pasta & "filial/nfe02.mdb", True)
+        Try
+            Dim banco = CStr(Dados.Consultar("empresa.mdb", "select bancodedados from empresa where código='1'")).Replace("emp01.mdb", "filial\emp02.mdb")
+            Dados.Consultar("empresa.mdb", "insert into empresa (código, empresa, fantasia, bancodedados, ativo) values ('2', 'FILIAL LTDA', 'FILIAL', ?, 'S')", banco)
+            Dim f = Tela()
+            f.comboEmpresas.SelectedValue = "2"
+            Assert.DoesNotContain("Atenção, Arquivo Nfe02, Não Encontrado.", Caixas.Textos)
+            Assert.Contains("filial\nfe02.mdb", N.ConnectionStringNfe)
+        Finally
+            IO.Directory.Delete(Dados.Pasta & "filial", True)
+        End Try
+    End Sub
+
+    ''' <summary>A distribution reply that is one error line reports the failure.</summary>
+    <Fact>
+    Public Sub B99_DistribuiçãoComRespostaDeErroFalha()
+        Dim resposta As String = Dados.Pasta & "resposta.txt"
+        IO.File.WriteAllText(resposta, "ERRO: Rejeicao: Consumo Indevido" & vbCrLf)
+        N.ws_função = "DistribuicaoDFe"
+        N.ws_ok = True
+        N.LerLog.log("", resposta)
+        Assert.False(N.ws_ok)
+        Assert.Contains("Consumo Indevido", N.Xmotivo)
+    End Sub
+
+    ''' <summary>A note summary without vNF is stored with valor 0, not the previous note's value.</summary>
+    <Fact>
+    Public Sub B99_DistribuiçãoSemValorNãoHerdaODaNotaAnterior()
+        Tela()
+        N.PathAcBrNfeMonitor = Dados.Pasta.TrimEnd("/"c)
+        IO.File.WriteAllText(Dados.Pasta & "SAI.TXT", String.Join(vbCrLf, {"OK: Documento localizado", "[DISTRIBUICAODFE]", "cStat=138",
+            "dhResp=01/03/2024 10:00:00", "indCont=0", "ultNSU=2", "maxNSU=2", "[RESNFE001]", "NSU=000000000000001", "chNFe=" & Chave, "xNome=FORNECEDOR CINCO",
+            "dhEmi=01/03/2024", "vNF=150,00", "[RESNFE002]", "NSU=000000000000002", "chNFe=" & Chave.Replace("321", "322"), "xNome=FORNECEDOR CINCO",
+            "dhEmi=01/03/2024", "cSitNFe=3", ""}))
+        N.ws_função = "DistribuicaoDFe"
+        Try
+            N.LerLog.log("", Dados.Pasta & "SAI.TXT")
+        Finally
+            IO.File.Delete(Dados.Pasta & "SAI.TXT")
+        End Try
+        Assert.Equal(150.0, CDbl(V("select valor from distribuiçãodfe where nsu='000000000000001'")))
+        Assert.Equal(0.0, CDbl(V("select valor from distribuiçãodfe where nsu='000000000000002'")))
+    End Sub
+
 End Class
