@@ -232,7 +232,7 @@ Partial Public Class FrmMenu
 
         VerificarNomeDoBancoDados()
         ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Empresa.BancoDeDados & ";User Id=admin;Password=;"
-        ConnectionStringEstoque = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Empresa.BancoDeDados.Replace("emp", "estoque") & ";User Id=admin;Password=;"
+        ConnectionStringEstoque = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & PastaSistema & NomeDoBancoDados.Replace("emp", "estoque") & ";User Id=admin;Password=;"
         ConnectionStringFenraNo = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Empresa.BancoDeDados.Replace("emp01", "fenraNo") & ";User Id=admin;Password=;"
         ConnectionStringSAT = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Empresa.BancoDeDados.Replace("emp01", "SAT") & ";User Id=admin;Password=;"
 
