@@ -32,8 +32,8 @@ Partial Public Class FrmMenu
         cmd = New OleDbCommand(mysql, Conexao)
         ' OleDb binds the ? placeholders by position, not by name, so these two parameters must
         ' stay in the same order as the placeholders in the query.
-        cmd.Parameters.AddWithValue("@DataInicial", CStr(DataInicial.Value))
-        cmd.Parameters.AddWithValue("@DataFinal", CStr(DataFinal.Value))
+        cmd.Parameters.AddWithValue("@DataInicial", DataInicial.Value.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture))
+        cmd.Parameters.AddWithValue("@DataFinal", DataFinal.Value.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture))
         Try
             cmd.Connection.Open()
             ' CloseConnection closes the connection when the reader is closed.
@@ -124,8 +124,8 @@ Partial Public Class FrmMenu
         mysql += " c where emissão >= ? And  f.emissão <= ? and f.cliente=c.codigocliente and r.notafiscal=f.número and numorigem < '20000' "
         mysql += "  order by f.emissão,f.número "
         cmd = New OleDbCommand(mysql, Conexao)
-        cmd.Parameters.AddWithValue("@DataInicial", CStr(DataInicial.Value))
-        cmd.Parameters.AddWithValue("@DataFinal", CStr(DataFinal.Value))
+        cmd.Parameters.AddWithValue("@DataInicial", DataInicial.Value.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture))
+        cmd.Parameters.AddWithValue("@DataFinal", DataFinal.Value.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture))
         Try
             cmd.Connection.Open()
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
