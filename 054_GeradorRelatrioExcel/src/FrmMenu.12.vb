@@ -150,6 +150,7 @@ Partial Public Class FrmMenu
             mWorksheet("G" & i) = New Independentsoft.Office.Spreadsheet.Cell(rst("marca").ToString)
             i = i + 1
         Loop 'Fim do loop
+        If ocn.State = ConnectionState.Open Then ocn.Close()
 
         'Salvando o arquivo
         Dim BD As String
