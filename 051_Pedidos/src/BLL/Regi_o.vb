@@ -25,7 +25,7 @@ Public Class Região
 
     End Function
 
-    Public Function ConsultarRegiãoPorDescrição(ByVal DescriçãoDaRegião As Double)
+    Public Function ConsultarRegiãoPorDescrição(ByVal DescriçãoDaRegião As String)
 
         Return DAORegião.consultarRegiãoPorDescricao(DescriçãoDaRegião)
 
