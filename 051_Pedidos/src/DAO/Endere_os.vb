@@ -5,8 +5,8 @@ Public Class Endereços
 
     Public Function consultarEndereçoPorCódigo(códigodoCliente As String, código As String)
         ' Matches every address of the client whose codigo is at or above the given one; only the
-        ' first row read is returned, and the query sets no order.
-        MySql = "select * from Enderecos where codcli= ? and codigo>= ?"
+        ' first row read, the lowest codigo, is returned.
+        MySql = "select * from Enderecos where codcli= ? and codigo>= ? order by codigo"
         ' Arguments follow the placeholder order: client code first, then address code.
         Return Consultar(MySql, Val(códigodoCliente), Val(código))
     End Function
