@@ -39,14 +39,19 @@ Public Class ClientesRápido
                     cmd = New OleDb.OleDbCommand(MySql, Conexao)
                     cmd.ExecuteNonQuery()
                 End If
+                MyDR.Close()
             Catch ex As Exception
                 MsgBox("Erro Durante Verificação da Tabela Status.", vbCritical)
+                TxtCódigo.Text = ""
+                Conexao.Close()
+                Exit Sub
             End Try
 
         Else
             ws_opção = "Atualizar"
         End If
 
+        Conexao.Close()
         AtualizarCliente()
 
     End Sub
@@ -94,6 +99,7 @@ Public Class ClientesRápido
 
         Catch ex As Exception
             MsgBox("Erro: " & Err.Description)
+            Conexao.Close()
             ' Space pads the user name to 20 characters so log columns line up, e.g. "ana" gets 17
             ' spaces. Exit Sub skips phone, address and clearing, so the typed data stays on
             ' screen.
