@@ -382,6 +382,19 @@ Public Class PedidosTests
     End Sub
 
     <Fact>
+    Public Sub FaturarComVírgulaAcimaDaQuantidadeÉRecusado()
+        Item("P1", 1, 3, 5)
+        Tela()
+        Dialogo(Of FrmFaturarParcial)(Sub(x)
+                                          x.TxtFaturar.Text = "3,5"
+                                          Partes.Chamar(x, "Button1_Click")
+                                      End Sub)
+        Partes.Chamar(f, "FaturarItem_Click")
+        Assert.Contains("Quantidade a Faturar Inválida.", Caixas.Textos)
+        Assert.Equal(3.0, CDbl(W("select qte from Pedido1 where lançamento = 1")))
+    End Sub
+
+    <Fact>
     Public Sub FreteGravaVolumesELançaALinhaDeFrete()
         Tela()
         Dialogo(Of CalcularFrete)(Sub(x)
@@ -399,6 +412,39 @@ Public Class PedidosTests
         Assert.Equal(20.0, CDbl(Q("select largura from pedidosVolume where volumes = 2")))
         Assert.Equal(2.0, CDbl(Q("select pesototal from pedidosVolume where volumes = 2")))
         Assert.Equal(25.5D, CDec(W("select valor from Pedido1 where descrição = 'FRETE(MP)'")))
+    End Sub
+
+    <Fact>
+    Public Sub FreteExcluiTodosOsVolumesSelecionados()
+        Tela()
+        Dialogo(Of CalcularFrete)(Sub(x)
+                                      x.txtQtdeVolumes.Text = "2"
+                                      x.txtAltura.Text = "10"
+                                      x.txtLargura.Text = "20"
+                                      x.txtComprimento.Text = "30"
+                                      x.txtPeso.Text = "2"
+                                      Partes.Chamar(x, "Button6_Click_2")
+                                      x.DataGridVolumes.SelectAll()
+                                      Partes.Chamar(x, "Button8_Click_1")
+                                  End Sub)
+        Partes.Chamar(f, "BtnCalcularFrete_Click")
+        Assert.Equal(0, CInt(Q("select count(*) from pedidosVolume")))
+    End Sub
+
+    <Fact>
+    Public Sub FreteCepDigitadoComHífenFicaComoFoiDigitado()
+        E("insert into enderecos (codcli, codigo) values (0, 1)")
+        Dim servidor = ServidorCep("<cep>30130-000</cep><localidade>Belo Horizonte</localidade><uf>MG</uf>")
+        Dim cep As String = Nothing
+        Tela()
+        Dialogo(Of CalcularFrete)(Sub(x)
+                                      x.txtCep.Text = "30130-000"
+                                      Partes.Chamar(x, "txtCep_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+                                      cep = x.txtCep.Text
+                                  End Sub)
+        Partes.Chamar(f, "BtnCalcularFrete_Click")
+        servidor.Close()
+        Assert.Equal("30130-000", cep)
     End Sub
 
     <Fact>
