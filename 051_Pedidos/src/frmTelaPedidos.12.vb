@@ -118,6 +118,8 @@ Partial Public Class frmTelaPedidos
             ' CódigoCliente is replaced by the stored code, which the phone and address queries
             ' below use.
             CódigoCliente = MyDR.Item("codigocliente")
+        Else
+            iRazaoSocial = "" : iCgcCpf = "" : iRgInscr = "" : iEmail = DBNull.Value
         End If
         MyDR.Close()
         Sql = "Select Telefone, Contato from telefones where codcli = ?"
@@ -132,6 +134,8 @@ Partial Public Class frmTelaPedidos
             iTelefone = MyDR.Item("Telefone")
             iContato = MyDR.Item("Contato")
 
+        Else
+            iTelefone = "" : iContato = ""
         End If
         MyDR.Close()
         Sql = "Select Rua, Numero, CEP, Estado, Bairro, Cidade,complemento from enderecos where codcli = ?"
@@ -179,6 +183,8 @@ Partial Public Class frmTelaPedidos
             Else
                 iComplemento = MyDR.Item("complemento")
             End If
+        Else
+            iRua = " " : iNumero = 0 : iCEP = " " : iEstado = " " : iBairro = " " : iCidade = " " : iComplemento = " "
         End If
         MyDR.Close()
 
