@@ -168,6 +168,8 @@ Partial Public Class frmTelaPedidos
             iRgInscr = MyDR("rg_inscr")
             iEmail = MyDR("email")
             CódigoCliente = MyDR("codigocliente")
+        Else
+            iRazaoSocial = "" : iCgcCpf = "" : iRgInscr = "" : iEmail = DBNull.Value
         End If
 
         Sql = "Select Telefone, Contato from telefones where codcli = ?"
@@ -179,6 +181,8 @@ Partial Public Class frmTelaPedidos
         If MyDR.Read Then
             iTelefone = MyDR("Telefone")
             iContato = MyDR("Contato")
+        Else
+            iTelefone = "" : iContato = ""
         End If
 
         Sql = "Select Rua, Numero, CEP, Estado, Bairro, Cidade,complemento from enderecos where codcli = ?"
