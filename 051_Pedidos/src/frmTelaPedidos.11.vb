@@ -271,7 +271,7 @@ Partial Public Class frmTelaPedidos
         Else
             p.AddLT_MM(107, 34, New Root.Reports.RepString(fs1, iCidade))
         End If
-        p.AddLT_MM(21, 38, New Root.Reports.RepString(fs1, iCgcCpf))
+        p.AddLT_MM(21, 38, New Root.Reports.RepString(fs1, If(IsDBNull(iCgcCpf), "", CStr(iCgcCpf))))
         If IsDBNull(iRgInscr) Then
             p.AddLT_MM(107, 38, New Root.Reports.RepString(fs1, "xx.xxx.xxx-x"))
         Else
