@@ -381,7 +381,7 @@ Partial Public Class frmTelaPedidos
                     End If
                     MydrLocal.Close()
                 Else
-                    pg.AddRightMM(148, n, New Root.Reports.RepString(pequeno, MyDR.Item("ncm")))
+                    pg.AddRightMM(148, n, New Root.Reports.RepString(pequeno, If(IsDBNull(MyDR.Item("ncm")), "", CStr(MyDR.Item("ncm")))))
                 End If
 
                 ' "###,##0.00" gives two decimals with the current culture's group and decimal
@@ -597,7 +597,7 @@ ReadTotal:
                     End If
                     MydrLocal.Close()
                 Else
-                    pg.AddRightMM(148, n + 2, New Root.Reports.RepString(pequeno, MyDR.Item("ncm")))
+                    pg.AddRightMM(148, n + 2, New Root.Reports.RepString(pequeno, If(IsDBNull(MyDR.Item("ncm")), "", CStr(MyDR.Item("ncm")))))
                 End If
 
                 pg.AddRightMM(173, n + 2, New Root.Reports.RepString(pequeno, Format(MyDR.Item("valor"), "###,##0.00")))
