@@ -140,6 +140,7 @@ Partial Public Class frmTelaPedidos
             DataEntregaOrçamento = Trim(MyDR("prazo"))
             StatusPedido = MyDR("label22")
         End If
+        MyDR.Close()
 
 
         ' The vendor field prints the stored vendor code as the name.
@@ -156,6 +157,7 @@ Partial Public Class frmTelaPedidos
         Else
             StatusPedido = "Não Catalogado"
         End If
+        MyDR.Close()
 
         Sql = "Select codigocliente,RazaoSocial,CgcCpf,Rg_inscr,Email from clientes where CodigoCliente = ?"
         cmd = New OleDbCommand(Sql, Conexao)
@@ -171,6 +173,7 @@ Partial Public Class frmTelaPedidos
         Else
             iRazaoSocial = "" : iCgcCpf = "" : iRgInscr = "" : iEmail = DBNull.Value
         End If
+        MyDR.Close()
 
         Sql = "Select Telefone, Contato from telefones where codcli = ?"
         cmd = New OleDbCommand(Sql, Conexao)
@@ -184,6 +187,7 @@ Partial Public Class frmTelaPedidos
         Else
             iTelefone = "" : iContato = ""
         End If
+        MyDR.Close()
 
         Sql = "Select Rua, Numero, CEP, Estado, Bairro, Cidade,complemento from enderecos where codcli = ?"
         cmd = New OleDbCommand(Sql, Conexao)
@@ -224,6 +228,7 @@ Partial Public Class frmTelaPedidos
             iTelefone = ""
             iContato = ""
         End If
+        MyDR.Close()
 
         p.AddLT_MM(21, 22, New Root.Reports.RepString(fs1, NumeroOrçamento))
         p.AddLT_MM(107, 22, New Root.Reports.RepString(fs1, iVendedorNome))
@@ -316,8 +321,10 @@ Partial Public Class frmTelaPedidos
                 p.AddLT_MM(30, 51, New Root.Reports.RepString(fs1, MyDR("descrição")))
             Else
                 MsgBox("Orçamento Não Localizado(verificar Condições de pagamento)", MsgBoxStyle.Critical)
+                Conexao.Close()
                 Exit Sub
             End If
+            MyDR.Close()
         End If
 
         Sql = "SELECT DISTINCT transportadora.empresa, transportadora.fone1, orçamentos.anotação1 FROM transportadora, orçamentos "
@@ -333,6 +340,7 @@ Partial Public Class frmTelaPedidos
             p.AddLT_MM(29, 61, New Root.Reports.RepString(fs1, "xxxxxx"))
             p.AddLT_MM(161, 61, New Root.Reports.RepString(fs1, "(xxx)xxxx-xxxx"))
         End If
+        MyDR.Close()
 
         p.AddLT_MM(5, 66, New Root.Reports.RepLineMM(pn1, 200, 0)) 'Linha
         p.AddLT_MM(5, 67, New Root.Reports.RepLineMM(pn1, 200, 0)) 'Linha
@@ -405,6 +413,7 @@ Partial Public Class frmTelaPedidos
                     ' left-aligned text of the same row.
                     p.AddRightMM(148, i + 2, New Root.Reports.RepString(Fonte3, MydrLocal("descrição")))
                 End If
+                MydrLocal.Close()
 
                 p.AddRightMM(173, i + 2, New Root.Reports.RepString(Fonte3, VB6.Format(MyDR("valor"), "###,##0.00")))
                 p.AddRightMM(187, i + 2, New Root.Reports.RepString(Fonte3, VB6.Format(MyDR("desconto"), "###,##0.00")))
@@ -432,6 +441,7 @@ Partial Public Class frmTelaPedidos
             End If
 
         Loop
+        MyDR.Close()
 
         p.AddLT_MM(5, i + 5, New Root.Reports.RepLineMM(pn1, 200, 0))
 
@@ -459,6 +469,7 @@ Partial Public Class frmTelaPedidos
                 p.AddRightMM(156, i + 9, New Root.Reports.RepString(Fonte3, q & " Itens"))
 
             End If
+            MyDR.Close()
 
         Catch ex As Exception
             MsgBox("Erro Na Leitura do Total do Orçamento. " & Err.Description)
