@@ -53,12 +53,13 @@ Partial Public Class frmTelaPedidos
             Try
                 cmd = New OleDbCommand(Sql, Conexao)
                 cmd.Parameters.AddWithValue("?", cboxRepresentante.Text)
-                MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+                MyDR = cmd.ExecuteReader()
                 ' If the name has no match, CodigoDoRepresetante keeps whatever value it already
                 ' held.
                 If MyDR.Read Then
                     CodigoDoRepresetante = MyDR("código")
                 End If
+                MyDR.Close()
             Catch ex As Exception
                 MsgBox("Erro: " & ex.Message)
             End Try
@@ -69,10 +70,11 @@ Partial Public Class frmTelaPedidos
             Sql = "Select código from transportadora where empresa = ?"
             cmd = New OleDbCommand(Sql, Conexao)
             cmd.Parameters.AddWithValue("?", cboxTransporteTB1.Text)
-            MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+            MyDR = cmd.ExecuteReader()
             If MyDR.Read Then
                 CodigoTransportadoraTB1 = MyDR("código")
             End If
+            MyDR.Close()
         Else
             ' Zero goes straight into the SQL text when no carrier is chosen.
             CodigoTransportadoraTB1 = 0
@@ -81,10 +83,11 @@ Partial Public Class frmTelaPedidos
             Sql = "Select código from condições where descrição = ?"
             cmd = New OleDbCommand(Sql, Conexao)
             cmd.Parameters.AddWithValue("?", cboxCondPagtoTB1.Text)
-            MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+            MyDR = cmd.ExecuteReader()
             If MyDR.Read Then
                 CondigoCondicaoPagtoTB1 = MyDR("código")
             End If
+            MyDR.Close()
         Else
             ' Zero goes straight into the SQL text when no payment term is chosen.
             CondigoCondicaoPagtoTB1 = 0
@@ -93,13 +96,14 @@ Partial Public Class frmTelaPedidos
         Sql = "Select código from vendedores where nome = ?"
         cmd = New OleDbCommand(Sql, Conexao)
         cmd.Parameters.AddWithValue("?", cboxVendedorTB1.Text)
-        MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+        MyDR = cmd.ExecuteReader()
 
         ' If the salesperson name has no match, CodigoVendedorTB1 keeps whatever value it already
         ' held.
         If MyDR.Read Then
             CodigoVendedorTB1 = MyDR("código")
         End If
+        MyDR.Close()
 
 
         'Pegando os itens da tela de cadastro
