@@ -753,4 +753,40 @@ Public Class PedidosTests
         Assert.Equal("ERRO: SAT nao inicializado" & vbCrLf, ModuloPedidos.Xmotivo)
         Assert.Equal("1", ModuloPedidos.ws_erro)
     End Sub
+    ''' <summary>An item with no NCM and a customer with no CNPJ/CPF still print in the period's report.</summary>
+    <Fact>
+    Public Sub Mend99F_RelatórioComItemSemNcmEClienteSemCnpjGeraOPdf()
+        E("update produtos set ncm = Null")
+        E("update clientes set cgccpf = Null")
+        Pedido(50, "P1")
+        Dim pdf As String = Dados.Pasta & "pedidos-" & Environment.MachineName & ".pdf"
+        File.Delete(pdf)
+        Tela()
+        Dialogo(Of FrmRelatóriosPedidos)(Sub(x)
+                                             x.CheckPeríodo.Checked = True
+                                             x.PeríodoInicial.Value = Today.AddDays(-1)
+                                             x.PeríodoFinal.Value = Today.AddDays(1)
+                                             Partes.Chamar(x, "BtnImprimir_Click")
+                                         End Sub)
+        Partes.Chamar(f, "Relatórios_Click")
+        Assert.True(File.Exists(pdf))
+    End Sub
+
+    ''' <summary>Answering No to replacing the order's pickup keeps it as it was, with no second copy of its lines.</summary>
+    <Fact>
+    Public Sub Mend99F_RetiraMantidaQuandoNãoSubstitui()
+        Pedido(50, "P1", "P2")
+        For Each produto In {"P1", "P2"}
+            E("insert into retirada (cliente, pedido, produto, qte, flag) values (10, '50', ?, 2, '0')", produto)
+        Next
+        Tela()
+        Dialogo(Of FrmLembrete)(Sub(x) Return)
+        Caixas.AoResponder = Sub(texto) If texto.StartsWith("Atenção! Já existe retira") Then Caixas.Respostas.Enqueue(DialogResult.No)
+        f.txtPedNumTB1.Text = "50"
+        Partes.Chamar(f, "ChamaPedido_TB1")
+        Gravar(4)
+        Caixas.AoResponder = Nothing
+        Assert.Contains("Atenção! Já existe retira para este número de pedido, confirma substituição?", Caixas.Textos)
+        Assert.Equal(2, CInt(Q("select count(*) from retirada where pedido = '50'")))
+    End Sub
 End Class
