@@ -181,7 +181,7 @@ Partial Public Class frmTelaPedidos
                             For ic = 1 To ListadePedidos.Count - 1
                                 If Trim(ListadePedidos.Item(ic).Descrição) = "" Then
                                     Produtos = OProdutos.ConsultarProdutoPorCódigo(ListadePedidos.Item(ic).produto)
-                                    ListadePedidos.Item(ic).Descrição = Produtos.estoque_descrição
+                                    If Produtos IsNot Nothing Then ListadePedidos.Item(ic).Descrição = Produtos.estoque_descrição
                                 End If
 
                                 Dim ValoresItem As New List(Of String)
@@ -257,7 +257,7 @@ Partial Public Class frmTelaPedidos
                         For ic = 1 To ListadePedidos.Count - 1
                             If Trim(ListadePedidos.Item(ic).Descrição) = "" Then
                                 Produtos = OProdutos.ConsultarProdutoPorCódigo(ListadePedidos.Item(ic).produto)
-                                ListadePedidos.Item(ic).Descrição = Produtos.estoque_descrição
+                                If Produtos IsNot Nothing Then ListadePedidos.Item(ic).Descrição = Produtos.estoque_descrição
                             End If
 
                             Dim ValoresItem As New List(Of String)
@@ -326,7 +326,7 @@ Partial Public Class frmTelaPedidos
                     For ic = 1 To ListadePedidos.Count - 1
                         If Trim(ListadePedidos.Item(ic).Descrição) = "" Then
                             Produtos = OProdutos.ConsultarProdutoPorCódigo(ListadePedidos.Item(ic).produto)
-                            ListadePedidos.Item(ic).Descrição = Produtos.estoque_descrição
+                            If Produtos IsNot Nothing Then ListadePedidos.Item(ic).Descrição = Produtos.estoque_descrição
                         End If
 
                         Dim ValoresItem As New List(Of String)
