@@ -403,7 +403,7 @@ Module Modulo
         NomeDoBancoDados = ""
         PastaSistema = ""
         Dim i As Integer
-        For i = BancoDeDados.Length To 1 Step -1
+        For i = Len(BancoDeDados) To 1 Step -1
             'pega o próximo bloco de letras. Para quando encontrar uma barra
             If Mid(BancoDeDados, i, 1) = "\" Then
                 Exit For
