@@ -75,7 +75,8 @@ Public Class Email
             smtpGMail = New SmtpClient(SMTP_Servidor)
 
 
-            smtpGMail.Credentials = New System.Net.NetworkCredential(Fu_le_Meuini("Orcamento", "usuario", 100), CripSenha(Fu_le_Meuini("Orcamento", "senha", 100).Trim)) 'Novo o mesmo ja existente
+            ' Autenticar=N (the settings' box unchecked) sends no login.
+            If UCase(Trim(Fu_le_Meuini("Orcamento", "Autenticar", 3))) <> "N" Then smtpGMail.Credentials = New System.Net.NetworkCredential(Fu_le_Meuini("Orcamento", "usuario", 100), CripSenha(Fu_le_Meuini("Orcamento", "senha", 100).Trim)) 'Novo o mesmo ja existente
             smtpGMail.Host = Fu_le_Meuini("orcamento", "smtp", 100).Trim ' server
             ' Only an uppercase "S" turns SSL on.
             If Trim(Fu_le_Meuini("Orcamento", "SSL", 3)) = "S" Then
