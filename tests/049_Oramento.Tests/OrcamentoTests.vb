@@ -189,6 +189,27 @@ Public Class OrcamentoTests
     End Sub
 
     <Fact>
+    Public Sub OIcmsSTPorDentroRateiaOFreteInteiroEAceitaOFreteEmBranco()
+        Dim f = Abrir()
+        Dados.Consultar("empresa.mdb", "update empresa set Empresa='ABASTECE PEÇAS LTDA'")
+        Dados.Consultar("emp01.mdb", "insert into synezapro (Estado, NCM, CSON) values ('MG', '73181500', '500')")
+        IO.File.WriteAllText(Dados.Pasta & "estoque.ini", "[NotaFiscal]" & vbCrLf & "RegrasDifalPorDentro=S" & vbCrLf)
+        f.Close()
+        f = Partes.Formulário(Of Orcamento)()
+        f.Show()
+        Novo(f, "P1", "10")
+        ' The only line takes all the freight: (100 + 10) at 12% in, 18% inside MG.
+        f.txtFrete.Text = "10,00"
+        f.calcula_total()
+        f.Impostos.PerformClick()
+        Assert.Equal("8,05", f.txtIcmsST.Text)
+        f.txtFrete.Text = ""
+        f.Impostos.PerformClick()
+        Assert.Equal("7,32", f.txtIcmsST.Text)
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub GeraOPedidoDosItensSelecionados()
         Dim f = Abrir()
         Dados.Consultar("emp01.mdb", "update status set PedidoVenda=100")
@@ -328,6 +349,24 @@ Public Class OrcamentoTests
         Assert.Equal("S", OrcamentoModulo.Fu_le_Meuini("Orcamento", "TabelaCliente", 3))
         Assert.Equal("PDF", OrcamentoModulo.Fu_le_Meuini("Orcamento", "ImpressoraPadrao", 100))
         f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ConfiguraçõesSemDescontoMáximoNãoSãoGravadasEOTesteSemRemetenteAvisa()
+        Abrir().Close()
+        Dim x = Partes.Formulário(Of FrmConfiguraçãoINI)()
+        x.Show()
+        Partes.Controle(Of TextBox)(x, "TxtEmail").Text = ""
+        Partes.Chamar(x, "Button3_Click_1")
+        Assert.StartsWith("Erro ao enviar e-mail", Caixas.Textos.Last())
+        Assert.Equal(Cursors.Default, x.Cursor)
+        Partes.Controle(Of CheckBox)(x, "ckbPermitirDesconto").Checked = True
+        Partes.Controle(Of TextBox)(x, "txtDescontoMax").Text = ""
+        Partes.Controle(Of TextBox)(x, "txtSMTP").Text = "smtp.exemplo.com.br"
+        Partes.Controle(Of Button)(x, "Button1").PerformClick()
+        Assert.Equal("Preencha o desconto máximo", Caixas.Textos.Last())
+        Assert.Equal("", OrcamentoModulo.Fu_le_Meuini("Orcamento", "SMTP", 100))
+        x.Close()
     End Sub
 
 End Class
