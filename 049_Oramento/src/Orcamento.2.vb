@@ -49,10 +49,10 @@ Partial Public Class Orcamento
                 ws_DifIcmsAliq = estado.AliqInterna - ws_PercIcms
             End If
 
-            If txtFrete.Text > 0 Then
-                ' Freight follows the item's share, rounded at each step: 250 of 1000 gives
-                ' 25.00%, so freight 40 gives 10.00.
-                ws_rateioFrete = Format((ws_tot / Produtos) * 100, "##0.00")
+            If Val(txtFrete.Text) > 0 Then
+                ' Freight follows the item's share of the total less freight, rounded at each
+                ' step: 250 of 1000 gives 25.00%, so freight 40 gives 10.00.
+                ws_rateioFrete = Format((ws_tot / (Produtos - txtFrete.Text)) * 100, "##0.00")
                 ws_rateioFrete = Format(txtFrete.Text * CType(ws_rateioFrete, Double) / 100, "###,##0.00")
             Else
                 ws_rateioFrete = 0
