@@ -1013,7 +1013,7 @@ Public Class ItensNota
         cmd = New OleDb.OleDbCommand(MySql, Conexao)
         cmd.Parameters.AddWithValue("?", ClassFiscalPro.Text)
         Try
-            MydrSyneza = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+            MydrSyneza = cmd.ExecuteReader()
             If MydrSyneza.Read() Then
                 ClassFiscalPro.Text = Trim(MydrSyneza.Item("descricao"))
             Else
@@ -1021,6 +1021,8 @@ Public Class ItensNota
             End If
         Catch ex As Exception
             MsgBox("Erro Durante Leitura da Tabela Syneza. " & Err.Description, MsgBoxStyle.Critical)
+        Finally
+            If MydrSyneza IsNot Nothing AndAlso Not MydrSyneza.IsClosed Then MydrSyneza.Close()
         End Try
 
     End Sub
