@@ -132,7 +132,7 @@ Partial Public Class NotaFiscalEntrada
                 MySql = MySql & " values(" & NovoPedido.número & "," & NovoPedido.lançamento
                 MySql = MySql & ",'" & Replace(NovoPedido.produto, "'", "''") & "'," & Cliente.CodigoCliente & "," & NovoPedido.vendedor & ",'"
                 If TipoBcoDados = "SQL" Then
-                    MySql = MySql & Replace(CStr(NovoPedido.qte), "'", "''") & "','" & Replace(NovoPedido.valor.ToString.Replace(",", "."), "'", "''") & "','0','0','" & 0 & "','" & NovoPedido.data & "',"
+                    MySql = MySql & Replace(NovoPedido.qte.ToString.Replace(",", "."), "'", "''") & "','" & Replace(NovoPedido.valor.ToString.Replace(",", "."), "'", "''") & "','0','0','" & 0 & "','" & NovoPedido.data & "',"
                 Else
                     MySql = MySql & Replace(CStr(NovoPedido.qte), "'", "''") & "','" & Replace(CStr(NovoPedido.valor), "'", "''") & "','0','0','" & 0 & "','" & NovoPedido.data & "',"
                 End If
