@@ -70,6 +70,7 @@ Partial Public Class NotaFiscalEntrada
 
     Private Sub DataGridView2_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView2.CellDoubleClick
         ' Cells are read by position, so columns 2 to 4 must stay in this order.
+        If DataGridView2.CurrentRow Is Nothing Then Exit Sub
         Duplicata.Txtdocumento.Text = DataGridView2.CurrentRow.Cells(2).Value.ToString
         Duplicata.TxtData.Value = CDate(DataGridView2.CurrentRow.Cells(3).Value.ToString)
         Duplicata.TxtValor.Text = DataGridView2.CurrentRow.Cells(4).Value.ToString
