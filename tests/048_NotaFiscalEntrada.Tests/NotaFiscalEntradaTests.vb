@@ -631,4 +631,51 @@ Public Class NotaFiscalEntradaTests
         Assert.Equal(0.0, CDbl(V("select valor from distribuiçãodfe where nsu='000000000000002'")))
     End Sub
 
+    ' Issue 99, helper A: the reviewer's mends of ExplorarFornecedores, NotaFiscalEntrada.2 and ModuloNotaFiscalEntrada.
+
+    <Fact>
+    Public Sub Mend99A_DuploCliqueNaListaDeFornecedoresSemResultado()
+        Dim f = Tela()
+        f.LocalizarFor.PerformClick()
+        Dim x = Partes.Formulário(Of N.ExplorarFornecedores)()
+        Caixas.Esperar()
+        x.txtProcurar.Text = "NENHUM"
+        Assert.Equal(0, x.DataGridView1.Rows.Count)
+        Partes.Chamar(x, "DataGridView1_DoubleClick")
+        Assert.Equal("", f.CodFor.Text)
+    End Sub
+
+    <Fact>
+    Public Sub Mend99A_NotaComBaseDeSTSemValorDeSTAbre()
+        E("update entradas set baseicmssubst=5, valoricmssubst=null")
+        Dim f = Buscar()
+        Assert.Equal("FORNECEDOR CINCO", f.NomeFor.Text)
+        Assert.Equal(1, f.DataGridView1.Rows.Count)
+        Assert.Empty(Caixas.Textos)
+    End Sub
+
+    <Fact>
+    Public Sub Mend99A_DesdobrarComLançamentoAutomático()
+        IO.File.WriteAllText(Dados.Pasta & "estoque.ini", "[NotaFiscalEntrada]" & vbLf & "atualizarlancamento=S" & vbLf)
+        Produto("00002", "PORCA")
+        E("update itens_in set referência=' ', sittributaria2='000', cfop='1102', classificação='7318', pericm=18, baseicms=20, valicms=3.6")
+        Dim f = Buscar()
+        f.DataGridView1.Rows(0).Selected = True
+        Caixas.AoAbrir = Sub(x)
+                             If TypeOf x IsNot N.DesdobrarItem Then Return
+                             Dim d = DirectCast(x, N.DesdobrarItem)
+                             For Each p In {"1:4", "2:6"}
+                                 d.CodPro2.Text = p.Split(":"c)(0)
+                                 Enter(d.CodPro2)
+                                 d.Qtde2.Text = p.Split(":"c)(1)
+                                 d.Button5.PerformClick()
+                             Next
+                             d.Button1.PerformClick()
+                             If d.Visible Then d.Close()
+                         End Sub
+        f.Desdobrar.PerformClick()
+        Assert.Equal(6.0, CDbl(V("select qte from itens_in where nfiscal='100' and coditem='00002'")))
+        Assert.DoesNotContain(Caixas.Textos, Function(t) t.StartsWith("Erro"))
+    End Sub
+
 End Class
