@@ -139,6 +139,8 @@ Partial Public Class ImprimirDocumento
                 ' Errors raised while previewing are shown instead of escaping the click handler.
                 MessageBox.Show(ex.ToString)
 
+            Finally
+                PrintPreviewDialog.Dispose()
             End Try
 
         End If
