@@ -7,7 +7,7 @@ Namespace DAO
 Public Class Endereços
 
     Public Function consultarEndereçoPorCódigo(códigodoCliente As String, código As String)
-        MySql = "select * from Enderecos where codcli= ? and codigo>= ?"
+        MySql = "select * from Enderecos where codcli= ? and codigo>= ? order by codigo"
         Conexao = New OleDbConnection(ConnectionString)
         cmd = New OleDbCommand(MySql, Conexao)
         cmd.Parameters.AddWithValue("?", códigodoCliente)
