@@ -12,9 +12,9 @@ Public Class Endereços
         If Trim(descrição.ToUpper) = "ENTREGA" Then
             mysql = "select * from Enderecos where codcli= ? and descricao='ENTREGA'"
         Else
-            ' Any address with codigo 1 or more qualifies, and because the query sets no order,
-            ' whichever row comes back first is used.
-            mysql = "select * from Enderecos where codcli= ? and codigo>=1"
+            ' Any address with codigo 1 or more qualifies; the first row read, the lowest codigo,
+            ' is used.
+            mysql = "select * from Enderecos where codcli= ? and codigo>=1 order by codigo"
         End If
 
         Return Consultar(mysql, Val(códigodoCliente))
