@@ -6,8 +6,9 @@ Public Class Endereços
     End Sub
     Public Function consultarEndereçoPorCódigo(ByVal códigodoCliente As String)
         Dim sql As String
-        ' Rows whose codigo is below 1 are excluded. Only the first remaining row is used.
-        sql = "select * from Enderecos where codcli= " & Val(códigodoCliente) & " and codigo>=1"
+        ' Rows whose codigo is below 1 are excluded. Only the first remaining row, the lowest
+        ' codigo, is used.
+        sql = "select * from Enderecos where codcli= " & Val(códigodoCliente) & " and codigo>=1 order by codigo"
         Dim Endereços As ModelNFe.Endereços = DalToModel(BancoDeDados.Consultar(sql))
         Return Endereços
     End Function
