@@ -390,6 +390,41 @@ Public Class RecebimentosTests
     End Sub
 
     <Fact>
+    Public Sub ListaPorClienteTotalizaCadaCliente()
+        Título("C1", "100", "10/04/2024")
+        Título("C2", "50", "10/04/2024")
+        Dados.Consultar("emp01.mdb", "insert into recebimento (numerotitulo, idcliente, tipo, emissao, valor, vencimento) values ('C3', 11, '1', '01/03/2024', 70, '10/04/2024')")
+        Dados.Consultar("emp01.mdb", "update recebimento set contabil='5'")
+        Dim f = Tela()
+        Dim páginas As New List(Of Integer)
+        Caixas.AoAbrir = Sub(j)
+                             If TypeOf j Is PrintPreviewDialog Then
+                                 For i = 1 To 20
+                                     Caixas.Esperar(500)
+                                     If CInt(Partes.Membro(GetType(R.RecebimentosModulo), "paginaAtual")) = 2 Then Exit For
+                                 Next
+                                 páginas.Add(CInt(Partes.Membro(GetType(R.RecebimentosModulo), "paginaAtual")))
+                                 j.Close()
+                             ElseIf TypeOf j Is R.ImprimirDocumento Then
+                                 Dim d = CType(j, R.ImprimirDocumento)
+                                 For Each tipo In {"Completo", "Simples"}
+                                     d.DateInicial.Value = New Date(2024, 3, 1)
+                                     d.CheckClienteOrdem.Checked = True
+                                     d.cbTipoRelatorio.Text = tipo
+                                     d.btImprimir.PerformClick()
+                                 Next
+                                 d.Close()
+                             ElseIf j IsNot f Then
+                                 j.DialogResult = DialogResult.OK
+                             End If
+                         End Sub
+        f.Imprimir.PerformClick()
+        ' Each layout printed its page to the end, past the subtotals labelled with the client's code.
+        Assert.Equal({2, 2}, páginas)
+        Assert.Empty(Caixas.Textos)
+    End Sub
+
+    <Fact>
     Public Sub ConfiguraçõesLidasEGravadasComSenha()
         Ini("[recebimentos]", "email=cobranca@x.com", "smtp=localhost", "ExibirSaldo=S", "[Boleto-Itau]", "conta=12345")
         Dim f = Tela()
@@ -454,6 +489,22 @@ Public Class RecebimentosTests
             Assert.Contains("Sacado.NomeSacado =ALFA LTDA", File.ReadAllText(pasta & "arqs/titulos.ini"))
             Assert.True(File.Exists(Dados.Pasta & "nfe/boletos/T5.pdf"))
             Assert.EndsWith("/nfe/boletos/T5.pdf", Dados.Abertos(1).Single())
+        Finally
+            EncerrarMonitor(pasta)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BoletoComOPrimeiroEndereçoDoCliente()
+        ' The client's first address was saved again after the second one.
+        Dados.Consultar("emp01.mdb", "delete from enderecos")
+        Dados.Consultar("emp01.mdb", "insert into enderecos (codcli, codigo, descricao, rua, numero, bairro, cidade, estado, cep) values (10, 2, 'ENTREGA', 'RUA DOIS', '7', 'CENTRO', 'SANTOS', 'SP', '11000000')")
+        Dados.Consultar("emp01.mdb", "insert into enderecos (codcli, codigo, rua, numero, bairro, cidade, estado, cep) values (10, 1, 'RUA UM', '5', 'CENTRO', 'SANTOS', 'SP', '11000000')")
+        Título("T15", "321,00", "10/04/2024")
+        Dim pasta = Monitor("[Boleto-padrao]", "boleto=BOLETO-INTER")
+        Try
+            Buscar("T15").BtnBoleto.PerformClick()
+            Assert.Contains("Sacado.Logradouro=RUA UM", File.ReadAllText(pasta & "arqs/titulos.ini"))
         Finally
             EncerrarMonitor(pasta)
         End Try
