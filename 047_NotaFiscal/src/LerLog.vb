@@ -97,11 +97,11 @@ Public Class LerLog
                                     lercteos.tpNF = NotaFiscalEletronica.Fu_le_MeuiniTxtACBR("RESNFE" & Format(i, "000"), "TpNf", 300).Trim
                                     lercteos.cSitNFe = NotaFiscalEletronica.Fu_le_MeuiniTxtACBR("RESNFE" & Format(i, "000"), "cSitNFe", 300).Trim
                                     lercteos.tpEvento = NotaFiscalEletronica.Fu_le_MeuiniTxtACBR("RESNFE" & Format(i, "000"), "tpEvento", 300).Trim
-                                    ' vNF is assigned only when present. lercteos is reused for
-                                    ' every section, so an empty vNF keeps the value from the
-                                    ' previous section, which is 0 after an InfEve section.
+                                    ' When a section has no vNF, its value is 0.
                                     If NotaFiscalEletronica.Fu_le_MeuiniTxtACBR("RESNFE" & Format(i, "000"), "vNF", 100).Trim <> "" Then
                                         lercteos.vNF = NotaFiscalEletronica.Fu_le_MeuiniTxtACBR("RESNFE" & Format(i, "000"), "vNF", 100).Trim
+                                    Else
+                                        lercteos.vNF = 0
                                     End If
                                     lercteos.dhRecbto = NotaFiscalEletronica.Fu_le_MeuiniTxtACBR("RESNFE" & Format(i, "000"), "dhRecbto", 300).Trim
                                     lercteos.digVal = NotaFiscalEletronica.Fu_le_MeuiniTxtACBR("RESNFE" & Format(i, "000"), "digVal", 300).Trim
@@ -148,6 +148,8 @@ Public Class LerLog
                                     lercteos.tpNF = NotaFiscalEletronica.Fu_le_MeuiniTxtACBR("RESEVE" & Format(i, "000"), "tpNF", 100).Trim
                                     If NotaFiscalEletronica.Fu_le_MeuiniTxtACBR("RESEVE" & Format(i, "000"), "vNF", 100).Trim <> "" Then
                                         lercteos.vNF = NotaFiscalEletronica.Fu_le_MeuiniTxtACBR("RESEVE" & Format(i, "000"), "vNF", 100).Trim
+                                    Else
+                                        lercteos.vNF = 0
                                     End If
                                     lercteos.dhRecbto = NotaFiscalEletronica.Fu_le_MeuiniTxtACBR("RESEVE" & Format(i, "000"), "dhRecbto", 100).Trim
                                     lercteos.digVal = NotaFiscalEletronica.Fu_le_MeuiniTxtACBR("RESEVE" & Format(i, "000"), "digVal", 100).Trim
