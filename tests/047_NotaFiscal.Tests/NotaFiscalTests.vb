@@ -790,6 +790,18 @@ Public Class NotaFiscalTests
         Assert.Equal(Chave, Dados.Consultar("emp01.mdb", "select chave from DistribuiçãoDFE"))
     End Sub
 
+    ' Distribuição DF-e: a summary without vNF after one with it is kept with value 0, not the previous note's value.
+    <Fact>
+    Public Sub DistribuicaoDFeResumoSemValor()
+        ComMonitor()
+        File.WriteAllLines(Dados.Pasta & "sai.txt", {"OK: Documento localizado", "[DISTRIBUICAODFE]", "cStat=138", "ultNSU=2", "maxNSU=2", "indCont=0",
+            "[RESNFE001]", "NSU=000000000000001", "vNF=150", "[RESNFE002]", "NSU=000000000000002", ""})
+        Dim m = GetType(ProcuraNotas).Assembly.GetType("NotaFiscal.NotaFiscalEletronica")
+        Partes.Definir(m, "ws_função", "DistribuicaoDFe")
+        LerLog.log("", CStr(Partes.Membro(m, "PathSaiNfe")))
+        Assert.Equal(0D, CDec(Dados.Consultar("emp01.mdb", "select valor from DistribuiçãoDFE where nsu='000000000000002'")))
+    End Sub
+
     ' Relatório PDF: the period's invoices listed in App_Path\Arquivos\ListaFatura-*.pdf (Root.Reports).
     <Fact>
     Public Sub RelatorioDoPeriodo()
