@@ -858,6 +858,8 @@ Public Class LerLog
                         Loop While objReader.EndOfStream = False
                         objReader.Close()
                         Exit Sub
+                    Else
+                        NotaFiscalEletronica.ws_ok = False
                     End If
                 End If
                 ' Because the outer loop repeats this branch for every line, ws_ok reflects the
