@@ -802,6 +802,16 @@ Public Class NotaFiscalTests
         Assert.Equal(0D, CDec(Dados.Consultar("emp01.mdb", "select valor from DistribuiçãoDFE where nsu='000000000000002'")))
     End Sub
 
+    ' Consulta CNPJ (F2) of a customer whose CNPJ the monitor refuses: no empty answer is shown as found.
+    <Fact>
+    Public Sub ConsultaCNPJRecusado()
+        Dim g = ComMonitor()
+        Dados.Consultar("emp01.mdb", "update clientes set cgccpf='11222333000100' where codigocliente=10")
+        Caixas.Textos.Clear()
+        Partes.Chamar(g, "procuraprodutos_KeyDown", Nothing, New KeyEventArgs(Keys.F2))
+        Assert.DoesNotContain("", Caixas.Textos)
+    End Sub
+
     ' Relatório PDF: the period's invoices listed in App_Path\Arquivos\ListaFatura-*.pdf (Root.Reports).
     <Fact>
     Public Sub RelatorioDoPeriodo()
