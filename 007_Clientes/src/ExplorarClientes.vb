@@ -9,11 +9,11 @@ Public Class ExplorarClientes
         MySql = " SELECT clientes.codigoCliente as Código, clientes.RazaoSocial as Nome, clientes.Sobrenome, cgccpf as CNPJ, RG_inscr as RG_Inscr"
         ' Each TOP 1 subquery reads Enderecos on its own, which keeps exactly one row per customer
         ' however many addresses exist.
-        MySql = MySql & ",(SELECT TOP 1 Enderecos.Rua FROM Enderecos WHERE codcli = codigoCliente) as Rua  , "
-        MySql = MySql & "(SELECT TOP 1 Enderecos.Numero FROM Enderecos WHERE codcli = codigoCliente) as Numero,"
-        MySql = MySql & "(SELECT TOP 1 Enderecos.bairro FROM Enderecos WHERE codcli = codigoCliente) as Bairro,"
-        MySql = MySql & "(SELECT TOP 1 Enderecos.Cidade FROM Enderecos WHERE codcli = codigoCliente) as Cidade,"
-        MySql = MySql & "(SELECT TOP 1 Enderecos.Estado FROM Enderecos WHERE codcli = codigoCliente) as Estado,"
+        MySql = MySql & ",(SELECT TOP 1 Enderecos.Rua FROM Enderecos WHERE codcli = codigoCliente ORDER BY Enderecos.codigo) as Rua  , "
+        MySql = MySql & "(SELECT TOP 1 Enderecos.Numero FROM Enderecos WHERE codcli = codigoCliente ORDER BY Enderecos.codigo) as Numero,"
+        MySql = MySql & "(SELECT TOP 1 Enderecos.bairro FROM Enderecos WHERE codcli = codigoCliente ORDER BY Enderecos.codigo) as Bairro,"
+        MySql = MySql & "(SELECT TOP 1 Enderecos.Cidade FROM Enderecos WHERE codcli = codigoCliente ORDER BY Enderecos.codigo) as Cidade,"
+        MySql = MySql & "(SELECT TOP 1 Enderecos.Estado FROM Enderecos WHERE codcli = codigoCliente ORDER BY Enderecos.codigo) as Estado,"
         MySql = MySql & "clientes.email,clientes.situação,clientes.Anotações, "
         ' Only one phone is shown per customer here. The phone search below uses a join instead.
         MySql = MySql & "(SELECT TOP 1 telefone FROM Telefones WHERE codcli = codigoCliente ) as Telefone "
@@ -195,11 +195,11 @@ Public Class ExplorarClientes
         ' dt already in memory.
         If ws_ordem = "telefone" Then
             MySql = " SELECT clientes.codigoCliente as Código, clientes.RazaoSocial as Nome, clientes.Sobrenome, cgccpf as CNPJ, RG_inscr as RG_Inscr"
-            MySql = MySql & ",(SELECT TOP 1 Enderecos.Rua FROM Enderecos WHERE codcli = codigoCliente) as Rua  , "
-            MySql = MySql & "(SELECT TOP 1 Enderecos.Numero FROM Enderecos WHERE codcli = codigoCliente) as Numero,"
-            MySql = MySql & "(SELECT TOP 1 Enderecos.bairro FROM Enderecos WHERE codcli = codigoCliente) as Bairro,"
-            MySql = MySql & "(SELECT TOP 1 Enderecos.Cidade FROM Enderecos WHERE codcli = codigoCliente) as Cidade,"
-            MySql = MySql & "(SELECT TOP 1 Enderecos.Estado FROM Enderecos WHERE codcli = codigoCliente) as Estado,"
+            MySql = MySql & ",(SELECT TOP 1 Enderecos.Rua FROM Enderecos WHERE codcli = codigoCliente ORDER BY Enderecos.codigo) as Rua  , "
+            MySql = MySql & "(SELECT TOP 1 Enderecos.Numero FROM Enderecos WHERE codcli = codigoCliente ORDER BY Enderecos.codigo) as Numero,"
+            MySql = MySql & "(SELECT TOP 1 Enderecos.bairro FROM Enderecos WHERE codcli = codigoCliente ORDER BY Enderecos.codigo) as Bairro,"
+            MySql = MySql & "(SELECT TOP 1 Enderecos.Cidade FROM Enderecos WHERE codcli = codigoCliente ORDER BY Enderecos.codigo) as Cidade,"
+            MySql = MySql & "(SELECT TOP 1 Enderecos.Estado FROM Enderecos WHERE codcli = codigoCliente ORDER BY Enderecos.codigo) as Estado,"
             MySql = MySql & "clientes.email,clientes.situação,clientes.Anotações, telefones.Telefone "
             If Trim(Fu_le_Meuini("Clientes", "Parametro1", 50)) <> "" Then
                 MySql = MySql & ", parametro1 as " & Trim(Fu_le_Meuini("Clientes", "Parametro1", 50))
@@ -229,11 +229,11 @@ Public Class ExplorarClientes
         ElseIf ws_ordem = "Estado" Then
 
             MySql = " SELECT clientes.codigoCliente as Código, clientes.RazaoSocial as Nome, clientes.Sobrenome, cgccpf as CNPJ, RG_inscr as RG_Inscr"
-            MySql = MySql & ",(SELECT TOP 1 Enderecos.Rua FROM Enderecos WHERE codcli = codigoCliente) as Rua  , "
-            MySql = MySql & "(SELECT TOP 1 Enderecos.Numero FROM Enderecos WHERE codcli = codigoCliente) as Numero,"
-            MySql = MySql & "(SELECT TOP 1 Enderecos.bairro FROM Enderecos WHERE codcli = codigoCliente) as Bairro,"
-            MySql = MySql & "(SELECT TOP 1 Enderecos.Cidade FROM Enderecos WHERE codcli = codigoCliente) as Cidade,"
-            MySql = MySql & "(SELECT TOP 1 Enderecos.Estado FROM Enderecos WHERE codcli = codigoCliente) as Estado,"
+            MySql = MySql & ",(SELECT TOP 1 Enderecos.Rua FROM Enderecos WHERE codcli = codigoCliente ORDER BY Enderecos.codigo) as Rua  , "
+            MySql = MySql & "(SELECT TOP 1 Enderecos.Numero FROM Enderecos WHERE codcli = codigoCliente ORDER BY Enderecos.codigo) as Numero,"
+            MySql = MySql & "(SELECT TOP 1 Enderecos.bairro FROM Enderecos WHERE codcli = codigoCliente ORDER BY Enderecos.codigo) as Bairro,"
+            MySql = MySql & "(SELECT TOP 1 Enderecos.Cidade FROM Enderecos WHERE codcli = codigoCliente ORDER BY Enderecos.codigo) as Cidade,"
+            MySql = MySql & "(SELECT TOP 1 Enderecos.Estado FROM Enderecos WHERE codcli = codigoCliente ORDER BY Enderecos.codigo) as Estado,"
             MySql = MySql & "clientes.email,clientes.situação,clientes.Anotações "
             If Trim(Fu_le_Meuini("Clientes", "Parametro1", 50)) <> "" Then
                 MySql = MySql & ", parametro1 as " & Trim(Fu_le_Meuini("Clientes", "Parametro1", 50))
