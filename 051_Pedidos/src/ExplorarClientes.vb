@@ -20,12 +20,12 @@ Public Class ExplorarClientes
         Conexao = New OleDbConnection((ConnectionString))
 
         ' Each sub-select takes TOP 1, so a client with several addresses or phones still gives
-        ' one row; with no ORDER BY, which one shows is not fixed.
+        ' one row; the same ORDER BY makes every address column come from the same address.
         MySql = " SELECT clientes.codigoCliente as Código, clientes.RazaoSocial as Nome, clientes.Sobrenome, cgccpf as CNPJ, RG_inscr as RG_Inscr, "
-        MySql = MySql & "(SELECT TOP 1 Enderecos.Rua FROM Enderecos WHERE codcli = codigoCliente) as Rua  , "
-        MySql = MySql & "(SELECT TOP 1 Enderecos.Numero FROM Enderecos WHERE codcli = codigoCliente) as Numero,"
-        MySql = MySql & "(SELECT TOP 1 Enderecos.Cidade FROM Enderecos WHERE codcli = codigoCliente) as Cidade,"
-        MySql = MySql & "(SELECT TOP 1 Enderecos.Estado FROM Enderecos WHERE codcli = codigoCliente) as Estado,"
+        MySql = MySql & "(SELECT TOP 1 Enderecos.Rua FROM Enderecos WHERE codcli = codigoCliente ORDER BY Enderecos.codigo) as Rua  , "
+        MySql = MySql & "(SELECT TOP 1 Enderecos.Numero FROM Enderecos WHERE codcli = codigoCliente ORDER BY Enderecos.codigo) as Numero,"
+        MySql = MySql & "(SELECT TOP 1 Enderecos.Cidade FROM Enderecos WHERE codcli = codigoCliente ORDER BY Enderecos.codigo) as Cidade,"
+        MySql = MySql & "(SELECT TOP 1 Enderecos.Estado FROM Enderecos WHERE codcli = codigoCliente ORDER BY Enderecos.codigo) as Estado,"
         MySql = MySql & "clientes.email,clientes.situação,clientes.Anotações, "
         MySql = MySql & "(SELECT TOP 1 telefone FROM Telefones WHERE codcli = codigoCliente ) as Telefone "
         MySql = MySql & " from Clientes"
