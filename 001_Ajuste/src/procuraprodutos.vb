@@ -209,8 +209,7 @@ Public Class procuraprodutos
             Else
                 Conexao.Close()
                 Conexao = New OleDbConnection(ConnectionString)
-                WS_Opção = "Incluir"
-                MySql = " select max(codigoCliente) as [CodigoMax] from clientes "
+                MySql = " select max(" & CódigoRetorno & ") as [CodigoMax] from " & Nome
                 Cmd = New OleDbCommand(MySql, Conexao)
                 Cmd.Connection.Open()
                 MyDR = Cmd.ExecuteReader(CommandBehavior.CloseConnection)
