@@ -345,8 +345,7 @@ Public Class procuraprodutos
                 Conexao.Close()
 
                 Conexao = New OleDbConnection(ConnectionString)
-                ws_opção = "Incluir"
-                MySql = " select max(codigoCliente) as [CodigoMax] from clientes "
+                MySql = " select max(" & CódigoRetorno & ") as [CodigoMax] from " & Nome
                 cmd = New OleDbCommand(MySql, Conexao)
                 cmd.Connection.Open()
                 MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
