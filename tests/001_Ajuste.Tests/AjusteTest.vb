@@ -79,6 +79,21 @@ Public Class AjusteTest
     End Sub
 
     <Fact>
+    Public Sub LinhaExcluídaDepoisDeAbertaNãoQuebraAPesquisa()
+        Dim f = Abrir()
+        Dim erro As Exception = Nothing
+        Dim codigos = Procurar(f, Sub(p)
+                                      Dados.Consultar("emp01.mdb", "delete from linha where linha_descricao='FERRAGENS'")
+                                      p.txtLinha.Text = "FERRAGENS"
+                                      Try : p.btProcurar.PerformClick() : Catch ex As Exception : erro = ex : End Try
+                                  End Sub)
+        Assert.Null(erro)
+        Assert.Empty(codigos)
+        Assert.Empty(Caixas.Textos)
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub ProcuraPeloCódigoDeBarras()
         Dim f = Abrir()
         Dados.Consultar("emp01.mdb", "update produtos set estoque_codbarras='7891234567895' where estoque_codigo='P3'")
