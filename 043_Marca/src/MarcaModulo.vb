@@ -86,12 +86,13 @@ Fim_de_sub:
         Try
             ' se existir pegar o último registro
             cmd = New OleDbCommand(Sql, Conexao)
-            MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+            MyDR = cmd.ExecuteReader()
             If MyDR.Read AndAlso Not IsDBNull(MyDR("lançamento")) Then
                 VerificarLançamento = (MyDR("lançamento") + 1)
             Else
                 VerificarLançamento = 1
             End If
+            MyDR.Close()
         Catch ex As Exception
         End Try
     End Function
