@@ -875,6 +875,8 @@ L0:     Fu_le_Meuini = VL_Def
         Catch ex As Exception
 
 
+        Finally
+            If MyDR IsNot Nothing Then MyDR.Close()
         End Try
 
     End Function
