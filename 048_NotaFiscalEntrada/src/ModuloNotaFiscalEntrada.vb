@@ -317,7 +317,7 @@ Trata_Erro:    'Retorna Sem Alteração
             Conexao = New OleDb.OleDbConnection(ConnectionString)
 
             'Entre nfe 01 
-            If IO.File.Exists(Empresas.BancoDeDados.Replace("emp", "nfe")) Then
+            If IO.File.Exists(PastaSistema & NomeDoBancoDados.Replace("emp", "nfe")) Then
                 ConnectionStringNfe = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & PastaSistema & "\nfe01.mdb" & ";" & _
                                                             "User Id=admin;Password=;"
                 ConexaoNfe = New OleDb.OleDbConnection(ConnectionStringNfe)
