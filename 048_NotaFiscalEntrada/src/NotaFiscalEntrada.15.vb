@@ -195,7 +195,7 @@ Partial Public Class NotaFiscalEntrada
             MySql = MySql & " values ('00','Em Aberto','" & ConverteDataSQL(Today) & "','" & ConverteDataSQL(Today) & "','Mac Pedidos','" & TimeOfDay & "',' '," & PedidoDev.número & ")"
 
         Else
-            MySql = MySql & " values ('00','Em Aberto',#" & Today & "#,#" & Today & "#,'Mac Pedidos','" & TimeOfDay & "',' '," & PedidoDev.número & ")"
+            MySql = MySql & " values ('00','Em Aberto',#" & Today.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#,#" & Today.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#,'Mac Pedidos','" & TimeOfDay & "',' '," & PedidoDev.número & ")"
 
         End If
 
