@@ -3,14 +3,14 @@ Public Class Endereços
 
     ''' <summary>
     ''' Returns the first matching address. When descrição is "ENTREGA" (case and surrounding spaces
-    ''' ignored) only the delivery row qualifies; otherwise any row with codigo &gt;= 1 does. On no
+    ''' ignored) only the delivery row qualifies; otherwise the row with the lowest codigo &gt;= 1. On no
     ''' match or error it sets ws_erro = 1, shows a message and returns Nothing.
     ''' </summary>
     Public Function consultarEndereçoPorCódigo(ByVal códigodoCliente As String, ByVal descrição As String)
         If Trim(descrição.ToUpper) = "ENTREGA" Then
             MySql = "select * from Enderecos where codcli= ? and descricao='ENTREGA'"
         Else
-            MySql = "select * from Enderecos where codcli= ? and codigo>=1"
+            MySql = "select * from Enderecos where codcli= ? and codigo>=1 order by codigo"
         End If
 
         ' Val reads leading digits only, so "12A" searches for 12 and non-numeric text searches
