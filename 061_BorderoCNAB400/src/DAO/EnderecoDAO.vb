@@ -7,11 +7,11 @@ Namespace DAO
 Public Class Endereços
 
     ''' <summary>
-    ''' Matches addresses of the client whose codigo is at or above the given code. There is no
-    ''' ORDER BY, so the database decides which of those rows comes first.
+    ''' Matches addresses of the client whose codigo is at or above the given code; the lowest
+    ''' such codigo comes first.
     ''' </summary>
     Public Function consultarEndereçoPorCódigo(códigodoCliente As String, código As String)
-        mysql = "select * from Enderecos where codcli= ? and codigo>= ?"
+        mysql = "select * from Enderecos where codcli= ? and codigo>= ? order by codigo"
         Return Consultar(mysql, códigodoCliente, código)
     End Function
 
