@@ -240,6 +240,20 @@ Public Class NotaFiscalTests
         f.Dispose()
     End Sub
 
+    ' The Destinatário tab shows the customer's main address (lowest code), also when it was saved after the second.
+    <Fact>
+    Public Sub DestinatarioComOEnderecoPrincipalSalvoDepois()
+        Pedido()
+        Dados.Consultar("emp01.mdb", "delete from enderecos")
+        Dados.Consultar("emp01.mdb", "insert into enderecos (codcli, codigo, descricao, rua, numero, bairro, cidade, estado, cep) values (10, 2, 'ENTREGA', 'RUA DOIS', '7', 'CENTRO', 'SANTOS', 'SP', '11000000')")
+        Dados.Consultar("emp01.mdb", "insert into enderecos (codcli, codigo, descricao, rua, numero, bairro, cidade, estado, cep) values (10, 1, 'Principal', 'RUA UM', '10', 'CENTRO', 'SANTOS', 'SP', '11010000')")
+        Dim f = Tela()
+        C(Of TextBox)(f, "codcli").Text = "10"
+        Partes.Chamar(f, "Verifica_Cliente")
+        Assert.Equal("RUA UM", C(Of TextBox)(f, "DestinatárioRua").Text)
+        f.Dispose()
+    End Sub
+
     ' Nota Referência tab: Incluir (Button3) adds the referenced NF-e to FaturaRef and lists it.
     <Fact>
     Public Sub IncluirNotaReferenciada()
