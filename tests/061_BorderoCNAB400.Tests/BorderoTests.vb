@@ -131,6 +131,20 @@ Public Class BorderoTests
     End Sub
 
     <Fact>
+    Public Sub RemessaComOPrimeiroEnderecoSalvoDepois()
+        Dim f = Abrir("237")
+        ' The client's first address was saved again after the second one.
+        Dados.Consultar("emp01.mdb", "delete from enderecos")
+        Dados.Consultar("emp01.mdb", "insert into enderecos (codcli, codigo, rua, numero, bairro, cidade, cep, estado) values (1, 2, 'RUA B', '20', 'CENTRO', 'SANTOS', '11010-000', 'SP')")
+        Dados.Consultar("emp01.mdb", "insert into enderecos (codcli, codigo, rua, numero, bairro, cidade, cep, estado) values (1, 1, 'RUA A', '10', 'CENTRO', 'CAMPINAS', '13010-000', 'SP')")
+        Gerar(f, "NF100-1")
+        Dim linhas = File.ReadAllLines(Path.Combine(Pasta, "CB" & Format(Today, "ddMM") & "01.REM"))
+        Assert.Contains("RUA A", linhas(1))
+        Assert.DoesNotContain("RUA B", linhas(1))
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub CarteiraEmBrancoUsaA09()
         Dim f = Abrir("237", "")
         Gerar(f, "NF100-1")
