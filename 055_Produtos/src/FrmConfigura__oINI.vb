@@ -80,17 +80,18 @@ Public Class FrmConfiguraçãoINI
         Dim sFromEmail As String = TxtEmail.Text
         Dim mail As New System.Net.Mail.MailMessage
 
-        mail.From = New System.Net.Mail.MailAddress(TxtEmail.Text)
-        mail.Subject = "Email teste garmevio"
-        mail.Body = "Email teste garmevio"
-        mail.To.Add(TxtEmail.Text)
-
         Try
+            ' MailAddress throws on a blank or malformed sender; the Catch below reports it.
+            mail.From = New System.Net.Mail.MailAddress(TxtEmail.Text)
+            mail.Subject = "Email teste garmevio"
+            mail.Body = "Email teste garmevio"
+            mail.To.Add(TxtEmail.Text)
+
             Dim smtp As New SmtpClient(sSmtpServer)
-            ' Save trims the password, but this test reads the box untrimmed.
-            smtp.Credentials = New System.Net.NetworkCredential(TxtUsuário.Text.Trim, TxtSenha.Text)
 
             If CheckAutenticar.Checked = True Then
+                ' Save trims the password, but this test reads the box untrimmed.
+                smtp.Credentials = New System.Net.NetworkCredential(TxtUsuário.Text.Trim, TxtSenha.Text)
                 smtp.Host = sSmtpServer
             End If
 
