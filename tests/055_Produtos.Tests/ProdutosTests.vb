@@ -601,6 +601,17 @@ Public Class ProdutosTests
         f.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub ConfiguracoesTesteDeEmailSemRemetenteAvisa()
+        Dim x As New FrmConfiguraçãoINI()
+        x.Show()
+        Campo(x, "TxtEmail").Text = ""
+        Chamar(x, "Button3_Click_1", x, EventArgs.Empty)
+        Assert.StartsWith("Erro ao enviar e-mail", Caixas.Textos.Last())
+        Assert.Equal(Cursors.Default, x.Cursor)
+        x.Dispose()
+    End Sub
+
     ' The report and inventory programs of the program folder.
     <Fact>
     Public Sub RelatoriosEInventario()
