@@ -32,7 +32,8 @@ Public Class Email
             mailMessage.Body = Mensagem
             Try
                 Dim client As New SmtpClient(ws_SMTP)
-                client.Credentials = New Net.NetworkCredential(Fu_le_Meuini("recebimentos", "usuario", 100), Fu_le_Meuini("recebimentos", "senha", 100))
+                ' autenticar=N (the settings' box unchecked) sends no login.
+                If Fu_le_Meuini("recebimentos", "autenticar", 3).Trim.ToUpper <> "N" Then client.Credentials = New Net.NetworkCredential(Fu_le_Meuini("recebimentos", "usuario", 100), Fu_le_Meuini("recebimentos", "senha", 100))
                 ' SSL is on only when the value is "S", ignoring case and spaces.
                 If Fu_le_Meuini("recebimentos", "SSL", 3).Trim.ToUpper = "S" Then
                     client.EnableSsl = True
