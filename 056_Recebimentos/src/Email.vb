@@ -26,11 +26,12 @@ Public Class Email
             For x = 0 To Dest.Count() - 1
                 mailMessage.To.Add(Dest(x))
             Next
-            mailMessage.From = New MailAddress(ws_Email)
             mailMessage.Subject = Assunto
             mailMessage.Attachments.Add(New Attachment(Anexo))
             mailMessage.Body = Mensagem
             Try
+                ' MailAddress throws on a blank or malformed sender; the Catch below reports it.
+                mailMessage.From = New MailAddress(ws_Email)
                 Dim client As New SmtpClient(ws_SMTP)
                 ' autenticar=N (the settings' box unchecked) sends no login.
                 If Fu_le_Meuini("recebimentos", "autenticar", 3).Trim.ToUpper <> "N" Then client.Credentials = New Net.NetworkCredential(Fu_le_Meuini("recebimentos", "usuario", 100), Fu_le_Meuini("recebimentos", "senha", 100))
