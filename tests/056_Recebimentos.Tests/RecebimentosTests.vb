@@ -738,6 +738,16 @@ Public Class RecebimentosTests
     End Sub
 
     <Fact>
+    Public Sub EmailSemRemetenteAvisaOErroDoEnvio()
+        Ini("[recebimentos]", "smtp=127.0.0.1", "porta=2526", "email=", "SSL=N")
+        File.WriteAllText(Dados.Pasta & "B1.pdf", "%PDF-1.4")
+        Partes.Definir(GetType(R.RecebimentosModulo), "ArquivoIni", Dados.Pasta & "estoque.ini")
+        Call New R.Email().EnviaEmail("alfa@x.com", "Boleto B1", "Segue o boleto.", Dados.Pasta & "B1.pdf", "B1")
+        Assert.StartsWith("Erro Durante Envio de Email.", Caixas.Textos.Last())
+        Assert.Equal("1", CStr(Partes.Membro(GetType(R.RecebimentosModulo), "ws_erro")))
+    End Sub
+
+    <Fact>
     Public Sub BoletosBradescoDaFicha()
         Dim ficha = AbrirFicha("Em Aberto")
         Ini(ContaBradesco())
