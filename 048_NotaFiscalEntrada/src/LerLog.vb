@@ -19,7 +19,7 @@ Public Class LerLog
         ' previous call's value.
         Xmotivo = ""
         If File.Exists(nomearquivo) Then
-            Dim objReader As New StreamReader(nomearquivo)
+            Using objReader As New StreamReader(nomearquivo)
             Dim resultado As String
             Do While objReader.EndOfStream = False
                 If ws_função = "DistribuicaoDFe" Then
@@ -27,7 +27,7 @@ Public Class LerLog
                     Dim ConsNSU As New Model.ACBR
                     Do
                         resultado = objReader.ReadLine
-                        If objReader.EndOfStream Then
+                        If resultado Is Nothing Then
                             objReader.Close()
                             Exit Sub
                         End If
@@ -92,14 +92,15 @@ Public Class LerLog
                                     ' Takes 8 characters starting at position 27 of the key. A key
                                     ' shorter than 27 characters yields an empty string.
                                     ConsNSU.cOrgao = Mid(Fu_le_MeuiniTxtACBR("RESNFE" & Format(Index, "000"), "chNFe", 300).Trim, 27, 8)
-                                    ' When a section has no vNF, the value from the previous
-                                    ' section remains on the reused object.
+                                    ' When a section has no vNF, its value is 0.
                                     If Fu_le_MeuiniTxtACBR("RESNFE" & Format(Index, "000"), "vNF", 100).Trim <> "" Then
                                         If TipoBcoDados = "SQL" Then
                                             ConsNSU.vNF = Fu_le_MeuiniTxtACBR("RESNFE" & Format(Index, "000"), "vNF", 100).Trim
                                         Else
                                             ConsNSU.vNF = Fu_le_MeuiniTxtACBR("RESNFE" & Format(Index, "000"), "vNF", 100).Trim
                                         End If
+                                    Else
+                                        ConsNSU.vNF = 0
                                     End If
                                     ConsNSU.dhRecbto = Fu_le_MeuiniTxtACBR("RESNFE" & Format(Index, "000"), "dhRecbto", 300).Trim
                                     ConsNSU.digVal = Fu_le_MeuiniTxtACBR("RESNFE" & Format(Index, "000"), "digVal", 300).Trim
@@ -142,6 +143,8 @@ Public Class LerLog
                     Do
                         resultado = objReader.ReadLine
                         If objReader.EndOfStream Then
+                            ws_ok = False
+                            Xmotivo = resultado
                             objReader.Close()
                             Exit Sub
                         End If
@@ -184,6 +187,10 @@ Public Class LerLog
                             ' Only the result block of the first event, [EVENTO001], is examined.
                             Do
                                 resultado = objReader.ReadLine
+                                If resultado Is Nothing Then
+                                    ws_ok = False
+                                    Exit Sub
+                                End If
                                 If resultado.ToUpper.Contains("[EVENTO001]") Then
                                     Exit Do
                                 End If
@@ -258,11 +265,12 @@ Public Class LerLog
                 End If
                 If ws_função = "Encerrar" Then
                     resultado = objReader.ReadLine
-                    ' Only success is recorded. A reply without OK leaves ws_ok as it was.
                     If resultado.ToUpper.Contains("OK") Then
                         ws_ok = True
                         objReader.Close()
                         Exit Sub
+                    Else
+                        ws_ok = False
                     End If
                 End If
                 If ws_função = "BaixarXML" Then
@@ -348,7 +356,7 @@ Public Class LerLog
                 If ws_função = "ConsultaCadastro" Then
                     resultado = objReader.ReadLine
                     ' On OK, every remaining line is gathered into Xmotivo, each followed by CRLF.
-                    ' Otherwise control falls through to the end-of-file check.
+                    ' Otherwise ws_ok is False and control falls through to the end-of-file check.
                     If InStr(resultado, "OK", CompareMethod.Binary) <> 0 Then
                         ws_ok = True
                         Do
@@ -357,6 +365,8 @@ Public Class LerLog
                         Loop Until objReader.EndOfStream
                         objReader.Close()
                         Exit Sub
+                    Else
+                        ws_ok = False
                     End If
                 End If
                 If ws_função = "Ativo" Then
@@ -392,6 +402,7 @@ Public Class LerLog
                 End If
             Loop
             objReader.Close()
+            End Using
         Else
             ' ws_ok is left unchanged when the file is missing.
             MessageBox.Show("Arquivo não existe")

@@ -210,6 +210,9 @@ Handles TotalNota.KeyPress
                 MsgBox("Nota Fiscal Já Atualizada, Item Não Pode Ser Alterado.", MsgBoxStyle.Critical)
                 Exit Sub
             End If
+            If DataGridView1.SelectedRows.Count = 0 Then
+                Exit Sub
+            End If
             ws_ItemAtual = DataGridView1.SelectedRows(0).Cells(26).Value
 
             EditarItens()
@@ -232,6 +235,9 @@ Handles TotalNota.KeyPress
         If e.KeyCode = "46" Then
             If Itens.Enabled = False Then
                 MsgBox("Nota Fiscal Já Atualizada, Item Não Pode Ser Alterado.", MsgBoxStyle.Critical)
+                Exit Sub
+            End If
+            If DataGridView1.SelectedRows.Count = 0 Then
                 Exit Sub
             End If
             ws_Resposta = MsgBox("Confirma Exclusão do Produto: " & DataGridView1.SelectedRows(0).Cells(2).Value & "?", MsgBoxStyle.Question + MsgBoxStyle.YesNo)

@@ -45,6 +45,8 @@ Public Class Email
         'Simples modificaçao para alem de enviar o email para o cliente ja enviar uma copia
         'para o departamento comercial
 
+        Dim smtpGMail As SmtpClient = Nothing
+
         Try
             ' Adiciona destinatário (Email de Nome do Funcionario).
             Mailmsg.To.Add(New MailAddress(Destino))
@@ -70,12 +72,11 @@ Public Class Email
             Mailmsg.Body = Mensagem
 
             ' Envia o e-mail
-            Dim smtpGMail As SmtpClient
-
             smtpGMail = New SmtpClient(SMTP_Servidor)
 
 
-            smtpGMail.Credentials = New System.Net.NetworkCredential(Fu_le_Meuini("Orcamento", "usuario", 100), CripSenha(Fu_le_Meuini("Orcamento", "senha", 100).Trim)) 'Novo o mesmo ja existente
+            ' Autenticar=N (the settings' box unchecked) sends no login.
+            If UCase(Trim(Fu_le_Meuini("Orcamento", "Autenticar", 3))) <> "N" Then smtpGMail.Credentials = New System.Net.NetworkCredential(Fu_le_Meuini("Orcamento", "usuario", 100), CripSenha(Fu_le_Meuini("Orcamento", "senha", 100).Trim)) 'Novo o mesmo ja existente
             smtpGMail.Host = Fu_le_Meuini("orcamento", "smtp", 100).Trim ' server
             ' Only an uppercase "S" turns SSL on.
             If Trim(Fu_le_Meuini("Orcamento", "SSL", 3)) = "S" Then
@@ -103,6 +104,10 @@ Public Class Email
             ws_erro = 1
             Exit Function
         Finally
+
+        If smtpGMail IsNot Nothing Then
+            smtpGMail.Dispose()
+        End If
 
         ' Finally also runs after Exit Function. ws_erro keeps the success box from showing after
         ' an error.

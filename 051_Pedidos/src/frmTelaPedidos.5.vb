@@ -9,18 +9,20 @@ Partial Public Class frmTelaPedidos
         'PEGANDO O ULTIMO NUMERO DO PEDIDO
         Sql = "Select PedidoVenda from status"
         cmd = New OleDbCommand(Sql, Conexao)
-        MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+        MyDR = cmd.ExecuteReader()
 
         Try
             If MyDR.Read Then
                 ' The status row holds the last order number used. It is raised by one and written
                 ' back before any line of this order is inserted.
                 UltimoPedido1 = MyDR("PedidoVenda") + 1
+                MyDR.Close()
 
                 Sql = "update status set PedidoVenda = " & UltimoPedido1
                 cmd = New OleDbCommand(Sql, Conexao)
                 cmd.ExecuteNonQuery()
             End If
+            MyDR.Close()
 
         Catch ex As Exception
             MsgBox("Erro: " & ex.Message, MsgBoxStyle.Information)
@@ -51,12 +53,13 @@ Partial Public Class frmTelaPedidos
             Try
                 cmd = New OleDbCommand(Sql, Conexao)
                 cmd.Parameters.AddWithValue("?", cboxRepresentante.Text)
-                MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+                MyDR = cmd.ExecuteReader()
                 ' If the name has no match, CodigoDoRepresetante keeps whatever value it already
                 ' held.
                 If MyDR.Read Then
                     CodigoDoRepresetante = MyDR("código")
                 End If
+                MyDR.Close()
             Catch ex As Exception
                 MsgBox("Erro: " & ex.Message)
             End Try
@@ -67,10 +70,11 @@ Partial Public Class frmTelaPedidos
             Sql = "Select código from transportadora where empresa = ?"
             cmd = New OleDbCommand(Sql, Conexao)
             cmd.Parameters.AddWithValue("?", cboxTransporteTB1.Text)
-            MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+            MyDR = cmd.ExecuteReader()
             If MyDR.Read Then
                 CodigoTransportadoraTB1 = MyDR("código")
             End If
+            MyDR.Close()
         Else
             ' Zero goes straight into the SQL text when no carrier is chosen.
             CodigoTransportadoraTB1 = 0
@@ -79,10 +83,11 @@ Partial Public Class frmTelaPedidos
             Sql = "Select código from condições where descrição = ?"
             cmd = New OleDbCommand(Sql, Conexao)
             cmd.Parameters.AddWithValue("?", cboxCondPagtoTB1.Text)
-            MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+            MyDR = cmd.ExecuteReader()
             If MyDR.Read Then
                 CondigoCondicaoPagtoTB1 = MyDR("código")
             End If
+            MyDR.Close()
         Else
             ' Zero goes straight into the SQL text when no payment term is chosen.
             CondigoCondicaoPagtoTB1 = 0
@@ -91,13 +96,14 @@ Partial Public Class frmTelaPedidos
         Sql = "Select código from vendedores where nome = ?"
         cmd = New OleDbCommand(Sql, Conexao)
         cmd.Parameters.AddWithValue("?", cboxVendedorTB1.Text)
-        MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+        MyDR = cmd.ExecuteReader()
 
         ' If the salesperson name has no match, CodigoVendedorTB1 keeps whatever value it already
         ' held.
         If MyDR.Read Then
             CodigoVendedorTB1 = MyDR("código")
         End If
+        MyDR.Close()
 
 
         'Pegando os itens da tela de cadastro
@@ -137,7 +143,7 @@ Partial Public Class frmTelaPedidos
                 MySql += " Values(?, " & CodLancamento & ", ?, ?, " & CodigoVendedorTB1 & ",?,"
                 ' Pagto 2 and operação '4' are fixed for every pickup line. The date goes in as a
                 ' #...# literal.
-                MySql += "?,?,?,#" & Today & "#, 2, '4',?,'" & TimeOfDay & "',"
+                MySql += "?,?,?,#" & Today.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#, 2, '4',?,'" & TimeOfDay & "',"
                 MySql += "?," & CodigoTransportadoraTB1 & "," & CondigoCondicaoPagtoTB1 & ",?,?,?, ?,"
                 MySql += "?,?, " & dta & ",?,?," & CodigoDoRepresetante & ",?,?)"
 
@@ -193,7 +199,7 @@ Partial Public Class frmTelaPedidos
 
                 'gravando na tabela Pedidos para calcular comissao do vendedor
                 MySql += "Values(?, 00000, 00000, ?,"
-                MySql += "" & CodigoVendedorTB1 & ", " & QteTotal & ",?,?,#" & Today & "#,2, '4',?,'" & TimeOfDay & "',"
+                MySql += "" & CodigoVendedorTB1 & ", " & QteTotal & ",?,?,#" & Today.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,2, '4',?,'" & TimeOfDay & "',"
                 MySql += "?," & CodigoTransportadoraTB1 & "," & CondigoCondicaoPagtoTB1 & ",?,?, 0, 0,"
                 MySql += " 0, 0, " & dta & ",?,?," & CodigoDoRepresetante & ",?,?)"
 

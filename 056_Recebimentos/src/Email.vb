@@ -26,13 +26,15 @@ Public Class Email
             For x = 0 To Dest.Count() - 1
                 mailMessage.To.Add(Dest(x))
             Next
-            mailMessage.From = New MailAddress(ws_Email)
             mailMessage.Subject = Assunto
             mailMessage.Attachments.Add(New Attachment(Anexo))
             mailMessage.Body = Mensagem
             Try
+                ' MailAddress throws on a blank or malformed sender; the Catch below reports it.
+                mailMessage.From = New MailAddress(ws_Email)
                 Dim client As New SmtpClient(ws_SMTP)
-                client.Credentials = New Net.NetworkCredential(Fu_le_Meuini("recebimentos", "usuario", 100), Fu_le_Meuini("recebimentos", "senha", 100))
+                ' autenticar=N (the settings' box unchecked) sends no login.
+                If Fu_le_Meuini("recebimentos", "autenticar", 3).Trim.ToUpper <> "N" Then client.Credentials = New Net.NetworkCredential(Fu_le_Meuini("recebimentos", "usuario", 100), Fu_le_Meuini("recebimentos", "senha", 100))
                 ' SSL is on only when the value is "S", ignoring case and spaces.
                 If Fu_le_Meuini("recebimentos", "SSL", 3).Trim.ToUpper = "S" Then
                     client.EnableSsl = True

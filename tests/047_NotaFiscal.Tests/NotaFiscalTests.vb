@@ -240,6 +240,20 @@ Public Class NotaFiscalTests
         f.Dispose()
     End Sub
 
+    ' The Destinatário tab shows the customer's main address (lowest code), also when it was saved after the second.
+    <Fact>
+    Public Sub DestinatarioComOEnderecoPrincipalSalvoDepois()
+        Pedido()
+        Dados.Consultar("emp01.mdb", "delete from enderecos")
+        Dados.Consultar("emp01.mdb", "insert into enderecos (codcli, codigo, descricao, rua, numero, bairro, cidade, estado, cep) values (10, 2, 'ENTREGA', 'RUA DOIS', '7', 'CENTRO', 'SANTOS', 'SP', '11000000')")
+        Dados.Consultar("emp01.mdb", "insert into enderecos (codcli, codigo, descricao, rua, numero, bairro, cidade, estado, cep) values (10, 1, 'Principal', 'RUA UM', '10', 'CENTRO', 'SANTOS', 'SP', '11010000')")
+        Dim f = Tela()
+        C(Of TextBox)(f, "codcli").Text = "10"
+        Partes.Chamar(f, "Verifica_Cliente")
+        Assert.Equal("RUA UM", C(Of TextBox)(f, "DestinatárioRua").Text)
+        f.Dispose()
+    End Sub
+
     ' Nota Referência tab: Incluir (Button3) adds the referenced NF-e to FaturaRef and lists it.
     <Fact>
     Public Sub IncluirNotaReferenciada()
@@ -788,6 +802,28 @@ Public Class NotaFiscalTests
         Dim d = Partes.Formulário(Of FrmNfeDistribuição)()
         Partes.Chamar(d, "Button2_Click", Nothing, EventArgs.Empty)
         Assert.Equal(Chave, Dados.Consultar("emp01.mdb", "select chave from DistribuiçãoDFE"))
+    End Sub
+
+    ' Distribuição DF-e: a summary without vNF after one with it is kept with value 0, not the previous note's value.
+    <Fact>
+    Public Sub DistribuicaoDFeResumoSemValor()
+        ComMonitor()
+        File.WriteAllLines(Dados.Pasta & "sai.txt", {"OK: Documento localizado", "[DISTRIBUICAODFE]", "cStat=138", "ultNSU=2", "maxNSU=2", "indCont=0",
+            "[RESNFE001]", "NSU=000000000000001", "vNF=150", "[RESNFE002]", "NSU=000000000000002", ""})
+        Dim m = GetType(ProcuraNotas).Assembly.GetType("NotaFiscal.NotaFiscalEletronica")
+        Partes.Definir(m, "ws_função", "DistribuicaoDFe")
+        LerLog.log("", CStr(Partes.Membro(m, "PathSaiNfe")))
+        Assert.Equal(0D, CDec(Dados.Consultar("emp01.mdb", "select valor from DistribuiçãoDFE where nsu='000000000000002'")))
+    End Sub
+
+    ' Consulta CNPJ (F2) of a customer whose CNPJ the monitor refuses: no empty answer is shown as found.
+    <Fact>
+    Public Sub ConsultaCNPJRecusado()
+        Dim g = ComMonitor()
+        Dados.Consultar("emp01.mdb", "update clientes set cgccpf='11222333000100' where codigocliente=10")
+        Caixas.Textos.Clear()
+        Partes.Chamar(g, "procuraprodutos_KeyDown", Nothing, New KeyEventArgs(Keys.F2))
+        Assert.DoesNotContain("", Caixas.Textos)
     End Sub
 
     ' Relatório PDF: the period's invoices listed in App_Path\Arquivos\ListaFatura-*.pdf (Root.Reports).

@@ -571,4 +571,111 @@ Public Class NotaFiscalEntradaTests
         Assert.False(N.ws_ok)
     End Sub
 
+    ' Issue 99, helper B: mends of NotaFiscalEntrada.3.vb, NotaFiscalEntrada.9.vb and LerLog.vb.
+
+    <Fact>
+    Public Sub B99_EstornoLançaOMovimentoDoItem()
+        Dim f = Buscar()
+        Partes.Chamar(f, "Calcular_Click")
+        f.Atualizar.PerformClick()
+        f = Buscar()
+        f.Estornar.PerformClick()
+        Assert.Equal(-10.0, CDbl(V("select qte from movimento where codpro='00001' and tipo='E' and numdoc='100'")))
+    End Sub
+
+    <Fact>
+    Public Sub B99_EmpresaEmOutraPastaAbreONfeDaSuaPasta()
+        IO.Directory.CreateDirectory(Dados.Pasta & "filial")
+        IO.File.Copy(Dados.Pasta & "emp01.mdb", Dados.Pasta & "filial/emp02.mdb", True)
+        IO.File.Copy(Dados.Pasta & "nfe01.mdb", Dados.Pasta & "filial/nfe02.mdb", True)
+        Try
+            Dim banco = CStr(Dados.Consultar("empresa.mdb", "select bancodedados from empresa where código='1'")).Replace("emp01.mdb", "filial\emp02.mdb")
+            Dados.Consultar("empresa.mdb", "insert into empresa (código, empresa, fantasia, bancodedados, ativo) values ('2', 'FILIAL LTDA', 'FILIAL', ?, 'S')", banco)
+            Dim f = Tela()
+            f.comboEmpresas.SelectedValue = "2"
+            Assert.DoesNotContain("Atenção, Arquivo Nfe02, Não Encontrado.", Caixas.Textos)
+            Assert.Contains("filial\nfe02.mdb", N.ConnectionStringNfe)
+        Finally
+            IO.Directory.Delete(Dados.Pasta & "filial", True)
+        End Try
+    End Sub
+
+    ''' <summary>A distribution reply that is one error line reports the failure.</summary>
+    <Fact>
+    Public Sub B99_DistribuiçãoComRespostaDeErroFalha()
+        Dim resposta As String = Dados.Pasta & "resposta.txt"
+        IO.File.WriteAllText(resposta, "ERRO: Rejeicao: Consumo Indevido" & vbCrLf)
+        N.ws_função = "DistribuicaoDFe"
+        N.ws_ok = True
+        N.LerLog.log("", resposta)
+        Assert.False(N.ws_ok)
+        Assert.Contains("Consumo Indevido", N.Xmotivo)
+    End Sub
+
+    ''' <summary>A note summary without vNF is stored with valor 0, not the previous note's value.</summary>
+    <Fact>
+    Public Sub B99_DistribuiçãoSemValorNãoHerdaODaNotaAnterior()
+        Tela()
+        N.PathAcBrNfeMonitor = Dados.Pasta.TrimEnd("/"c)
+        IO.File.WriteAllText(Dados.Pasta & "SAI.TXT", String.Join(vbCrLf, {"OK: Documento localizado", "[DISTRIBUICAODFE]", "cStat=138",
+            "dhResp=01/03/2024 10:00:00", "indCont=0", "ultNSU=2", "maxNSU=2", "[RESNFE001]", "NSU=000000000000001", "chNFe=" & Chave, "xNome=FORNECEDOR CINCO",
+            "dhEmi=01/03/2024", "vNF=150,00", "[RESNFE002]", "NSU=000000000000002", "chNFe=" & Chave.Replace("321", "322"), "xNome=FORNECEDOR CINCO",
+            "dhEmi=01/03/2024", "cSitNFe=3", ""}))
+        N.ws_função = "DistribuicaoDFe"
+        Try
+            N.LerLog.log("", Dados.Pasta & "SAI.TXT")
+        Finally
+            IO.File.Delete(Dados.Pasta & "SAI.TXT")
+        End Try
+        Assert.Equal(150.0, CDbl(V("select valor from distribuiçãodfe where nsu='000000000000001'")))
+        Assert.Equal(0.0, CDbl(V("select valor from distribuiçãodfe where nsu='000000000000002'")))
+    End Sub
+
+    ' Issue 99, helper A: the reviewer's mends of ExplorarFornecedores, NotaFiscalEntrada.2 and ModuloNotaFiscalEntrada.
+
+    <Fact>
+    Public Sub Mend99A_DuploCliqueNaListaDeFornecedoresSemResultado()
+        Dim f = Tela()
+        f.LocalizarFor.PerformClick()
+        Dim x = Partes.Formulário(Of N.ExplorarFornecedores)()
+        Caixas.Esperar()
+        x.txtProcurar.Text = "NENHUM"
+        Assert.Equal(0, x.DataGridView1.Rows.Count)
+        Partes.Chamar(x, "DataGridView1_DoubleClick")
+        Assert.Equal("", f.CodFor.Text)
+    End Sub
+
+    <Fact>
+    Public Sub Mend99A_NotaComBaseDeSTSemValorDeSTAbre()
+        E("update entradas set baseicmssubst=5, valoricmssubst=null")
+        Dim f = Buscar()
+        Assert.Equal("FORNECEDOR CINCO", f.NomeFor.Text)
+        Assert.Equal(1, f.DataGridView1.Rows.Count)
+        Assert.Empty(Caixas.Textos)
+    End Sub
+
+    <Fact>
+    Public Sub Mend99A_DesdobrarComLançamentoAutomático()
+        IO.File.WriteAllText(Dados.Pasta & "estoque.ini", "[NotaFiscalEntrada]" & vbLf & "atualizarlancamento=S" & vbLf)
+        Produto("00002", "PORCA")
+        E("update itens_in set referência=' ', sittributaria2='000', cfop='1102', classificação='7318', pericm=18, baseicms=20, valicms=3.6")
+        Dim f = Buscar()
+        f.DataGridView1.Rows(0).Selected = True
+        Caixas.AoAbrir = Sub(x)
+                             If TypeOf x IsNot N.DesdobrarItem Then Return
+                             Dim d = DirectCast(x, N.DesdobrarItem)
+                             For Each p In {"1:4", "2:6"}
+                                 d.CodPro2.Text = p.Split(":"c)(0)
+                                 Enter(d.CodPro2)
+                                 d.Qtde2.Text = p.Split(":"c)(1)
+                                 d.Button5.PerformClick()
+                             Next
+                             d.Button1.PerformClick()
+                             If d.Visible Then d.Close()
+                         End Sub
+        f.Desdobrar.PerformClick()
+        Assert.Equal(6.0, CDbl(V("select qte from itens_in where nfiscal='100' and coditem='00002'")))
+        Assert.DoesNotContain(Caixas.Textos, Function(t) t.StartsWith("Erro"))
+    End Sub
+
 End Class

@@ -368,6 +368,21 @@ Public Class PedidosTests
     End Sub
 
     <Fact>
+    Public Sub TransferênciaLevaSóOsItensSemOCabeçalho()
+        Dados.Consultar("empresa.mdb", "insert into empresa (código, Empresa, fantasia, TipoBcoDados, NomeDoBanco, Servidor, ativo) values ('2', 'FILIAL LTDA', 'FILIAL', 'SQL', 'emp02', 'servidor', 'S')")
+        File.Copy(Dados.Pasta & "emp01.mdb", Dados.Pasta & "emp02.mdb", True)
+        Item("P1", 1, 2, 5)
+        Tela()
+        Dialogo(Of FrmTransferirEstoque)(Sub(x)
+                                             x.ComboFilial.SelectedValue = "2"
+                                             Partes.Chamar(x, "Button1_Click")
+                                         End Sub)
+        Gravar(9)
+        Assert.Equal(1, CInt(Dados.Consultar("emp02.mdb", "select count(*) from ajuste")))
+        Assert.Equal(1, CInt(Q("select count(*) from ajuste")))
+    End Sub
+
+    <Fact>
     Public Sub FaturarParteDoItemDeixaORestoNumaNovaLinha()
         Item("P1", 1, 3, 5)
         Tela()
@@ -379,6 +394,19 @@ Public Class PedidosTests
         Assert.Equal(1.0, CDbl(W("select qte from Pedido1 where lançamento = 1")))
         Assert.Equal(1.0, CDbl(W("select faturar from Pedido1 where lançamento = 1")))
         Assert.Equal(2.0, CDbl(W("select faltas from Pedido1 where lançamento = 2")))
+    End Sub
+
+    <Fact>
+    Public Sub FaturarComVírgulaAcimaDaQuantidadeÉRecusado()
+        Item("P1", 1, 3, 5)
+        Tela()
+        Dialogo(Of FrmFaturarParcial)(Sub(x)
+                                          x.TxtFaturar.Text = "3,5"
+                                          Partes.Chamar(x, "Button1_Click")
+                                      End Sub)
+        Partes.Chamar(f, "FaturarItem_Click")
+        Assert.Contains("Quantidade a Faturar Inválida.", Caixas.Textos)
+        Assert.Equal(3.0, CDbl(W("select qte from Pedido1 where lançamento = 1")))
     End Sub
 
     <Fact>
@@ -399,6 +427,39 @@ Public Class PedidosTests
         Assert.Equal(20.0, CDbl(Q("select largura from pedidosVolume where volumes = 2")))
         Assert.Equal(2.0, CDbl(Q("select pesototal from pedidosVolume where volumes = 2")))
         Assert.Equal(25.5D, CDec(W("select valor from Pedido1 where descrição = 'FRETE(MP)'")))
+    End Sub
+
+    <Fact>
+    Public Sub FreteExcluiTodosOsVolumesSelecionados()
+        Tela()
+        Dialogo(Of CalcularFrete)(Sub(x)
+                                      x.txtQtdeVolumes.Text = "2"
+                                      x.txtAltura.Text = "10"
+                                      x.txtLargura.Text = "20"
+                                      x.txtComprimento.Text = "30"
+                                      x.txtPeso.Text = "2"
+                                      Partes.Chamar(x, "Button6_Click_2")
+                                      x.DataGridVolumes.SelectAll()
+                                      Partes.Chamar(x, "Button8_Click_1")
+                                  End Sub)
+        Partes.Chamar(f, "BtnCalcularFrete_Click")
+        Assert.Equal(0, CInt(Q("select count(*) from pedidosVolume")))
+    End Sub
+
+    <Fact>
+    Public Sub FreteCepDigitadoComHífenFicaComoFoiDigitado()
+        E("insert into enderecos (codcli, codigo) values (0, 1)")
+        Dim servidor = ServidorCep("<cep>30130-000</cep><localidade>Belo Horizonte</localidade><uf>MG</uf>")
+        Dim cep As String = Nothing
+        Tela()
+        Dialogo(Of CalcularFrete)(Sub(x)
+                                      x.txtCep.Text = "30130-000"
+                                      Partes.Chamar(x, "txtCep_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+                                      cep = x.txtCep.Text
+                                  End Sub)
+        Partes.Chamar(f, "BtnCalcularFrete_Click")
+        servidor.Close()
+        Assert.Equal("30130-000", cep)
     End Sub
 
     <Fact>
@@ -691,5 +752,41 @@ Public Class PedidosTests
         LerLog.log("", resposta)
         Assert.Equal("ERRO: SAT nao inicializado" & vbCrLf, ModuloPedidos.Xmotivo)
         Assert.Equal("1", ModuloPedidos.ws_erro)
+    End Sub
+    ''' <summary>An item with no NCM and a customer with no CNPJ/CPF still print in the period's report.</summary>
+    <Fact>
+    Public Sub Mend99F_RelatórioComItemSemNcmEClienteSemCnpjGeraOPdf()
+        E("update produtos set ncm = Null")
+        E("update clientes set cgccpf = Null")
+        Pedido(50, "P1")
+        Dim pdf As String = Dados.Pasta & "pedidos-" & Environment.MachineName & ".pdf"
+        File.Delete(pdf)
+        Tela()
+        Dialogo(Of FrmRelatóriosPedidos)(Sub(x)
+                                             x.CheckPeríodo.Checked = True
+                                             x.PeríodoInicial.Value = Today.AddDays(-1)
+                                             x.PeríodoFinal.Value = Today.AddDays(1)
+                                             Partes.Chamar(x, "BtnImprimir_Click")
+                                         End Sub)
+        Partes.Chamar(f, "Relatórios_Click")
+        Assert.True(File.Exists(pdf))
+    End Sub
+
+    ''' <summary>Answering No to replacing the order's pickup keeps it as it was, with no second copy of its lines.</summary>
+    <Fact>
+    Public Sub Mend99F_RetiraMantidaQuandoNãoSubstitui()
+        Pedido(50, "P1", "P2")
+        For Each produto In {"P1", "P2"}
+            E("insert into retirada (cliente, pedido, produto, qte, flag) values (10, '50', ?, 2, '0')", produto)
+        Next
+        Tela()
+        Dialogo(Of FrmLembrete)(Sub(x) Return)
+        Caixas.AoResponder = Sub(texto) If texto.StartsWith("Atenção! Já existe retira") Then Caixas.Respostas.Enqueue(DialogResult.No)
+        f.txtPedNumTB1.Text = "50"
+        Partes.Chamar(f, "ChamaPedido_TB1")
+        Gravar(4)
+        Caixas.AoResponder = Nothing
+        Assert.Contains("Atenção! Já existe retira para este número de pedido, confirma substituição?", Caixas.Textos)
+        Assert.Equal(2, CInt(Q("select count(*) from retirada where pedido = '50'")))
     End Sub
 End Class
