@@ -571,10 +571,8 @@ Public Class NotaFiscalEntradaTests
         Assert.False(N.ws_ok)
     End Sub
 
-    ' Issue 99, helper B: mends of NotaFiscalEntrada.3.vb, NotaFiscalEntrada.9.vb and LerLog.vb.
-
     <Fact>
-    Public Sub B99_EstornoLançaOMovimentoDoItem()
+    Public Sub EstornoLançaOMovimentoDoItem()
         Dim f = Buscar()
         Partes.Chamar(f, "Calcular_Click")
         f.Atualizar.PerformClick()
@@ -584,7 +582,7 @@ Public Class NotaFiscalEntradaTests
     End Sub
 
     <Fact>
-    Public Sub B99_EmpresaEmOutraPastaAbreONfeDaSuaPasta()
+    Public Sub EmpresaEmOutraPastaAbreONfeDaSuaPasta()
         IO.Directory.CreateDirectory(Dados.Pasta & "filial")
         IO.File.Copy(Dados.Pasta & "emp01.mdb", Dados.Pasta & "filial/emp02.mdb", True)
         IO.File.Copy(Dados.Pasta & "nfe01.mdb", Dados.Pasta & "filial/nfe02.mdb", True)
@@ -602,7 +600,7 @@ Public Class NotaFiscalEntradaTests
 
     ''' <summary>A distribution reply that is one error line reports the failure.</summary>
     <Fact>
-    Public Sub B99_DistribuiçãoComRespostaDeErroFalha()
+    Public Sub DistribuiçãoComRespostaDeErroFalha()
         Dim resposta As String = Dados.Pasta & "resposta.txt"
         IO.File.WriteAllText(resposta, "ERRO: Rejeicao: Consumo Indevido" & vbCrLf)
         N.ws_função = "DistribuicaoDFe"
@@ -614,7 +612,7 @@ Public Class NotaFiscalEntradaTests
 
     ''' <summary>A note summary without vNF is stored with valor 0, not the previous note's value.</summary>
     <Fact>
-    Public Sub B99_DistribuiçãoSemValorNãoHerdaODaNotaAnterior()
+    Public Sub DistribuiçãoSemValorNãoHerdaODaNotaAnterior()
         Tela()
         N.PathAcBrNfeMonitor = Dados.Pasta.TrimEnd("/"c)
         IO.File.WriteAllText(Dados.Pasta & "SAI.TXT", String.Join(vbCrLf, {"OK: Documento localizado", "[DISTRIBUICAODFE]", "cStat=138",
@@ -631,10 +629,8 @@ Public Class NotaFiscalEntradaTests
         Assert.Equal(0.0, CDbl(V("select valor from distribuiçãodfe where nsu='000000000000002'")))
     End Sub
 
-    ' Issue 99, helper A: the reviewer's mends of ExplorarFornecedores, NotaFiscalEntrada.2 and ModuloNotaFiscalEntrada.
-
     <Fact>
-    Public Sub Mend99A_DuploCliqueNaListaDeFornecedoresSemResultado()
+    Public Sub DuploCliqueNaListaDeFornecedoresSemResultado()
         Dim f = Tela()
         f.LocalizarFor.PerformClick()
         Dim x = Partes.Formulário(Of N.ExplorarFornecedores)()
@@ -646,7 +642,7 @@ Public Class NotaFiscalEntradaTests
     End Sub
 
     <Fact>
-    Public Sub Mend99A_NotaComBaseDeSTSemValorDeSTAbre()
+    Public Sub NotaComBaseDeSTSemValorDeSTAbre()
         E("update entradas set baseicmssubst=5, valoricmssubst=null")
         Dim f = Buscar()
         Assert.Equal("FORNECEDOR CINCO", f.NomeFor.Text)
@@ -655,7 +651,7 @@ Public Class NotaFiscalEntradaTests
     End Sub
 
     <Fact>
-    Public Sub Mend99A_DesdobrarComLançamentoAutomático()
+    Public Sub DesdobrarComLançamentoAutomático()
         IO.File.WriteAllText(Dados.Pasta & "estoque.ini", "[NotaFiscalEntrada]" & vbLf & "atualizarlancamento=S" & vbLf)
         Produto("00002", "PORCA")
         E("update itens_in set referência=' ', sittributaria2='000', cfop='1102', classificação='7318', pericm=18, baseicms=20, valicms=3.6")

@@ -755,7 +755,7 @@ Public Class PedidosTests
     End Sub
     ''' <summary>An item with no NCM and a customer with no CNPJ/CPF still print in the period's report.</summary>
     <Fact>
-    Public Sub Mend99F_RelatórioComItemSemNcmEClienteSemCnpjGeraOPdf()
+    Public Sub RelatórioComItemSemNcmEClienteSemCnpjGeraOPdf()
         E("update produtos set ncm = Null")
         E("update clientes set cgccpf = Null")
         Pedido(50, "P1")
@@ -774,7 +774,7 @@ Public Class PedidosTests
 
     ''' <summary>Answering No to replacing the order's pickup keeps it as it was, with no second copy of its lines.</summary>
     <Fact>
-    Public Sub Mend99F_RetiraMantidaQuandoNãoSubstitui()
+    Public Sub RetiraMantidaQuandoNãoSubstitui()
         Pedido(50, "P1", "P2")
         For Each produto In {"P1", "P2"}
             E("insert into retirada (cliente, pedido, produto, qte, flag) values (10, '50', ?, 2, '0')", produto)
