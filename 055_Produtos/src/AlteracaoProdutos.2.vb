@@ -507,7 +507,7 @@ Partial Public Class AlteracaoProdutos
                 End If
             Else
                 If TipoBcoDados = "SQL" Then
-                    ws_opção = ws_opção & " estoque_ultqte=estoque_ultqte + (estoque_ultqte * '" & ParaLiteralSql(TxtQtdeAtacado.Text.Replace(",", ".")) & "' / 100 "
+                    ws_opção = ws_opção & " estoque_ultqte=estoque_ultqte + (estoque_ultqte * '" & ParaLiteralSql(TxtQtdeAtacado.Text.Replace(",", ".")) & "') / 100 "
                 Else
                     ws_opção = ws_opção & " estoque_ultqte=estoque_ultqte + (estoque_ultqte * '" & (TxtQtdeAtacado.Text / 100) & "')"
                 End If
@@ -559,7 +559,7 @@ Partial Public Class AlteracaoProdutos
 
                 ' Prefix plus product code. A five-digit code gives the 12 digits the check
                 ' digit is worked out from. Code 12345 gives 200000012345.
-                CodBarras = "2000000" & Trim(DataGridView1.Rows(i).Cells(0).Value.ToString)
+                CodBarras = "2" & Trim(DataGridView1.Rows(i).Cells(0).Value.ToString).PadLeft(11, "0"c)
                 ' Weights alternate 1 and 3 over positions 1 to 12. For 200000012345 that is 2
                 ' + 1*3 + 2 + 3*3 + 4 + 5*3 = 35.
                 Soma = (Mid(CodBarras, 1, 1) * 1) 'Pares
@@ -609,6 +609,7 @@ Partial Public Class AlteracaoProdutos
                     MsgBox("Erro durante atualização do código de barras do produto: " & DataGridView1.Rows(i).Cells(0).Value.ToString & " " & Err.Description)
                 End Try
             Next i
+            Conexao.Close()
 
             MsgBox("Foram gerados " & y & " código de barras.", vbInformation)
             Exit Sub
@@ -669,7 +670,7 @@ Partial Public Class AlteracaoProdutos
                                    & "'," & ws_opção & ws_filtro
 
             Else
-                MySql = " update produtos set estoque_cadastro=#" & Today.ToShortDateString _
+                MySql = " update produtos set estoque_cadastro=#" & Today.ToString("yyyy-MM-dd", System.Globalization.CultureInfo.InvariantCulture) _
                 & "#," & ws_opção & ws_filtro
             End If
 
@@ -683,6 +684,7 @@ Partial Public Class AlteracaoProdutos
                     cmd.Connection.Open()
 
                     Registros = cmd.ExecuteNonQuery()
+                    Conexao.Close()
                 Else
                     CatalogoProdutos.AtualizarFilial_Lote(MySql)
                 End If
@@ -693,6 +695,7 @@ Partial Public Class AlteracaoProdutos
                 cmd.Connection.Open()
 
                 Registros = cmd.ExecuteNonQuery()
+                Conexao.Close()
             End If
 
             MsgBox("Operação Concluída: " & Registros & " Processados.", vbInformation, "Garmevio")
