@@ -12,6 +12,7 @@ Partial Public Class AlteracaoProdutos
         ' Dir returns an empty string when the file does not exist.
         If Dir(ModuloProduto.App_Path() & "\" & "cest.mdb") = "" Then
             MsgBox("Arquivo CEST.MDB Não Localizado em " & ModuloProduto.App_Path(), MsgBoxStyle.Critical)
+            Exit Sub
         Else
 
             If MsgBox("Deseja Importar Cest padrão para todos os produtos ? , Esta Operação Poderá Levar Alguns Minutos para Processar, Confirma?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
@@ -31,6 +32,7 @@ Partial Public Class AlteracaoProdutos
             ModuloProduto.MyDR = ModuloProduto.cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If Not ModuloProduto.MyDR.HasRows Then
                 MsgBox("Cest Não Encontrados.", MsgBoxStyle.Information)
+                ModuloProduto.MyDR.Close()
                 ' This returns before the wait cursor is set, so there is no cursor to restore.
                 Exit Sub
             End If
@@ -114,6 +116,7 @@ Partial Public Class AlteracaoProdutos
                         ModuloProduto.cmd.Parameters.AddWithValue("?", CStr(TimeOfDay))
                         ModuloProduto.cmd.Connection.Open()
                         ModuloProduto.cmd.ExecuteNonQuery()
+                        ModuloProduto.Conexao.Close()
                     End If
                     If CheckPrecoPromocao.Checked = True Then
                         ModuloProduto.MySql = " insert into preços(produto,descrição,valor,alteração,hora) values (?,'Promocao',?,?,?)"
@@ -125,6 +128,7 @@ Partial Public Class AlteracaoProdutos
                         ModuloProduto.cmd.Parameters.AddWithValue("?", CStr(TimeOfDay))
                         ModuloProduto.cmd.Connection.Open()
                         ModuloProduto.cmd.ExecuteNonQuery()
+                        ModuloProduto.Conexao.Close()
                     End If
 
                     If CheckPrecoTabela.Checked = True Then
@@ -137,6 +141,7 @@ Partial Public Class AlteracaoProdutos
                         ModuloProduto.cmd.Parameters.AddWithValue("?", CStr(TimeOfDay))
                         ModuloProduto.cmd.Connection.Open()
                         ModuloProduto.cmd.ExecuteNonQuery()
+                        ModuloProduto.Conexao.Close()
                     End If
 
                     If ChkPrecoAtacado.Checked = True Then
@@ -150,10 +155,12 @@ Partial Public Class AlteracaoProdutos
                         ModuloProduto.cmd.Parameters.AddWithValue("?", CStr(TimeOfDay))
                         ModuloProduto.cmd.Connection.Open()
                         ModuloProduto.cmd.ExecuteNonQuery()
+                        ModuloProduto.Conexao.Close()
                     End If
                 Loop
 
             End If
+            ModuloProduto.MyDR.Close()
             ModuloProduto.Conexao.Close()
 
         Catch ex As Exception
@@ -162,6 +169,7 @@ Partial Public Class AlteracaoProdutos
             MsgBox("Erro Durante Leitura da Tabela Produtos " & Err.Description, MsgBoxStyle.Critical)
         Finally
             If ModuloProduto.Conexao.State = ConnectionState.Open Then ModuloProduto.Conexao.Close()
+            If cmdBusca.Connection.State = ConnectionState.Open Then cmdBusca.Connection.Close()
         End Try
     End Sub
     ''' <summary>
@@ -189,12 +197,16 @@ Partial Public Class AlteracaoProdutos
                 ' When there is no match, the caller sees ws_opção = "Incluir" and a new code one
                 ' above the current maximum.
                 ModuloProduto.ws_opção = "Incluir"
-                ModuloProduto.MySql = " select max(codigoCliente) as [CodigoMax] from clientes "
+                ModuloProduto.MySql = " select max(" & CódigoRetorno & ") as [CodigoMax] from " & Nome & " "
                 ModuloProduto.cmd = New OleDb.OleDbCommand(ModuloProduto.MySql, ModuloProduto.Conexao)
                 ModuloProduto.cmd.Connection.Open()
                 ModuloProduto.MyDR = ModuloProduto.cmd.ExecuteReader(CommandBehavior.CloseConnection)
                 If ModuloProduto.MyDR.Read Then
-                    ModuloProduto.ws_codigocombo = ModuloProduto.MyDR("CodigoMax") + 1
+                    If IsDBNull(ModuloProduto.MyDR("CodigoMax")) Then
+                        ModuloProduto.ws_codigocombo = 1
+                    Else
+                        ModuloProduto.ws_codigocombo = ModuloProduto.MyDR("CodigoMax") + 1
+                    End If
                 End If
 
             End If
