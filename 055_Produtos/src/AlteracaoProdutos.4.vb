@@ -122,9 +122,9 @@ Partial Public Class AlteracaoProdutos
         If e.KeyChar = Convert.ToChar(13) Then
             e.Handled = True
 
-            ' Blank text is left blank because FormatNumber needs a number; any other non-numeric
-            ' text makes it throw here.
-            If Trim(txtCustoMedio.Text) <> "" Then
+            ' Blank or other non-numeric text is left as typed because FormatNumber needs a
+            ' number.
+            If Trim(txtCustoMedio.Text) <> "" AndAlso IsNumeric(txtCustoMedio.Text) Then
                 ' Formats with two decimals in the current culture, so under pt-BR "1234,5"
                 ' becomes "1.234,50".
                 txtCustoMedio.Text = FormatNumber(txtCustoMedio.Text, 2)
@@ -170,7 +170,7 @@ Partial Public Class AlteracaoProdutos
         If e.KeyChar = Convert.ToChar(13) Then
             e.Handled = True
 
-            If Trim(txtPrecoAVista.Text) <> "" Then
+            If Trim(txtPrecoAVista.Text) <> "" AndAlso IsNumeric(txtPrecoAVista.Text) Then
                 txtPrecoAVista.Text = FormatNumber(txtPrecoAVista.Text, 2)
             End If
 
@@ -223,7 +223,7 @@ Partial Public Class AlteracaoProdutos
             e.Handled = True
 
             ' The quantity is also shown with two decimals, so "3" becomes "3,00" under pt-BR.
-            If Trim(TxtQtdeAtacado.Text) <> "" Then
+            If Trim(TxtQtdeAtacado.Text) <> "" AndAlso IsNumeric(TxtQtdeAtacado.Text) Then
                 TxtQtdeAtacado.Text = FormatNumber(TxtQtdeAtacado.Text, 2)
             End If
 
