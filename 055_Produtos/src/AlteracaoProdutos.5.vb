@@ -10,18 +10,18 @@ Partial Public Class AlteracaoProdutos
                 MsgBox("Favor Selecionar Código Inicial e Final dos Produtos.", MsgBoxStyle.Critical, "Garmevio")
                 Exit Sub
             End If
-            ws_filtro = " where estoque_codigo between '" & txtCodigo1.Text & "' and '" & txtCodigo2.Text & "'"
+            ws_filtro = " where estoque_codigo between '" & txtCodigo1.Text.Replace("'", "''") & "' and '" & txtCodigo2.Text.Replace("'", "''") & "'"
         Else
             If Trim(txtReferencia1.Text) = "" Or Trim(txtReferencia2.Text) = "" Then
                 MsgBox("Favor Selecionar Referência Inicial e Final dos Produtos.", MsgBoxStyle.Critical, "Garmevio")
                 Exit Sub
             End If
-            ws_filtro = " where estoque_referência between '" & txtReferencia1.Text & "' and '" & txtReferencia2.Text & "'"
+            ws_filtro = " where estoque_referência between '" & txtReferencia1.Text.Replace("'", "''") & "' and '" & txtReferencia2.Text.Replace("'", "''") & "'"
         End If
 
-        If TxtFiltroDescrição.Text.Trim <> "" Then ws_filtro = ws_filtro & " and estoque_descrição like '%" & TxtFiltroDescrição.Text.Trim & "%' "
+        If TxtFiltroDescrição.Text.Trim <> "" Then ws_filtro = ws_filtro & " and estoque_descrição like '%" & TxtFiltroDescrição.Text.Trim.Replace("'", "''") & "%' "
 
-        If TxtFiltroNãoDescrição.Text.Trim <> "" Then ws_filtro = ws_filtro & " and estoque_descrição not like '%" & TxtFiltroNãoDescrição.Text.Trim & "%' "
+        If TxtFiltroNãoDescrição.Text.Trim <> "" Then ws_filtro = ws_filtro & " and estoque_descrição not like '%" & TxtFiltroNãoDescrição.Text.Trim.Replace("'", "''") & "%' "
 
         If txtLinha.Text <> "" Then
             VerificarCombos("linha", txtLinha.Text, "linha_descricao", "linha_codigo")
@@ -40,51 +40,51 @@ Partial Public Class AlteracaoProdutos
         If ComboCampos.SelectedIndex <> -1 Then
             Select Case ComboCampos.Text.Trim
                 Case "Ativo" : ws_filtro = ws_filtro & " and  estoque_ativo=1 "
-                Case "CEST" : ws_filtro = ws_filtro & " and  cest" & ComboSinal.Text & "'" & TxtCampo.Text.Trim & "' "
-                Case "CST" : ws_filtro = ws_filtro & " and  sittributária" & ComboSinal.Text & "'" & TxtCampo.Text.Trim & "' "
-                Case "ECF" : ws_filtro = ws_filtro & " and  cfop " & ComboSinal.Text & "'" & TxtCampo.Text.Trim & "' "
+                Case "CEST" : ws_filtro = ws_filtro & " and  cest" & ComboSinal.Text & "'" & TxtCampo.Text.Trim.Replace("'", "''") & "' "
+                Case "CST" : ws_filtro = ws_filtro & " and  sittributária" & ComboSinal.Text & "'" & TxtCampo.Text.Trim.Replace("'", "''") & "' "
+                Case "ECF" : ws_filtro = ws_filtro & " and  cfop " & ComboSinal.Text & "'" & TxtCampo.Text.Trim.Replace("'", "''") & "' "
                 Case "Estoque Mínimo" : ws_filtro = ws_filtro & "  and  estoque_minimo" & ComboSinal.Text & Val(TxtCampo.Text.Trim) & " "
-                Case "NCM" : ws_filtro = ws_filtro & " and  NCM" & ComboSinal.Text & "'" & TxtCampo.Text.Trim & "' "
+                Case "NCM" : ws_filtro = ws_filtro & " and  NCM" & ComboSinal.Text & "'" & TxtCampo.Text.Trim.Replace("'", "''") & "' "
                 Case "Pacote" : ws_filtro = ws_filtro & " and  (pacote" & ComboSinal.Text & Val(TxtCampo.Text.Trim) & " " : ws_filtro = ws_filtro & " or  pacote is null) "
                 Case "Preço a Vista"
                     If TxtCampo.Text.Trim = "" Then
                         TxtCampo.Text = 0
                     End If
-                    ws_filtro = ws_filtro & " and  estoque_avista" & ComboSinal.Text & TxtCampo.Text.Trim & " "
+                    ws_filtro = ws_filtro & " and  estoque_avista" & ComboSinal.Text & Str(Val(TxtCampo.Text.Trim.Replace(",", "."))) & " "
                 Case "Preço Tabela"
                     If TxtCampo.Text.Trim = "" Then
                         TxtCampo.Text = 0
                     End If
-                    ws_filtro = ws_filtro & " and  estoque_tabela" & ComboSinal.Text & TxtCampo.Text.Trim & " "
+                    ws_filtro = ws_filtro & " and  estoque_tabela" & ComboSinal.Text & Str(Val(TxtCampo.Text.Trim.Replace(",", "."))) & " "
                 Case "Preço Promoção"
                     If TxtCampo.Text.Trim = "" Then
                         TxtCampo.Text = 0
                     End If
-                    ws_filtro = ws_filtro & " and  estoque_promocao" & ComboSinal.Text & TxtCampo.Text.Trim & " "
+                    ws_filtro = ws_filtro & " and  estoque_promocao" & ComboSinal.Text & Str(Val(TxtCampo.Text.Trim.Replace(",", "."))) & " "
                 Case "Preço Atacado"
                     If TxtCampo.Text.Trim = "" Then
                         TxtCampo.Text = 0
                     End If
-                    ws_filtro = ws_filtro & " and  estoque_desconto" & ComboSinal.Text & TxtCampo.Text.Trim & " "
+                    ws_filtro = ws_filtro & " and  estoque_desconto" & ComboSinal.Text & Str(Val(TxtCampo.Text.Trim.Replace(",", "."))) & " "
                 Case "Preço Site"
                     If TxtCampo.Text.Trim = "" Then
                         TxtCampo.Text = 0
                     End If
-                    ws_filtro = ws_filtro & " and  preçosite" & ComboSinal.Text & TxtCampo.Text.Trim & " "
+                    ws_filtro = ws_filtro & " and  preçosite" & ComboSinal.Text & Str(Val(TxtCampo.Text.Trim.Replace(",", "."))) & " "
                 Case "Qtde Atacado"
                     If TxtCampo.Text.Trim = "" Then
                         TxtCampo.Text = 0
                     End If
                     ws_filtro = ws_filtro & " and  estoque_ultqte" & ComboSinal.Text & "'" & Val(TxtCampo.Text.Trim) & "' "
-                Case "Unidade" : ws_filtro = ws_filtro & " and  estoque_unidade='" & TxtCampo.Text.Trim & "' "
-                Case "Código Barras" : ws_filtro = ws_filtro & " and  estoque_codbarras='" & TxtCampo.Text.Trim & "' "
-                Case "CST Pis/Cofins" : ws_filtro = ws_filtro & " and  cstPis ='" & TxtCampo.Text.Trim & "' "
+                Case "Unidade" : ws_filtro = ws_filtro & " and  estoque_unidade='" & TxtCampo.Text.Trim.Replace("'", "''") & "' "
+                Case "Código Barras" : ws_filtro = ws_filtro & " and  estoque_codbarras='" & TxtCampo.Text.Trim.Replace("'", "''") & "' "
+                Case "CST Pis/Cofins" : ws_filtro = ws_filtro & " and  cstPis ='" & TxtCampo.Text.Trim.Replace("'", "''") & "' "
                 Case "Data Alteração" : If IsDate(TxtCampo.Text.Trim) Then ws_filtro = ws_filtro & " and  estoque_cadastro " & ComboSinal.Text & "'" & ConverteDataSQL(TxtCampo.Text.Trim) & "' "
                 Case "Ultimo Custo"
                     If TxtCampo.Text.Trim = "" Then
                         TxtCampo.Text = 0
                     End If
-                    ws_filtro = ws_filtro & " and  estoque_ultcusto" & ComboSinal.Text & "'" & TxtCampo.Text.Trim.Replace(",", ".") & "' "
+                    ws_filtro = ws_filtro & " and  estoque_ultcusto" & ComboSinal.Text & "'" & TxtCampo.Text.Trim.Replace(",", ".").Replace("'", "''") & "' "
             End Select
         End If
 
