@@ -77,6 +77,7 @@ Partial Public Class CatalogoProdutos
                             MsgBox("Aliquota de Impostos, Não Localizada na Tabela de Impostos(IBPT), Verificar NCM (Classificação Fiscal).", MsgBoxStyle.Critical)
                         End If
                     Catch erro As Exception
+                        cmd.Connection.Close()
                         MsgBox("Erro: " & Err.Description)
                     End Try
                     MyDR.Close()
@@ -101,6 +102,8 @@ Partial Public Class CatalogoProdutos
                             lblNcm.Text = "NCM - Classificação Fiscal, Não Encontrado na tabela IBPT, Verificar."
                         End If
                     Catch ex As Exception
+                        lblNcm.Text = ""
+                        MsgBox("Erro: " & ex.Message)
                     End Try
                     MyDR.Close()
                 End If
