@@ -88,7 +88,7 @@ Partial Public Class CatalogoProdutos
                     " from pedidos" & _
                     " where faturado=0" & _
                     " and produto =?" & _
-                    " and data >='" & Today.AddDays(-90) & "'"
+                    " and data >='" & ConverteDataSQL(Today.AddDays(-90)) & "'"
         Else
             MySql = " select sum(qte) as Qte" & _
                      " from pedidos" & _
@@ -149,6 +149,8 @@ Partial Public Class CatalogoProdutos
 
         Catch ex As Exception
             MsgBox("erro: " & Err.Description)
+        Finally
+            If MyDR2 IsNot Nothing Then MyDR2.Close()
         End Try
     End Sub
 
@@ -314,7 +316,8 @@ Partial Public Class CatalogoProdutos
             MsgBox("Erro Durante Leitura da Tabela: " & NomeTabela & " " & Err.Description, vbCritical)
             Exit Sub
         Finally
-
+            If MyDrCombo IsNot Nothing Then MyDrCombo.Close()
+            If Conexao.State = ConnectionState.Open Then Conexao.Close()
         End Try
     End Sub
 
@@ -352,11 +355,12 @@ Partial Public Class CatalogoProdutos
                         If MyDR.Read Then
                             lblNcm.Text = MyDR("descricao")
                         Else
-                            ' An exception is swallowed silently, which leaves lblNcm showing its
-                            ' previous text.
+                            ' An exception clears lblNcm and shows the error message.
                             lblNcm.Text = "NCM - Não Encontrado no Arquivo IBPT."
                         End If
                     Catch ex As Exception
+                        lblNcm.Text = ""
+                        MsgBox("erro: " & Err.Description)
                     End Try
                     MyDR.Close()
                 End If
