@@ -161,14 +161,14 @@ Partial Public Class CatalogoProdutos
         End If
         ' This length check runs before dots are removed. A dotted value such as "28.038.00"
         ' passes here and is checked again as "2803800" further down.
-        If txtCest.Text.Trim() <> "" And txtCest.Text.Length < 7 Then
+        If txtCest.Text.Trim() <> "" And txtCest.Text.Trim() <> "0" And txtCest.Text.Length < 7 Then
             MsgBox("Atenção! verificar código CEST, deve conter 7 digitos.", vbCritical)
             txtCest.Focus() : ws_erro = 1 : Exit Sub
         End If
-        ' The 100 limit is written with the decimal separator used for each database type. CDbl
-        ' parses it with the current culture, and exceeding the limit only warns.
+        ' The SQL branch compares against a numeric 100; the other branch writes the limit with a
+        ' comma decimal separator. CDbl parses with the current culture, and exceeding the limit only warns.
         If TipoBcoDados = "SQL" Then
-            If CDbl(Tributo.Text) > CDbl("100.00") Or CDbl(TributoST.Text) > CDbl("100.00") Then
+            If CDbl(Tributo.Text) > 100 Or CDbl(TributoST.Text) > 100 Then
                 MsgBox("Atenção! Verificar valores do Imposto IBPT.", vbCritical)
             End If
         Else
