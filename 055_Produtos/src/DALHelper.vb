@@ -15,13 +15,23 @@ Public Class DALHelper
         ' Service name of the named instance SQLEXPRESS.
         Dim service As New ServiceController("MSSQL$SQLEXPRESS")
         ' The whole test reduces to Status = Running. Stopped, Paused and pending states all go on
-        ' to Start.
+        ' to the Else branch.
         If (service.Status = ServiceControllerStatus.Running AndAlso service.Status <> ServiceControllerStatus.Stopped) AndAlso Not service.Status = ServiceControllerStatus.Paused Then
             Return False
         Else
-            ' Start does not wait for the service to reach Running. True only means it was not
+            ' The service is brought to Running before returning. True only means it was not
             ' running when checked.
-            service.Start()
+            If service.Status = ServiceControllerStatus.StopPending Then
+                service.WaitForStatus(ServiceControllerStatus.Stopped)
+            ElseIf service.Status = ServiceControllerStatus.PausePending Then
+                service.WaitForStatus(ServiceControllerStatus.Paused)
+            End If
+            If service.Status = ServiceControllerStatus.Paused Then
+                service.Continue()
+            ElseIf service.Status = ServiceControllerStatus.Stopped Then
+                service.Start()
+            End If
+            service.WaitForStatus(ServiceControllerStatus.Running)
             Return True
         End If
     End Function
@@ -96,7 +106,10 @@ Public Class DALHelper
         Dim fi As New System.IO.FileInfo(caminhocompleto)
         ' Below, only "GO" followed by CRLF is removed, so a final GO without a line break, or
         ' LF-only line endings, stays in the text.
-        Dim s As String = fi.OpenText().ReadToEnd()
+        Dim s As String
+        Using sr As StreamReader = fi.OpenText()
+            s = sr.ReadToEnd()
+        End Using
         'Tira o GO do arquivo de script SQLCriaTabelaAlunos.sql que não pode ser executado fora do SQLManagement Studio
         s = s.Replace("GO" & vbCrLf, "")
         ' The remaining script runs as a single batch against the catalog in MontaStringDeConexao.
@@ -127,6 +140,7 @@ Public Class DALHelper
     ''' any table check.
     ''' </summary>
     Private Sub verificaBancoDeDados_Tabela()
+        Dim tabelaCriada As Boolean = False
         'Verifica se SQLServer esta instalado e em execução
         If verificaSeSQLServerNaoEstaRodando() = True Then
             MessageBox.Show("O SQLServer não esta em execução. Pode estar parado ou pausado.", "Verifica SQLServer", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -142,6 +156,7 @@ Public Class DALHelper
             If VerificaSeTabelaExiste(strNomeBancoDados, strNomeTabela) = False Then
                 ExecutaScriptSQL_CriarTabelaAluno(strSQLCriaTabelaAlunos)
                 MessageBox.Show("A tabela : Alunos foi criada no SQLServer com sucesso.", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                tabelaCriada = True
             End If
         Else
             MessageBox.Show("O  Banco de dados : EscolaDB já existe no SQL Server.", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -152,7 +167,7 @@ Public Class DALHelper
         If verificaSeBancoDadosExiste(strNomeBancoDados) = True AndAlso VerificaSeTabelaExiste(strNomeBancoDados, strNomeTabela) = False Then
             ExecutaScriptSQL_CriarTabelaAluno(strSQLCriaTabelaAlunos)
             MessageBox.Show("A tabela : Alunos foi criada com sucesso no SQLServer", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
-        Else
+        ElseIf Not tabelaCriada Then
             MessageBox.Show("A tabela : Alunos já existe no Banco de dados.", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
 
