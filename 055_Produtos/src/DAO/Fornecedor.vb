@@ -19,9 +19,9 @@ Public Class Fornecedor
     End Function
 
     ''' <summary>
-    ''' Uses the shared Conexao rather than a new connection, and the Finally block closes nothing.
-    ''' Because the reader is opened with CloseConnection, the connection closes only when MyDR is
-    ''' closed.
+    ''' Uses the shared Conexao rather than a new connection, and the Finally block closes MyDR and
+    ''' the connection. Because the reader is opened with CloseConnection, closing MyDR also closes
+    ''' the connection.
     ''' </summary>
     Private Function Consultar(ByVal sql As String, ByVal valor As Object)
         cmd = New OleDb.OleDbCommand(sql, Conexao)
@@ -43,7 +43,8 @@ Public Class Fornecedor
             ' Failures reach the caller as exceptions, unlike the lookups that show a message box.
             Throw ex
         Finally
-
+            If MyDR IsNot Nothing AndAlso Not MyDR.IsClosed Then MyDR.Close()
+            If Conexao.State <> ConnectionState.Closed Then Conexao.Close()
         End Try
     End Function
     ''' <summary>
