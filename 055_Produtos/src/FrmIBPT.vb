@@ -156,6 +156,9 @@ Public Class FrmIBPT
                     ' The table name is built from the company state, for example IBPTSP.
                     ' ValidaEstado has already accepted that state.
                     MySql = "select descricao,NacionalFederal,ImportadosFederal,estadual,municipal,vigenciafim,chave,versao,fonte from IBPT" & Empresa.Estado & " where codigo = ?"
+                    If MyDR IsNot Nothing Then
+                        MyDR.Close()
+                    End If
                     ConexaoImposto = New OleDbConnection(ConnectionStringImposto)
                     If ConexaoImposto.State = ConnectionState.Closed Then
                         ConexaoImposto.Open()
@@ -173,10 +176,10 @@ Public Class FrmIBPT
                                 Try
 
                                     If TipoBcoDados = "SQL" Then
-                                        ' This branch divides each rate by 100 and rounds the sum
-                                        ' to 2 places. For example, estadual 18 and
-                                        ' NacionalFederal 13.45 give 0.18 + 0.1345 = 0.3145,
-                                        ' written as '0.31'.
+                                        ' The rates are text with a "." and two decimals, which the
+                                        ' comma-decimal culture reads as a thousands mark: "13.45"
+                                        ' / 100 gives 13.45. Estadual 18 and NacionalFederal 13.45
+                                        ' give 31.45, written as '31.45'.
                                         MySql = " update produtos set tributo='" & FormatNumber(CDbl(MyDR.Item("estadual") / 100) + CDbl(MyDR.Item("NacionalFederal") / 100), 2).Replace(",", ".")
                                         MySql = MySql & "',tributoST='" & FormatNumber(CDbl(MyDR.Item("estadual") / 100) + CDbl(MyDR.Item("ImportadosFederal") / 100), 2).Replace(",", ".") & "'  where ncm=?"
                                     Else
