@@ -29,7 +29,7 @@ Public Class FrmTransferirEstoque
     End Sub
 
     Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtcodpro.TextChanged
-
+        txtdescrição.Text = ""
     End Sub
 
     Private Sub TextBox1_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtcodpro.KeyDown
@@ -68,6 +68,7 @@ Public Class FrmTransferirEstoque
         Dim da As New OleDbDataAdapter(MySql, con)
         Dim ds As New DataSet()
         da.Fill(ds, "Empresas")
+        con.Close()
         ComboFilial.ValueMember = "código"
         ComboFilial.DisplayMember = "Fantasia"
         ComboFilial.DataSource = ds.Tables("empresas")
@@ -113,7 +114,8 @@ Public Class FrmTransferirEstoque
         If ws_erro = "0" Then
             Try
                 ' This local update runs outside the branch transaction. If it fails, the error is
-                ' only shown and logged, and the branch entries already committed stay in place.
+                ' shown and logged, the local adjustment is skipped, and the branch entries already
+                ' committed stay in place.
                 MySql = "update produtos set saídas=saídas+? where estoque_codigo=?"
                 Conexao = New OleDb.OleDbConnection(ConnectionString)
                 If Conexao.State = ConnectionState.Closed Then Conexao.Open()
@@ -126,6 +128,8 @@ Public Class FrmTransferirEstoque
             Catch ex As Exception
                 MsgBox("Erro Durante atualização, não foi atualizado a saída do estoque para este produto. " & Err.Description, vbOKOnly)
                 Call MeuLog.log(String.Format(Now & " - Erro ao realizar a transferencia para filial: " & ComboFilial.Text & " - " & CódigoDoUsuário & " - Produto. " & Trim(txtcodpro.Text) & " - " & Err.Description & " " & MySql) & "", PastaSistema + "LOGWALLEG.dat")
+                If Conexao IsNot Nothing Then Conexao.Close()
+                Exit Sub
             Finally
             End Try
             Try
@@ -143,8 +147,10 @@ Public Class FrmTransferirEstoque
                             Else
                                 lançamento = 1
                             End If
+                            MyDR.Close()
                         Catch ex As Exception
                             MsgBox("Erro verificando lançamento em ajuste.", vbCritical)
+                            Throw
                         End Try
                         MySql = " insert into ajuste (Código,Data,anterior,qte,Usuario,obs,lançamento)" & _
                          " VALUES(?,'" & ConverteDataSQL(Today) & "',?,?,' ',?," & lançamento & ")"
@@ -157,11 +163,12 @@ Public Class FrmTransferirEstoque
                      " VALUES(?,'" & ConverteDataSQL(Today) & "',?,?,' ',?)"
                 End If
                 cmd = New OleDb.OleDbCommand(MySql, Conexao)
+                If Conexao.State = ConnectionState.Closed Then Conexao.Open()
                 cmd.Parameters.AddWithValue("@codigo", txtcodpro.Text.Trim)
                 cmd.Parameters.AddWithValue("@anterior", Replace(Produto.Estoque_Anterior, ",", "."))
                 ' Quantity leaves local stock, so the adjustment is stored as a negative: 5
                 ' becomes -5. The branch records the same amount as positive.
-                cmd.Parameters.AddWithValue("@qte", CStr(-1 * txtquantidade.Text.Replace(",", ".")))
+                cmd.Parameters.AddWithValue("@qte", (-1 * Val(txtquantidade.Text.Replace(",", "."))).ToString(System.Globalization.CultureInfo.InvariantCulture))
                 cmd.Parameters.AddWithValue("@obs", ComboFilial.Text & " - " & TimeOfDay)
                 cmd.ExecuteNonQuery()
                 Call MeuLog.log(String.Format(Now & " - criado ajuste para filial: " & ComboFilial.Text & " - " & CódigoDoUsuário & " - Produto. " & Trim(txtcodpro.Text) & " - " & MySql) & "", PastaSistema + "LOGWALLEG.dat")
@@ -169,6 +176,7 @@ Public Class FrmTransferirEstoque
                 MsgBox("Erro Durante atualização do ajuste do estoque. " & Err.Description, vbOKOnly)
                 Call MeuLog.log(String.Format(Now & " - Erro ao criar lançamento em ajuste para filial: " & ComboFilial.Text & " - " & CódigoDoUsuário & " - Produto. " & Trim(txtcodpro.Text) & " - " & Err.Description & " " & MySql) & "", PastaSistema + "LOGWALLEG.dat")
             End Try
+            If Conexao IsNot Nothing Then Conexao.Close()
 
             ' Printing happens before the boxes are cleared below, because the slip reads the
             ' code, description and quantity from them.
@@ -203,11 +211,12 @@ Public Class FrmTransferirEstoque
     End Sub
 
     Sub RealizarTransferencia(ByVal sql As String)
-        ' Only a failed connection or a failed branch transaction sets ws_erro to "1".
+        ' A missing branch, a failed connection or a failed branch transaction sets ws_erro to "1".
         ws_erro = "0"
         Empresa = oEmpresa.ConsultarEmpresaPorFantasia(ComboFilial.Text.Trim)
         If Empresa Is Nothing Then
             MsgBox("Empresa não localizada, operação cancelada.", vbCritical)
+            ws_erro = "1"
             Exit Sub
         End If
         If Empresa.TipoBcoDados = "SQL" Then
@@ -222,6 +231,7 @@ Public Class FrmTransferirEstoque
                 If MyDR.Read And Not IsDBNull(MyDR("CodigoMax")) Then
                     lançamento = MyDR("CodigoMax") + 1
                 End If
+                MyDR.Close()
             End If
 
             ' Unlike the 2-second probe in ComboFilial_SelectedIndexChanged, this connection
@@ -249,7 +259,7 @@ Public Class FrmTransferirEstoque
                 comando.CommandText = "update produtos set entradas=entradas+? where estoque_codigo=?"
                 comando.Parameters.AddWithValue("@quantidade", txtquantidade.Text.Replace(",", "."))
                 comando.Parameters.AddWithValue("@codigo", txtcodpro.Text.Trim)
-                comando.ExecuteNonQuery()
+                If comando.ExecuteNonQuery() = 0 Then Throw New Exception("Produto não cadastrado na filial.")
                 ' OLE DB parameters are positional "?" markers. Clearing them stops the first
                 ' statement's values from shifting those of the insert.
                 comando.Parameters.Clear()
@@ -314,6 +324,10 @@ Public Class FrmTransferirEstoque
         Me.Close()
     End Sub
 
+    Private Sub FrmTransferirEstoque_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        If conexaoSQL IsNot Nothing Then conexaoSQL.Close()
+    End Sub
+
     Private Sub ComboFilial_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboFilial.SelectedIndexChanged
         ' This skips the event raised while the form is binding the list on load.
         If carrega = True Then Exit Sub
@@ -337,6 +351,7 @@ Public Class FrmTransferirEstoque
                                                                  "Data Source=" & Empresa.Servidor & ""
             ' This connection is left open and reused by RealizarTransferencia for the lançamento
             ' lookup.
+            If conexaoSQL IsNot Nothing Then conexaoSQL.Close()
             conexaoSQL = New OleDbConnection(ConnectionString2)
             Try
                 If conexaoSQL.State = ConnectionState.Closed Then conexaoSQL.Open()
