@@ -141,7 +141,7 @@ Public Class ProcurarCEST
                                 MySql = " update produtos set cest=? where ncm=?  "
                                 Try
                                     cmd = New OleDb.OleDbCommand(MySql, Conexao)
-                                    cmd.Parameters.AddWithValue("@cest", MyDR("cest"))
+                                    cmd.Parameters.AddWithValue("@cest", MyDR("cest").ToString.Replace(".", ""))
                                     cmd.Parameters.AddWithValue("@ncm", listaQtdeProutosNCM(ctrlNCM).ncm.Trim)
                                     Dim RecordsAffected = cmd.ExecuteNonQuery()
                                     ctrlNCMAtualizado = True
@@ -150,11 +150,15 @@ Public Class ProcurarCEST
                                     QtdeNCMAtualizados += RecordsAffected
                                 Catch ex As Exception
                                     MsgBox("Erro alterando cest para o ncm: " & listaQtdeProutosNCM(ctrlNCM).ncm & " " & Err.Description)
+                                    MyDR.Close()
+                                    Conexao.Close()
+                                    Cursor = Cursors.Default
                                     Exit Sub
                                 End Try
                             End If
                             ' Any row found ends the search, even one with a null Cest. In that
                             ' case the NCM is left unupdated and goes into the report.
+                            MyDR.Close()
                             Exit Do
                         End If
                     Catch ex As Exception
@@ -167,6 +171,7 @@ Public Class ProcurarCEST
                 If Not ctrlNCMAtualizado Then Msg &= "NCM: " & listaQtdeProutosNCM(ctrlNCM).ncm.Trim & " não localizado CEST" & vbCrLf
             Next
 
+            Conexao.Close()
             Cursor = Cursors.Default
             If QtdeNCMAtualizados > 0 Then
                 MsgBox("Operação concluída, foram atualizados " & QtdeNCMAtualizados & " NCMs.", MsgBoxStyle.Information)
