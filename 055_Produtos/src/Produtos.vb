@@ -69,7 +69,9 @@ Partial Public Class CatalogoProdutos
                                 MsgBox("Imposto IBPT atualizado com sucesso.", MsgBoxStyle.Information)
                                 Exit For
                             End If
-                            MsgBox("Erro Verificando Imposto IBPT. " & Err.Description)
+                            If i = 1 Then MsgBox("Imposto IBPT não encontrado para este NCM.", MsgBoxStyle.Information)
+                            MyDR.Close()
+                            If i > 1 Then ConexaoImposto.Open()
                         Else
                             MsgBox("Imposto IBPT não encontrado para este NCM.", MsgBoxStyle.Information)
                             Exit For
@@ -117,6 +119,8 @@ Partial Public Class CatalogoProdutos
                                     Exit For
                                 End If
                             End If
+                            MyDR.Close()
+                            If i > 1 Then ConexaoImposto.Open()
                         Catch ex As Exception
                             MsgBox("Erro Verificando CEST. " & Err.Description)
 
@@ -257,6 +261,7 @@ Public Class LerLog
                     End If
                 Loop
             Loop
+            read.Close()
 
 
         End If
@@ -292,7 +297,7 @@ Public Class ImpostoRequest
                 Url = String.Format("https://apidoni.ibpt.org.br/api/v1/produtos?token=" & token &
                     "&cnpj=" & cnpj &
                     "&codigo={0}&uf=SP&ex=0&descricao={1}&unidadeMedida={2}&valor={3}&gtin={4}",
-                    produto.NCM, Replace(produto.estoque_descrição, " ", "%"), produto.estoque_unidade, valorProduto(produto), produto.estoque_CodBarras)
+                    produto.NCM, Uri.EscapeDataString(produto.estoque_descrição), produto.estoque_unidade, valorProduto(produto).ToString(System.Globalization.CultureInfo.InvariantCulture), produto.estoque_CodBarras)
                 RequestToken = produto.NCM
 
 
@@ -338,11 +343,11 @@ Public Class ImpostoRequest
         ' The price is the first non-empty one in this order: tabela, avista, promocao. An empty
         ' string equals Nothing in a VB string comparison, so it falls through to the next.
         If Replace(produto.estoque_tabela, ",", ".") <> Nothing Then
-            Return Replace(produto.estoque_tabela, ",", ".")
+            Return Decimal.Parse(Replace(produto.estoque_tabela, ",", "."), System.Globalization.CultureInfo.InvariantCulture)
         ElseIf Replace(produto.estoque_avista, ",", ".") <> Nothing Then
-            Return Replace(produto.estoque_avista, ",", ".")
+            Return Decimal.Parse(Replace(produto.estoque_avista, ",", "."), System.Globalization.CultureInfo.InvariantCulture)
         ElseIf Replace(produto.estoque_promocao, ",", ".") <> Nothing Then
-            Return Replace(produto.estoque_promocao, ",", ".")
+            Return Decimal.Parse(Replace(produto.estoque_promocao, ",", "."), System.Globalization.CultureInfo.InvariantCulture)
         Else
             Throw New Exception("Produto " + produto.estoque_codigo + " sem valor cadastrado")
 
