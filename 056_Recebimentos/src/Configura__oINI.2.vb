@@ -29,11 +29,11 @@ Partial Public Class ConfiguraçãoINI
 
         If CheckLocaweb.Checked = True Then
             EscreveIni("recebimentos", "email", Trim(txtemail.Text))
-            ' With this box checked, fixed account, server, port and timeout values are saved, and
-            ' whatever is typed in txtusuario, txtsenha, txtsmtp, txtporta and txttimeout is
-            ' ignored. Only the e-mail and copy addresses still come from the form.
-            EscreveIni("recebimentos", "usuario", "usuario.exemplo")
-            EscreveIni("recebimentos", "senha", "SENHA_SMTP")
+            ' With this box checked, fixed server, port and timeout values are saved, and
+            ' whatever is typed in txtsmtp, txtporta and txttimeout is ignored. The account,
+            ' e-mail and copy addresses still come from the form.
+            EscreveIni("recebimentos", "usuario", Trim(txtusuario.Text))
+            EscreveIni("recebimentos", "senha", Trim(txtsenha.Text))
             EscreveIni("recebimentos", "copia", Trim(txtcopia.Text))
             EscreveIni("recebimentos", "smtp", "smtplw.com.br")
             EscreveIni("recebimentos", "porta", "587")
