@@ -238,8 +238,8 @@ Partial Public Class ConfiguraçãoINI
         txtInstr5Brasil.Text = Trim(Fu_le_Meuini("Boleto-brasil", "instrucao5", 100))
         txtInstr6Brasil.Text = Trim(Fu_le_Meuini("Boleto-brasil", "instrucao6", 100))
         txtInstr7Brasil.Text = Trim(Fu_le_Meuini("Boleto-brasil", "instrucao7", 100))
-        txtBrasilPercJuros.Text = Trim(Fu_le_Meuini("Boleto-brasil", "PercMulta", 100))
-        txtBrasilPercMulta.Text = Trim(Fu_le_Meuini("Boleto-brasil", "PercJurosMora", 100))
+        txtBrasilPercJuros.Text = Trim(Fu_le_Meuini("Boleto-brasil", "PercJurosMora", 100))
+        txtBrasilPercMulta.Text = Trim(Fu_le_Meuini("Boleto-brasil", "PercMulta", 100))
         TxtBrasilNossoNúmero.Text = Trim(Fu_le_Meuini("Boleto-brasil", "NossoNumero", 100))
         'carrega  dados de Boletos BANCO DO BRASIL FIM
 
@@ -258,8 +258,8 @@ Partial Public Class ConfiguraçãoINI
         txtInstr5Inter.Text = Trim(Fu_le_Meuini("Boleto-Inter", "instrucao5", 100))
         txtInstr6Inter.Text = Trim(Fu_le_Meuini("Boleto-Inter", "instrucao6", 100))
         txtInstr7Inter.Text = Trim(Fu_le_Meuini("Boleto-Inter", "instrucao7", 100))
-        txtInterPercJuros.Text = Trim(Fu_le_Meuini("Boleto-Inter", "PercMulta", 100))
-        txtInterPercMulta.Text = Trim(Fu_le_Meuini("Boleto-Inter", "PercJurosMora", 100))
+        txtInterPercJuros.Text = Trim(Fu_le_Meuini("Boleto-Inter", "PercJurosMora", 100))
+        txtInterPercMulta.Text = Trim(Fu_le_Meuini("Boleto-Inter", "PercMulta", 100))
         TxtInterNossoNúmero.Text = Trim(Fu_le_Meuini("Boleto-Inter", "NossoNumero", 100))
         'carrega  dados de Boletos INTER
 
