@@ -16,7 +16,7 @@ Public Class Recebimento
         ' Both ends of the range are inclusive, so 01/03 to 31/03 also matches titles due on those
         ' two days.
         MySql = "select * from Recebimento" &
-                    " where idcliente=? and vencimento >=? and vencimento <=?"
+                    " where idcliente=? and vencimento >=? and vencimento <=? and pagamento is null"
         Return Consultar(MySql, CódigoDoCliente, PeríodoInicial, PeríodoFinal)
     End Function
 
