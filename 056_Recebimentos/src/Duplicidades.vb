@@ -51,7 +51,6 @@ Public Class Duplicidades
             Finally
                 Conexao.Close()
                 SqlCmd.Dispose()
-                Conexao.Dispose()
             End Try
         End If
     End Sub
