@@ -85,12 +85,20 @@ Public Class ExplorarClientes
         End Select
         ' The joins keep only customers who have an address and a phone with codigo 1. Columns 0
         ' and 1 must stay the code and the name, because the double-click reads them by index.
-        VerificarDataGridviewClientes("select CodigoCliente as [Código],RazaoSocial as [Nome],Sobrenome,CgcCpf as [CNPJ], RG_Inscr,Rua,Numero,Cidade,Estado as [UF],Telefone,email ,Situação,anotações from clientes,Enderecos,telefones where clientes.codigocliente=enderecos.codcli and clientes.codigocliente=telefones.codcli and telefones.codigo=1 order by " & ordemcombo & "  asc ")
+        If Trim(Palavra.Text) <> "" Then
+            ProcurarClientes(Sql)
+        Else
+            VerificarDataGridviewClientes("select CodigoCliente as [Código],RazaoSocial as [Nome],Sobrenome,CgcCpf as [CNPJ], RG_Inscr,Rua,Numero,Cidade,Estado as [UF],Telefone,email ,Situação,anotações from clientes,Enderecos,telefones where clientes.codigocliente=enderecos.codcli and clientes.codigocliente=telefones.codcli and telefones.codigo=1 order by " & ordemcombo & "  asc ")
+        End If
 
     End Sub
 
     Private Sub palavra_TextChanged(sender As Object, e As EventArgs) Handles Palavra.TextChanged
-        procurarclientes(Sql)
+        If Trim(Palavra.Text) = "" Then
+            CmbClassificar_SelectedIndexChanged(CmbClassificar, EventArgs.Empty)
+        Else
+            procurarclientes(Sql)
+        End If
     End Sub
     Private Sub ProcurarClientes(ByVal strsql As String)
         ' The search text goes in as the positional "?" parameter. The column name is concatenated
