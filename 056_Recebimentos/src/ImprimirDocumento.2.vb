@@ -106,11 +106,13 @@ Partial Public Class ImprimirDocumento
 
         If PrintDialog.ShowDialog = System.Windows.Forms.DialogResult.OK Then
             PrintDocument = New Printing.PrintDocument
+            PrintDocument.PrinterSettings = PrintDialog.PrinterSettings
             PrintDialog.Document = PrintDocument
 
             ' The preview renders this document, so its page, begin and end handlers are attached
             ' here.
             Dim DC As New Printing.PrintDocument
+            DC.PrinterSettings = PrintDialog.PrinterSettings
 
             ' Seta p evento PrintPage com o handler pdRelatorios:
 
@@ -141,6 +143,7 @@ Partial Public Class ImprimirDocumento
 
             Finally
                 PrintPreviewDialog.Dispose()
+                DC.Dispose()
             End Try
 
         End If
