@@ -79,13 +79,13 @@ Partial Public Class ImprimirDocumento
 
                 If txtCod.Text <> "" And LinhaTitulo <> "" Then
                     ' Paid means Pagamento is not null, whatever the due date.
-                    MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between #" & Format(DateInicial.Value, "dd-MM-yyyy") & "# and #" & Format(DateFinal.Value, "dd-MM-yyyy") & "# and not isnull(Pagamento) and " & LinhaTitulo & " and IdCliente = ?"
+                    MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between '" & Format(DateInicial.Value, "dd-MM-yyyy") & "' and '" & Format(DateFinal.Value, "dd-MM-yyyy") & "' and Pagamento is not null and " & LinhaTitulo & " and IdCliente = ?"
                 ElseIf txtCod.Text <> "" And LinhaTitulo = "" Then
-                    MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between #" & Format(DateInicial.Value, "dd-MM-yyyy") & "# and #" & Format(DateFinal.Value, "dd-MM-yyyy") & "# and not isnull(Pagamento) and IdCliente = ?"
+                    MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between '" & Format(DateInicial.Value, "dd-MM-yyyy") & "' and '" & Format(DateFinal.Value, "dd-MM-yyyy") & "' and Pagamento is not null and IdCliente = ?"
                 ElseIf Trim(LinhaTitulo) <> "" Then
-                    MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between #" & Format(DateInicial.Value, "dd-MM-yyyy") & "# and #" & Format(DateFinal.Value, "dd-MM-yyyy") & "# and not isnull(Pagamento) and " & LinhaTitulo & ""
+                    MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between '" & Format(DateInicial.Value, "dd-MM-yyyy") & "' and '" & Format(DateFinal.Value, "dd-MM-yyyy") & "' and Pagamento is not null and " & LinhaTitulo & ""
                 Else
-                    MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between #" & Format(DateInicial.Value, "dd-MM-yyyy") & "# and #" & Format(DateFinal.Value, "dd-MM-yyyy") & "# and not isnull(Pagamento)"
+                    MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between '" & Format(DateInicial.Value, "dd-MM-yyyy") & "' and '" & Format(DateFinal.Value, "dd-MM-yyyy") & "' and Pagamento is not null"
                 End If
 
             Else
@@ -124,16 +124,31 @@ Partial Public Class ImprimirDocumento
         'Pego todos os lançamentos a vencer
         If CheckVencer.Checked = True Then
 
-            If txtCod.Text <> "" And LinhaTitulo <> "" Then
-                ' This query has no database-type switch and always uses # literals with the month
-                ' first.
-                MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between #" & Format(DateInicial.Value, "MM-dd-yyyy") & "# and #" & Format(DateFinal.Value, "MM-dd-yyyy") & "# and Vencimento >= #" & Format(DataAtual.Value, "MM-dd-yyyy") & "# and " & LinhaTitulo & " and IdCliente = ?"
-            ElseIf txtCod.Text <> "" And LinhaTitulo = "" Then
-                MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between #" & Format(DateInicial.Value, "MM-dd-yyyy") & "# and #" & Format(DateFinal.Value, "MM-dd-yyyy") & "# and Vencimento >= #" & Format(DataAtual.Value, "MM-dd-yyyy") & "# and IdCliente = ?"
-            ElseIf Trim(LinhaTitulo) <> "" Then
-                MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between #" & Format(DateInicial.Value, "MM-dd-yyyy") & "# and #" & Format(DateFinal.Value, "MM-dd-yyyy") & "# and Vencimento >= #" & Format(DataAtual.Value, "MM-dd-yyyy") & "# and " & LinhaTitulo & ""
+            If TipoBcoDados = "SQL" Then
+
+                If txtCod.Text <> "" And LinhaTitulo <> "" Then
+                    MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between '" & Format(DateInicial.Value, "dd-MM-yyyy") & "' and '" & Format(DateFinal.Value, "dd-MM-yyyy") & "' and Vencimento >= '" & Format(DataAtual.Value, "yyyy-MM-dd") & "' and " & LinhaTitulo & " and IdCliente = ?"
+                ElseIf txtCod.Text <> "" And LinhaTitulo = "" Then
+                    MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between '" & Format(DateInicial.Value, "dd-MM-yyyy") & "' and '" & Format(DateFinal.Value, "dd-MM-yyyy") & "' and Vencimento >= '" & Format(DataAtual.Value, "yyyy-MM-dd") & "' and IdCliente = ?"
+                ElseIf Trim(LinhaTitulo) <> "" Then
+                    MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between '" & Format(DateInicial.Value, "dd-MM-yyyy") & "' and '" & Format(DateFinal.Value, "dd-MM-yyyy") & "' and Vencimento >= '" & Format(DataAtual.Value, "yyyy-MM-dd") & "' and " & LinhaTitulo & ""
+                Else
+                    MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between '" & Format(DateInicial.Value, "dd-MM-yyyy") & "' and '" & Format(DateFinal.Value, "dd-MM-yyyy") & "' and Vencimento >= '" & Format(DataAtual.Value, "yyyy-MM-dd") & "'"
+                End If
+
             Else
-                MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between #" & Format(DateInicial.Value, "MM-dd-yyyy") & "# and #" & Format(DateFinal.Value, "MM-dd-yyyy") & "# and Vencimento >= #" & Format(DataAtual.Value, "MM-dd-yyyy") & "#"
+
+                If txtCod.Text <> "" And LinhaTitulo <> "" Then
+                    ' Outside the SQL branch this query uses # literals with the month first.
+                    MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between #" & Format(DateInicial.Value, "MM-dd-yyyy") & "# and #" & Format(DateFinal.Value, "MM-dd-yyyy") & "# and Vencimento >= #" & Format(DataAtual.Value, "MM-dd-yyyy") & "# and " & LinhaTitulo & " and IdCliente = ?"
+                ElseIf txtCod.Text <> "" And LinhaTitulo = "" Then
+                    MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between #" & Format(DateInicial.Value, "MM-dd-yyyy") & "# and #" & Format(DateFinal.Value, "MM-dd-yyyy") & "# and Vencimento >= #" & Format(DataAtual.Value, "MM-dd-yyyy") & "# and IdCliente = ?"
+                ElseIf Trim(LinhaTitulo) <> "" Then
+                    MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between #" & Format(DateInicial.Value, "MM-dd-yyyy") & "# and #" & Format(DateFinal.Value, "MM-dd-yyyy") & "# and Vencimento >= #" & Format(DataAtual.Value, "MM-dd-yyyy") & "# and " & LinhaTitulo & ""
+                Else
+                    MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between #" & Format(DateInicial.Value, "MM-dd-yyyy") & "# and #" & Format(DateFinal.Value, "MM-dd-yyyy") & "# and Vencimento >= #" & Format(DataAtual.Value, "MM-dd-yyyy") & "#"
+                End If
+
             End If
 
             cmd = New OleDbCommand(MySql, Conexao)
@@ -158,16 +173,32 @@ Partial Public Class ImprimirDocumento
         'Pego todos os lançamentos vencidos
         If CheckVencidos.Checked = True Then
 
-            If txtCod.Text <> "" And LinhaTitulo <> "" Then
-                ' Vencimento <= DataAtual also counts items due on the current date, so those fall
-                ' under both upcoming and overdue.
-                MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between #" & Format(DateInicial.Value, "MM-dd-yyyy") & "# and #" & Format(DateFinal.Value, "MM-dd-yyyy") & "# and Vencimento <= #" & Format(DataAtual.Value, "MM-dd-yyyy") & "# and " & LinhaTitulo & " and IdCliente = ?"
-            ElseIf txtCod.Text <> "" And LinhaTitulo = "" Then
-                MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between #" & Format(DateInicial.Value, "MM-dd-yyyy") & "# and #" & Format(DateFinal.Value, "MM-dd-yyyy") & "# and Vencimento <= #" & Format(DataAtual.Value, "MM-dd-yyyy") & "# and IdCliente = ?"
-            ElseIf Trim(LinhaTitulo) <> "" Then
-                MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between #" & Format(DateInicial.Value, "MM-dd-yyyy") & "# and #" & Format(DateFinal.Value, "MM-dd-yyyy") & "# and Vencimento <= #" & Format(DataAtual.Value, "MM-dd-yyyy") & "# and " & LinhaTitulo & ""
+            If TipoBcoDados = "SQL" Then
+
+                If txtCod.Text <> "" And LinhaTitulo <> "" Then
+                    MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between '" & Format(DateInicial.Value, "dd-MM-yyyy") & "' and '" & Format(DateFinal.Value, "dd-MM-yyyy") & "' and Vencimento <= '" & Format(DataAtual.Value, "yyyy-MM-dd") & "' and " & LinhaTitulo & " and IdCliente = ?"
+                ElseIf txtCod.Text <> "" And LinhaTitulo = "" Then
+                    MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between '" & Format(DateInicial.Value, "dd-MM-yyyy") & "' and '" & Format(DateFinal.Value, "dd-MM-yyyy") & "' and Vencimento <= '" & Format(DataAtual.Value, "yyyy-MM-dd") & "' and IdCliente = ?"
+                ElseIf Trim(LinhaTitulo) <> "" Then
+                    MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between '" & Format(DateInicial.Value, "dd-MM-yyyy") & "' and '" & Format(DateFinal.Value, "dd-MM-yyyy") & "' and Vencimento <= '" & Format(DataAtual.Value, "yyyy-MM-dd") & "' and " & LinhaTitulo & ""
+                Else
+                    MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between '" & Format(DateInicial.Value, "dd-MM-yyyy") & "' and '" & Format(DateFinal.Value, "dd-MM-yyyy") & "' and Vencimento <= '" & Format(DataAtual.Value, "yyyy-MM-dd") & "'"
+                End If
+
             Else
-                MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between #" & Format(DateInicial.Value, "MM-dd-yyyy") & "# and #" & Format(DateFinal.Value, "MM-dd-yyyy") & "# and Vencimento <= #" & Format(DataAtual.Value, "MM-dd-yyyy") & "#"
+
+                If txtCod.Text <> "" And LinhaTitulo <> "" Then
+                    ' Vencimento <= DataAtual also counts items due on the current date, so those fall
+                    ' under both upcoming and overdue.
+                    MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between #" & Format(DateInicial.Value, "MM-dd-yyyy") & "# and #" & Format(DateFinal.Value, "MM-dd-yyyy") & "# and Vencimento <= #" & Format(DataAtual.Value, "MM-dd-yyyy") & "# and " & LinhaTitulo & " and IdCliente = ?"
+                ElseIf txtCod.Text <> "" And LinhaTitulo = "" Then
+                    MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between #" & Format(DateInicial.Value, "MM-dd-yyyy") & "# and #" & Format(DateFinal.Value, "MM-dd-yyyy") & "# and Vencimento <= #" & Format(DataAtual.Value, "MM-dd-yyyy") & "# and IdCliente = ?"
+                ElseIf Trim(LinhaTitulo) <> "" Then
+                    MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between #" & Format(DateInicial.Value, "MM-dd-yyyy") & "# and #" & Format(DateFinal.Value, "MM-dd-yyyy") & "# and Vencimento <= #" & Format(DataAtual.Value, "MM-dd-yyyy") & "# and " & LinhaTitulo & ""
+                Else
+                    MySql = "select count (*) as Total from Recebimento where " & PeriodoRPT & " between #" & Format(DateInicial.Value, "MM-dd-yyyy") & "# and #" & Format(DateFinal.Value, "MM-dd-yyyy") & "# and Vencimento <= #" & Format(DataAtual.Value, "MM-dd-yyyy") & "#"
+                End If
+
             End If
 
             cmd = New OleDbCommand(MySql, Conexao)
