@@ -20,7 +20,11 @@ Partial Public Class ImprimirDocumento
         ' Enter triggers the lookup even if SoNumeros marked the key handled, because the test
         ' reads e.KeyChar. Val reads leading digits: "12a" gives 12, and empty text gives 0.
         If e.KeyChar = Convert.ToChar(13) Then
-            Call ClienteImpressao(CInt(Val(txtCod.Text)))
+            If Math.Abs(Val(txtCod.Text)) > Integer.MaxValue Then
+                MsgBox("Cliente Não Localizado no Banco de Dados.", MsgBoxStyle.Information, "Garmevio")
+            Else
+                Call ClienteImpressao(CInt(Val(txtCod.Text)))
+            End If
         End If
     End Sub
 
