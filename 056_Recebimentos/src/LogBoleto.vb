@@ -13,7 +13,7 @@ Public Class LogBoleto
             Else
                 ' A missing file is created only if its folder exists; otherwise Defaultlogfile is
                 ' used.
-                If IO.Directory.Exists(IO.Path.GetDirectoryName(nomearquivo)) Then
+                If String.IsNullOrEmpty(IO.Path.GetDirectoryName(nomearquivo)) OrElse IO.Directory.Exists(IO.Path.GetDirectoryName(nomearquivo)) Then
                     writer = IO.File.CreateText(nomearquivo)
                 Else
                     writer = IO.File.AppendText(Defaultlogfile)
