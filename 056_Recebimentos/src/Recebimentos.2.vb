@@ -58,7 +58,7 @@ Partial Public Class Recebimentos
             Exit Function
         End If
 
-        Conexao = New OleDbConnection(ConnectionString)
+        Dim Conexao As New OleDbConnection(ConnectionString)
 
         ' The code is concatenated as an Integer, so only digits reach the query text.
         MySql = "select RazaoSocial,email,emailnfe from Clientes where CodigoCliente = " & CodigoForn & ";"
@@ -95,6 +95,9 @@ Partial Public Class Recebimentos
 
         Catch ex As Exception
             MsgBox("Erro Durante Leitura da Tabela Clientes: " + Err.Description, vbCritical, "Garmevio")
+        Finally
+            If MyDrCliente IsNot Nothing Then MyDrCliente.Close()
+            Conexao.Close()
         End Try
     End Function
 
