@@ -125,7 +125,7 @@ Partial Public Class Recebimentos
         End If
         Dim sr As StreamReader = File.OpenText(caminhoMensagemBoleto)
         If File.Exists(caminhoMensagemBoleto) Then
-            Dim strLine As String = (New StreamReader(caminhoMensagemBoleto)).ReadLine()
+            Dim strLine As String = sr.ReadLine()
             ws_mensagem = strLine
         Else
             MessageBox.Show("Arquivo: " & caminhoMensagemBoleto & " não existe")
@@ -180,6 +180,7 @@ Partial Public Class Recebimentos
         Agenda = oAgenda.ConsultarAgendamentos
 
         If Agenda Is Nothing Then
+            Me.Cursor = System.Windows.Forms.Cursors.Default
             Exit Sub
         End If
 
@@ -207,6 +208,7 @@ Partial Public Class Recebimentos
                     Recebimento = Me.Orecebimento.ConsultarTítuloPorNúmero(Agenda.Item(indice).IdFornecedor, Documento)
                 Catch ex As Exception
                     MsgBox("Erro na leitura do documento: " & Documento & " " & Err.Description)
+                    GoTo Proximo
                 End Try
 
                 ' A title is created only when no title exists yet for this client and document.
@@ -473,6 +475,7 @@ Proximo:
         Dim Files As IList(Of Google.Apis.Drive.v3.Data.File) = Results.Files
         If Files IsNot Nothing AndAlso Files.Any Then
             For Ind As Integer = 0 To Results.Files.Count - 1
+                Resultados.Add(Results.Files(Ind).Id)
                 MsgBox(Results.Files(Ind).Name)
             Next
         End If
@@ -497,12 +500,12 @@ Proximo:
     Private Sub Upload(ByVal Servico As DriveService, ByVal CaminhoArquivo As String)
         ' Propriedades do arquivo.
         Dim FileMetaData As New Google.Apis.Drive.v3.Data.File()
-        FileMetaData.Name = Path.GetFileName("E:\Projetos\Recebimento\Recebimento\bin\x86\debug\boletos\000021.jpg")
+        FileMetaData.Name = Path.GetFileName(CaminhoArquivo)
 
         ' Iniciar o upload.
         Using Stream As New IO.FileStream(CaminhoArquivo, System.IO.FileMode.Open)
             ' https://developers.google.com/drive/v3/reference/files/create
-            Dim Request As FilesResource.CreateMediaUpload = Servico.Files.Create(FileMetaData, Stream, "image/jpeg")
+            Dim Request As FilesResource.CreateMediaUpload = Servico.Files.Create(FileMetaData, Stream, System.Web.MimeMapping.GetMimeMapping(CaminhoArquivo))
             ' Only the id is requested, so ResponseBody holds just the new file id.
             Request.Fields = "id"
             Request.Upload()
