@@ -231,7 +231,7 @@ Partial Public Class Recebimentos
 
                             txtRepresComiss.Text = Format(MyDR("comissRepres"), "###,##0.00")
 
-                            If txtRepresComiss.Text = "0,0000" Then
+                            If txtRepresComiss.Text = Format(0, "###,##0.00") Then
                                 txtRepresComiss.Text = ""
                             Else
 
@@ -245,7 +245,7 @@ Partial Public Class Recebimentos
 
                             txtVendedorComiss.Text = Format(MyDR("comissVend"), "###,##0.00")
 
-                            If txtVendedorComiss.Text = "0,0000" Then
+                            If txtVendedorComiss.Text = Format(0, "###,##0.00") Then
                                 txtVendedorComiss.Text = ""
                             Else
 
@@ -329,7 +329,7 @@ Partial Public Class Recebimentos
                 MySql = MySql & "NumOrigem as Origem, Banco, Agencia, Conta as [Contabil], CCusto as [Centro Custo], OBS "
                 MySql = MySql & " from Recebimento where substring(numbanco,1,11) = ? and emissao > '2017/01/01' " & " order by Emissao "
             Else
-                MySql = "Select IDCliente As Cliente, NumeroTitulo As [Número Do Titulo], Tipo As [Documento], Emissao As [Emissão], Format(Valor, '###,##0.00') as [Valor], Vencimento, Pagamento, Format(Desconto, '###,##0.00') as [Desconto], ValidadeDesconto as [Validade Desconto], Format(Acrescimo, '###,##0.00') as [Acrescimo], NumOrigem as Origem, Banco, Agencia, Conta as [Contabil], CCusto as [Centro Custo], OBS from Recebimento where mid(numbanco,1,11) = ? and emissao > '2017/01/01' " & " order by Emissao"
+                MySql = "Select IDCliente As Cliente, NumeroTitulo As [Número Do Titulo], Tipo As [Documento], Emissao As [Emissão], Format(Valor, '###,##0.00') as [Valor], Vencimento, Pagamento, Format(Desconto, '###,##0.00') as [Desconto], ValidadeDesconto as [Validade Desconto], Format(Acrescimo, '###,##0.00') as [Acrescimo], NumOrigem as Origem, Banco, Agencia, Conta as [Contabil], CCusto as [Centro Custo], OBS from Recebimento where mid(numbanco,1,11) = ? and emissao > #2017/01/01# " & " order by Emissao"
             End If
         Else
             If TipoBcoDados = "SQL" Then
