@@ -85,16 +85,6 @@ Partial Public Class Recebimentos
             txtContabil.Text = " "
         End If
 
-        ' This check applies only when the setting read by Fu_le_Meuini is non-blank.
-        If Fu_le_Meuini("Recebimentos", "ContaContabil", 100).Trim <> "" Then
-            If txtContabil.SelectedIndex = -1 Then
-                MsgBox("Informar Conta Contábil.", MsgBoxStyle.Critical)
-                txtContabil.Focus()
-                RecebimentosModulo.ws_erro = 1
-            End If
-
-        End If
-
 
         If Trim(txtCliente.Text) = "" And Trim(txtCodigo.Text) = "" Then
             MsgBox("Informe o Cliente.", MsgBoxStyle.Information, "Garmevio")
@@ -117,13 +107,6 @@ Partial Public Class Recebimentos
             MsgBox("Informe o Valor do Titulo.", MsgBoxStyle.Information, "Garmevio")
             txtValor.Focus()
             RecebimentosModulo.ws_erro = 1
-        End If
-
-        If Trim(txtValor.Text) = "" Then
-            MsgBox("Informe o Valor do Titulo.", MsgBoxStyle.Information, "Garmevio")
-            txtValor.Focus()
-            RecebimentosModulo.ws_erro = 1
-
         End If
 
         ' This check applies only when the setting reads "S", in any case.
@@ -174,7 +157,8 @@ Partial Public Class Recebimentos
             If Trim(txtValor.Text) = "" Then
                 txtValor.Text = "0,00"
             ElseIf Trim(txtValor.Text) <> "" Then
-                txtValor.Text = Format(Convert.ToDouble(txtValor.Text), "#,##0.00")
+                Dim Valor As Double
+                If Double.TryParse(txtValor.Text, Valor) Then txtValor.Text = Format(Valor, "#,##0.00")
             End If
             SendKeys.Send("{TAB}")
         End If
@@ -204,7 +188,8 @@ Partial Public Class Recebimentos
             If Trim(txtDesconto.Text) = "" Then
                 txtDesconto.Text = "0,00"
             ElseIf Trim(txtDesconto.Text) <> "" Then
-                txtDesconto.Text = Format(Convert.ToDouble(txtDesconto.Text), "#,##0.00")
+                Dim Valor As Double
+                If Double.TryParse(txtDesconto.Text, Valor) Then txtDesconto.Text = Format(Valor, "#,##0.00")
             End If
             SendKeys.Send("{TAB}")
         End If
@@ -228,7 +213,8 @@ Partial Public Class Recebimentos
             If Trim(txtAcrescimo.Text) = "" Then
                 txtAcrescimo.Text = "0,00"
             ElseIf Trim(txtAcrescimo.Text) <> "" Then
-                txtAcrescimo.Text = Format(Convert.ToDouble(txtAcrescimo.Text), "#,##0.00")
+                Dim Valor As Double
+                If Double.TryParse(txtAcrescimo.Text, Valor) Then txtAcrescimo.Text = Format(Valor, "#,##0.00")
             End If
             SendKeys.Send("{TAB}")
         End If
@@ -286,7 +272,8 @@ Partial Public Class Recebimentos
             If Trim(txtVendedorComiss.Text) = "" Then
                 txtVendedorComiss.Text = "0,00"
             ElseIf Trim(txtVendedorComiss.Text) <> "" Then
-                txtVendedorComiss.Text = Format(Convert.ToDouble(txtVendedorComiss.Text), "#,##0.00")
+                Dim Valor As Double
+                If Double.TryParse(txtVendedorComiss.Text, Valor) Then txtVendedorComiss.Text = Format(Valor, "#,##0.00")
             End If
             SendKeys.Send("{TAB}")
         End If
@@ -304,7 +291,8 @@ Partial Public Class Recebimentos
             If Trim(txtRepresComiss.Text) = "" Then
                 txtRepresComiss.Text = "0,00"
             ElseIf Trim(txtRepresComiss.Text) <> "" Then
-                txtRepresComiss.Text = Format(Convert.ToDouble(txtRepresComiss.Text), "#,##0.00")
+                Dim Valor As Double
+                If Double.TryParse(txtRepresComiss.Text, Valor) Then txtRepresComiss.Text = Format(Valor, "#,##0.00")
             End If
             SendKeys.Send("{TAB}")
         End If
@@ -346,7 +334,7 @@ Partial Public Class Recebimentos
         cmd2.Parameters.AddWithValue("?", CarregaVendedor)
 
         Try
-            MyDR2 = cmd2.ExecuteReader(CommandBehavior.CloseConnection)
+            MyDR2 = cmd2.ExecuteReader()
             If MyDR2.Read Then
 
                 If IsDBNull(MyDR2("Nome")) Then
@@ -361,6 +349,8 @@ Partial Public Class Recebimentos
 
             MsgBox("Erro Durante Leitura da Tabela Vendedores: " & Err.Description, MsgBoxStyle.Critical, "Garmevio")
             Exit Sub
+        Finally
+            If MyDR2 IsNot Nothing Then MyDR2.Close()
         End Try
 
     End Sub
@@ -420,7 +410,7 @@ Partial Public Class Recebimentos
         cmd2.Parameters.AddWithValue("?", CarregaRepresentante)
 
         Try
-            MyDR2 = cmd2.ExecuteReader(CommandBehavior.CloseConnection)
+            MyDR2 = cmd2.ExecuteReader()
             If MyDR2.Read Then
 
                 If IsDBNull(MyDR2("Nome")) Then
@@ -435,6 +425,8 @@ Partial Public Class Recebimentos
 
             MsgBox("Erro Durante Leitura da Tabela Vendedores: " & Err.Description, MsgBoxStyle.Critical, "Garmevio")
             Exit Sub
+        Finally
+            If MyDR2 IsNot Nothing Then MyDR2.Close()
         End Try
 
     End Sub
@@ -492,7 +484,7 @@ Partial Public Class Recebimentos
         cmd2.Parameters.AddWithValue("?", CarregaCCusto)
 
         Try
-            MyDR2 = cmd2.ExecuteReader(CommandBehavior.CloseConnection)
+            MyDR2 = cmd2.ExecuteReader()
             If MyDR2.Read Then
 
                 If IsDBNull(MyDR2("Descrição")) Then
@@ -510,6 +502,8 @@ Partial Public Class Recebimentos
 
             MsgBox("Erro Durante Leitura da Tabela Centro de Custo: " & Err.Description, MsgBoxStyle.Critical, "Garmevio")
             Exit Sub
+        Finally
+            If MyDR2 IsNot Nothing Then MyDR2.Close()
         End Try
 
     End Sub
