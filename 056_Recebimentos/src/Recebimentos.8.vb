@@ -164,6 +164,7 @@ Partial Public Class Recebimentos
                     letras = X.GerarBoletoItau(1, txtCodigo.Text, txtNumDoc.Text, False, True, False, False)
                 Case Else
                     MsgBox("Verificar Boleto Padrão, Operação Cancelada.", MsgBoxStyle.Critical)
+                    Me.Cursor = Cursors.Default
                     Exit Sub
             End Select
         Catch ex As Exception
@@ -287,8 +288,8 @@ Partial Public Class Recebimentos
                             ' saved under the document number.
                             Dim Pdf = objInter.BoletoPDF(dicBoleto("nossonumero"))
                             If Pdf IsNot Nothing Then
-                                IO.File.WriteAllBytes(App_Path() & "\nfe\boletos\" & txtNumDoc.Text & ".pdf", Pdf)
-                                Dim Boletogerado = App_Path() & "\nfe\boletos\" & txtNumDoc.Text & ".pdf"
+                                IO.File.WriteAllBytes(App_Path() & "\nfe\boletos\" & txtNumDoc.Text.Replace("/", "-") & ".pdf", Pdf)
+                                Dim Boletogerado = App_Path() & "\nfe\boletos\" & txtNumDoc.Text.Replace("/", "-") & ".pdf"
                                 Dim Modelo_Boleto = "boleto-padrao"
                                 MsgBox("Boleto gerado: " & Boletogerado, MsgBoxStyle.Information)
                                 If Trim(Fu_le_Meuini(Modelo_Boleto, "Exibirboleto", 3)).ToUpper = "S" Then
@@ -451,10 +452,10 @@ Partial Public Class Recebimentos
                 p_process.Start()
                 p_process.CloseMainWindow()
             Else
-                MsgBox("OK", "MandaImprimirPS()", "Arquivo não existe.")
+                MsgBox("Arquivo não existe.", MsgBoxStyle.OkOnly, "MandaImprimirPS()")
             End If
         Catch ex As Exception
-            MsgBox("Erro", ex.Source, ex.Message)
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Erro")
         End Try
     End Sub
 
