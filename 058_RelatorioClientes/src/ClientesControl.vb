@@ -341,6 +341,8 @@ Public Class ClientesControl
             ' Conexao.
             Mydr = Cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If Mydr.HasRows Then
+                Dim paginaBloco As Root.Reports.Page = page
+                Dim linhaBloco As Double = linha
                 Do While Mydr.Read
                     ' Counts rows, not distinct clients. A client with two phones and one address
                     ' adds 2.
@@ -470,7 +472,7 @@ Public Class ClientesControl
                     page.AddRT_MM(285, 8, New Root.Reports.RepString(fpF2, "Página: " & qtdeTotalPaginas))
                     fpF2.bBold = True
                     ' Only pair (1,1) prints the full block. Every later pair for the same client
-                    ' writes relative to a linha that has already moved past the block.
+                    ' writes relative to linhaBloco, the linha just past the block, on its page.
                     If telefones.Codigo = 1 And enderecos.Codigo = 1 Then
                         page.AddLT_MM(5, linha + 4, New Root.Reports.RepString(fpC2, clientes.CodigoCliente))
                         ' Mid cuts each value to the width of its column, for example the name to
@@ -492,22 +494,24 @@ Public Class ClientesControl
                         ' Each block takes 16 mm. From the start at 50, linha runs 50, 66, 82 …
                         ' 194, 210.
                         linha = linha + 16
+                        paginaBloco = page
+                        linhaBloco = linha
                     ElseIf telefones.Codigo = 2 Or enderecos.Codigo = 2 Then
                         ' The pair (2,2) brings no phone or address that the pairs (2,1) and (1,2)
                         ' do not, so nothing is drawn for it.
                         If telefones.Codigo = 2 And enderecos.Codigo = 2 Then
                         Else
                             If telefones.Codigo = 2 Then
-                                ' linha - 6 is the block's phone line. For a block drawn at 50,
-                                ' linha is now 66 and 66 - 6 = 60 = 50 + 10, so this lands beside
+                                ' linhaBloco - 6 is the block's phone line. For a block drawn at 50,
+                                ' linhaBloco is 66 and 66 - 6 = 60 = 50 + 10, so this lands beside
                                 ' "Telefone:" at x 70.
-                                page.AddLT_MM(70, linha - 6, New Root.Reports.RepString(fpC2, "Telefone 2: " & telefones.Telefone))
+                                paginaBloco.AddLT_MM(70, linhaBloco - 6, New Root.Reports.RepString(fpC2, "Telefone 2: " & telefones.Telefone))
                             End If
                             If enderecos.Codigo = 2 Then
-                                ' linha - 10 is the block's address line. With the same numbers,
+                                ' linhaBloco - 10 is the block's address line. With the same numbers,
                                 ' 66 - 10 = 56 = 50 + 6, so the second address is printed to the
                                 ' right of the first one at x 135.
-                                page.AddLT_MM(135, linha - 10, New Root.Reports.RepString(fpC2, Mid("Endereço 2: " & enderecos.Rua & ", " & enderecos.Numero & ", " & enderecos.Complemento & " - " & enderecos.Bairro & " - " & enderecos.Cidade & "  CEP: " & enderecos.CEP & "  " & enderecos.Estado & "   IBGE: " & enderecos.CodMunicípio, 1, 105)))
+                                paginaBloco.AddLT_MM(135, linhaBloco - 10, New Root.Reports.RepString(fpC2, Mid("Endereço 2: " & enderecos.Rua & ", " & enderecos.Numero & ", " & enderecos.Complemento & " - " & enderecos.Bairro & " - " & enderecos.Cidade & "  CEP: " & enderecos.CEP & "  " & enderecos.Estado & "   IBGE: " & enderecos.CodMunicípio, 1, 105)))
                             End If
                         End If
                         ' After nine blocks linha is 194 (50 + 9 × 16), one below the break limit
@@ -521,7 +525,7 @@ Public Class ClientesControl
                         ' A third phone goes to x 123 on the same phone line. A third address, and
                         ' any code above 3, draws nothing.
                         If telefones.Codigo = 3 Then
-                            page.AddLT_MM(123, linha - 6, New Root.Reports.RepString(fpC2, "Telefone 3: " & telefones.Telefone))
+                            paginaBloco.AddLT_MM(123, linhaBloco - 6, New Root.Reports.RepString(fpC2, "Telefone 3: " & telefones.Telefone))
                         End If
                     ElseIf telefones.Codigo > 3 Or enderecos.Codigo > 3 Then
                     End If
