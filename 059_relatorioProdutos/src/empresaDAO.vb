@@ -22,8 +22,13 @@ Public Class empresaDAO
             ' set before that call.
             Mydr = Cmd.ExecuteReader
             ' Only the first row is used, and any further rows are ignored. When a row is found,
-            ' the method returns here, before the close below runs.
-            If Mydr.Read Then Return ListaEmpresa()
+            ' the reader and the connection are closed here before the method returns.
+            If Mydr.Read Then
+                Dim Resultado As Object = ListaEmpresa()
+                Mydr.Close()
+                If ConexaoEmpresa.State = ConnectionState.Open Then ConexaoEmpresa.Close()
+                Return Resultado
+            End If
             '----------------------------------------------------------------------------
             If ConexaoEmpresa.State = ConnectionState.Open Then ConexaoEmpresa.Close()
             '----------------------------------------------------------------------------
