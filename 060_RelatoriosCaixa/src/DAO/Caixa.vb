@@ -6,8 +6,8 @@ Public Class Caixa
     ''' or the query fails, never an empty list.
     ''' </summary>
     Public Function ConsultarCaixaPorData(ByVal Data As Decimal) As Object
-        mySql = "select * from caixa where data = '" & Data & "'"
-        Return Consultar(mySql)
+        mySql = "select * from caixa where data = ?"
+        Return Consultar(mySql, Data)
     End Function
 
     Public Function ConsultarCaixaPorDocumento(ByVal Documento As String) As Object
