@@ -110,6 +110,8 @@ Public Class Pedidos
         pedidos.Representante = If(IsDBNull(myDrPedido!Representante), 0, myDrPedido!Representante)
         If IsDBNull(myDrPedido!hora) Then
             pedidos.hora = CDate("00:00:00")
+        Else
+            pedidos.hora = myDrPedido!hora
         End If
         If IsDBNull(myDrPedido!data) Then
             pedidos.data = CDate("00:00:00")
