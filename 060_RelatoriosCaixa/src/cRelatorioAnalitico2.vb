@@ -181,9 +181,8 @@ Public Class cRelatorioAnalitico2
                     rLinhaAtual += 20
                     e.Graphics.DrawLine(LinhaReta, 450, rLinhaAtual, 800, rLinhaAtual)
 
-                    ' Drawing stops 90 units above the bottom margin. Tdia adds up only the rows
-                    ' drawn here.
-                    Do While myDr1.Read AndAlso rLinhaAtual < totalDeLinhas - 90
+                    ' Every payment method of the day is drawn and added to Tdia.
+                    Do While myDr1.Read
                         Dim recebimento As String = myDr1("recebimento")
                         Dim valor As Decimal = myDr1("Valor")
 
@@ -338,9 +337,10 @@ Public Class cRelatorioAnalitico2
         End If
 
 
-        ' If the rows ran out before the last printed day reached the final date, one more page is
-        ' requested. That page reads no rows and prints the totals through the branch above.
-        If d1 <> impDataFinal Then
+        ' If the page filled up, or the rows ran out before the last printed day reached the final
+        ' date, one more page is requested. A page that reads no rows prints the totals through the
+        ' branch above.
+        If d1 <> impDataFinal OrElse rLinhaAtual >= totalDeLinhas - 120 Then
             novaPage = True
         End If
 
@@ -419,13 +419,11 @@ Public Class cRelatorioAnalitico2
             rLinhaAtual += 20
             e.Graphics.DrawString("TOTAL PERÍODO :", FontePadraoNegrito, Brushes.Black, 450, rLinhaAtual, CresceDireita)
             e.Graphics.DrawString(" R$ " & Format(vMes, "#0.00"), FontePadraoNegrito, Brushes.Black, 780, rLinhaAtual, CresceEsquerda)
-            contaPagina = contaPagina + 1
         End If
 
         If novaPage = True Then
             e.HasMorePages = True
             novaPage = False
-            contaPagina = contaPagina + 1
             ' The next page reuses the open reader instead of running the query again.
             continuaWhilePed = True
 
@@ -455,5 +453,8 @@ Public Class cRelatorioAnalitico2
         continuaWhilePed = False
         atualizaData = True
         contaPagina = 0
+        If myDr1 IsNot Nothing Then myDr1.Close()
+        If myDr IsNot Nothing Then myDr.Close()
+        If conexao IsNot Nothing Then conexao.Close()
     End Sub
 End Class
