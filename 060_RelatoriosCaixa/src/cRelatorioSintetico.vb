@@ -89,12 +89,15 @@ Public Class cRelatorioSintetico
             impDataFinal = .dateFinal.Text
         End With
 
-        ' The order range applies only when the initial order field is filled. The final order
-        ' field is used as typed.
+        ' The order range applies only when the initial order field is filled. An empty final order
+        ' field leaves the range without an upper bound.
         If impPedInicial <> "" Then
-            ' OleDb binds ? placeholders by position, not by name. These two must stay first in
+            ' OleDb binds ? placeholders by position, not by name. These must stay first in
             ' the filter to match the order in AdicionaParametrosFiltro.
-            impFiltro = " where documento >= ? and documento <= ? "
+            impFiltro = " where documento >= ? "
+            If impPedFinal <> "" Then
+                impFiltro += " and documento <= ? "
+            End If
             ' Access date literals between # are read as month/day/year, so the dates are
             ' formatted that way whatever the user's culture.
             impFiltro += " and data >= #" & Format(impDataInicial, "MM/dd/yyyy") & "# and data <= #" & Format(impDataFinal, "MM/dd/yyyy") & "# "
@@ -110,7 +113,9 @@ Public Class cRelatorioSintetico
             ' Initial then final, in the same order as the ? marks in impFiltro. Nothing is added
             ' when no order range is given.
             comando.Parameters.AddWithValue("@pedInicial", impPedInicial)
-            comando.Parameters.AddWithValue("@pedFinal", impPedFinal)
+            If impPedFinal <> "" Then
+                comando.Parameters.AddWithValue("@pedFinal", impPedFinal)
+            End If
         End If
     End Sub
 
@@ -169,7 +174,7 @@ Public Class cRelatorioSintetico
         ' Rows are drawn until the next line would fall within 70 units of the bottom margin. For
         ' example, with a margin bottom of 1000 and no subtotals, rows start at 205 and step by
         ' 25, so 29 rows fit (the last at 905).
-        While myDr.Read() AndAlso rLinhaAtual < totalDeLinhas - 70
+        While rLinhaAtual < totalDeLinhas - 70 AndAlso myDr.Read()
             rPedido = myDr("Pedidos")
             Dim rValor As Decimal = Format(myDr("Valor"), "##,##0.00")
             Dim rRecebimento As String = myDr("Recebimento")
@@ -206,6 +211,7 @@ Public Class cRelatorioSintetico
                         rLinhaAtual += 20
                         tDiaAnterior += vDXrecebimento
                     End While
+                    myDr1.Close()
 
                     e.Graphics.DrawLine(LinhaReta, 450, rLinhaAtual, 800, rLinhaAtual)
                     e.Graphics.DrawString("TOTAL DIA:", FontePadraoNegrito, Brushes.Black, 450, rLinhaAtual, CresceDireita)
@@ -257,6 +263,7 @@ Public Class cRelatorioSintetico
                 rLinhaAtual += 20
                 tDiaFinal += vDXrecebimento
             End While
+            myDr1.Close()
 
             e.Graphics.DrawLine(LinhaReta, 450, rLinhaAtual, 800, rLinhaAtual)
             e.Graphics.DrawString("TOTAL DIA:", FontePadraoNegrito, Brushes.Black, 450, rLinhaAtual, CresceDireita)
@@ -282,6 +289,7 @@ Public Class cRelatorioSintetico
                     vTotalPeriodo = myDr1("vMes")
                 End If
             End If
+            myDr1.Close()
 
             e.Graphics.DrawString("TOTAL PERÍODO :", FontePadraoNegrito, Brushes.Black, 450, rLinhaAtual, CresceDireita)
             e.Graphics.DrawString(" R$ " & Format(vTotalPeriodo, "#0.00"), FontePadraoNegrito, Brushes.Black, 780, rLinhaAtual, CresceEsquerda)
@@ -305,12 +313,13 @@ Public Class cRelatorioSintetico
                 End While
 
             End If
+            myDr1.Close()
             Exit Sub
         Else
 
-            ' When the last listed date is not the final date of the range, another page is
-            ' requested instead of printing the totals here.
-            If d1 <> impDataFinal Then
+            ' When the last listed date is not the final date of the range, or the page is full,
+            ' another page is requested instead of printing the totals here.
+            If d1 <> impDataFinal OrElse rLinhaAtual >= totalDeLinhas - 70 Then
                 novaPage = True
             End If
 
@@ -340,6 +349,7 @@ Public Class cRelatorioSintetico
                     rLinhaAtual += 20
                     tDiaAtual += vDXrecebimento
                 End While
+                myDr1.Close()
 
                 e.Graphics.DrawLine(LinhaReta, 450, rLinhaAtual, 800, rLinhaAtual)
                 e.Graphics.DrawString("TOTAL DIA:", FontePadraoNegrito, Brushes.Black, 450, rLinhaAtual, CresceDireita)
@@ -365,6 +375,7 @@ Public Class cRelatorioSintetico
                         vTotalPeriodo = myDr1("vMes")
                     End If
                 End If
+                myDr1.Close()
 
                 e.Graphics.DrawString("TOTAL PERÍODO :", FontePadraoNegrito, Brushes.Black, 450, rLinhaAtual, CresceDireita)
                 e.Graphics.DrawString(" R$ " & Format(vTotalPeriodo, "#0.00"), FontePadraoNegrito, Brushes.Black, 780, rLinhaAtual, CresceEsquerda)
@@ -387,6 +398,7 @@ Public Class cRelatorioSintetico
                     End While
 
                 End If
+                myDr1.Close()
 
                 ' contaPagina is incremented before the footer draws it, so after the reset the
                 ' first page shows 1.
@@ -417,6 +429,8 @@ Public Class cRelatorioSintetico
     ''' from the first row and from page 1.
     ''' </summary>
     Sub End_Print()
+        If myDr IsNot Nothing Then myDr.Close()
+        If conexao IsNot Nothing Then conexao.Close()
         continuaWhilePed = False
         atualizaData = True
         contaPagina = 0
