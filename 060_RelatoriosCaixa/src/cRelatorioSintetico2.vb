@@ -93,11 +93,11 @@ Public Class cRelatorioSintetico2
             End If
         Else
             If TipoBcoDados = "SQL" Then
-                ' documento is text, so Val converts it to join on the order number. The single ?
+                ' documento is text, so the order number is cast to text for the join. The single ?
                 ' is the seller. Because OLE DB binds by position, the marker count and the
                 ' AddWithValue calls must stay equal.
                 sql = "SELECT  distinct documento,caixa.pedidos,caixa.data,pedidos.vendedor FROM caixa,pedidos      "
-                sql = sql & " where val(documento)=pedidos.número And caixa.data >= '" & ConverteDataSQL(impDataInicial) & "' and caixa.data <= '" & ConverteDataSQL(impDataFinal) & "' and documento is not null and vendedor=" & "?" & " and recebimento <> '- Despesas' "
+                sql = sql & " where ltrim(rtrim(documento))=cast(pedidos.número as varchar(20)) And caixa.data >= '" & ConverteDataSQL(impDataInicial) & "' and caixa.data <= '" & ConverteDataSQL(impDataFinal) & "' and documento is not null and vendedor=" & "?" & " and recebimento <> '- Despesas' "
                 sql = sql & " order by  caixa.data, documento "
             Else
                 sql = "SELECT distinct documento,caixa.pedidos,caixa.data,pedidos.vendedor FROM caixa,pedidos      "
@@ -123,11 +123,16 @@ Public Class cRelatorioSintetico2
             myDr1 = cmd.ExecuteReader
             If Not myDr1.HasRows Then
                 MsgBox("Não Existem Pedidos Para Este Período. ")
+                myDr1.Close()
+                conexao.Close()
+                Cursor.Current = Cursors.Default
                 Exit Sub
             End If
 
         Catch ex As Exception
             MsgBox("Erro Durante Leitura de Pedidos do Período. " & Err.Description)
+            conexao.Close()
+            Cursor.Current = Cursors.Default
             Exit Sub
         End Try
 
@@ -309,6 +314,40 @@ Public Class cRelatorioSintetico2
             End If
 
         End While
+        ' The last date has no following date change, so its receipts are printed here.
+        If strData <> "" Then
+            numlinhas = numlinhas + 6
+            If TipoBcoDados = "SQL" Then
+                sql = "select sum(valor) as valor,recebimento   from caixa where data = '" & ConverteDataSQL(strData) & "'  group by recebimento "
+            Else
+                sql = "select sum(valor) as valor,recebimento   from caixa where data = #" & Mid(strData, 7, 4) & "/" & Mid(strData, 4, 2) & "/" & Mid(strData, 1, 2) & "#  group by recebimento "
+            End If
+            cmd = New OleDb.OleDbCommand(sql, conexao)
+            Try
+                If conexao.State = ConnectionState.Closed Then
+                    cmd.Connection.Open()
+                End If
+                myDr = cmd.ExecuteReader
+                While myDr.Read()
+                    If Not myDr("recebimento") = "Saldo Inicial" Then
+                        p2 = 10 - Len(Format(myDr("valor"), "###0.00"))
+                        numlinhas = numlinhas + 3
+                        page.AddLT_MM(120, numlinhas, New Root.Reports.RepString(fp3, myDr("recebimento") & Space(p2)))
+                        page.AddLT_MM(163, numlinhas, New Root.Reports.RepString(fp3, Space(p2) & Format(myDr("valor"), "###0.00")))
+                        totalRecebimento = totalRecebimento + myDr("valor")
+                    End If
+                End While
+                numlinhas = numlinhas + 4
+                page.AddLT_MM(80, numlinhas, New Root.Reports.RepString(fp3, "Total Recebido"))
+                p2 = 10 - Len(Format(totalRecebimento, "###0.00"))
+                page.AddLT_MM(163, numlinhas, New Root.Reports.RepString(fp3, Space(p2) & Format(totalRecebimento, "###0.00")))
+                numlinhas = numlinhas + 4
+                page.AddLT_MM(5, numlinhas, New Root.Reports.RepLineMM(pp1, 200, 0))
+            Catch ex As Exception
+                MsgBox("Erro Durante Leitura de Recebimentos. " & Err.Description)
+                Exit Sub
+            End Try
+        End If
         numlinhas = numlinhas + 5
         page.AddLT_MM(162, numlinhas, New Root.Reports.RepString(fp3, CStr(totalDoDia)))
 
@@ -347,7 +386,7 @@ Public Class cRelatorioSintetico2
             End If
             myDr1 = cmd.ExecuteReader
             While myDr1.Read()
-                If Not myDr1("recebimento") = "Saldo inicial" Then
+                If Not String.Equals(myDr1("recebimento").ToString, "Saldo inicial", StringComparison.OrdinalIgnoreCase) Then
                     ' Any type containing DESPESA, in any case, is subtracted and all others are
                     ' added. With expenses stored as positive amounts, receipts of 500.00 and
                     ' expenses of 120.00 give 380.00.
@@ -412,10 +451,23 @@ Public Class cRelatorioSintetico2
         End With
 
         If (impPedInicial <> "") Then
-            impFiltro = " where documento >= ? and documento <= ? "
-            impFiltro = impFiltro & " and data >= #" & Format(impDataInicial, "MM/dd/yyyy") & "# and data <= #" & Format(impDataFinal, "MM/dd/yyyy") & "# "
+            ' Order numbers are left-padded with zeros so the text comparison follows numeric order.
+            Dim junta As String = " & "
+            If TipoBcoDados = "SQL" Then junta = " + "
+            Dim docPad As String = "right('00000000000000000000'" & junta & "ltrim(rtrim(documento)), 20)"
+            Dim parPad As String = "right('00000000000000000000'" & junta & "ltrim(rtrim(?)), 20)"
+            impFiltro = " where " & docPad & " >= " & parPad & " and " & docPad & " <= " & parPad & " "
+            If TipoBcoDados = "SQL" Then
+                impFiltro = impFiltro & " and data >= '" & ConverteDataSQL(impDataInicial) & "' and data <= '" & ConverteDataSQL(impDataFinal) & "' "
+            Else
+                impFiltro = impFiltro & " and data >= #" & Format(impDataInicial, "MM/dd/yyyy") & "# and data <= #" & Format(impDataFinal, "MM/dd/yyyy") & "# "
+            End If
         Else
-            impFiltro = " where data >= #" & Format(impDataInicial, "MM/dd/yyyy") & "# and data <= #" & Format(impDataFinal, "MM/dd/yyyy") & "# "
+            If TipoBcoDados = "SQL" Then
+                impFiltro = " where data >= '" & ConverteDataSQL(impDataInicial) & "' and data <= '" & ConverteDataSQL(impDataFinal) & "' "
+            Else
+                impFiltro = " where data >= #" & Format(impDataInicial, "MM/dd/yyyy") & "# and data <= #" & Format(impDataFinal, "MM/dd/yyyy") & "# "
+            End If
         End If
 
         sql = "SELECT Pedidos, Valor, Recebimento, Data FROM caixa " & impFiltro & " and Pedidos <> '' ORDER BY Data asc, Pedidos asc"
@@ -469,6 +521,7 @@ Public Class cRelatorioSintetico2
 
             sql = "SELECT Pedidos, Valor, Recebimento, Data FROM caixa " & impFiltro & " and Pedidos <> '' ORDER BY Data asc, Pedidos desc"
 
+            conexao.Close()
             conexao = New OleDb.OleDbConnection(connectionString)
             If conexao.State = ConnectionState.Closed Then
                 conexao.Open()
@@ -516,7 +569,11 @@ Public Class cRelatorioSintetico2
 
                     ' This day breakdown sums every caixa row of that date, without the
                     ' order-range filter.
-                    sql = "SELECT caixa.recebimento, Sum(caixa.valor) AS [Valor] FROM Caixa WHERE data = # " & Format(d1, "MM/dd/yyyy") & "#"
+                    If TipoBcoDados = "SQL" Then
+                        sql = "SELECT caixa.recebimento, Sum(caixa.valor) AS [Valor] FROM Caixa WHERE data = '" & ConverteDataSQL(d1) & "'"
+                    Else
+                        sql = "SELECT caixa.recebimento, Sum(caixa.valor) AS [Valor] FROM Caixa WHERE data = # " & Format(d1, "MM/dd/yyyy") & "#"
+                    End If
                     sql = sql & " GROUP BY caixa.recebimento"
                     cmd = New OleDb.OleDbCommand(sql, conexao)
                     myDr1 = cmd.ExecuteReader
@@ -567,6 +624,7 @@ Continua_While_pedidos: ' quando passar de pagina, volta aqui
                 myDr1 = cmd.ExecuteReader
 
             End If
+            continuaWhilaProd = False
 
             While myDr1.Read()             ' faz a leitura do reader de produtos
                 codProduto = myDr1("Produto")
@@ -593,7 +651,7 @@ Continua_While_pedidos: ' quando passar de pagina, volta aqui
                 ' Linhas counts printed rows: 3 for the order line, 2 for the column header and 1
                 ' per item. Above 50, the page ends whatever the vertical position.
                 If Linhas > 50 Then
-                    continuaWhilaProd = False
+                    continuaWhilaProd = True
                     novaPageProd = True
                     GoTo Nova_Pagina_Produto
                 End If
@@ -641,7 +699,11 @@ Continua_While_pedidos: ' quando passar de pagina, volta aqui
             Dim vlrRec As Decimal
             Dim vbrutoMes As Decimal
 
-            sql = "SELECT caixa.recebimento, Sum(caixa.valor) AS [Valor] FROM Caixa WHERE data = # " & Format(d1, "MM/dd/yyyy") & "#"
+            If TipoBcoDados = "SQL" Then
+                sql = "SELECT caixa.recebimento, Sum(caixa.valor) AS [Valor] FROM Caixa WHERE data = '" & ConverteDataSQL(d1) & "'"
+            Else
+                sql = "SELECT caixa.recebimento, Sum(caixa.valor) AS [Valor] FROM Caixa WHERE data = # " & Format(d1, "MM/dd/yyyy") & "#"
+            End If
             sql = sql & " GROUP BY caixa.recebimento"
             cmd = New OleDb.OleDbCommand(sql, conexao)
             myDr1 = cmd.ExecuteReader
@@ -719,6 +781,9 @@ Nova_Pagina_Produto:
         continuaWhilePed = False
         atualizaData = True
         contaPagina = 0
+        If conexao IsNot Nothing Then
+            conexao.Close()
+        End If
 
     End Sub
 
