@@ -153,6 +153,8 @@ Public Class frmHome
 
         Catch Ex As Exception
             MsgBox("Erro na Busca de Vendedores(Combo)." & " " & Err.Description, 16, "ERRO")
+        Finally
+            If conexao IsNot Nothing Then conexao.Close()
         End Try
     End Sub
 
@@ -207,6 +209,9 @@ Public Class frmHome
         If dataInicial > dataFinal Then
             Return False
 
+        ElseIf txtPedInicial.Text <> "" AndAlso (Not IsNumeric(Me.txtPedInicial.Text) OrElse Not IsNumeric(Me.txtPedFinal.Text)) Then
+
+            Return False
         ElseIf txtPedInicial.Text <> "" AndAlso (CDec(Me.txtPedInicial.Text) > CDec(Me.txtPedFinal.Text)) Then
 
             Return False
