@@ -42,9 +42,9 @@ Public Class Contacorrente
             cmd.ExecuteNonQuery()
 
         Catch ex As Exception
-            ' A failed update is only shown in a message box. The caller cannot tell it apart from
-            ' success.
+            ' A failed update is shown in a message box and then passed on to the caller.
             MsgBox("Erro Atualizando Conta Corrente(Ultima Remessa) " & ex.Message, vbInformation, "Garmevio!")
+            Throw
         Finally
             If conexao.State = ConnectionState.Open Then conexao.Close()
         End Try
