@@ -37,6 +37,8 @@ Public Class Endereços
             MsgBox("Erro: " & Err.Description)
             Return Nothing
         Finally
+            If mydr IsNot Nothing Then mydr.Close()
+            conexao.Close()
         End Try
     End Function
 
