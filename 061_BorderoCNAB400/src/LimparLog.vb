@@ -9,6 +9,7 @@ Public Class LimparLog
             Else
             End If
         Catch ex As Exception
+            Throw
 
         End Try
     End Sub
