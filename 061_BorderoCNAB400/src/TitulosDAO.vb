@@ -27,7 +27,7 @@ Public Class TitulosDAO
         Dim sSQL As String
         conexao = New OleDbConnection(ConnectionString)
         ' A new connection is always Closed, so it is always opened here. Because it is already
-        ' open, Fill leaves it open.
+        ' open, Fill leaves it open, and it is closed after the Fill.
         If conexao.State = ConnectionState.Closed Then conexao.Open()
 
         ' When the box is checked, only titles whose NumBanco is longer than 5 characters are
@@ -69,7 +69,11 @@ Public Class TitulosDAO
         Dim dr As New OleDbDataAdapter(sSQL, conexao)
 
         Dim myDataTable As New DataTable
-        dr.Fill(myDataTable)
+        Try
+            dr.Fill(myDataTable)
+        Finally
+            conexao.Close()
+        End Try
 
         Return myDataTable
     End Function
