@@ -81,7 +81,7 @@ Public Class Produtos
             cmd.Connection.Open()
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
-            If MyDR.HasRows Then
+            If MyDR.Read Then
                 Return AtualizaCampos()
             Else
                 Return Nothing
