@@ -57,7 +57,11 @@ Public Class FrmGerenciar
 
         da = New OleDbDataAdapter(Sql, Conexao)
         ds = New DataSet
-        da.Fill(ds, "retirada")
+        Try
+            da.Fill(ds, "retirada")
+        Finally
+            If Conexao.State = ConnectionState.Open Then Conexao.Close()
+        End Try
         DataGridView1.DataSource = ds.Tables("retirada")
 
         Dim Rowsty As DataGridViewRow = DataGridView1.RowTemplate
@@ -89,7 +93,7 @@ Public Class FrmGerenciar
             ' rely on late-bound conversion to Decimal. Only positive customer totals are
             ' added to the grand total.
             If DataGridView1.Rows(Linha.Index).Cells("valor").Value > 0 Then Total += Me.DataGridView1.Rows(Linha.Index).Cells("valor").Value
-            If IsNothing(DataGridView1.Rows(Linha.Index).Cells("email").Value) Then
+            If IsNothing(DataGridView1.Rows(Linha.Index).Cells("email").Value) OrElse IsDBNull(DataGridView1.Rows(Linha.Index).Cells("email").Value) Then
             Else
                 If DataGridView1.Rows(Linha.Index).Cells("email").Value.trim <> "" Then
                     ' An invalid address only produces a warning, and loading goes on. Null
@@ -315,6 +319,7 @@ Public Class FrmGerenciar
         eMail.Body = corpo
 
 
+        Try
         ' logoEmpresa.jpg is read from the application folder.
         Dim img As New LinkedResource(App_Path() & "\logoEmpresa.jpg")
         ' Must match the cid:Logo reference in the header HTML, or the image will not show.
@@ -329,8 +334,7 @@ Public Class FrmGerenciar
         vistaAlternativa.LinkedResources.Add(img)
         eMail.AlternateViews.Add(vistaAlternativa)
 
-        Try
-            Dim mailClient As SmtpClient = New SmtpClient(smtpServer)
+            Using mailClient As SmtpClient = New SmtpClient(smtpServer)
             mailClient.Credentials = New NetworkCredential(Fu_le_Meuini("Retira", "usuario", 100), Fu_le_Meuini("Retira", "senha", 100))
             ' SSL is turned on only when the setting is "S", compared after trimming and in
             ' upper case.
@@ -342,6 +346,8 @@ Public Class FrmGerenciar
 
             If Fu_le_Meuini("Retira", "Autenticar", 3).Trim.ToUpper = "S" Then
                 mailClient.Host = smtpServer
+            ElseIf Fu_le_Meuini("Retira", "Autenticar", 3).Trim.ToUpper = "N" Then
+                mailClient.Credentials = Nothing
             End If
 
             mailClient.Port = Fu_le_Meuini("Retira", "porta", 100)
@@ -351,6 +357,7 @@ Public Class FrmGerenciar
             ' second to the run.
             System.Threading.Thread.Sleep(1000)
             mailClient.Send(eMail)
+            End Using
 
             MeuLog.log(Now & " - email enviado para " & Nome & " valor " & valor, "logRetira.dat")
             Obs.Text = Obs.Text & Now & " - E-mail enviado para: " & Nome & vbCrLf
@@ -460,9 +467,9 @@ Public Class FrmGerenciar
                     End If
                     mensagem_assinatura = "   Atenciosamente, " & Empresas.c & " - Fone: " & Empresas.Fone
                     ' Pads the signature with '+' up to tam (86) characters; for example, a
-                    ' 60-character signature gets 26 '+' appended. Space throws when the
-                    ' signature is already longer than 86, because the count goes negative.
-                    mensagem_assinatura &= Space(tam - mensagem_assinatura.Length).Replace(" ", "+")
+                    ' 60-character signature gets 26 '+' appended. A signature already
+                    ' longer than 86 gets no padding.
+                    mensagem_assinatura &= Space(Math.Max(0, tam - mensagem_assinatura.Length)).Replace(" ", "+")
                     corpo = corpo & mensagem_assinatura
                     If ws_erro = False Then
                         Enviar_mensagem(ws_nome, "5511900000000", corpo)
@@ -476,6 +483,6 @@ Public Class FrmGerenciar
 
     Private Sub Enviar_mensagem(nome As String, Fone As String, mensagem As String)
         ' Process.Start with a URL opens it in the default browser.
-        Process.Start("https://wa.me/" & Fone & "?text=" & mensagem)
+        Process.Start("https://wa.me/" & Fone & "?text=" & Uri.EscapeDataString(mensagem).Replace("%2B", "+"))
     End Sub
 End Class
