@@ -21,6 +21,7 @@ Public Class FrmGerenciarData
             Conexao = New OleDbConnection(ConnectionString)
             Conexao.Open()
         End If
+        Try
 
         Dim Total As Decimal = 0
 
@@ -94,9 +95,11 @@ Public Class FrmGerenciarData
         Label3.Text = "Total R$ " & FormatNumber(Total, 2)
         MeuLog.log(Now & " - lista de retiras do período de: " & DataIni.Value & " a " & DataFim.Value & " total: " & FormatNumber(Total, 2), "logRetira.dat")
 
+        Finally
         If Conexao.State = ConnectionState.Open Then
             Conexao.Close()
         End If
+        End Try
 
     End Sub
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
@@ -129,7 +132,7 @@ Public Class FrmGerenciarData
                 If TipoBcoDados = "SQL" Then
 
                     ' This branch writes the date as a quoted string instead of a #...# literal.
-                    sql = "update retirada Set data='" & FormatDateTime(AlterarData.Value.ToShortDateString, DateFormat.GeneralDate) & "' where pedido=?" & _
+                    sql = "update retirada Set data='" & Format(AlterarData.Value, "yyyyMMdd") & "' where pedido=?" & _
                                "   and produto=? and cliente= ?"
 
                 Else
