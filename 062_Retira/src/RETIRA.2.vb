@@ -74,14 +74,20 @@ Partial Public Class Retira
             Sql = "Select Cliente, Flag from Retirada where  int(Cliente) = ? and Flag = 'P' "
         End If
 
+        Dim codCliente As Integer
+        If Not Integer.TryParse(txtCodCliente.Text, codCliente) Then
+            MsgBox("Por favor, Informe o Código do Cliente.", MsgBoxStyle.Information, "ATENÇÃO!")
+            Exit Sub
+        End If
+
         If Conexao.State = System.Data.ConnectionState.Closed Then
             Conexao.Open()
         End If
 
         cmd = New OleDbCommand(Sql, Conexao)
-        ' The code text becomes an integer only when the command runs, so a non-numeric code
-        ' raises an error at ExecuteReader.
-        cmd.Parameters.Add("?", OleDbType.Integer).Value = txtCodCliente.Text
+        ' The code text is converted to an integer before the command is built; a non-numeric
+        ' code shows a message instead.
+        cmd.Parameters.Add("?", OleDbType.Integer).Value = codCliente
         ' The reader is opened with CloseConnection, so closing it also closes Conexao; the check
         ' above reopens the connection on the next query.
         MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
@@ -94,7 +100,7 @@ Partial Public Class Retira
             dgvRetira.DataSource = Nothing
             TxtTotal.Text = ""
         End If
-
+        MyDR.Close()
 
     End Sub
 
