@@ -42,6 +42,7 @@ Partial Public Class Retira
                             vNao_Agrupados = vPrimero
                         End If
                     End If
+                    MyDR.Close()
                 Catch ex As Exception
                     MsgBox("erro verificando agrupamento, verificar [Retira] clientetexto='S'", MsgBoxStyle.Critical)
                     Exit For
@@ -62,9 +63,10 @@ Partial Public Class Retira
                     If MyDR.Read Then
                         If MyDR.Item("flag") = "0" Then
                             ' Later orders are appended to the list with a ", " separator.
-                            vNao_Agrupados = vNao_Agrupados & ", " & vPrimero
+                            vNao_Agrupados = vNao_Agrupados & IIf(vNao_Agrupados = "", "", ", ") & vPrimero
                         End If
                     End If
+                    MyDR.Close()
                 End If
             End If
         Next
@@ -274,21 +276,21 @@ Partial Public Class Retira
                 page.AddLT_MM(5, 289, New RepLineMM(pen, 200, 0))
                 pLINHAS = pLINHAS + 1
                 page.AddCB_MM(197, linha, New RepString(p1, "Página. " & pLINHAS))
-                page.AddCB_MM(23, linha, New RepString(p1, "Lista de Retiras em Aberto."))
+                page.AddCB_MM(23, linha, New RepString(p1, IIf(rdbEmAberto.Checked, "Lista de Retiras em Aberto.", "Lista de Retiras Baixadas.")))
                 page = New Page(report)
                 linha = 10
             ElseIf linha = 285 Then
                 page.AddLT_MM(5, 282, New RepLineMM(pen, 200, 0))
                 pLINHAS = pLINHAS + 1
                 page.AddCB_MM(197, linha, New RepString(p1, "Página. " & pLINHAS))
-                page.AddCB_MM(23, linha, New RepString(p1, "Lista de Retiras em Aberto. "))
+                page.AddCB_MM(23, linha, New RepString(p1, IIf(rdbEmAberto.Checked, "Lista de Retiras em Aberto. ", "Lista de Retiras Baixadas. ")))
                 page = New Page(report)
                 linha = 7
             End If
 
             ' Discount rows lower the running total instead of raising it.
             If Trim(Descrição) = "DESCONTO" Then
-                Total = Total - Linhas.Cells("total").Value - Linhas.Cells("desconto").Value
+                Total = Total - (Linhas.Cells("total").Value - Linhas.Cells("desconto").Value)
             Else
                 Total = Total + Linhas.Cells("total").Value
             End If
@@ -304,7 +306,7 @@ Partial Public Class Retira
         page.AddLT_MM(5, 290, New RepLineMM(p4, 200, 0))
         pLINHAS = pLINHAS + 1
         page.AddCB_MM(197, 293, New RepString(p1, "Página. " & pLINHAS))
-        page.AddCB_MM(23, 293, New RepString(p1, "Lista de Retiras em Aberto. "))
+        page.AddCB_MM(23, 293, New RepString(p1, IIf(rdbEmAberto.Checked, "Lista de Retiras em Aberto. ", "Lista de Retiras Baixadas. ")))
 
         ' "/" and ":" are not allowed in Windows file names, so they are stripped from the time.
         ' The name changes only once per second per machine.
