@@ -17,7 +17,7 @@ Partial Public Class Retira
         ' Only the "open" option prints, and the customer code must be numeric, since CLng
         ' converts it below.
         If rdbEmAberto.Checked = True Then
-            If txtCodCliente.Text = "" Then Return
+            If txtCodCliente.Text = "" OrElse Not IsNumeric(txtCodCliente.Text) Then Return
 
             ' ---- Criação do arquivo PDF e paginas, definições de fontes do arquivo-------------------------------------------------
             Dim f As New Report(New PdfFormatter())
@@ -77,6 +77,7 @@ Partial Public Class Retira
                 p.AddLT_MM(174, 10, New RepString(fpArialNormal, TimeOfDay))
 
             Else
+                MyDR.Close()
                 MsgBox("Empresa não Encontrada.")
                 Exit Sub
             End If
@@ -135,7 +136,7 @@ Partial Public Class Retira
                 If linha <= 300 Then
 
                     Produto1 = Trim(MyDR.Item("Produto")) & Space(20 - Len(Trim(MyDR.Item("Produto"))))
-                    Descrição = Trim(MyDR.Item("estoque_descrição")) & Space(50 - Len(Trim(MyDR.Item("estoque_descrição"))))
+                    Descrição = Trim(MyDR.Item("estoque_descrição")) & Space(Math.Max(0, 50 - Len(Trim(MyDR.Item("estoque_descrição")))))
                     Cliente1 = Trim(MyDR.Item("RazaoSocial")) & Space(65 - Len(Trim(MyDR.Item("RazaoSocial"))))
                     Qte = Trim(MyDR.Item("Qte")) & Space(20 - Len(Trim(MyDR.Item("Qte"))))
                     valor = Trim(MyDR.Item("Valor"))
@@ -184,6 +185,9 @@ Partial Public Class Retira
                 ' showing any PDF.
                 retorno = IsDBNull(MyDR("ValorTotal"))
                 If retorno = True Then
+                    MyDR.Close()
+                    Conexao.Close()
+                    ConexaoEmpresa.Close()
                     Exit Sub
                 Else
                     TotalEmAberto = Trim(MyDR.Item("ValorTotal")) & Space(50 - Len(Trim(MyDR.Item("ValorTotal"))))
