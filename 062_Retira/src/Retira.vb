@@ -84,7 +84,11 @@ Partial Public Class Retira
 
         ElseIf txtDataInicial.Text <> "  /  /" And txtDataFinal.Text <> "  /  /" And txtPedidoInicial.Text = "" And txtPedidoFinal.Text = "" Then
 
-            If DateValue(txtDataInicial.Text) > DateValue(txtDataFinal.Text) Then
+            If Not IsDate(txtDataInicial.Text) Or Not IsDate(txtDataFinal.Text) Then
+                MsgBox("Data Inválida.", MsgBoxStyle.Information, "Garmevio")
+                Conexao.Close()
+                Exit Sub
+            ElseIf DateValue(txtDataInicial.Text) > DateValue(txtDataFinal.Text) Then
                 MsgBox("Data Inicial Maior Que Data Final.", MsgBoxStyle.Information, "Garmevio")
                 Exit Sub
             Else
@@ -170,6 +174,12 @@ Partial Public Class Retira
             End If
         End If
 
+        If filtroValores.Count = 0 Then
+            MsgBox("Informe o período e/ou a faixa de pedidos.", MsgBoxStyle.Information, "Garmevio")
+            Conexao.Close()
+            Exit Sub
+        End If
+
         Try
 
             MySql = "Select max(número)+1 as UltNumero from pedidos"
@@ -179,13 +189,19 @@ Partial Public Class Retira
 
             If MyDrUltPed.Read Then
                 UltNumero = MyDrUltPed.Item("UltNumero")
+                MyDrUltPed.Close()
                 MySql = "Update status set PedidoVenda = " & UltNumero & ""
                 cmd = New OleDbCommand(MySql, RetiraModulo.Conexao)
                 cmd.ExecuteNonQuery()
             End If
+            MyDrUltPed.Close()
 
         Catch ex As Exception
             MsgBox("erro ao criar número do pedido.", MsgBoxStyle.Critical)
+            If MyDrUltPed IsNot Nothing Then MyDrUltPed.Close()
+            Me.Cursor = Cursors.Default
+            BtnAgrupar.Enabled = True
+            Exit Sub
         End Try
 
         Try
@@ -200,6 +216,7 @@ Partial Public Class Retira
             MyDrGroup = cmd.ExecuteReader
             If MyDrGroup.HasRows = False Then
                 MsgBox("registros não encontrados", MsgBoxStyle.Critical)
+                MyDrGroup.Close()
                 Me.Cursor = Cursors.Default
                 BtnAgrupar.Enabled = True
                 Exit Sub
@@ -216,6 +233,7 @@ Partial Public Class Retira
                         MsgBox("Atenção! verificar cadastro de vendedores: " & MyDrGroup.Item("vendedor"))
                         Vendedor = 1
                     End If
+                    MyDR.Close()
 
                     Cliente = MyDrGroup.Item("Cli")
                     Produtos = MyDrGroup.Item("Pro")
@@ -247,6 +265,7 @@ Partial Public Class Retira
 
                     Catch ex As Exception
                         MsgBox("erro ao gerar item do pedido: " & UltNumero & " item: " & Produtos & " " & Err.Description, MsgBoxStyle.Critical)
+                        Throw
 
                     End Try
 
@@ -264,6 +283,7 @@ Partial Public Class Retira
                 End If
 
             Loop
+            MyDrGroup.Close()
 
             For Each row In dgvRetira.Rows
                 If Not codigosAgrupados.Contains(row.cells(0).value.ToString) Then
@@ -303,6 +323,10 @@ Partial Public Class Retira
                 MsgBox("erro criando header do pedido.", MsgBoxStyle.Critical)
                 Me.Cursor = Cursors.Default
                 BtnAgrupar.Enabled = True
+                ValorTotalPed = 0
+                TotalProdPed = 0
+                ValorTotalDesc = 0
+                ContaLançamento = 0
                 Exit Sub
             End Try
 
@@ -362,6 +386,30 @@ Partial Public Class Retira
                     MsgBox("Erro durante atualização de Flag." + ex.Message.ToString, MsgBoxStyle.Critical, "Garmevio")
                 End Try
 
+            ElseIf IsDate(txtDataInicial.Text) And IsDate(txtDataFinal.Text) And txtPedidoInicial.Text <> "" And txtPedidoFinal.Text <> "" Then
+
+                If TipoBcoDados = "SQL" Then
+                    Sql = "Update Retirada set flag = 'A',pedidoAgrupado = ? where data >= ? And data <= ? and Pedido >= ? and Pedido <= ? AND cliente = ? and flag <> 'P' "
+                Else
+                    Sql = "Update Retirada set flag = 'A',pedidoAgrupado = ? where data >= ? And data <= ? and val(Pedido) >= ? and val(Pedido) <= ? AND int(cliente) = ? and flag <> 'P' "
+                End If
+                cmd = New OleDb.OleDbCommand(Sql, Conexao)
+                cmd.Parameters.AddWithValue("?", UltNumero)
+                cmd.Parameters.AddWithValue("?", DInicial)
+                cmd.Parameters.AddWithValue("?", Dfinal)
+                cmd.Parameters.AddWithValue("?", CLng(txtPedidoInicial.Text))
+                cmd.Parameters.AddWithValue("?", CLng(txtPedidoFinal.Text))
+                cmd.Parameters.AddWithValue("?", CLng(Cliente))
+
+                Try
+                    cmd.CommandText = Sql
+                    cmd.ExecuteNonQuery()
+                    MeuLog.log(Now & " " & Environment.MachineName & " - Usuário: " & CodigoDoUsuario & " - Agrupando Retiras por período e faixa de pedido em aberto do cliente: " & txtCodCliente.Text & " - " & Sql, App_Path() & "LogRetira.dat")
+
+                Catch ex As Exception
+                    MsgBox("Erro durante atualização de Flag." + ex.Message.ToString, MsgBoxStyle.Critical, "Garmevio")
+                End Try
+
             End If
 
             MsgBox("Pedido Gerado N° " & UltNumero & " No Valor de: " & Format(ValorTotalPed, "###,##0.00"), MsgBoxStyle.Information)
@@ -369,6 +417,7 @@ Partial Public Class Retira
 
         Catch ex As Exception
             MsgBox("Erro Durante Agrupamento de Produtos: " + ex.Message.ToString, MsgBoxStyle.Critical, "Garmevio")
+            If MyDrGroup IsNot Nothing AndAlso Not MyDrGroup.IsClosed Then MyDrGroup.Close()
 
         End Try
         Me.Cursor = Cursors.Default
