@@ -168,7 +168,11 @@ Public Class classRelatorioGeral
                       ByVal CresceEsquerda As StringFormat, ByVal LinhaReta As String)
         'Como é o mesmo cabeçalho dos Produtos que é usado em duas rotinas, é feito dessa forma
         If GOTOS = "Não" Then
-            MySql = "SELECT produto, qte, valor, desconto, estoque_descrição FROM retirada,produtos WHERE Int(pedido) = ? And produto = estoque_codigo"
+            If TipoBcoDados = "SQL" Then
+                MySql = "SELECT produto, qte, valor, desconto, estoque_descrição FROM retirada,produtos WHERE pedido = ? And produto = estoque_codigo"
+            Else
+                MySql = "SELECT produto, qte, valor, desconto, estoque_descrição FROM retirada,produtos WHERE Int(pedido) = ? And produto = estoque_codigo"
+            End If
             MySql &= " ORDER BY estoque_descrição"
             cmd = New OleDb.OleDbCommand(MySql, Conexao)
             ' OleDb parameters are positional, so the "?" name is ignored. Val turns the order
@@ -233,6 +237,8 @@ Public Class classRelatorioGeral
     Sub Final_Print(ByVal sender As Object, ByVale As System.Drawing.Printing.PrintEventArgs)
         NumeroDeLinhas = 180
         Pagina = "0"
+        If MyDrR IsNot Nothing AndAlso Not MyDrR.IsClosed Then MyDrR.Close()
+        If Conexao IsNot Nothing Then Conexao.Close()
     End Sub
 
 End Class
