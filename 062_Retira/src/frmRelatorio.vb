@@ -74,6 +74,7 @@ Public Class frmRelatorio
         cn.Open()
         cmd.CommandText = MySql
         Dim dtr As OleDbDataReader = cmd.ExecuteReader
+        Try
 
         Dim controlecliente As String = ""
 
@@ -254,15 +255,15 @@ Public Class frmRelatorio
             If Produto IsNot Nothing AndAlso Produto.estoque_descrição.ToUpper.Contains("DESCONTO") Then
                 page.AddRT_MM(205, nLinhas1, New RepString(fnt, FormatNumber(dtr.Item("desconto"), 2, , , )))
                 totaldes = totaldes - dtr.Item("desconto")
-                totaldesSemGrupo = totaldesSemGrupo + dtr.Item("desconto")
+                totaldesSemGrupo = totaldesSemGrupo - dtr.Item("desconto")
             Else
-                page.AddRT_MM(205, nLinhas1, New RepString(fnt, FormatNumber(dtr.Item("valor"), 2, , , )))
+                page.AddRT_MM(205, nLinhas1, New RepString(fnt, FormatNumber(dtr.Item("valor") * dtr.Item("qte"), 2, , , )))
                 ' Ordinary lines add valor times qte, so 3 units at 2.50 add 7.50.
                 totaldes = totaldes + (dtr.Item("valor") * dtr.Item("qte"))
                 totaldesSemGrupo = totaldesSemGrupo + (dtr.Item("valor") * dtr.Item("qte"))
             End If
-            ' linha is a Double, so pedidoagrupado must convert to a number. Null counts as 0.
-            If Not IsDBNull(dtr.Item("pedidoagrupado")) Then
+            ' linha is a Double, so pedidoagrupado must convert to a number. Null or empty counts as 0.
+            If Not IsDBNull(dtr.Item("pedidoagrupado")) AndAlso CStr(dtr.Item("pedidoagrupado")).Trim <> "" Then
                 linha = (dtr.Item("pedidoagrupado"))
             Else
                 linha = 0
@@ -341,6 +342,12 @@ Public Class frmRelatorio
             MsgBox("Erro Durante Visualização do Pedido, Verificar Instalação do Adobe Reader: " & Err.Description)
         End Try
         Me.Cursor = Cursors.Default
+        Finally
+            dtr.Close()
+            If cn.State = ConnectionState.Open Then
+                cn.Close()
+            End If
+        End Try
     End Sub
 
 
