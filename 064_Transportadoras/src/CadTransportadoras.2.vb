@@ -541,6 +541,10 @@ Partial Public Class CadTransportadoras
             End If
         Next
         cpf = vt
+        If Len(cpf) < 11 Then
+            testacpf = 0
+            Exit Function
+        End If
         sm = 0
         dg1 = CInt(Mid(cpf, 10, 2))
         tl = 11
