@@ -182,7 +182,7 @@ Partial Public Class AlteracaoProdutos
         If e.KeyChar = Convert.ToChar(13) Then
             e.Handled = True
 
-            If Trim(txtPrecoTabela.Text) <> "" Then
+            If Trim(txtPrecoTabela.Text) <> "" AndAlso IsNumeric(txtPrecoTabela.Text) Then
                 txtPrecoTabela.Text = FormatNumber(txtPrecoTabela.Text, 2)
             End If
 
@@ -194,7 +194,7 @@ Partial Public Class AlteracaoProdutos
         If e.KeyChar = Convert.ToChar(13) Then
             e.Handled = True
 
-            If Trim(txtPrecoPromocao.Text) <> "" Then
+            If Trim(txtPrecoPromocao.Text) <> "" AndAlso IsNumeric(txtPrecoPromocao.Text) Then
                 txtPrecoPromocao.Text = FormatNumber(txtPrecoPromocao.Text, 2)
             End If
 
@@ -210,7 +210,7 @@ Partial Public Class AlteracaoProdutos
         If e.KeyChar = Convert.ToChar(13) Then
             e.Handled = True
 
-            If Trim(TxtPrecoAtacado.Text) <> "" Then
+            If Trim(TxtPrecoAtacado.Text) <> "" AndAlso IsNumeric(TxtPrecoAtacado.Text) Then
                 TxtPrecoAtacado.Text = FormatNumber(TxtPrecoAtacado.Text, 2)
             End If
 
