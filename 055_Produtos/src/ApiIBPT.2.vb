@@ -15,7 +15,7 @@ Partial Public Class ApiIBPT
             ' The exception code (ex) is always sent as 0, and importacao is sent as the gtin
             ' parameter.
             Dim url As String = String.Format("http://iws.ibpt.org.br/api/Produtos?token={0}&cnpj={1}&codigo={2}&uf={3}&ex={4}&codigoInterno={5}&descricao={6}&unidadeMedida={7}&valor={8}&gtin={9}",
-                                      "IBPT_TOKEN_PLACEHOLDER", "CNPJ_PLACEHOLDER", ncm, Estado, 0, codigointerno, nome, unidade, tabela, importacao)
+                                      "IBPT_TOKEN_PLACEHOLDER", "CNPJ_PLACEHOLDER", Uri.EscapeDataString(If(ncm, "")), Uri.EscapeDataString(If(Estado, "")), 0, Uri.EscapeDataString(If(codigointerno, "")), Uri.EscapeDataString(If(nome, "")), Uri.EscapeDataString(If(unidade, "")), tabela.ToString(System.Globalization.CultureInfo.InvariantCulture), Uri.EscapeDataString(If(importacao, "")))
 
             Dim response = Await http.GetAsync(url)
 
