@@ -30,7 +30,7 @@ Partial Public Class CatalogoProdutos
                      " from pedidos" & _
                      " where faturado=0" & _
                      " and produto =?" & _
-                     " and data >=#" & Today.AddDays(-365) & "#"
+                     " and data >=#" & Today.AddDays(-365).ToString("yyyy-MM-dd", System.Globalization.CultureInfo.InvariantCulture) & "#"
 
         End If
 
@@ -94,7 +94,7 @@ Partial Public Class CatalogoProdutos
                      " from pedidos" & _
                      " where faturado=0" & _
                      " and produto =?" & _
-                     " and data >=#" & Today.AddDays(-90) & "#"
+                     " and data >=#" & Today.AddDays(-90).ToString("yyyy-MM-dd", System.Globalization.CultureInfo.InvariantCulture) & "#"
 
         End If
 
