@@ -262,14 +262,17 @@ Partial Public Class CatalogoProdutos
                 ModuloProduto.Conexao.Close()
                 Conexao = New OleDb.OleDbConnection(ModuloProduto.ConnectionString)
                 ' When no row matches, the code becomes the largest code plus one (for example 41
-                ' when the largest is 40). Nothing is inserted here. On an empty table MAX
-                ' returns NULL, the addition fails, and the catch shows the read-error message.
+                ' when the largest is 40, or 1 on an empty table). Nothing is inserted here.
                 MySql = " select max(" & CódigoRetorno & ") as [CodigoMax] from " & Nome
                 cmd = New OleDbCommand(MySql, Conexao)
                 cmd.Connection.Open()
                 MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
                 If MyDR.Read Then
-                    ModuloProduto.ws_codigocombo = MyDR.Item("CodigoMax") + 1
+                    If IsDBNull(MyDR.Item("CodigoMax")) Then
+                        ModuloProduto.ws_codigocombo = 1
+                    Else
+                        ModuloProduto.ws_codigocombo = MyDR.Item("CodigoMax") + 1
+                    End If
                 End If
             End If
             Conexao.Close()
