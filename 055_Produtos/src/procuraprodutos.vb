@@ -350,7 +350,11 @@ Public Class procuraprodutos
                 cmd.Connection.Open()
                 MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
                 If MyDR.Read Then
-                    ws_codigocombo = MyDR.Item("CodigoMax") + 1
+                    If IsDBNull(MyDR.Item("CodigoMax")) Then
+                        ws_codigocombo = 1
+                    Else
+                        ws_codigocombo = MyDR.Item("CodigoMax") + 1
+                    End If
                 End If
 
             End If
