@@ -37,6 +37,7 @@ Partial Public Class CatalogoProdutos
                 MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
                 If Not MyDR.Read Then
+                    MyDR.Close()
                     If MsgBox("Setor Não Encontrada, Incluir ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                         Try
                             If TipoBcoDados = "SQL" Then
@@ -62,13 +63,11 @@ Partial Public Class CatalogoProdutos
                             cmd.Parameters.AddWithValue("@descricao", txtSetor.Text)
                             cmd.ExecuteNonQuery()
                             MsgBox("Registro Incluído.", MsgBoxStyle.Information)
+                            ' The typed text is added to the list only after the insert
+                            ' succeeds. It is not reached when the user answers No.
+                            txtSetor.Items.Add(txtSetor.Text)
                         Catch ex As Exception
                             MsgBox("Erro Durante Inclusão do Setor. " & Err.Description)
-                        Finally
-                            ' Finally runs whether the insert succeeded or threw, so the typed
-                            ' text is added to the list either way. It is not reached when the
-                            ' user answers No.
-                            txtSetor.Items.Add(txtSetor.Text)
                         End Try
                     End If
                 End If
@@ -108,6 +107,7 @@ Partial Public Class CatalogoProdutos
                 MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
                 If Not MyDR.Read Then
+                    MyDR.Close()
                     If MsgBox("Marca Não Encontrada, Incluir ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                         Try
                             If TipoBcoDados = "SQL" Then
@@ -128,12 +128,11 @@ Partial Public Class CatalogoProdutos
                             cmd.Parameters.AddWithValue("@marca", txtMarca.Text)
                             cmd.ExecuteNonQuery()
                             MsgBox("Registro Incluído.", MsgBoxStyle.Information)
+                            ' As with setor, the text is added to the list only after the
+                            ' insert succeeds.
+                            txtMarca.Items.Add(txtMarca.Text)
                         Catch ex As Exception
                             MsgBox("Erro Durante Inclusão da Marca. " & Err.Description)
-                        Finally
-                            ' As with setor, the text is added to the list whether the insert
-                            ' succeeded or failed.
-                            txtMarca.Items.Add(txtMarca.Text)
                         End Try
                     End If
                 End If
@@ -172,6 +171,7 @@ Partial Public Class CatalogoProdutos
                 MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
                 If Not MyDR.Read Then
+                    MyDR.Close()
                     If MsgBox("Localização Não Encontrada, Incluir ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                         Try
                             If TipoBcoDados = "SQL" Then
@@ -229,6 +229,7 @@ Partial Public Class CatalogoProdutos
                 MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
                 If Not MyDR.Read Then
+                    MyDR.Close()
                     If MsgBox("Tipo de Produto Não Encontrado, Incluir ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = _
                         MsgBoxResult.Yes Then
                         Try
@@ -299,9 +300,9 @@ Partial Public Class CatalogoProdutos
         txtCustoMedio.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             e.Handled = True
-            ' The price handlers read this field with CDbl, so it must hold numeric text before
-            ' Enter is pressed on a price.
-            txtCustoMedio.Text = FormatNumber(txtCustoMedio.Text, DecimalValor)
+            ' The price handlers read this field through ValorCampo, so it must hold numeric text
+            ' or be empty before Enter is pressed on a price.
+            If Trim(txtCustoMedio.Text) <> "" Then txtCustoMedio.Text = FormatNumber(txtCustoMedio.Text, DecimalValor)
             SendKeys.Send("{TAB}")
         End If
     End Sub
@@ -313,17 +314,17 @@ Partial Public Class CatalogoProdutos
             e.Handled = True
             ' The margin is the percentage of price above average cost. A price of 150 on a cost
             ' of 100 gives 150*100/100-100 = 50.00, and 80 on 100 gives -20.00. Both fields must
-            ' hold numeric text, because CDbl raises an exception on empty or non-numeric input
-            ' and And evaluates both sides. A zero or negative in either field sets the margin to
-            ' 0 instead of dividing.
-            If (CDbl(txtAVista.Text) > 0) And (CDbl(txtCustoMedio.Text) > 0) Then
+            ' hold numeric text or be empty, which counts as 0, because CDbl raises an exception
+            ' on non-numeric input and And evaluates both sides. A zero or negative in either
+            ' field sets the margin to 0 instead of dividing.
+            If (ValorCampo(txtAVista.Text) > 0) And (ValorCampo(txtCustoMedio.Text) > 0) Then
                 txtMargemAVista.Text =
                     FormatNumber(((CDbl(txtAVista.Text)*100)/CDbl(txtCustoMedio.Text))-100, 2)
             Else
                 txtMargemAVista.Text = 0
             End If
             ' Reformatted only after the margin is taken, so the margin reads the value as typed.
-            txtAVista.Text = FormatNumber(txtAVista.Text, DecimalValor)
+            If Trim(txtAVista.Text) <> "" Then txtAVista.Text = FormatNumber(txtAVista.Text, DecimalValor)
             SendKeys.Send("{TAB}")
         End If
     End Sub
@@ -333,12 +334,12 @@ Partial Public Class CatalogoProdutos
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             e.Handled = True
             ' This applies the same margin rule as the cash price, here to the table price.
-            If (CDbl(txtTabela.Text) > 0) And (CDbl(txtCustoMedio.Text) > 0) Then
+            If (ValorCampo(txtTabela.Text) > 0) And (ValorCampo(txtCustoMedio.Text) > 0) Then
                 txtMargemTabela.Text = FormatNumber(((CDbl(txtTabela.Text)*100)/CDbl(txtCustoMedio.Text))-100, 2)
             Else
                 txtMargemTabela.Text = 0
             End If
-            txtTabela.Text = FormatNumber(txtTabela.Text, DecimalValor)
+            If Trim(txtTabela.Text) <> "" Then txtTabela.Text = FormatNumber(txtTabela.Text, DecimalValor)
             SendKeys.Send("{TAB}")
         End If
     End Sub
@@ -349,13 +350,13 @@ Partial Public Class CatalogoProdutos
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             e.Handled = True
             ' This applies the same margin rule as the cash price, here to the promotional price.
-            If (CDbl(txtPromocao.Text) > 0) And (CDbl(txtCustoMedio.Text) > 0) Then
+            If (ValorCampo(txtPromocao.Text) > 0) And (ValorCampo(txtCustoMedio.Text) > 0) Then
                 txtMargemPromocao.Text =
                     FormatNumber(((CDbl(txtPromocao.Text)*100)/CDbl(txtCustoMedio.Text))-100, 2)
             Else
                 txtMargemPromocao.Text = 0
             End If
-            txtPromocao.Text = FormatNumber(txtPromocao.Text, DecimalValor)
+            If Trim(txtPromocao.Text) <> "" Then txtPromocao.Text = FormatNumber(txtPromocao.Text, DecimalValor)
             SendKeys.Send("{TAB}")
         End If
     End Sub
@@ -366,7 +367,7 @@ Partial Public Class CatalogoProdutos
 
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             e.Handled = True
-            txtAtacado.Text = FormatNumber(txtAtacado.Text, DecimalValor)
+            If Trim(txtAtacado.Text) <> "" Then txtAtacado.Text = FormatNumber(txtAtacado.Text, DecimalValor)
             SendKeys.Send("{TAB}")
         End If
 
@@ -377,13 +378,13 @@ Partial Public Class CatalogoProdutos
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             e.Handled = True
             ' This applies the same margin rule as the cash price, here to the site price.
-            If (CDbl(txtPreçoSite.Text) > 0) And (CDbl(txtCustoMedio.Text) > 0) Then
+            If (ValorCampo(txtPreçoSite.Text) > 0) And (ValorCampo(txtCustoMedio.Text) > 0) Then
                 txtMargemPreçoSite.Text =
                     FormatNumber(((CDbl(txtPreçoSite.Text)*100)/CDbl(txtCustoMedio.Text))-100, 2)
             Else
                 txtMargemPreçoSite.Text = 0
             End If
-            txtPreçoSite.Text = FormatNumber(txtPreçoSite.Text, DecimalValor)
+            If Trim(txtPreçoSite.Text) <> "" Then txtPreçoSite.Text = FormatNumber(txtPreçoSite.Text, DecimalValor)
             SendKeys.Send("{TAB}")
         End If
     End Sub
@@ -392,7 +393,7 @@ Partial Public Class CatalogoProdutos
         txtÚltimoCusto.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             e.Handled = True
-            txtÚltimoCusto.Text = FormatNumber(txtÚltimoCusto.Text, DecimalValor)
+            If Trim(txtÚltimoCusto.Text) <> "" Then txtÚltimoCusto.Text = FormatNumber(txtÚltimoCusto.Text, DecimalValor)
             SendKeys.Send("{TAB}")
         End If
     End Sub
@@ -552,11 +553,11 @@ Partial Public Class CatalogoProdutos
                     , Model.Produtos)
 
             If Produtos Is Nothing Then
-                MsgBox("Produto não Localizado.", MsgBoxStyle.Critical + MsgBoxStyle.Information + MsgBoxStyle.Question)
+                MsgBox("Produto não Localizado.", MsgBoxStyle.Critical)
                 Exit Sub
             End If
             ' The user name is padded with spaces to 20 columns, so "ana" gets 17 spaces. A name
-            ' longer than 20 makes the count negative, and Space raises an exception. The whole
+            ' of 20 or more characters gets no padding. The whole
             ' message is used as a format string, so a brace in the barcode or in Sql raises
             ' FormatException.
             MeuLog.log(
@@ -571,5 +572,10 @@ Partial Public Class CatalogoProdutos
             txtDescricao.Focus()
         End If
     End Sub
+
+    Private Function ValorCampo(ByVal texto As String) As Double
+        If Trim(texto) = "" Then Return 0
+        Return CDbl(texto)
+    End Function
 
 End Class
