@@ -377,6 +377,7 @@ Partial Public Class CatalogoProdutos
                 Try
                     MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
                     If Not MyDR.Read Then
+                        MyDR.Close()
                         If MsgBox("Linha Não Encontrada, Incluir ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
                             Try
                                 If ModuloProduto.TipoBcoDados = "SQL" Then
@@ -400,12 +401,10 @@ Partial Public Class CatalogoProdutos
                                 cmd.Parameters.AddWithValue("@linha_descricao", txtLinha.Text)
                                 cmd.ExecuteNonQuery()
                                 MsgBox("Registro Incluído.", MsgBoxStyle.Information)
+                                ' The text is added to the list only after the insert succeeds.
+                                txtLinha.Items.Add(txtLinha.Text)
                             Catch ex As Exception
                                 MsgBox("Erro Durante Inclusão da Linha. " & Err.Description)
-                            Finally
-                                ' This runs in Finally, so the text is added to the list whether
-                                ' or not the insert succeeded.
-                                txtLinha.Items.Add(txtLinha.Text)
                             End Try
                         End If
                     End If
