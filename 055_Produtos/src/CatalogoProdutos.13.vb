@@ -37,7 +37,7 @@ Partial Public Class CatalogoProdutos
             End If
             Produtos = oProdutos.ConsultarProdutoPorCódigoBarras(txtCodBarras.Text.Trim)
             If Produtos Is Nothing Then
-                MsgBox("Produto não Localizado.", MsgBoxStyle.Critical Or MsgBoxStyle.Question Or MsgBoxStyle.Information)
+                MsgBox("Produto não Localizado.", MsgBoxStyle.Critical)
             Else
                 ' Space pads the user name to 20 columns so the log fields line up. For example, a
                 ' 6-character name gets 14 spaces.
@@ -171,7 +171,11 @@ Partial Public Class CatalogoProdutos
                 MsgBox("Atenção! verificar Tamanho Máximo do Nome da Figura (100 caracteres).", MsgBoxStyle.Critical, "Garmevio")
                 Exit Sub
             End If
-            PictureBox1.Image = Image.FromFile(OpenFileDialog1.FileName)
+            Dim imagemAnterior As Image = PictureBox1.Image
+            Using imagemArquivo As Image = Image.FromFile(OpenFileDialog1.FileName)
+                PictureBox1.Image = New Bitmap(imagemArquivo)
+            End Using
+            If imagemAnterior IsNot Nothing Then imagemAnterior.Dispose()
             txtFigura.Text = Trim(OpenFileDialog1.SafeFileName)
         End If
     End Sub
@@ -196,7 +200,9 @@ Partial Public Class CatalogoProdutos
         ' CloseConnection ties the connection to the reader. The reader is used only to test
         ' whether any movement row exists for this code.
         MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
-        If MyDR.Read = True Then
+        Dim temMovimento As Boolean = MyDR.Read
+        MyDR.Close()
+        If temMovimento = True Then
             If MsgBox("Este Produto Possui Registros Na Tabela Movimento, Todos os Registros de Movimento Serão Excluídos, Confirma Exclusão.", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
                 Exit Sub
             End If
@@ -244,6 +250,8 @@ Partial Public Class CatalogoProdutos
                 MsgBox("Produto excluído em: " & Fu_le_Meuini("Produtos", "conexao2", 300).Trim)
             Catch ex As Exception
                 MsgBox("Erro durante exclusão em: " & Fu_le_Meuini("Produtos", "conexao2", 300).Trim & " " & Err.Description)
+            Finally
+                If Conexao.State = ConnectionState.Open Then Conexao.Close()
             End Try
         End If
 
@@ -268,6 +276,8 @@ Partial Public Class CatalogoProdutos
                 Conexao.Close()
             Catch ex As Exception
                 MsgBox("Erro ao excluir serviços. " & Err.Description, MsgBoxStyle.Critical)
+            Finally
+                If Conexao.State = ConnectionState.Open Then Conexao.Close()
             End Try
         End If
 
@@ -520,6 +530,7 @@ Partial Public Class CatalogoProdutos
             txtCodigo.Text = Format(MyDR.Item("CodigoMax") + 1, "00000")
             txtCodBarras.Text = ""
         End If
+        MyDR.Close()
 
         'atenção! Duplicar cadastro de serviços referente ao produto. ***************************
         Dim oServiços As New BLL.serviços
