@@ -92,7 +92,7 @@ Partial Public Class CatalogoProdutos
 
         Produtos = oProdutos.ConsultarProdutoPorCódigo(Codigo)
         If Produtos Is Nothing Then
-            MsgBox("Produto não Localizado.", MsgBoxStyle.Critical Or MsgBoxStyle.Question Or MsgBoxStyle.Information)
+            MsgBox("Produto não Localizado.", MsgBoxStyle.Critical)
         Else
             ' The user name is padded to 20 characters so log columns line up; a 3-character name
             ' gets 17 spaces.
