@@ -166,6 +166,19 @@ Public Class ProdutosTests
         f.Dispose()
     End Sub
 
+    ' A linha typed on a new product, with no linha yet, takes the first code.
+    <Fact>
+    Public Sub SalvarComLinhaNova()
+        Dim f = Catalogo()
+        Botão(f, "Novo")
+        Preencher(f)
+        Campo(f, "txtLinha").Text = "FERRAGENS"
+        Botão(f, "Salvar")
+        Assert.DoesNotContain(Caixas.Textos, Function(t) t.StartsWith("Erro Durante Leitura da Tabela"))
+        Assert.Equal(1, CInt(Dados.Consultar("emp01.mdb", "select estoque_linha from produtos")))
+        f.Dispose()
+    End Sub
+
     <Fact>
     Public Sub SalvarEmTodasAsLojas()
         File.AppendAllText(Path.Combine(Dados.Pasta, "estoque.ini"), "AtualizarLojas=S" & vbCrLf)
@@ -472,6 +485,18 @@ Public Class ProdutosTests
         Assert.Equal(2, CInt(Dados.Consultar("emp01.mdb", "select count(*) from produtos where estoque_minimo=5 and estoque_linha=(select linha_codigo from linha)")))
         Assert.Equal(2, CInt(Dados.Consultar("emp01.mdb", "select count(*) from produtos where estoque_avista=22")))
         a.Dispose()
+        f.Dispose()
+    End Sub
+
+    ' Enter on a price whose cost is empty gives no margin.
+    <Fact>
+    Public Sub PrecoComCustoVazio()
+        Dim f = Catalogo()
+        Botão(f, "Novo")
+        Campo(f, "txtCustoMedio").Text = ""
+        Campo(f, "txtAVista").Text = "10"
+        Chamar(f, "txtAVista_KeyPress", Campo(f, "txtAVista"), New KeyPressEventArgs(ChrW(13)))
+        Assert.Equal("0", Campo(f, "txtMargemAVista").Text)
         f.Dispose()
     End Sub
 
