@@ -36,6 +36,9 @@ Public Class GradeAlterar
             MsgBox("Erro atualizando grade: " & Err.Description)
             MeuLog.log(String.Format(CStr(Now) & " - Erro Produto       - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) _
                                      & " - atualizando grade, produto. " & CatalogoProdutos.txtCodigo.Text & " id: - " & id.Text & " " & Err.Description), PastaSistema & "LOGWALLEG.dat")
+        Finally
+            ' The grid's refresh puts its own connection in Conexao: the command still holds this one.
+            cmd.Connection.Close()
         End Try
     End Sub
 
