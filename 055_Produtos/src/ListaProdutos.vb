@@ -30,9 +30,9 @@ Public Class ListaProdutos
 
         If objResult = DialogResult.OK Then
 
-            ' A fresh document is made on every click, so the three handlers are attached once per
-            ' run and never pile up on an object from an earlier click.
-            Dim objDocumentoParaImprimir As New System.Drawing.Printing.PrintDocument
+            ' The document made above on every click carries the printer chosen in the dialog, and
+            ' the three handlers are attached once per run and never pile up on an earlier one.
+            Dim objDocumentoParaImprimir As System.Drawing.Printing.PrintDocument = PrintDocument
 
             AddHandler objDocumentoParaImprimir.PrintPage, AddressOf pdRelatorios_PrintPage
             AddHandler objDocumentoParaImprimir.BeginPrint, AddressOf Begin_Print
@@ -82,6 +82,7 @@ Public Class ListaProdutos
             If Trim(CódigoInicial.Text) <> "" Then
                 If Trim(CódigoFinal.Text) = "" Then
                     MsgBox("Favor Informar Código Final do Produto.", MsgBoxStyle.Critical)
+                    e.Cancel = True
                     Exit Sub
                 End If
                 ' OLE DB parameters are positional. Every ? must get its value in parametros in
@@ -97,6 +98,7 @@ Public Class ListaProdutos
             If Trim(CódigoInicial.Text) <> "" Then
                 If Trim(CódigoFinal.Text) = "" Then
                     MsgBox("Favor Informar Código Final do Produto.", MsgBoxStyle.Critical)
+                    e.Cancel = True
                     Exit Sub
                 End If
                 ' Reference range: the text is used as typed, without the zero padding applied to
@@ -245,11 +247,13 @@ Public Class ListaProdutos
 
         ' MyDR stays open across every PrintPage call, and each page resumes reading where the
         ' previous one stopped.
-        MyDR = cmd.ExecuteReader
+        MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
         ' The page number restarts at 1 on every print or preview run.
         RelatorioTitulo = UCase(ListBox1.Text)
         paginaAtual = 1
+        ws_TotalCusto = 0
+        ws_TotalVenda = 0
 
     End Sub
 
@@ -302,7 +306,7 @@ Public Class ListaProdutos
 
         'mostrando os filtros 
 
-        e.Graphics.DrawString(ws_relFiltro, ObjFont, Brushes.Blue, izq + 0, 80, New StringFormat)
+        e.Graphics.DrawString(ws_relFiltro, ObjFont, Brushes.Blue, izq + 0, 140, New StringFormat)
 
         Select Case ListBox1.Text
             Case "Lista de Preços"
@@ -521,6 +525,7 @@ Public Class ListaProdutos
     ''' Runs once after the last page and closes the report reader and Conexao.
     ''' </summary>
     Private Sub End_Print(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs)
+        If e.Cancel Then Exit Sub
         MyDR.Close()
         Conexao.Close()
 
@@ -570,8 +575,8 @@ Public Class ListaProdutos
     End Sub
 
     ''' <summary>
-    ''' Enter pads a short numeric code to five digits, so 42 becomes 00042, then moves on. CDbl
-    ''' throws on text that is not a number. Codes of six or more characters are left as typed.
+    ''' Enter pads a short numeric code to five digits, so 42 becomes 00042, then moves on. Text
+    ''' that is not a number, and codes of six or more characters, are left as typed.
     ''' </summary>
     Private Sub CódigoInicial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles CódigoInicial.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Return) Then
@@ -581,8 +586,7 @@ Public Class ListaProdutos
             End If
 
             If FiltrarCódigo.Checked AndAlso CódigoInicial.TextLength < 6 Then
-                ws_CodPro = CDbl(CódigoInicial.Text)
-                CódigoInicial.Text = ws_CodPro.ToString("00000")
+                If Double.TryParse(CódigoInicial.Text, ws_CodPro) Then CódigoInicial.Text = ws_CodPro.ToString("00000")
             End If
 
             SendKeys.Send("{TAB}")
@@ -598,8 +602,8 @@ Public Class ListaProdutos
             If Trim(CódigoInicial.Text) = "" Then
                 Exit Sub
             End If
-            Dim fmt As Double = CDbl(CódigoInicial.Text)
-            CódigoInicial.Text = fmt.ToString("00000")
+            Dim fmt As Double
+            If Double.TryParse(CódigoInicial.Text, fmt) Then CódigoInicial.Text = fmt.ToString("00000")
         End If
     End Sub
 
@@ -612,8 +616,7 @@ Public Class ListaProdutos
             End If
 
             If FiltrarCódigo.Checked AndAlso CódigoFinal.TextLength < 6 Then
-                ws_CodPro = CDbl(CódigoFinal.Text)
-                CódigoFinal.Text = ws_CodPro.ToString("00000")
+                If Double.TryParse(CódigoFinal.Text, ws_CodPro) Then CódigoFinal.Text = ws_CodPro.ToString("00000")
             End If
 
             ' Enter here goes straight to the Linhas combo, skipping the next tab stop.
@@ -629,8 +632,8 @@ Public Class ListaProdutos
                 Exit Sub
             End If
 
-            Dim fmt As Double = CDbl(CódigoFinal.Text)
-            CódigoFinal.Text = fmt.ToString("00000")
+            Dim fmt As Double
+            If Double.TryParse(CódigoFinal.Text, fmt) Then CódigoFinal.Text = fmt.ToString("00000")
         End If
     End Sub
 
