@@ -131,6 +131,7 @@ L0:     Fu_le_Meuini = VL_Def
         Dim Pes3 As Integer
         Dim SM As Integer = 0
         Dim DV As Integer
+        If NUM.Length = 12 Then NUM = "0" & NUM
         ' Pesos Ímpares alternados
         Pes1 = Mid(NUM, 1, 1) * 1
         SM = Pes1 + SM
@@ -222,7 +223,7 @@ L0:     Fu_le_Meuini = VL_Def
 
                 j = InStr(strConversao, arrExceções(X))  '   verificar se a exceção está presente
 
-                If j > 0 Then    '   caso positivo
+                Do While j > 0    '   caso positivo
                     If X > 7 Then
                         strOriginal = UCase(Mid(strConversao, j, Len(arrExceções(X))))   '   recupera a string original
 
@@ -233,7 +234,8 @@ L0:     Fu_le_Meuini = VL_Def
                         Mid(strConversao, j, Len(arrExceções(X))) = strOriginal   '   aplica as minúsculas
                     End If
 
-                End If
+                    j = InStr(j + 1, strConversao, arrExceções(X))
+                Loop
 
             Next
 
@@ -403,7 +405,7 @@ L0:     Fu_le_Meuini = VL_Def
         Dim Valor As String = ""
         Dim i As Integer
         If texto = "0,00" Then
-
+            TrocaPontoVirgula = "0.00"
         Else
             TrocaPontoVirgula = ""
             For i = 1 To Len(texto)
@@ -766,6 +768,7 @@ L0:     Fu_le_Meuini = VL_Def
 
             Else
                 MsgBox("Usuário Não Encontrado.", MsgBoxStyle.Critical)
+                validasenha = False
 
             End If
 
@@ -867,6 +870,7 @@ L0:     Fu_le_Meuini = VL_Def
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
             If MyDR.Read Then
+                If IsDBNull(MyDR("lançamento")) Then Return 1
                 Return MyDR("lançamento") + 1
             Else
                 Return 1
