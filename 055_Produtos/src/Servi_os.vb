@@ -207,8 +207,10 @@ Public Class FrmServiços
         ' again.
         MostraGrid()
         DataGridView1.ClearSelection()
-        DataGridView1.Rows(linha).Selected = True
-        DataGridView1.CurrentCell = DataGridView1.Rows(linha).Cells(0)
+        If linha < DataGridView1.Rows.Count Then
+            DataGridView1.Rows(linha).Selected = True
+            DataGridView1.CurrentCell = DataGridView1.Rows(linha).Cells(0)
+        End If
 
     End Sub
 
@@ -350,6 +352,8 @@ Public Class FrmServiços
         Catch ex As Exception
             MsgBox(Err.Description)
             Exit Sub
+        Finally
+            If Conexao.State = ConnectionState.Open Then Conexao.Close()
         End Try
 
         Conexao = New OleDbConnection(ConnectionString)
@@ -360,6 +364,7 @@ Public Class FrmServiços
 
         cmd = New OleDbCommand(MySql, Conexao)
         Try
+            If Conexao.State = ConnectionState.Open Then Conexao.Close()
             Conexao = New OleDbConnection(ConnectionString)
             cmd = New OleDbCommand(MySql, Conexao)
             cmd.Parameters.AddWithValue("codpro", TxtCodpro.Text)
@@ -411,6 +416,7 @@ Public Class FrmServiços
 
         If e.KeyCode = Keys.Delete Then
 
+            If DataGridView1.SelectedRows.Count = 0 Then Exit Sub
             If MsgBox("Excluir serviço? " & DataGridView1.SelectedRows.Item(0).Cells("serviço").Value, MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.No Then Exit Sub
             ' Access accepts "delete *" but SQL Server does not, so the statement depends on
             ' TipoBcoDados.
@@ -422,9 +428,8 @@ Public Class FrmServiços
             Try
                 Conexao = New OleDbConnection(ConnectionString)
                 cmd = New OleDbCommand(MySql, Conexao)
-                ' The product code comes from TxtCodpro, while the service name comes from the
-                ' first selected row's "serviço" column.
-                cmd.Parameters.AddWithValue("codpro", TxtCodpro.Text)
+                ' The product code and the service name both come from the first selected row.
+                cmd.Parameters.AddWithValue("codpro", Trim(Convert.ToString(DataGridView1.SelectedRows.Item(0).Cells(0).Value)))
                 cmd.Parameters.AddWithValue("servico", Convert.ToString(DataGridView1.SelectedRows.Item(0).Cells("serviço").Value))
                 cmd.Connection.Open()
                 cmd.ExecuteNonQuery()
@@ -433,16 +438,18 @@ Public Class FrmServiços
                 Conexao.Close()
             Catch da As Exception
                 MsgBox("Erro ao excluir serviços. " & Err.Description, MsgBoxStyle.Critical)
+            Finally
+                If Conexao.State = ConnectionState.Open Then Conexao.Close()
             End Try
 
-        End If
-        MostraGrid()
-        DataGridView1.ClearSelection()
-        ' After a delete the list may be shorter, so the old row index is reselected only if it
-        ' still exists.
-        If linha < DataGridView1.Rows.Count Then
-            DataGridView1.Rows(linha).Selected = True
-            DataGridView1.CurrentCell = DataGridView1.Rows(linha).Cells(0)
+            MostraGrid()
+            DataGridView1.ClearSelection()
+            ' After a delete the list may be shorter, so the old row index is reselected only if it
+            ' still exists.
+            If linha < DataGridView1.Rows.Count Then
+                DataGridView1.Rows(linha).Selected = True
+                DataGridView1.CurrentCell = DataGridView1.Rows(linha).Cells(0)
+            End If
         End If
 
     End Sub
