@@ -147,7 +147,7 @@ Public Class FrmEtiquetas
             Exit Sub
         End If
         Cursor = Cursors.WaitCursor
-        If txtBarcode.Text<>"" Then
+        If txtBarcode.Text<>"" And ComboFormato.text <> "Bematech - Senhas" Then
             ' The JPG is named after the barcode, so any old file for this code is removed before
             ' it is regenerated.
             If File.Exists(App_Path() & "\arquivos\BARRAS-" & txtBarcode.Text.Trim & ".JPG") Then
@@ -309,7 +309,7 @@ Public Class FrmEtiquetas
                     PrintDocument1.Print()
                 Next
         End Select
-        If txtBarcode.Text<>"" Then
+        If txtBarcode.Text<>"" And ComboFormato.text <> "Bematech - Senhas" Then
             ' Releases the lock taken by Image.FromFile on the barcode JPG.
             logo.Dispose()
         End If
@@ -519,21 +519,21 @@ Public Class FrmEtiquetas
                     e.Graphics.DrawImage(logo, coluna1, Linha1, 200, 60)
                     e.Graphics.DrawString(CatalogoProdutos.txtCodBarras.Text, fnt, Brushes.Black, coluna1 + 60, Linha1 + 70)
                     e.Graphics.DrawString(CatalogoProdutos.txtDescricao.Text, fnt, Brushes.Black, coluna1, Linha1 + 90)
-                    e.Graphics.DrawString(CatalogoProdutos.txtReferencia.Text, fnt, Brushes.Black, coluna1, Linha1 + 90)
+                    e.Graphics.DrawString(CatalogoProdutos.txtReferencia.Text, fnt, Brushes.Black, coluna1, Linha1 + 105)
                     If logotipo IsNot Nothing Then e.Graphics.DrawImage(logotipo, coluna1, Linha1 + 120, 60, 70)
                     e.Graphics.DrawString("R$ " & CatalogoProdutos.txtTabela.Text, fntPreço, Brushes.Black, coluna1 + 150, Linha1 + 130)
 
                     e.Graphics.DrawImage(logo, coluna2, Linha1, 200, 60)
                     e.Graphics.DrawString(CatalogoProdutos.txtCodBarras.Text, fnt, Brushes.Black, coluna2 + 60, Linha1 + 70)
                     e.Graphics.DrawString(CatalogoProdutos.txtDescricao.Text, fnt, Brushes.Black, coluna2, Linha1 + 90)
-                    e.Graphics.DrawString(CatalogoProdutos.txtReferencia.Text, fnt, Brushes.Black, coluna2, Linha1 + 90)
+                    e.Graphics.DrawString(CatalogoProdutos.txtReferencia.Text, fnt, Brushes.Black, coluna2, Linha1 + 105)
                     If logotipo IsNot Nothing Then e.Graphics.DrawImage(logotipo, coluna2, Linha1 + 120, 60, 70)
                     e.Graphics.DrawString("R$ " & CatalogoProdutos.txtTabela.Text, fntPreço, Brushes.Black, coluna2 + 150, Linha1 + 130)
 
                     e.Graphics.DrawImage(logo, coluna3, Linha1, 200, 60)
                     e.Graphics.DrawString(CatalogoProdutos.txtCodBarras.Text, fnt, Brushes.Black, coluna3 + 60, Linha1 + 70)
                     e.Graphics.DrawString(CatalogoProdutos.txtDescricao.Text, fnt, Brushes.Black, coluna3, Linha1 + 90)
-                    e.Graphics.DrawString(CatalogoProdutos.txtReferencia.Text, fnt, Brushes.Black, coluna3, Linha1 + 90)
+                    e.Graphics.DrawString(CatalogoProdutos.txtReferencia.Text, fnt, Brushes.Black, coluna3, Linha1 + 105)
                     If logotipo IsNot Nothing Then e.Graphics.DrawImage(logotipo, coluna3, Linha1 + 120, 60, 70)
                     e.Graphics.DrawString("R$ " & CatalogoProdutos.txtTabela.Text, fntPreço, Brushes.Black, coluna3 + 150, Linha1 + 130)
 
@@ -548,7 +548,7 @@ Public Class FrmEtiquetas
 
     ''' <summary>
     ''' Writes the label commands to etiqueta.txt, then hands that file to the monitor by copying it
-    ''' as ent.txt once per unit of quantity. No PrintDocument is used for these formats.
+    ''' once as ent.txt; ETQ.Imprimir carries the quantity. No PrintDocument is used for these formats.
     ''' </summary>
     Public Sub ImprimeACBR
         If File.Exists(Produtos.App_Path() & "\etiqueta.txt") Then
@@ -570,12 +570,12 @@ Public Class FrmEtiquetas
                             ' 15, 11 and 7. A 45-character description gives lines of 20, 20 and 5
                             ' characters. The second and third lines are written only when text
                             ' reaches them.
-                            sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 15,2," & Mid(CatalogoProdutos.txtDescricao.Text, 1, 20) & ")", PathEntNfe)
+                            sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 15,2," & Mid(CatalogoProdutos.txtDescricao.Text, 1, 20).Replace(",", ".") & ")", PathEntNfe)
                             If Mid(CatalogoProdutos.txtDescricao.Text.Trim, 21, 20) <> "" Then
-                                sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 11, 2," & Mid(CatalogoProdutos.txtDescricao.Text, 21, 20) & ")", PathEntNfe)
+                                sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 11, 2," & Mid(CatalogoProdutos.txtDescricao.Text, 21, 20).Replace(",", ".") & ")", PathEntNfe)
                             End If
                             If Mid(CatalogoProdutos.txtDescricao.Text.Trim, 41, 20) <> "" Then
-                                sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 7, 2," & Mid(CatalogoProdutos.txtDescricao.Text, 41, 20) & ")", PathEntNfe)
+                                sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 7, 2," & Mid(CatalogoProdutos.txtDescricao.Text, 41, 20).Replace(",", ".") & ")", PathEntNfe)
                             End If
                             If Fu_le_Meuini("Produtos", "ImprimirPreco", 3).Trim.ToUpper = "S" Then
                                 ' Commas separate the command's arguments, so the decimal comma in
@@ -601,12 +601,12 @@ Public Class FrmEtiquetas
                             sw.WriteLine("ETQ.ativar")
                             sw.WriteLine("ETQ.IniciarEtiqueta", PathEntNfe)
                             sw.WriteLine("ETQ.ImprimirBarras( 0, 0, 2, 2, 20, 10," & CatalogoProdutos.txtCodBarras.Text & ", 8, 1)", PathEntNfe)
-                            sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 15,2," & Mid(CatalogoProdutos.txtDescricao.Text, 1, 20) & ")", PathEntNfe)
+                            sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 15,2," & Mid(CatalogoProdutos.txtDescricao.Text, 1, 20).Replace(",", ".") & ")", PathEntNfe)
                             If Mid(CatalogoProdutos.txtDescricao.Text.Trim, 21, 20) <> "" Then
-                                sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 11, 2," & Mid(CatalogoProdutos.txtDescricao.Text, 21, 20) & ")", PathEntNfe)
+                                sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 11, 2," & Mid(CatalogoProdutos.txtDescricao.Text, 21, 20).Replace(",", ".") & ")", PathEntNfe)
                             End If
                             If Mid(CatalogoProdutos.txtDescricao.Text.Trim, 41, 20) <> "" Then
-                                sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 7, 2," & Mid(CatalogoProdutos.txtDescricao.Text, 41, 20) & ")", PathEntNfe)
+                                sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 7, 2," & Mid(CatalogoProdutos.txtDescricao.Text, 41, 20).Replace(",", ".") & ")", PathEntNfe)
                             End If
                             If Fu_le_Meuini("Produtos", "ImprimirPreco", 3).Trim.ToUpper = "S" Then
                                 sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 3, 2,R$ " & CatalogoProdutos.txtTabela.Text.Replace(",", ".") & ")", PathEntNfe)
@@ -615,12 +615,12 @@ Public Class FrmEtiquetas
                             ' The second label repeats the same commands at offset 55. The first
                             ' label uses 2.
                             sw.WriteLine("ETQ.ImprimirBarras( 0, 0, 2, 2, 20, 63," & CatalogoProdutos.txtCodBarras.Text & ", 8, 1)", PathEntNfe)
-                            sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 15,55," & Mid(CatalogoProdutos.txtDescricao.Text, 1, 20) & ")", PathEntNfe)
+                            sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 15,55," & Mid(CatalogoProdutos.txtDescricao.Text, 1, 20).Replace(",", ".") & ")", PathEntNfe)
                             If Mid(CatalogoProdutos.txtDescricao.Text.Trim, 21, 20) <> "" Then
-                                sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 11, 55," & Mid(CatalogoProdutos.txtDescricao.Text, 21, 20) & ")", PathEntNfe)
+                                sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 11, 55," & Mid(CatalogoProdutos.txtDescricao.Text, 21, 20).Replace(",", ".") & ")", PathEntNfe)
                             End If
                             If Mid(CatalogoProdutos.txtDescricao.Text.Trim, 41, 20) <> "" Then
-                                sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 7, 55," & Mid(CatalogoProdutos.txtDescricao.Text, 41, 20) & ")", PathEntNfe)
+                                sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 7, 55," & Mid(CatalogoProdutos.txtDescricao.Text, 41, 20).Replace(",", ".") & ")", PathEntNfe)
                             End If
                             If Fu_le_Meuini("Produtos", "ImprimirPreco", 3).Trim.ToUpper = "S" Then
                                 sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 3, 55,R$ " & CatalogoProdutos.txtTabela.Text.Replace(",", ".") & ")", PathEntNfe)
@@ -642,12 +642,12 @@ Public Class FrmEtiquetas
                             sw.WriteLine("ETQ.ativar")
                             sw.WriteLine("ETQ.IniciarEtiqueta", PathEntNfe)
                             sw.WriteLine("ETQ.ImprimirBarras( 0, 0, 2, 2, 20, 10," & CatalogoProdutos.txtCodBarras.Text & ", 8, 1)", PathEntNfe)
-                            sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 15,2," & Mid(CatalogoProdutos.txtDescricao.Text, 1, 20) & ")", PathEntNfe)
+                            sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 15,2," & Mid(CatalogoProdutos.txtDescricao.Text, 1, 20).Replace(",", ".") & ")", PathEntNfe)
                             If Mid(CatalogoProdutos.txtDescricao.Text.Trim, 21, 20) <> "" Then
-                                sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 11, 2," & Mid(CatalogoProdutos.txtDescricao.Text, 21, 20) & ")", PathEntNfe)
+                                sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 11, 2," & Mid(CatalogoProdutos.txtDescricao.Text, 21, 20).Replace(",", ".") & ")", PathEntNfe)
                             End If
                             If Mid(CatalogoProdutos.txtDescricao.Text.Trim, 41, 20) <> "" Then
-                                sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 7, 2," & Mid(CatalogoProdutos.txtDescricao.Text, 41, 20) & ")", PathEntNfe)
+                                sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 7, 2," & Mid(CatalogoProdutos.txtDescricao.Text, 41, 20).Replace(",", ".") & ")", PathEntNfe)
                             End If
                             If Fu_le_Meuini("Produtos", "ImprimirPreco", 3).Trim.ToUpper = "S" Then
                                 sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 3, 2,R$ " & CatalogoProdutos.txtTabela.Text.Replace(",", ".") & ")", PathEntNfe)
@@ -656,24 +656,24 @@ Public Class FrmEtiquetas
 
                             ' In the three-column layout, labels sit at offsets 2, 35 and 55.
                             sw.WriteLine("ETQ.ImprimirBarras( 0, 0, 2, 2, 20, 43," & CatalogoProdutos.txtCodBarras.Text & ", 8, 1)", PathEntNfe)
-                            sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 15,35," & Mid(CatalogoProdutos.txtDescricao.Text, 1, 20) & ")", PathEntNfe)
+                            sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 15,35," & Mid(CatalogoProdutos.txtDescricao.Text, 1, 20).Replace(",", ".") & ")", PathEntNfe)
                             If Mid(CatalogoProdutos.txtDescricao.Text.Trim, 21, 20) <> "" Then
-                                sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 11, 35," & Mid(CatalogoProdutos.txtDescricao.Text, 21, 20) & ")", PathEntNfe)
+                                sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 11, 35," & Mid(CatalogoProdutos.txtDescricao.Text, 21, 20).Replace(",", ".") & ")", PathEntNfe)
                             End If
                             If Mid(CatalogoProdutos.txtDescricao.Text.Trim, 41, 20) <> "" Then
-                                sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 7, 35," & Mid(CatalogoProdutos.txtDescricao.Text, 41, 20) & ")", PathEntNfe)
+                                sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 7, 35," & Mid(CatalogoProdutos.txtDescricao.Text, 41, 20).Replace(",", ".") & ")", PathEntNfe)
                             End If
                             If Fu_le_Meuini("Produtos", "ImprimirPreco", 3).Trim.ToUpper = "S" Then
                                 sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 3, 35,R$ " & CatalogoProdutos.txtTabela.Text.Replace(",", ".") & ")", PathEntNfe)
                             End If
 
                             sw.WriteLine("ETQ.ImprimirBarras( 0, 0, 2, 2, 20, 63," & CatalogoProdutos.txtCodBarras.Text & ", 8, 1)", PathEntNfe)
-                            sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 15,55," & Mid(CatalogoProdutos.txtDescricao.Text, 1, 20) & ")", PathEntNfe)
+                            sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 15,55," & Mid(CatalogoProdutos.txtDescricao.Text, 1, 20).Replace(",", ".") & ")", PathEntNfe)
                             If Mid(CatalogoProdutos.txtDescricao.Text.Trim, 21, 20) <> "" Then
-                                sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 11, 55," & Mid(CatalogoProdutos.txtDescricao.Text, 21, 20) & ")", PathEntNfe)
+                                sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 11, 55," & Mid(CatalogoProdutos.txtDescricao.Text, 21, 20).Replace(",", ".") & ")", PathEntNfe)
                             End If
                             If Mid(CatalogoProdutos.txtDescricao.Text.Trim, 41, 20) <> "" Then
-                                sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 7, 55," & Mid(CatalogoProdutos.txtDescricao.Text, 41, 20) & ")", PathEntNfe)
+                                sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 7, 55," & Mid(CatalogoProdutos.txtDescricao.Text, 41, 20).Replace(",", ".") & ")", PathEntNfe)
                             End If
                             If Fu_le_Meuini("Produtos", "ImprimirPreco", 3).Trim.ToUpper = "S" Then
                                 sw.WriteLine("ETQ.ImprimirTexto(0, 1, 2, 2, 3, 55,R$ " & CatalogoProdutos.txtTabela.Text.Replace(",", ".") & ")", PathEntNfe)
@@ -690,13 +690,7 @@ Public Class FrmEtiquetas
 
                     End Select
 
-                    For X As integer = 1 To Val(txtQtde.Text)
-                        ' File.Copy without overwrite throws if ent.txt is still there. The
-                        ' 2-second pause gives the monitor time to take the previous file before
-                        ' the next copy.
-                        File.Copy(Produtos.App_Path & "\etiqueta.txt", PathAcBrNfeMonitor & "\ent.txt")
-                        System.Threading.Thread.Sleep(2000)
-                    Next
+                    File.Copy(Produtos.App_Path & "\etiqueta.txt", PathAcBrNfeMonitor & "\ent.txt")
     End Sub
 
 
