@@ -179,6 +179,20 @@ Public Class ProdutosTests
         f.Dispose()
     End Sub
 
+    ' On an SQL Server company a price of 0,00 goes into the update as 0.00, not as an empty value.
+    <Fact>
+    Public Sub AlterarProdutoComPrecoZeradoEmSql()
+        Dados.Consultar("empresa.mdb", "update empresa set TipoBcoDados='SQL', NomeDoBanco='emp01', Servidor='localhost', Usuario='sa', Senha=''")
+        Produto("00042", "ARRUELA")
+        Dados.Consultar("emp01.mdb", "update produtos set estoque_avista=12.5, estoque_promocao=0")
+        Dim f = Abrir("42")
+        Campo(f, "txtDescricao").Text = "ARRUELA LISA"
+        Botão(f, "Salvar")
+        Assert.Equal("ARRUELA LISA", Dados.Consultar("emp01.mdb", "select estoque_descrição from produtos"))
+        Assert.Equal(0.0, CDbl(Dados.Consultar("emp01.mdb", "select estoque_promocao from produtos")))
+        f.Dispose()
+    End Sub
+
     <Fact>
     Public Sub SalvarEmTodasAsLojas()
         File.AppendAllText(Path.Combine(Dados.Pasta, "estoque.ini"), "AtualizarLojas=S" & vbCrLf)
@@ -434,7 +448,7 @@ Public Class ProdutosTests
         CType(Campo(p, "BtProcurar"), Button).PerformClick()
         ' the CEST of every product by its NCM
         CType(Campo(p, "Button3"), Button).PerformClick()
-        Assert.Equal("17.001.00", Dados.Consultar("emp01.mdb", "select cest from produtos"))
+        Assert.Equal("1700100", Dados.Consultar("emp01.mdb", "select cest from produtos"))
         Dim grade = CType(Campo(p, "DataGridView1"), DataGridView)
         grade.Rows(0).Selected = True
         Chamar(p, "DataGridView1_CellDoubleClick", grade, New DataGridViewCellEventArgs(0, 0))
@@ -550,6 +564,34 @@ Public Class ProdutosTests
         f.Dispose()
     End Sub
 
+    ' A quantity with a decimal comma is debited as typed; a product the branch doesn't have is not debited here.
+    <Fact>
+    Public Sub TransferirEstoqueFracionadoEProdutoAusenteNaFilial()
+        Produto("00001", "CORDA")
+        Produto("00002", "ARAME")
+        Dados.Consultar("emp01.mdb", "update produtos set estoque_anterior=10")
+        Filial()
+        Dados.Consultar("emp02.mdb", "delete from produtos where estoque_codigo='00002'")
+        Dim f = Abrir("1")
+        Caixas.AoAbrir = Sub(x)
+                             If x.Name <> "FrmTransferirEstoque" Then Return
+                             Campo(x, "ComboFilial").Text = "FILIAL"
+                             Campo(x, "txtquantidade").Text = "2,5"
+                             CType(Campo(x, "Button1"), Button).PerformClick()
+                             x.Close()
+                         End Sub
+        Botão(f, "Transferencia")
+        Assert.Equal(2.5, CDbl(Dados.Consultar("emp01.mdb", "select saídas from produtos where estoque_codigo='00001'")))
+        Assert.Equal(-2.5, CDbl(Dados.Consultar("emp01.mdb", "select qte from ajuste where código='00001'")))
+
+        Campo(f, "txtCodigo").Text = "2"
+        Teclar(Campo(f, "txtCodigo"), ChrW(13))
+        Botão(f, "Transferencia")
+        Assert.Equal(0.0, CDbl(Dados.Consultar("emp01.mdb", "select saídas from produtos where estoque_codigo='00002'")))
+        Assert.Equal(0, CInt(Dados.Consultar("emp01.mdb", "select count(*) from ajuste where código='00002'")))
+        f.Dispose()
+    End Sub
+
     <Fact>
     Public Sub EstoqueNasFiliais()
         Ini("AtualizarLojas=S")
@@ -603,6 +645,23 @@ Public Class ProdutosTests
                          End Sub
         CType(Campo(s, "Button6"), Button).PerformClick()
         Assert.Equal(1, CInt(Dados.Consultar("emp01.mdb", "select count(*) from tiposervicos where servico='PINTURA'")))
+        s.Dispose()
+        f.Dispose()
+    End Sub
+
+    ' Delete in the list of every product's services removes the service of the selected row's product.
+    <Fact>
+    Public Sub ExcluirServicoNaListaDeTodos()
+        Produto("00001", "PORTA")
+        Dados.Consultar("emp01.mdb", "insert into servicos (codpro, servico, valor1, valor2, valor3, obs) values ('00001', 'MONTAGEM', 1, 2, 3, ' ')")
+        Dim f = Abrir("1")
+        Botão(f, "Serviços")
+        Dim s = Tela("FrmServiços")
+        CType(Campo(s, "CheckExibir"), CheckBox).Checked = True
+        Dim grade = CType(Campo(s, "DataGridView1"), DataGridView)
+        grade.Rows(0).Selected = True
+        Chamar(s, "DataGridView1_KeyDown", grade, New KeyEventArgs(Keys.Delete))
+        Assert.Equal(0, CInt(Dados.Consultar("emp01.mdb", "select count(*) from servicos")))
         s.Dispose()
         f.Dispose()
     End Sub
