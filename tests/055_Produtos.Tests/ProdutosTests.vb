@@ -543,6 +543,25 @@ Public Class ProdutosTests
         End Try
     End Sub
 
+    ' Numbered tickets print while a product with a barcode is shown.
+    <Fact>
+    Public Sub EtiquetasSenhas()
+        Ini("ImpressoraCodBarras=PDF")
+        Directory.CreateDirectory(Path.Combine(Dados.Pasta, "arquivos"))
+        Produto("00001", "MARTELO")
+        Dados.Consultar("emp01.mdb", "update produtos set estoque_codbarras='7891234567895'")
+        Dim f = Abrir("1")
+        Botão(f, "Etiquetas")
+        Dim e = Tela("FrmEtiquetas")
+        Campo(e, "ComboFormato").Text = "Bematech - Senhas"
+        Campo(e, "txtSenhaInicial").Text = "5"
+        CType(Campo(e, "BtnPrint"), Button).PerformClick()
+        Assert.False(e.Visible)
+        Assert.Equal(6, CInt(Partes.Membro(e, "contadorSenhas")))
+        e.Dispose()
+        f.Dispose()
+    End Sub
+
     <Fact>
     Public Sub TransferirEstoqueParaFilial()
         Produto("00001", "MARTELO")
