@@ -177,7 +177,7 @@ Partial Public Class ImprimirDocumento
                 If Not IsDBNull(MyDR("Valor")) Then
                     Dim alinhaDireita As New StringFormat()
                     alinhaDireita.FormatFlags = StringFormatFlags.DirectionRightToLeft
-                    e.Graphics.DrawString(Format(MyDR("Valor"), "###,##0.00").ToString, FontTexto, Brushes.Black, LeftMargin + 770, yPos, alinhaDireita)
+                    e.Graphics.DrawString(Format(MyDR("Valor"), "###,##0.00").ToString, FontTexto, Brushes.Black, LeftMargin + 770, yPos + 15, alinhaDireita)
                     ' Each amount goes into both the period total and the current group's
                     ' subtotal. The group subtotal is cleared at every group break.
                     SomaValorTotal = SomaValorTotal + Format(MyDR("Valor"), "###,##0.00")
@@ -267,7 +267,7 @@ Partial Public Class ImprimirDocumento
                 PagesToPrint = CInt(e.MarginBounds.Height / FontTexto.GetHeight(e.Graphics) - 9)
                 ' The totals are reset to "0" inside the loop, so the body runs at most once. It
                 ' runs only while there is room left on the page.
-                While (ContPagina < PagesToPrint AndAlso SomaValorDia <> "0") And SomaValorTotal <> "0"
+                While ContPagina < PagesToPrint AndAlso SomaValorTotal <> "0"
                     ContPagina = ContPagina + 3
                     Dim alinhaDireita As New StringFormat()
                     alinhaDireita.FormatFlags = StringFormatFlags.DirectionRightToLeft
@@ -444,7 +444,7 @@ Partial Public Class ImprimirDocumento
             ' once, when ContadorMax reaches 0.
             If ContadorMax = "0" Then
                 PagesToPrint = CInt(e.MarginBounds.Height / FontTexto.GetHeight(e.Graphics) - 9)
-                While (ContPagina < PagesToPrint AndAlso SomaValorDia <> "0") And SomaValorTotal <> "0"
+                While ContPagina < PagesToPrint AndAlso SomaValorTotal <> "0"
                     ContPagina = ContPagina + 3
                     Dim alinhaDireita As New StringFormat()
                     alinhaDireita.FormatFlags = StringFormatFlags.DirectionRightToLeft
@@ -486,6 +486,13 @@ Partial Public Class ImprimirDocumento
         Else
             e.HasMorePages = False
         End If
+
+        myPen.Dispose()
+        FontTitulo.Dispose()
+        FontCabecalho.Dispose()
+        FontTituloRelatorio.Dispose()
+        FontFixo.Dispose()
+        FontTexto.Dispose()
 
     End Sub
 
