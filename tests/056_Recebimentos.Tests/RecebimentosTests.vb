@@ -425,6 +425,52 @@ Public Class RecebimentosTests
     End Sub
 
     <Fact>
+    Public Sub ListaTotalizaOPeríodoComOÚltimoClienteZerado()
+        Título("C1", "100", "10/04/2024")
+        Dados.Consultar("emp01.mdb", "insert into recebimento (numerotitulo, idcliente, tipo, emissao, valor, vencimento) values ('C3', 11, '1', '01/03/2024', 0, '10/04/2024')")
+        Dados.Consultar("emp01.mdb", "update recebimento set contabil='5'")
+        Dim f = Tela()
+        Dim totais As New List(Of Decimal)
+        Caixas.AoAbrir = Sub(j)
+                             If TypeOf j Is PrintPreviewDialog Then
+                                 For i = 1 To 20
+                                     Caixas.Esperar(500)
+                                     If CInt(Partes.Membro(GetType(R.RecebimentosModulo), "paginaAtual")) = 2 Then Exit For
+                                 Next
+                                 totais.Add(CDec(Partes.Membro(GetType(R.RecebimentosModulo), "SomaValorTotal")))
+                                 j.Close()
+                             ElseIf TypeOf j Is R.ImprimirDocumento Then
+                                 Dim d = CType(j, R.ImprimirDocumento)
+                                 For Each tipo In {"Completo", "Simples"}
+                                     d.DateInicial.Value = New Date(2024, 3, 1)
+                                     d.CheckClienteOrdem.Checked = True
+                                     d.cbTipoRelatorio.Text = tipo
+                                     d.btImprimir.PerformClick()
+                                 Next
+                                 d.Close()
+                             ElseIf j IsNot f Then
+                                 j.DialogResult = DialogResult.OK
+                             End If
+                         End Sub
+        f.Imprimir.PerformClick()
+        ' The period total is printed (and cleared) although the last client's subtotal is zero.
+        Assert.Equal({0D, 0D}, totais)
+        Assert.Empty(Caixas.Textos)
+    End Sub
+
+    <Fact>
+    Public Sub ListaComCódigoDeClienteLongoNãoLocalizado()
+        Tela()
+        Dim d = Partes.Formulário(Of R.ImprimirDocumento)()
+        d.Show()
+        Caixas.Esperar()
+        d.txtCod.Text = "99999999999"
+        Enter(d.txtCod)
+        Caixas.Esperar()
+        Assert.Contains("Cliente Não Localizado no Banco de Dados.", Caixas.Textos)
+    End Sub
+
+    <Fact>
     Public Sub ConfiguraçõesLidasEGravadasComSenha()
         Ini("[recebimentos]", "email=cobranca@x.com", "smtp=localhost", "ExibirSaldo=S", "[Boleto-Itau]", "conta=12345")
         Dim f = Tela()
@@ -448,6 +494,28 @@ Public Class RecebimentosTests
         Assert.Contains("conta=12345", gravado)
         Assert.Contains("ExibirSaldo=S", gravado)
         Assert.Equal("Segue o boleto.", File.ReadAllText(Dados.Pasta & "mensagemboleto.txt").Trim())
+    End Sub
+
+    <Fact>
+    Public Sub MultaEJurosDoBoletoLidosEGravadosNasSuasChaves()
+        Ini("[Boleto-brasil]", "PercMulta=2", "PercJurosMora=1", "[Boleto-Inter]", "PercMulta=3", "PercJurosMora=0,5")
+        Dim f = Tela()
+        Dim lidas As String = ""
+        Caixas.AoAbrir = Sub(j)
+                             If TypeOf j Is R.frmsenha Then
+                                 CType(j, R.frmsenha).TxtSenha.Text = "SenhaNova"
+                                 CType(j, R.frmsenha).Button1.PerformClick()
+                             ElseIf TypeOf j Is R.ConfiguraçãoINI Then
+                                 Dim c = CType(j, R.ConfiguraçãoINI)
+                                 lidas = c.txtBrasilPercMulta.Text & "|" & c.txtBrasilPercJuros.Text & "|" & c.txtInterPercMulta.Text & "|" & c.txtInterPercJuros.Text
+                                 c.Button1.PerformClick()
+                             End If
+                         End Sub
+        f.Configuração.PerformClick()
+        Assert.Equal("2|1|3|0,5", lidas)
+        Dim gravado = File.ReadAllText(Dados.Pasta & "estoque.ini")
+        Assert.Matches("(?i)\[Boleto-brasil\][^\[]*PercMulta=2\b", gravado)
+        Assert.Matches("(?i)\[Boleto-Inter\][^\[]*PercJurosMora=0,5\b", gravado)
     End Sub
 
     <Fact>
