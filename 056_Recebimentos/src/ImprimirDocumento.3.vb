@@ -80,17 +80,17 @@ ByVal e As System.Drawing.Printing.PrintEventArgs)
             If CheckPagos.Checked Then
 
                 If txtCod.Text <> "" And LinhaTitulo <> "" Then
-                    MySql = "select CCusto, IDCliente, OBS, Vendedor, CodRepres, ComissVend, ComissRepres, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumOrigem, Banco, Agencia, Conta from Recebimento where " & PeriodoRPT & " between '" & Format(DateInicial.Value, "dd-MM-yyyy") & "' and '" & Format(DateFinal.Value, "dd-MM-yyyy") & "' and not isnull(Pagamento) and " & LinhaTitulo & " and IdCliente = " & Val(Trim(txtCod.Text)) & " order by " & OrdemRPT & ", NumeroTitulo asc"
+                    MySql = "select CCusto, IDCliente, OBS, Vendedor, CodRepres, ComissVend, ComissRepres, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumOrigem, Banco, Agencia, Conta from Recebimento where " & PeriodoRPT & " between '" & Format(DateInicial.Value, "dd-MM-yyyy") & "' and '" & Format(DateFinal.Value, "dd-MM-yyyy") & "' and Pagamento is not null and " & LinhaTitulo & " and IdCliente = " & Val(Trim(txtCod.Text)) & " order by " & OrdemRPT & ", NumeroTitulo asc"
 
                 ElseIf txtCod.Text <> "" And LinhaTitulo = "" Then
-                    MySql = "select CCusto, IDCliente, OBS, Vendedor, CodRepres, ComissVend, ComissRepres, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumOrigem, Banco, Agencia, Conta from Recebimento where " & PeriodoRPT & " between '" & Format(DateInicial.Value, "dd-MM-yyyy") & "' and '" & Format(DateFinal.Value, "dd-MM-yyyy") & "' and not isnull(Pagamento) and IdCliente = " & Val(Trim(txtCod.Text)) & " order by " & OrdemRPT & ", NumeroTitulo asc"
+                    MySql = "select CCusto, IDCliente, OBS, Vendedor, CodRepres, ComissVend, ComissRepres, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumOrigem, Banco, Agencia, Conta from Recebimento where " & PeriodoRPT & " between '" & Format(DateInicial.Value, "dd-MM-yyyy") & "' and '" & Format(DateFinal.Value, "dd-MM-yyyy") & "' and Pagamento is not null and IdCliente = " & Val(Trim(txtCod.Text)) & " order by " & OrdemRPT & ", NumeroTitulo asc"
 
                 ElseIf Trim(LinhaTitulo) <> "" Then
 
-                    MySql = "select CCusto, IDCliente, OBS, Vendedor, CodRepres, ComissVend, ComissRepres, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumOrigem, Banco, Agencia, Conta from Recebimento where " & PeriodoRPT & " between '" & Format(DateInicial.Value, "dd-MM-yyyy") & "' and '" & Format(DateFinal.Value, "dd-MM-yyyy") & "' and not isnull(Pagamento) and " & LinhaTitulo & " order by " & OrdemRPT & ", NumeroTitulo asc"
+                    MySql = "select CCusto, IDCliente, OBS, Vendedor, CodRepres, ComissVend, ComissRepres, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumOrigem, Banco, Agencia, Conta from Recebimento where " & PeriodoRPT & " between '" & Format(DateInicial.Value, "dd-MM-yyyy") & "' and '" & Format(DateFinal.Value, "dd-MM-yyyy") & "' and Pagamento is not null and " & LinhaTitulo & " order by " & OrdemRPT & ", NumeroTitulo asc"
 
                 Else
-                    MySql = "select CCusto, IDCliente, OBS, Vendedor, CodRepres, ComissVend, ComissRepres, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumOrigem, Banco, Agencia, Conta from Recebimento where " & PeriodoRPT & " between '" & Format(DateInicial.Value, "dd-MM-yyyy") & "' and '" & Format(DateFinal.Value, "dd-MM-yyyy") & "' and not isnull(Pagamento) order by " & OrdemRPT & ", NumeroTitulo asc"
+                    MySql = "select CCusto, IDCliente, OBS, Vendedor, CodRepres, ComissVend, ComissRepres, Tipo, NumeroTitulo, Valor, Emissao, Vencimento, Pagamento, NumOrigem, Banco, Agencia, Conta from Recebimento where " & PeriodoRPT & " between '" & Format(DateInicial.Value, "dd-MM-yyyy") & "' and '" & Format(DateFinal.Value, "dd-MM-yyyy") & "' and Pagamento is not null order by " & OrdemRPT & ", NumeroTitulo asc"
 
                 End If
 
