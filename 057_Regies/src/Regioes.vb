@@ -2,6 +2,8 @@ Imports System.Data.OleDb
 
 Public Class Regioes
 
+    Private linhaPendente As Boolean
+
     ''' <summary>
     ''' End terminates the whole application, not just this form.
     ''' </summary>
@@ -88,6 +90,7 @@ Public Class Regioes
         Catch MyerError As Exception
             MsgBox(Err.Description)
             MsgBox("Erro Durante Leitura da Tabela Empresa.", MsgBoxStyle.Critical, "Garmevio")
+            End
         Finally
             If Conexao_local.State = ConnectionState.Open Then
                 Conexao_local.Close()
@@ -198,8 +201,10 @@ Public Class Regioes
             ' Leaving here skips the grid reload, and the region stays listed.
             If MyDR.Read = True Then
                 MsgBox("Esta Regiao Possui Dados Cadastrados em Clientes, Não Pode Ser Excluído.", MsgBoxStyle.Information, "Garmevio")
+                MyDR.Close()
                 Exit Sub
             End If
+            MyDR.Close()
 
             'Monta Conexao com Banco de Dados
             Conexao = New OleDbConnection(ConnectionString)
@@ -342,6 +347,7 @@ Public Class Regioes
         RelatorioTitulo = "Lista de Regiões"
 
         paginaAtual = 1
+        linhaPendente = False
     End Sub
 
 
@@ -394,8 +400,9 @@ Public Class Regioes
         'Determina o Número de Linhas, e as Coloca nas suas Posições...
         linesPerPage = CInt(e.MarginBounds.Height / fontItens.GetHeight(e.Graphics) - 9.0F)
         ' The page-full test comes before MyDR.Read, and AndAlso skips the Read once the page is
-        ' full, so no row is consumed without being drawn.
-        While count < linesPerPage AndAlso MyDR.Read
+        ' full, so no row is consumed without being drawn. A row read ahead below is drawn first.
+        While count < linesPerPage AndAlso (linhaPendente OrElse MyDR.Read)
+            linhaPendente = False
             'Determina o número de cada linha, pois leva em conta a fonte, ...
             yPos = topMargin + (count * fontItens.GetHeight(e.Graphics))
 
@@ -418,9 +425,10 @@ Public Class Regioes
         e.Graphics.DrawString("Página : " & paginaAtual, fontRodape, Brushes.Black, rightMargin - 50, bottonMargin, New StringFormat)
         paginaAtual = paginaAtual + 1
 
-        ' More pages are requested only when count, after adding one, exceeds linesPerPage, that is
-        ' when the rows filled this page.
-        If count > linesPerPage Then
+        ' More pages are requested only when the rows filled this page and another row remains;
+        ' that row, read ahead here, opens the next page.
+        If count > linesPerPage AndAlso MyDR.Read Then
+            linhaPendente = True
             e.HasMorePages = True
         Else
             e.HasMorePages = False
@@ -430,10 +438,13 @@ Public Class Regioes
     End Sub
     Private Sub End_Print(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs)
 
-        ' Closes the reader and connection opened in Begin_Print.
+        ' Closes the readers and connections opened in Begin_Print.
         MyDR.Close()
 
         Conexao.Close()
+
+        MyDR2.Close()
+        ConexaoEmpresa.Close()
 
     End Sub
 
