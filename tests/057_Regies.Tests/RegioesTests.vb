@@ -111,4 +111,32 @@ Public Class RegioesTests
         lista.Close()
     End Sub
 
+    <Fact>
+    Public Sub ImprimePaginaCheiaSemPaginaEmBranco()
+        Assert.NotEqual(0, Printing.PrinterSettings.InstalledPrinters.Count)
+        Dim lista = Abrir()
+        ' As many regions as one page holds, measured as pdRelatorios_PrintPage measures it
+        Dim linhas As Integer
+        Dim medida As New Printing.PrintDocument With {.PrintController = New Printing.PreviewPrintController}
+        AddHandler medida.PrintPage, Sub(s, e) linhas = CInt(e.MarginBounds.Height / New Font("Arial", 9).GetHeight(e.Graphics) - 9.0F)
+        medida.Print()
+        Dados.Consultar("emp01.mdb", "insert into Regiao (Descricao) values " & String.Join(", ", Enumerable.Range(2, linhas - 1).Select(Function(i) "('REGIAO " & i & "')")))
+        Caixas.AoAbrir = Sub(f)
+                             If TypeOf f Is PrintPreviewDialog Then
+                                 Dim t As New Timer With {.Interval = 1500}
+                                 AddHandler t.Tick, Sub()
+                                                        t.Stop()
+                                                        f.Close()
+                                                    End Sub
+                                 t.Start()
+                             ElseIf f IsNot lista Then
+                                 f.DialogResult = DialogResult.OK
+                             End If
+                         End Sub
+        Partes.Controle(Of Button)(lista, "btImrimir").PerformClick()
+        ' One page drawn: the next page number is 2
+        Assert.Equal(2, Partes.Membro(Modulo, "paginaAtual"))
+        lista.Close()
+    End Sub
+
 End Class
