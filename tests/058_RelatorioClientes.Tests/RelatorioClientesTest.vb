@@ -71,4 +71,21 @@ Public Class RelatorioClientesTest
         Assert.Equal(2, r.Paginas)
         f.Close()
     End Sub
+
+    <Fact>
+    Public Sub SegundoTelefoneFicaNoBlocoDoClienteQueFechaAPagina()
+        Dim f = Abrir()
+        For c = 3 To 10
+            Dados.Consultar("emp01.mdb", "insert into clientes (CodigoCliente, RazaoSocial, classificação, seguimento, situação, regiao) values (?, 'GAMA ME', 0, 0, 0, 0)", c)
+            Dados.Consultar("emp01.mdb", "insert into enderecos (codcli, codigo, rua, cidade, estado) values (?, 1, 'RUA C', 'CAMPINAS', 'SP')", c)
+            Dados.Consultar("emp01.mdb", "insert into telefones (CodCli, Codigo, Telefone) values (?, 1, '1933331111')", c)
+        Next
+        Dados.Consultar("emp01.mdb", "insert into telefones (CodCli, Codigo, Telefone) values (10, 2, '1999990000')")
+        f.btRelatorio.PerformClick()
+        ' The tenth block ends the first page; its second phone is drawn beside it, not on the next page's header
+        Dim r = Relatorio()
+        Assert.Equal(2, r.Paginas)
+        Assert.Contains("(Telefone 2: 1999990000)", r.Texto)
+        f.Close()
+    End Sub
 End Class
