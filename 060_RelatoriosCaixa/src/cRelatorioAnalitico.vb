@@ -616,10 +616,10 @@ Public Class cRelatorioAnalitico
         End With
 
         If impPedInicial <> "" Then
-            ' The order range compares documento as text, so "10" sorts before "9". Quotes are
+            ' The order range compares documento by its number. Quotes are
             ' doubled to keep the literal intact, and both ends are inclusive. The date clause
             ' always uses #...# literals, whatever TipoBcoDados holds.
-            impFiltro = " where documento >='" & Replace(impPedInicial, "'", "''") & "' and documento <= '" & Replace(impPedFinal, "'", "''") & "' "
+            impFiltro = " where val(documento) >= val('" & Replace(impPedInicial, "'", "''") & "') and val(documento) <= val('" & Replace(impPedFinal, "'", "''") & "') "
             impFiltro = impFiltro & " and data >= #" & Format(impDataInicial, "MM/dd/yyyy") & "# and data <= #" & Format(impDataFinal, "MM/dd/yyyy") & "# "
         Else
             impFiltro = " where data >= #" & Format(impDataInicial, "MM/dd/yyyy") & "# and data <= #" & Format(impDataFinal, "MM/dd/yyyy") & "# "

@@ -84,7 +84,7 @@ Public Class cRelatorioAnalitico2
         If impPedInicial <> "" Then
             ' OleDb binds "?" by position, so the parameters must be added in the order initial
             ' then final. The names given to them are not used.
-            impFiltro = " where documento >= ? and documento <= ? "
+            impFiltro = " where val(documento) >= val(?) and val(documento) <= val(?) "
             ' Access reads a date literal between # signs month first, hence MM/dd/yyyy.
             impFiltro = impFiltro & " and data >= #" & Format(impDataInicial, "MM/dd/yyyy") & "# and data <= #" & Format(impDataFinal, "MM/dd/yyyy") & "# "
         Else

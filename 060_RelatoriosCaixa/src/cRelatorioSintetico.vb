@@ -94,9 +94,9 @@ Public Class cRelatorioSintetico
         If impPedInicial <> "" Then
             ' OleDb binds ? placeholders by position, not by name. These must stay first in
             ' the filter to match the order in AdicionaParametrosFiltro.
-            impFiltro = " where documento >= ? "
+            impFiltro = " where val(documento) >= val(?) "
             If impPedFinal <> "" Then
-                impFiltro += " and documento <= ? "
+                impFiltro += " and val(documento) <= val(?) "
             End If
             ' Access date literals between # are read as month/day/year, so the dates are
             ' formatted that way whatever the user's culture.
