@@ -90,9 +90,9 @@ Public Class cRelatorioAnalitico
         Else
             If TipoBcoDados = "SQL" Then
                 sql = "SELECT  documento,caixa.pedidos,caixa.data,caixa.valor,recebimento,pedidos.vendedor,caixa.obs FROM caixa,pedidos      "
-                ' val(documento) turns the text documento into a number so it can join on
-                ' pedidos.número, which the seller filter needs.
-                sql = sql & " where val(documento)=pedidos.número And caixa.data >= '" & ConverteDataSQL(impDataInicial) & "' and caixa.data <= '" & ConverteDataSQL(impDataFinal) & "' and documento is not null and vendedor=? and recebimento <> '- Despesas' "
+                ' documento is text, so the order number is cast to text to join on pedidos.número,
+                ' which the seller filter needs.
+                sql = sql & " where ltrim(rtrim(documento))=cast(pedidos.número as varchar(20)) And caixa.data >= '" & ConverteDataSQL(impDataInicial) & "' and caixa.data <= '" & ConverteDataSQL(impDataFinal) & "' and documento is not null and vendedor=? and recebimento <> '- Despesas' "
                 sql = sql & " order by  caixa.data,documento "
             Else
                 sql = "SELECT distinct documento,caixa.pedidos,caixa.data,caixa.valor,recebimento,pedidos.vendedor,caixa.obs FROM caixa,pedidos      "
@@ -477,7 +477,7 @@ Public Class cRelatorioAnalitico
         Else
             sql = "SELECT distinct documento,caixa.data,pedidos.vendedor,caixa.recebimento,caixa.valor FROM caixa,pedidos      "
             If TipoBcoDados = "SQL" Then
-                sql = sql & " where val(documento)=pedidos.número and caixa.data >= '" & ConverteDataSQL(impDataInicial) & "' and caixa.data <= '" & ConverteDataSQL(impDataFinal) & "' and documento is not null and vendedor=? order by  recebimento asc "
+                sql = sql & " where ltrim(rtrim(documento))=cast(pedidos.número as varchar(20)) and caixa.data >= '" & ConverteDataSQL(impDataInicial) & "' and caixa.data <= '" & ConverteDataSQL(impDataFinal) & "' and documento is not null and vendedor=? order by  recebimento asc "
             Else
                 sql = sql & " where val(documento)=pedidos.número  and caixa.data >= #" & Format(impDataInicial, "MM/dd/yyyy") & "# and caixa.data <= #" & Format(impDataFinal, "MM/dd/yyyy") & "# and documento is not null and vendedor=? order by  recebimento asc "
             End If
