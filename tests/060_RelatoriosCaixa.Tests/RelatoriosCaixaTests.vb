@@ -148,6 +148,46 @@ Public Class RelatoriosCaixaTests
     End Sub
 
     <Fact>
+    Public Sub SinteticoContinuaNaPaginaSeguinte()
+        Dim f = Abrir()
+        Dim documento As Printing.PrintDocument = Nothing
+        Caixas.AoAbrir = Sub(d)
+                             If TypeOf d Is PrintPreviewDialog Then
+                                 Caixas.Esperar(1500)
+                                 documento = DirectCast(d, PrintPreviewDialog).Document
+                                 d.Close()
+                             End If
+                         End Sub
+        f.cboxListaImpressoras.SelectedIndex = 0
+        f.rdbSintetico.Checked = True
+        f.cmdConfirma.PerformClick()
+        Dim evento = GetType(Printing.PrintDocument).GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).First(Function(c) c.FieldType Is GetType(Printing.PrintPageEventHandler))
+        Dim relatório = CType(evento.GetValue(documento), [Delegate]).Target
+        ' Order rows start at 205, 25 apart, while above 70 of the bottom margin: fill the first page with the day's orders.
+        Dim folha = documento.DefaultPageSettings
+        Dim cabem = CInt(Math.Ceiling((folha.PaperSize.Height - folha.Margins.Bottom - 275) / 25))
+        For n = 1 To cabem - 2
+            Dados.Consultar("emp01.mdb", "insert into caixa (data, DC, recebimento, documento, pedidos, valor) values (?, 'C', 'Dinheiro', ?, ?, 1)", Dia, CStr(200 + n), CStr(200 + n))
+        Next
+        Dados.Consultar("emp01.mdb", "insert into caixa (data, DC, recebimento, documento, pedidos, valor) values (?, 'C', 'Dinheiro', '900', '900', 1)", Dia.AddDays(1))
+        Dim páginas = Function()
+                          Dim controle As New Printing.PreviewPrintController
+                          documento.PrintController = controle
+                          documento.Print()
+                          Return controle.GetPreviewPageInfo().Length
+                      End Function
+        ' The order read as the first page filled up is the next day's, printed on the second page.
+        f.dateFinal.Value = Dia.AddDays(1)
+        Assert.Equal(2, páginas())
+        Assert.Equal(Dia.AddDays(1), CDate(Partes.Membro(relatório, "d1")))
+        ' One order more than the page holds, all on the final date: the last goes on to the second page.
+        Dados.Consultar("emp01.mdb", "insert into caixa (data, DC, recebimento, documento, pedidos, valor) values (?, 'C', 'Dinheiro', '299', '299', 1)", Dia)
+        f.dateFinal.Value = Dia
+        Assert.Equal(2, páginas())
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub FechaComEsc()
         Dim f = Abrir()
         Partes.Chamar(f, "frmHome_KeyDown", f, New KeyEventArgs(Keys.Escape))
