@@ -365,10 +365,11 @@ lbl_Default:
         Dim logs As System.IO.StreamWriter
         If System.IO.File.Exists(nomearquivo) Then
             logs = System.IO.File.AppendText(nomearquivo)
-        ElseIf System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(nomearquivo)) Then
+        ElseIf String.IsNullOrEmpty(System.IO.Path.GetDirectoryName(nomearquivo)) OrElse System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(nomearquivo)) Then
             logs = System.IO.File.CreateText(nomearquivo)
         Else
-            logs = System.IO.File.AppendText(Defaultlogfile)
+            System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(nomearquivo))
+            logs = System.IO.File.CreateText(nomearquivo)
         End If
 
         logs.WriteLine(strRemessa)

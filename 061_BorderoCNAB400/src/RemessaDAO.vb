@@ -8,8 +8,7 @@ Public Class RemessaDAO
     Private Const Defaultlogfile As String = "\Remessa.txt"
 
     ''' <summary>
-    ''' Each call appends exactly one line. If the target folder does not exist, the line goes to
-    ''' Defaultlogfile, a path at the root of the current drive.
+    ''' Each call appends exactly one line. If the target folder does not exist, it is created.
     ''' </summary>
     Sub geraRemessa(strRemessa As String, nomearquivo As String) Implements IRemessaDAO.geraRemessa
         Dim sw As StreamWriter
@@ -19,7 +18,8 @@ Public Class RemessaDAO
             If String.Equals(Path.GetDirectoryName(nomearquivo), String.Empty) OrElse Directory.Exists(Path.GetDirectoryName(nomearquivo)) Then
                 sw = File.CreateText(nomearquivo)
             Else
-                sw = File.AppendText(Defaultlogfile)
+                Directory.CreateDirectory(Path.GetDirectoryName(nomearquivo))
+                sw = File.CreateText(nomearquivo)
             End If
         End If
         sw.WriteLine(strRemessa)
