@@ -35,6 +35,8 @@ Public Class LerLog
                         ws_ok = True
                         leitor.Close()
                         Exit Sub
+                    Else
+                        ws_ok = False
                     End If
                 End If
 
