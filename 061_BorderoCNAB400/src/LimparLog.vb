@@ -24,6 +24,7 @@ Public Class LimparLog
             Else
             End If
         Catch ex As Exception
+            Throw
 
         End Try
 
