@@ -144,6 +144,18 @@ Public Class BorderoTests
         f.Close()
     End Sub
 
+    ''' <summary>The account's new remittance number can't be saved: the job says so instead of reporting the file made.</summary>
+    <Fact>
+    Public Sub RemessaCujoNúmeroNãoSeGravaNaContaNãoDáSucesso()
+        Dim f = Abrir("237")
+        Dados.Consultar("emp01.mdb", "create trigger recusa before update on contacorrente begin select raise(abort, 'banco bloqueado'); end")
+        Gerar(f, "NF100-1")
+        Assert.Contains(Caixas.Textos, Function(t) t.StartsWith("Erro Gerando Arquivo Remessa."))
+        Assert.DoesNotContain(Caixas.Textos, Function(t) t.StartsWith("Arquivo gerado com sucesso"))
+        Assert.Equal("41", Dados.Consultar("emp01.mdb", "select UltimaRemessa from contacorrente where conta='12345'"))
+        f.Close()
+    End Sub
+
     <Fact>
     Public Sub CarteiraEmBrancoUsaA09()
         Dim f = Abrir("237", "")
