@@ -47,8 +47,9 @@ Public Class RemessaDAO
             Connection.connect(con)
             cmd.ExecuteNonQuery()
         Catch ex As Exception
-            ' Failures are shown to the user and not rethrown.
+            ' Failures are shown to the user and then passed on to the caller.
             MsgBox("Erro: " & ex.Message)
+            Throw
         Finally
             Connection.disconnect(con)
         End Try
