@@ -270,9 +270,9 @@ Public Class RetiraTests
         ' The addresses go to the browser (the viewer stand-in, preloaded by tests/run.sh).
         Dim endereços As String() = Dados.Abertos(2)
         Assert.Equal(2, endereços.Length)
-        Assert.StartsWith("https://wa.me/5511900000000?text=Extrato da cantinaNome do Aluno: ALUNO UM", endereços(0))
-        Assert.Contains("Atenciosamente, EMPRESA DEMONSTRAÇÃO LTDA", endereços(0))
-        Assert.StartsWith("https://wa.me/5511900000000?text=Extrato da cantinaNome do Aluno: ALUNO DOIS", endereços(1))
+        Assert.StartsWith("https://wa.me/5511900000000?text=Extrato%20da%20cantinaNome%20do%20Aluno%3A%20ALUNO%20UM", endereços(0))
+        Assert.Contains("Atenciosamente%2C%20EMPRESA%20DEMONSTRA%C3%87%C3%83O%20LTDA", endereços(0))
+        Assert.StartsWith("https://wa.me/5511900000000?text=Extrato%20da%20cantinaNome%20do%20Aluno%3A%20ALUNO%20DOIS", endereços(1))
         f.Close()
     End Sub
 
