@@ -119,6 +119,20 @@ Public Class RetiraTests
     End Sub
 
     <Fact>
+    Public Sub AgrupaPorPeríodoEFaixaDePedidos()
+        Dim f = Cliente()
+        f.txtDataInicial.Text = Format(Today, "dd/MM/yyyy")
+        f.txtDataFinal.Text = Format(Today, "dd/MM/yyyy")
+        f.txtPedidoInicial.Text = "100"
+        f.txtPedidoFinal.Text = "100"
+        f.BtnAgrupar.PerformClick()
+        Assert.Contains("Pedido Gerado N° 101 No Valor de: 13,00", Caixas.Textos)
+        Assert.Equal("A", Flag("P1"))
+        Assert.Equal("101", Dados.Consultar("emp01.mdb", "select pedidoAgrupado from retirada where pedido='100' and produto='P2'"))
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub AgrupaSóOsItensEmAbertoListados()
         Dim f = Cliente()
         f.rdbBaixados.PerformClick()
@@ -191,6 +205,16 @@ Public Class RetiraTests
         f.cmdRelatorioCupom.PerformClick()
         Assert.StartsWith("%PDF", IO.File.ReadAllText("RetiraEmAberto.pdf"))
         Assert.EndsWith("RetiraEmAberto.pdf", Dados.Abertos().Single())
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ImprimeASegundaViaComDescriçãoLonga()
+        Dim f = Cliente()
+        Dados.Consultar("emp01.mdb", "update produtos set estoque_descrição = ? where estoque_codigo = 'P1'", "LANCHE NATURAL DE FRANGO COM CENOURA, ALFACE E TOMATE")
+        IO.File.Delete("RetiraEmAberto.pdf")
+        f.cmdRelatorioCupom.PerformClick()
+        Assert.StartsWith("%PDF", IO.File.ReadAllText("RetiraEmAberto.pdf"))
         f.Close()
     End Sub
 
