@@ -546,7 +546,8 @@ Module RetiraModulo
             Else
                 VerificarLançamento = 1
             End If
-        Catch ex As Exception
+        Finally
+            Conexao.Close()
         End Try
     End Function
 
