@@ -7,10 +7,11 @@ Public Class frmProcuraClientes
         CmbClassificar.Items.Add("CNPJ/CPF")
         CmbClassificar.Items.Add("E-Mail")
         CmbClassificar.Items.Add("Empresa/Nome")
-        CmbClassificar.Items.Add("Endereço")
+        ' Endereço and Telefone are offered only when the query below joins their tables.
+        If Fu_le_Meuini("Retira", "VerificarTelefone", 3).Trim.ToUpper = "N" OrElse Fu_le_Meuini("Retira", "VerificarEndereco", 3).Trim.ToUpper <> "N" Then CmbClassificar.Items.Add("Endereço")
         CmbClassificar.Items.Add("Fantasia/Sobrenome")
         CmbClassificar.Items.Add("I.E./RG")
-        CmbClassificar.Items.Add("Telefone")
+        If Fu_le_Meuini("Retira", "VerificarTelefone", 3).Trim.ToUpper <> "N" AndAlso Fu_le_Meuini("Retira", "VerificarEndereco", 3).Trim.ToUpper <> "N" Then CmbClassificar.Items.Add("Telefone")
         CmbClassificar.Items.Add("Observações")
         ' This selects an existing item and raises SelectedIndexChanged, which runs the first
         ' load, so the items must be added first.
