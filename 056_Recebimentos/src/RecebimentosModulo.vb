@@ -272,6 +272,7 @@ L0:
                 Conexao.Close()
                 Exit Sub
             End Try
+            Conexao.Close()
 
 
 
@@ -317,7 +318,7 @@ L0:
 
         Dim email As New MailMessage
         Dim emailRemetente As New MailAddress("suporte@garmevio.example", "Nome DE")
-        email.To.Add(New MailAddress(emailStr))
+        If emailStr <> "" Then email.To.Add(New MailAddress(emailStr))
 
         email.From = emailRemetente
         email.Subject = "Teste de envio de Boleto Bancário"
@@ -358,7 +359,7 @@ L0:
         tmsg.AddHeader("content-disposition", "attachment; filename=boleto.pdf")
         tmsg.ContentType = "application/pdf"
         tmsg.Buffer = True
-        tmsg.OutputStream.Write(ms.GetBuffer(), 0, ms.GetBuffer().Length)
+        tmsg.OutputStream.Write(ms.ToArray(), 0, ms.ToArray().Length)
         tmsg.OutputStream.Flush()
 
         tmsg.End()
@@ -386,6 +387,7 @@ L0:
         Dim nomeArquivo = Path.Combine(Path.GetTempPath, "Boleto.bmp")
 
         ImgThumb.Save(nomeArquivo)
+        ImgThumb.Dispose()
         Return nomeArquivo
 
     End Function
@@ -426,7 +428,7 @@ L0:
         If código.Trim = "" Then
             código = ""
         Else
-            Conexao = New OleDbConnection(ConnectionString)
+            Dim Conexao As New OleDbConnection(ConnectionString)
             MySql = "select código,descrição from contacontabil where código = ?"
             cmd = New OleDbCommand(MySql, Conexao)
             cmd.Parameters.AddWithValue("?", código)
@@ -444,6 +446,8 @@ L0:
                 End If
             Catch ex As Exception
                 MsgBox("Erro Durante Leitura da Tabela Conta Contabil: " & Err.Description, MsgBoxStyle.Critical, "Garmevio")
+            Finally
+                Conexao.Close()
             End Try
         End If
 
@@ -456,6 +460,7 @@ L0:
     Public PermissãoParaConsultar As Boolean
 
     Public Sub VerificarSenhaMaster(ByVal Usuário As String, ByVal Senha As String)
+        ValidaSenha = False
 
         Conexao = New OleDbConnection(ConnectionString)
         MySql = "select idusuario,usuario,senha from usuario where usuario=?"
@@ -616,7 +621,7 @@ L0:
         Public Shared Sub log(ByVal msg As String, ByVal nomearquivo As String)
             xmotivo = ""
             If File.Exists(nomearquivo) Then
-                Dim leitor As New StreamReader(nomearquivo)
+                Using leitor As New StreamReader(nomearquivo)
                 While Not leitor.EndOfStream
                     Dim linha As String
                     If ws_função = "Encerrar" Then
@@ -777,6 +782,7 @@ L0:
                     End If
                 End While
                 leitor.Close()
+                End Using
             Else
                 MessageBox.Show("Arquivo não existe")
             End If
