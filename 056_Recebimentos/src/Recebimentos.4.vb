@@ -396,8 +396,10 @@ Partial Public Class Recebimentos
 
         If Conexao.State = ConnectionState.Closed Then Conexao.Open()
         MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+        Dim Encontrado As Boolean = MyDR.Read
+        MyDR.Close()
 
-        If MyDR.Read Then
+        If Encontrado Then
 
             ' Answering No leaves without deleting anything.
             If MsgBox("Confirma Exclusão do Titulo: " & txtNumDoc.Text & " ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Garmevio") = MsgBoxResult.No Then
@@ -417,10 +419,11 @@ Partial Public Class Recebimentos
                 ' placeholders.
                 Command.Parameters.Add(New OleDbParameter("Recebimento", Trim(txtNumDoc.Text)))
                 Command.Parameters.Add(New OleDbParameter("IdCliente", Val(Trim(txtCodigo.Text))))
+                If Conexao.State = ConnectionState.Closed Then Conexao.Open()
                 Command.ExecuteNonQuery()
 
                 ' The name field is padded to 20 characters so log columns line up.
-                Recebimentos.MeuLog.log(String.Format(Now & " - Recebimentos - " & Trim("NomeDoUsurio") & Space(20 - Len(Trim("NomeDoUsurio"))) & " - Excluindo Recebimento. " & txtNumDoc.Text & " - " & Val(txtCodigo.Text) & " - " & SqlExclusao), App_Path() & "LOGWALLEG.dat")
+                Recebimentos.MeuLog.log(String.Format(Now & " - Recebimentos - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Excluindo Recebimento. " & txtNumDoc.Text & " - " & Val(txtCodigo.Text) & " - " & SqlExclusao), App_Path() & "LOGWALLEG.dat")
 
                 MsgBox("Registro Excluido Com Sucesso.", MsgBoxStyle.Information, "Garmevio")
                 ' After a successful delete the screen resets to a new, empty record.
