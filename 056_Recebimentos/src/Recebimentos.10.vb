@@ -176,9 +176,9 @@ Partial Public Class Recebimentos
             cedente2.Nome = EMpresas.b
 
 
-            Boleto = New BoletoNet.Boleto(Recebimento(i).Vencimento, Recebimento(i).Valor, "109", NumeroBoleto, cedente2, New EspecieDocumento_Itau(2))
+            Boleto = New BoletoNet.Boleto(Recebimento(i).Vencimento, Recebimento(i).Valor, Trim(carteira), NumeroBoleto, cedente2, New EspecieDocumento_Itau(2))
             Boleto.NumeroDocumento = Convert.ToString(NumeroBoleto)
-            Boleto.Carteira = "109"
+            Boleto.Carteira = Trim(carteira)
             Boleto.Especie = "R$"
             Boleto.Aceite = "SIM"
             Boleto.EspecieDocumento.Sigla = "DM"
@@ -301,18 +301,20 @@ Partial Public Class Recebimentos
             ' A4 is 595 x 842 points, with margins of 50 left, 10 right, 10 top and 0 bottom.
             ' That leaves 535 x 832 points, so the 494 x 785 image at 289 fits on one page.
             Dim doc = New iTextSharp.text.Document(iTextSharp.text.PageSize.A4, 50, 10, 10, 0)
-            Dim writer = PdfWriter.GetInstance(doc, New FileStream(arquivoPdf, FileMode.Create))
+            Using fsPdf As New FileStream(arquivoPdf, FileMode.Create)
+                Dim writer = PdfWriter.GetInstance(doc, fsPdf)
 
-            doc.Open()
+                doc.Open()
 
-            Dim img = iTextSharp.text.Image.GetInstance(PathImagem)
+                Dim img = iTextSharp.text.Image.GetInstance(PathImagem)
 
-            img.ScaleAbsolute(494, 785)
-            doc.Add(img)
+                img.ScaleAbsolute(494, 785)
+                doc.Add(img)
 
-            ' Closing the document finishes the PDF file. It must happen before Process.Start
-            ' opens it.
-            doc.Close()
+                ' Closing the document finishes the PDF file. It must happen before Process.Start
+                ' opens it.
+                doc.Close()
+            End Using
 
             ' Opens the PDF in the default viewer, so one window opens per title.
             Process.Start(arquivoPdf)
