@@ -305,10 +305,10 @@ Partial Public Class Recebimentos
         End If
 
         ' Runs after any lookup that got past the empty check, including not-found and failed
-        ' ones. It logs whatever the fields now hold. The user name is padded to 20 characters:
-        ' "NomeDoUsurio" has 12, so 8 spaces follow. The whole text passes through String.Format
-        ' as a format string, so a brace in any field raises FormatException.
-        MeuLog.log(String.Format(Now & " - Recebimentos - " & Trim("NomeDoUsurio") & Space(20 - Len(Trim("NomeDoUsurio"))) & " - Consulta Recebimento. " & txtNumDoc.Text & " - " & Val(txtCodigo.Text) & " - Numbanco: " & txtNumBanco.Text & " Valor: " & txtValor.Text), App_Path & "LOGWALLEG.dat")
+        ' ones. It logs whatever the fields now hold. The user name is padded to 20 characters.
+        ' The whole text passes through String.Format as a format string, so a brace in any
+        ' field raises FormatException.
+        MeuLog.log(String.Format(Now & " - Recebimentos - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Consulta Recebimento. " & txtNumDoc.Text & " - " & Val(txtCodigo.Text) & " - Numbanco: " & txtNumBanco.Text & " Valor: " & txtValor.Text), App_Path & "LOGWALLEG.dat")
         Cursor = Cursors.Default
 
     End Function

@@ -356,12 +356,11 @@ Partial Public Class Recebimentos
                 cmd.Parameters.AddWithValue("?", txtNumDoc.Text.Trim)
                 cmd.Parameters.AddWithValue("?", CDbl(txtCodigo.Text))
                 cmd.ExecuteNonQuery()
-                ' The user field is padded to 20 columns. The literal is 12 characters long, so 8
-                ' spaces are added.
-                Call MeuLog.log(String.Format(Now & " - Recebimentos" & " - " & Trim("NomeDoUsurio") & Space(20 - Len(Trim("NomeDoUsurio"))) & " - Documento: " & txtNumDoc.Text & " - Boleto Gerado(Manual): " & txtNumBanco.Text), App_Path() & "LOGWALLEG.dat")
+                ' The user field is padded to 20 columns.
+                Call MeuLog.log(String.Format(Now & " - Recebimentos" & " - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Documento: " & txtNumDoc.Text & " - Boleto Gerado(Manual): " & txtNumBanco.Text), App_Path() & "LOGWALLEG.dat")
             Catch ex As Exception
                 MsgBox("Erro Durante Atualização do Documento." & Err.Description)
-                Call MeuLog.log(String.Format(Now & " - Recebimentos" & " - " & Trim("NomeDoUsurio") & Space(20 - Len(Trim("NomeDoUsurio"))) & " - Documento: " & txtNumDoc.Text & " - Erro Boleto Gerado(Manual): " & txtNumBanco.Text), App_Path() & "LOGWALLEG.dat")
+                Call MeuLog.log(String.Format(Now & " - Recebimentos" & " - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Documento: " & txtNumDoc.Text & " - Erro Boleto Gerado(Manual): " & txtNumBanco.Text), App_Path() & "LOGWALLEG.dat")
 
                 Exit Sub
             Finally
@@ -429,7 +428,7 @@ Partial Public Class Recebimentos
                 Process.Start(App_Path() & "\nfe\boletos\" & Recebimento(0).NumeroTitulo & ".pdf")
             End If
 
-            Call MeuLog.log(String.Format(Now & " - Recebimentos" & " - " & Trim("NomeDoUsurio") & Space(20 - Len(Trim("NomeDoUsurio"))) & " - Documento: " & txtNumDoc.Text & " - Boleto Gerado(Manual): " & txtNumBanco.Text), App_Path() & "LOGWALLEG.dat")
+            Call MeuLog.log(String.Format(Now & " - Recebimentos" & " - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Documento: " & txtNumDoc.Text & " - Boleto Gerado(Manual): " & txtNumBanco.Text), App_Path() & "LOGWALLEG.dat")
         End If
         Me.Cursor = Cursors.Default
         MsgBox("Operação Concluída.", MsgBoxStyle.Information)
