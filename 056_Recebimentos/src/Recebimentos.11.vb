@@ -20,7 +20,7 @@ Partial Public Class Recebimentos
             If System.IO.File.Exists(nomearquivo) Then
                 sw = System.IO.File.AppendText(nomearquivo)
             Else
-                If System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(nomearquivo)) Then
+                If String.IsNullOrEmpty(System.IO.Path.GetDirectoryName(nomearquivo)) OrElse System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(nomearquivo)) Then
                     sw = System.IO.File.CreateText(nomearquivo)
                 Else
                     ' With no usable folder, it falls back to the default log file. AppendText
