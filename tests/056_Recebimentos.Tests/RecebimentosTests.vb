@@ -128,6 +128,24 @@ Public Class RecebimentosTests
     End Sub
 
     <Fact>
+    Public Sub ExcluirTítuloDepoisDeDesistirRegistraOUsuário()
+        Dados.Consultar("emp01.mdb", "update usuario set usuario='MARIA APARECIDA DOS SANTOS' where idusuario=1")
+        Título("T3", "10", "10/04/2024")
+        Dim log = Dados.Pasta & "LOGWALLEG.dat"
+        If File.Exists(log) Then File.Delete(log)
+        Dim f = Buscar("T3")
+        Caixas.Respostas.Enqueue(DialogResult.No)
+        f.Excluir.PerformClick()
+        Caixas.Esperar()
+        Assert.Equal(1, CInt(Dados.Consultar("emp01.mdb", "select count(*) from recebimento where numerotitulo='T3'")))
+        f.Excluir.PerformClick()
+        Caixas.Esperar()
+        Assert.Contains("Registro Excluido Com Sucesso.", Caixas.Textos)
+        Assert.Equal(0, CInt(Dados.Consultar("emp01.mdb", "select count(*) from recebimento where numerotitulo='T3'")))
+        Assert.Contains("MARIA APARECIDA DOS SANTOS - Excluindo Recebimento. T3 - 10", File.ReadAllText(log))
+    End Sub
+
+    <Fact>
     Public Sub LimparTela()
         Título("T4", "10", "10/04/2024")
         Dim f = Buscar("T4")
