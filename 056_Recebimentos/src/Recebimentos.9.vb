@@ -32,14 +32,14 @@ Partial Public Class Recebimentos
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' The MailAddress constructor throws on an empty string, so a real address must be passed
-    ''' despite the default. Body and attachments are left to the caller.
+    ''' The default, an empty address, adds no recipient. Body and attachments are left to the
+    ''' caller.
     ''' </summary>
     Function PrepararEmail(Optional emailStr As String = "") As MailMessage
 
         Dim mail As New MailMessage()
         Dim remetente As New MailAddress("suporte@empresa.example", "Nome DE")
-        mail.To.Add(New MailAddress(emailStr))
+        If emailStr <> "" Then mail.To.Add(New MailAddress(emailStr))
         mail.From = remetente
         mail.Subject = "Teste de envio de Boleto Bancário"
         mail.IsBodyHtml = True ' True para mensagens usando tags HTML
@@ -83,7 +83,7 @@ Partial Public Class Recebimentos
         Response.AddHeader("content-disposition", "attachment; filename=boleto.pdf")
         Response.ContentType = "application/pdf"
         Response.Buffer = True
-        Response.OutputStream.Write(memoryStream.GetBuffer, 0, memoryStream.GetBuffer.Length)
+        Response.OutputStream.Write(memoryStream.ToArray, 0, memoryStream.ToArray.Length)
         Response.OutputStream.Flush()
 
         ' Response.End raises ThreadAbortException to stop the request, so nothing after this call
@@ -117,6 +117,7 @@ Partial Public Class Recebimentos
         Dim output As String = IO.Path.Combine(IO.Path.GetTempPath(), "Boleto.bmp")
 
         largeThumb.Save(output)
+        largeThumb.Dispose()
 
         Return output
     End Function
