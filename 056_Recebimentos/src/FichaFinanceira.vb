@@ -1508,6 +1508,7 @@ Public Class FichaFinanceira
                 MsgBox("Erro Durante Leitura de Clientes." & Err.Description)
 
             End Try
+            MyDrCliente.Close()
             If RecebimentosModulo.PastaPublica.Trim <> "" Then
                 sanexo = PastaPublica & "/" & Trim(row.Cells(2).Value) & ".pdf"
 
