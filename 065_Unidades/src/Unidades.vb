@@ -10,6 +10,7 @@ Public Class Unidades
 
     Private OEmpresas As New BLL.Empresa
     Private EMpresas As New Model.Empresa
+    Private linhaPendente As Boolean
 
     Public Sub CarregaGrid()
 
@@ -190,8 +191,10 @@ Public Class Unidades
 
         If MyDR.Read = True Then
             MsgBox("Esta Unidade Possui Dados Cadastrados em Produtos, Não Pode Ser Excluído.", MsgBoxStyle.Information, "Garmevio")
+            MyDR.Close()
             Exit Sub
         End If
+        MyDR.Close()
 
         Conexao = New OleDbConnection(ConnectionString)
 
@@ -302,6 +305,7 @@ Public Class Unidades
 
         RelatorioTitulo = "Lista de Unidades"
         paginaAtual = 1
+        linhaPendente = False
     End Sub
 
     Private Sub pdRelatorios_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
@@ -359,8 +363,9 @@ Public Class Unidades
         ' -------------------- ROTINA DE IMPRESSÃO DE DADOS
         linesPerPage = CInt((e.MarginBounds.Height / drawFontDet.GetHeight(e.Graphics)) - 9) ' quantas linhas cabem pagina retrato
         ' MyDR is opened once per print run in Begin_Print, so each page continues reading where
-        ' the previous page stopped.
-        Do While jth < linesPerPage AndAlso MyDR.Read = True
+        ' the previous page stopped. A row read ahead below is drawn first.
+        Do While jth < linesPerPage AndAlso (linhaPendente OrElse MyDR.Read = True)
+            linhaPendente = False
 
             yPos = TopMarginm + (jth * drawFontDet.GetHeight(e.Graphics))
             e.Graphics.DrawString(MyDR("Unidade_Codigo").ToString(), drawFontDet, System.Drawing.Brushes.Black, LeftMargin + 250, yPos, New StringFormat)
@@ -373,9 +378,10 @@ Public Class Unidades
         jth += 1
         e.Graphics.DrawString("Página : " & paginaAtual, drawFont, System.Drawing.Brushes.Black, RightMargin - 50, BottomMargin, New StringFormat)
         paginaAtual += 1
-        ' Another page is requested when rows drawn plus one exceed linesPerPage, that is, only
-        ' when the page was filled.
-        If jth > linesPerPage Then
+        ' Another page is requested only when the rows filled this page and another row remains;
+        ' that row, read ahead here, opens the next page.
+        If jth > linesPerPage AndAlso MyDR.Read Then
+            linhaPendente = True
             e.HasMorePages = True
         Else
             e.HasMorePages = False
@@ -383,12 +389,15 @@ Public Class Unidades
     End Sub
 
     ''' <summary>
-    ''' The reader was opened without CloseConnection, so the connection is closed here separately.
+    ''' The readers were opened without CloseConnection, so the connections are closed here separately.
     ''' </summary>
     Private Sub End_Print(ByVal sender As Object, ByVal byvale As System.Drawing.Printing.PrintEventArgs)
         MyDR.Close()
 
         Conexao.Close()
+
+        MyDR2.Close()
+        ConexaoEmpresa.Close()
     End Sub
 
 End Class
