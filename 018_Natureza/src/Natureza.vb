@@ -21,6 +21,7 @@ Public Class Natureza
     Private margemDir As Single
     Private margemInf As Single
     Private RelatorioTitulo As String
+    Private linhaPendente As Boolean
 
     Private Sub btIncluir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btIncluir.Click
         Tela = "Novo"
@@ -350,6 +351,7 @@ Public Class Natureza
         RelatorioTitulo = "Lista de Natureza"
         ' Reset for each job so a new print run numbers its pages from 1.
         paginaAtual = 1
+        linhaPendente = False
 
     End Sub
 
@@ -392,8 +394,9 @@ Public Class Natureza
         linhasNaPagina = CInt(e.MarginBounds.Height / fonteCorpo.GetHeight(e.Graphics) - 9)
 
         ' MyDR is forward-only and stays open between pages, so each page resumes at the row after
-        ' the last one printed.
-        While i < linhasNaPagina AndAlso MyDR.Read
+        ' the last one printed. A row read ahead below is drawn first.
+        While i < linhasNaPagina AndAlso (linhaPendente OrElse MyDR.Read)
+            linhaPendente = False
 
             ' Null fields print as "0,00" with a comma decimal, except CalcularIpi and Descrição,
             ' which print empty.
@@ -494,12 +497,14 @@ Public Class Natureza
         e.Graphics.DrawString(System.DateTime.Now.ToString, fonteRodape, Brushes.Black, Margemdaesquerda, Margemdobaixo, New StringFormat) 'data da impressão
 
         ' A page asks for another only when the slot count plus 1 passes the limit, that is, when
-        ' the page was filled. A page that ran out after one record ends at 6 + 1 = 7, which is
-        ' under 55, so printing stops.
+        ' the page was filled, and another record remains; that record, read ahead here, opens the
+        ' next page. A page that ran out after one record ends at 6 + 1 = 7, which is under 55, so
+        ' printing stops.
         i = i + 1
         e.Graphics.DrawString("Página : " & paginaAtual, fonteRodape, Brushes.Black, MargemdabDireita - 50, Margemdobaixo, New StringFormat) 'numero da pagina
         paginaAtual += 1 'variavel para armazenar quantas paginas for necessario
-        If i > linhasNaPagina Then
+        If i > linhasNaPagina AndAlso MyDR.Read Then
+            linhaPendente = True
             e.HasMorePages = True
         Else
             e.HasMorePages = False
@@ -510,6 +515,8 @@ Public Class Natureza
 
         MyDR.Close()
         Conexao.Close()
+        MyDR2.Close()
+        Conexaoempresa.Close()
 
     End Sub
 
