@@ -6,6 +6,7 @@ Imports System.Data.OleDb
 Public Class ContaContabil
     Dim OEmpresas As New BLL.Empresa
     Dim EMpresas As New Model.Empresa
+    Dim linhaPendente As Boolean
 
     ''' <summary>
     ''' End stops the whole application at once, not just this form, and no form closing events run.
@@ -195,12 +196,14 @@ Public Class ContaContabil
         MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
         If MyDR.Read = False Then
             MsgBox("Conta não localizada.", 64, "Garmevio")
+            MyDR.Close()
             Exit Sub
         End If
 
         ' The código is kept in the edit form's text box and is read back from there as the DELETE
         ' parameter.
         AlterarConta.txtcódigo.Text = MyDR("código")
+        MyDR.Close()
 
         'Apaga Registro
         Conexao = New OleDb.OleDbConnection(ConnectionString)
@@ -414,6 +417,7 @@ Public Class ContaContabil
         MyDR2 = cmd2.ExecuteReader()
         RelatorioTitulo = "Lista de Conta contábil"
         paginaAtual = 1
+        linhaPendente = False
 
     End Sub
 
@@ -492,8 +496,9 @@ Public Class ContaContabil
         linesPerPage = CInt(e.MarginBounds.Height / printFont.GetHeight(e.Graphics) - 9)
 
         ' The count test comes before Read, and AndAlso short-circuits. Reversed, a row would be
-        ' read at the page limit and never printed.
-        Do While (count < linesPerPage AndAlso MyDR.Read)
+        ' read at the page limit and never printed. A row read ahead below is drawn first.
+        Do While (count < linesPerPage AndAlso (linhaPendente OrElse MyDR.Read))
+            linhaPendente = False
 
             ' Rows start 100 units below the top margin, each one line height lower than the last.
             ypos = TopMargin1 + ((count) * printFont.GetHeight(e.Graphics))
@@ -531,7 +536,8 @@ Public Class ContaContabil
 
         paginaAtual += 1
 
-        If count > linesPerPage Then
+        If count > linesPerPage AndAlso MyDR.Read Then
+            linhaPendente = True
             e.HasMorePages = True
         Else
             e.HasMorePages = False
