@@ -130,4 +130,32 @@ Public Class UnidadesTests
         lista.Close()
     End Sub
 
+    <Fact>
+    Public Sub ImprimePaginaCheiaSemPaginaEmBranco()
+        Assert.NotEqual(0, Printing.PrinterSettings.InstalledPrinters.Count)
+        Dim lista = Abrir()
+        ' As many units as one page holds, measured as pdRelatorios_PrintPage measures it
+        Dim linhas As Integer
+        Dim medida As New Printing.PrintDocument With {.PrintController = New Printing.PreviewPrintController}
+        AddHandler medida.PrintPage, Sub(s, e) linhas = CInt(e.MarginBounds.Height / New Font("Arial", 9).GetHeight(e.Graphics) - 9)
+        medida.Print()
+        Dados.Consultar("emp01.mdb", "insert into Unidade (Unidade_Descricao) values " & String.Join(", ", Enumerable.Range(2, linhas - 1).Select(Function(i) "('UN" & i & "')")))
+        Caixas.AoAbrir = Sub(f)
+                             If TypeOf f Is PrintPreviewDialog Then
+                                 Dim t As New Timer With {.Interval = 1500}
+                                 AddHandler t.Tick, Sub()
+                                                        t.Stop()
+                                                        f.Close()
+                                                    End Sub
+                                 t.Start()
+                             ElseIf f IsNot lista Then
+                                 f.DialogResult = DialogResult.OK
+                             End If
+                         End Sub
+        Partes.Controle(Of Button)(lista, "btImprimir").PerformClick()
+        ' One page drawn: the next page number is 2
+        Assert.Equal(2, Partes.Membro(Modulo, "paginaAtual"))
+        lista.Close()
+    End Sub
+
 End Class
