@@ -120,4 +120,26 @@ Public Class NaturezaTests
         Assert.Equal("5102", NaturezaModulo.Código)
         Assert.Equal("EMPRESA DEMONSTRAÇÃO LTDA", NaturezaModulo.Empresa)
     End Sub
+
+    <Fact>
+    Public Sub ImprimePaginaCheiaSemPaginaEmBranco()
+        Dim página As New Printing.PrintPageEventArgs(Graphics.FromImage(New Bitmap(850, 1100)), New Rectangle(100, 100, 650, 900), New Rectangle(0, 0, 850, 1100), New Printing.PageSettings())
+        ' As many natures as the page holds, measured as pdRelatorios_PrintPage measures it: six line slots each
+        Dim registros = CInt(Math.Ceiling(CInt(900 / New Font("Arial", 9).GetHeight(página.Graphics) - 9) / 6))
+        Dados.Consultar("emp01.mdb", "insert into Natureza (Código, Descrição) values " & String.Join(", ", Enumerable.Range(2, registros - 1).Select(Function(i) "('" & i & "', 'NATUREZA " & i & "')")))
+        Dim lista = Abrir()
+        Caixas.AoAbrir = Sub(f)
+                             If TypeOf f Is PrintPreviewDialog Then
+                                 Dim documento = DirectCast(f, PrintPreviewDialog).Document
+                                 Partes.Chamar(documento, "OnBeginPrint", New Printing.PrintEventArgs())
+                                 Partes.Chamar(documento, "OnPrintPage", página)
+                                 Partes.Chamar(documento, "OnEndPrint", New Printing.PrintEventArgs())
+                                 f.Close()
+                             ElseIf f IsNot lista Then
+                                 f.DialogResult = DialogResult.OK
+                             End If
+                         End Sub
+        lista.Button1.PerformClick()
+        Assert.False(página.HasMorePages)
+    End Sub
 End Class
