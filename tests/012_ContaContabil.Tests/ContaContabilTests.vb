@@ -178,4 +178,26 @@ Public Class ContaContabilTests
         Assert.Equal(2, ContaContabilModulo.paginaAtual)
         Assert.Equal("EMPRESA DEMONSTRAÇÃO LTDA", ContaContabilModulo.EmpresaRPT)
     End Sub
+
+    <Fact>
+    Public Sub ImprimePaginaCheiaSemPaginaEmBranco()
+        Dim página As New Printing.PrintPageEventArgs(Graphics.FromImage(New Bitmap(850, 1100)), New Rectangle(100, 100, 650, 900), New Rectangle(0, 0, 850, 1100), New Printing.PageSettings())
+        ' As many accounts as the page holds, measured as pdRelatorios_PrintPage measures it
+        Dim linhas = CInt(900 / New Font("Arial", 9).GetHeight(página.Graphics) - 9)
+        Dados.Consultar("emp01.mdb", "insert into contacontabil (código, descrição, data, banco, agencia, conta, saldo, ativo) values " & String.Join(", ", Enumerable.Range(1, linhas).Select(Function(i) "(" & i & ", 'CONTA " & i & "', #05/31/2024#, '001', '1234', '5678-9', 100, 1)")))
+        Dim lista = Abrir()
+        Caixas.AoAbrir = Sub(f)
+                             If TypeOf f Is PrintPreviewDialog Then
+                                 Dim documento = DirectCast(f, PrintPreviewDialog).Document
+                                 Partes.Chamar(documento, "OnBeginPrint", New Printing.PrintEventArgs())
+                                 Partes.Chamar(documento, "OnPrintPage", página)
+                                 Partes.Chamar(documento, "OnEndPrint", New Printing.PrintEventArgs())
+                                 f.Close()
+                             ElseIf f IsNot lista Then
+                                 f.DialogResult = DialogResult.OK
+                             End If
+                         End Sub
+        lista.btImrimir.PerformClick()
+        Assert.False(página.HasMorePages)
+    End Sub
 End Class
