@@ -41,9 +41,8 @@ Public Class Duplicidades
                 SqlCmd.Parameters.Add(New OleDbParameter("Recebimento", DataDuplicidades.CurrentRow.Cells(1).Value))
                 SqlCmd.Parameters.Add(New OleDbParameter("IdCliente", DataDuplicidades.CurrentRow.Cells(0).Value))
                 SqlCmd.ExecuteNonQuery()
-                ' The user name is padded to 20 characters. "NomeDoUsurio" has 12, so 8 spaces
-                ' follow it.
-                MeuLog.log(String.Format(Now & " - " & "recebimentos" & " - " & Trim("NomeDoUsurio") & Space(20 - Len(Trim("NomeDoUsurio"))) & " - " & "Excluindo recebimento duplicidade. " & DataDuplicidades.CurrentRow.Cells(1).Value & " - " & DataDuplicidades.CurrentRow.Cells(0).Value & " - " & Sql), App_Path() & "LOGWALLEG.dat")
+                ' The user name is padded to 20 characters.
+                MeuLog.log(String.Format(Now & " - " & "recebimentos" & " - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & "Excluindo recebimento duplicidade. " & DataDuplicidades.CurrentRow.Cells(1).Value & " - " & DataDuplicidades.CurrentRow.Cells(0).Value & " - " & Sql), App_Path() & "LOGWALLEG.dat")
                 MsgBox("Registro Excluido Com Sucesso.", MsgBoxStyle.Information, "Garmevio")
                 Me.Close()
             Catch ex As Exception
