@@ -93,6 +93,23 @@ Public Class RecebimentosTests
     End Sub
 
     <Fact>
+    Public Sub TítuloEmDuplicidadeExcluídoRegistraOUsuário()
+        Dados.Consultar("emp01.mdb", "update usuario set usuario='MARIA APARECIDA DOS SANTOS' where idusuario=1")
+        Título("T2", "10", "10/04/2024")
+        Dados.Consultar("emp01.mdb", "insert into clientes (codigocliente, razaosocial) values (20, 'BETA SA')")
+        Dados.Consultar("emp01.mdb", "insert into recebimento (numerotitulo, idcliente, emissao, valor, vencimento) values ('T2', 20, '02/03/2024', 20, '10/04/2024')")
+        Dim log = Dados.Pasta & "LOGWALLEG.dat"
+        If File.Exists(log) Then File.Delete(log)
+        Buscar("T2")
+        Dim d = Partes.Formulário(Of R.Duplicidades)()
+        d.DataDuplicidades.CurrentCell = d.DataDuplicidades.Rows(1).Cells(0)
+        Partes.Chamar(d.DataDuplicidades, "OnKeyDown", New KeyEventArgs(Keys.Delete))
+        Caixas.Esperar()
+        Assert.Contains("Registro Excluido Com Sucesso.", Caixas.Textos)
+        Assert.Contains("MARIA APARECIDA DOS SANTOS - Excluindo recebimento duplicidade. T2 - ", File.ReadAllText(log))
+    End Sub
+
+    <Fact>
     Public Sub SalvarTítuloNovoEDepoisAlterar()
         Dim f = Tela()
         f.txtCodigo.Text = "10"
