@@ -155,7 +155,7 @@ Public Class FrmTransferirEstoque
                     cmd4.Parameters.Clear()
                     cmd4.Parameters.AddWithValue("?", ListaDePedidos.Item(x).qte.ToString.Replace(",", "."))
                     cmd4.Parameters.AddWithValue("?", ListaDePedidos.Item(x).produto & "")
-                    cmd4.ExecuteNonQuery()
+                    If cmd4.ExecuteNonQuery() = 0 Then Throw New Exception("Produto não cadastrado na filial.")
                     lançamento = lançamento + 1
                     cmd4.CommandText = " insert into ajuste (Código,Data,anterior,qte,Usuario,obs,lançamento" &
                 ") VALUES(?,?,?,?,?,?,?)"
