@@ -383,6 +383,23 @@ Public Class PedidosTests
     End Sub
 
     <Fact>
+    Public Sub TransferênciaDeProdutoAusenteNaFilialNãoBaixaOEstoque()
+        Dados.Consultar("empresa.mdb", "insert into empresa (código, Empresa, fantasia, TipoBcoDados, NomeDoBanco, Servidor, ativo) values ('2', 'FILIAL LTDA', 'FILIAL', 'SQL', 'emp02', 'servidor', 'S')")
+        File.Copy(Dados.Pasta & "emp01.mdb", Dados.Pasta & "emp02.mdb", True)
+        Dados.Consultar("emp02.mdb", "delete from produtos where estoque_codigo = 'P1'")
+        Item("P1", 1, 2, 5)
+        Tela()
+        Dialogo(Of FrmTransferirEstoque)(Sub(x)
+                                             x.ComboFilial.SelectedValue = "2"
+                                             Partes.Chamar(x, "Button1_Click")
+                                         End Sub)
+        Gravar(9)
+        Assert.Equal(0.0, CDbl(Q("select saídas from produtos where estoque_codigo = 'P1'")))
+        Assert.Equal(0, CInt(Q("select count(*) from ajuste")))
+        Assert.Equal(0, CInt(Dados.Consultar("emp02.mdb", "select count(*) from ajuste")))
+    End Sub
+
+    <Fact>
     Public Sub FaturarParteDoItemDeixaORestoNumaNovaLinha()
         Item("P1", 1, 3, 5)
         Tela()
