@@ -1187,11 +1187,9 @@ Public Class GerarBoletoClass
             Cedentes.CPFCNPJ = Empresas.cgc
             Cedentes.Nome = Empresas.Nome
 
-            ' Carteira is fixed to "109" here and again below. The INI Carteira is only checked
-            ' for being non-blank.
-            Dim Boleto = New BoletoNet.Boleto(ListaRecebimento(0).Vencimento, ListaRecebimento(0).Valor, "109", NumeroBoleto, Cedentes, New EspecieDocumento(Banco, "2"))
+            Dim Boleto = New BoletoNet.Boleto(ListaRecebimento(0).Vencimento, ListaRecebimento(0).Valor, Trim(carteira), NumeroBoleto, Cedentes, New EspecieDocumento(Banco, "2"))
             Boleto.NumeroDocumento = Convert.ToString(NumTitulo)
-            Boleto.Carteira = "109"
+            Boleto.Carteira = Trim(carteira)
             Boleto.Especie = "R$"
             Boleto.Aceite = "NAO"
 
