@@ -81,10 +81,11 @@ Public Class GerarBoletoTests
         Conferir(New GerarBoletoClass().GerarBoletoBrasil(1, "10", "A1", False, True, False, False, False), "001", "000000000426")
     End Sub
 
+    ' The nosso número's digit is worked out with the configured carteira (09).
     <Fact>
     Public Sub BoletoItau()
         Ini("Boleto-Itau", "341")
-        Conferir(New GerarBoletoClass().GerarBoletoItau(1, "10", "A1", False, True, False, False), "341", "000000424")
+        Conferir(New GerarBoletoClass().GerarBoletoItau(1, "10", "A1", False, True, False, False), "341", "000000426")
     End Sub
 
     <Fact>
