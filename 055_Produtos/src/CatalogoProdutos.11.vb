@@ -262,14 +262,17 @@ Partial Public Class CatalogoProdutos
                 ModuloProduto.Conexao.Close()
                 Conexao = New OleDb.OleDbConnection(ModuloProduto.ConnectionString)
                 ' When no row matches, the code becomes the largest code plus one (for example 41
-                ' when the largest is 40). Nothing is inserted here. On an empty table MAX
-                ' returns NULL, the addition fails, and the catch shows the read-error message.
+                ' when the largest is 40, or 1 on an empty table). Nothing is inserted here.
                 MySql = " select max(" & CódigoRetorno & ") as [CodigoMax] from " & Nome
                 cmd = New OleDbCommand(MySql, Conexao)
                 cmd.Connection.Open()
                 MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
                 If MyDR.Read Then
-                    ModuloProduto.ws_codigocombo = MyDR.Item("CodigoMax") + 1
+                    If IsDBNull(MyDR.Item("CodigoMax")) Then
+                        ModuloProduto.ws_codigocombo = 1
+                    Else
+                        ModuloProduto.ws_codigocombo = MyDR.Item("CodigoMax") + 1
+                    End If
                 End If
             End If
             Conexao.Close()
@@ -374,6 +377,7 @@ Partial Public Class CatalogoProdutos
                 Try
                     MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
                     If Not MyDR.Read Then
+                        MyDR.Close()
                         If MsgBox("Linha Não Encontrada, Incluir ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
                             Try
                                 If ModuloProduto.TipoBcoDados = "SQL" Then
@@ -397,12 +401,10 @@ Partial Public Class CatalogoProdutos
                                 cmd.Parameters.AddWithValue("@linha_descricao", txtLinha.Text)
                                 cmd.ExecuteNonQuery()
                                 MsgBox("Registro Incluído.", MsgBoxStyle.Information)
+                                ' The text is added to the list only after the insert succeeds.
+                                txtLinha.Items.Add(txtLinha.Text)
                             Catch ex As Exception
                                 MsgBox("Erro Durante Inclusão da Linha. " & Err.Description)
-                            Finally
-                                ' This runs in Finally, so the text is added to the list whether
-                                ' or not the insert succeeded.
-                                txtLinha.Items.Add(txtLinha.Text)
                             End Try
                         End If
                     End If

@@ -164,6 +164,7 @@ Partial Public Class Recebimentos
                     letras = X.GerarBoletoItau(1, txtCodigo.Text, txtNumDoc.Text, False, True, False, False)
                 Case Else
                     MsgBox("Verificar Boleto Padrão, Operação Cancelada.", MsgBoxStyle.Critical)
+                    Me.Cursor = Cursors.Default
                     Exit Sub
             End Select
         Catch ex As Exception
@@ -287,8 +288,8 @@ Partial Public Class Recebimentos
                             ' saved under the document number.
                             Dim Pdf = objInter.BoletoPDF(dicBoleto("nossonumero"))
                             If Pdf IsNot Nothing Then
-                                IO.File.WriteAllBytes(App_Path() & "\nfe\boletos\" & txtNumDoc.Text & ".pdf", Pdf)
-                                Dim Boletogerado = App_Path() & "\nfe\boletos\" & txtNumDoc.Text & ".pdf"
+                                IO.File.WriteAllBytes(App_Path() & "\nfe\boletos\" & txtNumDoc.Text.Replace("/", "-") & ".pdf", Pdf)
+                                Dim Boletogerado = App_Path() & "\nfe\boletos\" & txtNumDoc.Text.Replace("/", "-") & ".pdf"
                                 Dim Modelo_Boleto = "boleto-padrao"
                                 MsgBox("Boleto gerado: " & Boletogerado, MsgBoxStyle.Information)
                                 If Trim(Fu_le_Meuini(Modelo_Boleto, "Exibirboleto", 3)).ToUpper = "S" Then
@@ -355,12 +356,11 @@ Partial Public Class Recebimentos
                 cmd.Parameters.AddWithValue("?", txtNumDoc.Text.Trim)
                 cmd.Parameters.AddWithValue("?", CDbl(txtCodigo.Text))
                 cmd.ExecuteNonQuery()
-                ' The user field is padded to 20 columns. The literal is 12 characters long, so 8
-                ' spaces are added.
-                Call MeuLog.log(String.Format(Now & " - Recebimentos" & " - " & Trim("NomeDoUsurio") & Space(20 - Len(Trim("NomeDoUsurio"))) & " - Documento: " & txtNumDoc.Text & " - Boleto Gerado(Manual): " & txtNumBanco.Text), App_Path() & "LOGWALLEG.dat")
+                ' The user field is padded to 20 columns.
+                Call MeuLog.log(String.Format(Now & " - Recebimentos" & " - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Documento: " & txtNumDoc.Text & " - Boleto Gerado(Manual): " & txtNumBanco.Text), App_Path() & "LOGWALLEG.dat")
             Catch ex As Exception
                 MsgBox("Erro Durante Atualização do Documento." & Err.Description)
-                Call MeuLog.log(String.Format(Now & " - Recebimentos" & " - " & Trim("NomeDoUsurio") & Space(20 - Len(Trim("NomeDoUsurio"))) & " - Documento: " & txtNumDoc.Text & " - Erro Boleto Gerado(Manual): " & txtNumBanco.Text), App_Path() & "LOGWALLEG.dat")
+                Call MeuLog.log(String.Format(Now & " - Recebimentos" & " - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Documento: " & txtNumDoc.Text & " - Erro Boleto Gerado(Manual): " & txtNumBanco.Text), App_Path() & "LOGWALLEG.dat")
 
                 Exit Sub
             Finally
@@ -428,7 +428,7 @@ Partial Public Class Recebimentos
                 Process.Start(App_Path() & "\nfe\boletos\" & Recebimento(0).NumeroTitulo & ".pdf")
             End If
 
-            Call MeuLog.log(String.Format(Now & " - Recebimentos" & " - " & Trim("NomeDoUsurio") & Space(20 - Len(Trim("NomeDoUsurio"))) & " - Documento: " & txtNumDoc.Text & " - Boleto Gerado(Manual): " & txtNumBanco.Text), App_Path() & "LOGWALLEG.dat")
+            Call MeuLog.log(String.Format(Now & " - Recebimentos" & " - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Documento: " & txtNumDoc.Text & " - Boleto Gerado(Manual): " & txtNumBanco.Text), App_Path() & "LOGWALLEG.dat")
         End If
         Me.Cursor = Cursors.Default
         MsgBox("Operação Concluída.", MsgBoxStyle.Information)
@@ -451,10 +451,10 @@ Partial Public Class Recebimentos
                 p_process.Start()
                 p_process.CloseMainWindow()
             Else
-                MsgBox("OK", "MandaImprimirPS()", "Arquivo não existe.")
+                MsgBox("Arquivo não existe.", MsgBoxStyle.OkOnly, "MandaImprimirPS()")
             End If
         Catch ex As Exception
-            MsgBox("Erro", ex.Source, ex.Message)
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Erro")
         End Try
     End Sub
 

@@ -93,6 +93,23 @@ Public Class RecebimentosTests
     End Sub
 
     <Fact>
+    Public Sub TítuloEmDuplicidadeExcluídoRegistraOUsuário()
+        Dados.Consultar("emp01.mdb", "update usuario set usuario='MARIA APARECIDA DOS SANTOS' where idusuario=1")
+        Título("T2", "10", "10/04/2024")
+        Dados.Consultar("emp01.mdb", "insert into clientes (codigocliente, razaosocial) values (20, 'BETA SA')")
+        Dados.Consultar("emp01.mdb", "insert into recebimento (numerotitulo, idcliente, emissao, valor, vencimento) values ('T2', 20, '02/03/2024', 20, '10/04/2024')")
+        Dim log = Dados.Pasta & "LOGWALLEG.dat"
+        If File.Exists(log) Then File.Delete(log)
+        Buscar("T2")
+        Dim d = Partes.Formulário(Of R.Duplicidades)()
+        d.DataDuplicidades.CurrentCell = d.DataDuplicidades.Rows(1).Cells(0)
+        Partes.Chamar(d.DataDuplicidades, "OnKeyDown", New KeyEventArgs(Keys.Delete))
+        Caixas.Esperar()
+        Assert.Contains("Registro Excluido Com Sucesso.", Caixas.Textos)
+        Assert.Contains("MARIA APARECIDA DOS SANTOS - Excluindo recebimento duplicidade. T2 - ", File.ReadAllText(log))
+    End Sub
+
+    <Fact>
     Public Sub SalvarTítuloNovoEDepoisAlterar()
         Dim f = Tela()
         f.txtCodigo.Text = "10"
@@ -125,6 +142,24 @@ Public Class RecebimentosTests
         Assert.Contains("Registro Excluido Com Sucesso.", Caixas.Textos)
         Assert.Equal(0, CInt(Dados.Consultar("emp01.mdb", "select count(*) from recebimento where numerotitulo='T3'")))
         Assert.Equal("", f.txtNumDoc.Text)
+    End Sub
+
+    <Fact>
+    Public Sub ExcluirTítuloDepoisDeDesistirRegistraOUsuário()
+        Dados.Consultar("emp01.mdb", "update usuario set usuario='MARIA APARECIDA DOS SANTOS' where idusuario=1")
+        Título("T3", "10", "10/04/2024")
+        Dim log = Dados.Pasta & "LOGWALLEG.dat"
+        If File.Exists(log) Then File.Delete(log)
+        Dim f = Buscar("T3")
+        Caixas.Respostas.Enqueue(DialogResult.No)
+        f.Excluir.PerformClick()
+        Caixas.Esperar()
+        Assert.Equal(1, CInt(Dados.Consultar("emp01.mdb", "select count(*) from recebimento where numerotitulo='T3'")))
+        f.Excluir.PerformClick()
+        Caixas.Esperar()
+        Assert.Contains("Registro Excluido Com Sucesso.", Caixas.Textos)
+        Assert.Equal(0, CInt(Dados.Consultar("emp01.mdb", "select count(*) from recebimento where numerotitulo='T3'")))
+        Assert.Contains("MARIA APARECIDA DOS SANTOS - Excluindo Recebimento. T3 - 10", File.ReadAllText(log))
     End Sub
 
     <Fact>
@@ -425,6 +460,52 @@ Public Class RecebimentosTests
     End Sub
 
     <Fact>
+    Public Sub ListaTotalizaOPeríodoComOÚltimoClienteZerado()
+        Título("C1", "100", "10/04/2024")
+        Dados.Consultar("emp01.mdb", "insert into recebimento (numerotitulo, idcliente, tipo, emissao, valor, vencimento) values ('C3', 11, '1', '01/03/2024', 0, '10/04/2024')")
+        Dados.Consultar("emp01.mdb", "update recebimento set contabil='5'")
+        Dim f = Tela()
+        Dim totais As New List(Of Decimal)
+        Caixas.AoAbrir = Sub(j)
+                             If TypeOf j Is PrintPreviewDialog Then
+                                 For i = 1 To 20
+                                     Caixas.Esperar(500)
+                                     If CInt(Partes.Membro(GetType(R.RecebimentosModulo), "paginaAtual")) = 2 Then Exit For
+                                 Next
+                                 totais.Add(CDec(Partes.Membro(GetType(R.RecebimentosModulo), "SomaValorTotal")))
+                                 j.Close()
+                             ElseIf TypeOf j Is R.ImprimirDocumento Then
+                                 Dim d = CType(j, R.ImprimirDocumento)
+                                 For Each tipo In {"Completo", "Simples"}
+                                     d.DateInicial.Value = New Date(2024, 3, 1)
+                                     d.CheckClienteOrdem.Checked = True
+                                     d.cbTipoRelatorio.Text = tipo
+                                     d.btImprimir.PerformClick()
+                                 Next
+                                 d.Close()
+                             ElseIf j IsNot f Then
+                                 j.DialogResult = DialogResult.OK
+                             End If
+                         End Sub
+        f.Imprimir.PerformClick()
+        ' The period total is printed (and cleared) although the last client's subtotal is zero.
+        Assert.Equal({0D, 0D}, totais)
+        Assert.Empty(Caixas.Textos)
+    End Sub
+
+    <Fact>
+    Public Sub ListaComCódigoDeClienteLongoNãoLocalizado()
+        Tela()
+        Dim d = Partes.Formulário(Of R.ImprimirDocumento)()
+        d.Show()
+        Caixas.Esperar()
+        d.txtCod.Text = "99999999999"
+        Enter(d.txtCod)
+        Caixas.Esperar()
+        Assert.Contains("Cliente Não Localizado no Banco de Dados.", Caixas.Textos)
+    End Sub
+
+    <Fact>
     Public Sub ConfiguraçõesLidasEGravadasComSenha()
         Ini("[recebimentos]", "email=cobranca@x.com", "smtp=localhost", "ExibirSaldo=S", "[Boleto-Itau]", "conta=12345")
         Dim f = Tela()
@@ -448,6 +529,28 @@ Public Class RecebimentosTests
         Assert.Contains("conta=12345", gravado)
         Assert.Contains("ExibirSaldo=S", gravado)
         Assert.Equal("Segue o boleto.", File.ReadAllText(Dados.Pasta & "mensagemboleto.txt").Trim())
+    End Sub
+
+    <Fact>
+    Public Sub MultaEJurosDoBoletoLidosEGravadosNasSuasChaves()
+        Ini("[Boleto-brasil]", "PercMulta=2", "PercJurosMora=1", "[Boleto-Inter]", "PercMulta=3", "PercJurosMora=0,5")
+        Dim f = Tela()
+        Dim lidas As String = ""
+        Caixas.AoAbrir = Sub(j)
+                             If TypeOf j Is R.frmsenha Then
+                                 CType(j, R.frmsenha).TxtSenha.Text = "SenhaNova"
+                                 CType(j, R.frmsenha).Button1.PerformClick()
+                             ElseIf TypeOf j Is R.ConfiguraçãoINI Then
+                                 Dim c = CType(j, R.ConfiguraçãoINI)
+                                 lidas = c.txtBrasilPercMulta.Text & "|" & c.txtBrasilPercJuros.Text & "|" & c.txtInterPercMulta.Text & "|" & c.txtInterPercJuros.Text
+                                 c.Button1.PerformClick()
+                             End If
+                         End Sub
+        f.Configuração.PerformClick()
+        Assert.Equal("2|1|3|0,5", lidas)
+        Dim gravado = File.ReadAllText(Dados.Pasta & "estoque.ini")
+        Assert.Matches("(?i)\[Boleto-brasil\][^\[]*PercMulta=2\b", gravado)
+        Assert.Matches("(?i)\[Boleto-Inter\][^\[]*PercJurosMora=0,5\b", gravado)
     End Sub
 
     <Fact>
