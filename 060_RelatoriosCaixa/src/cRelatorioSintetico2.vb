@@ -217,45 +217,7 @@ Public Class cRelatorioSintetico2
                     ' this order's line. The query has no seller filter, so the block covers every
                     ' receipt of that date.
                     If strData <> ListadePedidos(0).Data Then
-                        numlinhas = numlinhas + 6
-
-                        If TipoBcoDados = "SQL" Then
-                            sql = "select sum(valor) as valor,recebimento   from caixa where data = '" & ConverteDataSQL(strData) & "'  group by recebimento "
-                        Else
-                            ' strData is read as dd/MM/yyyy text. Characters 7–10, 4–5 and 1–2 are
-                            ' rearranged into yyyy/MM/dd.
-                            sql = "select sum(valor) as valor,recebimento   from caixa where data = #" & Mid(strData, 7, 4) & "/" & Mid(strData, 4, 2) & "/" & Mid(strData, 1, 2) & "#  group by recebimento "
-                        End If
-
-                        cmd = New OleDb.OleDbCommand(sql, conexao)
-                        Try
-                            If conexao.State = ConnectionState.Closed Then
-                                cmd.Connection.Open()
-                            End If
-                            myDr = cmd.ExecuteReader
-                            While myDr.Read()
-                                If Not myDr("recebimento") = "Saldo Inicial" Then
-                                    ' p2 pads the amount to ten characters. For example, 1234.50
-                                    ' has 7 characters, so 3 spaces are added. p2 stays
-                                    ' non-negative only while the formatted value fits in ten
-                                    ' characters.
-                                    p2 = 10 - Len(Format(myDr("valor"), "###0.00"))
-                                    numlinhas = numlinhas + 3
-                                    page.AddLT_MM(120, numlinhas, New Root.Reports.RepString(fp3, myDr("recebimento") & Space(p2)))
-                                    page.AddLT_MM(163, numlinhas, New Root.Reports.RepString(fp3, Space(p2) & Format(myDr("valor"), "###0.00")))
-                                    totalRecebimento = totalRecebimento + myDr("valor")
-                                End If
-                            End While
-                            numlinhas = numlinhas + 4
-                            page.AddLT_MM(80, numlinhas, New Root.Reports.RepString(fp3, "Total Recebido"))
-                            p2 = 10 - Len(Format(totalRecebimento, "###0.00"))
-                            page.AddLT_MM(163, numlinhas, New Root.Reports.RepString(fp3, Space(p2) & Format(totalRecebimento, "###0.00")))
-                            numlinhas = numlinhas + 4
-                            page.AddLT_MM(5, numlinhas, New Root.Reports.RepLineMM(pp1, 200, 0))
-                        Catch ex As Exception
-                            MsgBox("Erro Durante Leitura de Recebimentos. " & Err.Description)
-                            Exit Sub
-                        End Try
+                        If Not ImprimirRecebimentosDoDia(page, fp3, pp1, numlinhas, totalRecebimento, strData) Then Exit Sub
 
                         ' Move to the new date and clear its sum only after the old date is
                         ' printed.
@@ -316,37 +278,7 @@ Public Class cRelatorioSintetico2
         End While
         ' The last date has no following date change, so its receipts are printed here.
         If strData <> "" Then
-            numlinhas = numlinhas + 6
-            If TipoBcoDados = "SQL" Then
-                sql = "select sum(valor) as valor,recebimento   from caixa where data = '" & ConverteDataSQL(strData) & "'  group by recebimento "
-            Else
-                sql = "select sum(valor) as valor,recebimento   from caixa where data = #" & Mid(strData, 7, 4) & "/" & Mid(strData, 4, 2) & "/" & Mid(strData, 1, 2) & "#  group by recebimento "
-            End If
-            cmd = New OleDb.OleDbCommand(sql, conexao)
-            Try
-                If conexao.State = ConnectionState.Closed Then
-                    cmd.Connection.Open()
-                End If
-                myDr = cmd.ExecuteReader
-                While myDr.Read()
-                    If Not myDr("recebimento") = "Saldo Inicial" Then
-                        p2 = 10 - Len(Format(myDr("valor"), "###0.00"))
-                        numlinhas = numlinhas + 3
-                        page.AddLT_MM(120, numlinhas, New Root.Reports.RepString(fp3, myDr("recebimento") & Space(p2)))
-                        page.AddLT_MM(163, numlinhas, New Root.Reports.RepString(fp3, Space(p2) & Format(myDr("valor"), "###0.00")))
-                        totalRecebimento = totalRecebimento + myDr("valor")
-                    End If
-                End While
-                numlinhas = numlinhas + 4
-                page.AddLT_MM(80, numlinhas, New Root.Reports.RepString(fp3, "Total Recebido"))
-                p2 = 10 - Len(Format(totalRecebimento, "###0.00"))
-                page.AddLT_MM(163, numlinhas, New Root.Reports.RepString(fp3, Space(p2) & Format(totalRecebimento, "###0.00")))
-                numlinhas = numlinhas + 4
-                page.AddLT_MM(5, numlinhas, New Root.Reports.RepLineMM(pp1, 200, 0))
-            Catch ex As Exception
-                MsgBox("Erro Durante Leitura de Recebimentos. " & Err.Description)
-                Exit Sub
-            End Try
+            If Not ImprimirRecebimentosDoDia(page, fp3, pp1, numlinhas, totalRecebimento, strData) Then Exit Sub
         End If
         numlinhas = numlinhas + 5
         page.AddLT_MM(162, numlinhas, New Root.Reports.RepString(fp3, CStr(totalDoDia)))
@@ -434,6 +366,54 @@ Public Class cRelatorioSintetico2
 
         Cursor.Current = Cursors.Default
     End sub
+
+    ''' <summary>
+    ''' Prints the receipts of one date by type, their total and a rule, and adds them to
+    ''' totalRecebimento. False when they can't be read.
+    ''' </summary>
+    Private Function ImprimirRecebimentosDoDia(ByVal page As Root.Reports.Page, ByVal fp3 As Root.Reports.FontProp, ByVal pp1 As Root.Reports.PenProp, ByRef numlinhas As Integer, ByRef totalRecebimento As Decimal, ByVal strData As String) As Boolean
+        Dim p2 As Integer
+        numlinhas = numlinhas + 6
+
+        If TipoBcoDados = "SQL" Then
+            sql = "select sum(valor) as valor,recebimento   from caixa where data = '" & ConverteDataSQL(strData) & "'  group by recebimento "
+        Else
+            ' strData is read as dd/MM/yyyy text. Characters 7–10, 4–5 and 1–2 are
+            ' rearranged into yyyy/MM/dd.
+            sql = "select sum(valor) as valor,recebimento   from caixa where data = #" & Mid(strData, 7, 4) & "/" & Mid(strData, 4, 2) & "/" & Mid(strData, 1, 2) & "#  group by recebimento "
+        End If
+
+        cmd = New OleDb.OleDbCommand(sql, conexao)
+        Try
+            If conexao.State = ConnectionState.Closed Then
+                cmd.Connection.Open()
+            End If
+            myDr = cmd.ExecuteReader
+            While myDr.Read()
+                If Not myDr("recebimento") = "Saldo Inicial" Then
+                    ' p2 pads the amount to ten characters. For example, 1234.50
+                    ' has 7 characters, so 3 spaces are added. p2 stays
+                    ' non-negative only while the formatted value fits in ten
+                    ' characters.
+                    p2 = 10 - Len(Format(myDr("valor"), "###0.00"))
+                    numlinhas = numlinhas + 3
+                    page.AddLT_MM(120, numlinhas, New Root.Reports.RepString(fp3, myDr("recebimento") & Space(p2)))
+                    page.AddLT_MM(163, numlinhas, New Root.Reports.RepString(fp3, Space(p2) & Format(myDr("valor"), "###0.00")))
+                    totalRecebimento = totalRecebimento + myDr("valor")
+                End If
+            End While
+            numlinhas = numlinhas + 4
+            page.AddLT_MM(80, numlinhas, New Root.Reports.RepString(fp3, "Total Recebido"))
+            p2 = 10 - Len(Format(totalRecebimento, "###0.00"))
+            page.AddLT_MM(163, numlinhas, New Root.Reports.RepString(fp3, Space(p2) & Format(totalRecebimento, "###0.00")))
+            numlinhas = numlinhas + 4
+            page.AddLT_MM(5, numlinhas, New Root.Reports.RepLineMM(pp1, 200, 0))
+        Catch ex As Exception
+            MsgBox("Erro Durante Leitura de Recebimentos. " & Err.Description)
+            Return False
+        End Try
+        Return True
+    End Function
 
     ''' <summary>
     ''' Reads the filters and builds impFiltro, which Print_Page and the period total reuse. With an
