@@ -83,7 +83,7 @@ Partial Public Class Recebimentos
         Response.AddHeader("content-disposition", "attachment; filename=boleto.pdf")
         Response.ContentType = "application/pdf"
         Response.Buffer = True
-        Response.OutputStream.Write(memoryStream.ToArray, 0, memoryStream.ToArray.Length)
+        Response.OutputStream.Write(memoryStream.GetBuffer, 0, CInt(memoryStream.Length))
         Response.OutputStream.Flush()
 
         ' Response.End raises ThreadAbortException to stop the request, so nothing after this call

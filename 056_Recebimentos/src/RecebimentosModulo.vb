@@ -359,7 +359,7 @@ L0:
         tmsg.AddHeader("content-disposition", "attachment; filename=boleto.pdf")
         tmsg.ContentType = "application/pdf"
         tmsg.Buffer = True
-        tmsg.OutputStream.Write(ms.ToArray(), 0, ms.ToArray().Length)
+        tmsg.OutputStream.Write(ms.GetBuffer(), 0, CInt(ms.Length))
         tmsg.OutputStream.Flush()
 
         tmsg.End()
