@@ -359,8 +359,6 @@ lbl_Default:
     End Function
 
 
-    Const Defaultlogfile As String = "\Remessa.txt"
-
     Public Sub geraRemessa(ByVal strRemessa As String, ByVal nomearquivo As String)
         Dim logs As System.IO.StreamWriter
         If System.IO.File.Exists(nomearquivo) Then

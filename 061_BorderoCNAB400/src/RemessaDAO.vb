@@ -5,8 +5,6 @@ Imports System.IO
 Public Class RemessaDAO
     Implements IRemessaDAO
 
-    Private Const Defaultlogfile As String = "\Remessa.txt"
-
     ''' <summary>
     ''' Each call appends exactly one line. If the target folder does not exist, it is created.
     ''' </summary>
