@@ -319,9 +319,11 @@ Partial Public Class CadTransportadoras
         MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
         If MyDR.Read Then
+            MyDR.Close()
             MsgBox("Esta Transportadora Possui Dados Cadastrados em CliTransp, Não Pode Ser Excluído.", MsgBoxStyle.Information, "Garmevio")
             Exit Sub
         End If
+        MyDR.Close()
 
         ' --- PROCURA SE NA TABELA "Fatura" EXISTE ALGUM CADASTRO
         ' --- SE EXISTIR, A TRANSPORTADORA NAO PODE SER EXCLUIDA
@@ -336,9 +338,11 @@ Partial Public Class CadTransportadoras
         MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
         If MyDR.Read Then
+            MyDR.Close()
             MsgBox("Esta Transportadora Possui Dados Cadastrados em Fatura, Não Pode Ser Excluído.", MsgBoxStyle.Information, "Garmevio")
             Exit Sub
         End If
+        MyDR.Close()
 
         ' --- PROCURA SE NA TABELA "Pedidos" EXISTE ALGUM CADASTRO
         ' --- SE EXISTIR, A TRANSPORTADORA NAO PODE SER EXCLUIDA
@@ -353,9 +357,11 @@ Partial Public Class CadTransportadoras
         MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
         If MyDR.Read Then
+            MyDR.Close()
             MsgBox("Esta Transportadora Possui Dados Cadastrados em Pedidos, Não Pode Ser Excluído.", MsgBoxStyle.Information, "Garmevio")
             Exit Sub
         End If
+        MyDR.Close()
         '--------------------------------------------------------------------------------------------------
 
         Conexao = New System.Data.OleDb.OleDbConnection(ConnectionString)
