@@ -117,6 +117,7 @@ Partial Public Class CadTransportadoras
         Else
             Ramo = "0"
         End If
+        MyDR.Close()
 
         'Salvando Transportadora
         If Trim(txtCodigo.Text) <> "" Then
@@ -141,7 +142,9 @@ Partial Public Class CadTransportadoras
                 MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
                 ' The method stops at the first duplicate found, so the later checks and the
                 ' insert do not run.
-                If MyDR.Read() = True Then
+                Dim Duplicado As Boolean = MyDR.Read()
+                MyDR.Close()
+                If Duplicado = True Then
                     MsgBox("Razão Social Já Cadastrada.", MsgBoxStyle.Information, "Garmevio")
                     txtCodigo.Focus()
                     Exit Sub
@@ -157,7 +160,9 @@ Partial Public Class CadTransportadoras
                 cmd = New OleDbCommand(MySql, Conexao)
                 cmd.Connection.Open()
                 MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
-                If MyDR.Read() = True Then
+                Dim Duplicado As Boolean = MyDR.Read()
+                MyDR.Close()
+                If Duplicado = True Then
                     MsgBox("CNPJ Já Cadastrado.", MsgBoxStyle.Information, "Garmevio")
                     txtCodigo.Focus()
                     Exit Sub
@@ -171,7 +176,9 @@ Partial Public Class CadTransportadoras
                 cmd = New OleDbCommand(MySql, Conexao)
                 cmd.Connection.Open()
                 MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
-                If MyDR.Read() = True Then
+                Dim Duplicado As Boolean = MyDR.Read()
+                MyDR.Close()
+                If Duplicado = True Then
                     MsgBox("CPF Já Cadastrado.", MsgBoxStyle.Information, "Garmevio")
                     txtCodigo.Focus()
                     Exit Sub
@@ -185,7 +192,9 @@ Partial Public Class CadTransportadoras
                 cmd = New OleDbCommand(MySql, Conexao)
                 cmd.Connection.Open()
                 MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
-                If MyDR.Read() = True Then
+                Dim Duplicado As Boolean = MyDR.Read()
+                MyDR.Close()
+                If Duplicado = True Then
                     MsgBox("Fantasia Já Cadastrada.", MsgBoxStyle.Information, "Garmevio")
                     txtCodigo.Focus()
                     Exit Sub
@@ -199,7 +208,9 @@ Partial Public Class CadTransportadoras
                 cmd = New OleDbCommand(MySql, Conexao)
                 cmd.Connection.Open()
                 MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
-                If MyDR.Read() = True Then
+                Dim Duplicado As Boolean = MyDR.Read()
+                MyDR.Close()
+                If Duplicado = True Then
                     MsgBox("Incrição Estadual Já Cadastrada.", MsgBoxStyle.Information, "Garmevio")
                     txtCodigo.Focus()
                     Exit Sub
@@ -262,7 +273,7 @@ Partial Public Class CadTransportadoras
                 ' The user name is padded to 20 characters: "NomeDoUsurio" has 12, so 8 spaces
                 ' follow. Val gives 0 when the code box is empty, as on the SQL Server path
                 ' without an explicit code. The full statement is written to the log.
-                MeuLog.log(String.Format(Now & " - Transportadoras - " & Trim("NomeDoUsurio") & Space(20 - Len(Trim("NomeDoUsurio"))) & " - Salvando Transportadora. " & Val(txtCodigo.Text) & " - " & Sql), App_Path() & "LOGWALLEG.dat")
+                MeuLog.log(String.Format("{0}", Now & " - Transportadoras - " & Trim("NomeDoUsurio") & Space(20 - Len(Trim("NomeDoUsurio"))) & " - Salvando Transportadora. " & Val(txtCodigo.Text) & " - " & Sql), App_Path() & "LOGWALLEG.dat")
                 MsgBox("Registro Salvo Com Sucesso.", MsgBoxStyle.Information, "Garmevio")
                 Excluir.Enabled = True
             Catch ex As Exception
@@ -303,7 +314,7 @@ Partial Public Class CadTransportadoras
                 ' txtCodigo is disabled again only after the update succeeds. If the update fails,
                 ' the field stays enabled.
                 txtCodigo.Enabled = False
-                MeuLog.log(String.Format(Now & " - Transportadoras - " & Trim("NomeDoUsurio") & Space(20 - Len(Trim("NomeDoUsurio"))) & " - Alterando Transportadora. " & Val(txtCodigo.Text) & " - " & Sql), App_Path() & "LOGWALLEG.dat")
+                MeuLog.log(String.Format("{0}", Now & " - Transportadoras - " & Trim("NomeDoUsurio") & Space(20 - Len(Trim("NomeDoUsurio"))) & " - Alterando Transportadora. " & Val(txtCodigo.Text) & " - " & Sql), App_Path() & "LOGWALLEG.dat")
                 MsgBox("Registro Atualizado Com Sucesso.", MsgBoxStyle.Information, "Garmevio")
                 Excluir.Enabled = True
             Catch ex As Exception
