@@ -30,10 +30,12 @@ Public Class CadUnidades
         MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
         If MyDR.Read = True Then
+            MyDR.Close()
             MsgBox("Unidade Já Cadastrada.", MsgBoxStyle.Information, "Garmevio")
             txtCadUnidades.Focus()
             Exit Sub
         End If
+        MyDR.Close()
 
         Sql = "INSERT INTO Unidade(Unidade_Descricao)"
         Sql = Sql & " values (?)"
@@ -86,10 +88,12 @@ Public Class CadUnidades
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
             If MyDR.Read = True Then
+                MyDR.Close()
                 MsgBox("Unidade Já Cadastrada.", MsgBoxStyle.Information, "Garmevio")
                 txtCadUnidades.Focus()
                 Exit Sub
             End If
+            MyDR.Close()
         End If
 
 
