@@ -215,7 +215,7 @@ Partial Public Class CadTransportadoras
 
         ' This check tests the full stored path in BancoDeDados, not the split folder and name.
         If System.IO.File.Exists(BancoDeDados) = False Then
-            MsgBox("Atenção! Banco de Dados: " & PastaSistema & "\" & BancoDeDados & ", Não Encontrado.", vbCritical)
+            MsgBox("Atenção! Banco de Dados: " & BancoDeDados & ", Não Encontrado.", vbCritical)
             End
         End If
 
