@@ -260,9 +260,9 @@ Public Class Unidades
         If PrintDialog.ShowDialog() <> Windows.Forms.DialogResult.OK Then
             Exit Sub
         End If
-        ' A new document per click keeps the PrintPage, BeginPrint and EndPrint handlers from
-        ' piling up on one instance.
-        Dim d As System.Drawing.Printing.PrintDocument = New System.Drawing.Printing.PrintDocument()
+        ' The dialog's document, new per click, carries the chosen printer and keeps the PrintPage,
+        ' BeginPrint and EndPrint handlers from piling up on one instance.
+        Dim d As System.Drawing.Printing.PrintDocument = PrintDocument
         AddHandler d.PrintPage, AddressOf pdRelatorios_PrintPage
         AddHandler d.BeginPrint, AddressOf Begin_Print
         AddHandler d.EndPrint, AddressOf End_Print
@@ -386,6 +386,12 @@ Public Class Unidades
         Else
             e.HasMorePages = False
         End If
+        mypen.Dispose()
+        drawFontTitpro.Dispose()
+        drawFonttit.Dispose()
+        drawFontCAB.Dispose()
+        drawFont.Dispose()
+        drawFontDet.Dispose()
     End Sub
 
     ''' <summary>
