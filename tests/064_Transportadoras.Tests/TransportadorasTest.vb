@@ -212,4 +212,16 @@ Public Class TransportadorasTest
         Assert.Equal(1L, Contar())
         f.Close()
     End Sub
+
+    <Fact>
+    Public Sub SiteComChavesGravaEFicaNoLog()
+        Dim f = Abrir()
+        Gravar(3, "EXPRESSO SUL")
+        Localizar(f, 3)
+        f.txtSite.Text = "www.sul.com.br/{rotas}"
+        f.Salvar.PerformClick()
+        Assert.Contains("Registro Atualizado Com Sucesso.", Caixas.Textos)
+        Assert.Contains("www.sul.com.br/{rotas}", IO.File.ReadAllText(Dados.Pasta & "LOGWALLEG.dat"))
+        f.Close()
+    End Sub
 End Class
