@@ -158,4 +158,29 @@ Public Class UnidadesTests
         lista.Close()
     End Sub
 
+    <Fact>
+    Public Sub ImprimeComAEscolhaDoDialogo()
+        Assert.NotEqual(0, Printing.PrinterSettings.InstalledPrinters.Count)
+        Dim lista = Abrir()
+        Dim cópias As Short = 0
+        Caixas.AoAbrir = Sub(f)
+                             If TypeOf f Is PrintPreviewDialog Then
+                                 cópias = CType(f, PrintPreviewDialog).Document.PrinterSettings.Copies
+                                 Dim t As New Timer With {.Interval = 1500}
+                                 AddHandler t.Tick, Sub()
+                                                        t.Stop()
+                                                        f.Close()
+                                                    End Sub
+                                 t.Start()
+                             ElseIf f IsNot lista Then
+                                 ' the user asks for two copies in the print dialog
+                                 CType(Partes.Membro(lista, "PrintDialog"), PrintDialog).PrinterSettings.Copies = 2
+                                 f.DialogResult = DialogResult.OK
+                             End If
+                         End Sub
+        Partes.Controle(Of Button)(lista, "btImprimir").PerformClick()
+        Assert.Equal(2S, cópias)
+        lista.Close()
+    End Sub
+
 End Class
