@@ -338,7 +338,7 @@ Public Class Estados
         PrintDialog1.ShowDialog()
 
 
-        Dim printDoc As New Printing.PrintDocument
+        Dim printDoc As Printing.PrintDocument = PrintDocument1
         ' BeginPrint opens the reader that PrintPage consumes, and EndPrint closes it.
         AddHandler printDoc.PrintPage, AddressOf pdRelatorios_PrintPage
         AddHandler printDoc.BeginPrint, AddressOf Begin_Print
