@@ -391,9 +391,9 @@ Public Class Pagamentos
             Exit Sub
         End If
         Dim p As PrintPreviewDialog
-        Dim document As PrintDocument = New PrintDocument()
-        ' A new PrintDocument is created on every click, so handlers never stack. BeginPrint opens
-        ' the reader, PrintPage consumes it, and EndPrint closes it.
+        Dim document As PrintDocument = PrintDocument1
+        ' PrintDocument1, set in the dialog, is new on every click, so handlers never stack.
+        ' BeginPrint opens the reader, PrintPage consumes it, and EndPrint closes it.
         AddHandler document.PrintPage, AddressOf pdRelatorios_PrintPage
         AddHandler document.BeginPrint, AddressOf Begin_Print
         AddHandler document.EndPrint, AddressOf End_Print
