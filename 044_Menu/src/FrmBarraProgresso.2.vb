@@ -61,7 +61,7 @@ Partial Public Class FrmBarraProgresso
             Label2.Text = contaregistros
 
             If erro = 2 Then
-                MeuLog.log(String.Format(Now() & " - Sistema OFF-Line - Operação cancelada pelo operador, documento " & row("documento")), App_Path() & "LOGBackup.dat")
+                MeuLog.log(String.Format("{0}", Now() & " - Sistema OFF-Line - Operação cancelada pelo operador, documento " & row("documento")), App_Path() & "LOGBackup.dat")
                 Exit For
             Else
                 contador += incremento
@@ -91,7 +91,7 @@ Partial Public Class FrmBarraProgresso
             Catch ex As Exception
                 erro = 1
                 MsgBox("Erro " & ws_opção & " " & Err.Description)
-                MeuLog.log(String.Format(Now() & " - Sistema - OFF-Line - Erro incluindo caixa, documento: " & row("documento") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                MeuLog.log(String.Format("{0}", Now() & " - Sistema - OFF-Line - Erro incluindo caixa, documento: " & row("documento") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
 
             End Try
 
@@ -113,7 +113,7 @@ Partial Public Class FrmBarraProgresso
                     If MsgBox("Deseja cancelar esta operação?", MsgBoxStyle.YesNo + MsgBoxStyle.Information) = MsgBoxResult.Yes Then
                         erro = 2
                     End If
-                    MeuLog.log(String.Format(Now() & " - Sistema - OFF-Line - Erro inserindo caixa, documento: " & row("documento") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                    MeuLog.log(String.Format("{0}", Now() & " - Sistema - OFF-Line - Erro inserindo caixa, documento: " & row("documento") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
 
                 End Try
             End If
@@ -196,7 +196,7 @@ Partial Public Class FrmBarraProgresso
             Catch ex As Exception
                 erro = 1
                 MsgBox("Erro " & ws_opção & " " & Err.Description)
-                MeuLog.log(String.Format(Now() & " - Sistema - OFF-Line - Erro incluindo cliente: " & row("codigocliente") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                MeuLog.log(String.Format("{0}", Now() & " - Sistema - OFF-Line - Erro incluindo cliente: " & row("codigocliente") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
 
             End Try
             MeuLog.log(String.Format(Now() & " - Garmevio - OFF-Line - Foram incluídos: " & incluidos & " clientes"), App_Path() & "LOGBackup.dat")
@@ -215,7 +215,7 @@ Partial Public Class FrmBarraProgresso
                 If MsgBox("Deseja cancelar esta operação?", MsgBoxStyle.YesNo + MsgBoxStyle.Information) = MsgBoxResult.Yes Then
                     erro = 2
                 End If
-                MeuLog.log(String.Format(Now() & " - Sistema - OFF-Line - Erro inserindo cliente: " & row("codigocliente") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                MeuLog.log(String.Format("{0}", Now() & " - Sistema - OFF-Line - Erro inserindo cliente: " & row("codigocliente") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
 
             End Try
 
@@ -290,7 +290,7 @@ Partial Public Class FrmBarraProgresso
             Catch ex As Exception
                 erro = 1
                 MsgBox("Erro " & ws_opção & " " & Err.Description)
-                MeuLog.log(String.Format(Now() & " - Sistema - OFF-Line - Erro incluindo endereço: " & row("codcli") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                MeuLog.log(String.Format("{0}", Now() & " - Sistema - OFF-Line - Erro incluindo endereço: " & row("codcli") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
 
             End Try
             MeuLog.log(String.Format(Now() & " - Garmevio - OFF-Line - Foram incluídos: " & incluidos & " endereços"), App_Path() & "LOGBackup.dat")
@@ -307,7 +307,7 @@ Partial Public Class FrmBarraProgresso
                 If MsgBox("Deseja cancelar esta operação?", MsgBoxStyle.YesNo + MsgBoxStyle.Information) = MsgBoxResult.Yes Then
                     erro = 2
                 End If
-                MeuLog.log(String.Format(Now() & " - Sistema - OFF-Line - Erro inserindo endereço: " & row("codcli") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                MeuLog.log(String.Format("{0}", Now() & " - Sistema - OFF-Line - Erro inserindo endereço: " & row("codcli") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
 
             End Try
 
@@ -381,7 +381,7 @@ Partial Public Class FrmBarraProgresso
             Catch ex As Exception
                 erro = 1
                 MsgBox("Erro " & ws_opção & " " & Err.Description)
-                MeuLog.log(String.Format(Now() & " - Sistema - OFF-Line - Erro incluindo telefone: " & row("codcli") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                MeuLog.log(String.Format("{0}", Now() & " - Sistema - OFF-Line - Erro incluindo telefone: " & row("codcli") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
 
             End Try
             MeuLog.log(String.Format(Now() & " - Garmevio - OFF-Line - Foram incluídos: " & incluidos & " telefones"), App_Path() & "LOGBackup.dat")
@@ -398,7 +398,7 @@ Partial Public Class FrmBarraProgresso
                 If MsgBox("Deseja cancelar esta operação?", MsgBoxStyle.YesNo + MsgBoxStyle.Information) = MsgBoxResult.Yes Then
                     erro = 2
                 End If
-                MeuLog.log(String.Format(Now() & " - Sistema - OFF-Line - Erro inserindo telefone: " & row("codcli") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                MeuLog.log(String.Format("{0}", Now() & " - Sistema - OFF-Line - Erro inserindo telefone: " & row("codcli") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
 
             End Try
 
