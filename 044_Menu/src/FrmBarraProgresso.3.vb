@@ -62,7 +62,7 @@ Partial Public Class FrmBarraProgresso
             Label2.Text = contaregistros
 
             If erro = 2 Then
-                Call MeuLog.log(String.Format(Now & " - Sistema OFF-Line - Operação cancelada pelo operador, produto " & row("estoque_codigo")), App_Path() & "LOGBackup.dat")
+                Call MeuLog.log(String.Format("{0}", Now & " - Sistema OFF-Line - Operação cancelada pelo operador, produto " & row("estoque_codigo")), App_Path() & "LOGBackup.dat")
                 Exit For
             End If
 
@@ -91,7 +91,7 @@ Partial Public Class FrmBarraProgresso
                 ' second statement offers to cancel.
                 erro = 1
                 MsgBox("Erro " & ws_opção & " " & Err.Description)
-                Call MeuLog.log(String.Format(Now & " - Sistema - OFF-Line - Erro atualizando produto: " & row("estoque_codigo") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                Call MeuLog.log(String.Format("{0}", Now & " - Sistema - OFF-Line - Erro atualizando produto: " & row("estoque_codigo") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
             End Try
 
             ' Logged after every row, so the log shows the running total, not one final count.
@@ -115,7 +115,7 @@ Partial Public Class FrmBarraProgresso
                     erro = 2
                 End If
 
-                Call MeuLog.log(String.Format(Now & " - Sistema - OFF-Line - Erro inserindo produto: " & row("estoque_codigo") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                Call MeuLog.log(String.Format("{0}", Now & " - Sistema - OFF-Line - Erro inserindo produto: " & row("estoque_codigo") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
 
             End Try
 
@@ -198,7 +198,7 @@ Partial Public Class FrmBarraProgresso
             Catch ex As Exception
                 erro = 1
                 MsgBox("Erro " & ws_opção & " " & Err.Description)
-                Call MeuLog.log(String.Format(Now & " - Sistema - OFF-Line - Erro incluindo fatura: " & row("número") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                Call MeuLog.log(String.Format("{0}", Now & " - Sistema - OFF-Line - Erro incluindo fatura: " & row("número") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
             End Try
 
             Try
@@ -215,7 +215,7 @@ Partial Public Class FrmBarraProgresso
                     erro = 2
                 End If
 
-                Call MeuLog.log(String.Format(Now & " - Sistema - OFF-Line - Erro inserindo Nota Fiscal: " & row("número") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                Call MeuLog.log(String.Format("{0}", Now & " - Sistema - OFF-Line - Erro inserindo Nota Fiscal: " & row("número") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
 
             End Try
 
@@ -297,7 +297,7 @@ Partial Public Class FrmBarraProgresso
             Catch ex As Exception
                 erro = 1
                 MsgBox("Erro " & ws_opção & " " & Err.Description)
-                Call MeuLog.log(String.Format(Now & " - Sistema - OFF-Line - Erro incluindo item da nota: " & row("númerodanota") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                Call MeuLog.log(String.Format("{0}", Now & " - Sistema - OFF-Line - Erro incluindo item da nota: " & row("númerodanota") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
             End Try
 
             Try
@@ -314,7 +314,7 @@ Partial Public Class FrmBarraProgresso
                     erro = 2
                 End If
 
-                Call MeuLog.log(String.Format(Now & " - Sistema - OFF-Line - Erro inserindo item da nota Fiscal:  " & row("númerodanota") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                Call MeuLog.log(String.Format("{0}", Now & " - Sistema - OFF-Line - Erro inserindo item da nota Fiscal:  " & row("númerodanota") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
 
             End Try
 
@@ -370,7 +370,7 @@ Partial Public Class FrmBarraProgresso
             Label2.Text = contaregistros
 
             If erro = 2 Then
-                Call MeuLog.log(String.Format(Now & " - Sistema OFF-Line - Operação cancelada pelo operador, movimento " & row("numdoc")), App_Path() & "LOGBackup.dat")
+                Call MeuLog.log(String.Format("{0}", Now & " - Sistema OFF-Line - Operação cancelada pelo operador, movimento " & row("numdoc")), App_Path() & "LOGBackup.dat")
                 Exit For
             End If
 
@@ -392,7 +392,7 @@ Partial Public Class FrmBarraProgresso
             Catch ex As Exception
                 erro = 1
                 MsgBox("Erro " & ws_opção & " " & Err.Description)
-                Call MeuLog.log(String.Format(Now & " - Sistema - OFF-Line - Erro incluindo movimento: " & row("numdoc") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                Call MeuLog.log(String.Format("{0}", Now & " - Sistema - OFF-Line - Erro incluindo movimento: " & row("numdoc") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
             End Try
 
             ' As in the products step, the running count is logged once per row.
