@@ -57,7 +57,7 @@ Partial Public Class FrmBarraProgresso
             ' The check runs at the top of the next row, so the row that triggered the cancel is
             ' finished first. No later row is copied after that.
             If erro = 2 Then
-                MeuLog.log(String.Format(Now() & " - Sistema OFF-Line - Operação cancelada pelo operador, duplicata " & drItem("Nfiscal")), App_Path() & "LOGBackup.dat")
+                MeuLog.log(String.Format("{0}", Now() & " - Sistema OFF-Line - Operação cancelada pelo operador, duplicata " & drItem("Nfiscal")), App_Path() & "LOGBackup.dat")
                 Exit For
             End If
 
@@ -83,7 +83,7 @@ Partial Public Class FrmBarraProgresso
             Catch ex As Exception
                 erro = 1
                 MsgBox("Erro " + ws_opção + " " + Err.Description)
-                MeuLog.log(String.Format(Now() & " - Sistema - OFF-Line - Erro incluindo movimento: " & drItem("Nfiscal") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                MeuLog.log(String.Format("{0}", Now() & " - Sistema - OFF-Line - Erro incluindo movimento: " & drItem("Nfiscal") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
                 Continue For
             End Try
 
@@ -102,7 +102,7 @@ Partial Public Class FrmBarraProgresso
                 If MsgBox("Deseja cancelar esta operação?", vbInformation + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                     erro = 2
                 End If
-                MeuLog.log(String.Format(Now() & " - Sistema - OFF-Line - Erro inserindo DuplicatasIn: " & drItem("NFiscal") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                MeuLog.log(String.Format("{0}", Now() & " - Sistema - OFF-Line - Erro inserindo DuplicatasIn: " & drItem("NFiscal") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
             End Try
 
             ' Written once per row with the running total, not once at the end.
@@ -188,7 +188,7 @@ Partial Public Class FrmBarraProgresso
                 erro = 1
                 MsgBox("Erro " + ws_opção + " " + Err.Description)
 
-                MeuLog.log(String.Format(Now() & " - Sistema - OFF-Line - Erro incluindo Fornecedores: " & drItem("forn_codigo") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                MeuLog.log(String.Format("{0}", Now() & " - Sistema - OFF-Line - Erro incluindo Fornecedores: " & drItem("forn_codigo") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
             End Try
 
             MeuLog.log(String.Format(Now() & " - Garmevio - OFF-Line - Foram incluídos: " & incluidos) & " Fornecedores.", App_Path() & "LOGBackup.dat")
@@ -204,7 +204,7 @@ Partial Public Class FrmBarraProgresso
                 If MsgBox("Deseja cancelar esta operação?", vbInformation + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                     erro = 2
                 End If
-                MeuLog.log(String.Format(Now() & " - Sistema - OFF-Line - Erro inserindo Fornecedor:  - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                MeuLog.log(String.Format("{0}", Now() & " - Sistema - OFF-Line - Erro inserindo Fornecedor:  - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
             End Try
         Next
 
@@ -281,7 +281,7 @@ Partial Public Class FrmBarraProgresso
                 erro = 1
                 MsgBox("Erro " + ws_opção + " " + Err.Description)
 
-                MeuLog.log(String.Format(Now() & " - Sistema - OFF-Line - Erro incluindo ajuste: " & drItem("lançamento") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                MeuLog.log(String.Format("{0}", Now() & " - Sistema - OFF-Line - Erro incluindo ajuste: " & drItem("lançamento") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
             End Try
 
             MeuLog.log(String.Format(Now() & " - Garmevio - OFF-Line - Foram incluídos: " & incluidos) & " ajustes.", App_Path() & "LOGBackup.dat")
@@ -298,7 +298,7 @@ Partial Public Class FrmBarraProgresso
                     erro = 2
                 End If
 
-                MeuLog.log(String.Format(Now() & " - Sistema - OFF-Line - Erro inserindo Ajuste: " & drItem("lançamento") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                MeuLog.log(String.Format("{0}", Now() & " - Sistema - OFF-Line - Erro inserindo Ajuste: " & drItem("lançamento") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
             End Try
         Next
 
@@ -359,7 +359,7 @@ Partial Public Class FrmBarraProgresso
 
             ' Stops before the row after the one where the operator chose to cancel.
             If erro = 2 Then
-                MeuLog.log(String.Format(Now() & " - Sistema OFF-Line - Operação cancelada pelo operador, pagamento " & drItem("numerotitulo")), App_Path() & "LOGBackup.dat")
+                MeuLog.log(String.Format("{0}", Now() & " - Sistema OFF-Line - Operação cancelada pelo operador, pagamento " & drItem("numerotitulo")), App_Path() & "LOGBackup.dat")
                 Exit For
             End If
 
@@ -383,7 +383,7 @@ Partial Public Class FrmBarraProgresso
                 erro = 1
                 MsgBox("Erro " + ws_opção + " " + Err.Description)
 
-                MeuLog.log(String.Format(Now() & " - Sistema - OFF-Line - Erro incluindo pagamento: " & drItem("numerotitulo") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                MeuLog.log(String.Format("{0}", Now() & " - Sistema - OFF-Line - Erro incluindo pagamento: " & drItem("numerotitulo") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
             End Try
 
 
@@ -402,7 +402,7 @@ Partial Public Class FrmBarraProgresso
                 If MsgBox("Deseja cancelar esta operação?", vbInformation + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                     erro = 2
                 End If
-                MeuLog.log(String.Format(Now() & " - Sistema - OFF-Line - Erro inserindo pagamento: " & drItem("numerotitulo") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                MeuLog.log(String.Format("{0}", Now() & " - Sistema - OFF-Line - Erro inserindo pagamento: " & drItem("numerotitulo") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
             End Try
         Next
 
