@@ -60,7 +60,7 @@ Partial Public Class FrmBarraProgresso
             ' checked here, so the loop stops at the next row and logs that row as cancelled.
             If erro = 2 Then
 
-                MeuLog.log(String.Format(Now & " - Sistema OFF-Line - Operação cancelada pelo operador, recebimento " & dr.Item("numerotitulo")), App_Path() & "LOGBackup.dat")
+                MeuLog.log(String.Format("{0}", Now & " - Sistema OFF-Line - Operação cancelada pelo operador, recebimento " & dr.Item("numerotitulo")), App_Path() & "LOGBackup.dat")
 
                 Exit For
             End If
@@ -84,7 +84,7 @@ Partial Public Class FrmBarraProgresso
             Catch ex As Exception
                 erro = 1
                 MsgBox("Erro " & ws_opção & " " & Err.Description)
-                MeuLog.log(String.Format(Now & " - Sistema - OFF-Line - Erro incluindo recebimento: " & dr.Item("numerotitulo") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                MeuLog.log(String.Format("{0}", Now & " - Sistema - OFF-Line - Erro incluindo recebimento: " & dr.Item("numerotitulo") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
             End Try
 
             ' Runs whatever MySql holds on ConexaoGarmevio with no time limit. A failure here is
@@ -99,7 +99,7 @@ Partial Public Class FrmBarraProgresso
                 If MsgBox("Deseja cancelar esta operação?", MsgBoxStyle.Information + MsgBoxStyle.YesNo) = vbYes Then
                     erro = 2
                 End If
-                MeuLog.log(String.Format(Now & " - Sistema - OFF-Line - Erro inserindo recebimento:  - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                MeuLog.log(String.Format("{0}", Now & " - Sistema - OFF-Line - Erro inserindo recebimento:  - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
             End Try
 
         Next
@@ -172,7 +172,7 @@ End Sub
             Catch ex As Exception
                 erro = 1
                 MsgBox("Erro " & ws_opção & " " & Err.Description)
-                MeuLog.log(String.Format(Now & " - Sistema - OFF-Line - Erro incluindo código original: " & dr.Item("CodCli") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                MeuLog.log(String.Format("{0}", Now & " - Sistema - OFF-Line - Erro incluindo código original: " & dr.Item("CodCli") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
             End Try
             ' Written on every row, so the log shows a running total.
             MeuLog.log(String.Format(Now & " - Garmevio - OFF-Line - " & "Foram incluídos: " & incluidos) & " códigos originais.", App_Path() & "LOGBackup.dat")
@@ -186,7 +186,7 @@ End Sub
                 If MsgBox("Deseja cancelar esta operação?", MsgBoxStyle.Information + MsgBoxStyle.YesNo) = vbYes Then
                     erro = 2
                 End If
-                MeuLog.log(String.Format(Now & " - Sistema - OFF-Line - Erro inserindo código original: " & dr.Item("CodCli") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                MeuLog.log(String.Format("{0}", Now & " - Sistema - OFF-Line - Erro inserindo código original: " & dr.Item("CodCli") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
             End Try
 
         Next
