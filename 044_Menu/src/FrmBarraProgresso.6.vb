@@ -120,7 +120,7 @@ Partial Public Class FrmBarraProgresso
             ' This is checked before the current product is processed, so cancelling after a
             ' failure stops at the next record and logs that record's code.
             If erro = 2 Then
-                MeuLog.log(String.Format(Now & " - Sistema OFF-Line - Operação estoque cancelada pelo operador, produto " & Le("estoque_codigo")), App_Path() & "LOGBackup.dat")
+                MeuLog.log(String.Format("{0}", Now & " - Sistema OFF-Line - Operação estoque cancelada pelo operador, produto " & Le("estoque_codigo")), App_Path() & "LOGBackup.dat")
                 Exit For
             End If
             'avanca a barra de progresso
@@ -149,7 +149,7 @@ Partial Public Class FrmBarraProgresso
             Catch ex As Exception
                 erro = 1
                 MsgBox("Erro " & ws_opção & " " & Err.Description)
-                MeuLog.log(String.Format(Now & " - Sistema - OFF-Line - Erro atualizando estoque: " & Le("estoque_codigo") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                MeuLog.log(String.Format("{0}", Now & " - Sistema - OFF-Line - Erro atualizando estoque: " & Le("estoque_codigo") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
             End Try
 
             ' This runs even when the block above failed. Only a failure here offers the cancel
@@ -163,7 +163,7 @@ Partial Public Class FrmBarraProgresso
                 erro = 1
                 MsgBox("Erro " & ws_opção & " produto: " & Le("estoque_codigo") & " " & Err.Description)
                 If MsgBox("Deseja cancelar esta operação?", vbInformation + vbYesNo) = vbYes Then erro = 2
-                MeuLog.log(String.Format(Now & " - Sistema - OFF-Line - Erro inserindo produto: " & Le("estoque_codigo") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
+                MeuLog.log(String.Format("{0}", Now & " - Sistema - OFF-Line - Erro inserindo produto: " & Le("estoque_codigo") & " - " & Err.Description & " - " & MySql), App_Path() & "LOGBackup.dat")
             End Try
         Next
 
