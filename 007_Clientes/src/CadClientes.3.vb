@@ -298,7 +298,7 @@ Partial Public Class CadClientes
         End If
         ' The user name is padded to 20 columns, so a 3-character name gets 17 spaces. Math.Max
         ' keeps names longer than 20 from asking Space for a negative count.
-        MeuLog.log(String.Format(CStr(Now) & " - Clientes         - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Consultando Cliente. " & Val(txtCodigoCliente.Text) & " - " & txtNome.Text & " - " & mySQLCli), App_Path() & "LOGWALLEG.dat")
+        MeuLog.log(String.Format("{0}", CStr(Now) & " - Clientes         - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Consultando Cliente. " & Val(txtCodigoCliente.Text) & " - " & txtNome.Text & " - " & mySQLCli), App_Path() & "LOGWALLEG.dat")
         Try
             myDrCli = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If myDrCli.Read Then

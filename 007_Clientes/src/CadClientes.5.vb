@@ -322,10 +322,10 @@ Partial Public Class CadClientes
                     If MsgBox("Nome do cliente: " & txtNome.Text & " não confere com o cadastro anterior: " & Clientes.RazaoSocial & ", Confirma atualização ?", vbCritical Or vbYesNo) = vbNo Then
                         ' The user name is padded to 20 columns; Space rejects a negative count,
                         ' so this relies on names of at most 20 characters.
-                        MeuLog.log(String.Format(Now() & " - Usuário - " & CódigoDoUsuário & " " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Alterando Cliente. " & Val(txtCodigoCliente.Text) & " - Nome do cliente não confere com o cadastro anterior, operação cancelada." & Clientes.RazaoSocial.Trim() & " " & txtNome.Text), App_Path() & "LOGWALLEG.dat")
+                        MeuLog.log(String.Format("{0}", Now() & " - Usuário - " & CódigoDoUsuário & " " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Alterando Cliente. " & Val(txtCodigoCliente.Text) & " - Nome do cliente não confere com o cadastro anterior, operação cancelada." & Clientes.RazaoSocial.Trim() & " " & txtNome.Text), App_Path() & "LOGWALLEG.dat")
                         Exit Sub
                     End If
-                    MeuLog.log(String.Format(Now() & " - Usuário - " & CódigoDoUsuário & " " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Alterando Cliente. " & Val(txtCodigoCliente.Text) & " - Nome do cliente não confere com o cadastro anterior, operação confirmada." & Clientes.RazaoSocial.Trim() & " " & txtNome.Text), App_Path() & "LOGWALLEG.dat")
+                    MeuLog.log(String.Format("{0}", Now() & " - Usuário - " & CódigoDoUsuário & " " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Alterando Cliente. " & Val(txtCodigoCliente.Text) & " - Nome do cliente não confere com o cadastro anterior, operação confirmada." & Clientes.RazaoSocial.Trim() & " " & txtNome.Text), App_Path() & "LOGWALLEG.dat")
                 End If
                 ' The mode becomes "Alterar" only when the name matches or the change was
                 ' confirmed; a refusal returns with ws_opção unchanged.

@@ -199,7 +199,7 @@ Partial Public Class CadClientes
             If Conexao.State = ConnectionState.Open Then Conexao.Close()
         End Try
 
-        MeuLog.log(String.Format(Now & " - Clientes         - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Gravando Cliente. " & Código & " - " & txtNome.Text), App_Path() & "LOGWALLEG.dat")
+        MeuLog.log(String.Format("{0}", Now & " - Clientes         - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Gravando Cliente. " & Código & " - " & txtNome.Text), App_Path() & "LOGWALLEG.dat")
         ws_opção = "Alterar"
         ws_CodCliente = Código
         CódigoDoCliente = Código
@@ -228,7 +228,7 @@ Partial Public Class CadClientes
         Finally
             If Conexao.State = ConnectionState.Open Then Conexao.Close()
         End Try
-        MeuLog.log(String.Format(Now & " - Clientes         - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Excluindo Cliente. " & Val(txtCodigoCliente.Text) & " - " & txtNome.Text), App_Path() & "LOGWALLEG.dat")
+        MeuLog.log(String.Format("{0}", Now & " - Clientes         - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Excluindo Cliente. " & Val(txtCodigoCliente.Text) & " - " & txtNome.Text), App_Path() & "LOGWALLEG.dat")
         MsgBox("Registro Excluido.", MsgBoxStyle.Information)
         LimparCaixas()
     End Sub
