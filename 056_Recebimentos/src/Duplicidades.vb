@@ -42,7 +42,7 @@ Public Class Duplicidades
                 SqlCmd.Parameters.Add(New OleDbParameter("IdCliente", DataDuplicidades.CurrentRow.Cells(0).Value))
                 SqlCmd.ExecuteNonQuery()
                 ' The user name is padded to 20 characters.
-                MeuLog.log(String.Format(Now & " - " & "recebimentos" & " - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & "Excluindo recebimento duplicidade. " & DataDuplicidades.CurrentRow.Cells(1).Value & " - " & DataDuplicidades.CurrentRow.Cells(0).Value & " - " & Sql), App_Path() & "LOGWALLEG.dat")
+                MeuLog.log(String.Format("{0}", Now & " - " & "recebimentos" & " - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & "Excluindo recebimento duplicidade. " & DataDuplicidades.CurrentRow.Cells(1).Value & " - " & DataDuplicidades.CurrentRow.Cells(0).Value & " - " & Sql), App_Path() & "LOGWALLEG.dat")
                 MsgBox("Registro Excluido Com Sucesso.", MsgBoxStyle.Information, "Garmevio")
                 Me.Close()
             Catch ex As Exception

@@ -289,9 +289,9 @@ Public Class ExplorarAgendamentos
                     Try
                         cmd.ExecuteNonQuery()
                         contador += 1
-                        MeuLog.log(String.Format(Now & " - Recebimentos, Agendamento excluido, documento: " & documento), App_Path() & "LOGwalleg.dat")
+                        MeuLog.log(String.Format("{0}", Now & " - Recebimentos, Agendamento excluido, documento: " & documento), App_Path() & "LOGwalleg.dat")
                     Catch ex As Exception
-                        MeuLog.log(String.Format(Now & " - Erro ao excluir Agendamento futuro, documento: " & documento), App_Path() & "LOGwalleg.dat")
+                        MeuLog.log(String.Format("{0}", Now & " - Erro ao excluir Agendamento futuro, documento: " & documento), App_Path() & "LOGwalleg.dat")
                         MsgBox("Erro ao excluir agendamento em recebimentos futuros: " & documento & " " & Err.Description, MsgBoxStyle.Critical, "Garmevio")
                     End Try
                 End If

@@ -385,13 +385,13 @@ Proximo:
         Try
             cmd.ExecuteNonQuery()
             ' Pads the name field of the log line to 20 characters.
-            MeuLog.log(String.Format(Now & " - Recebimentos - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & "Agendamento automatico inserido: " & Documento), App_Path() & "LOGWALLEG.dat")
+            MeuLog.log(String.Format("{0}", Now & " - Recebimentos - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & "Agendamento automatico inserido: " & Documento), App_Path() & "LOGWALLEG.dat")
 
             ' Only successful inserts are counted. A failed insert is logged together with its SQL
             ' and shown, and the loop carries on with the next month.
             contador = contador + 1
         Catch ex As Exception
-            MeuLog.log(String.Format(Now & " - Recebimentos - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & "Agendamento automatico Erro ao criar: " & Documento & " " & Err.Description & " " & Sql), App_Path() & "LOGWALLEG.dat")
+            MeuLog.log(String.Format("{0}", Now & " - Recebimentos - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & "Agendamento automatico Erro ao criar: " & Documento & " " & Err.Description & " " & Sql), App_Path() & "LOGWALLEG.dat")
             MsgBox("Erro ao gerar documento: " & Documento & "'" & Err.Description, MsgBoxStyle.Critical, "Garmevio")
         End Try
     End Sub

@@ -423,7 +423,7 @@ Partial Public Class Recebimentos
                 Command.ExecuteNonQuery()
 
                 ' The name field is padded to 20 characters so log columns line up.
-                Recebimentos.MeuLog.log(String.Format(Now & " - Recebimentos - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Excluindo Recebimento. " & txtNumDoc.Text & " - " & Val(txtCodigo.Text) & " - " & SqlExclusao), App_Path() & "LOGWALLEG.dat")
+                Recebimentos.MeuLog.log(String.Format("{0}", Now & " - Recebimentos - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Excluindo Recebimento. " & txtNumDoc.Text & " - " & Val(txtCodigo.Text) & " - " & SqlExclusao), App_Path() & "LOGWALLEG.dat")
 
                 MsgBox("Registro Excluido Com Sucesso.", MsgBoxStyle.Information, "Garmevio")
                 ' After a successful delete the screen resets to a new, empty record.

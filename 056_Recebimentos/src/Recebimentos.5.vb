@@ -306,9 +306,7 @@ Partial Public Class Recebimentos
 
         ' Runs after any lookup that got past the empty check, including not-found and failed
         ' ones. It logs whatever the fields now hold. The user name is padded to 20 characters.
-        ' The whole text passes through String.Format as a format string, so a brace in any
-        ' field raises FormatException.
-        MeuLog.log(String.Format(Now & " - Recebimentos - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Consulta Recebimento. " & txtNumDoc.Text & " - " & Val(txtCodigo.Text) & " - Numbanco: " & txtNumBanco.Text & " Valor: " & txtValor.Text), App_Path & "LOGWALLEG.dat")
+        MeuLog.log(String.Format("{0}", Now & " - Recebimentos - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Consulta Recebimento. " & txtNumDoc.Text & " - " & Val(txtCodigo.Text) & " - Numbanco: " & txtNumBanco.Text & " Valor: " & txtValor.Text), App_Path & "LOGWALLEG.dat")
         Cursor = Cursors.Default
 
     End Function

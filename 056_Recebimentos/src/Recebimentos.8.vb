@@ -357,10 +357,10 @@ Partial Public Class Recebimentos
                 cmd.Parameters.AddWithValue("?", CDbl(txtCodigo.Text))
                 cmd.ExecuteNonQuery()
                 ' The user field is padded to 20 columns.
-                Call MeuLog.log(String.Format(Now & " - Recebimentos" & " - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Documento: " & txtNumDoc.Text & " - Boleto Gerado(Manual): " & txtNumBanco.Text), App_Path() & "LOGWALLEG.dat")
+                Call MeuLog.log(String.Format("{0}", Now & " - Recebimentos" & " - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Documento: " & txtNumDoc.Text & " - Boleto Gerado(Manual): " & txtNumBanco.Text), App_Path() & "LOGWALLEG.dat")
             Catch ex As Exception
                 MsgBox("Erro Durante Atualização do Documento." & Err.Description)
-                Call MeuLog.log(String.Format(Now & " - Recebimentos" & " - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Documento: " & txtNumDoc.Text & " - Erro Boleto Gerado(Manual): " & txtNumBanco.Text), App_Path() & "LOGWALLEG.dat")
+                Call MeuLog.log(String.Format("{0}", Now & " - Recebimentos" & " - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Documento: " & txtNumDoc.Text & " - Erro Boleto Gerado(Manual): " & txtNumBanco.Text), App_Path() & "LOGWALLEG.dat")
 
                 Exit Sub
             Finally
@@ -428,7 +428,7 @@ Partial Public Class Recebimentos
                 Process.Start(App_Path() & "\nfe\boletos\" & Recebimento(0).NumeroTitulo & ".pdf")
             End If
 
-            Call MeuLog.log(String.Format(Now & " - Recebimentos" & " - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Documento: " & txtNumDoc.Text & " - Boleto Gerado(Manual): " & txtNumBanco.Text), App_Path() & "LOGWALLEG.dat")
+            Call MeuLog.log(String.Format("{0}", Now & " - Recebimentos" & " - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Documento: " & txtNumDoc.Text & " - Boleto Gerado(Manual): " & txtNumBanco.Text), App_Path() & "LOGWALLEG.dat")
         End If
         Me.Cursor = Cursors.Default
         MsgBox("Operação Concluída.", MsgBoxStyle.Information)
