@@ -181,7 +181,7 @@ Module Modulo
         ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & PastaSistema & NomeDoBancoDados & ";User Id=admin;Password=;"
         Conexao = New OleDbConnection(ConnectionString)
         If Not File.Exists(BancoDeDados) Then
-            MsgBox("Atenção! Banco de Dados: " & PastaSistema & "\" & BancoDeDados & ", Não Encontrado.", _
+            MsgBox("Atenção! Banco de Dados: " & BancoDeDados & ", Não Encontrado.", _
             CType(MsgBoxStyle.Critical, MsgBoxStyle), Nothing)
             End
         End If
@@ -237,7 +237,7 @@ Module Modulo
             Exit Sub
         Else
             If Not File.Exists(BancoDeDados) Then
-                MsgBox("Atenção! Banco de Dados: " & PastaSistema & "\" & BancoDeDados & ", Não Encontrado.", _
+                MsgBox("Atenção! Banco de Dados: " & BancoDeDados & ", Não Encontrado.", _
                 CType(MsgBoxStyle.Critical, MsgBoxStyle), Nothing)
                 End
             End If
