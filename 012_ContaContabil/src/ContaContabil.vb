@@ -349,7 +349,7 @@ Public Class ContaContabil
             Conexao = New OleDb.OleDbConnection(ConnectionString)
 
             If Not System.IO.File.Exists(BancoDeDados) = True Then
-                MsgBox("Atenção! Banco de Dados: " & PastaSistema & "\" & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
+                MsgBox("Atenção! Banco de Dados: " & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
                 End
             End If
         End If

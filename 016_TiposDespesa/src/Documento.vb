@@ -357,7 +357,7 @@ Partial Class Documento
                 ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & PastaSistema & NomeDoBancoDados & ";User Id=admin;Password=;"
                 Conexao = New OleDb.OleDbConnection(ConnectionString)
                 If Not File.Exists(BancoDeDados) Then
-                    MsgBox("Atenção! Banco de Dados: " & PastaSistema & "\" & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
+                    MsgBox("Atenção! Banco de Dados: " & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
                     End
                 End If
             End If

@@ -231,7 +231,7 @@ Public Class Setor
             Conexao = New OleDbConnection(ConnectionString)
 
             If Not File.Exists(BancoDeDados) Then
-                MsgBox("Atenção! Banco de Dados: " & PastaSistema & "\" & BancoDeDados & ", Não Encontrado.", vbCritical)
+                MsgBox("Atenção! Banco de Dados: " & BancoDeDados & ", Não Encontrado.", vbCritical)
                 End
             End If
 

@@ -149,7 +149,7 @@ Public Class ImportarCSV
                 ' The Jet connection is only created here. It is opened per update in
                 ' Baixar_registro.
                 If Not File.Exists(BancoDeDados) Then
-                    MsgBox("Atenção! Banco de Dados: " & PastaSistema & "\" & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
+                    MsgBox("Atenção! Banco de Dados: " & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
                     End
                 End If
             End If

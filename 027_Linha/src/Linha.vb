@@ -224,7 +224,7 @@ Public Class Linha
         Conexao = New OleDbConnection(ConnectionString)
 
         If Not System.IO.File.Exists(BancoDeDados) Then
-            MsgBox("Atenção! Banco de Dados: " & PastaSistema & "\" & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
+            MsgBox("Atenção! Banco de Dados: " & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
             End
         End If
 

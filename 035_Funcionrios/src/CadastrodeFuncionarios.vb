@@ -240,7 +240,7 @@ Public Class CadastrodeFuncionarios
 
                 ' Checks the full stored path. A missing file ends the program.
                 If System.IO.File.Exists(BancoDeDados) = False Then
-                    MsgBox("Atenção! Banco de Dados: " & PastaSistema & "\" & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
+                    MsgBox("Atenção! Banco de Dados: " & BancoDeDados & ", Não Encontrado.", MsgBoxStyle.Critical)
                     End
                 End If
 
