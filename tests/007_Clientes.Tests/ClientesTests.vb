@@ -149,6 +149,16 @@ Public Class ClientesTests
     End Sub
 
     <Fact>
+    Public Sub IncluirClienteComChavesNoNome()
+        Tela()
+        Barra("Novo")
+        C(Of TextBox)("txtNome").Text = "LOJA {CENTRO}"
+        Barra("Salvar")
+        Assert.Contains("Registro Gravado.", Caixas.Textos)
+        Assert.Contains("Gravando Cliente. 21 - LOJA {CENTRO}", IO.File.ReadAllText(Dados.Pasta & "LOGWALLEG.dat"))
+    End Sub
+
+    <Fact>
     Public Sub IncluirRecusaCNPJJáCadastradoEPrimeiroCódigoÉUm()
         Dados.Consultar("emp01.mdb", "delete from clientes")
         Tela()
