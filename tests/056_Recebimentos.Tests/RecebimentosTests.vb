@@ -134,6 +134,21 @@ Public Class RecebimentosTests
     End Sub
 
     <Fact>
+    Public Sub SalvarTítuloComChavesNaObservação()
+        Dim f = Tela()
+        f.txtCodigo.Text = "10"
+        Enter(f.txtCodigo)
+        f.txtNumDoc.Text = "N2"
+        f.cbTipoDoc.Text = "DUPLICATA"
+        f.txtValor.Text = "50,00"
+        f.txtOBS.Text = "PARCELA {1} DE 3"
+        f.Salvar.PerformClick()
+        Assert.Contains("Registro Salvo Com Sucesso.", Caixas.Textos)
+        Assert.False(f.txtNumDoc.Enabled)
+        Assert.Contains("Salvando Recebimento. N2 - 10 - ", File.ReadAllText(Dados.Pasta & "LOGWALLEG.dat"))
+    End Sub
+
+    <Fact>
     Public Sub ExcluirTítulo()
         Título("T3", "10", "10/04/2024")
         Dim f = Buscar("T3")
