@@ -672,7 +672,7 @@ Public Class procuraprodutos
                 cmd.ExecuteNonQuery()
 
                 ' The user name is padded to 20 columns so the log lines align.
-                MeuLog.log(String.Format(Now & " - Saída estoque - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Produto. " & ws_codigo & " - " & MySql), App_Path() & "LOGWALLEG.dat")
+                MeuLog.log(String.Format("{0}", Now & " - Saída estoque - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Produto. " & ws_codigo & " - " & MySql), App_Path() & "LOGWALLEG.dat")
             Catch
                 MsgBox("erro: " & Err.Description)
             End Try
@@ -705,7 +705,7 @@ Public Class procuraprodutos
                 cmd.Parameters.AddWithValue("@Entradas", txtEntrada.Text)
                 cmd.Parameters.AddWithValue("@Codigo", ws_codigo)
                 cmd.ExecuteNonQuery()
-                MeuLog.log(String.Format(Now & " - Entrada estoque - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Produto. " & ws_codigo & " - " & MySql), App_Path() & "LOGWALLEG.dat")
+                MeuLog.log(String.Format("{0}", Now & " - Entrada estoque - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Produto. " & ws_codigo & " - " & MySql), App_Path() & "LOGWALLEG.dat")
 
             Catch
                 MsgBox("erro: " & Err.Description)
