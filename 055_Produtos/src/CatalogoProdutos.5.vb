@@ -96,7 +96,7 @@ Partial Public Class CatalogoProdutos
         Else
             ' The user name is padded to 20 characters so log columns line up; a 3-character name
             ' gets 17 spaces.
-            MeuLog.log(String.Format(Now & " - Produtos       - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Consultando Produto. " & Codigo & " - " & Sql), App_Path() & "LOGWALLEG.dat")
+            MeuLog.log(String.Format("{0}", Now & " - Produtos       - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Consultando Produto. " & Codigo & " - " & Sql), App_Path() & "LOGWALLEG.dat")
             CamposText()
         End If
 
@@ -338,7 +338,7 @@ Partial Public Class CatalogoProdutos
                     If MyDR.Item("estoque_minimo") > 0 Then
                         ' Columns are separated by semicolons in the order code, description,
                         ' minimum, stock, matching the header line.
-                        MeuLog.log(String.Format(MyDR.Item("estoque_codigo") & ";" & MyDR.Item("estoque_descrição") & ";" & MyDR.Item("estoque_minimo") & ";" & MyDR.Item("estoque")), Nome)
+                        MeuLog.log(String.Format("{0}", MyDR.Item("estoque_codigo") & ";" & MyDR.Item("estoque_descrição") & ";" & MyDR.Item("estoque_minimo") & ";" & MyDR.Item("estoque")), Nome)
                     End If
                 Loop
             End If
