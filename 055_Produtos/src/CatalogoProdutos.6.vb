@@ -45,7 +45,7 @@ Partial Public Class CatalogoProdutos
             txtPacote.Text = ""
             ' A null package leaves the box blank and writes a log line with the user name
             ' padded to 20 columns, the product code and the current SQL text.
-            Call MeuLog.log(String.Format(Now() & " - Produtos(Pacote alterado para zero)" & " - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Salvando Produto. " & Trim(txtCodigo.Text) & " - " & MySql), App_Path() & "LOGWALLEG.dat")
+            Call MeuLog.log(String.Format("{0}", Now() & " - Produtos(Pacote alterado para zero)" & " - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Salvando Produto. " & Trim(txtCodigo.Text) & " - " & MySql), App_Path() & "LOGWALLEG.dat")
         Else
             txtPacote.Text = Produtos.Pacote
         End If
