@@ -217,7 +217,7 @@ Partial Public Class CatalogoProdutos
         If Fu_le_Meuini("Produtos", "AtualizarLojas", 3).Trim.ToUpper = "S" Then
         Else
             MsgBox("Registro Atualizado.", MsgBoxStyle.Information, "Garmevio")
-            MeuLog.log(String.Format(Now & " - Produtos       - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Salvando Produto. " & Trim(txtCodigo.Text) & " - " & MySql), PastaSistema & "LOGWALLEG.dat")
+            MeuLog.log(String.Format("{0}", Now & " - Produtos       - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Salvando Produto. " & Trim(txtCodigo.Text) & " - " & MySql), PastaSistema & "LOGWALLEG.dat")
         End If
 
         'LIMPAR TELAS
