@@ -38,7 +38,7 @@ Partial Public Class CatalogoProdutos
                         ' Space pads the trimmed user name to 20 columns so log entries line up.
                         ' For example, a 3-letter name gets 17 spaces. MySql holds the last
                         ' statement assigned to it.
-                        MeuLog.log(String.Format(Now & " - " & "Produtos" & " - " & "Filial: " & NomeDaFilial & " não esta on-line" & " - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & "Salvando Produto. " & Trim(txtCodigo.Text) & " - " & MySql), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
+                        MeuLog.log(String.Format("{0}", Now & " - " & "Produtos" & " - " & "Filial: " & NomeDaFilial & " não esta on-line" & " - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & "Salvando Produto. " & Trim(txtCodigo.Text) & " - " & MySql), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
                     End Try
                 Catch ex As Exception
                     ' Only branches whose connection could not be built are added to Atualizadas.
@@ -46,7 +46,7 @@ Partial Public Class CatalogoProdutos
                     ' only.
                     Atualizadas = Atualizadas & "*** Produto não atualizado em: " & ListaDeEmpresas(NFL).j & vbNewLine
                     MsgBox("Não foi possível atualizar Filial: " & ListaDeEmpresas(NFL).j & " não encontrada. " & Err.Description)
-                    MeuLog.log(String.Format(Now & " - " & "Filial: " & ListaDeEmpresas(NFL).j & " - " & "Produtos: " & " não foi possível atualizar o Produto. " & Trim(txtCodigo.Text) & " - " & MySql), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
+                    MeuLog.log(String.Format("{0}", Now & " - " & "Filial: " & ListaDeEmpresas(NFL).j & " - " & "Produtos: " & " não foi possível atualizar o Produto. " & Trim(txtCodigo.Text) & " - " & MySql), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
                 End Try
                 ' Runs for every SQL Server branch, including after a failure. Closing an already
                 ' closed OleDb connection has no effect.
@@ -63,12 +63,12 @@ Partial Public Class CatalogoProdutos
                         ModuloProduto.ConexaoSQL.Close()
                     Catch ex As Exception
                         MsgBox("Filial: " & NomeDaFilial & " não esta on-Line.", MsgBoxStyle.Critical)
-                        MeuLog.log(String.Format(Now & " - " & "Produtos" & " - " & "Filial: " & NomeDaFilial & " não esta on-line" & " - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & "Salvando Produto. " & Trim(txtCodigo.Text) & " - " & MySql), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
+                        MeuLog.log(String.Format("{0}", Now & " - " & "Produtos" & " - " & "Filial: " & NomeDaFilial & " não esta on-line" & " - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & "Salvando Produto. " & Trim(txtCodigo.Text) & " - " & MySql), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
                     End Try
                 Catch ex As Exception
                     Atualizadas = Atualizadas & "*** Produto não atualizado em: " & ListaDeEmpresas(NFL).j & vbNewLine
                     MsgBox("Não foi possível atualizar Filial: " & ListaDeEmpresas(NFL).j & " não encontrada. " & Err.Description)
-                    MeuLog.log(String.Format(Now & " - " & "Filial: " & ListaDeEmpresas(NFL).j & " - " & "Produtos: " & " não foi possível atualizar o Produto. " & Trim(txtCodigo.Text) & " - " & MySql), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
+                    MeuLog.log(String.Format("{0}", Now & " - " & "Filial: " & ListaDeEmpresas(NFL).j & " - " & "Produtos: " & " não foi possível atualizar o Produto. " & Trim(txtCodigo.Text) & " - " & MySql), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
                 End Try
             End If
         Next
@@ -109,13 +109,13 @@ Partial Public Class CatalogoProdutos
                         FrmImportarCSV.txtMensagem.Text = FrmImportarCSV.txtMensagem.Text & "*** Filial " & NomeDaFilial & " não esta On-Line " & vbNewLine
                         FrmImportarCSV.txtMensagem.SelectionStart = Len(FrmImportarCSV.txtMensagem.Text)
                         Me.Refresh()
-                        MeuLog.log(String.Format(Now & " - " & "Produtos" & " - " & "Filial: " & NomeDaFilial & " não esta on-line" & " - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & "Salvando Produto. " & Trim(txtCodigo.Text) & " - " & MySql), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
+                        MeuLog.log(String.Format("{0}", Now & " - " & "Produtos" & " - " & "Filial: " & NomeDaFilial & " não esta on-line" & " - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & "Salvando Produto. " & Trim(txtCodigo.Text) & " - " & MySql), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
                     End Try
                 Catch ex As Exception
                     FrmImportarCSV.txtMensagem.Text = FrmImportarCSV.txtMensagem.Text & "*** Filial " & NomeDaFilial & " não esta On-Line " & Err.Description & vbNewLine
                     FrmImportarCSV.txtMensagem.SelectionStart = Len(FrmImportarCSV.txtMensagem.Text)
                     Me.Refresh()
-                    MeuLog.log(String.Format(Now & " - " & "Filial: " & ListaDeEmpresas(NFL).j & " - " & "Produtos: " & " não foi possível atualizar o Produto. " & Trim(txtCodigo.Text)), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
+                    MeuLog.log(String.Format("{0}", Now & " - " & "Filial: " & ListaDeEmpresas(NFL).j & " - " & "Produtos: " & " não foi possível atualizar o Produto. " & Trim(txtCodigo.Text)), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
                 End Try
             End If
         Next
@@ -135,14 +135,14 @@ Partial Public Class CatalogoProdutos
             ModuloProduto.MyDR2 = ModuloProduto.cmd2.ExecuteReader(CommandBehavior.CloseConnection)
             If ModuloProduto.MyDR2.Read Then
                 LeuProduto = True
-                MeuLog.log(String.Format(Now & " - " & "Atualizar Filial: " & " Produto: " & txtCodigo.Text & " localizado na filial: " & NomeDaFilial), ModuloProduto.App_Path & "LOGWALLEG.dat")
+                MeuLog.log(String.Format("{0}", Now & " - " & "Atualizar Filial: " & " Produto: " & txtCodigo.Text & " localizado na filial: " & NomeDaFilial), ModuloProduto.App_Path & "LOGWALLEG.dat")
             Else
                 LeuProduto = False
-                MeuLog.log(String.Format(Now & " - " & "Atualizar Filial: " & " Produto: " & txtCodigo.Text & " não localizado na filial: " & NomeDaFilial), ModuloProduto.App_Path & "LOGWALLEG.dat")
+                MeuLog.log(String.Format("{0}", Now & " - " & "Atualizar Filial: " & " Produto: " & txtCodigo.Text & " não localizado na filial: " & NomeDaFilial), ModuloProduto.App_Path & "LOGWALLEG.dat")
             End If
         Catch ex As Exception
             MsgBox("Erro Durante Leitura do Produto: " & txtCodigo.Text & " " & Err.Description, MsgBoxStyle.Critical)
-            MeuLog.log(String.Format(Now & " - " & "Atualizar Filial: " & NomeDaFilial & " Erro Durante Leitura do Produto: " & txtCodigo.Text & " " & Err.Description), ModuloProduto.App_Path & "LOGWALLEG.dat")
+            MeuLog.log(String.Format("{0}", Now & " - " & "Atualizar Filial: " & NomeDaFilial & " Erro Durante Leitura do Produto: " & txtCodigo.Text & " " & Err.Description), ModuloProduto.App_Path & "LOGWALLEG.dat")
         Finally
         End Try
     End Sub
