@@ -557,11 +557,9 @@ Partial Public Class CatalogoProdutos
                 Exit Sub
             End If
             ' The user name is padded with spaces to 20 columns, so "ana" gets 17 spaces. A name
-            ' of 20 or more characters gets no padding. The whole
-            ' message is used as a format string, so a brace in the barcode or in Sql raises
-            ' FormatException.
+            ' of 20 or more characters gets no padding.
             MeuLog.log(
-                String.Format(
+                String.Format("{0}",
                     Now & " - Produtos       - " & Trim(NomeDoUsuário) &
                     Space(Math.Max(0, 20 - (Len(Trim(NomeDoUsuário))))) &
                     " - Consultando Produto. " & txtCodBarras.Text & " - " & Sql), App_Path() & "LOGWALLEG.dat")
