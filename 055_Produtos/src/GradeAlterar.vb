@@ -28,13 +28,13 @@ Public Class GradeAlterar
             ' refresh.
             CatalogoProdutos.VerificarDataGridviewGrade()
             ' Space pads the trimmed user name to 20 characters so the log columns line up.
-            MeuLog.log(String.Format(CStr(Now) & " - Produto - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) _
+            MeuLog.log(String.Format("{0}", CStr(Now) & " - Produto - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) _
                                      & " - atualizando grade, produto. " & CatalogoProdutos.txtCodigo.Text & " id: - " & id.Text & " valor: " & Valor.Text), PastaSistema & "LOGWALLEG.dat")
             Me.Close()
         Catch ex As Exception
             ' Err.Description carries the message of the exception just caught.
             MsgBox("Erro atualizando grade: " & Err.Description)
-            MeuLog.log(String.Format(CStr(Now) & " - Erro Produto       - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) _
+            MeuLog.log(String.Format("{0}", CStr(Now) & " - Erro Produto       - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) _
                                      & " - atualizando grade, produto. " & CatalogoProdutos.txtCodigo.Text & " id: - " & id.Text & " " & Err.Description), PastaSistema & "LOGWALLEG.dat")
         Finally
             ' The grid's refresh puts its own connection in Conexao: the command still holds this one.
