@@ -434,7 +434,7 @@ Public Class FrmServiços
                 cmd.Connection.Open()
                 cmd.ExecuteNonQuery()
                 ' The user name is padded to 20 characters so the fields line up in the log file.
-                MeuLog.log(String.Format(Now & " - Serviço excluído - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & "Produto. " & Me.TxtCodpro.Text & " - Serviço: " & DataGridView1.SelectedRows.Item(0).Cells("serviço").Value & " " & MySql), App_Path() & "LOGWALLEG.dat")
+                MeuLog.log(String.Format("{0}", Now & " - Serviço excluído - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & "Produto. " & Me.TxtCodpro.Text & " - Serviço: " & DataGridView1.SelectedRows.Item(0).Cells("serviço").Value & " " & MySql), App_Path() & "LOGWALLEG.dat")
                 Conexao.Close()
             Catch da As Exception
                 MsgBox("Erro ao excluir serviços. " & Err.Description, MsgBoxStyle.Critical)
