@@ -124,10 +124,10 @@ Public Class FrmTransferirEstoque
                 cmd.Parameters.AddWithValue("@quantidade", txtquantidade.Text.Replace(",", "."))
                 cmd.Parameters.AddWithValue("@codigo", txtcodpro.Text.Trim)
                 cmd.ExecuteNonQuery()
-                Call MeuLog.log(String.Format(Now & " - Transferencia para filial: " & ComboFilial.Text & " - " & CódigoDoUsuário & " - Produto. " & Trim(txtcodpro.Text) & " - " & MySql) & "", PastaSistema + "LOGWALLEG.dat")
+                Call MeuLog.log(String.Format("{0}", Now & " - Transferencia para filial: " & ComboFilial.Text & " - " & CódigoDoUsuário & " - Produto. " & Trim(txtcodpro.Text) & " - " & MySql) & "", PastaSistema + "LOGWALLEG.dat")
             Catch ex As Exception
                 MsgBox("Erro Durante atualização, não foi atualizado a saída do estoque para este produto. " & Err.Description, vbOKOnly)
-                Call MeuLog.log(String.Format(Now & " - Erro ao realizar a transferencia para filial: " & ComboFilial.Text & " - " & CódigoDoUsuário & " - Produto. " & Trim(txtcodpro.Text) & " - " & Err.Description & " " & MySql) & "", PastaSistema + "LOGWALLEG.dat")
+                Call MeuLog.log(String.Format("{0}", Now & " - Erro ao realizar a transferencia para filial: " & ComboFilial.Text & " - " & CódigoDoUsuário & " - Produto. " & Trim(txtcodpro.Text) & " - " & Err.Description & " " & MySql) & "", PastaSistema + "LOGWALLEG.dat")
                 If Conexao IsNot Nothing Then Conexao.Close()
                 Exit Sub
             Finally
@@ -171,10 +171,10 @@ Public Class FrmTransferirEstoque
                 cmd.Parameters.AddWithValue("@qte", (-1 * Val(txtquantidade.Text.Replace(",", "."))).ToString(System.Globalization.CultureInfo.InvariantCulture))
                 cmd.Parameters.AddWithValue("@obs", ComboFilial.Text & " - " & TimeOfDay)
                 cmd.ExecuteNonQuery()
-                Call MeuLog.log(String.Format(Now & " - criado ajuste para filial: " & ComboFilial.Text & " - " & CódigoDoUsuário & " - Produto. " & Trim(txtcodpro.Text) & " - " & MySql) & "", PastaSistema + "LOGWALLEG.dat")
+                Call MeuLog.log(String.Format("{0}", Now & " - criado ajuste para filial: " & ComboFilial.Text & " - " & CódigoDoUsuário & " - Produto. " & Trim(txtcodpro.Text) & " - " & MySql) & "", PastaSistema + "LOGWALLEG.dat")
             Catch ex As Exception
                 MsgBox("Erro Durante atualização do ajuste do estoque. " & Err.Description, vbOKOnly)
-                Call MeuLog.log(String.Format(Now & " - Erro ao criar lançamento em ajuste para filial: " & ComboFilial.Text & " - " & CódigoDoUsuário & " - Produto. " & Trim(txtcodpro.Text) & " - " & Err.Description & " " & MySql) & "", PastaSistema + "LOGWALLEG.dat")
+                Call MeuLog.log(String.Format("{0}", Now & " - Erro ao criar lançamento em ajuste para filial: " & ComboFilial.Text & " - " & CódigoDoUsuário & " - Produto. " & Trim(txtcodpro.Text) & " - " & Err.Description & " " & MySql) & "", PastaSistema + "LOGWALLEG.dat")
             End Try
             If Conexao IsNot Nothing Then Conexao.Close()
 
