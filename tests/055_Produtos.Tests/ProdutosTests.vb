@@ -166,6 +166,21 @@ Public Class ProdutosTests
         f.Dispose()
     End Sub
 
+    ' A description with braces is saved, and its save is logged with the SQL that carries it.
+    <Fact>
+    Public Sub IncluirProdutoComChavesNaDescricao()
+        File.Delete(Path.Combine(Dados.Pasta, "LOGWALLEG.dat"))
+        Dim f = Catalogo()
+        Botão(f, "Novo")
+        Preencher(f)
+        Campo(f, "txtDescricao").Text = "ARRUELA {LISA}"
+        Botão(f, "Salvar")
+        Assert.Equal("ARRUELA {LISA}", Dados.Consultar("emp01.mdb", "select estoque_descrição from produtos where estoque_codigo='00001'"))
+        Assert.DoesNotContain(Caixas.Textos, Function(t) t.StartsWith("Erro Durante Atualização"))
+        Assert.Contains("ARRUELA {LISA}", File.ReadAllText(Path.Combine(Dados.Pasta, "LOGWALLEG.dat")))
+        f.Dispose()
+    End Sub
+
     ' A linha typed on a new product, with no linha yet, takes the first code.
     <Fact>
     Public Sub SalvarComLinhaNova()
