@@ -49,10 +49,10 @@ Partial Public Class NotaFiscal
                         cmd.ExecuteNonQuery()
                         ' The name is padded to 20 columns. A name over 20 characters makes Space
                         ' throw, which lands in the Catch even though the update already ran.
-                        Call MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Atualizando Estoque, Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
+                        Call MeuLog.log(String.Format("{0}", Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Atualizando Estoque, Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
                     Catch ex As Exception
                         P &= "Erro Atualizando Estoque, Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value.ToString & " " & Err.Description & vbNewLine
-                        Call MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Erro Atualizando Estoque, Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value & " " & Err.Description & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
+                        Call MeuLog.log(String.Format("{0}", Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Erro Atualizando Estoque, Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value & " " & Err.Description & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
                     End Try
                 End If
 
@@ -87,10 +87,10 @@ Partial Public Class NotaFiscal
                         cmd.Parameters.AddWithValue("?", DataGridView1.Rows(Linha.index).Cells("qtde").Value)
                         cmd.Parameters.AddWithValue("?", Nomecli.Text)
                         cmd.ExecuteNonQuery()
-                        Call MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Atualizando Movimento, Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value.ToString & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
+                        Call MeuLog.log(String.Format("{0}", Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Atualizando Movimento, Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value.ToString & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
                     Catch ex As Exception
                         P &= "Erro Atualizando Movimento, Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value.ToString & " " & Err.Description & vbNewLine
-                        Call MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Erro Atualizando Movimento, Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value.ToString & " " & Err.Description & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
+                        Call MeuLog.log(String.Format("{0}", Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Erro Atualizando Movimento, Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value.ToString & " " & Err.Description & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
                     Finally
                         If ConexaoMovto IsNot Nothing AndAlso ConexaoMovto.State = ConnectionState.Open Then ConexaoMovto.Close()
                     End Try
@@ -121,11 +121,11 @@ Partial Public Class NotaFiscal
                                 cmd.Parameters.AddWithValue("?", ListaMatériaPrima(I).Qte * DataGridView1.Rows(Linha.index).Cells("qtde").Value)
                                 cmd.Parameters.AddWithValue("?", ListaMatériaPrima(I).MatPrima)
                                 cmd.ExecuteNonQuery()
-                                Call MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Atualizando Estoque(Matéria-Prima) " & ListaMatériaPrima(I).MatPrima & ", Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value.ToString & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
+                                Call MeuLog.log(String.Format("{0}", Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Atualizando Estoque(Matéria-Prima) " & ListaMatériaPrima(I).MatPrima & ", Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value.ToString & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
                             Catch ex As Exception
                                 ' This failure goes only to the log. P is not appended, so callers
                                 ' reading P will not see it.
-                                Call MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Erro Atualizando Estoque(Matéria-Prima) " & ListaMatériaPrima(I).MatPrima & ", Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value.ToString & " " & Err.Description & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
+                                Call MeuLog.log(String.Format("{0}", Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Erro Atualizando Estoque(Matéria-Prima) " & ListaMatériaPrima(I).MatPrima & ", Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value.ToString & " " & Err.Description & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
                             End Try
 
                             ' atualiza Movimento Matéria-Prima
@@ -151,10 +151,10 @@ Partial Public Class NotaFiscal
                                 cmd.Parameters.AddWithValue("?", DataGridView1.Rows(Linha.index).Cells("qtde").Value.ToString)
                                 cmd.Parameters.AddWithValue("?", Nomecli.Text)
                                 cmd.ExecuteNonQuery()
-                                Call MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Atualizando Movimento, Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value.ToString & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
+                                Call MeuLog.log(String.Format("{0}", Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Atualizando Movimento, Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value.ToString & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
                             Catch ex As Exception
                                 P &= "Erro Atualizando Movimento, Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value.ToString & " " & Err.Description & vbNewLine
-                                Call MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Erro Atualizando Movimento, Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value.ToString & " " & Err.Description & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
+                                Call MeuLog.log(String.Format("{0}", Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Erro Atualizando Movimento, Produto: " & DataGridView1.Rows(Linha.index).Cells("Código").Value.ToString & " " & Err.Description & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
                             End Try
 
                         Next
