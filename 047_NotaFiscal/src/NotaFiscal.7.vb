@@ -32,13 +32,13 @@ Partial Public Class NotaFiscal
                 cmd.Connection.Open()
                 cmd.ExecuteNonQuery()
                 'salvar log com detalhes da venda
-                MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & "Atualizando Pedido Faturado, Produto: " & ListaPedidos.Item(i).produto & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
+                MeuLog.log(String.Format("{0}", Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & "Atualizando Pedido Faturado, Produto: " & ListaPedidos.Item(i).produto & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
             Catch ex As Exception
                 ' Errors pile up in P as one line each, so the caller can show every failure at
                 ' once.
                 P += "Erro Atualizando Pedido Faturado, Produto: " & ListaPedidos.Item(i).produto & " " & Err.Description & vbCrLf
                 'salvar log com detalhes da venda
-                MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & "Erro Atualizando Pedido Faturado, Produto: " & ListaPedidos.Item(i).produto & " " & Err.Description & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
+                MeuLog.log(String.Format("{0}", Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & "Erro Atualizando Pedido Faturado, Produto: " & ListaPedidos.Item(i).produto & " " & Err.Description & " " & Trim(NúmeroDaNota.Text) & " - " & Sql), App_Path() & "LogNFeXML.dat")
             Finally
                 ' The connection is closed on every pass, whether or not the update succeeded.
                 If Conexao.State = ConnectionState.Open Then
