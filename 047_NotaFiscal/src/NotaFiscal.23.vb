@@ -73,14 +73,14 @@ Partial Public Class NotaFiscal
                                 cmd.Connection.Open()
                                 cmd.ExecuteNonQuery()
 
-                                MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " &
+                                MeuLog.log(String.Format("{0}", Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " &
                                     "Estornando Estoque Matéria-Prima, Produto: " & ListaMatériaPrima(x).MatPrima & " " & Fatura.Número &
                                     " - " & Sql), App_Path() & "LogNFeXML.dat")
 
                             Catch ex As Exception
                                 MsgBox("Erro Atualizando Estoque, Produto: " & ListaMatériaPrima(x).MatPrima & " " & Err.Description)
 
-                                MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " &
+                                MeuLog.log(String.Format("{0}", Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " &
                                "Erro Estornando Estoque Matéria-Prima, Produto: " & ListaMatériaPrima(x).MatPrima & " " & Err.Description & " " & Fatura.Número & " - " & Sql), App_Path() & "LogNFeXML.dat")
                                 ' Leaving here means no movement is written for a raw material
                                 ' whose stock update failed.
@@ -115,13 +115,13 @@ Partial Public Class NotaFiscal
                                 cmd.Connection.Open()
                                 cmd.ExecuteNonQuery()
 
-                                MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " &
+                                MeuLog.log(String.Format("{0}", Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " &
                                     "Estornando Movimento, Produto: " & ListaMatériaPrima(x).MatPrima & " " & Fatura.Número & " - " & Sql), App_Path() & "LogNFeXML.dat")
 
                             Catch ex As Exception
 
                                 MsgBox("Erro Atualizando Movimento, Produto: " & ListaMatériaPrima(x).MatPrima & " " & Err.Description)
-                                MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " &
+                                MeuLog.log(String.Format("{0}", Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " &
                                "Erro Estornando Movimento, Produto: " & ListaMatériaPrima(x).MatPrima & " " & Err.Description & " " & Fatura.Número & " - " & Sql), App_Path() & "LogNFeXML.dat")
                                 Exit Sub
 
@@ -154,13 +154,13 @@ Partial Public Class NotaFiscal
                     cmd.Connection.Open()
                     cmd.ExecuteNonQuery()
 
-                    MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " &
+                    MeuLog.log(String.Format("{0}", Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " &
                         "Estornando Estoque, Produto: " & ListaItensNota(I).Código & " " & Fatura.Número & " - " & Sql), App_Path() & "LogNFeXML.dat")
 
                 Catch ex As Exception
                     MsgBox("Erro Atualizando Estoque, Produto: " & ListaItensNota(I).Código & " " & Err.Description)
 
-                    MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " &
+                    MeuLog.log(String.Format("{0}", Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " &
                                    "Erro Estornando Estoque, Produto: " & ListaItensNota(I).Código & " " & Err.Description & " " & Fatura.Número & " - " & Sql), App_Path() & "LogNFeXML.dat")
                     Exit Sub
                 Finally
@@ -186,13 +186,13 @@ Partial Public Class NotaFiscal
                     cmd.Connection.Open()
                     cmd.ExecuteNonQuery()
 
-                    MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " &
+                    MeuLog.log(String.Format("{0}", Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " &
                         "Estornando Movimento, Produto: " & ListaItensNota(I).Código & " " & Fatura.Número & " - " & Sql), App_Path() & "LogNFeXML.dat")
 
                 Catch ex As Exception
 
                     MsgBox("Erro Atualizando Movimento, Produto: " & ListaItensNota(I).Código & " " & Err.Description)
-                    MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " &
+                    MeuLog.log(String.Format("{0}", Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " &
                                   "Erro Estornando Movimento, Produto: " & ListaItensNota(I).Código & " " & Err.Description & " " & Fatura.Número & " - " & Sql), App_Path() & "LogNFeXML.dat")
                     Exit Sub
 
