@@ -227,7 +227,7 @@ Partial Public Class NotaFiscal
                                 MsgBox("Erro Atualizando Estoque(Conexao 2), Produto: " & MyDR.Item("código") & " " & Err.Description & vbCrLf)
                                 ' User names are padded to 20 characters. Math.Max keeps the pad
                                 ' count at zero for longer names.
-                                MeuLog.log(String.Format(Now & " - NF Saida Cancelar  - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Erro Atualizando Estoque(Conexão 2), Produto: " & MyDR.Item("código") & " " & Err.Description & " " & Fatura.Número & " - " & Sql), App_Path() & "LogNFeXML.dat")
+                                MeuLog.log(String.Format("{0}", Now & " - NF Saida Cancelar  - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Erro Atualizando Estoque(Conexão 2), Produto: " & MyDR.Item("código") & " " & Err.Description & " " & Fatura.Número & " - " & Sql), App_Path() & "LogNFeXML.dat")
                             Finally
                                 ' The open can fail before the connection is open, so closing is
                                 ' guarded by its state.
@@ -256,7 +256,7 @@ Partial Public Class NotaFiscal
                                 cmd.ExecuteNonQuery()
                             Catch Ex As Exception
                                 MsgBox("Erro Atualizando Movimento(Conexao 2), Produto: " & MyDR.Item("código") & " " & Err.Description & vbCrLf)
-                                MeuLog.log(String.Format(Now & " - NF Saida Cancelar - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Erro Atualizando Movimento(Conexão 2), Produto: " & MyDR.Item("código") & " " & Err.Description & " " & Fatura.Número & " - " & Sql), App_Path() & "LogNFeXML.dat")
+                                MeuLog.log(String.Format("{0}", Now & " - NF Saida Cancelar - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Erro Atualizando Movimento(Conexão 2), Produto: " & MyDR.Item("código") & " " & Err.Description & " " & Fatura.Número & " - " & Sql), App_Path() & "LogNFeXML.dat")
 
                             Finally
                                 If ConexaoConexao2.State = ConnectionState.Open Then
