@@ -76,7 +76,7 @@ Partial Public Class NotaFiscal
 
                 ' The user name is padded to 20 characters so log columns line up; a longer name
                 ' gets no padding.
-                MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NotaFiscalEletronica.NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NotaFiscalEletronica.NomeDoUsuário)))) & " - Alterado Item: " & Trim(ItemCodPro.Text) & " da Nota(detalhe): " & Trim(NúmeroDaNota.Text)), NotaFiscalEletronica.App_Path() & "LogNFeXML.dat")
+                MeuLog.log(String.Format("{0}", Now & " - NF Saida     - " & Trim(NotaFiscalEletronica.NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NotaFiscalEletronica.NomeDoUsuário)))) & " - Alterado Item: " & Trim(ItemCodPro.Text) & " da Nota(detalhe): " & Trim(NúmeroDaNota.Text)), NotaFiscalEletronica.App_Path() & "LogNFeXML.dat")
             End With
 
         Catch ex As Exception
