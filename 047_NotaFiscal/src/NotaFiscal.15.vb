@@ -85,7 +85,7 @@ Partial Public Class NotaFiscal
 
             ' The log records the freight as typed, before formatting. The user name is padded to
             ' 20 columns, and Math.Max keeps Space from getting a negative count for longer names.
-            MeuLog.log(String.Format(Now() & " - NF Saida     - " & Trim(NomeDoUsuário) &
+            MeuLog.log(String.Format("{0}", Now() & " - NF Saida     - " & Trim(NomeDoUsuário) &
                                      Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Frete alterado: " & Trim(NúmeroDaNota.Text) &
                                      " - R$ " & Frete.Text), App_Path() & "LogNFeXML.dat")
 
