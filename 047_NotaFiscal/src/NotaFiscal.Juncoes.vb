@@ -107,7 +107,7 @@ Partial Public Class NotaFiscal
                 cmd.Parameters.AddWithValue("?", Ped.número)
                 cmd.Parameters.AddWithValue("?", Ped.lançamento)
                 cmd.ExecuteNonQuery()
-                MeuLog.log(String.Format(Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Kit aberto: " & Ped.produto & " Pedido: " & Ped.número), App_Path() & "LogNFeXML.dat")
+                MeuLog.log(String.Format("{0}", Now & " - NF Saida     - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Kit aberto: " & Ped.produto & " Pedido: " & Ped.número), App_Path() & "LogNFeXML.dat")
             Catch ex As Exception
                 MsgBox("Erro Abrindo Itens do Kit: " & Ped.produto & " " & Err.Description, MsgBoxStyle.Critical)
             Finally
