@@ -157,7 +157,7 @@ Partial Public Class NfeDireto
 
                         Catch ex As Exception
                             MsgBox("Erro Atualizando Estoque(Conexao 2), Produto: " & ListaItensNota.Item(i).CodigoProduto & " " & Err.Description & vbNewLine)
-                            MeuLog.log(String.Format(Now & " - NF Saida Cancelar  - Erro Atualizando Estoque(Conexão 2), Produto: " & ListaItensNota.Item(i).CodigoProduto & " " & Err.Description & " " + Trim(Fatura.Número)), App_Path() + "LOGWALLEG.dat")
+                            MeuLog.log(String.Format("{0}", Now & " - NF Saida Cancelar  - Erro Atualizando Estoque(Conexão 2), Produto: " & ListaItensNota.Item(i).CodigoProduto & " " & Err.Description & " " + Trim(Fatura.Número)), App_Path() + "LOGWALLEG.dat")
                             ws_erro = 1
 
                         End Try
@@ -189,7 +189,7 @@ Partial Public Class NfeDireto
 
                         Catch ex As Exception
                             MsgBox("Erro Atualizando Movimento(Conexao 2), Produto: " & ListaItensNota.Item(i).CodigoProduto & " " & Err.Description & vbNewLine)
-                            MeuLog.log(String.Format(Now & " - NF Saida Cancelar - Erro Atualizando Movimento(Conexão 2), Produto: " & ListaItensNota.Item(i).CodigoProduto & " " & Err.Description & " " + Trim(Fatura.Número)), App_Path() + "LOGWALLEG.dat")
+                            MeuLog.log(String.Format("{0}", Now & " - NF Saida Cancelar - Erro Atualizando Movimento(Conexão 2), Produto: " & ListaItensNota.Item(i).CodigoProduto & " " & Err.Description & " " + Trim(Fatura.Número)), App_Path() + "LOGWALLEG.dat")
                             ws_erro = 1
 
                         End Try
