@@ -147,6 +147,26 @@ Public Class NotaFiscalTests
         f.Dispose()
     End Sub
 
+    ' A product code with braces ("P{1}") is billed like any other: order, stock, receivable and log lines.
+    <Fact>
+    Public Sub FaturarProdutoComChavesNoCódigo()
+        Pedido()
+        Dados.Consultar("emp01.mdb", "update produtos set estoque_codigo='P{1}' where estoque_codigo='P1'")
+        Dados.Consultar("emp01.mdb", "update pedidos set produto='P{1}' where produto='P1'")
+        Dim f = Tela()
+        C(Of ComboBox)(f, "ComboNatureza").Text = "VENDA"
+        C(Of TextBox)(f, "NumPedido").Text = "100"
+        C(Of Button)(f, "AbrirPedido").PerformClick()
+        Caixas.Esperar()
+        Partes.Chamar(f, "Gravar_Click", Nothing, EventArgs.Empty)
+        Caixas.Esperar()
+        Assert.Equal("00000001", Dados.Consultar("emp01.mdb", "select numnota from pedidos where número=100 and produto='P{1}'"))
+        Assert.Equal(1L, CLng(Dados.Consultar("emp01.mdb", "select count(*) from movimento where codpro='P{1}' and numdoc='00000001'")))
+        Assert.Equal(220D, CDec(Dados.Consultar("emp01.mdb", "select sum(valor) from recebimento where notafiscal='00000001'")))
+        Assert.Contains("Produto: P{1}", File.ReadAllText(Dados.Pasta & "LogNFeXML.dat"))
+        f.Dispose()
+    End Sub
+
     ' An invoice already saved (fatura row) for customer 10.
     Private Shared Sub Fatura(número As String, Optional status As String = Nothing, Optional chave As String = "")
         Dados.Consultar("emp01.mdb", "insert into fatura (número, controle, emissão, cliente, estado, natureza, totalprodutos, totalnota, flag, pedido, vendedor, tipo, status, chave, " &
