@@ -204,23 +204,23 @@ Partial Public Class NotaFiscalEntrada
                             cmd = New OleDb.OleDbCommand(SQL, ConexaoSQL)
                             cmd.ExecuteNonQuery()
                             Contador += 1
-                            MeuLog.log(String.Format(Now & " - Produtos       - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Produto criado - " & MySql), PastaSistema & "LOGWALLEG.dat")
+                            MeuLog.log(String.Format("{0}", Now & " - Produtos       - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Produto criado - " & MySql), PastaSistema & "LOGWALLEG.dat")
 
 
                         Catch ex As Exception
                             MsgBox("Erro ao criar produto na filial: " & NomeDaFilial & " : " & Err.Description & " " & MySql)
-                            MeuLog.log(String.Format(Now & " - Produtos       - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Erro Criando Produto - " & Err.Description & " " & MySql), PastaSistema & "LOGWALLEG.dat")
+                            MeuLog.log(String.Format("{0}", Now & " - Produtos       - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Erro Criando Produto - " & Err.Description & " " & MySql), PastaSistema & "LOGWALLEG.dat")
                         End Try
 
                     Catch Err As Exception
                         MsgBox("Filial: " & NomeDaFilial & " não esta on-Line.", vbCritical)
-                        MeuLog.log(String.Format(Now & " - Produtos - " & "Filial: " & NomeDaFilial & " não esta on-line - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Salvando Produto. - " & MySql), PastaSistema & "LOGWALLEG.dat")
+                        MeuLog.log(String.Format("{0}", Now & " - Produtos - " & "Filial: " & NomeDaFilial & " não esta on-line - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Salvando Produto. - " & MySql), PastaSistema & "LOGWALLEG.dat")
                     End Try
 
                 Catch ex As Exception
                     atualizadas &= "*** Produto não atualizado em: " & ListaDeEmpresas(X).NomeFilial & vbNewLine
                     MsgBox("Não foi possível atualizar Filial: " & ListaDeEmpresas(X).NomeFilial & " não encontrada. " & Err.Description)
-                    MeuLog.log(String.Format(Now & " - Filial: " & ListaDeEmpresas(X).NomeFilial & " - Produtos:  não foi possível atualizar o Produto. " & MySql), PastaSistema & "LOGWALLEG.dat")
+                    MeuLog.log(String.Format("{0}", Now & " - Filial: " & ListaDeEmpresas(X).NomeFilial & " - Produtos:  não foi possível atualizar o Produto. " & MySql), PastaSistema & "LOGWALLEG.dat")
 
                 End Try
 
