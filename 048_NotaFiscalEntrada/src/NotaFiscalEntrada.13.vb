@@ -120,11 +120,11 @@ Partial Public Class NotaFiscalEntrada
                         If Conexao.State = 0 Then cmd.Connection.Open()
                         cmd.ExecuteNonQuery()
                         Contador += 1
-                        MeuLog.log(String.Format(Now & " - Produtos       - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Criando Produto. " & Trim(ws_codigo) & " - " & MySql), PastaSistema & "LOGWALLEG.dat")
+                        MeuLog.log(String.Format("{0}", Now & " - Produtos       - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Criando Produto. " & Trim(ws_codigo) & " - " & MySql), PastaSistema & "LOGWALLEG.dat")
 
                     Catch ex As Exception
                         MsgBox("Erro ao criar produto: " & ws_codigo & " - " & Trim(DataGridView1.Rows(row.Index).Cells("codOrigFor").Value.ToString()) & " : " & Err.Description)
-                        MeuLog.log(String.Format(Now & " - Produtos       - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Erro Criando Produto. " & Trim(ws_codigo) & " - " & MySql), PastaSistema & "LOGWALLEG.dat")
+                        MeuLog.log(String.Format("{0}", Now & " - Produtos       - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Erro Criando Produto. " & Trim(ws_codigo) & " - " & MySql), PastaSistema & "LOGWALLEG.dat")
                     End Try
                 End If
 
