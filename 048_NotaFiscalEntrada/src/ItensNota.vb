@@ -388,7 +388,7 @@ Public Class ItensNota
                 ' non-numeric text) or from refreshing the grid ends here. Failures of the UPDATE
                 ' or INSERT itself are handled inside AtualizarItens and never reach this Catch.
                 MsgBox("Erro Durante Leitura da Tabela Itens_in. " & Err.Description, MsgBoxStyle.Critical)
-                MeuLog.log(String.Format(Now & " - Erro Durante Leitura da Tabela Itens_in  " & Trim(Notafiscal.Text) & " - " & MySql), App_Path() & "LOGWALLEG.dat")
+                MeuLog.log(String.Format("{0}", Now & " - Erro Durante Leitura da Tabela Itens_in  " & Trim(Notafiscal.Text) & " - " & MySql), App_Path() & "LOGWALLEG.dat")
             End Try
             ' ws_ItemAtual is taken as 1-based: item 3 selects Rows(2), and 0 selects the first
             ' row. When the refreshed grid has fewer rows, the last row is selected. Every path
@@ -430,7 +430,7 @@ Public Class ItensNota
 
         Catch ex As Exception
             MsgBox("Erro Durante Atualização do Item. " & Err.Description, MsgBoxStyle.Critical)
-            MeuLog.log(String.Format(Now & " - Erro Durante Leitura da Tabela Itens_in  " & Trim(Notafiscal.Text) & " - " & MySql), App_Path() & "LOGWALLEG.dat")
+            MeuLog.log(String.Format("{0}", Now & " - Erro Durante Leitura da Tabela Itens_in  " & Trim(Notafiscal.Text) & " - " & MySql), App_Path() & "LOGWALLEG.dat")
             ws_erro = 1
         End Try
 
