@@ -309,7 +309,7 @@ Partial Public Class NotaFiscalEntrada
 
         ' The user name is padded to 20 characters to keep log columns aligned. The last SQL text
         ' run is appended.
-        MeuLog.log(String.Format(Now & " - NF Entrada     - " + Trim(NomeDoUsuário) + Space(20 - Len(Trim(NomeDoUsuário))) + " - " + "Itens Da Nota de Entrada Atualizados. " + Trim(Me.NotaFiscal.Text) + " - " & MySql), App_Path() & "LOGWALLEG.dat")
+        MeuLog.log(String.Format("{0}", Now & " - NF Entrada     - " + Trim(NomeDoUsuário) + Space(20 - Len(Trim(NomeDoUsuário))) + " - " + "Itens Da Nota de Entrada Atualizados. " + Trim(Me.NotaFiscal.Text) + " - " & MySql), App_Path() & "LOGWALLEG.dat")
 
     End Sub
 
@@ -337,7 +337,7 @@ Partial Public Class NotaFiscalEntrada
             End If
         Next
 
-        MeuLog.log(String.Format(Now & " - NF Entrada     - " + Trim(NomeDoUsuário) + Space(20 - Len(Trim(NomeDoUsuário))) + " - " + "Estornando Itens Da Nota de Entrada. " + Trim(Me.NotaFiscal.Text) + " - " & MySql), App_Path() & "LOGWALLEG.dat")
+        MeuLog.log(String.Format("{0}", Now & " - NF Entrada     - " + Trim(NomeDoUsuário) + Space(20 - Len(Trim(NomeDoUsuário))) + " - " + "Estornando Itens Da Nota de Entrada. " + Trim(Me.NotaFiscal.Text) + " - " & MySql), App_Path() & "LOGWALLEG.dat")
     End Sub
 
     ''' <summary>
