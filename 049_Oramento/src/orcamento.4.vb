@@ -27,7 +27,7 @@ Partial Public Class Orcamento
         Dim xKitAberto As Boolean = Trim(txtnumero.Text) <> "" AndAlso (New BLL.Kit).ConsultarKitPorCódigo(xProdutoKit) IsNot Nothing
         AbrirItemKit(xProdutoKit)
         Me.Cursor = Cursors.Default
-        If xKitAberto Then LogErro(String.Format(Now & " - Kit do Produto Aberto : " & xProdutoKit) & " pedido: " & txtnumero.Text)
+        If xKitAberto Then LogErro(String.Format("{0}", Now & " - Kit do Produto Aberto : " & xProdutoKit) & " pedido: " & txtnumero.Text)
 
     End Sub
 
