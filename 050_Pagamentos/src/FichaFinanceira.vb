@@ -1010,7 +1010,7 @@ Public Class FichaFinanceira
                             cmd.ExecuteNonQuery()
                             dr.Cells("pagamento").Value = FormatDateTime(PeríodoInicial.Value, vbShortDate)
 
-                            MeuLog.log(String.Format(Now & " - Lote titulo baixado, documento: " & DataFicha.Rows(dr.Index).Cells("Número do titulo").Value.ToString), App_Path() & "LOGwalleg.dat")
+                            MeuLog.log(String.Format("{0}", Now & " - Lote titulo baixado, documento: " & DataFicha.Rows(dr.Index).Cells("Número do titulo").Value.ToString), App_Path() & "LOGwalleg.dat")
 
                         Catch ex As Exception
                             MsgBox("Erro ao Atualizar Pagamento. " & ex.Message.ToString, vbCritical, "Garmevio")
@@ -1071,7 +1071,7 @@ Public Class FichaFinanceira
                             cmd.ExecuteNonQuery()
                             dr.Cells("vencimento").Value = FormatDateTime(PeríodoInicial.Value, vbShortDate)
 
-                            MeuLog.log(String.Format(Now & " - Lote vencimento alterado, documento: " & DataFicha.Rows(dr.Index).Cells("Número do titulo").Value.ToString), App_Path() & "LOGwalleg.dat")
+                            MeuLog.log(String.Format("{0}", Now & " - Lote vencimento alterado, documento: " & DataFicha.Rows(dr.Index).Cells("Número do titulo").Value.ToString), App_Path() & "LOGwalleg.dat")
 
                         Catch ex As Exception
                             MsgBox("Erro ao Atualizar vencimento. " & ex.Message.ToString, vbCritical, "Garmevio")

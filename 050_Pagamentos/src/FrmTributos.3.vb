@@ -269,7 +269,7 @@ Partial Public Class FrmTributos
                     ' The user field is padded to 20 columns so log entries line up. Val keeps
                     ' only the leading numeric part of the supplier id, e.g. "12a" logs 12. The
                     ' full SQL text is written to the log as well.
-                    MeuLog.log(String.Format(Now & " - Pagamentos - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Alterando Pagamento. " & TxtNumDoc.Text & " - " & Val(txtIdFornecedor.Text) & " - " & Sql), App_Path() & "LOGWALLEG.dat")
+                    MeuLog.log(String.Format("{0}", Now & " - Pagamentos - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Alterando Pagamento. " & TxtNumDoc.Text & " - " & Val(txtIdFornecedor.Text) & " - " & Sql), App_Path() & "LOGWALLEG.dat")
 
                     ' Saves the payment form only after its txtValor has been filled in by the
                     ' update branch above, so the saved payment carries the tax total.

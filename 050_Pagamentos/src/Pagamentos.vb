@@ -205,7 +205,7 @@ Public Class Pagamentos
         Try
             Conexao.Open()
             cmd.ExecuteNonQuery()
-            MeuLog.log(String.Format(Now & " - Pagamentos - " & NomeDoUsuário & " - Gravando Pagamento. " & txtNumDoc.Text & " - " & Val(txtCodigo.Text)), App_Path() & "LOGwalleg.dat")
+            MeuLog.log(String.Format("{0}", Now & " - Pagamentos - " & NomeDoUsuário & " - Gravando Pagamento. " & txtNumDoc.Text & " - " & Val(txtCodigo.Text)), App_Path() & "LOGwalleg.dat")
             MsgBox("Pagamento Gravado.", MsgBoxStyle.Information, "Garmevio")
         Catch ex As Exception
             MsgBox("Erro ao Atualizar Dados na Tabela Pagamento: " & ex.Message, MsgBoxStyle.Critical, "Garmevio")
