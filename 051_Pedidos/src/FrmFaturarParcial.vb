@@ -196,12 +196,12 @@ Public Class FrmFaturarParcial
                     cmd.ExecuteNonQuery()
 
                     MsgBox("Faturamento Parcial, Duplicando Item: " & estoques.estoque_codigo & ", do Pedido : " & frmTelaPedidos.txtPedNumTB1.Text, 64)
-                    log(String.Format(Now() & "- Faturamento Parcial, Duplicando Item: " & estoques.estoque_codigo & ", do Pedido : " & frmTelaPedidos.txtPedNumTB1.Text), App_Path() & "LOGwalleg.dat")
+                    log(String.Format("{0}", Now() & "- Faturamento Parcial, Duplicando Item: " & estoques.estoque_codigo & ", do Pedido : " & frmTelaPedidos.txtPedNumTB1.Text), App_Path() & "LOGwalleg.dat")
 
                 Catch ex As Exception
 
                     MsgBox("Erro: Faturamento Parcial, Duplicando Item: " & estoques.estoque_codigo & ", do Pedido : " & frmTelaPedidos.txtPedNumTB1.Text, 64)
-                    log(String.Format(Now() & "- Erro: Faturamento Parcial, Duplicando Item: " & estoques.estoque_codigo & ", do Pedido : " & frmTelaPedidos.txtPedNumTB1.Text), App_Path() & "LOGwalleg.dat")
+                    log(String.Format("{0}", Now() & "- Erro: Faturamento Parcial, Duplicando Item: " & estoques.estoque_codigo & ", do Pedido : " & frmTelaPedidos.txtPedNumTB1.Text), App_Path() & "LOGwalleg.dat")
 
                     MsgBox("Erro. " & Err.Description, 16)
                     ConexaoWped.Close()
@@ -245,7 +245,7 @@ Public Class FrmFaturarParcial
                 cmd.ExecuteNonQuery()
                 ConexaoWped.Close()
 
-                log(String.Format(Now() & "- Faturamento Parcial, Alterando Faltas do produto: " & estoques.estoque_codigo & ", do Pedido : " & frmTelaPedidos.txtPedNumTB1.Text) & " " & MySql, App_Path() & "LOGwalleg.dat")
+                log(String.Format("{0}", Now() & "- Faturamento Parcial, Alterando Faltas do produto: " & estoques.estoque_codigo & ", do Pedido : " & frmTelaPedidos.txtPedNumTB1.Text) & " " & MySql, App_Path() & "LOGwalleg.dat")
 
                 MsgBox("Registro Atualizado.", 64)
             Catch ex As Exception
@@ -281,7 +281,7 @@ Public Class FrmFaturarParcial
                 cmd.Parameters.AddWithValue("@lançamento", Val(Me.TxtLançamento.Text))
                 cmd.ExecuteNonQuery()
                 ConexaoWped.Close()
-                log(String.Format(Now() & "- Faturamento Parcial, Alterando Faltas do produto: " & estoques.estoque_codigo & ", do Pedido : " & frmTelaPedidos.txtPedNumTB1.Text) & " " & MySql, App_Path() & "LOGwalleg.dat")
+                log(String.Format("{0}", Now() & "- Faturamento Parcial, Alterando Faltas do produto: " & estoques.estoque_codigo & ", do Pedido : " & frmTelaPedidos.txtPedNumTB1.Text) & " " & MySql, App_Path() & "LOGwalleg.dat")
                 MsgBox("Registro Atualizado.", 64)
             Catch ex As Exception
                 MsgBox("Erro Atualizando Item. " & Err.Description, 16)
@@ -336,7 +336,7 @@ Public Class FrmFaturarParcial
             ConexaoWped.Close()
             MsgBox("Item Cancelado.", 64)
 
-            log(String.Format(Now() & "- Pedido, Item Cancelado: " & Trim(Me.TxtCodPro.Text) & ", do Pedido : " & frmTelaPedidos.txtPedNumTB1.Text) & " " & MySql, App_Path() & "LOGwalleg.dat")
+            log(String.Format("{0}", Now() & "- Pedido, Item Cancelado: " & Trim(Me.TxtCodPro.Text) & ", do Pedido : " & frmTelaPedidos.txtPedNumTB1.Text) & " " & MySql, App_Path() & "LOGwalleg.dat")
 
 
         Catch ex As Exception
