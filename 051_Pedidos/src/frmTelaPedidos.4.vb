@@ -34,7 +34,7 @@ Partial Public Class frmTelaPedidos
                 cmd.Parameters.AddWithValue("@lancamento", lançamento)
                 cmd.ExecuteNonQuery()
 
-                MeuLog.log(String.Format(Now & " - Item: " & DataGridviewPedido1.CurrentRow.Cells(0).Value & " excluido do pedido: " & txtPedNumTB1.Text & " " & Sql), App_Path() & "LOGwalleg.dat")
+                MeuLog.log(String.Format("{0}", Now & " - Item: " & DataGridviewPedido1.CurrentRow.Cells(0).Value & " excluido do pedido: " & txtPedNumTB1.Text & " " & Sql), App_Path() & "LOGwalleg.dat")
 
             End If
 
@@ -143,14 +143,14 @@ Partial Public Class frmTelaPedidos
                     If MsgBox("Atenção!! Ordem de compra já existe para o  pedido: " & ListadePedidos(0).número & ", deseja continuar  ?", vbCritical + vbYesNo) = vbNo Then
                         Exit Sub
                     Else
-                        MeuLog.log(String.Format(Now & " - Ordem de compra " & TxtOrdemDeCompra.Text & " alterada no pedido " & ListadePedidos(0).número), App_Path() & "LOGwalleg.dat")
+                        MeuLog.log(String.Format("{0}", Now & " - Ordem de compra " & TxtOrdemDeCompra.Text & " alterada no pedido " & ListadePedidos(0).número), App_Path() & "LOGwalleg.dat")
                     End If
                 Else
                     If ListadePedidos(0).número <> txtPedNumTB1.Text.Trim Then
                         If MsgBox("Atenção!! Ordem de compra já existe para o  pedido: " & ListadePedidos(0).número & ", deseja continuar  ?", vbCritical + vbYesNo) = vbNo Then
                             Exit Sub
                         Else
-                            MeuLog.log(String.Format(Now & " - Ordem de compra " & TxtOrdemDeCompra.Text & " alterada no pedido " & ListadePedidos(0).número), App_Path() & "LOGwalleg.dat")
+                            MeuLog.log(String.Format("{0}", Now & " - Ordem de compra " & TxtOrdemDeCompra.Text & " alterada no pedido " & ListadePedidos(0).número), App_Path() & "LOGwalleg.dat")
                         End If
                     End If
                 End If
