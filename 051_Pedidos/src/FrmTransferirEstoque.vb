@@ -216,7 +216,7 @@ Public Class FrmTransferirEstoque
             MsgBox("Operação concluída.", MsgBoxStyle.Information, "Garmevio")
         End If
         conexaoSQL.Close()
-        MeuLog.log(String.Format(Logx), PastaSistema & "LOGWALLEG.dat")
+        MeuLog.log(String.Format("{0}", Logx), PastaSistema & "LOGWALLEG.dat")
         Me.Close()
 
 
