@@ -582,6 +582,18 @@ Public Class NotaFiscalEntradaTests
     End Sub
 
     <Fact>
+    Public Sub EstornoDeFornecedorComChavesNoNomeTermina()
+        E("update fornecedores set forn_razao='LOJA {CENTRO}'")
+        Dim f = Buscar()
+        Partes.Chamar(f, "Calcular_Click")
+        f.Atualizar.PerformClick()
+        f = Buscar()
+        f.Estornar.PerformClick()
+        Assert.Equal("0", V("select flag from entradas where nfiscal='100'"))
+        Assert.Equal(0, CInt(V("select count(*) from pagamento where idfornecedor=5")))
+    End Sub
+
+    <Fact>
     Public Sub EmpresaEmOutraPastaAbreONfeDaSuaPasta()
         IO.Directory.CreateDirectory(Dados.Pasta & "filial")
         IO.File.Copy(Dados.Pasta & "emp01.mdb", Dados.Pasta & "filial/emp02.mdb", True)
