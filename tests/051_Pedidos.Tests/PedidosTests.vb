@@ -368,6 +368,21 @@ Public Class PedidosTests
     End Sub
 
     <Fact>
+    Public Sub TransferênciaParaFilialComChavesNoNomeTermina()
+        Dados.Consultar("empresa.mdb", "insert into empresa (código, Empresa, fantasia, TipoBcoDados, NomeDoBanco, Servidor, ativo) values ('2', 'LOJA {CENTRO} LTDA', 'FILIAL', 'SQL', 'emp02', 'servidor', 'S')")
+        File.Copy(Dados.Pasta & "emp01.mdb", Dados.Pasta & "emp02.mdb", True)
+        Item("P1", 1, 2, 5)
+        Tela()
+        Dialogo(Of FrmTransferirEstoque)(Sub(x)
+                                             x.ComboFilial.SelectedValue = "2"
+                                             Partes.Chamar(x, "Button1_Click")
+                                         End Sub)
+        Gravar(9)
+        Assert.Equal(2.0, CDbl(Dados.Consultar("emp02.mdb", "select entradas from produtos where estoque_codigo = 'P1'")))
+        Assert.Contains("Filial: LOJA {CENTRO} LTDA - Transferência Estoque realizada - Produto. P1", File.ReadAllText(Dados.Pasta & "LOGWALLEG.dat"))
+    End Sub
+
+    <Fact>
     Public Sub TransferênciaLevaSóOsItensSemOCabeçalho()
         Dados.Consultar("empresa.mdb", "insert into empresa (código, Empresa, fantasia, TipoBcoDados, NomeDoBanco, Servidor, ativo) values ('2', 'FILIAL LTDA', 'FILIAL', 'SQL', 'emp02', 'servidor', 'S')")
         File.Copy(Dados.Pasta & "emp01.mdb", Dados.Pasta & "emp02.mdb", True)
