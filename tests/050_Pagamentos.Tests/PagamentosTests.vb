@@ -268,6 +268,20 @@ Public Class PagamentosTests
     End Sub
 
     <Fact>
+    Public Sub GuiaDeContribuinteComChavesNoNomeGravaOTítulo()
+        Dim f = Abrir()
+        Dados.Consultar("empresa.mdb", "update empresa set Empresa='LOJA {CENTRO}', cgc='11222333000181'")
+        Tributo(f, "GPS", Sub(g)
+                              g.comboGPSCodPagto.SelectedIndex = 7
+                              g.Button1.PerformClick()
+                          End Sub)
+        Assert.Equal("LOJA {CENTRO}", Slip("NomeContribuinte"))
+        Assert.Equal(250D, CDec(Valor("select valor from Pagamento where NumeroTitulo='NF-9'")))
+        Assert.DoesNotContain(Caixas.Textos, Function(t) t.StartsWith("Erro"))
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub ListaImpressaDeTítulos()
         Dim f = Abrir()
         Dados.Consultar("empresa.mdb", "update empresa set Empresa='EMPRESA TESTE'")
