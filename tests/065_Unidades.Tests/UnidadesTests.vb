@@ -107,13 +107,13 @@ Public Class UnidadesTests
         lista.Close()
     End Sub
 
-    <Fact>
-    Public Sub ImprimeAListaComONomeDaEmpresa()
-        ' Mono's preview needs an installed printer (without one its status dialog stays modal)
-        Assert.NotEqual(0, Printing.PrinterSettings.InstalledPrinters.Count)
-        Dim lista = Abrir()
+    ' Prints through btImprimir: answers OK in the print dialog, after escolher (the user's choice
+    ' there), and gives back the document the preview showed.
+    Private Shared Function Imprimir(lista As Form, Optional escolher As Action(Of PrintDialog) = Nothing) As Printing.PrintDocument
+        Dim previsto As Printing.PrintDocument = Nothing
         Caixas.AoAbrir = Sub(f)
                              If TypeOf f Is PrintPreviewDialog Then
+                                 previsto = CType(f, PrintPreviewDialog).Document
                                  ' closes the preview once it has drawn its pages
                                  Dim t As New Timer With {.Interval = 1500}
                                  AddHandler t.Tick, Sub()
@@ -122,10 +122,20 @@ Public Class UnidadesTests
                                                     End Sub
                                  t.Start()
                              ElseIf f IsNot lista Then
+                                 If escolher IsNot Nothing Then escolher(CType(Partes.Membro(lista, "PrintDialog"), PrintDialog))
                                  f.DialogResult = DialogResult.OK
                              End If
                          End Sub
         Partes.Controle(Of Button)(lista, "btImprimir").PerformClick()
+        Return previsto
+    End Function
+
+    <Fact>
+    Public Sub ImprimeAListaComONomeDaEmpresa()
+        ' Mono's preview needs an installed printer (without one its status dialog stays modal)
+        Assert.NotEqual(0, Printing.PrinterSettings.InstalledPrinters.Count)
+        Dim lista = Abrir()
+        Imprimir(lista)
         Assert.Equal("EMPRESA DEMONSTRAÇÃO LTDA", Partes.Membro(Modulo, "EmpresaRPT"))
         lista.Close()
     End Sub
@@ -140,19 +150,7 @@ Public Class UnidadesTests
         AddHandler medida.PrintPage, Sub(s, e) linhas = CInt(e.MarginBounds.Height / New Font("Arial", 9).GetHeight(e.Graphics) - 9)
         medida.Print()
         Dados.Consultar("emp01.mdb", "insert into Unidade (Unidade_Descricao) values " & String.Join(", ", Enumerable.Range(2, linhas - 1).Select(Function(i) "('UN" & i & "')")))
-        Caixas.AoAbrir = Sub(f)
-                             If TypeOf f Is PrintPreviewDialog Then
-                                 Dim t As New Timer With {.Interval = 1500}
-                                 AddHandler t.Tick, Sub()
-                                                        t.Stop()
-                                                        f.Close()
-                                                    End Sub
-                                 t.Start()
-                             ElseIf f IsNot lista Then
-                                 f.DialogResult = DialogResult.OK
-                             End If
-                         End Sub
-        Partes.Controle(Of Button)(lista, "btImprimir").PerformClick()
+        Imprimir(lista)
         ' One page drawn: the next page number is 2
         Assert.Equal(2, Partes.Membro(Modulo, "paginaAtual"))
         lista.Close()
@@ -162,24 +160,9 @@ Public Class UnidadesTests
     Public Sub ImprimeComAEscolhaDoDialogo()
         Assert.NotEqual(0, Printing.PrinterSettings.InstalledPrinters.Count)
         Dim lista = Abrir()
-        Dim cópias As Short = 0
-        Caixas.AoAbrir = Sub(f)
-                             If TypeOf f Is PrintPreviewDialog Then
-                                 cópias = CType(f, PrintPreviewDialog).Document.PrinterSettings.Copies
-                                 Dim t As New Timer With {.Interval = 1500}
-                                 AddHandler t.Tick, Sub()
-                                                        t.Stop()
-                                                        f.Close()
-                                                    End Sub
-                                 t.Start()
-                             ElseIf f IsNot lista Then
-                                 ' the user asks for two copies in the print dialog
-                                 CType(Partes.Membro(lista, "PrintDialog"), PrintDialog).PrinterSettings.Copies = 2
-                                 f.DialogResult = DialogResult.OK
-                             End If
-                         End Sub
-        Partes.Controle(Of Button)(lista, "btImprimir").PerformClick()
-        Assert.Equal(2S, cópias)
+        ' the user asks for two copies in the print dialog
+        Dim previsto = Imprimir(lista, Sub(d) d.PrinterSettings.Copies = 2)
+        Assert.Equal(2S, previsto.PrinterSettings.Copies)
         lista.Close()
     End Sub
 
