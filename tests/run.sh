@@ -19,12 +19,16 @@ for proj in tests/*/*.vbproj tests/*/*.csproj; do
   # test domain (Mono's GDI+ finalizers) still reports what ran.
   # Mono may hang while unloading the test domain after the last test: once the runner says Finished, it gets 30 s to
   # end, then its process group is stopped (20 minutes at most for a project).
+  # A runner that Mono aborts in native code (libgdiplus's heap found corrupted: "Native Crash Reporting", then a hang)
+  # is stopped at once and run once more; a test that fails is never run again.
+  for try in 1 2; do
   log=$(mktemp)
   (cd "$dir/bin" && LD_PRELOAD="$root/bin/libabrir.so" VISUALIZADOR="$root/stubs/Visualizador/visualizador" exec setsid xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner/xunit.console.exe" "$asm.dll" -noshadow -parallel none -nologo -verbose > "$log" 2>&1) &
   pid=$!; waited=0; finished_at=0
   while kill -0 $pid 2>/dev/null && [ $waited -lt 1200 ]; do
     if [ $finished_at -eq 0 ] && grep -q "^  Finished: " "$log"; then finished_at=$waited; fi
     if [ $finished_at -gt 0 ] && [ $((waited - finished_at)) -ge 30 ]; then break; fi
+    grep -q "^	Native Crash Reporting" "$log" && { sleep 5; break; }
     sleep 1; waited=$((waited+1))
   done
   if kill -0 $pid 2>/dev/null; then pgid=$(ps -o pgid= -p "$(pgrep -P $pid | head -1)" 2>/dev/null | tr -d ' ')
@@ -33,6 +37,8 @@ for proj in tests/*/*.vbproj tests/*/*.csproj; do
     [ -n "$pgid" ] && kill -- -"$pgid" 2>/dev/null; kill $pid 2>/dev/null; fi
   wait $pid 2>/dev/null
   out=$(cat "$log"); rm -f "$log"
+  [ $try -eq 1 ] && ! echo "$out" | grep -q "^  Finished: " && echo "$out" | grep -q "^	Native Crash Reporting" && { echo "NATIVE CRASH: $name, run again"; echo "$out" | grep -B3 "^	Native Crash Reporting" | head -n 1; continue; }
+  break; done
   echo "$out" | grep -E "\[FAIL\]|Total:" | head -n 40
   echo "$out" | grep -A 12 "\[FAIL\]" | grep -vE "^\s+at " | head -n 60
   total=$(echo "$out" | grep -c "\[FINISHED\]")
