@@ -79,6 +79,9 @@ Public Class Prefeitura
             Dim texto As String = "<?xml version=""1.0"" encoding=""utf-8""?><soap:Envelope xmlns:soap=""http://www.w3.org/2003/05/soap-envelope""><soap:Body>" &
                 resposta.ToString(SaveOptions.DisableFormatting) & "</soap:Body></soap:Envelope>"
             Dim bytes As Byte() = Text.Encoding.UTF8.GetBytes(texto)
+            ' Each answer closes its connection: Mono's client, reusing a kept-alive one with Mono's HttpListener, at times
+            ' waited its whole 60 s timeout for an answer that never came.
+            c.Response.KeepAlive = False
             c.Response.ContentType = "application/soap+xml; charset=utf-8"
             c.Response.ContentLength64 = bytes.Length
             c.Response.OutputStream.Write(bytes, 0, bytes.Length)
