@@ -198,9 +198,9 @@ Public Class cGeraXMLVenda_Manual
         objLogFile.WriteLine(XML)
         XML = "<prod>"
         objLogFile.WriteLine(XML)
-        XML = "<cProd>" & System.Security.SecurityElement.Escape(CStr(Produtos.Codigo)) & "</cProd>"
+        XML = "<cProd>" & System.Security.SecurityElement.Escape(Produtos.Codigo) & "</cProd>"
         objLogFile.WriteLine(XML)
-        XML = "<xProd>" & System.Security.SecurityElement.Escape(CStr(Produtos.Descricao)) & "</xProd>"
+        XML = "<xProd>" & System.Security.SecurityElement.Escape(Produtos.Descricao) & "</xProd>"
         objLogFile.WriteLine(XML)
         XML = "<NCM>" & Produtos.NCM & "</NCM>"
         objLogFile.WriteLine(XML)
