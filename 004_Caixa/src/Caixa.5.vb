@@ -112,7 +112,7 @@ Partial Public Class Caixa
             ws_linha = ws_linha & "CNPJ =" & Fu_le_Meuini("SAT", "CNPJ", 50).Trim & vbCrLf
             ws_linha = ws_linha & "IE = " & Fu_le_Meuini("SAT", "InscricaoEstadual", 50).Trim & vbCrLf
             ws_linha = ws_linha & "IM =" & Fu_le_Meuini("SAT", "InscricaoMunicipal", 20).Trim & vbCrLf
-            ws_linha = ws_linha & "xNome =" & Empresa.h & vbCrLf
+            ws_linha = ws_linha & "xNome =" & Empresa.Empresa & vbCrLf
             ws_linha = ws_linha & "xFant =" & Empresa.Fantasia & vbCrLf
             ws_linha = ws_linha & "indRatISSQN = N" & vbCrLf
 
@@ -130,7 +130,7 @@ Partial Public Class Caixa
             ws_linha = ws_linha & "IE =111111111111" & vbCrLf
             ws_linha = ws_linha & "IM =123123" & vbCrLf
             ws_linha = ws_linha & "indRatISSQN = N" & vbCrLf
-            ws_linha = ws_linha & "xNome =" & Empresa.h & vbCrLf
+            ws_linha = ws_linha & "xNome =" & Empresa.Empresa & vbCrLf
             ws_linha = ws_linha & "xFant =" & Empresa.Fantasia & vbCrLf
             ws_linha = ws_linha & "xLgr =" & Empresa.Endereço.Trim & vbCrLf
             ws_linha = ws_linha & "nro =" & Empresa.Numero.Trim & vbCrLf
@@ -329,7 +329,7 @@ Partial Public Class Caixa
                         If ws_Regras = True Then
                             ws_linha = ws_linha & "Orig =" & Mid(ws_cst, 1, 1) & vbCrLf
                             ws_linha = ws_linha & "CST =" & Mid(ws_cst, 2, 2) & vbCrLf
-                            If Empresa.h.Contains("FORMOSA") Then
+                            If Empresa.Empresa.Contains("FORMOSA") Then
                                 Select Case Regras.Item(0).sitTributariaNfe
                                     Case "200"
                                         ws_percIcms = 18
@@ -366,7 +366,7 @@ Partial Public Class Caixa
                             ' share; the other branch uses the gross total. Example: total 60,00,
                             ' share 6,00, 18%: vBC 54 and vICMS 9,72 against 60 and 10,8. These
                             ' values are written unrounded.
-                            If Empresa.h.Contains("FORMOSA") Then
+                            If Empresa.Empresa.Contains("FORMOSA") Then
                                 ws_linha = ws_linha & "pICMS =" & ws_percIcms & vbCrLf
                                 ws_linha = ws_linha & "vBC =" & ws_TotItem - ws_DescontoRateado & vbCrLf
                                 ws_linha = ws_linha & "vICMS =" & ((ws_TotItem - ws_DescontoRateado) * ws_percIcms) / 100 & vbCrLf
@@ -399,7 +399,7 @@ Partial Public Class Caixa
                     Dim ws_SecaoPis As String = If(Fu_le_Meuini("Produto", "PIS", 10).Trim <> "", "Produto", "Produtos")
                     If ws_Regras AndAlso (Fu_le_Meuini("Produto", "PIS", 10).Trim <> "" Or
                         Fu_le_Meuini("Produtos", "PIS", 10).Trim <> "") Then
-                        If Empresa.h.Contains("FORMOSA") Then
+                        If Empresa.Empresa.Contains("FORMOSA") Then
                             ws_linha = ws_linha & "[PIS" & Format(ws_Item, "000") & "]" & vbCrLf
                             ws_linha = ws_linha & "CST =" & Regras.Item(0).tipoPis & vbCrLf
                             ws_linha = ws_linha & "vBC =" & ws_TotItem - ws_DescontoRateado & vbCrLf

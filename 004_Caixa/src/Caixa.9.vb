@@ -243,15 +243,15 @@ Partial Public Class Caixa
             If MsgBox("Imprimir Analítico/Detalhes ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = vbYes Then
 
                 Analitico = True
-                ' The check on Empresas.h picks the report. Companies without that text get the
+                ' The check on Empresas.Empresa picks the report. Companies without that text get the
                 ' analytic report whatever the answer.
-                If Empresas.h.ToUpper.Contains("NORRALIA") Then
+                If Empresas.Empresa.ToUpper.Contains("NORRALIA") Then
                     Caixa_Fechamento_40_Colunas()
                 Else
                     Caixa_Fechamento_40_Colunas_Analitico()
                 End If
             Else
-                If Empresas.h.ToUpper.Contains("NORRALIA") Then
+                If Empresas.Empresa.ToUpper.Contains("NORRALIA") Then
                     Caixa_Resumo_40_Colunas()
                 Else
                     Caixa_Fechamento_40_Colunas_Analitico()

@@ -49,7 +49,7 @@ Public Class EnvioEmail
 
         ' The hidden number, email and contact boxes must be filled before the form loads, or the
         ' subject and message are built without them.
-        txtAssunto.Text = "Cupom Fiscal - SAT  Nº " & TxtNúmeroOrçamento.Text & " Ref a sua compra em " & Empresas.h
+        txtAssunto.Text = "Cupom Fiscal - SAT  Nº " & TxtNúmeroOrçamento.Text & " Ref a sua compra em " & Empresas.Empresa
         txtDestino.Text = txtemail.Text
         TxtMensagem.Text = "Prezado cliente, <br/>" & vbNewLine
         TxtMensagem.Text &= " <br/>" & vbNewLine

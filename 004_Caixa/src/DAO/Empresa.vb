@@ -70,7 +70,7 @@ Public Class Empresa
 
         ' Código and Empresa are read without a null check, unlike every other column below.
         Empresa.Código = MyDR.Item("código")
-        Empresa.h = MyDR.Item("Empresa")
+        Empresa.Empresa = MyDR.Item("Empresa")
 
         If IsDBNull(MyDR.Item("cgc")) Then
             Empresa.Cgc = ""

@@ -5,7 +5,7 @@ Namespace Model
 ''' </summary>
 Public Class Empresa
     Public Código As String
-    Public h As String
+    Public Empresa As String
     Public cgc As String
     Public IEstadual As String
     Public Endereço As String
