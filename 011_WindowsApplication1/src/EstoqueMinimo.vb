@@ -193,7 +193,7 @@ Public Class EstoqueMinimo
             MyDR2.Close()
         Catch Errex As Exception
             MsgBox("Erro Durante Leitura da Tabela Condições: " & Err.Description, MsgBoxStyle.Critical, "Garmevio")
-            If Conexao.State = 1 Then Conexao.Close()
+            If Conexao.State = ConnectionState.Open Then Conexao.Close()
             Throw
         End Try
 
