@@ -437,7 +437,7 @@ Public Sub Calculo_Sedex(ByVal Número As Double)
         ws_pesoAdicional = 0
 
         ' A blocked client is priced only when a linked carrier is registered and has a non-zero
-        ' code. The code refused for this method also depends on which marker Empresas.b contains.
+        ' code. The code refused for this method also depends on which marker Empresas.Empresa contains.
         If Clientes.BloquearFrete = True Then
             CliTransp = OCliTransp.ConsultarPorCliente(Val(Clientes.CodigoCliente))
             If CliTransp Is Nothing Then
@@ -453,11 +453,11 @@ Public Sub Calculo_Sedex(ByVal Número As Double)
                 MsgBox("Transportadora não cadastrada, verificar no cadastro do cliente.", MsgBoxStyle.Information)
                 Exit Sub
             End If
-            If Empresas.b.ToUpper.Contains("ABASTECE") And Transportadora.código = "10" Then
+            If Empresas.Empresa.ToUpper.Contains("ABASTECE") And Transportadora.código = "10" Then
                 MsgBox("Cliente possui bloqueio de cálculo de frete para transportadora Sedex.", MsgBoxStyle.Critical)
                 Exit Sub
             End If
-            If Empresas.b.ToUpper.Contains("RENOVE") And Transportadora.código = "35" Then
+            If Empresas.Empresa.ToUpper.Contains("RENOVE") And Transportadora.código = "35" Then
                 MsgBox("Cliente possui bloqueio de cálculo de frete para transportadora Sedex.", MsgBoxStyle.Critical)
                 Exit Sub
             End If
@@ -615,11 +615,11 @@ Public Sub Calculo_Sedex(ByVal Número As Double)
                 MsgBox("Transportadora não cadastrada, verificar no cadastro do cliente.", MsgBoxStyle.Information)
                 Exit Sub
             End If
-            If Empresas.b.ToUpper.Contains("ABASTECE") And Transportadora.código = "20" Then
+            If Empresas.Empresa.ToUpper.Contains("ABASTECE") And Transportadora.código = "20" Then
                 MsgBox("Cliente possui bloqueio de cálculo de frete para transportadora TAM.", MsgBoxStyle.Critical)
                 Exit Sub
             End If
-            If Empresas.b.ToUpper.Contains("RENOVE") And Transportadora.código = "12" Then
+            If Empresas.Empresa.ToUpper.Contains("RENOVE") And Transportadora.código = "12" Then
                 MsgBox("Cliente possui bloqueio de cálculo de frete para transportadora TAM.", MsgBoxStyle.Critical)
                 Exit Sub
             End If
@@ -750,11 +750,11 @@ Public Sub Calculo_Sedex(ByVal Número As Double)
                 MsgBox("Transportadora não cadastrada, verificar no cadastro do cliente.", MsgBoxStyle.Information)
                 Exit Sub
             End If
-            If Empresas.b.ToUpper.Contains("ABASTECE") And Transportadora.código = "13" Then
+            If Empresas.Empresa.ToUpper.Contains("ABASTECE") And Transportadora.código = "13" Then
                 MsgBox("Cliente possui bloqueio de cálculo de frete para transportadora Rodomax.", MsgBoxStyle.Critical)
                 Exit Sub
             End If
-            If Empresas.b.ToUpper.Contains("RENOVE") And Transportadora.código = "10" Then
+            If Empresas.Empresa.ToUpper.Contains("RENOVE") And Transportadora.código = "10" Then
                 MsgBox("Cliente possui bloqueio de cálculo de frete para transportadora Rodomax.", MsgBoxStyle.Critical)
                 Exit Sub
             End If
@@ -912,11 +912,11 @@ Public Sub Calculo_Sedex(ByVal Número As Double)
                 MsgBox("Transportadora não cadastrada, verificar no cadastro do cliente.", MsgBoxStyle.Information)
                 Exit Sub
             End If
-            If Empresas.b.ToUpper.Contains("ABASTECE") And Transportadora.código = "16" Then
+            If Empresas.Empresa.ToUpper.Contains("ABASTECE") And Transportadora.código = "16" Then
                 MsgBox("Cliente possui bloqueio de cálculo de frete para transportadora TNT.", MsgBoxStyle.Critical)
                 Exit Sub
             End If
-            If Empresas.b.ToUpper.Contains("RENOVE") And Transportadora.código = "7" Then
+            If Empresas.Empresa.ToUpper.Contains("RENOVE") And Transportadora.código = "7" Then
                 MsgBox("Cliente possui bloqueio de cálculo de frete para transportadora TNT.", MsgBoxStyle.Critical)
                 Exit Sub
             End If

@@ -34,14 +34,6 @@ Public Class Empresa
     Public TipoDataSQL As String
     Public TipoBcoDados As String
     Public Porta As String
-    ''' <summary>
-    ''' The company name under the name the freight rules test it by.
-    ''' </summary>
-    Public ReadOnly Property b As String
-        Get
-            Return Empresa
-        End Get
-    End Property
 End Class
 
 End Namespace
