@@ -36,7 +36,7 @@ Public Class Telefone
             If Trim(Linha("Descricao")) <> "" Then ModelTelefone.Descricao = Linha("Descricao")
         End If
         If Not IsDBNull(Linha("Telefone")) Then
-            If Trim(Linha("Telefone")) <> "" Then ModelTelefone.a = Linha("Telefone")
+            If Trim(Linha("Telefone")) <> "" Then ModelTelefone.Fone = Linha("Telefone")
         End If
         If Not IsDBNull(Linha("Contato")) Then
             If Trim(Linha("Contato")) <> "" Then ModelTelefone.Contato = Linha("Contato")

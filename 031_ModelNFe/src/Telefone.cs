@@ -6,7 +6,7 @@ namespace ModelNFe
         public int CodCli;
         public int Codigo;
         public string Descricao;
-        public string a;
+        public string Fone;
         public string Contato;
         public string Ramal;
     }
