@@ -5,9 +5,7 @@ Public Class Empresa
 
     Public Function ConsultarEmpresaPorCódigo(ByVal CodigoDaEmpresa As String)
 
-        Dim dados = DAOEmpresa.ConsultarEmpresaPorCódigo(CodigoDaEmpresa)
-
-        Return dados
+        Return DAOEmpresa.ConsultarEmpresaPorCódigo(CodigoDaEmpresa)
 
     End Function
 
