@@ -500,11 +500,11 @@ Public Class MontarNota
         'elementos
         Dim Origem As String = itemNota.SitTrib.Substring(0, 1)
         ' SitTrib holds the origin digit followed by the tax code, which has two digits for a CST
-        ' or three for a CSOSN. "000" gives Origem "0" and CtrlOct "00", and "0102" gives Origem
+        ' or three for a CSOSN. "000" gives Origem "0" and CST "00", and "0102" gives Origem
         ' "0" and CSOSN "102". A code that matches no case below leaves the item without an ICMS
         ' group.
-        Dim CtrlOct As String = itemNota.SitTrib.Substring(1)
-        Dim CSOSN As String = CtrlOct
+        Dim CST As String = itemNota.SitTrib.Substring(1)
+        Dim CSOSN As String = CST
 
         '**************************BC ICMS
         Dim modBc As String = "3" '3=Valor da Operação
@@ -542,11 +542,11 @@ Public Class MontarNota
 
         'ICMS 
 
-        Select Case CtrlOct
+        Select Case CST
             Case "00" 'Tributada integralmente
                 produto.icms = 0
                 produto.icms_orig = Origem
-                produto.icms_CST = CtrlOct
+                produto.icms_CST = CST
 
                 '[ICMS_MODBC]
                 produto.icms_modBC = modBc
@@ -561,7 +561,7 @@ Public Class MontarNota
             Case "10" 'Tributada e com cobrança de ICMS por Sustituição Tributária
                 produto.icms = 1
                 produto.icms_orig = Origem
-                produto.icms_CST = CtrlOct
+                produto.icms_CST = CST
 
                 'ICMS_MODBC
                 produto.icms_modBC = modBc
@@ -588,7 +588,7 @@ Public Class MontarNota
             Case "20" 'Com redução da Base de Calculo
                 produto.icms = 2
                 produto.icms_orig = Origem
-                produto.icms_CST = CtrlOct
+                produto.icms_CST = CST
 
                 '[ICMS_MODBC]
                 produto.icms_modBC = modBc
@@ -605,7 +605,7 @@ Public Class MontarNota
             Case "30" 'Isento ou não tributada e com Sustituição Tributária
                 produto.icms = 3
                 produto.icms_orig = Origem
-                produto.icms_CST = CtrlOct
+                produto.icms_CST = CST
 
                 '[ICMS_MODBCST]
                 produto.icms_modBCST = modBCST
@@ -623,22 +623,22 @@ Public Class MontarNota
             Case "40" 'Isenta
                 produto.icms = 4
                 produto.icms_orig = Origem
-                produto.icms_CST = CtrlOct
+                produto.icms_CST = CST
 
             Case "41" 'Não Tributada
                 produto.icms = 4
                 produto.icms_orig = Origem
-                produto.icms_CST = CtrlOct
+                produto.icms_CST = CST
 
             Case "50" 'Suspenção
                 produto.icms = 4
                 produto.icms_orig = Origem
-                produto.icms_CST = CtrlOct
+                produto.icms_CST = CST
 
             Case "51" 'Differido
                 produto.icms = 5
                 produto.icms_orig = Origem
-                produto.icms_CST = CtrlOct
+                produto.icms_CST = CST
                 '[ICMS_MODBC]
                 If pMVAST <> "" Then produto.icms_modBC = modBc
 
@@ -655,7 +655,7 @@ Public Class MontarNota
             Case "60" 'ICMS cobrado por Sustituição Tributária
                 produto.icms = 6
                 produto.icms_orig = Origem
-                produto.icms_CST = CtrlOct
+                produto.icms_CST = CST
 
                 '[ICMS_VBCST] 
                 produto.icms_vBCST = vBCST
@@ -665,7 +665,7 @@ Public Class MontarNota
             Case "70"
                 produto.icms = 7
                 produto.icms_orig = Origem
-                produto.icms_CST = CtrlOct
+                produto.icms_CST = CST
 
                 '[ICMS_MODBC]
                 produto.icms_modBC = modBc
@@ -702,7 +702,7 @@ Public Class MontarNota
             Case "90"
                 produto.icms = 8
                 produto.icms_orig = Origem
-                produto.icms_CST = CtrlOct
+                produto.icms_CST = CST
 
                 '[ICMS_MODBC]
                 produto.icms_modBC = modBc
