@@ -6,7 +6,7 @@
 ''' </summary>
 Public Class LerLinha
     ' Keeps each section loop reading; every loop leaves at its own end marker or at end of file.
-    Private Shared ReadOnly IxriVia As Boolean = True
+    Private Shared ReadOnly ContinuarLendo As Boolean = True
 
     ''' <summary>
     ''' Each section branch leaves the method at its own end marker or at end of file.
@@ -107,7 +107,7 @@ Public Class LerLinha
                             Exit Sub
                         End If
 
-                    Loop While IxriVia = True
+                    Loop While ContinuarLendo = True
 
                 End If
 
@@ -150,7 +150,7 @@ Public Class LerLinha
 
                             Exit Sub
                         End If
-                    Loop While IxriVia = True
+                    Loop While ContinuarLendo = True
 
                 End If
 
@@ -195,7 +195,7 @@ Public Class LerLinha
 
                             Exit Sub
                         End If
-                    Loop While IxriVia = True
+                    Loop While ContinuarLendo = True
                 End If
 
                 If InStr(wslinha, "OK") Then
@@ -243,7 +243,7 @@ Public Class LerLinha
 
                                     Exit Sub
                                 End If
-                            Loop While IxriVia = True
+                            Loop While ContinuarLendo = True
                         End If
                     End If
                 End If
@@ -288,7 +288,7 @@ Public Class LerLinha
 
                             Exit Sub
                         End If
-                    Loop While IxriVia = True
+                    Loop While ContinuarLendo = True
 
                 End If
 
@@ -336,7 +336,7 @@ Public Class LerLinha
                                 Exit Sub
                             End If
 
-                        Loop While IxriVia = True
+                        Loop While ContinuarLendo = True
                     End If
                 End If
 
@@ -356,7 +356,7 @@ Public Class LerLinha
                     Exit Sub
                 End If
                 wslinha = objIn.ReadLine()
-            Loop While IxriVia = True
+            Loop While ContinuarLendo = True
 
         End If
         ' A missing file ends up here. objIn is then Nothing, so the Close below is skipped.
@@ -456,7 +456,7 @@ Public Class LerLinha
                             Exit Sub
                         End If
 
-                    Loop While IxriVia = True
+                    Loop While ContinuarLendo = True
 
                 End If
 
@@ -467,7 +467,7 @@ Public Class LerLinha
                     Exit Sub
                 End If
                 wslinha = objIn.ReadLine()
-            Loop While IxriVia = True
+            Loop While ContinuarLendo = True
 
         End If
         MsgBox("Arquivo Não Encontrado.")
