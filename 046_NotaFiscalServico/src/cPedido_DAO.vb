@@ -36,19 +36,12 @@ Public Class cPedido_DAO
     Private Function AtualizaCampoPedido() As cPedido_Variaveis
 
         Try
-            Dim numero As String = Convert.ToString(Mydr("número"))
-            Dim produto As String = Convert.ToString(Mydr("produto"))
-            Dim cliente As String = Convert.ToString(Mydr("cliente"))
-            Dim quantidade As String = Convert.ToString(Mydr("qte"))
-            Dim valor As String = Convert.ToString(Mydr("valor"))
-            Dim desconto As String = Convert.ToString(Mydr("desconto"))
-
-            Pedidos.numPedido.Add(numero)
-            Pedidos.codProduto.Add(produto)
-            Pedidos.codCliente.Add(cliente)
-            Pedidos.qte.Add(quantidade)
-            Pedidos.valor.Add(valor)
-            Pedidos.desconto.Add(desconto)
+            Pedidos.numPedido.Add(Convert.ToString(Mydr("número")))
+            Pedidos.codProduto.Add(Convert.ToString(Mydr("produto")))
+            Pedidos.codCliente.Add(Convert.ToString(Mydr("cliente")))
+            Pedidos.qte.Add(Convert.ToString(Mydr("qte")))
+            Pedidos.valor.Add(Convert.ToString(Mydr("valor")))
+            Pedidos.desconto.Add(Convert.ToString(Mydr("desconto")))
 
         Catch ex As Exception
             MsgBox(ex.Message)
