@@ -513,8 +513,7 @@ Public Class NotaFiscalTests
         File.WriteAllText(Dados.Pasta & "NFE/" & Chave & "-nfe.xml", "<nfeProc xmlns=""http://www.portalfiscal.inf.br/nfe""><NFe><infNFe Id=""NFe" & Chave &
             """><ide><cUF>35</cUF><mod>55</mod><serie>1</serie><nNF>101</nNF></ide><emit><CNPJ>11222333000181</CNPJ></emit><dest><CNPJ>11222333000181</CNPJ></dest></infNFe></NFe>" &
             "<protNFe><infProt><chNFe>" & Chave & "</chNFe><nProt>135260000000001</nProt><cStat>100</cStat><xMotivo>Autorizado o uso da NF-e</xMotivo></infProt></protNFe></nfeProc>")
-        Dim f = Tela()
-        Return Selecionar(f)
+        Return Selecionar(Tela())
     End Function
 
     ' A job that ends by opening a document: what the viewer got (stubs/Visualizador, preloaded as tests/run.sh does).
