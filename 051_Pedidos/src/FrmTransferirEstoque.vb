@@ -173,9 +173,9 @@ Public Class FrmTransferirEstoque
                     trx2.Rollback()
                     falhouDestino = True
 
-                    MsgBox("Erro durante transferência do produto (Origem): " & ListaDePedidos.Item(x).produto & "  para Filial: " & Empresa.b & " " & Err.Description & "", MsgBoxStyle.OkOnly)
+                    MsgBox("Erro durante transferência do produto (Origem): " & ListaDePedidos.Item(x).produto & "  para Filial: " & Empresa.Nome & " " & Err.Description & "", MsgBoxStyle.OkOnly)
                     ws_erro = "1"
-                    Logx &= Now & " - Filial: " & Empresa.b & " - " & "Erro durante a Transferência Estoque/Ajuste. " & ListaDePedidos.Item(x).produto & vbCrLf
+                    Logx &= Now & " - Filial: " & Empresa.Nome & " - " & "Erro durante a Transferência Estoque/Ajuste. " & ListaDePedidos.Item(x).produto & vbCrLf
                     Exit For
                 End Try
 
@@ -186,7 +186,7 @@ Public Class FrmTransferirEstoque
                     cmd5.Parameters.AddWithValue("?", ListaDePedidos.Item(x).qte.ToString.Replace(",", "."))
                     cmd5.Parameters.AddWithValue("?", ListaDePedidos.Item(x).produto & "")
                     cmd5.ExecuteNonQuery()
-                    Logx &= Now & " - Filial: " & Empresa.b & " - " & "Transferência Estoque realizada - Produto. " & ListaDePedidos.Item(x).produto & vbCrLf
+                    Logx &= Now & " - Filial: " & Empresa.Nome & " - " & "Transferência Estoque realizada - Produto. " & ListaDePedidos.Item(x).produto & vbCrLf
                     lançamento = lançamento + 1
                     cmd5.CommandText = " insert into ajuste (Código,Data,anterior,qte,Usuario,obs,lançamento" &
                 ") VALUES(?,?,?,?,?,?,?)"
@@ -199,13 +199,13 @@ Public Class FrmTransferirEstoque
                     cmd5.Parameters.AddWithValue("?", "Transferência para: " & Empresa.Fantasia & ", pedido:" & NumPedido)
                     cmd5.Parameters.AddWithValue("?", lançamento)
                     cmd5.ExecuteNonQuery()
-                    Logx &= Now & " - Filial: " & Empresa.b & " - " & "Transferência Estoque realizada - Ajuste. " & ListaDePedidos.Item(x).produto & vbCrLf
+                    Logx &= Now & " - Filial: " & Empresa.Nome & " - " & "Transferência Estoque realizada - Ajuste. " & ListaDePedidos.Item(x).produto & vbCrLf
                 Catch ex As Exception
                     trx2.Rollback()
 
-                    MsgBox("Erro durante transferência do produto (Origem): " & ListaDePedidos.Item(x).produto & "  para Filial: " & Empresa.b & " " & Err.Description & "", MsgBoxStyle.OkOnly)
+                    MsgBox("Erro durante transferência do produto (Origem): " & ListaDePedidos.Item(x).produto & "  para Filial: " & Empresa.Nome & " " & Err.Description & "", MsgBoxStyle.OkOnly)
                     ws_erro = "1"
-                    Logx &= Now & " - Filial: " & Empresa.b & " - " & "Erro durante a Transferência Estoque/Ajuste. " & ListaDePedidos.Item(x).produto & vbCrLf
+                    Logx &= Now & " - Filial: " & Empresa.Nome & " - " & "Erro durante a Transferência Estoque/Ajuste. " & ListaDePedidos.Item(x).produto & vbCrLf
                 End Try
 
             Next

@@ -222,7 +222,7 @@ Partial Public Class frmTelaPedidos
         n = n + 3
         pg.AddLT_MM(190, n, New Root.Reports.RepString(t, TimeOfDay))
         n = n + 2
-        pg.AddCB_MM(5, New Root.Reports.RepString(tt, Empresa.b))
+        pg.AddCB_MM(5, New Root.Reports.RepString(tt, Empresa.Nome))
         n = n + 3
         Dim EnderecoEmpresa As String = Trim(Empresa.Endereço) & "," & Trim(Empresa.Numero) & " - " & Trim(Empresa.Bairro) & " - " & Trim(Empresa.Cidade) & " - " & Trim(Empresa.Estado) & " CEP:" & Trim(Empresa.Cep)
         pg.AddCB_MM(n, New Root.Reports.RepString(t, EnderecoEmpresa))
@@ -463,7 +463,7 @@ ReadTotal:
         n = n + 3
         pg.AddLT_MM(190, n, New Root.Reports.RepString(t, TimeOfDay))
         n = n + 2
-        pg.AddCB_MM(n, New Root.Reports.RepString(tt, Empresa.b))
+        pg.AddCB_MM(n, New Root.Reports.RepString(tt, Empresa.Nome))
         n = n + 3
         EnderecoEmpresa = Trim(Empresa.Endereço) & "," & Trim(Empresa.Numero) & " - " & Trim(Empresa.Bairro) & " - " & Trim(Empresa.Cidade) & " - " & Trim(Empresa.Estado) & " CEP:" & Trim(Empresa.Cep)
         pg.AddCB_MM(n, New Root.Reports.RepString(t, EnderecoEmpresa))

@@ -125,12 +125,12 @@ Partial Public Class frmTelaPedidos
 
             ' Pads the company name with spaces to a width of 50. For example, "ABC" becomes "ABC"
             ' followed by 47 spaces.
-            CodEmpresa = Trim(Empresa.b) & Space(50 - Len(Trim(Empresa.b)))
+            CodEmpresa = Trim(Empresa.Nome) & Space(50 - Len(Trim(Empresa.Nome)))
 
             Detalhe = 10
 
             ' DISPLAY NOME DA EMPRESA
-            page1.AddCB_MM(5, (New Root.Reports.RepString(fpTituloBig, Empresa.b)))
+            page1.AddCB_MM(5, (New Root.Reports.RepString(fpTituloBig, Empresa.Nome)))
             Dim EndEmpresa As String = Trim(Empresa.Endereço) & "," & Trim(Empresa.Numero) & " - " & Trim(Empresa.Bairro) & " - " & Trim(Empresa.Cidade) & " - " & Trim(Empresa.Estado) & " CEP:" & Trim(Empresa.Cep)
             page1.AddCB_MM(9, (New Root.Reports.RepString(fpTitulo, EndEmpresa)))
 

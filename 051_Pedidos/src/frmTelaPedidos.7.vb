@@ -205,7 +205,7 @@ Partial Public Class frmTelaPedidos
         Dim nomeArquivoSaida As String = ModuloPedidos.App_Path & NomeArquivoImp
 
 
-        myText.Add(String.Format(Empresa.b))
+        myText.Add(String.Format(Empresa.Nome))
         myText.Add(New String("-"c, 80))
         myText.Add(String.Format(txtNomeCliTB1.Text))
         myText.Add(New String("-"c, 80))

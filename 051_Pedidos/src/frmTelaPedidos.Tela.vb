@@ -41,7 +41,7 @@ Partial Public Class frmTelaPedidos
         ConnectionStringWped = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & winDir & "\wped" & Terminal & ".mdb;User Id=admin;Password=;"
         Conexao = New OleDbConnection(ConnectionString)
         ConexaoWped = New OleDbConnection(ConnectionStringWped)
-        Text = "Pedidos - " & Empresa.b & " " & Terminal
+        Text = "Pedidos - " & Empresa.Nome & " " & Terminal
 
         Permissões()
         CodigosUtilitarios.LendoEstoqueINI()

@@ -88,7 +88,7 @@ Public Class Empresa
 
         ' Código and Empresa have no DBNull fallback, unlike the columns below.
         modelo.Código = MyDR("código")
-        modelo.b = MyDR("Empresa")
+        modelo.Nome = MyDR("Empresa")
         If IsDBNull(MyDR("cgc")) Then modelo.cgc = "" Else modelo.cgc = MyDR("cgc")
         If IsDBNull(MyDR("IEstadual")) Then modelo.IEstadual = "" Else modelo.IEstadual = MyDR("IEstadual")
         If IsDBNull(MyDR("Endereço")) Then modelo.Endereço = "" Else modelo.Endereço = MyDR("Endereço")
