@@ -399,7 +399,7 @@ Public Class ClientesRápido
 
         Telefone = OTelefone.ConsultarTelefonePorCódigo(TxtCódigo.Text)
         If Telefone IsNot Nothing Then
-            txtFone.Text = Telefone.c
+            txtFone.Text = Telefone.Telefone
         End If
     End Sub
 End Class

@@ -108,7 +108,7 @@ Partial Public Class frmTelaPedidos
                 If Fu_le_Meuini("pedido", "ImprimirTelefone", 3).Trim.ToUpper = "S" Then
                     Telefones = Otelefone.ConsultarTelefonePorCódigo(ListadePedidos(0).cliente)
                     If Telefones IsNot Nothing Then
-                        printer.Print("Fone: " & Telefones.c)
+                        printer.Print("Fone: " & Telefones.Telefone)
                     End If
                 End If
             End If

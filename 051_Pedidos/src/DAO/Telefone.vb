@@ -39,7 +39,7 @@ Public Class Telefone
         tel.CodCli = MyDR("codcli")
         tel.Codigo = MyDR("codigo")
         If IsDBNull(MyDR("Descricao")) Then tel.Descricao = "" Else tel.Descricao = MyDR("Descricao")
-        If IsDBNull(MyDR("Telefone")) Then tel.c = "" Else tel.c = MyDR("Telefone")
+        If IsDBNull(MyDR("Telefone")) Then tel.Telefone = "" Else tel.Telefone = MyDR("Telefone")
         If IsDBNull(MyDR("Contato")) Then tel.Contato = "" Else tel.Contato = MyDR("Contato")
         If IsDBNull(MyDR("Ramal")) Then tel.Ramal = "" Else tel.Ramal = MyDR("Ramal")
         Return tel

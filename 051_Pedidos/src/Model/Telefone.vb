@@ -8,7 +8,7 @@ Public Class Telefone
     Public Codigo As Integer
     Public Descricao As String
     Public TipoFone As String
-    Public c As String
+    Public Telefone As String
     Public Contato As String
     Public Ramal As String
 End Class
