@@ -33,7 +33,7 @@ Partial Public Class AlteracaoProdutos
             ' Empresas loaded here also supplies the store name for the final log line.
             Empresas = Oempresa.ConsultarEmpresaPorCódigo(CódigoDaEmpresa)
 
-            If MsgBox("Confirma zerar estoque da loja: " & Empresas.j & " ?", vbQuestion + vbYesNo) = vbNo Then
+            If MsgBox("Confirma zerar estoque da loja: " & Empresas.Empresa & " ?", vbQuestion + vbYesNo) = vbNo Then
                 CheckZerarEstoque.Checked = False
                 Exit Sub
             End If
@@ -54,7 +54,7 @@ Partial Public Class AlteracaoProdutos
 
                 ' The user name is padded to 20 columns so log fields line up. Math.Max stops
                 ' Space getting a negative count when a name is longer than 20.
-                MeuLog.log(String.Format("{0}", Now & " - Zerar estoque selecionado - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & Empresas.j), PastaSistema & "LOGWALLEG.dat")
+                MeuLog.log(String.Format("{0}", Now & " - Zerar estoque selecionado - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & Empresas.Empresa), PastaSistema & "LOGWALLEG.dat")
             End If
         End If
 
@@ -702,7 +702,7 @@ Partial Public Class AlteracaoProdutos
 
             ' The log keeps the full SET list and filter, so each batch change can be traced
             ' afterward.
-            MeuLog.log(String.Format("{0}", Now & " - Alteracao Produtos em lote - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & Empresas.j & " " & ws_opção & " " & ws_filtro), PastaSistema & "LOGWALLEG.dat")
+            MeuLog.log(String.Format("{0}", Now & " - Alteracao Produtos em lote - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & Empresas.Empresa & " " & ws_opção & " " & ws_filtro), PastaSistema & "LOGWALLEG.dat")
         End If
 
     End Sub

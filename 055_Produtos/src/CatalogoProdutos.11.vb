@@ -25,7 +25,7 @@ Partial Public Class CatalogoProdutos
                 Try
                     ModuloProduto.ConnectionString2 = "Provider=SQLOLEDB.1;Persist Security Info=False;Connect Timeout=10; User ID=" & ListaDeEmpresas(NFL).Usuario & ";Password=" & CripSenha(ListaDeEmpresas(NFL).Senha) & ";Initial Catalog=" & ListaDeEmpresas(NFL).NomeDoBanco & ";Data Source=" & ListaDeEmpresas(NFL).Servidor
                     ModuloProduto.ConexaoSQL = New OleDb.OleDbConnection(ModuloProduto.ConnectionString2)
-                    NomeDaFilial = ListaDeEmpresas(NFL).j
+                    NomeDaFilial = ListaDeEmpresas(NFL).Empresa
                     Try
                         If ModuloProduto.ConexaoSQL.State = ConnectionState.Closed Then ModuloProduto.ConexaoSQL.Open()
                         ' VerificarCadastroProduto runs first and sets LeuProduto for this branch
@@ -44,9 +44,9 @@ Partial Public Class CatalogoProdutos
                     ' Only branches whose connection could not be built are added to Atualizadas.
                     ' Branches that fail to open or verify are reported by message box and log
                     ' only.
-                    Atualizadas = Atualizadas & "*** Produto não atualizado em: " & ListaDeEmpresas(NFL).j & vbNewLine
-                    MsgBox("Não foi possível atualizar Filial: " & ListaDeEmpresas(NFL).j & " não encontrada. " & Err.Description)
-                    MeuLog.log(String.Format("{0}", Now & " - " & "Filial: " & ListaDeEmpresas(NFL).j & " - " & "Produtos: " & " não foi possível atualizar o Produto. " & Trim(txtCodigo.Text) & " - " & MySql), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
+                    Atualizadas = Atualizadas & "*** Produto não atualizado em: " & ListaDeEmpresas(NFL).Empresa & vbNewLine
+                    MsgBox("Não foi possível atualizar Filial: " & ListaDeEmpresas(NFL).Empresa & " não encontrada. " & Err.Description)
+                    MeuLog.log(String.Format("{0}", Now & " - " & "Filial: " & ListaDeEmpresas(NFL).Empresa & " - " & "Produtos: " & " não foi possível atualizar o Produto. " & Trim(txtCodigo.Text) & " - " & MySql), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
                 End Try
                 ' Runs for every SQL Server branch, including after a failure. Closing an already
                 ' closed OleDb connection has no effect.
@@ -55,7 +55,7 @@ Partial Public Class CatalogoProdutos
                 Try
                     ModuloProduto.ConnectionString2 = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & ListaDeEmpresas(NFL).BancoDeDados
                     ModuloProduto.ConexaoSQL = New OleDb.OleDbConnection(ModuloProduto.ConnectionString2)
-                    NomeDaFilial = ListaDeEmpresas(NFL).j
+                    NomeDaFilial = ListaDeEmpresas(NFL).Empresa
                     Try
                         If ModuloProduto.ConexaoSQL.State = ConnectionState.Closed Then ModuloProduto.ConexaoSQL.Open()
                         VerificarCadastroProduto()
@@ -66,9 +66,9 @@ Partial Public Class CatalogoProdutos
                         MeuLog.log(String.Format("{0}", Now & " - " & "Produtos" & " - " & "Filial: " & NomeDaFilial & " não esta on-line" & " - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - " & "Salvando Produto. " & Trim(txtCodigo.Text) & " - " & MySql), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
                     End Try
                 Catch ex As Exception
-                    Atualizadas = Atualizadas & "*** Produto não atualizado em: " & ListaDeEmpresas(NFL).j & vbNewLine
-                    MsgBox("Não foi possível atualizar Filial: " & ListaDeEmpresas(NFL).j & " não encontrada. " & Err.Description)
-                    MeuLog.log(String.Format("{0}", Now & " - " & "Filial: " & ListaDeEmpresas(NFL).j & " - " & "Produtos: " & " não foi possível atualizar o Produto. " & Trim(txtCodigo.Text) & " - " & MySql), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
+                    Atualizadas = Atualizadas & "*** Produto não atualizado em: " & ListaDeEmpresas(NFL).Empresa & vbNewLine
+                    MsgBox("Não foi possível atualizar Filial: " & ListaDeEmpresas(NFL).Empresa & " não encontrada. " & Err.Description)
+                    MeuLog.log(String.Format("{0}", Now & " - " & "Filial: " & ListaDeEmpresas(NFL).Empresa & " - " & "Produtos: " & " não foi possível atualizar o Produto. " & Trim(txtCodigo.Text) & " - " & MySql), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
                 End Try
             End If
         Next
@@ -93,7 +93,7 @@ Partial Public Class CatalogoProdutos
                 Try
                     ModuloProduto.ConnectionString2 = "Provider=SQLOLEDB.1;Persist Security Info=False;Connect Timeout=10; User ID=" & ListaDeEmpresas(NFL).Usuario & ";Password=" & CripSenha(ListaDeEmpresas(NFL).Senha) & ";Initial Catalog=" & ListaDeEmpresas(NFL).NomeDoBanco & ";Data Source=" & ListaDeEmpresas(NFL).Servidor
                     ModuloProduto.ConexaoSQL = New OleDb.OleDbConnection(ModuloProduto.ConnectionString2)
-                    NomeDaFilial = ListaDeEmpresas(NFL).j
+                    NomeDaFilial = ListaDeEmpresas(NFL).Empresa
                     Try
                         If ModuloProduto.ConexaoSQL.State = ConnectionState.Closed Then ModuloProduto.ConexaoSQL.Open()
                         ModuloProduto.cmd = New OleDbCommand(SQL, ModuloProduto.ConexaoSQL)
@@ -115,7 +115,7 @@ Partial Public Class CatalogoProdutos
                     FrmImportarCSV.txtMensagem.Text = FrmImportarCSV.txtMensagem.Text & "*** Filial " & NomeDaFilial & " não esta On-Line " & Err.Description & vbNewLine
                     FrmImportarCSV.txtMensagem.SelectionStart = Len(FrmImportarCSV.txtMensagem.Text)
                     Me.Refresh()
-                    MeuLog.log(String.Format("{0}", Now & " - " & "Filial: " & ListaDeEmpresas(NFL).j & " - " & "Produtos: " & " não foi possível atualizar o Produto. " & Trim(txtCodigo.Text)), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
+                    MeuLog.log(String.Format("{0}", Now & " - " & "Filial: " & ListaDeEmpresas(NFL).Empresa & " - " & "Produtos: " & " não foi possível atualizar o Produto. " & Trim(txtCodigo.Text)), ModuloProduto.PastaSistema & "LOGWALLEG.dat")
                 End Try
             End If
         Next

@@ -90,7 +90,7 @@ Partial Public Class CatalogoProdutos
         If Dir(App_Path() + "\produtos.ex") <> "" Then
             Dim dt As DateTime
             dt = FileDateTime(App_Path() + "\produtos.ex")
-            Me.Text = Me.Text & " - " & dt & " - Empresa: " & EMpresas.Código & " - " & EMpresas.j
+            Me.Text = Me.Text & " - " & dt & " - Empresa: " & EMpresas.Código & " - " & EMpresas.Empresa
         End If
 
         'altera o estado dos controles
@@ -401,7 +401,7 @@ saida:
 
         ' The name is upper-cased first, so the match ignores case. The code 2 is saved to the
         ' registry and used for the rest of the session.
-        If EMpresas.j.ToUpper.Contains("RENOVE") Then
+        If EMpresas.Empresa.ToUpper.Contains("RENOVE") Then
             SaveSetting("Garmevio", "Empresa", "CódigoDaEmpresa", 2)
             CódigoDaEmpresa = 2
         End If

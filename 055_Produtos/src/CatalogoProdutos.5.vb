@@ -274,7 +274,7 @@ Partial Public Class CatalogoProdutos
             Case "Serviços"
                 ' For this company name the button rebuilds the código index instead of opening
                 ' services. The drop must come first because the create uses the same index name.
-                If EMpresas.j.ToUpper = "NOSSA LOJA" Then
+                If EMpresas.Empresa.ToUpper = "NOSSA LOJA" Then
                     ExecutaComando("drop index código on produtos")
                     ExecutaComando("create index código on produtos (estoque_codigo) ")
                     MsgBox("Operação concluída.", MsgBoxStyle.Information)

@@ -342,7 +342,7 @@ Public Class FrmEtiquetas
                 else 
                     e.Graphics.DrawString(" ", fnt, Brushes.Black, coluna1, 90)
                 end if
-                e.Graphics.DrawString(empresas.j, fnt, Brushes.Black, coluna1, 105)
+                e.Graphics.DrawString(empresas.Empresa, fnt, Brushes.Black, coluna1, 105)
                 e.Graphics.DrawString("CNPJ: " & empresas.cgc, fnt, Brushes.Black, coluna1, 120)
                 e.Graphics.DrawString(empresas.Endereço & " " & empresas.Numero & " Fone: " & empresas.Fone, fnt, Brushes.Black, coluna1, 135)
 
@@ -368,7 +368,7 @@ Public Class FrmEtiquetas
                 else
                     e.Graphics.DrawString(" ", fnt, Brushes.Black, coluna1, 90)
                 end if
-                e.Graphics.DrawString(empresas.j, fnt, Brushes.Black, coluna1, 105)
+                e.Graphics.DrawString(empresas.Empresa, fnt, Brushes.Black, coluna1, 105)
                 e.Graphics.DrawString("CNPJ: " & empresas.cgc, fnt, Brushes.Black, coluna1, 120)
                 e.Graphics.DrawString(empresas.Endereço & " " & empresas.Numero & " Fone: " & empresas.Fone, fnt, Brushes.Black, coluna1, 135)
 
@@ -392,7 +392,7 @@ Public Class FrmEtiquetas
                 else
                     e.Graphics.DrawString(" ", fnt, Brushes.Black, coluna1, 260)
                 end if
-                e.Graphics.DrawString(empresas.j, fnt, Brushes.Black, coluna1, 275)
+                e.Graphics.DrawString(empresas.Empresa, fnt, Brushes.Black, coluna1, 275)
                 e.Graphics.DrawString("CNPJ: " & empresas.cgc, fnt, Brushes.Black, coluna1, 290)
                 e.Graphics.DrawString(empresas.Endereço & " " & empresas.Numero & " Fone: " & empresas.Fone, fnt, Brushes.Black, coluna1, 305)
                 e.Graphics.DrawString("R$ " & CatalogoProdutos.txtTabela.Text, fntPreço, Brushes.Black, 170, 200)
@@ -490,7 +490,7 @@ Public Class FrmEtiquetas
                 e.Graphics.DrawString(CatalogoProdutos.txtCodigo.Text, fntTexto, Brushes.Black, coluna3, 55)
 
             Case "Zebra - 1 Coluna (10 x 5,5cm)"
-                e.Graphics.DrawString(empresas.j, fnt, Brushes.Black, 20, 10)
+                e.Graphics.DrawString(empresas.Empresa, fnt, Brushes.Black, 20, 10)
                 e.Graphics.DrawString(empresas.cgc & " " & empresas.Numero, fnt, Brushes.Black, 20, 25)
                 e.Graphics.DrawString(" ", fnt, Brushes.Black, 20, 40)
 

@@ -195,7 +195,7 @@ Public Class FrmTransferirEstoque
         Dim impressora As Object = New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
         ' Slashes and colons are replaced so the document name has no separators. For example, a
         ' time of 14:30 becomes 1430.
-        impressora.DocumentName = "Transferencia-" & Empresa.J & "-" & Format(Today, "dd/MM/yyyy").Replace("/", "-") & "-" & TimeOfDay.ToShortTimeString.Replace(":", "")
+        impressora.DocumentName = "Transferencia-" & Empresa.Empresa & "-" & Format(Today, "dd/MM/yyyy").Replace("/", "-") & "-" & TimeOfDay.ToShortTimeString.Replace(":", "")
         impressora.FontName = "Courier New"
         impressora.FontBold = True
         impressora.Print("------ Transferência de mercadoria -------")
@@ -277,7 +277,7 @@ Public Class FrmTransferirEstoque
                 comando.Parameters.AddWithValue("@obs", Empresa.Fantasia & " - " & TimeOfDay)
                 comando.ExecuteNonQuery()
                 trans.Commit()
-                MsgBox("Transferência realizada para: " & Empresa.J & vbCrLf, vbInformation, "Garmevio")
+                MsgBox("Transferência realizada para: " & Empresa.Empresa & vbCrLf, vbInformation, "Garmevio")
             Catch ex As Exception
                 ws_erro = "1"
                 trans.Rollback()

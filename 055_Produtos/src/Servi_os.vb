@@ -562,7 +562,7 @@ Public Class FrmServiços
         ' G is the vertical position in millimetres from the top of the page. Each report row
         ' moves it down 3 mm.
         G = 10
-        pg.AddCB_MM(5, New Root.Reports.RepString(fprop14b, empresa.j))
+        pg.AddCB_MM(5, New Root.Reports.RepString(fprop14b, empresa.Empresa))
         Dim end_emp As String
         end_emp = Trim(empresa.Endereço) & "," & Trim(empresa.Numero) & " - " & Trim(empresa.Bairro) & " - " & Trim(empresa.Cidade) & " - " & Trim(empresa.Estado) & " CEP:" & Trim(empresa.Cep)
         pg.AddCB_MM(9, New RepString(fprop10, end_emp))

@@ -847,7 +847,7 @@ Public Class procuraprodutos
         'Cabeçalho do relatório
         row = 10
         Dim l, l1 As String
-        pag.AddCB_MM(5, New RepString(fp4, Empresas.j))
+        pag.AddCB_MM(5, New RepString(fp4, Empresas.Empresa))
         l = Trim(Empresas.Endereço) & "," & Trim(Empresas.Numero) & " - " & Trim(Empresas.Bairro) & " - " & Trim(Empresas.Cidade) & " - " & Trim(Empresas.Estado) & " CEP:" & Trim(Empresas.Cep)
         pag.AddCB_MM(9, New RepString(fp, l))
         l1 = "Fone: " & Trim(Empresas.Fone)

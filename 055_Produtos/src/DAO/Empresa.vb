@@ -102,7 +102,7 @@ Public Class Empresa
 
         ' Código and Empresa are read without a DBNull check, unlike every column below.
         Obj.Código = MyDR.Item("código")
-        Obj.j = MyDR.Item("Empresa")
+        Obj.Empresa = MyDR.Item("Empresa")
 
         If IsDBNull(MyDR.Item("cgc")) Then
             Obj.cgc = ""
