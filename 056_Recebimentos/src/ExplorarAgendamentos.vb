@@ -660,7 +660,7 @@ Public Class ExplorarAgendamentos
         empresas = CType(oempresa.ConsultarEmpresaPorCódigo(CódigoDaEmpresa), Model.Empresa)
         ' Overrides the 41 set above. The header lines use the fixed positions 5, 9 and 12 mm.
         l1 = 10
-        p1.AddCB_MM(5, New RepString(FontMediaNegrito, empresas.b))
+        p1.AddCB_MM(5, New RepString(FontMediaNegrito, empresas.RazaoSocial))
         ' Definir CNPJ,Insc. Estadual, Endereço
         enderecoempresa = Trim(empresas.Endereço) & "," & Trim(empresas.Numero) & " - " & Trim(empresas.Bairro) & " - " & Trim(empresas.Cidade) & " - " & Trim(empresas.Estado) & " CEP:" & Trim(empresas.Cep)
         p1.AddCB_MM(9, New RepString(FontProp1, enderecoempresa))

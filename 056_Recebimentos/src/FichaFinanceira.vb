@@ -1202,7 +1202,7 @@ Public Class FichaFinanceira
 
         ly = 10
         P0.AddCB_MM(5, New RepString(FontNorma_17,
-    Empresas.b))
+    Empresas.RazaoSocial))
 
         Dim l3 As String
         l3 = Trim(Empresas.Endereço) & "," & Trim(Empresas.Numero) & " - " & Trim(Empresas.Bairro) & " - " & Trim(Empresas.Cidade) & " - " & Trim(Empresas.Estado) & " CEP:" & Trim(Empresas.Cep)

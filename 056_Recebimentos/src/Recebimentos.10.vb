@@ -166,14 +166,14 @@ Partial Public Class Recebimentos
             boleto2.CodigoBanco = CType(Banco, Int16)
             boleto2.MostrarComprovanteEntrega = False
 
-            Dim cedente2 As New BoletoNet.Cedente(EMpresas.cgc, EMpresas.b, Agencia, Conta)
+            Dim cedente2 As New BoletoNet.Cedente(EMpresas.cgc, EMpresas.RazaoSocial, Agencia, Conta)
 
             cedente2.ContaBancaria.Agencia = Agencia
             cedente2.ContaBancaria.DigitoAgencia = ""
             cedente2.ContaBancaria.Conta = Conta
             cedente2.ContaBancaria.DigitoConta = dcConta
             cedente2.CPFCNPJ = EMpresas.cgc
-            cedente2.Nome = EMpresas.b
+            cedente2.Nome = EMpresas.RazaoSocial
 
 
             Boleto = New BoletoNet.Boleto(Recebimento(i).Vencimento, Recebimento(i).Valor, Trim(carteira), NumeroBoleto, cedente2, New EspecieDocumento_Itau(2))

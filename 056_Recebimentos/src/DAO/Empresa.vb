@@ -51,7 +51,7 @@ Namespace DAO
         Private Function AtualizaCampos()
             Dim empresa As New Model.Empresa
             empresa.Código = MyDR("código")
-            empresa.b = MyDR("Empresa")
+            empresa.RazaoSocial = MyDR("Empresa")
             empresa.cgc = Texto("cgc")
             empresa.IEstadual = Texto("IEstadual")
             empresa.Endereço = Texto("Endereço")

@@ -5,7 +5,7 @@ Namespace Model
 Public Class Empresa
 
     Public Código As String
-    Public b As String
+    Public RazaoSocial As String
     Public cgc As String
     Public IEstadual As String
     Public Endereço As String
