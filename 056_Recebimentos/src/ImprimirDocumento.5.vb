@@ -105,10 +105,10 @@ Partial Public Class ImprimirDocumento
                         ' subtotal is placed at a fixed offset below the column header. Otherwise
                         ' it goes just under the last row drawn.
                         If yPos >= 0 And yPos <= +100 Then
-                            e.Graphics.DrawString("Total do " & DiaCliente & " " & If(DiaCliente = "Cliente", CStr(DataComparação), FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString, FontTitulo, Brushes.Black, LeftMargin + 460, yPos + 212, New StringFormat)
+                            e.Graphics.DrawString("Total do " & DiaCliente & " " & If(DiaCliente = "Cliente", DataComparação, FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString, FontTitulo, Brushes.Black, LeftMargin + 460, yPos + 212, New StringFormat)
                             e.Graphics.DrawString(Format(SomaValorDia, "###,##0.00").ToString, FontTexto, Brushes.Black, LeftMargin + 770, yPos + 212, alinhaDireita)
                         Else
-                            e.Graphics.DrawString("Total do " & DiaCliente & " " & If(DiaCliente = "Cliente", CStr(DataComparação), FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString, FontTitulo, Brushes.Black, LeftMargin + 460, yPos + 40, New StringFormat)
+                            e.Graphics.DrawString("Total do " & DiaCliente & " " & If(DiaCliente = "Cliente", DataComparação, FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString, FontTitulo, Brushes.Black, LeftMargin + 460, yPos + 40, New StringFormat)
                             e.Graphics.DrawString(Format(SomaValorDia, "###,##0.00").ToString, FontTexto, Brushes.Black, LeftMargin + 770, yPos + 40, alinhaDireita)
 
                         End If
@@ -273,10 +273,10 @@ Partial Public Class ImprimirDocumento
                     alinhaDireita.FormatFlags = StringFormatFlags.DirectionRightToLeft
                     If SomaValorDia <> "0" Then
                         If yPos >= 0 And yPos <= +100 Then
-                            e.Graphics.DrawString("Total do " & DiaCliente & " " & If(DiaCliente = "Cliente", CStr(DataComparação), FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString, FontTitulo, Brushes.Black, LeftMargin + 460, yPos + 205, New StringFormat)
+                            e.Graphics.DrawString("Total do " & DiaCliente & " " & If(DiaCliente = "Cliente", DataComparação, FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString, FontTitulo, Brushes.Black, LeftMargin + 460, yPos + 205, New StringFormat)
                             e.Graphics.DrawString(Format(SomaValorDia, "###,##0.00").ToString, FontTexto, Brushes.Black, LeftMargin + 770, yPos + 205, alinhaDireita)
                         Else
-                            e.Graphics.DrawString("Total do " & DiaCliente & " " & If(DiaCliente = "Cliente", CStr(DataComparação), FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString, FontTitulo, Brushes.Black, LeftMargin + 460, yPos + 30, New StringFormat)
+                            e.Graphics.DrawString("Total do " & DiaCliente & " " & If(DiaCliente = "Cliente", DataComparação, FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString, FontTitulo, Brushes.Black, LeftMargin + 460, yPos + 30, New StringFormat)
                             e.Graphics.DrawString(Format(SomaValorDia, "###,##0.00").ToString, FontTexto, Brushes.Black, LeftMargin + 770, yPos + 30, alinhaDireita)
 
                         End If
@@ -398,10 +398,10 @@ Partial Public Class ImprimirDocumento
                     alinhaDireita.FormatFlags = StringFormatFlags.DirectionRightToLeft
                     If SomaValorDia <> "0" Then
                         If yPos >= 0 And yPos <= +100 Then
-                            e.Graphics.DrawString("Total do " & DiaCliente & " " & If(DiaCliente = "Cliente", CStr(DataComparação), FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString, FontTitulo, Brushes.Black, LeftMargin + 460, yPos + 205, New StringFormat)
+                            e.Graphics.DrawString("Total do " & DiaCliente & " " & If(DiaCliente = "Cliente", DataComparação, FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString, FontTitulo, Brushes.Black, LeftMargin + 460, yPos + 205, New StringFormat)
                             e.Graphics.DrawString(Format(SomaValorDia, "###,##0.00").ToString, FontTexto, Brushes.Black, LeftMargin + 770, yPos + 205, alinhaDireita)
                         Else
-                            e.Graphics.DrawString("Total do " & DiaCliente & " " & If(DiaCliente = "Cliente", CStr(DataComparação), FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString, FontTitulo, Brushes.Black, LeftMargin + 460, yPos + 30, New StringFormat)
+                            e.Graphics.DrawString("Total do " & DiaCliente & " " & If(DiaCliente = "Cliente", DataComparação, FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString, FontTitulo, Brushes.Black, LeftMargin + 460, yPos + 30, New StringFormat)
                             e.Graphics.DrawString(Format(SomaValorDia, "###,##0.00").ToString, FontTexto, Brushes.Black, LeftMargin + 770, yPos + 30, alinhaDireita)
 
                         End If
