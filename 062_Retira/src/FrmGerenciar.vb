@@ -227,7 +227,7 @@ Public Class FrmGerenciar
 
 
                     corpo = corpo & "Atenciosamente<br>"
-                    corpo = corpo & Empresas.c & "<br>"
+                    corpo = corpo & Empresas.Empresa & "<br>"
                     corpo = corpo & Empresas.Fone & "<br>"
 
                     corpo = corpo & "</body>"
@@ -312,9 +312,9 @@ Public Class FrmGerenciar
 
         eMail.From = New MailAddress(SenderEmail)
         eMail.IsBodyHtml = True
-        eMail.Subject = Empresas.c
+        eMail.Subject = Empresas.Empresa
         ws_mensagem &= "Atenciosamente" & vbCrLf
-        ws_mensagem &= Empresas.c & vbCrLf
+        ws_mensagem &= Empresas.Empresa & vbCrLf
         ws_mensagem &= Empresas.Fone & vbCrLf
         eMail.Body = corpo
 
@@ -465,7 +465,7 @@ Public Class FrmGerenciar
                             ws_erro = True
                         End If
                     End If
-                    mensagem_assinatura = "   Atenciosamente, " & Empresas.c & " - Fone: " & Empresas.Fone
+                    mensagem_assinatura = "   Atenciosamente, " & Empresas.Empresa & " - Fone: " & Empresas.Fone
                     ' Pads the signature with '+' up to tam (86) characters; for example, a
                     ' 60-character signature gets 26 '+' appended. A signature already
                     ' longer than 86 gets no padding.

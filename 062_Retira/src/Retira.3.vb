@@ -163,7 +163,7 @@ Partial Public Class Retira
         Dim Email As String = String.Empty
         Dim cgc As String = IIf(IsDBNull(EMpresas.cgc), "", EMpresas.cgc)
 
-        page.AddCB_MM(12, New RepString(p2, EMpresas.c))
+        page.AddCB_MM(12, New RepString(p2, EMpresas.Empresa))
 
         titulo = "Lista de Retiras - "
 

@@ -51,7 +51,7 @@ Partial Public Class Retira
             ConexaoEmpresa.Open()
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If MyDR.Read Then
-                p.AddCB_MM(33, New RepString(fpCampoBolBold, EMpresas.c))                                                                               ' Nome da Empresa
+                p.AddCB_MM(33, New RepString(fpCampoBolBold, EMpresas.Empresa))                                                                               ' Nome da Empresa
                 p.AddLT_MM(63, 38, New RepString(fpArialCaixaCNAB, " Pedido Retira: "))
                 Mysql = " select * from Retirada, Clientes where int(retirada.cliente) = ? and Flag ='0' and int(clientes.codigocliente) = ? and retirada.pedido = ?"
                 cmd = New OleDb.OleDbCommand(Mysql, Conexao)

@@ -131,7 +131,7 @@ Public Class frmRelatorio
 
         ' With a single coordinate, AddCB_MM centres the text across the page at that height in
         ' mm.
-        page.AddCB_MM(5, New RepString(fntB, empresa.c))
+        page.AddCB_MM(5, New RepString(fntB, empresa.Empresa))
         Dim strPagamento As String = Trim(empresa.Endereço) & "," & Trim(empresa.Numero) & " - " & Trim(empresa.Bairro) & " - " & Trim(empresa.Cidade) & " - " & Trim(empresa.Estado) & " CEP:" & Trim(empresa.Cep)
         page.AddCB_MM(9, New RepString(fnt, strPagamento))
         Dim strTel As String = "Fone: " & Trim(empresa.Fone)
@@ -207,7 +207,7 @@ Public Class frmRelatorio
                 page = New Page(rep)
                 nLinhas1 = 10
 
-                page.AddCB_MM(5, New RepString(fntB, empresa.c))
+                page.AddCB_MM(5, New RepString(fntB, empresa.Empresa))
                 strPagamento = Trim(empresa.Endereço) & "," & Trim(empresa.Numero) & " - " & Trim(empresa.Bairro) & " - " & Trim(empresa.Cidade) & " - " & Trim(empresa.Estado) & " CEP:" & Trim(empresa.Cep)
                 page.AddCB_MM(9, New RepString(fnt, strPagamento))
                 strTel = "Fone: " & Trim(empresa.Fone)
@@ -278,7 +278,7 @@ Public Class frmRelatorio
                 page.AddCB_MM(197, nLinhas1 + 14, New RepString(fnt, "Página. " & ContaPagina))
                 page = New Page(rep)
                 nLinhas1 = 10
-                page.AddCB_MM(5, New RepString(fntB, empresa.c))
+                page.AddCB_MM(5, New RepString(fntB, empresa.Empresa))
                 strPagamento = Trim(empresa.Endereço) & "," & Trim(empresa.Numero) & " - " & Trim(empresa.Bairro) & " - " & Trim(empresa.Cidade) & " - " & Trim(empresa.Estado) & " CEP:" & Trim(empresa.Cep)
                 page.AddCB_MM(9, New RepString(fnt, strPagamento))
                 strTel = "Fone: " & Trim(empresa.Fone)

@@ -53,7 +53,7 @@ Public Class RetiraTests
         Assert.Empty(Caixas.Textos)
         Assert.Contains(Dados.Pasta & "emp01.mdb", CStr(RetiraModulo.ConnectionString).Replace("\", "/"))
         Assert.Equal(Dados.Pasta, RetiraModulo.PastaSistema.Replace("\", "/"))
-        Assert.Equal("EMPRESA DEMONSTRAÇÃO LTDA", CType(Partes.Membro(f, "EMpresas"), Model.Empresa).c)
+        Assert.Equal("EMPRESA DEMONSTRAÇÃO LTDA", CType(Partes.Membro(f, "EMpresas"), Model.Empresa).Empresa)
         Assert.Equal("1", CStr(f.cbxSelecionaEmpresa.SelectedValue))
         f.Close()
     End Sub

@@ -32,7 +32,7 @@ Public Class Empresa
     Private Function AtualizaCampos() As Model.Empresa
         Dim empresa As New Model.Empresa
         empresa.Código = Campo("código")
-        empresa.c = Campo("Empresa")
+        empresa.Empresa = Campo("Empresa")
         empresa.cgc = Campo("cgc")
         empresa.IEstadual = Campo("IEstadual")
         empresa.Endereço = Campo("Endereço")

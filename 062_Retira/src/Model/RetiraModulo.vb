@@ -31,7 +31,7 @@ Namespace Model
 
     Public Class Empresa
         Public Código As String
-        Public c As String
+        Public Empresa As String
         Public cgc As String
         Public IEstadual As String
         Public Endereço As String
