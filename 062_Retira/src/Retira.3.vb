@@ -206,7 +206,7 @@ Partial Public Class Retira
             Cep = Trim(endereço.CEP)
         End If
         If telefone IsNot Nothing Then
-            Fone = Trim(telefone.d)
+            Fone = Trim(telefone.Telefone)
         End If
 
 

@@ -82,7 +82,7 @@ Public Class RetiraTests
                          End Sub
         Partes.Chamar(f, "Retira_KeyDown", f, New KeyEventArgs(Keys.F3))
         Assert.Equal("ALUNO UM", f.txtNome.Text)
-        Assert.Equal("1133334444", CType(Partes.Membro(f, "telefone"), Model.Telefone).d)
+        Assert.Equal("1133334444", CType(Partes.Membro(f, "telefone"), Model.Telefone).Telefone)
         Assert.Equal(2, f.dgvRetira.Rows.Count)
         f.Close()
     End Sub

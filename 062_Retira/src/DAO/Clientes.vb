@@ -41,7 +41,7 @@ Public Class Clientes
             Dim telefone As New Model.Telefone
             telefone.CodCli = MyDR("codcli")
             telefone.Codigo = 1
-            telefone.d = Campo("telefone")
+            telefone.Telefone = Campo("telefone")
             telefone.Contato = Campo("contato")
             Return Fechar(telefone)
         End If

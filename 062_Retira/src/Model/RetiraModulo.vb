@@ -211,7 +211,7 @@ Namespace Model
         Public CodCli As Integer
         Public Codigo As Integer
         Public Descricao As String
-        Public d As String
+        Public Telefone As String
         Public Contato As String
         Public Ramal As String
     End Class
