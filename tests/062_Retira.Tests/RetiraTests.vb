@@ -53,7 +53,7 @@ Public Class RetiraTests
         Assert.Empty(Caixas.Textos)
         Assert.Contains(Dados.Pasta & "emp01.mdb", CStr(RetiraModulo.ConnectionString).Replace("\", "/"))
         Assert.Equal(Dados.Pasta, RetiraModulo.PastaSistema.Replace("\", "/"))
-        Assert.Equal("EMPRESA DEMONSTRAÇÃO LTDA", CType(Partes.Membro(f, "EMpresas"), Model.Empresa).c)
+        Assert.Equal("EMPRESA DEMONSTRAÇÃO LTDA", CType(Partes.Membro(f, "EMpresas"), Model.Empresa).Empresa)
         Assert.Equal("1", CStr(f.cbxSelecionaEmpresa.SelectedValue))
         f.Close()
     End Sub
@@ -82,7 +82,7 @@ Public Class RetiraTests
                          End Sub
         Partes.Chamar(f, "Retira_KeyDown", f, New KeyEventArgs(Keys.F3))
         Assert.Equal("ALUNO UM", f.txtNome.Text)
-        Assert.Equal("1133334444", CType(Partes.Membro(f, "telefone"), Model.Telefone).d)
+        Assert.Equal("1133334444", CType(Partes.Membro(f, "telefone"), Model.Telefone).Telefone)
         Assert.Equal(2, f.dgvRetira.Rows.Count)
         f.Close()
     End Sub
