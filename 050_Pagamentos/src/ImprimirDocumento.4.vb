@@ -85,14 +85,14 @@ Partial Public Class ImprimirDocumento
                         ' the subtotal goes 30 units below the previous row, whose position yPos
                         ' still holds.
                         If yPos >= 0 And yPos <= 100 Then
-                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & If(DiaFornecedor = "Fornecedor", CStr(DataComparação), FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 450, yPos + 202, New StringFormat)
+                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & If(DiaFornecedor = "Fornecedor", DataComparação, FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 450, yPos + 202, New StringFormat)
                             ' DirectionRightToLeft makes the text end at the given x, so amounts
                             ' of any width align on the right at leftMargin + 760. With
                             ' "###,##0.00", 1234.5 prints as 1,234.50, using the current culture's
                             ' separators.
                             e.Graphics.DrawString(Format(SomaValorDia, "###,##0.00").ToString(), Fonte_Arial9, Brushes.Black, leftMargin + 760, yPos + 202, format1)
                         Else
-                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & If(DiaFornecedor = "Fornecedor", CStr(DataComparação), FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 450, yPos + 30, New StringFormat)
+                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & If(DiaFornecedor = "Fornecedor", DataComparação, FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 450, yPos + 30, New StringFormat)
                             e.Graphics.DrawString(Format(SomaValorDia, "###,##0.00").ToString(), Fonte_Arial9, Brushes.Black, leftMargin + 760, yPos + 30, format1)
                         End If
                     End If
@@ -231,10 +231,10 @@ Partial Public Class ImprimirDocumento
                     format1.FormatFlags = StringFormatFlags.DirectionRightToLeft
                     If SomaValorDia <> "0" Then
                         If yPos >= 0 And yPos <= 100 Then
-                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & If(DiaFornecedor = "Fornecedor", CStr(DataComparação), FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 450, yPos + 205, New StringFormat)
+                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & If(DiaFornecedor = "Fornecedor", DataComparação, FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 450, yPos + 205, New StringFormat)
                             e.Graphics.DrawString(Format(SomaValorDia, "###,##0.00").ToString(), Fonte_Arial9, Brushes.Black, leftMargin + 760, yPos + 205, format1)
                         Else
-                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & If(DiaFornecedor = "Fornecedor", CStr(DataComparação), FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 450, yPos + 30, New StringFormat)
+                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & If(DiaFornecedor = "Fornecedor", DataComparação, FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 450, yPos + 30, New StringFormat)
                             e.Graphics.DrawString(Format(SomaValorDia, "###,##0.00").ToString(), Fonte_Arial9, Brushes.Black, leftMargin + 760, yPos + 30, format1)
                         End If
                         If yPos >= 200 Then
@@ -342,10 +342,10 @@ Partial Public Class ImprimirDocumento
                     format1.FormatFlags = StringFormatFlags.DirectionRightToLeft
                     If SomaValorDia <> "0" Then
                         If yPos >= 0 And yPos <= 100 Then
-                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & If(DiaFornecedor = "Fornecedor", CStr(DataComparação), FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 560, yPos + 205, New StringFormat)
+                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & If(DiaFornecedor = "Fornecedor", DataComparação, FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 560, yPos + 205, New StringFormat)
                             e.Graphics.DrawString(Format(SomaValorDia, "###,##0.00").ToString(), Fonte_Arial9, Brushes.Black, leftMargin + 750, yPos + 205, format1)
                         Else
-                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & If(DiaFornecedor = "Fornecedor", CStr(DataComparação), FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 560, yPos + 30, New StringFormat)
+                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & If(DiaFornecedor = "Fornecedor", DataComparação, FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 560, yPos + 30, New StringFormat)
                             e.Graphics.DrawString(Format(SomaValorDia, "###,##0.00").ToString(), Fonte_Arial9, Brushes.Black, leftMargin + 750, yPos + 30, format1)
                         End If
                     End If
@@ -390,10 +390,10 @@ Partial Public Class ImprimirDocumento
                     format1.FormatFlags = StringFormatFlags.DirectionRightToLeft
                     If SomaValorDia <> "0" Then
                         If yPos >= 0 And yPos <= 100 Then
-                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & If(DiaFornecedor = "Fornecedor", CStr(DataComparação), FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 560, yPos + 205, New StringFormat)
+                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & If(DiaFornecedor = "Fornecedor", DataComparação, FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 560, yPos + 205, New StringFormat)
                             e.Graphics.DrawString(Format(SomaValorDia, "###,##0.00").ToString(), Fonte_Arial9, Brushes.Black, leftMargin + 750, yPos + 205, format1)
                         Else
-                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & If(DiaFornecedor = "Fornecedor", CStr(DataComparação), FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 560, yPos + 30, New StringFormat)
+                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & If(DiaFornecedor = "Fornecedor", DataComparação, FormatDateTime(DataComparação, DateFormat.ShortDate)) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 560, yPos + 30, New StringFormat)
                             e.Graphics.DrawString(Format(SomaValorDia, "###,##0.00").ToString(), Fonte_Arial9, Brushes.Black, leftMargin + 750, yPos + 30, format1)
                         End If
                     End If
@@ -432,13 +432,13 @@ Partial Public Class ImprimirDocumento
                     format1.FormatFlags = StringFormatFlags.DirectionRightToLeft
                     If SomaValorDia <> "0" Then
                         If yPos >= 0 And yPos <= 100 Then
-                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & CStr(DataComparação) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 560, yPos + 205, New StringFormat)
+                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & DataComparação & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 560, yPos + 205, New StringFormat)
                             e.Graphics.DrawString(Format(SomaValorDia, "###,##0.00").ToString(), Fonte_Arial9, Brushes.Black, leftMargin + 770, yPos + 205, format1)
                             ' Three more lines follow the subtotal, so a month break costs four
                             ' lines of count in all.
                             count += 3
                         Else
-                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & CStr(DataComparação) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 560, yPos + 30, New StringFormat)
+                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & DataComparação & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 560, yPos + 30, New StringFormat)
                             e.Graphics.DrawString(Format(SomaValorDia, "###,##0.00").ToString(), Fonte_Arial9, Brushes.Black, leftMargin + 770, yPos + 30, format1)
                             count += 3
                         End If
@@ -472,10 +472,10 @@ Partial Public Class ImprimirDocumento
                     format1.FormatFlags = StringFormatFlags.DirectionRightToLeft
                     If SomaValorDia <> "0" Then
                         If yPos >= 0 And yPos <= 100 Then
-                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & CStr(DataComparação) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 560, yPos + 205, New StringFormat)
+                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & DataComparação & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 560, yPos + 205, New StringFormat)
                             e.Graphics.DrawString(Format(SomaValorDia, "###,##0.00").ToString(), Fonte_Arial9, Brushes.Black, leftMargin + 770, yPos + 205, format1)
                         Else
-                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & CStr(DataComparação) & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 560, yPos + 30, New StringFormat)
+                            e.Graphics.DrawString("Total do " & DiaFornecedor & " " & DataComparação & ":".ToString(), Fonte_Arial9_Bold, Brushes.Black, leftMargin + 560, yPos + 30, New StringFormat)
                             e.Graphics.DrawString(Format(SomaValorDia, "###,##0.00").ToString(), Fonte_Arial9, Brushes.Black, leftMargin + 770, yPos + 30, format1)
                         End If
                     End If
