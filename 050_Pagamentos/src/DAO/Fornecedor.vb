@@ -1,6 +1,6 @@
 Imports System.Data
 Imports System.Data.OleDb
-Imports NotaFiscalEntrada.Model
+Imports Pagamentos.Model
 
 Namespace DAO
 ''' <summary>
