@@ -1,5 +1,5 @@
 Imports System.Data.OleDb
-Imports Recebimentos.Model
+Imports Pagamentos.Model
 
 Namespace DAO
 
