@@ -1,6 +1,6 @@
 Namespace DAO
 ''' <summary>
-''' The rest of DAO.Fornecedor (048_NotaFiscalEntrada/src/DAO/Fornecedor.vb, built here too): the
+''' The rest of DAO.Fornecedor (DAO/Fornecedor.vb, after 048's): the
 ''' look-up by company name that BLL.Fornecedor calls.
 ''' </summary>
 Partial Public Class Fornecedor
