@@ -90,7 +90,7 @@ Public Class ExplorarFornecedores
         FrmMenu.txtCodFor.Focus()
         FrmMenu.txtCodFor.Text = Convert.ToString(DataGridView1.CurrentRow.Cells(0).Value)
         FrmMenu.txtNomeFor.Text = Convert.ToString(DataGridView1.CurrentRow.Cells(1).Value)
-        ' Closes, unlike the client lookup, which only hides.
+        ' Closes, as the client lookup does.
         Me.Close()
 
     End Sub
