@@ -11,9 +11,9 @@ Partial Public Class FrmMenu
     ''' with group subtotals and grand totals into a PDF and opens it.
     ''' </summary>
     Public Sub MovimentodeVendasLinhaSetorMarcaSintético()
-        Dim WDm As New OleDbConnection
-        WDm.ConnectionString = ConnectionString
-        Dim CmmX As OleDbCommand = WDm.CreateCommand
+        Dim Con As New OleDbConnection
+        Con.ConnectionString = ConnectionString
+        Dim cmd As OleDbCommand = Con.CreateCommand
         ' Only the "SQL" value takes this branch. Any other value uses the # date syntax branch.
         If TipoBcoDados = "SQL" Then
             mysql = " Select codpro,estoque_descrição,sum(qte) as Qte,sum(qte*valunitário) as Total "
@@ -32,7 +32,7 @@ Partial Public Class FrmMenu
                 mysql = mysql & " And linha_descricao = ? "
                 ' OleDb binds parameters by position, not by name, so the AddWithValue calls must
                 ' run in the same order as the ? marks they fill: linha, then setor, then marca.
-                CmmX.Parameters.AddWithValue("@linha", Combolinha.Text)
+                cmd.Parameters.AddWithValue("@linha", Combolinha.Text)
                 ' TítuloRelatório is appended to here and not reset. The header shows whatever it
                 ' already held followed by each chosen filter.
                 TítuloRelatório = TítuloRelatório & " - " & Combolinha.Text
@@ -40,13 +40,13 @@ Partial Public Class FrmMenu
             If CheckSetor.Checked = True Then
                 mysql = mysql & " And setor_codigo = estoque_setor "
                 mysql = mysql & " And setor_descricao = ? "
-                CmmX.Parameters.AddWithValue("@setor", ComboSetor.Text)
+                cmd.Parameters.AddWithValue("@setor", ComboSetor.Text)
                 TítuloRelatório = TítuloRelatório & " - " & ComboSetor.Text
             End If
             If CheckMarca.Checked = True Then
                 mysql = mysql & " And marca.código = estoque_marca "
                 mysql = mysql & " And marca = ? "
-                CmmX.Parameters.AddWithValue("@marca", ComboMarca.Text)
+                cmd.Parameters.AddWithValue("@marca", ComboMarca.Text)
                 TítuloRelatório = TítuloRelatório & " - " & ComboMarca.Text
             End If
             ' Every selected column that is not summed must also be grouped, so this list is
@@ -67,7 +67,7 @@ Partial Public Class FrmMenu
             If CheckLinha.Checked = True Then
                 mysql = mysql & " And linha_codigo = estoque_linha "
                 mysql = mysql & " And linha_descricao = ? "
-                CmmX.Parameters.AddWithValue("@linha", Combolinha.Text)
+                cmd.Parameters.AddWithValue("@linha", Combolinha.Text)
                 TítuloRelatório = TítuloRelatório & " - " & Combolinha.Text
             Else
                 mysql = mysql & " And linha_codigo = estoque_linha "
@@ -75,7 +75,7 @@ Partial Public Class FrmMenu
             If CheckSetor.Checked = True Then
                 mysql = mysql & " And setor_codigo = estoque_setor "
                 mysql = mysql & " And setor_descricao = ? "
-                CmmX.Parameters.AddWithValue("@setor", ComboSetor.Text)
+                cmd.Parameters.AddWithValue("@setor", ComboSetor.Text)
                 TítuloRelatório = TítuloRelatório & " - " & ComboSetor.Text
             Else
                 ' Setor is always listed in FROM here, so it is joined to the product even when no
@@ -85,7 +85,7 @@ Partial Public Class FrmMenu
             If CheckMarca.Checked = True Then
                 mysql = mysql & " And marca.código = estoque_marca "
                 mysql = mysql & " And marca = ? "
-                CmmX.Parameters.AddWithValue("@marca", ComboMarca.Text)
+                cmd.Parameters.AddWithValue("@marca", ComboMarca.Text)
                 TítuloRelatório = TítuloRelatório & " - " & ComboMarca.Text
             Else
                 ' Marca is always listed in FROM here, so it is joined to the product even when no
@@ -96,9 +96,9 @@ Partial Public Class FrmMenu
             'Alterado
             mysql = mysql & " order by codpro "
         End If
-        WDm.Open()
-        CmmX.CommandText = mysql
-        Dim DtrX As OleDbDataReader = CmmX.ExecuteReader()
+        Con.Open()
+        cmd.CommandText = mysql
+        Dim dr2 As OleDbDataReader = cmd.ExecuteReader()
         ' The wait cursor stays on while the PDF is being built and is restored at the end.
         Cursor = Cursors.WaitCursor
         Dim rep As Root.Reports.Report = New Root.Reports.Report(New PdfFormatter())
@@ -159,34 +159,34 @@ Partial Public Class FrmMenu
         Dim TotalodoSetor As Decimal = 0
         Dim TotaldaMarca As Decimal = 0
         Dim Total As Decimal = 0
-        Do While DtrX.Read = True
+        Do While dr2.Read = True
             'alterado
             If CheckLinha.Checked = True Then
                 ' An empty name means this is the first row, so the group heading is printed and
                 ' its running total starts at zero.
                 If NomeLinha = "" Then
                     y = y + 3
-                    page.AddLT_MM(5, y, New Root.Reports.RepString(TimesRoman8, DtrX.Item("Linha_descricao")))
+                    page.AddLT_MM(5, y, New Root.Reports.RepString(TimesRoman8, dr2.Item("Linha_descricao")))
                     y = y + 5
-                    NomeLinha = DtrX.Item("Linha_descricao")
+                    NomeLinha = dr2.Item("Linha_descricao")
                     Totaldalinha = 0
                 End If
             End If
             If CheckSetor.Checked = True Then
                 If NomeSetor = "" Then
                     y = y + 3
-                    page.AddLT_MM(5, y, New Root.Reports.RepString(TimesRoman8, DtrX.Item("setor_descricao")))
+                    page.AddLT_MM(5, y, New Root.Reports.RepString(TimesRoman8, dr2.Item("setor_descricao")))
                     y = y + 5
-                    NomeSetor = DtrX.Item("setor_descricao")
+                    NomeSetor = dr2.Item("setor_descricao")
                     TotalodoSetor = 0
                 End If
             End If
             If CheckMarca.Checked = True Then
                 If NomeMarca = "" Then
                     y = y + 3
-                    page.AddLT_MM(5, y, New Root.Reports.RepString(TimesRoman8, DtrX.Item("marca")))
+                    page.AddLT_MM(5, y, New Root.Reports.RepString(TimesRoman8, dr2.Item("marca")))
                     y = y + 5
-                    NomeMarca = DtrX.Item("marca")
+                    NomeMarca = dr2.Item("marca")
                     TotaldaMarca = 0
                 End If
             End If
@@ -194,7 +194,7 @@ Partial Public Class FrmMenu
                 ' When the line changes, the sector, brand and line subtotals are printed in that
                 ' order, but only the line total is reset here. The sector and brand totals reset
                 ' below, only if their own names also changed.
-                If NomeLinha <> DtrX.Item("Linha_descricao") Then
+                If NomeLinha <> dr2.Item("Linha_descricao") Then
                     y = y + 3
                     page.AddRT_MM(180, y, New Root.Reports.RepString(TimesRoman8, FormatNumber(TotalodoSetor, 2)))
                     y = y + 3
@@ -203,43 +203,43 @@ Partial Public Class FrmMenu
                     page.AddRT_MM(180, y, New Root.Reports.RepString(TimesRoman8, FormatNumber(Totaldalinha, 2)))
                     Totaldalinha = 0
                     y = y + 5
-                    page.AddLT_MM(5, y, New Root.Reports.RepString(TimesRoman8, DtrX.Item("Linha_descricao")))
+                    page.AddLT_MM(5, y, New Root.Reports.RepString(TimesRoman8, dr2.Item("Linha_descricao")))
                     y = y + 5
-                    NomeLinha = DtrX.Item("Linha_descricao")
+                    NomeLinha = dr2.Item("Linha_descricao")
                 End If
             End If
             If CheckSetor.Checked = True Then
-                If NomeSetor <> DtrX.Item("setor_descricao") Then
+                If NomeSetor <> dr2.Item("setor_descricao") Then
                     y = y + 2
                     page.AddRT_MM(180, y, New Root.Reports.RepString(TimesRoman8, FormatNumber(TotalodoSetor, 2)))
                     TotalodoSetor = 0
                     y = y + 5
-                    page.AddLT_MM(20, y, New Root.Reports.RepString(TimesRoman8, DtrX.Item("setor_descricao")))
+                    page.AddLT_MM(20, y, New Root.Reports.RepString(TimesRoman8, dr2.Item("setor_descricao")))
                     y = y + 5
-                    NomeSetor = DtrX.Item("setor_descricao")
+                    NomeSetor = dr2.Item("setor_descricao")
                 End If
             End If
             If CheckMarca.Checked = True Then
-                If NomeMarca <> DtrX.Item("marca") Then
+                If NomeMarca <> dr2.Item("marca") Then
                     y = y + 2
                     page.AddRT_MM(180, y, New Root.Reports.RepString(TimesRoman8, FormatNumber(TotaldaMarca, 2)))
                     TotaldaMarca = 0
                     y = y + 5
-                    page.AddLT_MM(40, y, New Root.Reports.RepString(TimesRoman8, DtrX.Item("marca")))
+                    page.AddLT_MM(40, y, New Root.Reports.RepString(TimesRoman8, dr2.Item("marca")))
                     y = y + 5
-                    NomeMarca = DtrX.Item("marca")
+                    NomeMarca = dr2.Item("marca")
                 End If
             End If
 
-            page.AddRT_MM(30, y, New Root.Reports.RepString(TimesRoman8, DtrX.Item("CodPro"))) 'Impressão dos Valores
-            page.AddLT_MM(40, y, New Root.Reports.RepString(TimesRoman8, Mid(DtrX.Item("estoque_descrição"), 1, 60)))
-            page.AddRT_MM(150, y, New Root.Reports.RepString(TimesRoman8, DtrX.Item("Qte")))
+            page.AddRT_MM(30, y, New Root.Reports.RepString(TimesRoman8, dr2.Item("CodPro"))) 'Impressão dos Valores
+            page.AddLT_MM(40, y, New Root.Reports.RepString(TimesRoman8, Mid(dr2.Item("estoque_descrição"), 1, 60)))
+            page.AddRT_MM(150, y, New Root.Reports.RepString(TimesRoman8, dr2.Item("Qte")))
             ' Qte can be null. A null quantity is printed but left out of the quantity total.
-            If Not IsDBNull(DtrX.Item("Qte")) Then TotalQtde = TotalQtde + CDec(DtrX.Item("Qte"))
+            If Not IsDBNull(dr2.Item("Qte")) Then TotalQtde = TotalQtde + CDec(dr2.Item("Qte"))
             ' FormatNumber rounds to two places before the value goes back into a Decimal.
             ' Subtotals and grand totals therefore add rounded amounts: 1.004 + 1.004 adds as 1.00
             ' + 1.00 = 2.00, not 2.008.
-            Total = FormatNumber(DtrX.Item("total"), 2)
+            Total = FormatNumber(dr2.Item("total"), 2)
             page.AddRT_MM(180, y, New Root.Reports.RepString(TimesRoman8, FormatNumber(Total, 2)))
             Totaldalinha = Totaldalinha + Total 'Alterado
             TotalodoSetor = TotalodoSetor + Total
@@ -270,8 +270,8 @@ Partial Public Class FrmMenu
         page.AddRT_MM(150, y, New Root.Reports.RepString(TimesRoman8, TotalQtde))
         page.AddRT_MM(180, y, New Root.Reports.RepString(TimesRoman8, FormatNumber(TotalVendas, 2)))
         ' All rows have been read by now, so the connection can close before the file is written.
-        If WDm.State = ConnectionState.Open Then
-            WDm.Close()
+        If Con.State = ConnectionState.Open Then
+            Con.Close()
         End If
         ' If the totals row pushed y past 280, the page is closed and the final footer goes onto a
         ' fresh page.
