@@ -237,7 +237,7 @@ Public Class GerenciarXML
         ' LinhasporPágina is the vertical position in millimetres on the current page, not a count
         ' of lines.
         LinhasporPágina = 10   'inicializa
-        Pagina.AddCB_MM(5, New RepString(FEmpresa, Empresas.b))
+        Pagina.AddCB_MM(5, New RepString(FEmpresa, Empresas.Empresa))
         endereco = Trim(Empresas.Endereço) & "," & Trim(Empresas.Numero) & " - " & Trim(Empresas.Bairro) & " - " & Trim(Empresas.Cidade) & " - " & Trim(Empresas.Estado) & " CEP:" & Trim(Empresas.Cep)
         Pagina.AddCB_MM(9, New RepString(FTitulo001, endereco))
         fone = "Fone: " & Trim(Empresas.Fone)
@@ -493,8 +493,8 @@ Public Class GerenciarXML
         Dim PathColocarXML = PastaSistema & "\Nfe\XML\" & Format(Month(Data1.Value), "00") & "-" & Year(Data1.Value) & "\"
 
         ws_NOTFIS = "000" 'Cabeçalho
-        ws_NOTFIS = ws_NOTFIS & Mid(Empresas.b, 1, 35)
-        ws_NOTFIS = ws_NOTFIS & Mid(Empresas.b, 1, 35)
+        ws_NOTFIS = ws_NOTFIS & Mid(Empresas.Empresa, 1, 35)
+        ws_NOTFIS = ws_NOTFIS & Mid(Empresas.Empresa, 1, 35)
         ' With dd/MM/yyyy short dates this gives 8 digits, and ShortTime below gives 4. Both
         ' depend on the culture.
         ws_NOTFIS = ws_NOTFIS & FormatDateTime(Today, DateFormat.ShortDate).Replace("/", "")
@@ -517,7 +517,7 @@ Public Class GerenciarXML
         ws_NOTFIS = ws_NOTFIS & Mid(EliminaPontoseBarras(Empresas.Cep), 1, 9)
         ws_NOTFIS = ws_NOTFIS & "ESTADO=" & Mid(EliminaPontoseBarras(Empresas.Estado), 1, 2)
         ws_NOTFIS = ws_NOTFIS & FormatDateTime(Today, DateFormat.ShortDate).Replace("/", "")
-        ws_NOTFIS = ws_NOTFIS & Mid(EliminaPontoseBarras(Empresas.b), 1, 40)
+        ws_NOTFIS = ws_NOTFIS & Mid(EliminaPontoseBarras(Empresas.Empresa), 1, 40)
         ws_NOTFIS = ws_NOTFIS & Mid(EliminaPontoseBarras(Empresas.Ibge), 1, 2)
         ws_NOTFIS = ws_NOTFIS & Mid(EliminaPontoseBarras(Empresas.Ibge), 1, 10)
         ws_NOTFIS = ws_NOTFIS & Space(67)
@@ -530,7 +530,7 @@ Public Class GerenciarXML
         ws_NOTFIS = ws_NOTFIS & Mid(EliminaPontoseBarras(Empresas.Cep), 1, 9)
         ws_NOTFIS = ws_NOTFIS & "ESTADO=" & Mid(EliminaPontoseBarras(Empresas.Estado), 1, 2)
         ws_NOTFIS = ws_NOTFIS & FormatDateTime(Today, DateFormat.ShortDate).Replace("/", "")
-        ws_NOTFIS = ws_NOTFIS & Mid(EliminaPontoseBarras(Empresas.b), 1, 40)
+        ws_NOTFIS = ws_NOTFIS & Mid(EliminaPontoseBarras(Empresas.Empresa), 1, 40)
         ws_NOTFIS = ws_NOTFIS & Mid(EliminaPontoseBarras(Empresas.Ibge), 1, 2)
         ws_NOTFIS = ws_NOTFIS & Mid(EliminaPontoseBarras(Empresas.Ibge), 1, 10)
         ws_NOTFIS = ws_NOTFIS & Space(67)

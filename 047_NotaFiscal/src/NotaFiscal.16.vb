@@ -362,7 +362,7 @@ Partial Public Class NotaFiscal
             If Telefone Is Nothing Then
                 ContatoX = ""
             Else
-                ContatoX = RetornaNúmero(Telefone.c)
+                ContatoX = RetornaNúmero(Telefone.Telefone)
             End If
 
             ' Only the last instalment decides indPag, because each pass overwrites the value. A
@@ -2003,7 +2003,7 @@ Partial Public Class NotaFiscal
                 If Not ListaTelefones Is Nothing Then
                     Obs = Obs & " - TELEFONES: "
                     For x As Integer = 0 To ListaTelefones.Count - 1
-                        Obs = Obs & ListaTelefones(x).c & " / "
+                        Obs = Obs & ListaTelefones(x).Telefone & " / "
                     Next
                 End If
             End If

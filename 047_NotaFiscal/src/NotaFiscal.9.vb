@@ -16,7 +16,7 @@ Partial Public Class NotaFiscal
         ' fixed cutoff are counted.
         If Fu_le_Meuini("notafiscal", "Multiusuario", 3).Trim.ToUpper = "S" Then
             Conexao = New OleDbConnection(ConnectionString)
-            If Empresas.b.ToUpper.Contains("ZALDENIX") Then
+            If Empresas.Empresa.ToUpper.Contains("ZALDENIX") Then
                 MySql = "select max(val(número)) as UltimaNota from fatura where  emissão > #2017/01/01# "
             Else
                 MySql = "select max(número) as UltimaNota from fatura where natureza <>'NFC-e' and emissão > #2017/01/01#"
@@ -49,7 +49,7 @@ Partial Public Class NotaFiscal
             ' from NFC-e rows, and the other branches exclude those rows.
             If ComboModelo.Text = "65 - NFC-e" Then
                 MySql = "select max(número) as número from fatura where natureza ='NFC-e' "
-            ElseIf Empresas.b.ToUpper.Contains("ZALDENIX") Then
+            ElseIf Empresas.Empresa.ToUpper.Contains("ZALDENIX") Then
                 ' val turns the stored text into a number, so the maximum is numeric rather than
                 ' alphabetical. As text, "9" sorts above "10".
                 MySql = "select max(val(número)) as número from fatura where  emissão > #2017/01/01# "

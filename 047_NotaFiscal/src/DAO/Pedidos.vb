@@ -479,7 +479,7 @@ Public Class Pedidos
         ' The address columns cep through codmunicipio are only read in this branch. In the Else
         ' branch only comprador and OCDepartamento are read, so those columns need not exist in
         ' that setup.
-        If NotaFiscalEletronica.Empresas.b.ToUpper.Contains("VERIDIANTE") Then
+        If NotaFiscalEletronica.Empresas.Empresa.ToUpper.Contains("VERIDIANTE") Then
             If IsDBNull(MyDR("cep")) Then
                 Pedido.cep = ""
             Else

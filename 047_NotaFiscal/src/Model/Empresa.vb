@@ -31,11 +31,6 @@ Public Class Empresa
     Public Porta As String
     Public Certificado As String
     ''' <summary>The company name, under the names the code reads it by.</summary>
-    Public ReadOnly Property b As String
-        Get
-            Return Empresa
-        End Get
-    End Property
     Public ReadOnly Property Razao As String
         Get
             Return Empresa
