@@ -1,7 +1,7 @@
 Namespace Model
 Public Class Empresa
     Public Código As String
-    Public a As String
+    Public Empresa As String
     Public cgc As String
     Public IEstadual As String
     Public Endereço As String
