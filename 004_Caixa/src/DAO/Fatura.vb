@@ -61,7 +61,7 @@ Public Class Fatura
         Finally
             ' State 1 is ConnectionState.Open. Finally runs after the return value has been built,
             ' so the object is already complete.
-            If Conexao.State = 1 Then
+            If Conexao.State = ConnectionState.Open Then
                 Conexao.Close()
             End If
         End Try

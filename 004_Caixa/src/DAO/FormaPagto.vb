@@ -52,7 +52,7 @@ Public Class FormaPagto
             ' The exception goes to the caller, and Finally still closes the connection first.
             Throw ex
         Finally
-            If Conexao.State = 1 Then
+            If Conexao.State = ConnectionState.Open Then
                 Conexao.Close()
             End If
         End Try
@@ -82,7 +82,7 @@ Public Class FormaPagto
             MsgBox("Erro: " & Err.Description)
             Return Nothing
         Finally
-            If Conexao.State = 1 Then
+            If Conexao.State = ConnectionState.Open Then
                 Conexao.Close()
             End If
         End Try
