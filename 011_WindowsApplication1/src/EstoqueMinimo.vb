@@ -171,7 +171,7 @@ Public Class EstoqueMinimo
             Throw
         Finally
             ' State 1 is ConnectionState.Open.
-            If Conexao.State = 1 Then Conexao.Close()
+            If Conexao.State = ConnectionState.Open Then Conexao.Close()
         End Try
 
     End Sub
@@ -211,7 +211,7 @@ Public Class EstoqueMinimo
             Me.Cursor = Cursors.Default  ' restaura o cursor padrão
             MsgBox("Erro ao atualizar status " & Err.Description, MsgBoxStyle.Critical, "Garmevio")
         Finally
-            If Conexao.State = 1 Then Conexao.Close()
+            If Conexao.State = ConnectionState.Open Then Conexao.Close()
         End Try
 
     End Sub
