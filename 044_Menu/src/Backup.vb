@@ -96,7 +96,7 @@ Public Class Backup
             ' A failure only shows a message; progress still reaches 100 and the form closes.
             Try
                 Conexao = New OleDbConnection(ConnectionString)
-                If Conexao.State = 0 Then Conexao.Open()
+                If Conexao.State = ConnectionState.Closed Then Conexao.Open()
                 cmd = New OleDbCommand(MySql, Conexao)
                 cmd.ExecuteNonQuery()
 
