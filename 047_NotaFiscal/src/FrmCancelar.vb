@@ -146,7 +146,7 @@ Public Class FrmCancelar
 
                     Try
                         ConexaoGarmevio = New OleDb.OleDbConnection(ConnectionString)
-                        If ConexaoGarmevio.State = 0 Then ConexaoGarmevio.Open()
+                        If ConexaoGarmevio.State = ConnectionState.Closed Then ConexaoGarmevio.Open()
 
                         MySql = " update fatura set flag='C',Motivo=?,Protocolo=?,Status=? where número =?"
 
@@ -187,7 +187,7 @@ Public Class FrmCancelar
                     End If
 
                     ConexaoNfe = New OleDb.OleDbConnection(ConnectionStringNfe)
-                    If ConexaoNfe.State = 0 Then ConexaoNfe.Open()
+                    If ConexaoNfe.State = ConnectionState.Closed Then ConexaoNfe.Open()
                     Try
                         MySql = " insert into ocorrencias(númerodanota,tipoevento,númeroevento,seqevento,DataOcorrencia,Ocorrencia,DataRegistro,CodigoEvento,Protocolo,Status,DescricaoEvento) values "
                         MySql = MySql & "(?,'CAN','" & Format(Int32.Parse(PróximoEvento), "000") & "','" & Format(Int32.Parse(PróximoEvento), "00") & "','"
@@ -390,7 +390,7 @@ Public Class FrmCancelar
                 Me.Cursor = Cursors.Default
                 If ws_ok = True Then
                     ConexaoNfe = New OleDb.OleDbConnection(ConnectionStringNfe)
-                    If ConexaoNfe.State = 0 Then ConexaoNfe.Open()
+                    If ConexaoNfe.State = ConnectionState.Closed Then ConexaoNfe.Open()
                     Try
                         MySql = " insert into ocorrencias(númerodanota,tipoevento,númeroevento,seqevento,DataOcorrencia,Ocorrencia,DataRegistro,CodigoEvento,Protocolo,Status,DescricaoEvento) values "
                         MySql = MySql & "(?,'CCE','" & Format(Int32.Parse(Sequencial), "000") & "','" & Format(Int32.Parse(Sequencial), "00") & "','"

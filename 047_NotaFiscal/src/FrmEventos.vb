@@ -67,7 +67,7 @@ Public Class FrmEventos
 
         ' A new connection is opened for each save and closed in Finally.
         NotaFiscalEletronica.ConexaoNfe = New OleDbConnection(NotaFiscalEletronica.ConnectionStringNfe)
-        If NotaFiscalEletronica.ConexaoNfe.State = 0 Then
+        If NotaFiscalEletronica.ConexaoNfe.State = ConnectionState.Closed Then
             NotaFiscalEletronica.ConexaoNfe.Open()
         End If
         Try

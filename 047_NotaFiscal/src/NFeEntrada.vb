@@ -385,7 +385,7 @@ Public Class NFeEntrada
                     Conexao = New OleDb.OleDbConnection(ConnectionString)
                     ' Each installment opens its own connection. State 0 is Closed, and a new
                     ' connection is always closed, so it is always opened here.
-                    If Conexao.State = 0 Then Conexao.Open()
+                    If Conexao.State = ConnectionState.Closed Then Conexao.Open()
                     ' Val reduces the supplier code to a number before it is joined into the SQL
                     ' text. The installment number goes in through the ? placeholder, which OleDb
                     ' fills by position, not by the @duplicata name.

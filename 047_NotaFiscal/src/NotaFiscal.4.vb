@@ -22,7 +22,7 @@ Partial Public Class NotaFiscal
         End If
         If ws_erro = 1 Then Exit Sub
         Conexao = New OleDb.OleDbConnection(ConnectionString)
-        If Conexao.State = 0 Then
+        If Conexao.State = ConnectionState.Closed Then
             Conexao.Open()
         End If
         If TipoBcoDados = "SQL" Then
@@ -589,7 +589,7 @@ Partial Public Class NotaFiscal
         If DataGridView2.Rows.Count > 0 Then
             AtualizarDuplicatas()
             If ws_erro = 1 Then Exit Sub
-            If Conexao.State = 0 Then
+            If Conexao.State = ConnectionState.Closed Then
                 Conexao.Open()
             End If
             For X = 0 To ListadeDuplicatas.Count - 1

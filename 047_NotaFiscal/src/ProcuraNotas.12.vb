@@ -48,7 +48,7 @@ Partial Public Class ProcuraNotas
                 Obs.Text = Obs.Text & "- Localizando e-mail do cliente..." & vbNewLine
                 Me.Refresh()
                 ConexaoGarmevio = New OleDbConnection(ConnectionString)
-                If ConexaoGarmevio.State = 0 Then ConexaoGarmevio.Open()
+                If ConexaoGarmevio.State = ConnectionState.Closed Then ConexaoGarmevio.Open()
 
                 MySql = "select * from clientes where codigocliente = ?"
                 cmd = New OleDbCommand(MySql, ConexaoGarmevio)

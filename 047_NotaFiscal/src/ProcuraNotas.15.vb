@@ -174,7 +174,7 @@ Partial Public Class ProcuraNotas
                         Dim PathCartadeCorrecao As String
                         PathCartadeCorrecao = App_Path() & "\nfe\xml\Correção\"
                         ConexaoNfe = New OleDb.OleDbConnection(ConnectionStringNfe)
-                        If ConexaoNfe.State = 0 Then ConexaoNfe.Open()
+                        If ConexaoNfe.State = ConnectionState.Closed Then ConexaoNfe.Open()
                         Try
                             ' OleDb parameters are positional, so the AddWithValue order must
                             ' match the column list. The parameter names are ignored.
@@ -250,7 +250,7 @@ Partial Public Class ProcuraNotas
                     ' returned above.
                     If ws_ok Then
                         ConexaoNfe = New OleDb.OleDbConnection(ConnectionStringNfe)
-                        If ConexaoNfe.State = 0 Then ConexaoNfe.Open()
+                        If ConexaoNfe.State = ConnectionState.Closed Then ConexaoNfe.Open()
                         Try
                             MySql = " insert into ocorrencias(númerodanota,tipoevento,númeroevento,seqevento,DataOcorrencia,Ocorrencia,DataRegistro,CodigoEvento,Protocolo,Status,DescricaoEvento) values "
                             MySql = MySql & "(?,?,?,?,?,?,?,?,?,?,?)"

@@ -624,7 +624,7 @@ Partial Public Class ProcuraNotas
         ' as the ? marks. NFC-e rows with the same number are never updated.
         MySql = "update fatura set gnre = ?  where número = ? and natureza <> 'NFC-e' "
         ' 0 is ConnectionState.Closed. An open connection is reused as it is.
-        If Conexao.State = 0 Then
+        If Conexao.State = ConnectionState.Closed Then
             Conexao.Open()
         End If
         Try
