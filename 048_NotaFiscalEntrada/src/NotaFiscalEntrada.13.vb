@@ -17,7 +17,7 @@ Partial Public Class NotaFiscalEntrada
             MySql = " select max(estoque_codigo) as [CodigoMax] " & _
                     "from produtos "
             cmd = New OleDbCommand(MySql, Conexao)
-            If Conexao.State = 0 Then cmd.Connection.Open()
+            If Conexao.State = ConnectionState.Closed Then cmd.Connection.Open()
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             ' MAX over an empty table still returns one row, holding DBNull, so the count then
             ' starts from "00000" and the first new code is "00001".
@@ -117,7 +117,7 @@ Partial Public Class NotaFiscalEntrada
                     Try
                         Conexao = New OleDbConnection(ConnectionString)
                         cmd = New OleDbCommand(MySql, Conexao)
-                        If Conexao.State = 0 Then cmd.Connection.Open()
+                        If Conexao.State = ConnectionState.Closed Then cmd.Connection.Open()
                         cmd.ExecuteNonQuery()
                         Contador += 1
                         MeuLog.log(String.Format("{0}", Now & " - Produtos       - " & Trim(NomeDoUsuário) & Space(20 - Len(Trim(NomeDoUsuário))) & " - Criando Produto. " & Trim(ws_codigo) & " - " & MySql), PastaSistema & "LOGWALLEG.dat")
@@ -151,7 +151,7 @@ Partial Public Class NotaFiscalEntrada
                     cmd.Parameters.AddWithValue("?", CodFor.Text)
                     cmd.Parameters.AddWithValue("?", NotaFiscal.Text)
                     ' Reuses the connection from the insert when it is still open.
-                    If Conexao.State = 0 Then cmd.Connection.Open()
+                    If Conexao.State = ConnectionState.Closed Then cmd.Connection.Open()
                     cmd.ExecuteNonQuery()
                     ' Contador counts both inserts and item updates, so it is not a product count.
                     Contador += 1
@@ -175,7 +175,7 @@ Partial Public Class NotaFiscalEntrada
                         ' When the row has no original code, a blank one is stored.
                         cmd.Parameters.AddWithValue("?", DataGridView1.Rows(row.Index).Cells("codOrigFor").Value.ToString.Trim)
                         cmd.Parameters.AddWithValue("?", "1")
-                        If Conexao.State = 0 Then cmd.Connection.Open()
+                        If Conexao.State = ConnectionState.Closed Then cmd.Connection.Open()
                         cmd.ExecuteNonQuery()
                         ' The connection is closed here and again at the end of the row. The next
                         ' row's insert opens a fresh one.

@@ -25,7 +25,7 @@ Public Class CodOriginalFor
 		' Uses the shared Conexao, opening it only when closed (state 0). CloseConnection then
 		' closes it when the reader closes.
 		cmd = New OleDbCommand(mysql, Conexao)
-		If Conexao.State = 0 Then
+		If Conexao.State = ConnectionState.Closed Then
 			Conexao.Open()
 		End If
 		Try
@@ -51,7 +51,7 @@ Public Class CodOriginalFor
 	Private Function Inserir(mysql As String)
 		Dim affrows As Integer
 		cmd = New OleDbCommand(mysql, Conexao)
-		If Conexao.State = 0 Then
+		If Conexao.State = ConnectionState.Closed Then
 			Conexao.Open()
 		End If
 		Try
