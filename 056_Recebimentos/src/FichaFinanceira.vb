@@ -353,7 +353,7 @@ Public Class FichaFinanceira
             MySql = MySql & " OBS,Boleto from Recebimento,clientes,   Documentos  where  Documentos.Documento = Recebimento.Tipo  and recebimento.idcliente=clientes.codigocliente  " & ws_filtro & " order by CONVERT(DATE, vencimento)   "
 
             Conexao = New OleDb.OleDbConnection(ConnectionString)
-            If Conexao.State = 0 Then Conexao.Open()
+            If Conexao.State = ConnectionState.Closed Then Conexao.Open()
 
             da = New OleDb.OleDbDataAdapter(MySql, Conexao)
             ds = New DataSet()
@@ -364,7 +364,7 @@ Public Class FichaFinanceira
             MySql = "select IDCliente as Cliente,clientes.RazaoSocial as Nome, NumeroTitulo as [Número do Titulo], Documentos.Descrição as [Documento], Emissao as [Emissão],  Format(Valor, '###,##0.00') as [Valor], Vencimento, Pagamento,  NumOrigem as Origem, Banco, Agencia, Bordero,numbanco, CCusto as [Custo], "
             MySql = MySql & " OBS,Boleto from Recebimento,clientes, Documentos where Val(Documentos.Documento) = Recebimento.Tipo and recebimento.idcliente=clientes.codigocliente  " & ws_filtro & " order by Vencimento "
 
-            If Conexao.State = 0 Then Conexao.Open()
+            If Conexao.State = ConnectionState.Closed Then Conexao.Open()
             Conexao = New OleDb.OleDbConnection(ConnectionString)
             da = New OleDb.OleDbDataAdapter(MySql, Conexao)
             ds = New DataSet()
@@ -460,7 +460,7 @@ Public Class FichaFinanceira
             cmd = New OleDb.OleDbCommand(sql, conexaoReceber)
         End If
 
-        If conexaoReceber.State = 0 Then conexaoReceber.Open()
+        If conexaoReceber.State = ConnectionState.Closed Then conexaoReceber.Open()
         Try
             ' CloseConnection closes conexaoReceber together with the reader, and the Finally
             ' closes it in any case.
@@ -565,7 +565,7 @@ Public Class FichaFinanceira
         conexaoReceber = New OleDb.OleDbConnection(ConnectionString)
 
         Try
-            If conexaoReceber.State = 0 Then conexaoReceber.Open()
+            If conexaoReceber.State = ConnectionState.Closed Then conexaoReceber.Open()
         Catch ex As Exception
             MsgBox("Erro na Abertura do banco de Dados Receber: " & Err.Description, 0 + 16)
             Exit Sub
@@ -929,7 +929,7 @@ Public Class FichaFinanceira
                 Try
                     ' Uses the Conexao opened by GerarBoletoToolStripMenuItem_Click before it
                     ' called this method.
-                    If Conexao.State = 0 Then Conexao.Open()
+                    If Conexao.State = ConnectionState.Closed Then Conexao.Open()
                     MySql = " update recebimento set banco='077'  where numerotitulo=? and idcliente=?"
                     cmd = New OleDb.OleDbCommand(MySql, Conexao)
                     cmd.Parameters.AddWithValue("?", CStr(row.Cells(2).Value))
@@ -1007,7 +1007,7 @@ Public Class FichaFinanceira
 
                 'Atualiza última remessa
                 Try
-                    If Conexao.State = 0 Then Conexao.Open()
+                    If Conexao.State = ConnectionState.Closed Then Conexao.Open()
                     MySql = " update contacorrente set ultimaremessa ='" & Remessa & "' where conta ='2606435' AND DIGITOCONTA='9' "
                     cmd = New OleDb.OleDbCommand(MySql, Conexao)
                     cmd.ExecuteNonQuery()
@@ -1018,7 +1018,7 @@ Public Class FichaFinanceira
                 'Atualiza a remessa
                 For Each row As DataGridViewRow In DataFicha.SelectedRows
                     Try
-                        If Conexao.State = 0 Then Conexao.Open()
+                        If Conexao.State = ConnectionState.Closed Then Conexao.Open()
                         ' Writing bordero marks the title as sent in a remittance, which removes
                         ' its khaki highlight on the next refresh.
                         MySql = " update recebimento set bordero=?  where numerotitulo=? and idcliente=?"
@@ -1352,7 +1352,7 @@ Public Class FichaFinanceira
 
         Conexao = New OleDb.OleDbConnection(ConnectionString)
 
-        If Conexao.State = 0 Then Conexao.Open()
+        If Conexao.State = ConnectionState.Closed Then Conexao.Open()
 
         For Each row As DataGridViewRow In DataFicha.SelectedRows
 
@@ -1458,11 +1458,11 @@ Public Class FichaFinanceira
 
         Try
 
-            If conexaoReceber.State = 0 Then conexaoReceber.Open()
+            If conexaoReceber.State = ConnectionState.Closed Then conexaoReceber.Open()
 
             Conexao = New OleDb.OleDbConnection(ConnectionString)
 
-            If Conexao.State = 0 Then Conexao.Open()
+            If Conexao.State = ConnectionState.Closed Then Conexao.Open()
 
         Catch ex As Exception
             MsgBox("Erro na abertura do banco de dados (Receber): " & Err.Description, 0 + 16)
@@ -1487,7 +1487,7 @@ Public Class FichaFinanceira
             ws_cliente = row.Cells(0).Value
             MySql = "select * from Clientes where codigocliente =?"
 
-            If Conexao.State = 0 Then Conexao.Open()
+            If Conexao.State = ConnectionState.Closed Then Conexao.Open()
             cmd = New OleDb.OleDbCommand(MySql, Conexao)
             cmd.Parameters.AddWithValue("?", row.Cells(0).Value)
             cmd.CommandTimeout = 0
@@ -1660,7 +1660,7 @@ Public Class FichaFinanceira
 
         Conexao = New OleDb.OleDbConnection(ConnectionString)
 
-        If Conexao.State = 0 Then Conexao.Open()
+        If Conexao.State = ConnectionState.Closed Then Conexao.Open()
 
         Dim Chat As String
 

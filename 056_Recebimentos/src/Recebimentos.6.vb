@@ -18,7 +18,7 @@ Partial Public Class Recebimentos
             Exit Sub
         End If
         Conexao = New OleDbConnection(ConnectionString)
-        If Conexao.State = 0 Then
+        If Conexao.State = ConnectionState.Closed Then
             Conexao.Open()
         End If
 
@@ -37,7 +37,7 @@ Partial Public Class Recebimentos
         GravaVendedor()
         GravaRepresentante()
         GravaCCusto()
-        If Conexao.State = 0 Then
+        If Conexao.State = ConnectionState.Closed Then
             Conexao.Open()
         End If
         MySql = "select * from Recebimento where NumeroTitulo = ?"
@@ -54,7 +54,7 @@ Partial Public Class Recebimentos
             End If
         End If
 
-        If Conexao.State = 0 Then
+        If Conexao.State = ConnectionState.Closed Then
             Conexao.Open()
         End If
         MySql = "select * from Recebimento where NumeroTitulo = ? and IdCliente = " & Trim(txtCodigo.Text) & " "
