@@ -26,7 +26,7 @@ Public Class produtosDAO
             MsgBox("Erro Durante Leitura da Tabela " + NomeCampo + ".", MsgBoxStyle.Critical)
         Finally
             ' A State of 1 is ConnectionState.Open.
-            If Conexao.State = 1 Then Conexao.Close()
+            If Conexao.State = ConnectionState.Open Then Conexao.Close()
         End Try
     End Sub '                       ****************  Fim preenchercombos ***************
 
