@@ -32,7 +32,7 @@ Partial Public Class Retira
 
         RetiraModulo.Conexao = New OleDbConnection(ConnectionString)
 
-        If Conexao.State = 0 Then Conexao.Open()
+        If Conexao.State = ConnectionState.Closed Then Conexao.Open()
 
         MeuLog.log(Now & " " & Environment.MachineName & " - Usuário: " & CodigoDoUsuario & " -  Agrupando Retira do cliente: " & txtCodCliente.Text, App_Path() & "LogRetira.dat")
 
@@ -206,7 +206,7 @@ Partial Public Class Retira
 
         Try
 
-            If Conexao.State = 0 Then Conexao.Open()
+            If Conexao.State = ConnectionState.Closed Then Conexao.Open()
 
             cmd = New OleDb.OleDbCommand(Sql, Conexao)
             For Each valor As String In filtroValores

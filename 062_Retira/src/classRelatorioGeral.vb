@@ -74,7 +74,7 @@ Public Class classRelatorioGeral
     End Sub
     Sub Cabecalho_Print(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs)
         Conexao = New OleDb.OleDbConnection(CStr(ConnectionString))
-        If Conexao.State = 0 Then Conexao.Open()
+        If Conexao.State = ConnectionState.Closed Then Conexao.Open()
         If TipoBcoDados = "SQL" Then
             ' Tipo and DataR are pasted into the WHERE clause as they are, so together they must
             ' end in a form the join condition can follow.
