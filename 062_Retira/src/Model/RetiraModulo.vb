@@ -31,7 +31,7 @@ Namespace Model
 
     Public Class Empresa
         Public Código As String
-        Public c As String
+        Public Empresa As String
         Public cgc As String
         Public IEstadual As String
         Public Endereço As String
@@ -211,7 +211,7 @@ Namespace Model
         Public CodCli As Integer
         Public Codigo As Integer
         Public Descricao As String
-        Public d As String
+        Public Telefone As String
         Public Contato As String
         Public Ramal As String
     End Class
