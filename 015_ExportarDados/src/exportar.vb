@@ -248,6 +248,7 @@ Public Class exportar
 
     Private Sub IncluirProduto()
 
+        Dim valores As New List(Of Object)
         mysql = " INSERT INTO Produtos (estoque_codigo, estoque_referência,estoque_descrição,estoque_descrição2,estoque_DescrReduzida,estoque_CodBarras,Estoque_Anterior,"
         mysql &= "Entradas,Saídas,estoque_reserva,estoque_minimo,estoque_pedido,estoque_custoMédio,estoque_CustoReposição,estoque_avista,estoque_tabela,estoque_promocao,"
         mysql &= "estoque_desconto,estoque_pesoliq,estoque_pesobru,estoque_unidade,"
@@ -258,39 +259,62 @@ Public Class exportar
         mysql &= "estoque_syneza,estoque_codfor,estoque_ultqte,estoque_ultcusto,estoque_ultprazo,sittributária,decimais,icmssubsttrib,percomissao,moq)"
 
 
-        mysql &= " Values ('" & DataGridView1.Rows(Indice).Cells("estoque_codigo").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("estoque_referência").Value.ToString
-        mysql &= " ','" & DataGridView1.Rows(Indice).Cells("estoque_descrição").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("estoque_descrição2").Value.ToString & "','"
-        mysql &= DataGridView1.Rows(Indice).Cells("estoque_DescrReduzida").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("estoque_CodBarras").Value.ToString
+        mysql &= " Values (?,?"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("estoque_codigo").Value.ToString, DataGridView1.Rows(Indice).Cells("estoque_referência").Value.ToString & " "})
+        mysql &= ",?,?,"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("estoque_descrição").Value.ToString, DataGridView1.Rows(Indice).Cells("estoque_descrição2").Value.ToString})
+        mysql &= "?,?"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("estoque_DescrReduzida").Value.ToString, DataGridView1.Rows(Indice).Cells("estoque_CodBarras").Value.ToString})
 
-        mysql &= "','0','0','0','0','" & DataGridView1.Rows(Indice).Cells("estoque_minimo").Value.ToString &
-                       "','0','"
+        mysql &= ",'0','0','0','0',?,'0',"
+        valores.Add(DataGridView1.Rows(Indice).Cells("estoque_minimo").Value.ToString)
 
         If TipoBcoDados = "SQL" Then
-            mysql &= DataGridView1.Rows(Indice).Cells("estoque_custoMédio").Value.ToString.Replace(",", ".") & "','0','"
-            mysql &= DataGridView1.Rows(Indice).Cells("estoque_avista").Value.ToString.Replace(",", ".") & "','" & DataGridView1.Rows(Indice).Cells("estoque_tabela").Value.ToString.Replace(",", ".") & "','"
-            mysql &= DataGridView1.Rows(Indice).Cells("estoque_promocao").Value.ToString.Replace(",", ".") & "','" & DataGridView1.Rows(Indice).Cells("estoque_desconto").Value.ToString.Replace(",", ".") & "','"
-            mysql &= DataGridView1.Rows(Indice).Cells("estoque_pesoliq").Value.ToString.Replace(",", ".") & "','0','"
-            mysql &= DataGridView1.Rows(Indice).Cells("estoque_unidade").Value.ToString & "','"
-            mysql &= Val(DataGridView1.Rows(Indice).Cells("pacote").Value.ToString) & "'," &
-                           DataGridView1.Rows(Indice).Cells("estoque_linha").Value.ToString & ","
-            mysql &= DataGridView1.Rows(Indice).Cells("estoque_setor").Value.ToString & ",'" & DataGridView1.Rows(Indice).Cells("estoque_figura").Value.ToString
-            mysql &= "','" & DataGridView1.Rows(Indice).Cells("memo").Value.ToString & "  ','" & DataGridView1.Rows(Indice).Cells("estoque_icms").Value.ToString.Replace(",", ".")
-            mysql &= "','" & Today & "','" & DataGridView1.Rows(Indice).Cells("estoque_margem").Value.ToString.Replace(",", ".") & "','" & DataGridView1.Rows(Indice).Cells("estoque_margem2").Value.ToString.Replace(",", ".") & "','"
-            mysql &= DataGridView1.Rows(Indice).Cells("estoque_margem3").Value.ToString.Replace(",", ".") & "'," & DataGridView1.Rows(Indice).Cells("estoque_marca").Value.ToString & ",1,"
-            mysql &= DataGridView1.Rows(Indice).Cells("moeda").Value.ToString & "," & DataGridView1.Rows(Indice).Cells("estoque_local").Value.ToString & ","
+            mysql &= "?,'0',"
+            valores.Add(DataGridView1.Rows(Indice).Cells("estoque_custoMédio").Value.ToString.Replace(",", "."))
+            mysql &= "?,?,"
+            valores.AddRange({DataGridView1.Rows(Indice).Cells("estoque_avista").Value.ToString.Replace(",", "."), DataGridView1.Rows(Indice).Cells("estoque_tabela").Value.ToString.Replace(",", ".")})
+            mysql &= "?,?,"
+            valores.AddRange({DataGridView1.Rows(Indice).Cells("estoque_promocao").Value.ToString.Replace(",", "."), DataGridView1.Rows(Indice).Cells("estoque_desconto").Value.ToString.Replace(",", ".")})
+            mysql &= "?,'0',"
+            valores.Add(DataGridView1.Rows(Indice).Cells("estoque_pesoliq").Value.ToString.Replace(",", "."))
+            mysql &= "?,"
+            valores.Add(DataGridView1.Rows(Indice).Cells("estoque_unidade").Value.ToString)
+            mysql &= "?,?,"
+            valores.AddRange({CStr(Val(DataGridView1.Rows(Indice).Cells("pacote").Value.ToString)), Val(DataGridView1.Rows(Indice).Cells("estoque_linha").Value.ToString)})
+            mysql &= "?,?"
+            valores.AddRange({Val(DataGridView1.Rows(Indice).Cells("estoque_setor").Value.ToString), DataGridView1.Rows(Indice).Cells("estoque_figura").Value.ToString})
+            mysql &= ",?,?"
+            valores.AddRange({DataGridView1.Rows(Indice).Cells("memo").Value.ToString & "  ", DataGridView1.Rows(Indice).Cells("estoque_icms").Value.ToString.Replace(",", ".")})
+            mysql &= ",'" & Today & "',?,?,"
+            valores.AddRange({DataGridView1.Rows(Indice).Cells("estoque_margem").Value.ToString.Replace(",", "."), DataGridView1.Rows(Indice).Cells("estoque_margem2").Value.ToString.Replace(",", ".")})
+            mysql &= "?,?,1,"
+            valores.AddRange({DataGridView1.Rows(Indice).Cells("estoque_margem3").Value.ToString.Replace(",", "."), Val(DataGridView1.Rows(Indice).Cells("estoque_marca").Value.ToString)})
+            mysql &= "?,?,"
+            valores.AddRange({Val(DataGridView1.Rows(Indice).Cells("moeda").Value.ToString), Val(DataGridView1.Rows(Indice).Cells("estoque_local").Value.ToString)})
         Else
-            mysql &= DataGridView1.Rows(Indice).Cells("estoque_custoMédio").Value.ToString & "','0','"
-            mysql &= DataGridView1.Rows(Indice).Cells("estoque_avista").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("estoque_tabela").Value.ToString & "','"
-            mysql &= DataGridView1.Rows(Indice).Cells("estoque_promocao").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("estoque_desconto").Value.ToString & "','"
-            mysql &= DataGridView1.Rows(Indice).Cells("estoque_pesoliq").Value.ToString & "','0','"
-            mysql &= DataGridView1.Rows(Indice).Cells("estoque_unidade").Value.ToString & "','"
-            mysql &= Val(DataGridView1.Rows(Indice).Cells("pacote").Value.ToString) & "'," &
-                           DataGridView1.Rows(Indice).Cells("estoque_linha").Value.ToString & ","
-            mysql &= DataGridView1.Rows(Indice).Cells("estoque_setor").Value.ToString & ",'" & DataGridView1.Rows(Indice).Cells("estoque_figura").Value.ToString
-            mysql &= "','" & DataGridView1.Rows(Indice).Cells("memo").Value.ToString & "  ','" & DataGridView1.Rows(Indice).Cells("estoque_icms").Value.ToString
-            mysql &= "','" & Today & "','" & DataGridView1.Rows(Indice).Cells("estoque_margem").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("estoque_margem2").Value.ToString & "','"
-            mysql &= DataGridView1.Rows(Indice).Cells("estoque_margem3").Value.ToString & "'," & DataGridView1.Rows(Indice).Cells("estoque_marca").Value.ToString & ",1,"
-            mysql &= DataGridView1.Rows(Indice).Cells("moeda").Value.ToString & "," & DataGridView1.Rows(Indice).Cells("estoque_local").Value.ToString & ","
+            mysql &= "?,'0',"
+            valores.Add(DataGridView1.Rows(Indice).Cells("estoque_custoMédio").Value.ToString)
+            mysql &= "?,?,"
+            valores.AddRange({DataGridView1.Rows(Indice).Cells("estoque_avista").Value.ToString, DataGridView1.Rows(Indice).Cells("estoque_tabela").Value.ToString})
+            mysql &= "?,?,"
+            valores.AddRange({DataGridView1.Rows(Indice).Cells("estoque_promocao").Value.ToString, DataGridView1.Rows(Indice).Cells("estoque_desconto").Value.ToString})
+            mysql &= "?,'0',"
+            valores.Add(DataGridView1.Rows(Indice).Cells("estoque_pesoliq").Value.ToString)
+            mysql &= "?,"
+            valores.Add(DataGridView1.Rows(Indice).Cells("estoque_unidade").Value.ToString)
+            mysql &= "?,?,"
+            valores.AddRange({CStr(Val(DataGridView1.Rows(Indice).Cells("pacote").Value.ToString)), Val(DataGridView1.Rows(Indice).Cells("estoque_linha").Value.ToString)})
+            mysql &= "?,?"
+            valores.AddRange({Val(DataGridView1.Rows(Indice).Cells("estoque_setor").Value.ToString), DataGridView1.Rows(Indice).Cells("estoque_figura").Value.ToString})
+            mysql &= ",?,?"
+            valores.AddRange({DataGridView1.Rows(Indice).Cells("memo").Value.ToString & "  ", DataGridView1.Rows(Indice).Cells("estoque_icms").Value.ToString})
+            mysql &= ",'" & Today & "',?,?,"
+            valores.AddRange({DataGridView1.Rows(Indice).Cells("estoque_margem").Value.ToString, DataGridView1.Rows(Indice).Cells("estoque_margem2").Value.ToString})
+            mysql &= "?,?,1,"
+            valores.AddRange({DataGridView1.Rows(Indice).Cells("estoque_margem3").Value.ToString, Val(DataGridView1.Rows(Indice).Cells("estoque_marca").Value.ToString)})
+            mysql &= "?,?,"
+            valores.AddRange({Val(DataGridView1.Rows(Indice).Cells("moeda").Value.ToString), Val(DataGridView1.Rows(Indice).Cells("estoque_local").Value.ToString)})
 
         End If
 
@@ -300,30 +324,37 @@ Public Class exportar
         mysql &= "'0',"
 
         'SubstTributária,codSubstTributária,SubstMargem,ModalBCIcms,ModalBCIcmsSubst,SitTribIpi,CodEnquadIPi,cfop,NCM,tributo,combustível,cubagem,'
-        mysql &= "' ','0','0',' ',' ',' ','" & DataGridView1.Rows(Indice).Cells("cfop").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("ncm").Value.ToString & "','"
-        mysql &= DataGridView1.Rows(Indice).Cells("tributo").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("tributoST").Value.ToString & "','"
-        mysql &= DataGridView1.Rows(Indice).Cells("cest").Value.ToString & "','"
-        mysql &= DataGridView1.Rows(Indice).Cells("combustível").Value.ToString & "','"
-        mysql &= Val(DataGridView1.Rows(Indice).Cells("cubagem").Value.ToString) & "',"
+        mysql &= "' ','0','0',' ',' ',' ',?,?,"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("cfop").Value.ToString, DataGridView1.Rows(Indice).Cells("ncm").Value.ToString})
+        mysql &= "?,?,"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("tributo").Value.ToString, DataGridView1.Rows(Indice).Cells("tributoST").Value.ToString})
+        mysql &= "?,"
+        valores.Add(DataGridView1.Rows(Indice).Cells("cest").Value.ToString)
+        mysql &= "?,"
+        valores.Add(DataGridView1.Rows(Indice).Cells("combustível").Value.ToString)
+        mysql &= "?,"
+        valores.Add(CStr(Val(DataGridView1.Rows(Indice).Cells("cubagem").Value.ToString)))
 
         '( tipovalidade,validadedias,tempo reposição,comprar,'
 
         mysql &= "0,"
-        mysql &= Val(DataGridView1.Rows(Indice).Cells("ValidadeDias").Value.ToString) & ",'" & DataGridView1.Rows(Indice).Cells("TempoReposição").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("comprar").Value.ToString & "',"
+        mysql &= "?,?,?,"
+        valores.AddRange({Val(DataGridView1.Rows(Indice).Cells("ValidadeDias").Value.ToString), DataGridView1.Rows(Indice).Cells("TempoReposição").Value.ToString, DataGridView1.Rows(Indice).Cells("comprar").Value.ToString})
 
-        mysql &= "' ',' ',' ','"
+        mysql &= "' ',' ',' ',?"
 
         ' Estoque_ultcusto,estoque_UltdataCompra,estoque_ultprazo,SitTributária)
         If TipoBcoDados = "SQL" Then
-            mysql &= DataGridView1.Rows(Indice).Cells("estoque_ultcusto").Value.ToString.Replace(",", ".")
+            valores.Add(DataGridView1.Rows(Indice).Cells("estoque_ultcusto").Value.ToString.Replace(",", "."))
         Else
-            mysql &= DataGridView1.Rows(Indice).Cells("estoque_ultcusto").Value.ToString
+            valores.Add(DataGridView1.Rows(Indice).Cells("estoque_ultcusto").Value.ToString)
         End If
-        mysql &= "',' ','" & DataGridView1.Rows(Indice).Cells("sittributária").Value.ToString & "',' ','0','0','0'"
+        mysql &= ",' ',?,' ','0','0','0'"
+        valores.Add(DataGridView1.Rows(Indice).Cells("sittributária").Value.ToString)
         mysql &= ")"
 
         ' atualizar no banco de dados.
-        If oProdutos.AtualizarRegistro(mysql) = False Then
+        If oProdutos.AtualizarRegistro(mysql, valores.ToArray) = False Then
             MsgBox("Erro na inclusão do produto:" & DataGridView1.Rows(Indice).Cells("estoque_codigo").Value.ToString, MsgBoxStyle.Critical)
         End If
 
@@ -395,48 +426,84 @@ Public Class exportar
 
     Private Sub AtualizarProduto()
 
+        Dim valores As New List(Of Object)
         mysql = "  UPDATE Produtos set "
-        mysql &= "estoque_referência = '" & DataGridView1.Rows(Indice).Cells("estoque_referência").Value.ToString & "'"
-        mysql &= ",estoque_descrição  = '" & DataGridView1.Rows(Indice).Cells("estoque_descrição").Value.ToString & "'"
-        mysql &= ", estoque_descrição2  = '" & DataGridView1.Rows(Indice).Cells("estoque_descrição2").Value.ToString & "'"
-        mysql &= ", estoque_DescrReduzida  = '" & DataGridView1.Rows(Indice).Cells("estoque_DescrReduzida").Value.ToString & "'"
-        mysql &= vbTab & ", estoque_CodBarras  = '" & DataGridView1.Rows(Indice).Cells("estoque_CodBarras").Value.ToString & "'"
-        mysql &= vbTab & ", estoque_minimo  = '" & DataGridView1.Rows(Indice).Cells("estoque_minimo").Value.ToString & "'"
+        mysql &= "estoque_referência = ?"
+        valores.Add(DataGridView1.Rows(Indice).Cells("estoque_referência").Value.ToString)
+        mysql &= ",estoque_descrição  = ?"
+        valores.Add(DataGridView1.Rows(Indice).Cells("estoque_descrição").Value.ToString)
+        mysql &= ", estoque_descrição2  = ?"
+        valores.Add(DataGridView1.Rows(Indice).Cells("estoque_descrição2").Value.ToString)
+        mysql &= ", estoque_DescrReduzida  = ?"
+        valores.Add(DataGridView1.Rows(Indice).Cells("estoque_DescrReduzida").Value.ToString)
+        mysql &= vbTab & ", estoque_CodBarras  = ?"
+        valores.Add(DataGridView1.Rows(Indice).Cells("estoque_CodBarras").Value.ToString)
+        mysql &= vbTab & ", estoque_minimo  = ?"
+        valores.Add(DataGridView1.Rows(Indice).Cells("estoque_minimo").Value.ToString)
         ' atualizar preços.
         If CheckPreços.Checked Then
             If TipoBcoDados = "SQL" Then
-                mysql &= ", estoque_ultcusto  = '" & DataGridView1.Rows(Indice).Cells("estoque_ultcusto").Value.ToString.Replace(",", ".") & "'"
-                mysql &= ", estoque_custoMédio  = '" & DataGridView1.Rows(Indice).Cells("estoque_custoMédio").Value.ToString.Replace(",", ".") & "'"
-                mysql &= ", estoque_avista  ='" & DataGridView1.Rows(Indice).Cells("estoque_avista").Value.ToString.Replace(",", ".") & "'"
-                mysql &= ", estoque_tabela  = '" & DataGridView1.Rows(Indice).Cells("estoque_tabela").Value.ToString.Replace(",", ".") & "'"
-                mysql &= ", estoque_promocao  ='" & DataGridView1.Rows(Indice).Cells("estoque_promocao").Value.ToString.Replace(",", ".") & "'"
-                mysql &= ", estoque_margem  ='" & DataGridView1.Rows(Indice).Cells("estoque_margem").Value.ToString.Replace(",", ".") & "'"
-                mysql &= ", estoque_margem2  = '" & DataGridView1.Rows(Indice).Cells("estoque_margem2").Value.ToString.Replace(",", ".") & "'"
-                mysql &= ", estoque_margem3  = '" & DataGridView1.Rows(Indice).Cells("estoque_margem3").Value.ToString.Replace(",", ".") & "'"
-                mysql &= ", Tributo  = '" & DataGridView1.Rows(Indice).Cells("Tributo").Value.ToString.Replace(",", ".") & "'"
-                mysql &= ", TributoST  = '" & DataGridView1.Rows(Indice).Cells("TributoST").Value.ToString.Replace(",", ".") & "'"
+                mysql &= ", estoque_ultcusto  = ?"
+                valores.Add(DataGridView1.Rows(Indice).Cells("estoque_ultcusto").Value.ToString.Replace(",", "."))
+                mysql &= ", estoque_custoMédio  = ?"
+                valores.Add(DataGridView1.Rows(Indice).Cells("estoque_custoMédio").Value.ToString.Replace(",", "."))
+                mysql &= ", estoque_avista  =?"
+                valores.Add(DataGridView1.Rows(Indice).Cells("estoque_avista").Value.ToString.Replace(",", "."))
+                mysql &= ", estoque_tabela  = ?"
+                valores.Add(DataGridView1.Rows(Indice).Cells("estoque_tabela").Value.ToString.Replace(",", "."))
+                mysql &= ", estoque_promocao  =?"
+                valores.Add(DataGridView1.Rows(Indice).Cells("estoque_promocao").Value.ToString.Replace(",", "."))
+                mysql &= ", estoque_margem  =?"
+                valores.Add(DataGridView1.Rows(Indice).Cells("estoque_margem").Value.ToString.Replace(",", "."))
+                mysql &= ", estoque_margem2  = ?"
+                valores.Add(DataGridView1.Rows(Indice).Cells("estoque_margem2").Value.ToString.Replace(",", "."))
+                mysql &= ", estoque_margem3  = ?"
+                valores.Add(DataGridView1.Rows(Indice).Cells("estoque_margem3").Value.ToString.Replace(",", "."))
+                mysql &= ", Tributo  = ?"
+                valores.Add(DataGridView1.Rows(Indice).Cells("Tributo").Value.ToString.Replace(",", "."))
+                mysql &= ", TributoST  = ?"
+                valores.Add(DataGridView1.Rows(Indice).Cells("TributoST").Value.ToString.Replace(",", "."))
             Else
-                mysql &= ", estoque_ultcusto  = '" & DataGridView1.Rows(Indice).Cells("estoque_ultcusto").Value.ToString & "'"
-                mysql &= ", estoque_custoMédio  = '" & DataGridView1.Rows(Indice).Cells("estoque_custoMédio").Value.ToString & "'"
-                mysql &= ", estoque_avista  ='" & DataGridView1.Rows(Indice).Cells("estoque_avista").Value.ToString & "'"
-                mysql &= ", estoque_tabela  = '" & DataGridView1.Rows(Indice).Cells("estoque_tabela").Value.ToString & "'"
-                mysql &= ", estoque_promocao  ='" & DataGridView1.Rows(Indice).Cells("estoque_promocao").Value.ToString & "'"
-                mysql &= ", estoque_margem  ='" & DataGridView1.Rows(Indice).Cells("estoque_margem").Value.ToString & "'"
-                mysql &= ", estoque_margem2  = '" & DataGridView1.Rows(Indice).Cells("estoque_margem2").Value.ToString & "'"
-                mysql &= ", estoque_margem3  = '" & DataGridView1.Rows(Indice).Cells("estoque_margem3").Value.ToString & "'"
-                mysql &= vbTab & ", Tributo  = '" & DataGridView1.Rows(Indice).Cells("Tributo").Value.ToString & "'"
-                mysql &= vbTab & ", TributoST  = '" & DataGridView1.Rows(Indice).Cells("TributoST").Value.ToString & "'"
+                mysql &= ", estoque_ultcusto  = ?"
+                valores.Add(DataGridView1.Rows(Indice).Cells("estoque_ultcusto").Value.ToString)
+                mysql &= ", estoque_custoMédio  = ?"
+                valores.Add(DataGridView1.Rows(Indice).Cells("estoque_custoMédio").Value.ToString)
+                mysql &= ", estoque_avista  =?"
+                valores.Add(DataGridView1.Rows(Indice).Cells("estoque_avista").Value.ToString)
+                mysql &= ", estoque_tabela  = ?"
+                valores.Add(DataGridView1.Rows(Indice).Cells("estoque_tabela").Value.ToString)
+                mysql &= ", estoque_promocao  =?"
+                valores.Add(DataGridView1.Rows(Indice).Cells("estoque_promocao").Value.ToString)
+                mysql &= ", estoque_margem  =?"
+                valores.Add(DataGridView1.Rows(Indice).Cells("estoque_margem").Value.ToString)
+                mysql &= ", estoque_margem2  = ?"
+                valores.Add(DataGridView1.Rows(Indice).Cells("estoque_margem2").Value.ToString)
+                mysql &= ", estoque_margem3  = ?"
+                valores.Add(DataGridView1.Rows(Indice).Cells("estoque_margem3").Value.ToString)
+                mysql &= vbTab & ", Tributo  = ?"
+                valores.Add(DataGridView1.Rows(Indice).Cells("Tributo").Value.ToString)
+                mysql &= vbTab & ", TributoST  = ?"
+                valores.Add(DataGridView1.Rows(Indice).Cells("TributoST").Value.ToString)
             End If
         End If
-        mysql &= ", estoque_desconto  = '" & DataGridView1.Rows(Indice).Cells("estoque_desconto").Value.ToString & "'"
-        mysql &= ", estoque_pesoliq  = '" & DataGridView1.Rows(Indice).Cells("estoque_pesoliq").Value.ToString & "'"
-        mysql &= vbTab & ", estoque_unidade  = '" & DataGridView1.Rows(Indice).Cells("estoque_unidade").Value.ToString & "'"
-        mysql &= vbTab & ", estoque_linha  = " & DataGridView1.Rows(Indice).Cells("estoque_linha").Value.ToString
-        mysql &= vbTab & ", estoque_setor  = " & DataGridView1.Rows(Indice).Cells("estoque_setor").Value.ToString
-        mysql &= vbTab & ", estoque_figura  = '" & DataGridView1.Rows(Indice).Cells("estoque_figura").Value.ToString & "'"
-        mysql &= ", estoque_memo  ='" & DataGridView1.Rows(Indice).Cells("memo").Value.ToString & " '"
-        mysql &= vbTab & ", estoque_icms  = '" & DataGridView1.Rows(Indice).Cells("estoque_icms").Value.ToString & "'"
-        mysql &= vbTab & ", estoque_marca  = " & DataGridView1.Rows(Indice).Cells("estoque_marca").Value.ToString
+        mysql &= ", estoque_desconto  = ?"
+        valores.Add(DataGridView1.Rows(Indice).Cells("estoque_desconto").Value.ToString)
+        mysql &= ", estoque_pesoliq  = ?"
+        valores.Add(DataGridView1.Rows(Indice).Cells("estoque_pesoliq").Value.ToString)
+        mysql &= vbTab & ", estoque_unidade  = ?"
+        valores.Add(DataGridView1.Rows(Indice).Cells("estoque_unidade").Value.ToString)
+        mysql &= vbTab & ", estoque_linha  = ?"
+        valores.Add(Val(DataGridView1.Rows(Indice).Cells("estoque_linha").Value.ToString))
+        mysql &= vbTab & ", estoque_setor  = ?"
+        valores.Add(Val(DataGridView1.Rows(Indice).Cells("estoque_setor").Value.ToString))
+        mysql &= vbTab & ", estoque_figura  = ?"
+        valores.Add(DataGridView1.Rows(Indice).Cells("estoque_figura").Value.ToString)
+        mysql &= ", estoque_memo  =?"
+        valores.Add(DataGridView1.Rows(Indice).Cells("memo").Value.ToString & " ")
+        mysql &= vbTab & ", estoque_icms  = ?"
+        valores.Add(DataGridView1.Rows(Indice).Cells("estoque_icms").Value.ToString)
+        mysql &= vbTab & ", estoque_marca  = ?"
+        valores.Add(Val(DataGridView1.Rows(Indice).Cells("estoque_marca").Value.ToString))
 
         If CBool(DataGridView1.Rows(Indice).Cells("estoque_ativo").Value.ToString) Then
             mysql &= vbTab & ", estoque_ativo  = 1 "
@@ -444,16 +511,26 @@ Public Class exportar
             mysql &= vbTab & ", estoque_ativo  = 0 "
         End If
 
-        mysql &= vbTab & ", Moeda  =" & DataGridView1.Rows(Indice).Cells("Moeda").Value.ToString
-        mysql &= vbTab & ", estoque_local  = " & Val(DataGridView1.Rows(Indice).Cells("estoque_local").Value.ToString)
-        mysql &= vbTab & ", NCM  = '" & DataGridView1.Rows(Indice).Cells("NCM").Value.ToString & "'"
-        mysql &= vbTab & ", Comprar  = '" & DataGridView1.Rows(Indice).Cells("Comprar").Value.ToString & "'"
-        mysql &= ", sittributária  = '" & DataGridView1.Rows(Indice).Cells("sittributária").Value.ToString & " '"
-        mysql &= vbTab & ", CEST  = '" & DataGridView1.Rows(Indice).Cells("CEST").Value.ToString & "'"
-        mysql &= vbTab & ", cfop  = '" & DataGridView1.Rows(Indice).Cells("cfop").Value.ToString & " '"
-        mysql &= ", Pacote  ='" & DataGridView1.Rows(Indice).Cells("Pacote").Value.ToString & "'"
-        mysql &= ", Combustível  ='" & DataGridView1.Rows(Indice).Cells("combustível").Value.ToString & "'"
-        mysql &= ", Cubagem  = '" & DataGridView1.Rows(Indice).Cells("Cubagem").Value.ToString & "'"
+        mysql &= vbTab & ", Moeda  =?"
+        valores.Add(Val(DataGridView1.Rows(Indice).Cells("Moeda").Value.ToString))
+        mysql &= vbTab & ", estoque_local  = ?"
+        valores.Add(Val(DataGridView1.Rows(Indice).Cells("estoque_local").Value.ToString))
+        mysql &= vbTab & ", NCM  = ?"
+        valores.Add(DataGridView1.Rows(Indice).Cells("NCM").Value.ToString)
+        mysql &= vbTab & ", Comprar  = ?"
+        valores.Add(DataGridView1.Rows(Indice).Cells("Comprar").Value.ToString)
+        mysql &= ", sittributária  = ?"
+        valores.Add(DataGridView1.Rows(Indice).Cells("sittributária").Value.ToString & " ")
+        mysql &= vbTab & ", CEST  = ?"
+        valores.Add(DataGridView1.Rows(Indice).Cells("CEST").Value.ToString)
+        mysql &= vbTab & ", cfop  = ?"
+        valores.Add(DataGridView1.Rows(Indice).Cells("cfop").Value.ToString & " ")
+        mysql &= ", Pacote  =?"
+        valores.Add(DataGridView1.Rows(Indice).Cells("Pacote").Value.ToString)
+        mysql &= ", Combustível  =?"
+        valores.Add(DataGridView1.Rows(Indice).Cells("combustível").Value.ToString)
+        mysql &= ", Cubagem  = ?"
+        valores.Add(DataGridView1.Rows(Indice).Cells("Cubagem").Value.ToString)
 
         If DataGridView1.Rows(Indice).Cells("TipoValidade").Value.ToString = "0" Then
             mysql &= ", TipoValidade  = '0'"
@@ -461,13 +538,16 @@ Public Class exportar
             mysql &= ", TipoValidade  = '1'"
         End If
 
-        mysql &= ", ValidadeDias  = '" & DataGridView1.Rows(Indice).Cells("ValidadeDias").Value.ToString & "'"
-        mysql &= ", TempoReposição  = '" & DataGridView1.Rows(Indice).Cells("TempoReposição").Value.ToString & "'"
+        mysql &= ", ValidadeDias  = ?"
+        valores.Add(DataGridView1.Rows(Indice).Cells("ValidadeDias").Value.ToString)
+        mysql &= ", TempoReposição  = ?"
+        valores.Add(DataGridView1.Rows(Indice).Cells("TempoReposição").Value.ToString)
 
-        mysql &= "WHERE  estoque_codigo ='" & DataGridView1.Rows(Indice).Cells("estoque_codigo").Value.ToString & "'"
+        mysql &= " WHERE  estoque_codigo =?"
+        valores.Add(DataGridView1.Rows(Indice).Cells("estoque_codigo").Value.ToString)
 
         ' atualizar no banco de dados.
-        If oProdutos.AtualizarRegistro(mysql) = False Then
+        If oProdutos.AtualizarRegistro(mysql, valores.ToArray) = False Then
             MsgBox("Erro na atualização do produto:" & DataGridView1.Rows(Indice).Cells("estoque_codigo").Value.ToString, MsgBoxStyle.Critical)
         End If
 

@@ -10,8 +10,8 @@ Public Class Produtos
         Return DAOProdutos.ConsultarProdutoPorLote(sql)
     End Function
 
-    Public Function AtualizarRegistro(ByVal sql As String)
-        Return DAOProdutos.AtualizarRegistro(sql)
+    Public Function AtualizarRegistro(ByVal sql As String, ByVal ParamArray valores() As Object)
+        Return DAOProdutos.AtualizarRegistro(sql, valores)
     End Function
 End Class
 End Namespace

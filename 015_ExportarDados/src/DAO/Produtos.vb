@@ -33,11 +33,11 @@ Public Class Produtos
     End Function
 
     ''' <summary>
-    ''' The statement runs exactly as given, with no parameters. Any values must already be inside
-    ''' the text. Returns True on success and False after showing the error.
+    ''' The statement runs with the values given, one for each ? in the same order (none when the
+    ''' values are already inside the text). Returns True on success and False after showing the error.
     ''' </summary>
-    Public Function AtualizarRegistro(sql As String)
-        Return Atualizar(sql)
+    Public Function AtualizarRegistro(sql As String, ParamArray valores() As Object)
+        Return Atualizar(sql, valores)
     End Function
 
     ''' <summary>
@@ -76,9 +76,12 @@ Public Class Produtos
         Return Nothing
     End Function
 
-    Private Function Atualizar(ByVal mysql As String)
+    Private Function Atualizar(ByVal mysql As String, ByVal valores() As Object)
         conexao = New OleDb.OleDbConnection(connectionString)
         cmd = New OleDb.OleDbCommand(mysql, conexao)
+        For Each valor As Object In valores
+            cmd.Parameters.AddWithValue("?", valor)
+        Next
         Try
             cmd.Connection.Open()
             cmd.CommandText = mysql
