@@ -133,6 +133,20 @@ Public Class ExportarDadosTests
     End Sub
 
     <Fact>
+    Public Sub ImportaProdutosComApóstrofoNaDescrição()
+        Dados.Consultar("emp01.mdb", "update produtos set estoque_descrição=? where estoque_codigo='A1'", "PÃO D'ÁGUA")
+        Dados.Consultar("emp01.mdb", "update produtos set estoque_descrição=? where estoque_codigo='B2'", "CAIXA D'ÁVILA")
+        Dim f = Abrir()
+        Exportar(f, f.CheckProdutos)
+        Dados.Consultar("emp01.mdb", "delete from produtos where estoque_codigo='A1'")
+        Dados.Consultar("emp01.mdb", "update produtos set estoque_descrição='X' where estoque_codigo='B2'")
+        Carregar(f, f.CheckProdutos, "Produtos-" & Hoje & ".xml")
+        Assert.DoesNotContain(Caixas.Textos, Function(t) t.StartsWith("Erro"))
+        Assert.Equal("PÃO D'ÁGUA", Dados.Consultar("emp01.mdb", "select estoque_descrição from produtos where estoque_codigo='A1'"))
+        Assert.Equal("CAIXA D'ÁVILA", Dados.Consultar("emp01.mdb", "select estoque_descrição from produtos where estoque_codigo='B2'"))
+    End Sub
+
+    <Fact>
     Public Sub ImportaProdutoSemIndicadorDeAtivo()
         Dim f = Abrir()
         Exportar(f, f.CheckProdutos)
