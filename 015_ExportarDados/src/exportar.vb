@@ -362,15 +362,20 @@ Public Class exportar
 
     Private Sub IncluirCaixa()
 
+        Dim valores As New List(Of Object)
         mysql = " INSERT INTO caixa (Data,DC,recebimento,documento,valor,pedidos,obs)"
 
-        mysql &= " Values ('" & Mid(DataGridView1.Rows(Indice).Cells("data").Value.ToString, 1, 10) & "','" & DataGridView1.Rows(Indice).Cells("dc").Value.ToString
-        mysql &= " ','" & DataGridView1.Rows(Indice).Cells("recebimento").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("documento").Value.ToString & "','"
-        mysql &= DataGridView1.Rows(Indice).Cells("valor").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("pedidos").Value.ToString
-        mysql &= "','" & DataGridView1.Rows(Indice).Cells("obs").Value.ToString & "')"
+        mysql &= " Values (?,?"
+        valores.AddRange({Mid(DataGridView1.Rows(Indice).Cells("data").Value.ToString, 1, 10), DataGridView1.Rows(Indice).Cells("dc").Value.ToString & " "})
+        mysql &= ",?,?,"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("recebimento").Value.ToString, DataGridView1.Rows(Indice).Cells("documento").Value.ToString})
+        mysql &= "?,?"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("valor").Value.ToString, DataGridView1.Rows(Indice).Cells("pedidos").Value.ToString})
+        mysql &= ",?)"
+        valores.Add(DataGridView1.Rows(Indice).Cells("obs").Value.ToString)
 
         ' atualizar no banco de dados.
-        If oProdutos.AtualizarRegistro(mysql) = False Then
+        If oProdutos.AtualizarRegistro(mysql, valores.ToArray) = False Then
             MsgBox("Erro na inclusão de caixa:" & DataGridView1.Rows(Indice).Cells("documento").Value.ToString, MsgBoxStyle.Critical)
         End If
 
@@ -378,47 +383,80 @@ Public Class exportar
 
     Private Sub IncluirPedido()
 
+        Dim valores As New List(Of Object)
         mysql = "INSERT INTO Pedidos(número,lançamento,produto,referência,cliente,vendedor,qte,valor,desconto,acrescimo,custo,data,Pagto,operação,status,hora,nome,Transporte,Condição"
         mysql &= ",obs,SeuPedido,flag,cupom,PerIcms,ValIcms,PerIpi,ValIpi,DatadeEntrega,comissao,tabela,Representante,ComissRepres,TipoPedido,StatusPedido,NumNota,descrição"
         mysql &= ",Volume,Descrição2,FormaPagto,chave,Motivo,Correio,Localização,Faturar,Faturado,Faltas,PesoBruto,PesoProduto,VolumeAltura,VolumeLargura,VolumeProfundidade"
         mysql &= ",PesoEmbalagem,VolumeTotal,DataRecebida,DataRecebidaPor,DataRecebidaDoc,DadosEntrega,ItemCompra,Emissão,Orçamento,Cancelado,DataCancelado,CanceladoObs,Comanda)"
 
-        mysql &= "VALUES(" & DataGridView1.Rows(Indice).Cells("número").Value & "," & DataGridView1.Rows(Indice).Cells("lançamento").Value & ",'"
-        mysql &= DataGridView1.Rows(Indice).Cells("produto").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("referência").Value.ToString & "',"
-        mysql &= DataGridView1.Rows(Indice).Cells("cliente").Value & "," & DataGridView1.Rows(Indice).Cells("vendedor").Value & ",'"
-        mysql &= DataGridView1.Rows(Indice).Cells("qte").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("valor").Value.ToString & "','"
-        mysql &= DataGridView1.Rows(Indice).Cells("desconto").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("acrescimo").Value.ToString & "','"
-        mysql &= DataGridView1.Rows(Indice).Cells("custo").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("data").Value.ToString & "',"
-        mysql &= DataGridView1.Rows(Indice).Cells("Pagto").Value & "," & DataGridView1.Rows(Indice).Cells("Operação").Value & ",'"
-        mysql &= DataGridView1.Rows(Indice).Cells("status").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("hora").Value.ToString & "','"
-        mysql &= DataGridView1.Rows(Indice).Cells("nome").Value.ToString & "'," & DataGridView1.Rows(Indice).Cells("Transporte").Value & ","
-        mysql &= DataGridView1.Rows(Indice).Cells("Condição").Value & ",'" & DataGridView1.Rows(Indice).Cells("obs").Value.ToString & "','"
+        mysql &= "VALUES(?,?,"
+        valores.AddRange({Val(DataGridView1.Rows(Indice).Cells("número").Value.ToString), Val(DataGridView1.Rows(Indice).Cells("lançamento").Value.ToString)})
+        mysql &= "?,?,"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("produto").Value.ToString, DataGridView1.Rows(Indice).Cells("referência").Value.ToString})
+        mysql &= "?,?,"
+        valores.AddRange({Val(DataGridView1.Rows(Indice).Cells("cliente").Value.ToString), Val(DataGridView1.Rows(Indice).Cells("vendedor").Value.ToString)})
+        mysql &= "?,?,"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("qte").Value.ToString, DataGridView1.Rows(Indice).Cells("valor").Value.ToString})
+        mysql &= "?,?,"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("desconto").Value.ToString, DataGridView1.Rows(Indice).Cells("acrescimo").Value.ToString})
+        mysql &= "?,?,"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("custo").Value.ToString, DataGridView1.Rows(Indice).Cells("data").Value.ToString})
+        mysql &= "?,?,"
+        valores.AddRange({Val(DataGridView1.Rows(Indice).Cells("Pagto").Value.ToString), Val(DataGridView1.Rows(Indice).Cells("Operação").Value.ToString)})
+        mysql &= "?,?,"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("status").Value.ToString, DataGridView1.Rows(Indice).Cells("hora").Value.ToString})
+        mysql &= "?,?,"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("nome").Value.ToString, Val(DataGridView1.Rows(Indice).Cells("Transporte").Value.ToString)})
+        mysql &= "?,?,"
+        valores.AddRange({Val(DataGridView1.Rows(Indice).Cells("Condição").Value.ToString), DataGridView1.Rows(Indice).Cells("obs").Value.ToString})
 
-        mysql &= DataGridView1.Rows(Indice).Cells("SeuPedido").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("flag").Value.ToString & "',"
-        mysql &= DataGridView1.Rows(Indice).Cells("cupom").Value.ToString & ",'" & DataGridView1.Rows(Indice).Cells("PerIcms").Value.ToString & "','"
-        mysql &= DataGridView1.Rows(Indice).Cells("ValIcms").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("PerIpi").Value.ToString & "','"
-        mysql &= DataGridView1.Rows(Indice).Cells("ValIpi").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("DatadeEntrega").Value.ToString & "','"
-        mysql &= DataGridView1.Rows(Indice).Cells("comissao").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("tabela").Value.ToString & "','"
-        mysql &= DataGridView1.Rows(Indice).Cells("Representante").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("ComissRepres").Value.ToString & "','"
-        mysql &= DataGridView1.Rows(Indice).Cells("TipoPedido").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("StatusPedido").Value.ToString & "','"
-        mysql &= DataGridView1.Rows(Indice).Cells("NumNota").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("descrição").Value.ToString & "','"
-        mysql &= DataGridView1.Rows(Indice).Cells("Volume").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("Descrição2").Value.ToString & "',"
-        mysql &= DataGridView1.Rows(Indice).Cells("FormaPagto").Value & ",'" & DataGridView1.Rows(Indice).Cells("Chave").Value.ToString & "','"
-        mysql &= DataGridView1.Rows(Indice).Cells("Motivo").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("Correio").Value.ToString & "','"
-        mysql &= DataGridView1.Rows(Indice).Cells("Localização").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("Faturar").Value.ToString & "','"
-        mysql &= DataGridView1.Rows(Indice).Cells("Faturado").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("Faltas").Value.ToString & "','"
-        mysql &= DataGridView1.Rows(Indice).Cells("PesoBruto").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("PesoProduto").Value.ToString & "','"
-        mysql &= DataGridView1.Rows(Indice).Cells("VolumeAltura").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("VolumeLargura").Value.ToString & "','"
-        mysql &= DataGridView1.Rows(Indice).Cells("VolumeProfundidade").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("PesoEmbalagem").Value.ToString & "','"
-        mysql &= DataGridView1.Rows(Indice).Cells("VolumeTotal").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("DataRecebida").Value.ToString & "','"
-        mysql &= DataGridView1.Rows(Indice).Cells("DataRecebidaPor").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("DataRecebidaDoc").Value.ToString & "','"
-        mysql &= DataGridView1.Rows(Indice).Cells("DadosEntrega").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("ItemCompra").Value.ToString & "','"
-        mysql &= DataGridView1.Rows(Indice).Cells("Emissão").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("Orçamento").Value.ToString & "',"
-        mysql &= DataGridView1.Rows(Indice).Cells("Cancelado").Value.ToString & ",'" & DataGridView1.Rows(Indice).Cells("DataCancelado").Value.ToString & "','"
-        mysql &= DataGridView1.Rows(Indice).Cells("CanceladoObs").Value.ToString & "','" & DataGridView1.Rows(Indice).Cells("Comanda").Value.ToString & "')"
+        mysql &= "?,?,"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("SeuPedido").Value.ToString, DataGridView1.Rows(Indice).Cells("flag").Value.ToString})
+        mysql &= "?,?,"
+        valores.AddRange({CBool(DataGridView1.Rows(Indice).Cells("cupom").Value.ToString), DataGridView1.Rows(Indice).Cells("PerIcms").Value.ToString})
+        mysql &= "?,?,"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("ValIcms").Value.ToString, DataGridView1.Rows(Indice).Cells("PerIpi").Value.ToString})
+        mysql &= "?,?,"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("ValIpi").Value.ToString, DataGridView1.Rows(Indice).Cells("DatadeEntrega").Value.ToString})
+        mysql &= "?,?,"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("comissao").Value.ToString, DataGridView1.Rows(Indice).Cells("tabela").Value.ToString})
+        mysql &= "?,?,"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("Representante").Value.ToString, DataGridView1.Rows(Indice).Cells("ComissRepres").Value.ToString})
+        mysql &= "?,?,"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("TipoPedido").Value.ToString, DataGridView1.Rows(Indice).Cells("StatusPedido").Value.ToString})
+        mysql &= "?,?,"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("NumNota").Value.ToString, DataGridView1.Rows(Indice).Cells("descrição").Value.ToString})
+        mysql &= "?,?,"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("Volume").Value.ToString, DataGridView1.Rows(Indice).Cells("Descrição2").Value.ToString})
+        mysql &= "?,?,"
+        valores.AddRange({Val(DataGridView1.Rows(Indice).Cells("FormaPagto").Value.ToString), DataGridView1.Rows(Indice).Cells("Chave").Value.ToString})
+        mysql &= "?,?,"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("Motivo").Value.ToString, DataGridView1.Rows(Indice).Cells("Correio").Value.ToString})
+        mysql &= "?,?,"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("Localização").Value.ToString, DataGridView1.Rows(Indice).Cells("Faturar").Value.ToString})
+        mysql &= "?,?,"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("Faturado").Value.ToString, DataGridView1.Rows(Indice).Cells("Faltas").Value.ToString})
+        mysql &= "?,?,"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("PesoBruto").Value.ToString, DataGridView1.Rows(Indice).Cells("PesoProduto").Value.ToString})
+        mysql &= "?,?,"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("VolumeAltura").Value.ToString, DataGridView1.Rows(Indice).Cells("VolumeLargura").Value.ToString})
+        mysql &= "?,?,"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("VolumeProfundidade").Value.ToString, DataGridView1.Rows(Indice).Cells("PesoEmbalagem").Value.ToString})
+        mysql &= "?,?,"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("VolumeTotal").Value.ToString, DataGridView1.Rows(Indice).Cells("DataRecebida").Value.ToString})
+        mysql &= "?,?,"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("DataRecebidaPor").Value.ToString, DataGridView1.Rows(Indice).Cells("DataRecebidaDoc").Value.ToString})
+        mysql &= "?,?,"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("DadosEntrega").Value.ToString, DataGridView1.Rows(Indice).Cells("ItemCompra").Value.ToString})
+        mysql &= "?,?,"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("Emissão").Value.ToString, DataGridView1.Rows(Indice).Cells("Orçamento").Value.ToString})
+        mysql &= "?,?,"
+        valores.AddRange({CBool(DataGridView1.Rows(Indice).Cells("Cancelado").Value.ToString), DataGridView1.Rows(Indice).Cells("DataCancelado").Value.ToString})
+        mysql &= "?,?)"
+        valores.AddRange({DataGridView1.Rows(Indice).Cells("CanceladoObs").Value.ToString, DataGridView1.Rows(Indice).Cells("Comanda").Value.ToString})
 
         ' atualizar no banco de dados.
-        If oProdutos.AtualizarRegistro(mysql) = False Then
+        If oProdutos.AtualizarRegistro(mysql, valores.ToArray) = False Then
             MsgBox("Erro na inclusão de pedidos:" & DataGridView1.Rows(Indice).Cells("número").Value.ToString, MsgBoxStyle.Critical)
         End If
 
