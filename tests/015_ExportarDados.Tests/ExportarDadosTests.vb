@@ -147,6 +147,31 @@ Public Class ExportarDadosTests
     End Sub
 
     <Fact>
+    Public Sub ImportaCaixaComApóstrofoNaObs()
+        Dados.Consultar("emp01.mdb", "update caixa set obs=? where documento='D1'", "PÃO D'ÁGUA")
+        Dim f = Abrir()
+        Exportar(f, f.CheckCaixa)
+        Dados.Consultar("emp01.mdb", "delete from caixa")
+        Carregar(f, f.CheckCaixa, "caixa-" & Mês & ".xml")
+        Assert.DoesNotContain(Caixas.Textos, Function(t) t.StartsWith("Erro"))
+        Assert.Equal("PÃO D'ÁGUA", Dados.Consultar("emp01.mdb", "select obs from caixa where documento='D1'"))
+        Assert.Equal(10D, CDec(Dados.Consultar("emp01.mdb", "select valor from caixa where documento='D1'")))
+    End Sub
+
+    <Fact>
+    Public Sub ImportaPedidoComApóstrofoNaObs()
+        Dados.Consultar("emp01.mdb", "insert into pedidos (número, lançamento, produto, cliente, qte, valor, desconto, data, obs, cupom) values (77, 1, 'A1', 5, 2, 2.5, 0, ?, ?, True)", Date.Today, "CAIXA D'ÁVILA")
+        Dim f = Abrir()
+        Exportar(f, f.CheckPedidos)
+        Dados.Consultar("emp01.mdb", "delete from pedidos")
+        Carregar(f, f.CheckPedidos, "pedidos-" & Mês & ".xml")
+        Assert.DoesNotContain(Caixas.Textos, Function(t) t.StartsWith("Erro"))
+        Assert.Equal("CAIXA D'ÁVILA", Dados.Consultar("emp01.mdb", "select obs from pedidos where número=77"))
+        Assert.Equal(5, CInt(Dados.Consultar("emp01.mdb", "select cliente from pedidos where número=77")))
+        Assert.True(CBool(Dados.Consultar("emp01.mdb", "select cupom from pedidos where número=77")))
+    End Sub
+
+    <Fact>
     Public Sub ImportaProdutoSemIndicadorDeAtivo()
         Dim f = Abrir()
         Exportar(f, f.CheckProdutos)
