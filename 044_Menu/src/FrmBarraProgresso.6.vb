@@ -154,8 +154,8 @@ Partial Public Class FrmBarraProgresso
 
             ' This runs even when the block above failed. Only a failure here offers the cancel
             ' prompt.
+            ' AlterarProdutos leaves the UPDATE and its values in cmd.
             Try
-                cmd = New OleDb.OleDbCommand(MySql, ConexaoGarmevio)
                 cmd.CommandTimeout = 0
                 cmd.ExecuteNonQuery()
 
