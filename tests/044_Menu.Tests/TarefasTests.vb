@@ -137,6 +137,25 @@ Public Class TarefasTests
     End Sub
 
     <Fact>
+    Public Sub CópiaOffLineAtualizaProdutoComApóstrofoNaDescrição()
+        Dim f = NovoMenu("999")
+        Dados.Consultar("empresa.mdb", "update empresa set TipoBcoDados='SQL', NomeDoBanco='origem', Servidor='servidor', Usuario='sa', Senha=''")
+        Dados.Consultar("emp01.mdb", "insert into produtos (estoque_codigo, estoque_descrição, estoque_memo, estoque_linha, estoque_setor, estoque_marca, SubstTributária) values ('P1', 'Pão', 'Forno', 1, 1, 1, '0')")
+        File.Copy(Dados.Pasta & "emp01.mdb", Dados.Pasta & "origem.mdb", True)
+        Dados.Consultar("origem.mdb", "update produtos set estoque_descrição=?, estoque_memo=?, estoque_cadastro=#03/05/2024# where estoque_codigo='P1'", "Pão d'água", "Forno d'Ávila")
+        Modulo.TipoBcoDados = "SQL"
+        Modulo.PastaSistema = Dados.Pasta
+        Modulo.NomeDoBancoDados = "emp01.mdb"
+        f.ComboEmpresas.Items.Add("DEMONSTRAÇÃO")
+        f.ComboEmpresas.SelectedIndex = 0
+        f.BackupToolStripMenuItem.PerformClick()
+        Assert.Equal("Pão d'água", Dados.Consultar("emp01.mdb", "select estoque_descrição from produtos where estoque_codigo='P1'"))
+        Assert.Equal("Forno d'Ávila", Dados.Consultar("emp01.mdb", "select estoque_memo from produtos where estoque_codigo='P1'"))
+        Assert.Equal(#03/05/2024#, CDate(Dados.Consultar("emp01.mdb", "select estoque_cadastro from produtos where estoque_codigo='P1'")))
+        Assert.DoesNotContain(Caixas.Textos, Function(t) t.StartsWith("Erro"))
+    End Sub
+
+    <Fact>
     Public Sub SemInternetOSistemaPassaAOffLine()
         Dim f = NovoMenu("999")
         f.MontarMenudoUsuárioADM()
