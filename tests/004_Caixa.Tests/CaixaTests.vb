@@ -295,6 +295,25 @@ Public Class CaixaTests
         Assert.Equal("0.6500", xml.Descendants("PIS").Descendants("pPIS").Single().Value)
     End Sub
 
+    ''' <summary>A product of CST 060 with PIS/COFINS CST 01: ICMS40 of origin 0 and CST 60, PIS and COFINS not taxed (CST 06).</summary>
+    <Fact>
+    Public Sub CupomSATLevaOCSTDoProduto()
+        Ini("caixa", "SATEcfAtivo", "S")
+        Ini("Geral", "CSTPis", "01")
+        Ini("Geral", "CSTCofins", "01")
+        Dados.Consultar("emp01.mdb", "update produtos set sittributária='060'")
+        Pedido(7, 2, "1")
+        Dados.Consultar("emp01.mdb", "insert into caixa (data, DC, recebimento, valor, documento, pedidos) values (?, 'C', 'dinheiro', 20, '7', '7')", Today)
+        Dim f = Abrir()
+        f.BtnBaixados.PerformClick()
+        Caixas.AoAbrir = Sub(t) If TypeOf t Is frmCpfCnpj Then Partes.Chamar(t, "frmCpfCnpj_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+        f.cmdCFe.PerformClick()
+        Dim icms = XDocument.Load(Dados.Pasta & "SAT/xmlTempVenda.xml").Descendants("ICMS").Single()
+        Assert.Equal("0 60", icms.Element("ICMS40")?.Element("Orig")?.Value & " " & icms.Element("ICMS40")?.Element("CST")?.Value)
+        Assert.Equal("06", icms.Parent.Element("PIS").Element("PISNT")?.Element("CST")?.Value)
+        Assert.Equal("06", icms.Parent.Element("COFINS").Element("COFINSNT")?.Element("CST")?.Value)
+    End Sub
+
     ''' <summary>An order of a return operation (Devolução) gets no coupon.</summary>
     <Fact>
     Public Sub CupomNãoSaiParaDevolução()
