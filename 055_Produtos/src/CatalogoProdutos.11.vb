@@ -7,7 +7,7 @@ Imports System.Data.OleDb
 Partial Public Class CatalogoProdutos
     Inherits System.Windows.Forms.Form
 
-    Public Sub AtualizarFilial(ByVal SQL As String)
+    Public Sub AtualizarFilial(ByVal SQL As OleDbCommand)
         ListaDeEmpresas = oListaDeEmpresas.ConsultarListaDeEmpresas()
 
         If ListaDeEmpresas Is Nothing Then

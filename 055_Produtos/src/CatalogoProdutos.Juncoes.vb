@@ -7,13 +7,13 @@ Partial Public Class CatalogoProdutos
     ''' Writes the saved product into the branch open on ConexaoSQL: the insert where
     ''' VerificarCadastroProduto did not find it there, the update where it did.
     ''' </summary>
-    Private Sub VerificarProduto_Lojas(ByVal SQL As String)
+    Private Sub VerificarProduto_Lojas(ByVal SQL As OleDbCommand)
         If LeuProduto <> (ws_opção = "Alterar") Then
             Atualizadas = Atualizadas & "*** Produto não atualizado em: " & NomeDaFilial & vbNewLine
             Exit Sub
         End If
-        ModuloProduto.cmd = New OleDbCommand(SQL, ModuloProduto.ConexaoSQL)
-        ModuloProduto.cmd.ExecuteNonQuery()
+        SQL.Connection = ModuloProduto.ConexaoSQL
+        SQL.ExecuteNonQuery()
         Atualizadas = Atualizadas & "Produto atualizado na filial: " & NomeDaFilial & vbNewLine
     End Sub
 
