@@ -181,6 +181,29 @@ Public Class ProdutosTests
         f.Dispose()
     End Sub
 
+    ' A description with an apostrophe is saved, new and changed, on an Access company and on an SQL Server one.
+    <Fact>
+    Public Sub IncluirEAlterarProdutoComApostrofo()
+        For Each tipo In {"", "SQL"}
+            Dados.Consultar("empresa.mdb", "update empresa set TipoBcoDados=?, TipoDataSql='101', NomeDoBanco='emp01', Servidor='localhost', Usuario='sa', Senha=''", tipo)
+            Dados.Consultar("emp01.mdb", "delete from produtos")
+            Dim f = Catalogo()
+            Botão(f, "Novo")
+            Preencher(f)
+            Campo(f, "txtDescricao").Text = "PÃO D'ÁGUA"
+            Botão(f, "Salvar")
+            Assert.Equal("PÃO D'ÁGUA", Dados.Consultar("emp01.mdb", "select estoque_descrição from produtos where estoque_codigo='00001'"))
+            Campo(f, "txtCodigo").Text = "1"
+            Teclar(Campo(f, "txtCodigo"), ChrW(13))
+            Campo(f, "txtDescricao").Text = "CAIXA D'ÁVILA"
+            Botão(f, "Salvar")
+            Assert.Equal("CAIXA D'ÁVILA", Dados.Consultar("emp01.mdb", "select estoque_descrição from produtos where estoque_codigo='00001'"))
+            Assert.Equal(12.5, CDbl(Dados.Consultar("emp01.mdb", "select estoque_avista from produtos where estoque_codigo='00001'")))
+            f.Dispose()
+        Next
+        Assert.DoesNotContain(Caixas.Textos, Function(t) t.StartsWith("Erro incluindo/alterando produto"))
+    End Sub
+
     ' A linha typed on a new product, with no linha yet, takes the first code.
     <Fact>
     Public Sub SalvarComLinhaNova()
