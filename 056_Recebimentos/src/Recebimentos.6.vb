@@ -57,9 +57,10 @@ Partial Public Class Recebimentos
         If Conexao.State = ConnectionState.Closed Then
             Conexao.Open()
         End If
-        MySql = "select * from Recebimento where NumeroTitulo = ? and IdCliente = " & Trim(txtCodigo.Text) & " "
+        MySql = "select * from Recebimento where NumeroTitulo = ? and IdCliente = ? "
         cmd = New OleDbCommand(MySql, Conexao)
         cmd.Parameters.AddWithValue("@NumeroTitulo", Trim(txtNumDoc.Text))
+        cmd.Parameters.AddWithValue("@IdCliente", CLng(Trim(txtCodigo.Text)))
         MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
         If MyDR.Read = True Then
             If Fu_le_Meuini("Recebimentos", "PermiteAlterar", 3).Trim.ToUpper = "N" Then
