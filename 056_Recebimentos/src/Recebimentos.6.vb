@@ -67,83 +67,226 @@ Partial Public Class Recebimentos
                 MsgBox("Operação não permitida", MsgBoxStyle.Critical)
                 Exit Sub
             End If
+            cmd = New OleDbCommand("", Conexao)
             If TipoBcoDados = "SQL" Then
                 If CheckPagamento.Checked And CheckValidadeDesconto.Checked Then
-                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = '" & ConverteDataSQL(DateEmissão.Value) & "', Valor = '" & Replace(Trim(txtValor.Text), ",", ".") & "', " & _
-                           "Vencimento = '" & ConverteDataSQL(DateVencimento.Value) & "', Pagamento = '" & ConverteDataSQL(DatePagamento.Value) & "', Desconto= '" & Trim(txtDesconto.Text) & "', " & _
-                           "ValidadeDesconto = '" & ConverteDataSQL(DateValidadeDesc.Value) & "', Acrescimo = '" & Replace(Trim(txtAcrescimo.Text), ",", ".") & "', OBS = '" & Trim(txtOBS.Text) & "', Numbanco = '" & txtNumBanco.Text & "', Banco = '" & TrimBanco & "', " & _
-                           "Agencia = '" & TrimAgencia & "', Contabil = '" & TrimConta & "', Conta = '" & TrimConta & "', CCusto = '" & CarregaCCusto & "', Vendedor = " & Trim(CarregaVendedor) & ", " & _
-                           "CodRepres = " & Trim(CarregaRepresentante) & ", ComissVend = '" & Trim(txtVendedorComiss.Text) & "', ComissRepres = '" & Trim(txtRepresComiss.Text) & "',NotaFiscal='" & Trim(txtnotafiscal.Text) & "',Parcela='" & Trim(txtparcela.Text) & "',bordero='" & TxtBordero.Text & "' where IdCliente = " & Trim(txtCodigo.Text) & " and NumeroTitulo = '" & (Trim(txtNumDoc.Text)) & "'"
+                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = '" & ConverteDataSQL(DateEmissão.Value) & "', Valor = ?, " & _
+                           "Vencimento = '" & ConverteDataSQL(DateVencimento.Value) & "', Pagamento = '" & ConverteDataSQL(DatePagamento.Value) & "', Desconto= ?, " & _
+                           "ValidadeDesconto = '" & ConverteDataSQL(DateValidadeDesc.Value) & "', Acrescimo = ?, OBS = ?, Numbanco = ?, Banco = ?, " & _
+                           "Agencia = ?, Contabil = ?, Conta = ?, CCusto = ?, Vendedor = " & Trim(CarregaVendedor) & ", " & _
+                           "CodRepres = " & Trim(CarregaRepresentante) & ", ComissVend = ?, ComissRepres = ?,NotaFiscal=?,Parcela=?,bordero=? where IdCliente = ? and NumeroTitulo = ?"
+                    cmd.Parameters.AddWithValue("@Valor", Replace(Trim(txtValor.Text), ",", "."))
+                    cmd.Parameters.AddWithValue("@Desconto", Trim(txtDesconto.Text))
+                    cmd.Parameters.AddWithValue("@Acrescimo", Replace(Trim(txtAcrescimo.Text), ",", "."))
+                    cmd.Parameters.AddWithValue("@Obs", Trim(txtOBS.Text))
+                    cmd.Parameters.AddWithValue("@NumBanco", txtNumBanco.Text)
+                    cmd.Parameters.AddWithValue("@Banco", TrimBanco)
+                    cmd.Parameters.AddWithValue("@Agencia", TrimAgencia)
+                    cmd.Parameters.AddWithValue("@Contabil", TrimConta)
+                    cmd.Parameters.AddWithValue("@Conta", TrimConta)
+                    cmd.Parameters.AddWithValue("@CCusto", CarregaCCusto)
+                    cmd.Parameters.AddWithValue("@ComissVend", Trim(txtVendedorComiss.Text))
+                    cmd.Parameters.AddWithValue("@ComissRepres", Trim(txtRepresComiss.Text))
+                    cmd.Parameters.AddWithValue("@NotaFiscal", Trim(txtnotafiscal.Text))
+                    cmd.Parameters.AddWithValue("@Parcela", Trim(txtparcela.Text))
+                    cmd.Parameters.AddWithValue("@Bordero", TxtBordero.Text)
+                    cmd.Parameters.AddWithValue("@IdCliente", CLng(Trim(txtCodigo.Text)))
+                    cmd.Parameters.AddWithValue("@NumeroTitulo", Trim(txtNumDoc.Text))
                 ElseIf CheckValidadeDesconto.Checked And Not CheckPagamento.Checked Then
-                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = '" & ConverteDataSQL(DateEmissão.Value) & "', Valor = '" & Replace(txtValor.Text, ",", ".") & "', "
-                    Sql = Sql + " Vencimento = '" & ConverteDataSQL(DateVencimento.Value) & "', Desconto= '" & Replace(Trim(txtDesconto.Text), ",", ".") & "', ValidadeDesconto = '" & ConverteDataSQL(DateValidadeDesc.Value) & "', "
-                    Sql = Sql + " Acrescimo = '" & Replace(Trim(txtAcrescimo.Text), ",", ".") & "', OBS = '" & Trim(txtOBS.Text) & "', Numbanco = '" & txtNumBanco.Text & "', Banco = '" & TrimBanco & "', "
-                    Sql = Sql + " Agencia = '" & TrimAgencia & "', Contabil = '" & TrimConta & "', Conta = '" & TrimConta & "', CCusto = '" & CarregaCCusto & "', Vendedor = " & Val(CarregaVendedor) & ", "
-                    Sql = Sql + " CodRepres = " & Val(CarregaRepresentante) & ", ComissVend = '" & Trim(txtVendedorComiss.Text) & "', ComissRepres = '" & Trim(txtRepresComiss.Text) & "', "
-                    Sql = Sql + " NotaFiscal='" & Trim(txtnotafiscal.Text) & "',Parcela='" & Trim(txtparcela.Text) & "',bordero='" & TxtBordero.Text & " ' "
-                    Sql = Sql + " where IdCliente = " & Trim(txtCodigo.Text) & " And NumeroTitulo = '" & Trim(txtNumDoc.Text) & "'"
+                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = '" & ConverteDataSQL(DateEmissão.Value) & "', Valor = ?, "
+                    Sql = Sql + " Vencimento = '" & ConverteDataSQL(DateVencimento.Value) & "', Desconto= ?, ValidadeDesconto = '" & ConverteDataSQL(DateValidadeDesc.Value) & "', "
+                    Sql = Sql + " Acrescimo = ?, OBS = ?, Numbanco = ?, Banco = ?, "
+                    Sql = Sql + " Agencia = ?, Contabil = ?, Conta = ?, CCusto = ?, Vendedor = " & Val(CarregaVendedor) & ", "
+                    Sql = Sql + " CodRepres = " & Val(CarregaRepresentante) & ", ComissVend = ?, ComissRepres = ?, "
+                    Sql = Sql + " NotaFiscal=?,Parcela=?,bordero=? "
+                    Sql = Sql + " where IdCliente = ? And NumeroTitulo = ?"
+                    cmd.Parameters.AddWithValue("@Valor", Replace(txtValor.Text, ",", "."))
+                    cmd.Parameters.AddWithValue("@Desconto", Replace(Trim(txtDesconto.Text), ",", "."))
+                    cmd.Parameters.AddWithValue("@Acrescimo", Replace(Trim(txtAcrescimo.Text), ",", "."))
+                    cmd.Parameters.AddWithValue("@Obs", Trim(txtOBS.Text))
+                    cmd.Parameters.AddWithValue("@NumBanco", txtNumBanco.Text)
+                    cmd.Parameters.AddWithValue("@Banco", TrimBanco)
+                    cmd.Parameters.AddWithValue("@Agencia", TrimAgencia)
+                    cmd.Parameters.AddWithValue("@Contabil", TrimConta)
+                    cmd.Parameters.AddWithValue("@Conta", TrimConta)
+                    cmd.Parameters.AddWithValue("@CCusto", CarregaCCusto)
+                    cmd.Parameters.AddWithValue("@ComissVend", Trim(txtVendedorComiss.Text))
+                    cmd.Parameters.AddWithValue("@ComissRepres", Trim(txtRepresComiss.Text))
+                    cmd.Parameters.AddWithValue("@NotaFiscal", Trim(txtnotafiscal.Text))
+                    cmd.Parameters.AddWithValue("@Parcela", Trim(txtparcela.Text))
+                    cmd.Parameters.AddWithValue("@Bordero", TxtBordero.Text & " ")
+                    cmd.Parameters.AddWithValue("@IdCliente", CLng(Trim(txtCodigo.Text)))
+                    cmd.Parameters.AddWithValue("@NumeroTitulo", Trim(txtNumDoc.Text))
                 ElseIf CheckPagamento.Checked And Not CheckValidadeDesconto.Checked Then
-                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = '" & ConverteDataSQL(DateEmissão.Value) & "', Valor = '" & Replace(Trim(txtValor.Text), ",", ".") & "', "
+                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = '" & ConverteDataSQL(DateEmissão.Value) & "', Valor = ?, "
                     Sql = Sql + "Vencimento = '" & ConverteDataSQL(DateVencimento.Value) & "', Pagamento = '" & ConverteDataSQL(DatePagamento.Value) & "', "
-                    Sql = Sql + "Desconto= '" & Trim(txtDesconto.Text) & "', Acrescimo = '" & Trim(txtAcrescimo.Text) & "', OBS = '" & Trim(txtOBS.Text) & "',"
-                    Sql = Sql + " numbanco = '" & txtNumBanco.Text & "', Banco = '" & TrimBanco & "', Agencia = '" & TrimAgencia & "', Contabil = '" & TrimConta & "', "
-                    Sql = Sql + "Conta = '" & TrimConta & "', CCusto = '" & CarregaCCusto & "', Vendedor = " & Val(CarregaVendedor) & ", CodRepres = " & Val(CarregaRepresentante) & ","
-                    Sql = Sql + " ComissVend = '" & Trim(txtVendedorComiss.Text) & "', ComissRepres = '" & Trim(txtRepresComiss.Text) & "',NotaFiscal='" & Trim(txtnotafiscal.Text) & "',"
-                    Sql = Sql + "Parcela='" & Trim(txtparcela.Text) & "',bordero='" & TxtBordero.Text & " ',codbarras='" & txtCodBarras.Text.Trim & "' "
-                    Sql = Sql + " where IdCliente = " & Trim(txtCodigo.Text) & " And NumeroTitulo = '" & Trim(txtNumDoc.Text) & "'"
+                    Sql = Sql + "Desconto= ?, Acrescimo = ?, OBS = ?,"
+                    Sql = Sql + " numbanco = ?, Banco = ?, Agencia = ?, Contabil = ?, "
+                    Sql = Sql + "Conta = ?, CCusto = ?, Vendedor = " & Val(CarregaVendedor) & ", CodRepres = " & Val(CarregaRepresentante) & ","
+                    Sql = Sql + " ComissVend = ?, ComissRepres = ?,NotaFiscal=?,"
+                    Sql = Sql + "Parcela=?,bordero=?,codbarras=? "
+                    Sql = Sql + " where IdCliente = ? And NumeroTitulo = ?"
+                    cmd.Parameters.AddWithValue("@Valor", Replace(Trim(txtValor.Text), ",", "."))
+                    cmd.Parameters.AddWithValue("@Desconto", Trim(txtDesconto.Text))
+                    cmd.Parameters.AddWithValue("@Acrescimo", Trim(txtAcrescimo.Text))
+                    cmd.Parameters.AddWithValue("@Obs", Trim(txtOBS.Text))
+                    cmd.Parameters.AddWithValue("@NumBanco", txtNumBanco.Text)
+                    cmd.Parameters.AddWithValue("@Banco", TrimBanco)
+                    cmd.Parameters.AddWithValue("@Agencia", TrimAgencia)
+                    cmd.Parameters.AddWithValue("@Contabil", TrimConta)
+                    cmd.Parameters.AddWithValue("@Conta", TrimConta)
+                    cmd.Parameters.AddWithValue("@CCusto", CarregaCCusto)
+                    cmd.Parameters.AddWithValue("@ComissVend", Trim(txtVendedorComiss.Text))
+                    cmd.Parameters.AddWithValue("@ComissRepres", Trim(txtRepresComiss.Text))
+                    cmd.Parameters.AddWithValue("@NotaFiscal", Trim(txtnotafiscal.Text))
+                    cmd.Parameters.AddWithValue("@Parcela", Trim(txtparcela.Text))
+                    cmd.Parameters.AddWithValue("@Bordero", TxtBordero.Text & " ")
+                    cmd.Parameters.AddWithValue("@CodBarras", txtCodBarras.Text.Trim)
+                    cmd.Parameters.AddWithValue("@IdCliente", CLng(Trim(txtCodigo.Text)))
+                    cmd.Parameters.AddWithValue("@NumeroTitulo", Trim(txtNumDoc.Text))
                 ElseIf Not CheckValidadeDesconto.Checked And Not CheckPagamento.Checked Then
                     Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = '" & ConverteDataSQL(DateEmissão.Value) & "',"
-                    Sql = Sql + "Valor = '" & Replace(Trim(txtValor.Text), ",", ".") & "', Vencimento = '" & Format(DateVencimento.Value, "dd-MM-yyyy") & "',"
-                    Sql = Sql + "Desconto = '" & Trim(txtDesconto.Text) & "', Acrescimo = '" & Trim(txtAcrescimo.Text) & "', OBS = '" & Trim(txtOBS.Text) & "',"
-                    Sql = Sql + "numbanco = '" & txtNumBanco.Text & "', Banco = '" & TrimBanco & "', Agencia = '" & TrimAgencia & "', Contabil = '" & TrimConta & "',"
-                    Sql = Sql + "Conta = '" & TrimConta & "', CCusto = '" & CarregaCCusto & "', Vendedor = " & Val(CarregaVendedor) & ", "
-                    Sql = Sql + "CodRepres = " & Val(CarregaRepresentante) & ", ComissVend = '" & Trim(txtVendedorComiss.Text) & "', "
-                    Sql = Sql + " ComissRepres = '" & Trim(txtRepresComiss.Text) & "',NotaFiscal='" & Trim(txtnotafiscal.Text) & "',"
-                    Sql = Sql + " Parcela='" & Trim(txtparcela.Text) & "', Pagamento = null,bordero='" & TxtBordero.Text & " ',codbarras='" & txtCodBarras.Text.Trim & "' "
-                    Sql = Sql + " where IdCliente = " & Trim(txtCodigo.Text) & " And NumeroTitulo = '" & txtNumDoc.Text & "'"
+                    Sql = Sql + "Valor = ?, Vencimento = '" & Format(DateVencimento.Value, "dd-MM-yyyy") & "',"
+                    Sql = Sql + "Desconto = ?, Acrescimo = ?, OBS = ?,"
+                    Sql = Sql + "numbanco = ?, Banco = ?, Agencia = ?, Contabil = ?,"
+                    Sql = Sql + "Conta = ?, CCusto = ?, Vendedor = " & Val(CarregaVendedor) & ", "
+                    Sql = Sql + "CodRepres = " & Val(CarregaRepresentante) & ", ComissVend = ?, "
+                    Sql = Sql + " ComissRepres = ?,NotaFiscal=?,"
+                    Sql = Sql + " Parcela=?, Pagamento = null,bordero=?,codbarras=? "
+                    Sql = Sql + " where IdCliente = ? And NumeroTitulo = ?"
+                    cmd.Parameters.AddWithValue("@Valor", Replace(Trim(txtValor.Text), ",", "."))
+                    cmd.Parameters.AddWithValue("@Desconto", Trim(txtDesconto.Text))
+                    cmd.Parameters.AddWithValue("@Acrescimo", Trim(txtAcrescimo.Text))
+                    cmd.Parameters.AddWithValue("@Obs", Trim(txtOBS.Text))
+                    cmd.Parameters.AddWithValue("@NumBanco", txtNumBanco.Text)
+                    cmd.Parameters.AddWithValue("@Banco", TrimBanco)
+                    cmd.Parameters.AddWithValue("@Agencia", TrimAgencia)
+                    cmd.Parameters.AddWithValue("@Contabil", TrimConta)
+                    cmd.Parameters.AddWithValue("@Conta", TrimConta)
+                    cmd.Parameters.AddWithValue("@CCusto", CarregaCCusto)
+                    cmd.Parameters.AddWithValue("@ComissVend", Trim(txtVendedorComiss.Text))
+                    cmd.Parameters.AddWithValue("@ComissRepres", Trim(txtRepresComiss.Text))
+                    cmd.Parameters.AddWithValue("@NotaFiscal", Trim(txtnotafiscal.Text))
+                    cmd.Parameters.AddWithValue("@Parcela", Trim(txtparcela.Text))
+                    cmd.Parameters.AddWithValue("@Bordero", TxtBordero.Text & " ")
+                    cmd.Parameters.AddWithValue("@CodBarras", txtCodBarras.Text.Trim)
+                    cmd.Parameters.AddWithValue("@IdCliente", CLng(Trim(txtCodigo.Text)))
+                    cmd.Parameters.AddWithValue("@NumeroTitulo", txtNumDoc.Text)
                 End If
             Else
                 If CheckPagamento.Checked And CheckValidadeDesconto.Checked Then
-                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = #" & Format(DateEmissão.Value, "MM-dd-yyyy") & "#, Valor = '" & Trim(txtValor.Text) & "',"
+                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = #" & Format(DateEmissão.Value, "MM-dd-yyyy") & "#, Valor = ?,"
                     Sql = Sql + "  Vencimento = #" & Format(DateVencimento.Value, "MM-dd-yyyy") & "#, Pagamento = #" & Format(DatePagamento.Value, "MM-dd-yyyy") & "#,"
-                    Sql = Sql + "  Desconto= '" & Trim(txtDesconto.Text) & "', ValidadeDesconto = #" & Format(DateValidadeDesc.Value, "MM-dd-yyyy") & "#,"
-                    Sql = Sql + "  Acrescimo = '" & Trim(txtAcrescimo.Text) & "', OBS = '" & Trim(txtOBS.Text) & "', Numbanco = '" & txtNumBanco.Text & "',"
-                    Sql = Sql + "  Banco = '" & TrimBanco & "', Agencia = '" & TrimAgencia & "', Contabil = '" & TrimConta & "', Conta = '" & TrimConta & "', "
-                    Sql = Sql + "  CCusto = '" & CarregaCCusto & "', Vendedor = " & Val(CarregaVendedor) & ", CodRepres = " & Val(CarregaRepresentante) & ","
-                    Sql = Sql + "  ComissVend = '" & Trim(txtVendedorComiss.Text) & "', ComissRepres = '" & Trim(txtRepresComiss.Text) & "',NotaFiscal='" & Trim(txtnotafiscal.Text) & "',"
-                    Sql = Sql + " Parcela='" & Trim(txtparcela.Text) & "',bordero='" & TxtBordero.Text & "',codbarras='" & txtCodBarras.Text.Trim & "'   where IdCliente = " & Trim(txtCodigo.Text) & " "
-                    Sql = Sql + " and NumeroTitulo = '" & Trim(txtNumDoc.Text) & "'"
+                    Sql = Sql + "  Desconto= ?, ValidadeDesconto = #" & Format(DateValidadeDesc.Value, "MM-dd-yyyy") & "#,"
+                    Sql = Sql + "  Acrescimo = ?, OBS = ?, Numbanco = ?,"
+                    Sql = Sql + "  Banco = ?, Agencia = ?, Contabil = ?, Conta = ?, "
+                    Sql = Sql + "  CCusto = ?, Vendedor = " & Val(CarregaVendedor) & ", CodRepres = " & Val(CarregaRepresentante) & ","
+                    Sql = Sql + "  ComissVend = ?, ComissRepres = ?,NotaFiscal=?,"
+                    Sql = Sql + " Parcela=?,bordero=?,codbarras=?   where IdCliente = ? "
+                    Sql = Sql + " and NumeroTitulo = ?"
+                    cmd.Parameters.AddWithValue("@Valor", Trim(txtValor.Text))
+                    cmd.Parameters.AddWithValue("@Desconto", Trim(txtDesconto.Text))
+                    cmd.Parameters.AddWithValue("@Acrescimo", Trim(txtAcrescimo.Text))
+                    cmd.Parameters.AddWithValue("@Obs", Trim(txtOBS.Text))
+                    cmd.Parameters.AddWithValue("@NumBanco", txtNumBanco.Text)
+                    cmd.Parameters.AddWithValue("@Banco", TrimBanco)
+                    cmd.Parameters.AddWithValue("@Agencia", TrimAgencia)
+                    cmd.Parameters.AddWithValue("@Contabil", TrimConta)
+                    cmd.Parameters.AddWithValue("@Conta", TrimConta)
+                    cmd.Parameters.AddWithValue("@CCusto", CarregaCCusto)
+                    cmd.Parameters.AddWithValue("@ComissVend", Trim(txtVendedorComiss.Text))
+                    cmd.Parameters.AddWithValue("@ComissRepres", Trim(txtRepresComiss.Text))
+                    cmd.Parameters.AddWithValue("@NotaFiscal", Trim(txtnotafiscal.Text))
+                    cmd.Parameters.AddWithValue("@Parcela", Trim(txtparcela.Text))
+                    cmd.Parameters.AddWithValue("@Bordero", TxtBordero.Text)
+                    cmd.Parameters.AddWithValue("@CodBarras", txtCodBarras.Text.Trim)
+                    cmd.Parameters.AddWithValue("@IdCliente", CLng(Trim(txtCodigo.Text)))
+                    cmd.Parameters.AddWithValue("@NumeroTitulo", Trim(txtNumDoc.Text))
                 ElseIf CheckValidadeDesconto.Checked And Not CheckPagamento.Checked Then
-                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = #" & Format(DateEmissão.Value, "MM-dd-yyyy") & "#, Valor = '" & Trim(txtValor.Text) & "',"
-                    Sql = Sql + " Vencimento = #" & Format(DateVencimento.Value, "MM-dd-yyyy") & "#, Desconto= '" & Trim(txtDesconto.Text) & "', ValidadeDesconto = #" & Format(DateValidadeDesc.Value, "MM-dd-yyyy") & "#,"
-                    Sql = Sql + " Acrescimo = '" & Trim(txtAcrescimo.Text) & "', OBS = '" & Trim(txtOBS.Text) & "', Numbanco = '" & txtNumBanco.Text & "', Banco = '" & TrimBanco & "', "
-                    Sql = Sql + " Agencia = '" & TrimAgencia & "', Contabil = '" & TrimConta & "', Conta = '" & TrimConta & "', CCusto = '" & CarregaCCusto & "', "
-                    Sql = Sql + " Vendedor = " & Val(CarregaVendedor) & ", CodRepres = " & Val(CarregaRepresentante) & ", ComissVend = '" & Trim(txtVendedorComiss.Text) & "', "
-                    Sql = Sql + " ComissRepres = '" & Trim(txtRepresComiss.Text) & "',NotaFiscal='" & Trim(txtnotafiscal.Text) & "',Parcela='" & Trim(txtparcela.Text) & "',"
-                    Sql = Sql + " bordero='" & TxtBordero.Text & "',codbarras='" & txtCodBarras.Text.Trim & "'  where IdCliente = " & Trim(txtCodigo.Text) & " and NumeroTitulo = '" & Trim(txtNumDoc.Text) & "'"
+                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = #" & Format(DateEmissão.Value, "MM-dd-yyyy") & "#, Valor = ?,"
+                    Sql = Sql + " Vencimento = #" & Format(DateVencimento.Value, "MM-dd-yyyy") & "#, Desconto= ?, ValidadeDesconto = #" & Format(DateValidadeDesc.Value, "MM-dd-yyyy") & "#,"
+                    Sql = Sql + " Acrescimo = ?, OBS = ?, Numbanco = ?, Banco = ?, "
+                    Sql = Sql + " Agencia = ?, Contabil = ?, Conta = ?, CCusto = ?, "
+                    Sql = Sql + " Vendedor = " & Val(CarregaVendedor) & ", CodRepres = " & Val(CarregaRepresentante) & ", ComissVend = ?, "
+                    Sql = Sql + " ComissRepres = ?,NotaFiscal=?,Parcela=?,"
+                    Sql = Sql + " bordero=?,codbarras=?  where IdCliente = ? and NumeroTitulo = ?"
+                    cmd.Parameters.AddWithValue("@Valor", Trim(txtValor.Text))
+                    cmd.Parameters.AddWithValue("@Desconto", Trim(txtDesconto.Text))
+                    cmd.Parameters.AddWithValue("@Acrescimo", Trim(txtAcrescimo.Text))
+                    cmd.Parameters.AddWithValue("@Obs", Trim(txtOBS.Text))
+                    cmd.Parameters.AddWithValue("@NumBanco", txtNumBanco.Text)
+                    cmd.Parameters.AddWithValue("@Banco", TrimBanco)
+                    cmd.Parameters.AddWithValue("@Agencia", TrimAgencia)
+                    cmd.Parameters.AddWithValue("@Contabil", TrimConta)
+                    cmd.Parameters.AddWithValue("@Conta", TrimConta)
+                    cmd.Parameters.AddWithValue("@CCusto", CarregaCCusto)
+                    cmd.Parameters.AddWithValue("@ComissVend", Trim(txtVendedorComiss.Text))
+                    cmd.Parameters.AddWithValue("@ComissRepres", Trim(txtRepresComiss.Text))
+                    cmd.Parameters.AddWithValue("@NotaFiscal", Trim(txtnotafiscal.Text))
+                    cmd.Parameters.AddWithValue("@Parcela", Trim(txtparcela.Text))
+                    cmd.Parameters.AddWithValue("@Bordero", TxtBordero.Text)
+                    cmd.Parameters.AddWithValue("@CodBarras", txtCodBarras.Text.Trim)
+                    cmd.Parameters.AddWithValue("@IdCliente", CLng(Trim(txtCodigo.Text)))
+                    cmd.Parameters.AddWithValue("@NumeroTitulo", Trim(txtNumDoc.Text))
                 ElseIf CheckPagamento.Checked And Not CheckValidadeDesconto.Checked Then
-                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = #" & Format(DateEmissão.Value, "MM-dd-yyyy") & "#, Valor = '" & Trim(txtValor.Text) & "',"
+                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = #" & Format(DateEmissão.Value, "MM-dd-yyyy") & "#, Valor = ?,"
                     Sql = Sql + " Vencimento = #" & Format(DateVencimento.Value, "MM-dd-yyyy") & "#, Pagamento = #" & Format(DatePagamento.Value, "MM-dd-yyyy") & "#, "
-                    Sql = Sql + " Desconto= '" & Trim(txtDesconto.Text) & "', Acrescimo = '" & Trim(txtAcrescimo.Text) & "', OBS = '" & Trim(txtOBS.Text) & "',"
-                    Sql = Sql + " numbanco = '" & txtNumBanco.Text & "', Banco = '" & TrimBanco & "', Agencia = '" & TrimAgencia & "', "
-                    Sql = Sql + " Conta = '" & TrimConta & "', CCusto = '" & CarregaCCusto & "', Vendedor = " & Val(CarregaVendedor) & ", CodRepres = " & Val(CarregaRepresentante) & ","
-                    Sql = Sql + " ComissVend = '" & Trim(txtVendedorComiss.Text) & "', ComissRepres = '" & Trim(txtRepresComiss.Text) & "',NotaFiscal='" & Trim(txtnotafiscal.Text) & "',"
-                    Sql = Sql + " Parcela='" & Trim(txtparcela.Text) & "',bordero='" & TxtBordero.Text & " ',contabil='" & TrimConta & "',codbarras='" & txtCodBarras.Text.Trim & "' "
-                    Sql = Sql + " where IdCliente = " & Trim(txtCodigo.Text) & " And NumeroTitulo = '" & Trim(txtNumDoc.Text) & "'"
+                    Sql = Sql + " Desconto= ?, Acrescimo = ?, OBS = ?,"
+                    Sql = Sql + " numbanco = ?, Banco = ?, Agencia = ?, "
+                    Sql = Sql + " Conta = ?, CCusto = ?, Vendedor = " & Val(CarregaVendedor) & ", CodRepres = " & Val(CarregaRepresentante) & ","
+                    Sql = Sql + " ComissVend = ?, ComissRepres = ?,NotaFiscal=?,"
+                    Sql = Sql + " Parcela=?,bordero=?,contabil=?,codbarras=? "
+                    Sql = Sql + " where IdCliente = ? And NumeroTitulo = ?"
+                    cmd.Parameters.AddWithValue("@Valor", Trim(txtValor.Text))
+                    cmd.Parameters.AddWithValue("@Desconto", Trim(txtDesconto.Text))
+                    cmd.Parameters.AddWithValue("@Acrescimo", Trim(txtAcrescimo.Text))
+                    cmd.Parameters.AddWithValue("@Obs", Trim(txtOBS.Text))
+                    cmd.Parameters.AddWithValue("@NumBanco", txtNumBanco.Text)
+                    cmd.Parameters.AddWithValue("@Banco", TrimBanco)
+                    cmd.Parameters.AddWithValue("@Agencia", TrimAgencia)
+                    cmd.Parameters.AddWithValue("@Conta", TrimConta)
+                    cmd.Parameters.AddWithValue("@CCusto", CarregaCCusto)
+                    cmd.Parameters.AddWithValue("@ComissVend", Trim(txtVendedorComiss.Text))
+                    cmd.Parameters.AddWithValue("@ComissRepres", Trim(txtRepresComiss.Text))
+                    cmd.Parameters.AddWithValue("@NotaFiscal", Trim(txtnotafiscal.Text))
+                    cmd.Parameters.AddWithValue("@Parcela", Trim(txtparcela.Text))
+                    cmd.Parameters.AddWithValue("@Bordero", TxtBordero.Text & " ")
+                    cmd.Parameters.AddWithValue("@Contabil", TrimConta)
+                    cmd.Parameters.AddWithValue("@CodBarras", txtCodBarras.Text.Trim)
+                    cmd.Parameters.AddWithValue("@IdCliente", CLng(Trim(txtCodigo.Text)))
+                    cmd.Parameters.AddWithValue("@NumeroTitulo", Trim(txtNumDoc.Text))
                 ElseIf Not CheckValidadeDesconto.Checked And Not CheckPagamento.Checked Then
-                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = #" & Format(DateEmissão.Value, "MM-dd-yyyy") & "#, Valor = '" & Trim(txtValor.Text) & "',"
-                    Sql = Sql + "  Vencimento = #" & Format(DateVencimento.Value, "MM-dd-yyyy") & "#, Desconto = '" & Trim(txtDesconto.Text) & "',"
-                    Sql = Sql + "  Acrescimo = '" & Trim(txtAcrescimo.Text) & "', OBS = '" & Trim(txtOBS.Text) & "', numbanco = '" & txtNumBanco.Text & "', "
-                    Sql = Sql + " Banco = '" & TrimBanco & "', Agencia = '" & TrimAgencia & "', Contabil = '" & TrimConta & "', Conta = '" & TrimConta & "', "
-                    Sql = Sql + " CCusto = '" & CarregaCCusto & "', Vendedor = " & Val(CarregaVendedor) & ", CodRepres = " & Val(CarregaRepresentante) & ", "
-                    Sql = Sql + " ComissVend = '" & Trim(txtVendedorComiss.Text) & "', ComissRepres = '" & Trim(txtRepresComiss.Text) & "',NotaFiscal='" & Trim(txtnotafiscal.Text) & "',"
-                    Sql = Sql + " Parcela='" & Trim(txtparcela.Text) & "', Pagamento = null,bordero='" & TxtBordero.Text & " ',codbarras='" & txtCodBarras.Text.Trim & "' "
-                    Sql = Sql + " where IdCliente = " & Trim(txtCodigo.Text) & " "
-                    Sql = Sql + " And NumeroTitulo = '" & txtNumDoc.Text & "'"
+                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = #" & Format(DateEmissão.Value, "MM-dd-yyyy") & "#, Valor = ?,"
+                    Sql = Sql + "  Vencimento = #" & Format(DateVencimento.Value, "MM-dd-yyyy") & "#, Desconto = ?,"
+                    Sql = Sql + "  Acrescimo = ?, OBS = ?, numbanco = ?, "
+                    Sql = Sql + " Banco = ?, Agencia = ?, Contabil = ?, Conta = ?, "
+                    Sql = Sql + " CCusto = ?, Vendedor = " & Val(CarregaVendedor) & ", CodRepres = " & Val(CarregaRepresentante) & ", "
+                    Sql = Sql + " ComissVend = ?, ComissRepres = ?,NotaFiscal=?,"
+                    Sql = Sql + " Parcela=?, Pagamento = null,bordero=?,codbarras=? "
+                    Sql = Sql + " where IdCliente = ? "
+                    Sql = Sql + " And NumeroTitulo = ?"
+                    cmd.Parameters.AddWithValue("@Valor", Trim(txtValor.Text))
+                    cmd.Parameters.AddWithValue("@Desconto", Trim(txtDesconto.Text))
+                    cmd.Parameters.AddWithValue("@Acrescimo", Trim(txtAcrescimo.Text))
+                    cmd.Parameters.AddWithValue("@Obs", Trim(txtOBS.Text))
+                    cmd.Parameters.AddWithValue("@NumBanco", txtNumBanco.Text)
+                    cmd.Parameters.AddWithValue("@Banco", TrimBanco)
+                    cmd.Parameters.AddWithValue("@Agencia", TrimAgencia)
+                    cmd.Parameters.AddWithValue("@Contabil", TrimConta)
+                    cmd.Parameters.AddWithValue("@Conta", TrimConta)
+                    cmd.Parameters.AddWithValue("@CCusto", CarregaCCusto)
+                    cmd.Parameters.AddWithValue("@ComissVend", Trim(txtVendedorComiss.Text))
+                    cmd.Parameters.AddWithValue("@ComissRepres", Trim(txtRepresComiss.Text))
+                    cmd.Parameters.AddWithValue("@NotaFiscal", Trim(txtnotafiscal.Text))
+                    cmd.Parameters.AddWithValue("@Parcela", Trim(txtparcela.Text))
+                    cmd.Parameters.AddWithValue("@Bordero", TxtBordero.Text & " ")
+                    cmd.Parameters.AddWithValue("@CodBarras", txtCodBarras.Text.Trim)
+                    cmd.Parameters.AddWithValue("@IdCliente", CLng(Trim(txtCodigo.Text)))
+                    cmd.Parameters.AddWithValue("@NumeroTitulo", txtNumDoc.Text)
                 End If
             End If
             Try
-                cmd = New OleDbCommand(Sql, Conexao)
+                cmd.CommandText = Sql
                 cmd.ExecuteNonQuery()
                 MeuLog.log(String.Format("{0}", Now & " - Recebimentos - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Alterando Recebimento. " & txtNumDoc.Text & " - " & Val(txtCodigo.Text) & " - " & Sql), App_Path() & "LOGWALLEG.dat")
                 MsgBox("Registro Atualizado Com Sucesso.", MsgBoxStyle.Information, "Garmevio")
