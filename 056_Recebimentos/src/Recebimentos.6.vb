@@ -301,6 +301,7 @@ Partial Public Class Recebimentos
                 txtNumDoc.Text = Mid(txtNumDoc.Text, 1, 9) & "-" & EliminaPontoseBarras(Today) & GetRandom(0, 99)
             End If
 
+            cmd = New OleDbCommand("", Conexao)
             If TipoBcoDados = "SQL" Then
                 Sql = "INSERT INTO Recebimento(NumeroTitulo, IdCliente, Tipo, Emissao, Valor, Vencimento, "
                 If CheckPagamento.Checked Then
@@ -311,19 +312,35 @@ Partial Public Class Recebimentos
                     Sql = Sql & "ValidadeDesconto,"
                 End If
                 Sql = Sql + "Acrescimo, OBS, NumOrigem, Banco, Agencia, Conta, Contabil, CCusto, Vendedor , CodRepres, ComissVend, ComissRepres,NotaFiscal,Parcela,boleto,codbarras)"
-                Sql = Sql + " values ('" & Trim(txtNumDoc.Text) & "'," & Trim(txtCodigo.Text) & "," & Val(TipoDoc) & ", "
-                Sql = Sql + " '" & ConverteDataSQL(DateEmissão.Value) & "','" & txtValor.Text.Replace(",", ".") & "','" & ConverteDataSQL(DateVencimento.Value) & "',"
+                Sql = Sql + " values (?,?," & Val(TipoDoc) & ", "
+                Sql = Sql + " '" & ConverteDataSQL(DateEmissão.Value) & "',?,'" & ConverteDataSQL(DateVencimento.Value) & "',"
                 If CheckPagamento.Checked Then
                     Sql = Sql & "'" & ConverteDataSQL(DatePagamento.Value) & "', "
                 End If
-                Sql = Sql & "'" & Trim(txtDesconto.Text) & "',"
+                Sql = Sql & "?,"
                 If CheckValidadeDesconto.Checked Then
                     Sql = Sql & "'" & ConverteDataSQL(DateValidadeDesc.Value) & "',"
                 End If
-                Sql = Sql & "'" & Val(txtAcrescimo.Text) & "','" & Trim(txtOBS.Text) & "', "
-                Sql = Sql + " '" & TrimNumOrigem & " ','" & TrimBanco & "','" & TrimAgencia & "','" & TrimConta & "','" & TrimConta & "', "
-                Sql = Sql & " '" & CarregaCCusto & "'," & Val(CarregaVendedor) & "," & Val(CarregaRepresentante) & ",'" & txtVendedorComiss.Text & "','"
-                Sql = Sql & txtRepresComiss.Text & "','" & Trim(txtnotafiscal.Text) & "','" & Trim(txtparcela.Text) & "','0','" & txtCodBarras.Text.Trim & "')"
+                Sql = Sql & "'" & Val(txtAcrescimo.Text) & "',?, "
+                Sql = Sql + " ?,?,?,?,?, "
+                Sql = Sql & " ?," & Val(CarregaVendedor) & "," & Val(CarregaRepresentante) & ",?,"
+                Sql = Sql & "?,?,?,'0',?)"
+                cmd.Parameters.AddWithValue("@NumeroTitulo", Trim(txtNumDoc.Text))
+                cmd.Parameters.AddWithValue("@IdCliente", CLng(Trim(txtCodigo.Text)))
+                cmd.Parameters.AddWithValue("@Valor", txtValor.Text.Replace(",", "."))
+                cmd.Parameters.AddWithValue("@Desconto", Trim(txtDesconto.Text))
+                cmd.Parameters.AddWithValue("@Obs", Trim(txtOBS.Text))
+                cmd.Parameters.AddWithValue("@NumOrigem", TrimNumOrigem & " ")
+                cmd.Parameters.AddWithValue("@Banco", TrimBanco)
+                cmd.Parameters.AddWithValue("@Agencia", TrimAgencia)
+                cmd.Parameters.AddWithValue("@Conta", TrimConta)
+                cmd.Parameters.AddWithValue("@Contabil", TrimConta)
+                cmd.Parameters.AddWithValue("@CCusto", CarregaCCusto)
+                cmd.Parameters.AddWithValue("@ComissVend", txtVendedorComiss.Text)
+                cmd.Parameters.AddWithValue("@ComissRepres", txtRepresComiss.Text)
+                cmd.Parameters.AddWithValue("@NotaFiscal", Trim(txtnotafiscal.Text))
+                cmd.Parameters.AddWithValue("@Parcela", Trim(txtparcela.Text))
+                cmd.Parameters.AddWithValue("@CodBarras", txtCodBarras.Text.Trim)
             Else
                 Sql = "INSERT INTO Recebimento(NumeroTitulo, IdCliente, Tipo, Emissao, Valor, Vencimento, "
                 If CheckPagamento.Checked Then
@@ -334,23 +351,39 @@ Partial Public Class Recebimentos
                     Sql = Sql & "ValidadeDesconto,"
                 End If
                 Sql = Sql + "Acrescimo, OBS, NumOrigem, Banco, Agencia, Conta, Contabil, CCusto, Vendedor , CodRepres, ComissVend, ComissRepres,NotaFiscal,Parcela,boleto,codbarras)"
-                Sql = Sql + " values ('" & Trim(txtNumDoc.Text) & "'," & Trim(txtCodigo.Text) & "," & Val(TipoDoc) & ", "
-                Sql = Sql + " #" & Format(DateEmissão.Value, "MM-dd-yyyy") & "#,'" & Trim(txtValor.Text) & "',#" & Format(DateVencimento.Value, "MM-dd-yyyy") & "#,"
+                Sql = Sql + " values (?,?," & Val(TipoDoc) & ", "
+                Sql = Sql + " #" & Format(DateEmissão.Value, "MM-dd-yyyy") & "#,?,#" & Format(DateVencimento.Value, "MM-dd-yyyy") & "#,"
                 If CheckPagamento.Checked Then
                     Sql = Sql & "#" & Format(DatePagamento.Value, "MM-dd-yyyy") & "#, "
                 End If
-                Sql = Sql & "'" & Trim(txtDesconto.Text) & "',"
+                Sql = Sql & "?,"
                 If CheckValidadeDesconto.Checked Then
                     Sql = Sql & "#" & Format(DateValidadeDesc.Value, "MM-dd-yyyy") & "#,"
                 End If
-                Sql = Sql & "'" & Val(txtAcrescimo.Text) & "','" & Trim(txtOBS.Text) & "', "
-                Sql = Sql + " '" & TrimNumOrigem & " ','" & TrimBanco & "','" & TrimAgencia & "','" & TrimConta & "','" & TrimConta & "', "
-                Sql = Sql & " '" & CarregaCCusto & "'," & Val(CarregaVendedor) & "," & Val(CarregaRepresentante) & ",'" & txtVendedorComiss.Text & "','"
-                Sql = Sql & txtRepresComiss.Text & "','" & Trim(txtnotafiscal.Text) & "','" & Trim(txtparcela.Text) & "','0','" & txtCodBarras.Text.Trim & "')"
+                Sql = Sql & "'" & Val(txtAcrescimo.Text) & "',?, "
+                Sql = Sql + " ?,?,?,?,?, "
+                Sql = Sql & " ?," & Val(CarregaVendedor) & "," & Val(CarregaRepresentante) & ",?,"
+                Sql = Sql & "?,?,?,'0',?)"
+                cmd.Parameters.AddWithValue("@NumeroTitulo", Trim(txtNumDoc.Text))
+                cmd.Parameters.AddWithValue("@IdCliente", CLng(Trim(txtCodigo.Text)))
+                cmd.Parameters.AddWithValue("@Valor", Trim(txtValor.Text))
+                cmd.Parameters.AddWithValue("@Desconto", Trim(txtDesconto.Text))
+                cmd.Parameters.AddWithValue("@Obs", Trim(txtOBS.Text))
+                cmd.Parameters.AddWithValue("@NumOrigem", TrimNumOrigem & " ")
+                cmd.Parameters.AddWithValue("@Banco", TrimBanco)
+                cmd.Parameters.AddWithValue("@Agencia", TrimAgencia)
+                cmd.Parameters.AddWithValue("@Conta", TrimConta)
+                cmd.Parameters.AddWithValue("@Contabil", TrimConta)
+                cmd.Parameters.AddWithValue("@CCusto", CarregaCCusto)
+                cmd.Parameters.AddWithValue("@ComissVend", txtVendedorComiss.Text)
+                cmd.Parameters.AddWithValue("@ComissRepres", txtRepresComiss.Text)
+                cmd.Parameters.AddWithValue("@NotaFiscal", Trim(txtnotafiscal.Text))
+                cmd.Parameters.AddWithValue("@Parcela", Trim(txtparcela.Text))
+                cmd.Parameters.AddWithValue("@CodBarras", txtCodBarras.Text.Trim)
             End If
 
             Try
-                cmd = New OleDbCommand(Sql, Conexao)
+                cmd.CommandText = Sql
                 cmd.ExecuteNonQuery()
 
                 MeuLog.log(String.Format("{0}", Now & " - Recebimentos - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Salvando Recebimento. " & txtNumDoc.Text & " - " & Val(txtCodigo.Text) & " - " & Sql), App_Path() & "LOGWALLEG.dat")
