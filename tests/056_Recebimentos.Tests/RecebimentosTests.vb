@@ -21,6 +21,7 @@ Public Class RecebimentosTests
         Dados.Consultar("emp01.mdb", "insert into contacontabil (código, descrição) values (5, 'RECEITAS')")
         Caixas.Responder()
         Partes.Definir(GetType(R.RecebimentosModulo), "AcbrAtivo", False)
+        Partes.Definir(GetType(R.RecebimentosModulo), "TipoBcoDados", Nothing) ' unset, as in a new process (a SQL Server company leaves it "SQL")
         File.Delete(Dados.Pasta & "visualizador.log")
     End Sub
 
@@ -146,6 +147,32 @@ Public Class RecebimentosTests
         Assert.Contains("Registro Salvo Com Sucesso.", Caixas.Textos)
         Assert.False(f.txtNumDoc.Enabled)
         Assert.Contains("Salvando Recebimento. N2 - 10 - ", File.ReadAllText(Dados.Pasta & "LOGWALLEG.dat"))
+    End Sub
+
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub SalvarTítuloComApóstrofoNaObservação(sqlServer As Boolean)
+        If sqlServer Then Dados.Consultar("empresa.mdb", "update empresa set TipoBcoDados='SQL', NomeDoBanco='emp01', Servidor='localhost', Usuario='sa', Senha=''")
+        Dim f = Tela()
+        f.txtCodigo.Text = "10"
+        Enter(f.txtCodigo)
+        f.txtNumDoc.Text = "N3"
+        f.cbTipoDoc.Text = "DUPLICATA"
+        f.txtValor.Text = "75,00"
+        f.txtOBS.Text = "Pão d'água"
+        f.Salvar.PerformClick()
+        Assert.Contains("Registro Salvo Com Sucesso.", Caixas.Textos)
+        Assert.Equal("Pão d'água|75", CStr(Dados.Consultar("emp01.mdb", "select obs & '|' & valor from recebimento where numerotitulo='N3' and idcliente=10")))
+
+        f.txtOBS.Text = "Caixa D'Ávila"
+        f.txtparcela.Text = "2"
+        f.CheckPagamento.Checked = True
+        f.DatePagamento.Value = New Date(2024, 5, 21)
+        f.Salvar.PerformClick()
+        Assert.Contains("Registro Atualizado Com Sucesso.", Caixas.Textos)
+        Assert.Equal("Caixa D'Ávila|2", CStr(Dados.Consultar("emp01.mdb", "select obs & '|' & parcela from recebimento where numerotitulo='N3'")))
+        Assert.Equal(New Date(2024, 5, 21), CDate(Dados.Consultar("emp01.mdb", "select pagamento from recebimento where numerotitulo='N3'")))
     End Sub
 
     <Fact>
