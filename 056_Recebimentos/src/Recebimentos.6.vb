@@ -73,8 +73,8 @@ Partial Public Class Recebimentos
                     Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = '" & ConverteDataSQL(DateEmissão.Value) & "', Valor = ?, " & _
                            "Vencimento = '" & ConverteDataSQL(DateVencimento.Value) & "', Pagamento = '" & ConverteDataSQL(DatePagamento.Value) & "', Desconto= ?, " & _
                            "ValidadeDesconto = '" & ConverteDataSQL(DateValidadeDesc.Value) & "', Acrescimo = ?, OBS = ?, Numbanco = ?, Banco = ?, " & _
-                           "Agencia = ?, Contabil = ?, Conta = ?, CCusto = ?, Vendedor = " & Trim(CarregaVendedor) & ", " & _
-                           "CodRepres = " & Trim(CarregaRepresentante) & ", ComissVend = ?, ComissRepres = ?,NotaFiscal=?,Parcela=?,bordero=? where IdCliente = ? and NumeroTitulo = ?"
+                           "Agencia = ?, Contabil = ?, Conta = ?, CCusto = ?, Vendedor = " & Val(CarregaVendedor) & ", " & _
+                           "CodRepres = " & Val(CarregaRepresentante) & ", ComissVend = ?, ComissRepres = ?,NotaFiscal=?,Parcela=?,bordero=? where IdCliente = ? and NumeroTitulo = ?"
                     cmd.Parameters.AddWithValue("@Valor", Replace(Trim(txtValor.Text), ",", "."))
                     cmd.Parameters.AddWithValue("@Desconto", Trim(txtDesconto.Text))
                     cmd.Parameters.AddWithValue("@Acrescimo", Replace(Trim(txtAcrescimo.Text), ",", "."))

@@ -168,6 +168,7 @@ Public Class RecebimentosTests
         f.txtOBS.Text = "Caixa D'Ávila"
         f.txtparcela.Text = "2"
         f.CheckPagamento.Checked = True
+        f.CheckValidadeDesconto.Checked = True
         f.DatePagamento.Value = New Date(2024, 5, 21)
         f.Salvar.PerformClick()
         Assert.Contains("Registro Atualizado Com Sucesso.", Caixas.Textos)
