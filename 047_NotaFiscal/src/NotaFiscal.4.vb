@@ -25,21 +25,35 @@ Partial Public Class NotaFiscal
         If Conexao.State = ConnectionState.Closed Then
             Conexao.Open()
         End If
+        cmd = New OleDb.OleDbCommand("", Conexao)
         If TipoBcoDados = "SQL" Then
-            MySql = " update fatura set baseicms='" + FormatNumber(BaseIcms.Text, 2).Replace(".", "").Replace(",", ".") + "', valoricms='" + FormatNumber(ValorIcms.Text, 2).Replace(".", "").Replace(",", ".") + "' "
-            MySql += ",basesubst='" + FormatNumber(BaseIcmsST.Text, 2).Replace(".", "").Replace(",", ".") + "',icmsubst='" + FormatNumber(ValorIcmsST.Text, 2).Replace(".", "").Replace(",", ".") + "' "
-            MySql += ",totalprodutos='" + FormatNumber(ValorProdutos.Text, 2).Replace(".", "").Replace(",", ".") + "',frete='" + FormatNumber(Frete.Text, 2).Replace(".", "").Replace(",", ".") + "' "
-            MySql += ",despesa='" + FormatNumber(Despesas.Text, 2).Replace(".", "").Replace(",", ".") + "',seguro=0,baseipi='" + FormatNumber(BaseIpi.Text, 2).Replace(".", "").Replace(",", ".") + "' "
-            MySql += ",valoripi='" + FormatNumber(ValorIpi.Text, 2).Replace(".", "").Replace(",", ".") + "',totalnota='" + FormatNumber(TotalDaNota.Text, 2).Replace(".", "").Replace(",", ".") + "' "
-            MySql += ",desconto='" + FormatNumber(Descontos.Text, 2).Replace(".", "").Replace(",", ".") + "'"
-            MySql += ",Emissão='" & ConverteDataSQL(DataEmissão.Value.ToShortDateString) & "'"
+            MySql = " update fatura set baseicms=?, valoricms=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(BaseIcms.Text, 2).Replace(".", "").Replace(",", "."))
+            cmd.Parameters.AddWithValue("?", FormatNumber(ValorIcms.Text, 2).Replace(".", "").Replace(",", "."))
+            MySql += ",basesubst=?,icmsubst=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(BaseIcmsST.Text, 2).Replace(".", "").Replace(",", "."))
+            cmd.Parameters.AddWithValue("?", FormatNumber(ValorIcmsST.Text, 2).Replace(".", "").Replace(",", "."))
+            MySql += ",totalprodutos=?,frete=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(ValorProdutos.Text, 2).Replace(".", "").Replace(",", "."))
+            cmd.Parameters.AddWithValue("?", FormatNumber(Frete.Text, 2).Replace(".", "").Replace(",", "."))
+            MySql += ",despesa=?,seguro=0,baseipi=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(Despesas.Text, 2).Replace(".", "").Replace(",", "."))
+            cmd.Parameters.AddWithValue("?", FormatNumber(BaseIpi.Text, 2).Replace(".", "").Replace(",", "."))
+            MySql += ",valoripi=?,totalnota=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(ValorIpi.Text, 2).Replace(".", "").Replace(",", "."))
+            cmd.Parameters.AddWithValue("?", FormatNumber(TotalDaNota.Text, 2).Replace(".", "").Replace(",", "."))
+            MySql += ",desconto=?"
+            cmd.Parameters.AddWithValue("?", FormatNumber(Descontos.Text, 2).Replace(".", "").Replace(",", "."))
+            MySql += ",Emissão=?"
+            cmd.Parameters.AddWithValue("?", ConverteDataSQL(DataEmissão.Value.ToShortDateString) & "")
             If Mid(TipoDocumento.Text, 1, 1) = "1" Then
                 MySql += ",tipo='S'"
             Else
                 MySql += ",tipo='E'"
             End If
             If DataSaída.Checked Then
-                MySql += ",saída='" & ConverteDataSQL(DataSaída.Value.ToShortDateString) & "'"
+                MySql += ",saída=?"
+                cmd.Parameters.AddWithValue("?", ConverteDataSQL(DataSaída.Value.ToShortDateString) & "")
             Else
                 MySql += ",saída=null "
             End If
@@ -53,79 +67,140 @@ Partial Public Class NotaFiscal
             Else
                 MySql += ",ConsumidorFinal=0"
             End If
-            MySql += ",cliente=" + Trim(codcli.Text) + ",Transportadora=" & Val(TranspCódigo.Text) & " "
-            MySql += ",Natureza='" + Natureza.Código + "',Obs='" + Mensagem.Text.Replace("'", "''") + " '"
-            MySql += ",QteVolume='" + Trim(Quantidade.Text).Replace(".", "").Replace(",", ".") & "' "
-            MySql += ",EspécieVolume='" + Trim(ComboEmbalagem.Text) + " ',MarcaVolume='" + Trim(Marca.Text) + " ',NúmeroVolume='" + Trim(NúmeroVolume.Text) + " ' "
-            MySql += ",PesoBruto='" + PesoBruto.Text.Replace(",", ".") + " ',TipoFrete='" + Mid(ComboFrete.Text, 1, 1) + " ' "
-            MySql += ",TranspPlaca='" & EliminaPontoseBarras(TranspPlaca.Text.ToUpper) & " ',TranspUf='" + TranspUF.Text + " ' "
-            MySql += ",Condição='" & ws_condição & "'"
+            MySql += ",cliente=?,Transportadora=? "
+            cmd.Parameters.AddWithValue("?", Val(Trim(codcli.Text)))
+            cmd.Parameters.AddWithValue("?", Val(TranspCódigo.Text))
+            MySql += ",Natureza=?,Obs=?"
+            cmd.Parameters.AddWithValue("?", Natureza.Código & "")
+            cmd.Parameters.AddWithValue("?", Mensagem.Text & " ")
+            MySql += ",QteVolume=? "
+            cmd.Parameters.AddWithValue("?", Trim(Quantidade.Text).Replace(".", "").Replace(",", "."))
+            MySql += ",EspécieVolume=?,MarcaVolume=?,NúmeroVolume=? "
+            cmd.Parameters.AddWithValue("?", Trim(ComboEmbalagem.Text) & " ")
+            cmd.Parameters.AddWithValue("?", Trim(Marca.Text) & " ")
+            cmd.Parameters.AddWithValue("?", Trim(NúmeroVolume.Text) & " ")
+            MySql += ",PesoBruto=?,TipoFrete=? "
+            cmd.Parameters.AddWithValue("?", PesoBruto.Text.Replace(",", ".") & " ")
+            cmd.Parameters.AddWithValue("?", Mid(ComboFrete.Text, 1, 1) & " ")
+            MySql += ",TranspPlaca=?,TranspUf=? "
+            cmd.Parameters.AddWithValue("?", EliminaPontoseBarras(TranspPlaca.Text.ToUpper) & " ")
+            cmd.Parameters.AddWithValue("?", TranspUF.Text & " ")
+            MySql += ",Condição=?"
+            cmd.Parameters.AddWithValue("?", CStr(ws_condição))
             If Trim(ComboFormaPagto.Text) = "" Then
                 MySql += ",formapagto=0 "
             Else
-                MySql += ",formapagto=" + Mid(ComboFormaPagto.Text, 1, 2)
+                MySql += ",formapagto=?"
+                cmd.Parameters.AddWithValue("?", Val(Mid(ComboFormaPagto.Text, 1, 2)))
             End If
-            MySql += ",sinal='" + FormatNumber(TxtSinal.Text, 2).Replace(".", "").Replace(",", ".") + "' "
-            MySql += ",saldo='" + FormatNumber(TxtSaldo.Text, 2).Replace(".", "").Replace(",", ".") + "' "
-            MySql += ",dificms='" & DiferençaICMS.Text.Replace(".", "").Replace(",", ".") & "'"
-            MySql += ",vBCUFDest='" & TotalvBCUFDest & "'"
-            MySql += ",pFCPUFDest='" & Estado.FCP & "'"
-            MySql += ",pICMSInter='" & AliqInterna & "'"
-            MySql += ",pDifAliqICMS='" & ws_DifIcmsAliq & "'"
-            MySql += ",pICMSInterPart='" & pICMSInterPart & "'"
-            MySql += ",vFCPUFDest='" & TotalvFCPUFDest & "'"
-            MySql += ",vICMSTotalUFDest='" & TotalvICMSUFDest.ToString.Replace(",", ".") & "'"
-            MySql += ",vICMSUFDest='" & TotalvICMSUFDest.ToString.Replace(",", ".") & "'"
-            MySql += ",vICMSUFRemet='" & TotalvICMSUFRemet.ToString.Replace(",", ".") & "' "
-            MySql += ",vtottrib='" + FormatNumber(txtTotIBPT.Text, 2).Replace(".", "").Replace(",", ".") & "'"
-            MySql += ",PesoLiquido='" + PesoLiquido.Text.Replace(",", ".") & "' "
-            MySql += ",Finalidade='" + Mid(comboFinalidade.Text, 1, 1) & "' "
-            MySql += ",Modelo='" + Mid(ComboModelo.Text, 1, 2) & "' "
-            MySql += ",FormaDePagamento='" + Mid(ComboFormaPagto.Text, 1, 2) & "' "
-            MySql += ",vIPIDevolvido='" + txtTOTIpiDevolvido.Text.Replace(".", "").Replace(",", ".") & "' "
-            MySql += ",vBCFCPSTRet='" + FormatNumber(TotalvBCUFRet, 2).Replace(".", "").Replace(",", ".") + "' "
-            MySql += ",vFCPSTRet='" + FormatNumber(TotalvICMSUFRet, 2).Replace(".", "").Replace(",", ".") + "' "
-            MySql += ",vBCFCPST='" + FormatNumber(TotalvBCFCPST, 2).Replace(".", "").Replace(",", ".") + "' "
-            MySql += ",vFCPST='" + FormatNumber(TotalvFCPST, 2).Replace(".", "").Replace(",", ".") + "' "
+            MySql += ",sinal=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(TxtSinal.Text, 2).Replace(".", "").Replace(",", "."))
+            MySql += ",saldo=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(TxtSaldo.Text, 2).Replace(".", "").Replace(",", "."))
+            MySql += ",dificms=?"
+            cmd.Parameters.AddWithValue("?", DiferençaICMS.Text.Replace(".", "").Replace(",", "."))
+            MySql += ",vBCUFDest=?"
+            cmd.Parameters.AddWithValue("?", CStr(TotalvBCUFDest))
+            MySql += ",pFCPUFDest=?"
+            cmd.Parameters.AddWithValue("?", CStr(Estado.FCP))
+            MySql += ",pICMSInter=?"
+            cmd.Parameters.AddWithValue("?", CStr(AliqInterna))
+            MySql += ",pDifAliqICMS=?"
+            cmd.Parameters.AddWithValue("?", CStr(ws_DifIcmsAliq))
+            MySql += ",pICMSInterPart=?"
+            cmd.Parameters.AddWithValue("?", CStr(pICMSInterPart))
+            MySql += ",vFCPUFDest=?"
+            cmd.Parameters.AddWithValue("?", CStr(TotalvFCPUFDest))
+            MySql += ",vICMSTotalUFDest=?"
+            cmd.Parameters.AddWithValue("?", TotalvICMSUFDest.ToString.Replace(",", "."))
+            MySql += ",vICMSUFDest=?"
+            cmd.Parameters.AddWithValue("?", TotalvICMSUFDest.ToString.Replace(",", "."))
+            MySql += ",vICMSUFRemet=? "
+            cmd.Parameters.AddWithValue("?", TotalvICMSUFRemet.ToString.Replace(",", "."))
+            MySql += ",vtottrib=?"
+            cmd.Parameters.AddWithValue("?", FormatNumber(txtTotIBPT.Text, 2).Replace(".", "").Replace(",", "."))
+            MySql += ",PesoLiquido=? "
+            cmd.Parameters.AddWithValue("?", PesoLiquido.Text.Replace(",", "."))
+            MySql += ",Finalidade=? "
+            cmd.Parameters.AddWithValue("?", Mid(comboFinalidade.Text, 1, 1))
+            MySql += ",Modelo=? "
+            cmd.Parameters.AddWithValue("?", Mid(ComboModelo.Text, 1, 2))
+            MySql += ",FormaDePagamento=? "
+            cmd.Parameters.AddWithValue("?", Mid(ComboFormaPagto.Text, 1, 2))
+            MySql += ",vIPIDevolvido=? "
+            cmd.Parameters.AddWithValue("?", txtTOTIpiDevolvido.Text.Replace(".", "").Replace(",", "."))
+            MySql += ",vBCFCPSTRet=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(TotalvBCUFRet, 2).Replace(".", "").Replace(",", "."))
+            MySql += ",vFCPSTRet=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(TotalvICMSUFRet, 2).Replace(".", "").Replace(",", "."))
+            MySql += ",vBCFCPST=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(TotalvBCFCPST, 2).Replace(".", "").Replace(",", "."))
+            MySql += ",vFCPST=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(TotalvFCPST, 2).Replace(".", "").Replace(",", "."))
             If ComboIntermediário.Text.Trim <> "" Then
-                MySql += ",IntermediadorCNPJ='" + Intermediarios.CNPJ & "'"
+                MySql += ",IntermediadorCNPJ=?"
+                cmd.Parameters.AddWithValue("?", Intermediarios.CNPJ & "")
             End If
-            MySql += ",Credenciadora='" + Mid(ComboCredenciadora.Text, 1, 2) & "'"
-            MySql += ",Autorização='" + TextAutorização.Text & "'"
-            MySql += ",IBSCBS_vNFTot = '" & (ws_totalnf + vIBSCBSTotal).ToString.Replace(".", "").Replace(",", ".") & "'"
+            MySql += ",Credenciadora=?"
+            cmd.Parameters.AddWithValue("?", Mid(ComboCredenciadora.Text, 1, 2))
+            MySql += ",Autorização=?"
+            cmd.Parameters.AddWithValue("?", TextAutorização.Text)
+            MySql += ",IBSCBS_vNFTot = ?"
+            cmd.Parameters.AddWithValue("?", (ws_totalnf + vIBSCBSTotal).ToString.Replace(".", "").Replace(",", "."))
             MySql += ",IBSCBS_ISTot_vIS ='" & 0 & "'"
-            MySql += ",IBSCBS_vBCIBSCBS ='" & ValorProdutos.Text.Replace(".", "").Replace(",", ".") & "'"
-            MySql += ",IBS_vIBS ='" & vIBSUFTotal.ToString.Replace(".", "").Replace(",", ".") & "'"
+            MySql += ",IBSCBS_vBCIBSCBS =?"
+            cmd.Parameters.AddWithValue("?", ValorProdutos.Text.Replace(".", "").Replace(",", "."))
+            MySql += ",IBS_vIBS =?"
+            cmd.Parameters.AddWithValue("?", vIBSUFTotal.ToString.Replace(".", "").Replace(",", "."))
             MySql += ",IBS_vCredPres = '" & 0 & "'"
             MySql += ",IBS_vCredPresCondSus ='" & 0 & "'"
             MySql += ",IBSUFTot_vDif = '" & 0 & "'"
             MySql += ",IBSUFTot_vDevTrib ='" & 0 & "'"
-            MySql += ",IBSUFTot_vIBSUF = '" & vIBSUFTotal.ToString.Replace(".", "").Replace(",", ".") & "'"
+            MySql += ",IBSUFTot_vIBSUF = ?"
+            cmd.Parameters.AddWithValue("?", vIBSUFTotal.ToString.Replace(".", "").Replace(",", "."))
             MySql += ",IBSMunTot_vDif = '" & 0 & "'"
             MySql += ",IBSMunTot_vDevTrib = '" & 0 & "'"
-            MySql += ",IBSMunTot_vIBSMun = '" & vIBSMunTotal.ToString.Replace(".", "").Replace(",", ".") & "'"
+            MySql += ",IBSMunTot_vIBSMun = ?"
+            cmd.Parameters.AddWithValue("?", vIBSMunTotal.ToString.Replace(".", "").Replace(",", "."))
             MySql += ",CBSTot_vDif ='" & 0 & "'"
             MySql += ",CBSTot_vDevTrib = '" & 0 & "'"
-            MySql += ",CBSTot_vCBS ='" & vCBSTotal.ToString.Replace(".", "").Replace(",", ".") & "'"
+            MySql += ",CBSTot_vCBS =?"
+            cmd.Parameters.AddWithValue("?", vCBSTotal.ToString.Replace(".", "").Replace(",", "."))
             MySql += ",CBSTot_vCredPres ='" & 0 & "'"
-            MySql += ",TpNFCredito ='" & If(Mid(comboFinalidade.Text, 1, 1) = "5", Mid(ComboTipoNfCrédito.Text, 1, 2), " ") & "'"
-            MySql += ",TpNFDebito ='" & If(Mid(comboFinalidade.Text, 1, 1) = "5", " ", Mid(ComboTipoNfCrédito.Text, 1, 2)) & "'"
-            MySql += " where  Número ='" + Trim(NúmeroDaNota.Text) + "' and natureza <> 'NFC-e' "
+            MySql += ",TpNFCredito =?"
+            cmd.Parameters.AddWithValue("?", If(Mid(comboFinalidade.Text, 1, 1) = "5", Mid(ComboTipoNfCrédito.Text, 1, 2), " "))
+            MySql += ",TpNFDebito =?"
+            cmd.Parameters.AddWithValue("?", If(Mid(comboFinalidade.Text, 1, 1) = "5", " ", Mid(ComboTipoNfCrédito.Text, 1, 2)))
+            MySql += " where  Número =? and natureza <> 'NFC-e' "
+            cmd.Parameters.AddWithValue("?", Trim(NúmeroDaNota.Text))
         Else
-            MySql = " update fatura set baseicms='" + FormatNumber(BaseIcms.Text, 2) + "', valoricms='" + FormatNumber(ValorIcms.Text, 2) + "' "
-            MySql += ",basesubst='" + FormatNumber(BaseIcmsST.Text, 2) + "',icmsubst='" + FormatNumber(ValorIcmsST.Text, 2) + "' "
-            MySql += ",totalprodutos='" + FormatNumber(ValorProdutos.Text, 2) + "',frete='" + FormatNumber(Frete.Text, 2) + "' "
-            MySql += ",despesa='" + FormatNumber(Despesas.Text, 2) + "',seguro=0,baseipi='" + FormatNumber(BaseIpi.Text, 2) + "' "
-            MySql += ",valoripi='" + FormatNumber(ValorIpi.Text, 2) + "',totalnota='" + FormatNumber(TotalDaNota.Text, 2) + "' "
-            MySql += ",desconto='" + FormatNumber(Descontos.Text, 2) + "'"
-            MySql += ",Emissão='" + CStr(DataEmissão.Value) + "'"
+            MySql = " update fatura set baseicms=?, valoricms=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(BaseIcms.Text, 2))
+            cmd.Parameters.AddWithValue("?", FormatNumber(ValorIcms.Text, 2))
+            MySql += ",basesubst=?,icmsubst=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(BaseIcmsST.Text, 2))
+            cmd.Parameters.AddWithValue("?", FormatNumber(ValorIcmsST.Text, 2))
+            MySql += ",totalprodutos=?,frete=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(ValorProdutos.Text, 2))
+            cmd.Parameters.AddWithValue("?", FormatNumber(Frete.Text, 2))
+            MySql += ",despesa=?,seguro=0,baseipi=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(Despesas.Text, 2))
+            cmd.Parameters.AddWithValue("?", FormatNumber(BaseIpi.Text, 2))
+            MySql += ",valoripi=?,totalnota=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(ValorIpi.Text, 2))
+            cmd.Parameters.AddWithValue("?", FormatNumber(TotalDaNota.Text, 2))
+            MySql += ",desconto=?"
+            cmd.Parameters.AddWithValue("?", FormatNumber(Descontos.Text, 2))
+            MySql += ",Emissão=?"
+            cmd.Parameters.AddWithValue("?", CStr(DataEmissão.Value))
             If Mid(TipoDocumento.Text, 1, 1) = "1" Then
                 MySql += ",tipo='S'"
             Else
                 MySql += ",tipo='E'"
             End If
             If DataSaída.Checked Then
-                MySql += ",saída='" + CStr(DataSaída.Value) + "'"
+                MySql += ",saída=?"
+                cmd.Parameters.AddWithValue("?", CStr(DataSaída.Value))
             Else
                 MySql += ",saída=null "
             End If
@@ -139,34 +214,61 @@ Partial Public Class NotaFiscal
             Else
                 MySql += ",ConsumidorFinal=false"
             End If
-            MySql += ",cliente=" + Trim(codcli.Text) + ",Transportadora=" & Val(TranspCódigo.Text) & " "
-            MySql += ",Natureza='" + Natureza.Código + "',Obs='" + Mensagem.Text.Replace("'", "''") + " '"
-            MySql += ",QteVolume='" + Trim(Quantidade.Text) & "' "
-            MySql += ",EspécieVolume='" + Trim(ComboEmbalagem.Text) + " ',MarcaVolume='" + Trim(Marca.Text) + " ',NúmeroVolume='" + Trim(NúmeroVolume.Text) + " ' "
-            MySql += ",PesoBruto='" + PesoBruto.Text & " ',TipoFrete='" + Mid(ComboFrete.Text, 1, 1) + " ' "
-            MySql += ",TranspPlaca='" & EliminaPontoseBarras(TranspPlaca.Text.ToUpper) & " ',TranspUf='" + TranspUF.Text + " ' "
-            MySql += ",Condição='" & ws_condição & "'"
+            MySql += ",cliente=?,Transportadora=? "
+            cmd.Parameters.AddWithValue("?", Val(Trim(codcli.Text)))
+            cmd.Parameters.AddWithValue("?", Val(TranspCódigo.Text))
+            MySql += ",Natureza=?,Obs=?"
+            cmd.Parameters.AddWithValue("?", Natureza.Código & "")
+            cmd.Parameters.AddWithValue("?", Mensagem.Text & " ")
+            MySql += ",QteVolume=? "
+            cmd.Parameters.AddWithValue("?", Trim(Quantidade.Text))
+            MySql += ",EspécieVolume=?,MarcaVolume=?,NúmeroVolume=? "
+            cmd.Parameters.AddWithValue("?", Trim(ComboEmbalagem.Text) & " ")
+            cmd.Parameters.AddWithValue("?", Trim(Marca.Text) & " ")
+            cmd.Parameters.AddWithValue("?", Trim(NúmeroVolume.Text) & " ")
+            MySql += ",PesoBruto=?,TipoFrete=? "
+            cmd.Parameters.AddWithValue("?", PesoBruto.Text & " ")
+            cmd.Parameters.AddWithValue("?", Mid(ComboFrete.Text, 1, 1) & " ")
+            MySql += ",TranspPlaca=?,TranspUf=? "
+            cmd.Parameters.AddWithValue("?", EliminaPontoseBarras(TranspPlaca.Text.ToUpper) & " ")
+            cmd.Parameters.AddWithValue("?", TranspUF.Text & " ")
+            MySql += ",Condição=?"
+            cmd.Parameters.AddWithValue("?", CStr(ws_condição))
             If Trim(ComboFormaPagto.Text) = "" Then
                 MySql += ",formapagto=0 "
             Else
-                MySql += ",formapagto=" + Mid(ComboFormaPagto.Text, 1, 2)
+                MySql += ",formapagto=?"
+                cmd.Parameters.AddWithValue("?", Val(Mid(ComboFormaPagto.Text, 1, 2)))
             End If
-            MySql += ",sinal='" + FormatNumber(TxtSinal.Text, 2) + "' "
-            MySql += ",saldo='" + FormatNumber(TxtSaldo.Text, 2) + "' "
-            MySql += ",dificms='" + DiferençaICMS.Text & "'"
+            MySql += ",sinal=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(TxtSinal.Text, 2))
+            MySql += ",saldo=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(TxtSaldo.Text, 2))
+            MySql += ",dificms=?"
+            cmd.Parameters.AddWithValue("?", DiferençaICMS.Text)
             If TotalvICMSUFDest > 0 Then
-                MySql += ",vBCUFDest='" & TotalvBCUFDest & "'"
-                MySql += ",pFCPUFDest='" & Estado.FCP & "'"
-                MySql += ",pICMSInter='" & AliqInterna & "'"
-                MySql += ",pDifAliqICMS='" & ws_DifIcmsAliq & "'"
-                MySql += ",pICMSInterPart='" & pICMSInterPart & "'"
-                MySql += ",vFCPUFDest='" & TotalvFCPUFDest & "'"
-                MySql += ",vICMSTotalUFDest='" & TotalvICMSUFDest & "'"
-                MySql += ",vICMSUFDest='" & TotalvICMSUFDest & "'"
-                MySql += ",vICMSUFRemet='" & TotalvICMSUFRemet & "' "
+                MySql += ",vBCUFDest=?"
+                cmd.Parameters.AddWithValue("?", CStr(TotalvBCUFDest))
+                MySql += ",pFCPUFDest=?"
+                cmd.Parameters.AddWithValue("?", CStr(Estado.FCP))
+                MySql += ",pICMSInter=?"
+                cmd.Parameters.AddWithValue("?", CStr(AliqInterna))
+                MySql += ",pDifAliqICMS=?"
+                cmd.Parameters.AddWithValue("?", CStr(ws_DifIcmsAliq))
+                MySql += ",pICMSInterPart=?"
+                cmd.Parameters.AddWithValue("?", CStr(pICMSInterPart))
+                MySql += ",vFCPUFDest=?"
+                cmd.Parameters.AddWithValue("?", CStr(TotalvFCPUFDest))
+                MySql += ",vICMSTotalUFDest=?"
+                cmd.Parameters.AddWithValue("?", CStr(TotalvICMSUFDest))
+                MySql += ",vICMSUFDest=?"
+                cmd.Parameters.AddWithValue("?", CStr(TotalvICMSUFDest))
+                MySql += ",vICMSUFRemet=? "
+                cmd.Parameters.AddWithValue("?", CStr(TotalvICMSUFRemet))
             Else
                 MySql += ",vBCUFDest='" & 0 & "'"
-                MySql += ",pFCPUFDest='" & Estado.FCP & "'"
+                MySql += ",pFCPUFDest=?"
+                cmd.Parameters.AddWithValue("?", CStr(Estado.FCP))
                 MySql += ",pICMSInter='" & 0 & "'"
                 MySql += ",pDifAliqICMS='" & 0 & "'"
                 MySql += ",pICMSInterPart='" & 0 & "'"
@@ -175,53 +277,75 @@ Partial Public Class NotaFiscal
                 MySql += ",vICMSUFDest='" & 0 & "'"
                 MySql += ",vICMSUFRemet='" & 0 & "' "
             End If
-            MySql += ",PesoLiquido='" + PesoLiquido.Text & "' "
-            MySql += ",vtottrib='" & txtTotIBPT.Text & "'"
-            MySql += ",Finalidade='" + Mid(comboFinalidade.Text, 1, 1) & "' "
-            MySql += ",Modelo='" + Mid(ComboModelo.Text, 1, 2) & "' "
-            MySql += ",FormaDePagamento='" + Mid(ComboFormaPagto.Text, 1, 2) & "' "
-            MySql += ",vIPIDevolvido='" + txtTOTIpiDevolvido.Text & "' "
-            MySql += ",vBCFCPSTRet='" + FormatNumber(TotalvBCUFRet, 2) + "' "
-            MySql += ",vFCPSTRet='" + FormatNumber(TotalvICMSUFRet, 2) + "' "
-            MySql += ",vBCFCPST='" + FormatNumber(TotalvBCFCPST, 2) + "' "
-            MySql += ",vFCPST='" + FormatNumber(TotalvFCPST, 2) + "' "
+            MySql += ",PesoLiquido=? "
+            cmd.Parameters.AddWithValue("?", PesoLiquido.Text)
+            MySql += ",vtottrib=?"
+            cmd.Parameters.AddWithValue("?", txtTotIBPT.Text)
+            MySql += ",Finalidade=? "
+            cmd.Parameters.AddWithValue("?", Mid(comboFinalidade.Text, 1, 1))
+            MySql += ",Modelo=? "
+            cmd.Parameters.AddWithValue("?", Mid(ComboModelo.Text, 1, 2))
+            MySql += ",FormaDePagamento=? "
+            cmd.Parameters.AddWithValue("?", Mid(ComboFormaPagto.Text, 1, 2))
+            MySql += ",vIPIDevolvido=? "
+            cmd.Parameters.AddWithValue("?", txtTOTIpiDevolvido.Text)
+            MySql += ",vBCFCPSTRet=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(TotalvBCUFRet, 2))
+            MySql += ",vFCPSTRet=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(TotalvICMSUFRet, 2))
+            MySql += ",vBCFCPST=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(TotalvBCFCPST, 2))
+            MySql += ",vFCPST=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(TotalvFCPST, 2))
             If ComboIntermediário.Text.Trim <> "" Then
-                MySql += ",IntermediadorCNPJ='" + Intermediarios.CNPJ & "' "
+                MySql += ",IntermediadorCNPJ=? "
+                cmd.Parameters.AddWithValue("?", Intermediarios.CNPJ & "")
             End If
-            MySql += ",Credenciadora='" + Mid(ComboCredenciadora.Text, 1, 2) & "'"
-            MySql += ",Autorização='" + TextAutorização.Text & "'"
-            MySql += ",IBSCBS_vNFTot = '" & (ws_totalnf + vIBSCBSTotal) & "'"
+            MySql += ",Credenciadora=?"
+            cmd.Parameters.AddWithValue("?", Mid(ComboCredenciadora.Text, 1, 2))
+            MySql += ",Autorização=?"
+            cmd.Parameters.AddWithValue("?", TextAutorização.Text)
+            MySql += ",IBSCBS_vNFTot = ?"
+            cmd.Parameters.AddWithValue("?", CStr(ws_totalnf + vIBSCBSTotal))
             MySql += ",IBSCBS_ISTot_vIS ='" & 0 & "'"
-            MySql += ",IBSCBS_vBCIBSCBS ='" & ValorProdutos.Text & "'"
-            MySql += ",IBS_vIBS ='" & vIBSUFTotal & "'"
+            MySql += ",IBSCBS_vBCIBSCBS =?"
+            cmd.Parameters.AddWithValue("?", ValorProdutos.Text)
+            MySql += ",IBS_vIBS =?"
+            cmd.Parameters.AddWithValue("?", CStr(vIBSUFTotal))
             MySql += ",IBS_vCredPres = '" & 0 & "'"
             MySql += ",IBS_vCredPresCondSus ='" & 0 & "'"
             MySql += ",IBSUFTot_vDif = '" & 0 & "'"
             MySql += ",IBSUFTot_vDevTrib ='" & 0 & "'"
-            MySql += ",IBSUFTot_vIBSUF = '" & vIBSUFTotal & "'"
+            MySql += ",IBSUFTot_vIBSUF = ?"
+            cmd.Parameters.AddWithValue("?", CStr(vIBSUFTotal))
             MySql += ",IBSMunTot_vDif = '" & 0 & "'"
             MySql += ",IBSMunTot_vDevTrib = '" & 0 & "'"
-            MySql += ",IBSMunTot_vIBSMun = '" & vIBSMunTotal & "'"
+            MySql += ",IBSMunTot_vIBSMun = ?"
+            cmd.Parameters.AddWithValue("?", CStr(vIBSMunTotal))
             MySql += ",CBSTot_vDif ='" & 0 & "'"
             MySql += ",CBSTot_vDevTrib = '" & 0 & "'"
-            MySql += ",CBSTot_vCBS ='" & vCBSTotal & "'"
+            MySql += ",CBSTot_vCBS =?"
+            cmd.Parameters.AddWithValue("?", CStr(vCBSTotal))
             MySql += ",CBSTot_vCredPres ='" & 0 & "'"
             If ComboTipoNfCrédito.Text <> "" Then
                 If Mid(comboFinalidade.Text, 1, 1) = "5" Then
-                    MySql += ",TpNFCredito ='" & Mid(ComboTipoNfCrédito.Text, 1, 2) & "'"
+                    MySql += ",TpNFCredito =?"
+                    cmd.Parameters.AddWithValue("?", Mid(ComboTipoNfCrédito.Text, 1, 2))
                     MySql += ",TpNFDebito =' '"
                 Else
-                    MySql += ",TpNFDebito ='" & Mid(ComboTipoNfCrédito.Text, 1, 2) & "'"
+                    MySql += ",TpNFDebito =?"
+                    cmd.Parameters.AddWithValue("?", Mid(ComboTipoNfCrédito.Text, 1, 2))
                     MySql += ",TpNFCredito =' '"
                 End If
             Else
                 MySql += ",TpNFCredito =' '"
                 MySql += ",TpNFDebito =' '"
             End If
-            MySql += " where  Número ='" + Trim(NúmeroDaNota.Text) + "' and natureza <> 'NFC-e' "
+            MySql += " where  Número =? and natureza <> 'NFC-e' "
+            cmd.Parameters.AddWithValue("?", Trim(NúmeroDaNota.Text))
         End If
         Try
-            cmd = New OleDb.OleDbCommand(MySql, Conexao)
+            cmd.CommandText = MySql
             cmd.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox("Erro Gravando Dados em Fatura: " & Err.Description)
