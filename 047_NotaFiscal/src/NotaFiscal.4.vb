@@ -381,121 +381,117 @@ Partial Public Class NotaFiscal
                     MySql += "IBSCredPres_vCredPres, CBSCredPres_cCredPres, CBSCredPres_pCredPres, CBSCredPres_vCredPres, TribRegular_CSTRe, TribRegular_cClassTribReg,"
                     MySql += "TribRegular_pAliqEfetRegIBSUF, TribRegular_vTribRegIBSUF, TribRegular_pAliqEfetRegIBSMun, TribRegular_vTribRegIBSMun, "
                     MySql += "TribRegular_pAliqEfetRegCBS, TribRegular_vTribRegCBS)"
-                    MySql += " VALUES('" + NúmeroDaNota.Text + "','"
-                    MySql += oRow.Cells(1).Value & "','"
-                    MySql += oRow.Cells(2).Value & "','"
-                    MySql += oRow.Cells(4).Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells(3).Value & "','"
-                    MySql += oRow.Cells(5).Value.ToString.Replace(".", "").Replace(",", ".") & "','"
-                    MySql += oRow.Cells(6).Value.ToString.Replace(".", "").Replace(",", ".") & "','"
-                    MySql += oRow.Cells(7).Value.ToString.Replace(".", "").Replace(",", ".") & "','"
-                    MySql += oRow.Cells(8).Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells(9).Value.ToString.Replace(".", "").Replace(",", ".") & "','"
-                    MySql += oRow.Cells(10).Value.ToString.Replace(".", "").Replace(",", ".") & "','"
-                    MySql += oRow.Cells(11).Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells(12).Value.ToString.Replace(".", "").Replace(",", ".") & "','"
-                    MySql += oRow.Cells(13).Value & "','"
-                    MySql += oRow.Cells(14).Value & "','"
-                    MySql += Trim(oRow.Cells(15).Value) & "','"
-                    MySql += oRow.Cells(16).Value.ToString.Replace(".", "").Replace(",", ".") & "','"
-                    MySql += oRow.Cells(17).Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells(18).Value.ToString.Replace(".", "").Replace(",", ".") & "','"
-                    MySql += oRow.Cells(19).Value.ToString.Replace(".", "").Replace(",", ".") & "','"
-                    MySql += oRow.Cells(20).Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells(21).Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells(22).Value.ToString.Replace(",", ".") & "',"
-                    MySql += oRow.Cells("seq").Value & ",'"
-                    MySql += Mid(oRow.Cells(24).Value, 1, 10) & "','"
-                    MySql += oRow.Cells(25).Value & "','"
-                    MySql += oRow.Cells(26).Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells(27).Value.ToString.Replace(",", ".") & "','"
-                    MySql += "0','"
-                    MySql += "0','"
-                    MySql += "0','"
-                    MySql += Trim(NumPedido.Text) & "','"
-                    MySql += "0','"
+                    cmd = New OleDb.OleDbCommand("", Conexao)
+                    MySql += " VALUES(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,'0','0','0',?,'0',"
+                    cmd.Parameters.AddWithValue("?", NúmeroDaNota.Text)
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(1).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(2).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(4).Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(3).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(5).Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(6).Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(7).Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(8).Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(9).Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(10).Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(11).Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(12).Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(13).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(14).Value & "")
+                    cmd.Parameters.AddWithValue("?", Trim(oRow.Cells(15).Value))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(16).Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(17).Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(18).Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(19).Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(20).Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(21).Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(22).Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("seq").Value)
+                    cmd.Parameters.AddWithValue("?", Mid(oRow.Cells(24).Value, 1, 10))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(25).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(26).Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(27).Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", Trim(NumPedido.Text))
                     If oRow.Cells("st").Value.ToString.Length = 3 Then
                         If Mid(oRow.Cells("st").Value.ToString, 2, 2) = "20" Then
                             If Cliente.Pessoa = "J" And Cliente.Rg_inscr.ToUpper.Trim <> "ISENTO" Then
-                                MySql += CDbl(100 - Trim(Fu_le_Meuini("NotaFiscal", "BaseDeCalculoReduzida", 10))) & "','"
+                                MySql += "?,"
+                                cmd.Parameters.AddWithValue("?", CStr(CDbl(100 - Trim(Fu_le_Meuini("NotaFiscal", "BaseDeCalculoReduzida", 10)))))
                             Else
-                                MySql += "0','"
+                                MySql += "'0',"
                             End If
                         Else
-                            MySql += "0','"
+                            MySql += "'0',"
                         End If
                     Else
-                        MySql += "0','"
+                        MySql += "'0',"
                     End If
-                    MySql += "0','"
-                    MySql += "S','"
-                    MySql += "0',"
-                    MySql += "'0',"
-                    MySql += "'" & oRow.Cells("CSTIPI").Value & "',"
-                    MySql += "' ',"
-                    MySql += "'" & oRow.Cells("dificms").Value.ToString.Replace(",", ".") & "',"
-                    MySql += "'" & oRow.Cells("CEST").Value & "','"
-                    MySql += oRow.Cells("vBCUFDest").Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells("vICMSUFDest").Value.ToString.Replace(",", ".") & "','"
-                    MySql += AliqInterna & "','"
-                    MySql += oRow.Cells("vICMSUFRemet").Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells("vFCPUFDest").Value.ToString.Replace(",", ".") & "','"
+                    MySql += "'0','S','0','0',?,' ',?,?,?,?,?,?,?,"
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CSTIPI").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("dificms").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CEST").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vBCUFDest").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vICMSUFDest").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", CStr(AliqInterna))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vICMSUFRemet").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vFCPUFDest").Value.ToString.Replace(",", "."))
                     If Fu_le_Meuini("NotaFiscal", "ItensNotaSequenciaAutomatica", 3).Trim.ToUpper = "S" Then
-                        MySql += oRow.Cells("seq").Value & "','"
+                        MySql += "?,"
+                        cmd.Parameters.AddWithValue("?", oRow.Cells("seq").Value & "")
                     End If
-                    MySql += oRow.Cells("ibpt").Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells(13).Value & "','"
-                    MySql += oRow.Cells("infadicional").Value & "','"
-                    MySql += Mid(oRow.Cells("cstpis").Value, 1, 2) & "','"
-                    MySql += Mid(oRow.Cells("cstcofins").Value, 1, 2) & "','"
-                    MySql += oRow.Cells("pIPIDevolvido").Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells("vIPIDevolvido").Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells("vBCFCPSTRet").Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells("vFCPSTRet").Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells("vBCFCPST").Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells("vFCPST").Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells("pFCPST").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'1' "
-                    MySql += ",'" & oRow.Cells("IBSCBS_vBc").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSCBS_CST").Value.ToString & "'"
-                    MySql += ",'" & oRow.Cells("IBSCBS_cClassTrib").Value.ToString & "'"
-                    MySql += ",'" & oRow.Cells("IBSUF_pIBSUF").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSUF_vIBSUF").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSUF_pDif").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSUF_vDif").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSUF_vDevTrib").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSUF_pRedAliq").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSUF_pAliqEfet").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSMun_pIBSMun").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSMun_vIBSMun").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSMun_pDif").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSMun_vDif").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSMun_vDevTrib").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSMun_pRedAliq").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSMun_pAliqEfet").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("CBS_pCBS").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("CBS_vCBS").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("CBS_pDif").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("CBS_vDif").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("CBS_vDevTrib").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("CBS_pRedAliq").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("CBS_pAliqEfet").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSCredPres_cCredPres").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSCredPres_pCredPres").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSCredPres_vCredPres").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("CBSCredPres_cCredPres").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("CBSCredPres_pCredPres").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("CBSCredPres_vCredPres").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_CSTRe").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_cClassTribReg").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_pAliqEfetRegIBSUF").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_vTribRegIBSUF").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_pAliqEfetRegIBSMun").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_vTribRegIBSMun").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_pAliqEfetRegCBS").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_vTribRegCBS").Value.ToString.Replace(".", "").Replace(",", ".") & "')"
+                    MySql += "?,?,?,?,?,?,?,?,?,?,?,?,'1' ,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("ibpt").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(13).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("infadicional").Value & "")
+                    cmd.Parameters.AddWithValue("?", Mid(oRow.Cells("cstpis").Value, 1, 2))
+                    cmd.Parameters.AddWithValue("?", Mid(oRow.Cells("cstcofins").Value, 1, 2))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("pIPIDevolvido").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vIPIDevolvido").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vBCFCPSTRet").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vFCPSTRet").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vBCFCPST").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vFCPST").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("pFCPST").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSCBS_vBc").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSCBS_CST").Value.ToString)
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSCBS_cClassTrib").Value.ToString)
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSUF_pIBSUF").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSUF_vIBSUF").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSUF_pDif").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSUF_vDif").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSUF_vDevTrib").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSUF_pRedAliq").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSUF_pAliqEfet").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSMun_pIBSMun").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSMun_vIBSMun").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSMun_pDif").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSMun_vDif").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSMun_vDevTrib").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSMun_pRedAliq").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSMun_pAliqEfet").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBS_pCBS").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBS_vCBS").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBS_pDif").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBS_vDif").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBS_vDevTrib").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBS_pRedAliq").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBS_pAliqEfet").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSCredPres_cCredPres").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSCredPres_pCredPres").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSCredPres_vCredPres").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBSCredPres_cCredPres").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBSCredPres_pCredPres").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBSCredPres_vCredPres").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_CSTRe").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_cClassTribReg").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_pAliqEfetRegIBSUF").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_vTribRegIBSUF").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_pAliqEfetRegIBSMun").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_vTribRegIBSMun").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_pAliqEfetRegCBS").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_vTribRegCBS").Value.ToString.Replace(".", "").Replace(",", "."))
                     Try
-                        cmd = New OleDb.OleDbCommand(MySql, Conexao)
+                        cmd.CommandText = MySql
                         cmd.ExecuteNonQuery()
                     Catch ex As Exception
                         MsgBox("Erro Inserindo Itens da Nota: " & Err.Description)
@@ -518,130 +514,128 @@ Partial Public Class NotaFiscal
                     MySql += "IBSCredPres_vCredPres, CBSCredPres_cCredPres, CBSCredPres_pCredPres, CBSCredPres_vCredPres, TribRegular_CSTRe, TribRegular_cClassTribReg,"
                     MySql += "TribRegular_pAliqEfetRegIBSUF, TribRegular_vTribRegIBSUF, TribRegular_pAliqEfetRegIBSMun, TribRegular_vTribRegIBSMun, "
                     MySql += "TribRegular_pAliqEfetRegCBS, TribRegular_vTribRegCBS)"
-                    MySql += " VALUES('" + NúmeroDaNota.Text + "','"
-                    MySql += oRow.Cells(1).Value & "','"
-                    MySql += oRow.Cells(2).Value & "','"
-                    MySql += oRow.Cells(4).Value & "','"
-                    MySql += oRow.Cells(3).Value & "','"
-                    MySql += oRow.Cells(5).Value & "','"
-                    MySql += oRow.Cells(6).Value & "','"
-                    MySql += oRow.Cells(7).Value & "','"
-                    MySql += oRow.Cells(8).Value & "','"
-                    MySql += oRow.Cells(9).Value & "','"
-                    MySql += oRow.Cells(10).Value & "','"
-                    MySql += oRow.Cells(11).Value & "','"
-                    MySql += oRow.Cells(12).Value & "','"
-                    MySql += oRow.Cells(13).Value & "','"
-                    MySql += oRow.Cells(14).Value & "','"
-                    MySql += Trim(oRow.Cells(15).Value) & "','"
-                    MySql += oRow.Cells(16).Value & "','"
-                    MySql += oRow.Cells(17).Value & "','"
-                    MySql += oRow.Cells(18).Value & "','"
-                    MySql += oRow.Cells(19).Value & "','"
-                    MySql += oRow.Cells(20).Value & "','"
-                    MySql += oRow.Cells(21).Value & "','"
-                    MySql += oRow.Cells(22).Value & "',"
-                    MySql += oRow.Cells("seq").Value & ",'"
+                    cmd = New OleDb.OleDbCommand("", Conexao)
+                    MySql += " VALUES(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,"
+                    cmd.Parameters.AddWithValue("?", NúmeroDaNota.Text)
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(1).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(2).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(4).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(3).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(5).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(6).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(7).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(8).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(9).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(10).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(11).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(12).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(13).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(14).Value & "")
+                    cmd.Parameters.AddWithValue("?", Trim(oRow.Cells(15).Value))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(16).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(17).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(18).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(19).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(20).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(21).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(22).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("seq").Value)
                     If Not IsDBNull(oRow.Cells(24).Value) Then
-                        MySql += Mid(oRow.Cells(24).Value, 1, 10) & "','"
+                        MySql += "?,"
+                        cmd.Parameters.AddWithValue("?", Mid(oRow.Cells(24).Value, 1, 10))
                     Else
-                        MySql += " ','"
+                        MySql += "' ',"
                     End If
                     If Not IsDBNull(oRow.Cells(25).Value) Then
-                        MySql += oRow.Cells(25).Value & "','"
+                        MySql += "?,"
+                        cmd.Parameters.AddWithValue("?", oRow.Cells(25).Value & "")
                     Else
-                        MySql += " ','"
+                        MySql += "' ',"
                     End If
-                    MySql += oRow.Cells(26).Value & "','"
-                    MySql += oRow.Cells(27).Value & "','"
-                    MySql += "0','"
-                    MySql += "0','"
-                    MySql += "0','"
-                    MySql += Trim(NumPedido.Text) & "','"
-                    MySql += "0','"
+                    MySql += "?,?,'0','0','0',?,'0',"
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(26).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(27).Value & "")
+                    cmd.Parameters.AddWithValue("?", Trim(NumPedido.Text))
                     If oRow.Cells("st").Value.ToString.Length = 3 Then
                         If Mid(oRow.Cells("st").Value.ToString, 2, 2) = "20" Then
                             If Cliente.Pessoa = "J" And Cliente.Rg_inscr.ToUpper.Trim <> "ISENTO" Then
-                                MySql += CDbl(100 - Trim(Fu_le_Meuini("NotaFiscal", "BaseDeCalculoReduzida", 10))) & "','"
+                                MySql += "?,"
+                                cmd.Parameters.AddWithValue("?", CStr(CDbl(100 - Trim(Fu_le_Meuini("NotaFiscal", "BaseDeCalculoReduzida", 10)))))
                             Else
-                                MySql += "0','"
+                                MySql += "'0',"
                             End If
                         Else
-                            MySql += "0','"
+                            MySql += "'0',"
                         End If
                     Else
-                        MySql += "0','"
+                        MySql += "'0',"
                     End If
-                    MySql += "0','"
-                    MySql += "S','"
-                    MySql += "0',"
-                    MySql += "'0',"
-                    MySql += "'" & oRow.Cells("CSTIPI").Value & "',"
-                    MySql += "' ',"
-                    MySql += "'" & oRow.Cells("dificms").Value & "',"
-                    MySql += "'" & oRow.Cells("CEST").Value & "','"
-                    MySql += oRow.Cells("vBCUFDest").Value & "','"
-                    MySql += oRow.Cells("vICMSUFDest").Value & "','"
-                    MySql += AliqInterna & "','"
-                    MySql += oRow.Cells("vICMSUFRemet").Value & "','"
-                    MySql += oRow.Cells("vFCPUFDest").Value & "','"
+                    MySql += "'0','S','0','0',?,' ',?,?,?,?,?,?,?,"
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CSTIPI").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("dificms").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CEST").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vBCUFDest").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vICMSUFDest").Value & "")
+                    cmd.Parameters.AddWithValue("?", CStr(AliqInterna))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vICMSUFRemet").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vFCPUFDest").Value & "")
                     If TipoBcoDados <> "SQL" Then
-                        MySql += oRow.Cells("seq").Value & "','"
+                        MySql += "?,"
+                        cmd.Parameters.AddWithValue("?", oRow.Cells("seq").Value & "")
                     End If
-                    MySql += oRow.Cells("ibpt").Value & "','"
-                    MySql += oRow.Cells(13).Value & "','"
-                    MySql += oRow.Cells("infadicional").Value & "','"
-                    MySql += oRow.Cells("cstpis").Value & "','"
-                    MySql += Mid(oRow.Cells("cstcofins").Value, 1, 2) & "','"
-                    MySql += oRow.Cells("pIPIDevolvido").Value & "','"
-                    MySql += oRow.Cells("vIPIDevolvido").Value & "','"
-                    MySql += oRow.Cells("vBCFCPSTRet").Value & "','"
-                    MySql += oRow.Cells("vFCPSTRet").Value & "','"
-                    MySql += oRow.Cells("vBCFCPST").Value & "','"
-                    MySql += oRow.Cells("vFCPST").Value & "','"
-                    MySql += oRow.Cells("pFCPST").Value & "'"
-                    MySql += ",'1' "
-                    MySql += ",'" & oRow.Cells("IBSCBS_vBc").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSCBS_CST").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSCBS_cClassTrib").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSUF_pIBSUF").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSUF_vIBSUF").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSUF_pDif").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSUF_vDif").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSUF_vDevTrib").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSUF_pRedAliq").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSUF_pAliqEfet").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSMun_pIBSMun").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSMun_vIBSMun").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSMun_pDif").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSMun_vDif").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSMun_vDevTrib").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSMun_pRedAliq").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSMun_pAliqEfet").Value & "'"
-                    MySql += ",'" & oRow.Cells("CBS_pCBS").Value & "'"
-                    MySql += ",'" & oRow.Cells("CBS_vCBS").Value & "'"
-                    MySql += ",'" & oRow.Cells("CBS_pDif").Value & "'"
-                    MySql += ",'" & oRow.Cells("CBS_vDif").Value & "'"
-                    MySql += ",'" & oRow.Cells("CBS_vDevTrib").Value & "'"
-                    MySql += ",'" & oRow.Cells("CBS_pRedAliq").Value & "'"
-                    MySql += ",'" & oRow.Cells("CBS_pAliqEfet").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSCredPres_cCredPres").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSCredPres_pCredPres").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSCredPres_vCredPres").Value & "'"
-                    MySql += ",'" & oRow.Cells("CBSCredPres_cCredPres").Value & "'"
-                    MySql += ",'" & oRow.Cells("CBSCredPres_pCredPres").Value & "'"
-                    MySql += ",'" & oRow.Cells("CBSCredPres_vCredPres").Value & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_CSTRe").Value & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_cClassTribReg").Value & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_pAliqEfetRegIBSUF").Value & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_vTribRegIBSUF").Value & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_pAliqEfetRegIBSMun").Value & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_vTribRegIBSMun").Value & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_pAliqEfetRegCBS").Value & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_vTribRegCBS").Value & "'"
-                    MySql += ")"
+                    MySql += "?,?,?,?,?,?,?,?,?,?,?,?,'1' ,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("ibpt").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(13).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("infadicional").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("cstpis").Value & "")
+                    cmd.Parameters.AddWithValue("?", Mid(oRow.Cells("cstcofins").Value, 1, 2))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("pIPIDevolvido").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vIPIDevolvido").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vBCFCPSTRet").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vFCPSTRet").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vBCFCPST").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vFCPST").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("pFCPST").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSCBS_vBc").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSCBS_CST").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSCBS_cClassTrib").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSUF_pIBSUF").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSUF_vIBSUF").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSUF_pDif").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSUF_vDif").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSUF_vDevTrib").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSUF_pRedAliq").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSUF_pAliqEfet").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSMun_pIBSMun").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSMun_vIBSMun").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSMun_pDif").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSMun_vDif").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSMun_vDevTrib").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSMun_pRedAliq").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSMun_pAliqEfet").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBS_pCBS").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBS_vCBS").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBS_pDif").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBS_vDif").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBS_vDevTrib").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBS_pRedAliq").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBS_pAliqEfet").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSCredPres_cCredPres").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSCredPres_pCredPres").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSCredPres_vCredPres").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBSCredPres_cCredPres").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBSCredPres_pCredPres").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBSCredPres_vCredPres").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_CSTRe").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_cClassTribReg").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_pAliqEfetRegIBSUF").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_vTribRegIBSUF").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_pAliqEfetRegIBSMun").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_vTribRegIBSMun").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_pAliqEfetRegCBS").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_vTribRegCBS").Value & "")
                     Try
-                        cmd = New OleDb.OleDbCommand(MySql, Conexao)
+                        cmd.CommandText = MySql
                         cmd.ExecuteNonQuery()
                     Catch ex As Exception
                         MsgBox("Erro Inserindo Itens da Nota: " & Err.Description)
