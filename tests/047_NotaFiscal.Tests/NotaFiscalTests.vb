@@ -167,6 +167,42 @@ Public Class NotaFiscalTests
         f.Dispose()
     End Sub
 
+    ' Text with an apostrophe (the message, the brand, an item's description and additional information) is saved as it
+    ' was typed, on Access and on SQL Server; the invoice opened again (Abrir Nota), its payment condition chosen anew
+    ' and its brand changed, is saved over itself with its header and items.
+    <Theory>
+    <InlineData("Access")>
+    <InlineData("SQL")>
+    Public Sub FaturarTextoComApóstrofo(banco As String)
+        Pedido()
+        If banco = "SQL" Then Dados.Consultar("empresa.mdb", "update empresa set tipobcodados='SQL', nomedobanco='emp01', servidor='localhost' where código='1'")
+        Dim f = AbrirPedido100()
+        C(Of TextBox)(f, "Mensagem").Text = "Entregar na Caixa D'Ávila"
+        C(Of TextBox)(f, "Marca").Text = "D'ÁGUA"
+        Dim grade = C(Of DataGridView)(f, "DataGridView1")
+        grade.Rows(0).Cells(2).Value = "PÃO D'ÁGUA"
+        grade.Rows(0).Cells("infadicional").Value = "Lote d'Oeste"
+        Partes.Chamar(f, "Gravar_Click", Nothing, EventArgs.Empty)
+        Caixas.Esperar()
+        Assert.Contains("Entregar na Caixa D'Ávila", CStr(Dados.Consultar("emp01.mdb", "select obs from fatura where número='00000001'")))
+        Assert.Equal("D'ÁGUA", Trim(CStr(Dados.Consultar("emp01.mdb", "select marcavolume from fatura where número='00000001'"))))
+        Assert.Equal("Lote d'Oeste", Dados.Consultar("emp01.mdb", "select infadicional from itensnota where númerodanota='00000001' and descrição=?", "PÃO D'ÁGUA"))
+        C(Of TextBox)(f, "NúmeroDaNota").Text = "1"
+        C(Of Button)(f, "Button10").PerformClick()
+        Dim condição = C(Of ComboBox)(f, "ComboCondPagto")
+        condição.SelectedIndex = -1
+        condição.SelectedIndex = condição.FindStringExact("A VISTA")
+        C(Of TextBox)(f, "Marca").Text = "L'ÉTOILE"
+        Partes.Chamar(f, "Gravar_Click", Nothing, EventArgs.Empty)
+        Caixas.Esperar()
+        Assert.Contains("Nota Fiscal Atualizada.", Caixas.Textos)
+        Assert.DoesNotContain(Caixas.Textos, Function(t) t.StartsWith("Erro"))
+        Assert.Equal("L'ÉTOILE", Trim(CStr(Dados.Consultar("emp01.mdb", "select marcavolume from fatura where número='00000001'"))))
+        Assert.Equal(2L, CLng(Dados.Consultar("emp01.mdb", "select count(*) from itensnota where númerodanota='00000001' and tipo='1'")))
+        Assert.Equal("Lote d'Oeste", Dados.Consultar("emp01.mdb", "select infadicional from itensnota where númerodanota='00000001' and descrição=?", "PÃO D'ÁGUA"))
+        f.Dispose()
+    End Sub
+
     ' An invoice already saved (fatura row) for customer 10.
     Private Shared Sub Fatura(número As String, Optional status As String = Nothing, Optional chave As String = "")
         Dados.Consultar("emp01.mdb", "insert into fatura (número, controle, emissão, cliente, estado, natureza, totalprodutos, totalnota, flag, pedido, vendedor, tipo, status, chave, " &
