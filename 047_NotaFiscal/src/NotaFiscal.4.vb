@@ -25,21 +25,35 @@ Partial Public Class NotaFiscal
         If Conexao.State = ConnectionState.Closed Then
             Conexao.Open()
         End If
+        cmd = New OleDb.OleDbCommand("", Conexao)
         If TipoBcoDados = "SQL" Then
-            MySql = " update fatura set baseicms='" + FormatNumber(BaseIcms.Text, 2).Replace(".", "").Replace(",", ".") + "', valoricms='" + FormatNumber(ValorIcms.Text, 2).Replace(".", "").Replace(",", ".") + "' "
-            MySql += ",basesubst='" + FormatNumber(BaseIcmsST.Text, 2).Replace(".", "").Replace(",", ".") + "',icmsubst='" + FormatNumber(ValorIcmsST.Text, 2).Replace(".", "").Replace(",", ".") + "' "
-            MySql += ",totalprodutos='" + FormatNumber(ValorProdutos.Text, 2).Replace(".", "").Replace(",", ".") + "',frete='" + FormatNumber(Frete.Text, 2).Replace(".", "").Replace(",", ".") + "' "
-            MySql += ",despesa='" + FormatNumber(Despesas.Text, 2).Replace(".", "").Replace(",", ".") + "',seguro=0,baseipi='" + FormatNumber(BaseIpi.Text, 2).Replace(".", "").Replace(",", ".") + "' "
-            MySql += ",valoripi='" + FormatNumber(ValorIpi.Text, 2).Replace(".", "").Replace(",", ".") + "',totalnota='" + FormatNumber(TotalDaNota.Text, 2).Replace(".", "").Replace(",", ".") + "' "
-            MySql += ",desconto='" + FormatNumber(Descontos.Text, 2).Replace(".", "").Replace(",", ".") + "'"
-            MySql += ",Emissão='" & ConverteDataSQL(DataEmissão.Value.ToShortDateString) & "'"
+            MySql = " update fatura set baseicms=?, valoricms=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(BaseIcms.Text, 2).Replace(".", "").Replace(",", "."))
+            cmd.Parameters.AddWithValue("?", FormatNumber(ValorIcms.Text, 2).Replace(".", "").Replace(",", "."))
+            MySql += ",basesubst=?,icmsubst=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(BaseIcmsST.Text, 2).Replace(".", "").Replace(",", "."))
+            cmd.Parameters.AddWithValue("?", FormatNumber(ValorIcmsST.Text, 2).Replace(".", "").Replace(",", "."))
+            MySql += ",totalprodutos=?,frete=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(ValorProdutos.Text, 2).Replace(".", "").Replace(",", "."))
+            cmd.Parameters.AddWithValue("?", FormatNumber(Frete.Text, 2).Replace(".", "").Replace(",", "."))
+            MySql += ",despesa=?,seguro=0,baseipi=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(Despesas.Text, 2).Replace(".", "").Replace(",", "."))
+            cmd.Parameters.AddWithValue("?", FormatNumber(BaseIpi.Text, 2).Replace(".", "").Replace(",", "."))
+            MySql += ",valoripi=?,totalnota=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(ValorIpi.Text, 2).Replace(".", "").Replace(",", "."))
+            cmd.Parameters.AddWithValue("?", FormatNumber(TotalDaNota.Text, 2).Replace(".", "").Replace(",", "."))
+            MySql += ",desconto=?"
+            cmd.Parameters.AddWithValue("?", FormatNumber(Descontos.Text, 2).Replace(".", "").Replace(",", "."))
+            MySql += ",Emissão=?"
+            cmd.Parameters.AddWithValue("?", ConverteDataSQL(DataEmissão.Value.ToShortDateString) & "")
             If Mid(TipoDocumento.Text, 1, 1) = "1" Then
                 MySql += ",tipo='S'"
             Else
                 MySql += ",tipo='E'"
             End If
             If DataSaída.Checked Then
-                MySql += ",saída='" & ConverteDataSQL(DataSaída.Value.ToShortDateString) & "'"
+                MySql += ",saída=?"
+                cmd.Parameters.AddWithValue("?", ConverteDataSQL(DataSaída.Value.ToShortDateString) & "")
             Else
                 MySql += ",saída=null "
             End If
@@ -53,79 +67,140 @@ Partial Public Class NotaFiscal
             Else
                 MySql += ",ConsumidorFinal=0"
             End If
-            MySql += ",cliente=" + Trim(codcli.Text) + ",Transportadora=" & Val(TranspCódigo.Text) & " "
-            MySql += ",Natureza='" + Natureza.Código + "',Obs='" + Mensagem.Text.Replace("'", "''") + " '"
-            MySql += ",QteVolume='" + Trim(Quantidade.Text).Replace(".", "").Replace(",", ".") & "' "
-            MySql += ",EspécieVolume='" + Trim(ComboEmbalagem.Text) + " ',MarcaVolume='" + Trim(Marca.Text) + " ',NúmeroVolume='" + Trim(NúmeroVolume.Text) + " ' "
-            MySql += ",PesoBruto='" + PesoBruto.Text.Replace(",", ".") + " ',TipoFrete='" + Mid(ComboFrete.Text, 1, 1) + " ' "
-            MySql += ",TranspPlaca='" & EliminaPontoseBarras(TranspPlaca.Text.ToUpper) & " ',TranspUf='" + TranspUF.Text + " ' "
-            MySql += ",Condição='" & ws_condição & "'"
+            MySql += ",cliente=?,Transportadora=? "
+            cmd.Parameters.AddWithValue("?", Val(Trim(codcli.Text)))
+            cmd.Parameters.AddWithValue("?", Val(TranspCódigo.Text))
+            MySql += ",Natureza=?,Obs=?"
+            cmd.Parameters.AddWithValue("?", Natureza.Código & "")
+            cmd.Parameters.AddWithValue("?", Mensagem.Text & " ")
+            MySql += ",QteVolume=? "
+            cmd.Parameters.AddWithValue("?", Trim(Quantidade.Text).Replace(".", "").Replace(",", "."))
+            MySql += ",EspécieVolume=?,MarcaVolume=?,NúmeroVolume=? "
+            cmd.Parameters.AddWithValue("?", Trim(ComboEmbalagem.Text) & " ")
+            cmd.Parameters.AddWithValue("?", Trim(Marca.Text) & " ")
+            cmd.Parameters.AddWithValue("?", Trim(NúmeroVolume.Text) & " ")
+            MySql += ",PesoBruto=?,TipoFrete=? "
+            cmd.Parameters.AddWithValue("?", PesoBruto.Text.Replace(",", ".") & " ")
+            cmd.Parameters.AddWithValue("?", Mid(ComboFrete.Text, 1, 1) & " ")
+            MySql += ",TranspPlaca=?,TranspUf=? "
+            cmd.Parameters.AddWithValue("?", EliminaPontoseBarras(TranspPlaca.Text.ToUpper) & " ")
+            cmd.Parameters.AddWithValue("?", TranspUF.Text & " ")
+            MySql += ",Condição=?"
+            cmd.Parameters.AddWithValue("?", CStr(ws_condição))
             If Trim(ComboFormaPagto.Text) = "" Then
                 MySql += ",formapagto=0 "
             Else
-                MySql += ",formapagto=" + Mid(ComboFormaPagto.Text, 1, 2)
+                MySql += ",formapagto=?"
+                cmd.Parameters.AddWithValue("?", Val(Mid(ComboFormaPagto.Text, 1, 2)))
             End If
-            MySql += ",sinal='" + FormatNumber(TxtSinal.Text, 2).Replace(".", "").Replace(",", ".") + "' "
-            MySql += ",saldo='" + FormatNumber(TxtSaldo.Text, 2).Replace(".", "").Replace(",", ".") + "' "
-            MySql += ",dificms='" & DiferençaICMS.Text.Replace(".", "").Replace(",", ".") & "'"
-            MySql += ",vBCUFDest='" & TotalvBCUFDest & "'"
-            MySql += ",pFCPUFDest='" & Estado.FCP & "'"
-            MySql += ",pICMSInter='" & AliqInterna & "'"
-            MySql += ",pDifAliqICMS='" & ws_DifIcmsAliq & "'"
-            MySql += ",pICMSInterPart='" & pICMSInterPart & "'"
-            MySql += ",vFCPUFDest='" & TotalvFCPUFDest & "'"
-            MySql += ",vICMSTotalUFDest='" & TotalvICMSUFDest.ToString.Replace(",", ".") & "'"
-            MySql += ",vICMSUFDest='" & TotalvICMSUFDest.ToString.Replace(",", ".") & "'"
-            MySql += ",vICMSUFRemet='" & TotalvICMSUFRemet.ToString.Replace(",", ".") & "' "
-            MySql += ",vtottrib='" + FormatNumber(txtTotIBPT.Text, 2).Replace(".", "").Replace(",", ".") & "'"
-            MySql += ",PesoLiquido='" + PesoLiquido.Text.Replace(",", ".") & "' "
-            MySql += ",Finalidade='" + Mid(comboFinalidade.Text, 1, 1) & "' "
-            MySql += ",Modelo='" + Mid(ComboModelo.Text, 1, 2) & "' "
-            MySql += ",FormaDePagamento='" + Mid(ComboFormaPagto.Text, 1, 2) & "' "
-            MySql += ",vIPIDevolvido='" + txtTOTIpiDevolvido.Text.Replace(".", "").Replace(",", ".") & "' "
-            MySql += ",vBCFCPSTRet='" + FormatNumber(TotalvBCUFRet, 2).Replace(".", "").Replace(",", ".") + "' "
-            MySql += ",vFCPSTRet='" + FormatNumber(TotalvICMSUFRet, 2).Replace(".", "").Replace(",", ".") + "' "
-            MySql += ",vBCFCPST='" + FormatNumber(TotalvBCFCPST, 2).Replace(".", "").Replace(",", ".") + "' "
-            MySql += ",vFCPST='" + FormatNumber(TotalvFCPST, 2).Replace(".", "").Replace(",", ".") + "' "
+            MySql += ",sinal=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(TxtSinal.Text, 2).Replace(".", "").Replace(",", "."))
+            MySql += ",saldo=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(TxtSaldo.Text, 2).Replace(".", "").Replace(",", "."))
+            MySql += ",dificms=?"
+            cmd.Parameters.AddWithValue("?", DiferençaICMS.Text.Replace(".", "").Replace(",", "."))
+            MySql += ",vBCUFDest=?"
+            cmd.Parameters.AddWithValue("?", CStr(TotalvBCUFDest))
+            MySql += ",pFCPUFDest=?"
+            cmd.Parameters.AddWithValue("?", CStr(Estado.FCP))
+            MySql += ",pICMSInter=?"
+            cmd.Parameters.AddWithValue("?", CStr(AliqInterna))
+            MySql += ",pDifAliqICMS=?"
+            cmd.Parameters.AddWithValue("?", CStr(ws_DifIcmsAliq))
+            MySql += ",pICMSInterPart=?"
+            cmd.Parameters.AddWithValue("?", CStr(pICMSInterPart))
+            MySql += ",vFCPUFDest=?"
+            cmd.Parameters.AddWithValue("?", CStr(TotalvFCPUFDest))
+            MySql += ",vICMSTotalUFDest=?"
+            cmd.Parameters.AddWithValue("?", TotalvICMSUFDest.ToString.Replace(",", "."))
+            MySql += ",vICMSUFDest=?"
+            cmd.Parameters.AddWithValue("?", TotalvICMSUFDest.ToString.Replace(",", "."))
+            MySql += ",vICMSUFRemet=? "
+            cmd.Parameters.AddWithValue("?", TotalvICMSUFRemet.ToString.Replace(",", "."))
+            MySql += ",vtottrib=?"
+            cmd.Parameters.AddWithValue("?", FormatNumber(txtTotIBPT.Text, 2).Replace(".", "").Replace(",", "."))
+            MySql += ",PesoLiquido=? "
+            cmd.Parameters.AddWithValue("?", PesoLiquido.Text.Replace(",", "."))
+            MySql += ",Finalidade=? "
+            cmd.Parameters.AddWithValue("?", Mid(comboFinalidade.Text, 1, 1))
+            MySql += ",Modelo=? "
+            cmd.Parameters.AddWithValue("?", Mid(ComboModelo.Text, 1, 2))
+            MySql += ",FormaDePagamento=? "
+            cmd.Parameters.AddWithValue("?", Mid(ComboFormaPagto.Text, 1, 2))
+            MySql += ",vIPIDevolvido=? "
+            cmd.Parameters.AddWithValue("?", txtTOTIpiDevolvido.Text.Replace(".", "").Replace(",", "."))
+            MySql += ",vBCFCPSTRet=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(TotalvBCUFRet, 2).Replace(".", "").Replace(",", "."))
+            MySql += ",vFCPSTRet=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(TotalvICMSUFRet, 2).Replace(".", "").Replace(",", "."))
+            MySql += ",vBCFCPST=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(TotalvBCFCPST, 2).Replace(".", "").Replace(",", "."))
+            MySql += ",vFCPST=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(TotalvFCPST, 2).Replace(".", "").Replace(",", "."))
             If ComboIntermediário.Text.Trim <> "" Then
-                MySql += ",IntermediadorCNPJ='" + Intermediarios.CNPJ & "'"
+                MySql += ",IntermediadorCNPJ=?"
+                cmd.Parameters.AddWithValue("?", Intermediarios.CNPJ & "")
             End If
-            MySql += ",Credenciadora='" + Mid(ComboCredenciadora.Text, 1, 2) & "'"
-            MySql += ",Autorização='" + TextAutorização.Text & "'"
-            MySql += ",IBSCBS_vNFTot = '" & (ws_totalnf + vIBSCBSTotal).ToString.Replace(".", "").Replace(",", ".") & "'"
+            MySql += ",Credenciadora=?"
+            cmd.Parameters.AddWithValue("?", Mid(ComboCredenciadora.Text, 1, 2))
+            MySql += ",Autorização=?"
+            cmd.Parameters.AddWithValue("?", TextAutorização.Text)
+            MySql += ",IBSCBS_vNFTot = ?"
+            cmd.Parameters.AddWithValue("?", (ws_totalnf + vIBSCBSTotal).ToString.Replace(".", "").Replace(",", "."))
             MySql += ",IBSCBS_ISTot_vIS ='" & 0 & "'"
-            MySql += ",IBSCBS_vBCIBSCBS ='" & ValorProdutos.Text.Replace(".", "").Replace(",", ".") & "'"
-            MySql += ",IBS_vIBS ='" & vIBSUFTotal.ToString.Replace(".", "").Replace(",", ".") & "'"
+            MySql += ",IBSCBS_vBCIBSCBS =?"
+            cmd.Parameters.AddWithValue("?", ValorProdutos.Text.Replace(".", "").Replace(",", "."))
+            MySql += ",IBS_vIBS =?"
+            cmd.Parameters.AddWithValue("?", vIBSUFTotal.ToString.Replace(".", "").Replace(",", "."))
             MySql += ",IBS_vCredPres = '" & 0 & "'"
             MySql += ",IBS_vCredPresCondSus ='" & 0 & "'"
             MySql += ",IBSUFTot_vDif = '" & 0 & "'"
             MySql += ",IBSUFTot_vDevTrib ='" & 0 & "'"
-            MySql += ",IBSUFTot_vIBSUF = '" & vIBSUFTotal.ToString.Replace(".", "").Replace(",", ".") & "'"
+            MySql += ",IBSUFTot_vIBSUF = ?"
+            cmd.Parameters.AddWithValue("?", vIBSUFTotal.ToString.Replace(".", "").Replace(",", "."))
             MySql += ",IBSMunTot_vDif = '" & 0 & "'"
             MySql += ",IBSMunTot_vDevTrib = '" & 0 & "'"
-            MySql += ",IBSMunTot_vIBSMun = '" & vIBSMunTotal.ToString.Replace(".", "").Replace(",", ".") & "'"
+            MySql += ",IBSMunTot_vIBSMun = ?"
+            cmd.Parameters.AddWithValue("?", vIBSMunTotal.ToString.Replace(".", "").Replace(",", "."))
             MySql += ",CBSTot_vDif ='" & 0 & "'"
             MySql += ",CBSTot_vDevTrib = '" & 0 & "'"
-            MySql += ",CBSTot_vCBS ='" & vCBSTotal.ToString.Replace(".", "").Replace(",", ".") & "'"
+            MySql += ",CBSTot_vCBS =?"
+            cmd.Parameters.AddWithValue("?", vCBSTotal.ToString.Replace(".", "").Replace(",", "."))
             MySql += ",CBSTot_vCredPres ='" & 0 & "'"
-            MySql += ",TpNFCredito ='" & If(Mid(comboFinalidade.Text, 1, 1) = "5", Mid(ComboTipoNfCrédito.Text, 1, 2), " ") & "'"
-            MySql += ",TpNFDebito ='" & If(Mid(comboFinalidade.Text, 1, 1) = "5", " ", Mid(ComboTipoNfCrédito.Text, 1, 2)) & "'"
-            MySql += " where  Número ='" + Trim(NúmeroDaNota.Text) + "' and natureza <> 'NFC-e' "
+            MySql += ",TpNFCredito =?"
+            cmd.Parameters.AddWithValue("?", If(Mid(comboFinalidade.Text, 1, 1) = "5", Mid(ComboTipoNfCrédito.Text, 1, 2), " "))
+            MySql += ",TpNFDebito =?"
+            cmd.Parameters.AddWithValue("?", If(Mid(comboFinalidade.Text, 1, 1) = "5", " ", Mid(ComboTipoNfCrédito.Text, 1, 2)))
+            MySql += " where  Número =? and natureza <> 'NFC-e' "
+            cmd.Parameters.AddWithValue("?", Trim(NúmeroDaNota.Text))
         Else
-            MySql = " update fatura set baseicms='" + FormatNumber(BaseIcms.Text, 2) + "', valoricms='" + FormatNumber(ValorIcms.Text, 2) + "' "
-            MySql += ",basesubst='" + FormatNumber(BaseIcmsST.Text, 2) + "',icmsubst='" + FormatNumber(ValorIcmsST.Text, 2) + "' "
-            MySql += ",totalprodutos='" + FormatNumber(ValorProdutos.Text, 2) + "',frete='" + FormatNumber(Frete.Text, 2) + "' "
-            MySql += ",despesa='" + FormatNumber(Despesas.Text, 2) + "',seguro=0,baseipi='" + FormatNumber(BaseIpi.Text, 2) + "' "
-            MySql += ",valoripi='" + FormatNumber(ValorIpi.Text, 2) + "',totalnota='" + FormatNumber(TotalDaNota.Text, 2) + "' "
-            MySql += ",desconto='" + FormatNumber(Descontos.Text, 2) + "'"
-            MySql += ",Emissão='" + CStr(DataEmissão.Value) + "'"
+            MySql = " update fatura set baseicms=?, valoricms=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(BaseIcms.Text, 2))
+            cmd.Parameters.AddWithValue("?", FormatNumber(ValorIcms.Text, 2))
+            MySql += ",basesubst=?,icmsubst=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(BaseIcmsST.Text, 2))
+            cmd.Parameters.AddWithValue("?", FormatNumber(ValorIcmsST.Text, 2))
+            MySql += ",totalprodutos=?,frete=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(ValorProdutos.Text, 2))
+            cmd.Parameters.AddWithValue("?", FormatNumber(Frete.Text, 2))
+            MySql += ",despesa=?,seguro=0,baseipi=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(Despesas.Text, 2))
+            cmd.Parameters.AddWithValue("?", FormatNumber(BaseIpi.Text, 2))
+            MySql += ",valoripi=?,totalnota=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(ValorIpi.Text, 2))
+            cmd.Parameters.AddWithValue("?", FormatNumber(TotalDaNota.Text, 2))
+            MySql += ",desconto=?"
+            cmd.Parameters.AddWithValue("?", FormatNumber(Descontos.Text, 2))
+            MySql += ",Emissão=?"
+            cmd.Parameters.AddWithValue("?", CStr(DataEmissão.Value))
             If Mid(TipoDocumento.Text, 1, 1) = "1" Then
                 MySql += ",tipo='S'"
             Else
                 MySql += ",tipo='E'"
             End If
             If DataSaída.Checked Then
-                MySql += ",saída='" + CStr(DataSaída.Value) + "'"
+                MySql += ",saída=?"
+                cmd.Parameters.AddWithValue("?", CStr(DataSaída.Value))
             Else
                 MySql += ",saída=null "
             End If
@@ -139,34 +214,61 @@ Partial Public Class NotaFiscal
             Else
                 MySql += ",ConsumidorFinal=false"
             End If
-            MySql += ",cliente=" + Trim(codcli.Text) + ",Transportadora=" & Val(TranspCódigo.Text) & " "
-            MySql += ",Natureza='" + Natureza.Código + "',Obs='" + Mensagem.Text.Replace("'", "''") + " '"
-            MySql += ",QteVolume='" + Trim(Quantidade.Text) & "' "
-            MySql += ",EspécieVolume='" + Trim(ComboEmbalagem.Text) + " ',MarcaVolume='" + Trim(Marca.Text) + " ',NúmeroVolume='" + Trim(NúmeroVolume.Text) + " ' "
-            MySql += ",PesoBruto='" + PesoBruto.Text & " ',TipoFrete='" + Mid(ComboFrete.Text, 1, 1) + " ' "
-            MySql += ",TranspPlaca='" & EliminaPontoseBarras(TranspPlaca.Text.ToUpper) & " ',TranspUf='" + TranspUF.Text + " ' "
-            MySql += ",Condição='" & ws_condição & "'"
+            MySql += ",cliente=?,Transportadora=? "
+            cmd.Parameters.AddWithValue("?", Val(Trim(codcli.Text)))
+            cmd.Parameters.AddWithValue("?", Val(TranspCódigo.Text))
+            MySql += ",Natureza=?,Obs=?"
+            cmd.Parameters.AddWithValue("?", Natureza.Código & "")
+            cmd.Parameters.AddWithValue("?", Mensagem.Text & " ")
+            MySql += ",QteVolume=? "
+            cmd.Parameters.AddWithValue("?", Trim(Quantidade.Text))
+            MySql += ",EspécieVolume=?,MarcaVolume=?,NúmeroVolume=? "
+            cmd.Parameters.AddWithValue("?", Trim(ComboEmbalagem.Text) & " ")
+            cmd.Parameters.AddWithValue("?", Trim(Marca.Text) & " ")
+            cmd.Parameters.AddWithValue("?", Trim(NúmeroVolume.Text) & " ")
+            MySql += ",PesoBruto=?,TipoFrete=? "
+            cmd.Parameters.AddWithValue("?", PesoBruto.Text & " ")
+            cmd.Parameters.AddWithValue("?", Mid(ComboFrete.Text, 1, 1) & " ")
+            MySql += ",TranspPlaca=?,TranspUf=? "
+            cmd.Parameters.AddWithValue("?", EliminaPontoseBarras(TranspPlaca.Text.ToUpper) & " ")
+            cmd.Parameters.AddWithValue("?", TranspUF.Text & " ")
+            MySql += ",Condição=?"
+            cmd.Parameters.AddWithValue("?", CStr(ws_condição))
             If Trim(ComboFormaPagto.Text) = "" Then
                 MySql += ",formapagto=0 "
             Else
-                MySql += ",formapagto=" + Mid(ComboFormaPagto.Text, 1, 2)
+                MySql += ",formapagto=?"
+                cmd.Parameters.AddWithValue("?", Val(Mid(ComboFormaPagto.Text, 1, 2)))
             End If
-            MySql += ",sinal='" + FormatNumber(TxtSinal.Text, 2) + "' "
-            MySql += ",saldo='" + FormatNumber(TxtSaldo.Text, 2) + "' "
-            MySql += ",dificms='" + DiferençaICMS.Text & "'"
+            MySql += ",sinal=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(TxtSinal.Text, 2))
+            MySql += ",saldo=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(TxtSaldo.Text, 2))
+            MySql += ",dificms=?"
+            cmd.Parameters.AddWithValue("?", DiferençaICMS.Text)
             If TotalvICMSUFDest > 0 Then
-                MySql += ",vBCUFDest='" & TotalvBCUFDest & "'"
-                MySql += ",pFCPUFDest='" & Estado.FCP & "'"
-                MySql += ",pICMSInter='" & AliqInterna & "'"
-                MySql += ",pDifAliqICMS='" & ws_DifIcmsAliq & "'"
-                MySql += ",pICMSInterPart='" & pICMSInterPart & "'"
-                MySql += ",vFCPUFDest='" & TotalvFCPUFDest & "'"
-                MySql += ",vICMSTotalUFDest='" & TotalvICMSUFDest & "'"
-                MySql += ",vICMSUFDest='" & TotalvICMSUFDest & "'"
-                MySql += ",vICMSUFRemet='" & TotalvICMSUFRemet & "' "
+                MySql += ",vBCUFDest=?"
+                cmd.Parameters.AddWithValue("?", CStr(TotalvBCUFDest))
+                MySql += ",pFCPUFDest=?"
+                cmd.Parameters.AddWithValue("?", CStr(Estado.FCP))
+                MySql += ",pICMSInter=?"
+                cmd.Parameters.AddWithValue("?", CStr(AliqInterna))
+                MySql += ",pDifAliqICMS=?"
+                cmd.Parameters.AddWithValue("?", CStr(ws_DifIcmsAliq))
+                MySql += ",pICMSInterPart=?"
+                cmd.Parameters.AddWithValue("?", CStr(pICMSInterPart))
+                MySql += ",vFCPUFDest=?"
+                cmd.Parameters.AddWithValue("?", CStr(TotalvFCPUFDest))
+                MySql += ",vICMSTotalUFDest=?"
+                cmd.Parameters.AddWithValue("?", CStr(TotalvICMSUFDest))
+                MySql += ",vICMSUFDest=?"
+                cmd.Parameters.AddWithValue("?", CStr(TotalvICMSUFDest))
+                MySql += ",vICMSUFRemet=? "
+                cmd.Parameters.AddWithValue("?", CStr(TotalvICMSUFRemet))
             Else
                 MySql += ",vBCUFDest='" & 0 & "'"
-                MySql += ",pFCPUFDest='" & Estado.FCP & "'"
+                MySql += ",pFCPUFDest=?"
+                cmd.Parameters.AddWithValue("?", CStr(Estado.FCP))
                 MySql += ",pICMSInter='" & 0 & "'"
                 MySql += ",pDifAliqICMS='" & 0 & "'"
                 MySql += ",pICMSInterPart='" & 0 & "'"
@@ -175,53 +277,75 @@ Partial Public Class NotaFiscal
                 MySql += ",vICMSUFDest='" & 0 & "'"
                 MySql += ",vICMSUFRemet='" & 0 & "' "
             End If
-            MySql += ",PesoLiquido='" + PesoLiquido.Text & "' "
-            MySql += ",vtottrib='" & txtTotIBPT.Text & "'"
-            MySql += ",Finalidade='" + Mid(comboFinalidade.Text, 1, 1) & "' "
-            MySql += ",Modelo='" + Mid(ComboModelo.Text, 1, 2) & "' "
-            MySql += ",FormaDePagamento='" + Mid(ComboFormaPagto.Text, 1, 2) & "' "
-            MySql += ",vIPIDevolvido='" + txtTOTIpiDevolvido.Text & "' "
-            MySql += ",vBCFCPSTRet='" + FormatNumber(TotalvBCUFRet, 2) + "' "
-            MySql += ",vFCPSTRet='" + FormatNumber(TotalvICMSUFRet, 2) + "' "
-            MySql += ",vBCFCPST='" + FormatNumber(TotalvBCFCPST, 2) + "' "
-            MySql += ",vFCPST='" + FormatNumber(TotalvFCPST, 2) + "' "
+            MySql += ",PesoLiquido=? "
+            cmd.Parameters.AddWithValue("?", PesoLiquido.Text)
+            MySql += ",vtottrib=?"
+            cmd.Parameters.AddWithValue("?", txtTotIBPT.Text)
+            MySql += ",Finalidade=? "
+            cmd.Parameters.AddWithValue("?", Mid(comboFinalidade.Text, 1, 1))
+            MySql += ",Modelo=? "
+            cmd.Parameters.AddWithValue("?", Mid(ComboModelo.Text, 1, 2))
+            MySql += ",FormaDePagamento=? "
+            cmd.Parameters.AddWithValue("?", Mid(ComboFormaPagto.Text, 1, 2))
+            MySql += ",vIPIDevolvido=? "
+            cmd.Parameters.AddWithValue("?", txtTOTIpiDevolvido.Text)
+            MySql += ",vBCFCPSTRet=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(TotalvBCUFRet, 2))
+            MySql += ",vFCPSTRet=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(TotalvICMSUFRet, 2))
+            MySql += ",vBCFCPST=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(TotalvBCFCPST, 2))
+            MySql += ",vFCPST=? "
+            cmd.Parameters.AddWithValue("?", FormatNumber(TotalvFCPST, 2))
             If ComboIntermediário.Text.Trim <> "" Then
-                MySql += ",IntermediadorCNPJ='" + Intermediarios.CNPJ & "' "
+                MySql += ",IntermediadorCNPJ=? "
+                cmd.Parameters.AddWithValue("?", Intermediarios.CNPJ & "")
             End If
-            MySql += ",Credenciadora='" + Mid(ComboCredenciadora.Text, 1, 2) & "'"
-            MySql += ",Autorização='" + TextAutorização.Text & "'"
-            MySql += ",IBSCBS_vNFTot = '" & (ws_totalnf + vIBSCBSTotal) & "'"
+            MySql += ",Credenciadora=?"
+            cmd.Parameters.AddWithValue("?", Mid(ComboCredenciadora.Text, 1, 2))
+            MySql += ",Autorização=?"
+            cmd.Parameters.AddWithValue("?", TextAutorização.Text)
+            MySql += ",IBSCBS_vNFTot = ?"
+            cmd.Parameters.AddWithValue("?", CStr(ws_totalnf + vIBSCBSTotal))
             MySql += ",IBSCBS_ISTot_vIS ='" & 0 & "'"
-            MySql += ",IBSCBS_vBCIBSCBS ='" & ValorProdutos.Text & "'"
-            MySql += ",IBS_vIBS ='" & vIBSUFTotal & "'"
+            MySql += ",IBSCBS_vBCIBSCBS =?"
+            cmd.Parameters.AddWithValue("?", ValorProdutos.Text)
+            MySql += ",IBS_vIBS =?"
+            cmd.Parameters.AddWithValue("?", CStr(vIBSUFTotal))
             MySql += ",IBS_vCredPres = '" & 0 & "'"
             MySql += ",IBS_vCredPresCondSus ='" & 0 & "'"
             MySql += ",IBSUFTot_vDif = '" & 0 & "'"
             MySql += ",IBSUFTot_vDevTrib ='" & 0 & "'"
-            MySql += ",IBSUFTot_vIBSUF = '" & vIBSUFTotal & "'"
+            MySql += ",IBSUFTot_vIBSUF = ?"
+            cmd.Parameters.AddWithValue("?", CStr(vIBSUFTotal))
             MySql += ",IBSMunTot_vDif = '" & 0 & "'"
             MySql += ",IBSMunTot_vDevTrib = '" & 0 & "'"
-            MySql += ",IBSMunTot_vIBSMun = '" & vIBSMunTotal & "'"
+            MySql += ",IBSMunTot_vIBSMun = ?"
+            cmd.Parameters.AddWithValue("?", CStr(vIBSMunTotal))
             MySql += ",CBSTot_vDif ='" & 0 & "'"
             MySql += ",CBSTot_vDevTrib = '" & 0 & "'"
-            MySql += ",CBSTot_vCBS ='" & vCBSTotal & "'"
+            MySql += ",CBSTot_vCBS =?"
+            cmd.Parameters.AddWithValue("?", CStr(vCBSTotal))
             MySql += ",CBSTot_vCredPres ='" & 0 & "'"
             If ComboTipoNfCrédito.Text <> "" Then
                 If Mid(comboFinalidade.Text, 1, 1) = "5" Then
-                    MySql += ",TpNFCredito ='" & Mid(ComboTipoNfCrédito.Text, 1, 2) & "'"
+                    MySql += ",TpNFCredito =?"
+                    cmd.Parameters.AddWithValue("?", Mid(ComboTipoNfCrédito.Text, 1, 2))
                     MySql += ",TpNFDebito =' '"
                 Else
-                    MySql += ",TpNFDebito ='" & Mid(ComboTipoNfCrédito.Text, 1, 2) & "'"
+                    MySql += ",TpNFDebito =?"
+                    cmd.Parameters.AddWithValue("?", Mid(ComboTipoNfCrédito.Text, 1, 2))
                     MySql += ",TpNFCredito =' '"
                 End If
             Else
                 MySql += ",TpNFCredito =' '"
                 MySql += ",TpNFDebito =' '"
             End If
-            MySql += " where  Número ='" + Trim(NúmeroDaNota.Text) + "' and natureza <> 'NFC-e' "
+            MySql += " where  Número =? and natureza <> 'NFC-e' "
+            cmd.Parameters.AddWithValue("?", Trim(NúmeroDaNota.Text))
         End If
         Try
-            cmd = New OleDb.OleDbCommand(MySql, Conexao)
+            cmd.CommandText = MySql
             cmd.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox("Erro Gravando Dados em Fatura: " & Err.Description)
@@ -257,121 +381,117 @@ Partial Public Class NotaFiscal
                     MySql += "IBSCredPres_vCredPres, CBSCredPres_cCredPres, CBSCredPres_pCredPres, CBSCredPres_vCredPres, TribRegular_CSTRe, TribRegular_cClassTribReg,"
                     MySql += "TribRegular_pAliqEfetRegIBSUF, TribRegular_vTribRegIBSUF, TribRegular_pAliqEfetRegIBSMun, TribRegular_vTribRegIBSMun, "
                     MySql += "TribRegular_pAliqEfetRegCBS, TribRegular_vTribRegCBS)"
-                    MySql += " VALUES('" + NúmeroDaNota.Text + "','"
-                    MySql += oRow.Cells(1).Value & "','"
-                    MySql += oRow.Cells(2).Value & "','"
-                    MySql += oRow.Cells(4).Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells(3).Value & "','"
-                    MySql += oRow.Cells(5).Value.ToString.Replace(".", "").Replace(",", ".") & "','"
-                    MySql += oRow.Cells(6).Value.ToString.Replace(".", "").Replace(",", ".") & "','"
-                    MySql += oRow.Cells(7).Value.ToString.Replace(".", "").Replace(",", ".") & "','"
-                    MySql += oRow.Cells(8).Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells(9).Value.ToString.Replace(".", "").Replace(",", ".") & "','"
-                    MySql += oRow.Cells(10).Value.ToString.Replace(".", "").Replace(",", ".") & "','"
-                    MySql += oRow.Cells(11).Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells(12).Value.ToString.Replace(".", "").Replace(",", ".") & "','"
-                    MySql += oRow.Cells(13).Value & "','"
-                    MySql += oRow.Cells(14).Value & "','"
-                    MySql += Trim(oRow.Cells(15).Value) & "','"
-                    MySql += oRow.Cells(16).Value.ToString.Replace(".", "").Replace(",", ".") & "','"
-                    MySql += oRow.Cells(17).Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells(18).Value.ToString.Replace(".", "").Replace(",", ".") & "','"
-                    MySql += oRow.Cells(19).Value.ToString.Replace(".", "").Replace(",", ".") & "','"
-                    MySql += oRow.Cells(20).Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells(21).Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells(22).Value.ToString.Replace(",", ".") & "',"
-                    MySql += oRow.Cells("seq").Value & ",'"
-                    MySql += Mid(oRow.Cells(24).Value, 1, 10) & "','"
-                    MySql += oRow.Cells(25).Value & "','"
-                    MySql += oRow.Cells(26).Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells(27).Value.ToString.Replace(",", ".") & "','"
-                    MySql += "0','"
-                    MySql += "0','"
-                    MySql += "0','"
-                    MySql += Trim(NumPedido.Text) & "','"
-                    MySql += "0','"
+                    cmd = New OleDb.OleDbCommand("", Conexao)
+                    MySql += " VALUES(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,'0','0','0',?,'0',"
+                    cmd.Parameters.AddWithValue("?", NúmeroDaNota.Text)
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(1).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(2).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(4).Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(3).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(5).Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(6).Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(7).Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(8).Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(9).Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(10).Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(11).Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(12).Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(13).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(14).Value & "")
+                    cmd.Parameters.AddWithValue("?", Trim(oRow.Cells(15).Value))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(16).Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(17).Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(18).Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(19).Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(20).Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(21).Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(22).Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("seq").Value)
+                    cmd.Parameters.AddWithValue("?", Mid(oRow.Cells(24).Value, 1, 10))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(25).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(26).Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(27).Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", Trim(NumPedido.Text))
                     If oRow.Cells("st").Value.ToString.Length = 3 Then
                         If Mid(oRow.Cells("st").Value.ToString, 2, 2) = "20" Then
                             If Cliente.Pessoa = "J" And Cliente.Rg_inscr.ToUpper.Trim <> "ISENTO" Then
-                                MySql += CDbl(100 - Trim(Fu_le_Meuini("NotaFiscal", "BaseDeCalculoReduzida", 10))) & "','"
+                                MySql += "?,"
+                                cmd.Parameters.AddWithValue("?", CStr(CDbl(100 - Trim(Fu_le_Meuini("NotaFiscal", "BaseDeCalculoReduzida", 10)))))
                             Else
-                                MySql += "0','"
+                                MySql += "'0',"
                             End If
                         Else
-                            MySql += "0','"
+                            MySql += "'0',"
                         End If
                     Else
-                        MySql += "0','"
+                        MySql += "'0',"
                     End If
-                    MySql += "0','"
-                    MySql += "S','"
-                    MySql += "0',"
-                    MySql += "'0',"
-                    MySql += "'" & oRow.Cells("CSTIPI").Value & "',"
-                    MySql += "' ',"
-                    MySql += "'" & oRow.Cells("dificms").Value.ToString.Replace(",", ".") & "',"
-                    MySql += "'" & oRow.Cells("CEST").Value & "','"
-                    MySql += oRow.Cells("vBCUFDest").Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells("vICMSUFDest").Value.ToString.Replace(",", ".") & "','"
-                    MySql += AliqInterna & "','"
-                    MySql += oRow.Cells("vICMSUFRemet").Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells("vFCPUFDest").Value.ToString.Replace(",", ".") & "','"
+                    MySql += "'0','S','0','0',?,' ',?,?,?,?,?,?,?,"
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CSTIPI").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("dificms").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CEST").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vBCUFDest").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vICMSUFDest").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", CStr(AliqInterna))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vICMSUFRemet").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vFCPUFDest").Value.ToString.Replace(",", "."))
                     If Fu_le_Meuini("NotaFiscal", "ItensNotaSequenciaAutomatica", 3).Trim.ToUpper = "S" Then
-                        MySql += oRow.Cells("seq").Value & "','"
+                        MySql += "?,"
+                        cmd.Parameters.AddWithValue("?", oRow.Cells("seq").Value & "")
                     End If
-                    MySql += oRow.Cells("ibpt").Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells(13).Value & "','"
-                    MySql += oRow.Cells("infadicional").Value & "','"
-                    MySql += Mid(oRow.Cells("cstpis").Value, 1, 2) & "','"
-                    MySql += Mid(oRow.Cells("cstcofins").Value, 1, 2) & "','"
-                    MySql += oRow.Cells("pIPIDevolvido").Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells("vIPIDevolvido").Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells("vBCFCPSTRet").Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells("vFCPSTRet").Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells("vBCFCPST").Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells("vFCPST").Value.ToString.Replace(",", ".") & "','"
-                    MySql += oRow.Cells("pFCPST").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'1' "
-                    MySql += ",'" & oRow.Cells("IBSCBS_vBc").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSCBS_CST").Value.ToString & "'"
-                    MySql += ",'" & oRow.Cells("IBSCBS_cClassTrib").Value.ToString & "'"
-                    MySql += ",'" & oRow.Cells("IBSUF_pIBSUF").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSUF_vIBSUF").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSUF_pDif").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSUF_vDif").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSUF_vDevTrib").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSUF_pRedAliq").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSUF_pAliqEfet").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSMun_pIBSMun").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSMun_vIBSMun").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSMun_pDif").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSMun_vDif").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSMun_vDevTrib").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSMun_pRedAliq").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSMun_pAliqEfet").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("CBS_pCBS").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("CBS_vCBS").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("CBS_pDif").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("CBS_vDif").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("CBS_vDevTrib").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("CBS_pRedAliq").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("CBS_pAliqEfet").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSCredPres_cCredPres").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSCredPres_pCredPres").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("IBSCredPres_vCredPres").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("CBSCredPres_cCredPres").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("CBSCredPres_pCredPres").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("CBSCredPres_vCredPres").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_CSTRe").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_cClassTribReg").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_pAliqEfetRegIBSUF").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_vTribRegIBSUF").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_pAliqEfetRegIBSMun").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_vTribRegIBSMun").Value.ToString.Replace(".", "").Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_pAliqEfetRegCBS").Value.ToString.Replace(",", ".") & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_vTribRegCBS").Value.ToString.Replace(".", "").Replace(",", ".") & "')"
+                    MySql += "?,?,?,?,?,?,?,?,?,?,?,?,'1' ,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("ibpt").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(13).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("infadicional").Value & "")
+                    cmd.Parameters.AddWithValue("?", Mid(oRow.Cells("cstpis").Value, 1, 2))
+                    cmd.Parameters.AddWithValue("?", Mid(oRow.Cells("cstcofins").Value, 1, 2))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("pIPIDevolvido").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vIPIDevolvido").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vBCFCPSTRet").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vFCPSTRet").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vBCFCPST").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vFCPST").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("pFCPST").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSCBS_vBc").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSCBS_CST").Value.ToString)
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSCBS_cClassTrib").Value.ToString)
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSUF_pIBSUF").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSUF_vIBSUF").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSUF_pDif").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSUF_vDif").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSUF_vDevTrib").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSUF_pRedAliq").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSUF_pAliqEfet").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSMun_pIBSMun").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSMun_vIBSMun").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSMun_pDif").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSMun_vDif").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSMun_vDevTrib").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSMun_pRedAliq").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSMun_pAliqEfet").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBS_pCBS").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBS_vCBS").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBS_pDif").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBS_vDif").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBS_vDevTrib").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBS_pRedAliq").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBS_pAliqEfet").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSCredPres_cCredPres").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSCredPres_pCredPres").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSCredPres_vCredPres").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBSCredPres_cCredPres").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBSCredPres_pCredPres").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBSCredPres_vCredPres").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_CSTRe").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_cClassTribReg").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_pAliqEfetRegIBSUF").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_vTribRegIBSUF").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_pAliqEfetRegIBSMun").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_vTribRegIBSMun").Value.ToString.Replace(".", "").Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_pAliqEfetRegCBS").Value.ToString.Replace(",", "."))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_vTribRegCBS").Value.ToString.Replace(".", "").Replace(",", "."))
                     Try
-                        cmd = New OleDb.OleDbCommand(MySql, Conexao)
+                        cmd.CommandText = MySql
                         cmd.ExecuteNonQuery()
                     Catch ex As Exception
                         MsgBox("Erro Inserindo Itens da Nota: " & Err.Description)
@@ -394,130 +514,128 @@ Partial Public Class NotaFiscal
                     MySql += "IBSCredPres_vCredPres, CBSCredPres_cCredPres, CBSCredPres_pCredPres, CBSCredPres_vCredPres, TribRegular_CSTRe, TribRegular_cClassTribReg,"
                     MySql += "TribRegular_pAliqEfetRegIBSUF, TribRegular_vTribRegIBSUF, TribRegular_pAliqEfetRegIBSMun, TribRegular_vTribRegIBSMun, "
                     MySql += "TribRegular_pAliqEfetRegCBS, TribRegular_vTribRegCBS)"
-                    MySql += " VALUES('" + NúmeroDaNota.Text + "','"
-                    MySql += oRow.Cells(1).Value & "','"
-                    MySql += oRow.Cells(2).Value & "','"
-                    MySql += oRow.Cells(4).Value & "','"
-                    MySql += oRow.Cells(3).Value & "','"
-                    MySql += oRow.Cells(5).Value & "','"
-                    MySql += oRow.Cells(6).Value & "','"
-                    MySql += oRow.Cells(7).Value & "','"
-                    MySql += oRow.Cells(8).Value & "','"
-                    MySql += oRow.Cells(9).Value & "','"
-                    MySql += oRow.Cells(10).Value & "','"
-                    MySql += oRow.Cells(11).Value & "','"
-                    MySql += oRow.Cells(12).Value & "','"
-                    MySql += oRow.Cells(13).Value & "','"
-                    MySql += oRow.Cells(14).Value & "','"
-                    MySql += Trim(oRow.Cells(15).Value) & "','"
-                    MySql += oRow.Cells(16).Value & "','"
-                    MySql += oRow.Cells(17).Value & "','"
-                    MySql += oRow.Cells(18).Value & "','"
-                    MySql += oRow.Cells(19).Value & "','"
-                    MySql += oRow.Cells(20).Value & "','"
-                    MySql += oRow.Cells(21).Value & "','"
-                    MySql += oRow.Cells(22).Value & "',"
-                    MySql += oRow.Cells("seq").Value & ",'"
+                    cmd = New OleDb.OleDbCommand("", Conexao)
+                    MySql += " VALUES(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,"
+                    cmd.Parameters.AddWithValue("?", NúmeroDaNota.Text)
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(1).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(2).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(4).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(3).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(5).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(6).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(7).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(8).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(9).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(10).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(11).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(12).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(13).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(14).Value & "")
+                    cmd.Parameters.AddWithValue("?", Trim(oRow.Cells(15).Value))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(16).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(17).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(18).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(19).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(20).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(21).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(22).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("seq").Value)
                     If Not IsDBNull(oRow.Cells(24).Value) Then
-                        MySql += Mid(oRow.Cells(24).Value, 1, 10) & "','"
+                        MySql += "?,"
+                        cmd.Parameters.AddWithValue("?", Mid(oRow.Cells(24).Value, 1, 10))
                     Else
-                        MySql += " ','"
+                        MySql += "' ',"
                     End If
                     If Not IsDBNull(oRow.Cells(25).Value) Then
-                        MySql += oRow.Cells(25).Value & "','"
+                        MySql += "?,"
+                        cmd.Parameters.AddWithValue("?", oRow.Cells(25).Value & "")
                     Else
-                        MySql += " ','"
+                        MySql += "' ',"
                     End If
-                    MySql += oRow.Cells(26).Value & "','"
-                    MySql += oRow.Cells(27).Value & "','"
-                    MySql += "0','"
-                    MySql += "0','"
-                    MySql += "0','"
-                    MySql += Trim(NumPedido.Text) & "','"
-                    MySql += "0','"
+                    MySql += "?,?,'0','0','0',?,'0',"
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(26).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(27).Value & "")
+                    cmd.Parameters.AddWithValue("?", Trim(NumPedido.Text))
                     If oRow.Cells("st").Value.ToString.Length = 3 Then
                         If Mid(oRow.Cells("st").Value.ToString, 2, 2) = "20" Then
                             If Cliente.Pessoa = "J" And Cliente.Rg_inscr.ToUpper.Trim <> "ISENTO" Then
-                                MySql += CDbl(100 - Trim(Fu_le_Meuini("NotaFiscal", "BaseDeCalculoReduzida", 10))) & "','"
+                                MySql += "?,"
+                                cmd.Parameters.AddWithValue("?", CStr(CDbl(100 - Trim(Fu_le_Meuini("NotaFiscal", "BaseDeCalculoReduzida", 10)))))
                             Else
-                                MySql += "0','"
+                                MySql += "'0',"
                             End If
                         Else
-                            MySql += "0','"
+                            MySql += "'0',"
                         End If
                     Else
-                        MySql += "0','"
+                        MySql += "'0',"
                     End If
-                    MySql += "0','"
-                    MySql += "S','"
-                    MySql += "0',"
-                    MySql += "'0',"
-                    MySql += "'" & oRow.Cells("CSTIPI").Value & "',"
-                    MySql += "' ',"
-                    MySql += "'" & oRow.Cells("dificms").Value & "',"
-                    MySql += "'" & oRow.Cells("CEST").Value & "','"
-                    MySql += oRow.Cells("vBCUFDest").Value & "','"
-                    MySql += oRow.Cells("vICMSUFDest").Value & "','"
-                    MySql += AliqInterna & "','"
-                    MySql += oRow.Cells("vICMSUFRemet").Value & "','"
-                    MySql += oRow.Cells("vFCPUFDest").Value & "','"
+                    MySql += "'0','S','0','0',?,' ',?,?,?,?,?,?,?,"
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CSTIPI").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("dificms").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CEST").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vBCUFDest").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vICMSUFDest").Value & "")
+                    cmd.Parameters.AddWithValue("?", CStr(AliqInterna))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vICMSUFRemet").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vFCPUFDest").Value & "")
                     If TipoBcoDados <> "SQL" Then
-                        MySql += oRow.Cells("seq").Value & "','"
+                        MySql += "?,"
+                        cmd.Parameters.AddWithValue("?", oRow.Cells("seq").Value & "")
                     End If
-                    MySql += oRow.Cells("ibpt").Value & "','"
-                    MySql += oRow.Cells(13).Value & "','"
-                    MySql += oRow.Cells("infadicional").Value & "','"
-                    MySql += oRow.Cells("cstpis").Value & "','"
-                    MySql += Mid(oRow.Cells("cstcofins").Value, 1, 2) & "','"
-                    MySql += oRow.Cells("pIPIDevolvido").Value & "','"
-                    MySql += oRow.Cells("vIPIDevolvido").Value & "','"
-                    MySql += oRow.Cells("vBCFCPSTRet").Value & "','"
-                    MySql += oRow.Cells("vFCPSTRet").Value & "','"
-                    MySql += oRow.Cells("vBCFCPST").Value & "','"
-                    MySql += oRow.Cells("vFCPST").Value & "','"
-                    MySql += oRow.Cells("pFCPST").Value & "'"
-                    MySql += ",'1' "
-                    MySql += ",'" & oRow.Cells("IBSCBS_vBc").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSCBS_CST").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSCBS_cClassTrib").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSUF_pIBSUF").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSUF_vIBSUF").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSUF_pDif").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSUF_vDif").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSUF_vDevTrib").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSUF_pRedAliq").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSUF_pAliqEfet").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSMun_pIBSMun").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSMun_vIBSMun").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSMun_pDif").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSMun_vDif").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSMun_vDevTrib").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSMun_pRedAliq").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSMun_pAliqEfet").Value & "'"
-                    MySql += ",'" & oRow.Cells("CBS_pCBS").Value & "'"
-                    MySql += ",'" & oRow.Cells("CBS_vCBS").Value & "'"
-                    MySql += ",'" & oRow.Cells("CBS_pDif").Value & "'"
-                    MySql += ",'" & oRow.Cells("CBS_vDif").Value & "'"
-                    MySql += ",'" & oRow.Cells("CBS_vDevTrib").Value & "'"
-                    MySql += ",'" & oRow.Cells("CBS_pRedAliq").Value & "'"
-                    MySql += ",'" & oRow.Cells("CBS_pAliqEfet").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSCredPres_cCredPres").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSCredPres_pCredPres").Value & "'"
-                    MySql += ",'" & oRow.Cells("IBSCredPres_vCredPres").Value & "'"
-                    MySql += ",'" & oRow.Cells("CBSCredPres_cCredPres").Value & "'"
-                    MySql += ",'" & oRow.Cells("CBSCredPres_pCredPres").Value & "'"
-                    MySql += ",'" & oRow.Cells("CBSCredPres_vCredPres").Value & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_CSTRe").Value & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_cClassTribReg").Value & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_pAliqEfetRegIBSUF").Value & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_vTribRegIBSUF").Value & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_pAliqEfetRegIBSMun").Value & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_vTribRegIBSMun").Value & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_pAliqEfetRegCBS").Value & "'"
-                    MySql += ",'" & oRow.Cells("TribRegular_vTribRegCBS").Value & "'"
-                    MySql += ")"
+                    MySql += "?,?,?,?,?,?,?,?,?,?,?,?,'1' ,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("ibpt").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells(13).Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("infadicional").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("cstpis").Value & "")
+                    cmd.Parameters.AddWithValue("?", Mid(oRow.Cells("cstcofins").Value, 1, 2))
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("pIPIDevolvido").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vIPIDevolvido").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vBCFCPSTRet").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vFCPSTRet").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vBCFCPST").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("vFCPST").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("pFCPST").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSCBS_vBc").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSCBS_CST").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSCBS_cClassTrib").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSUF_pIBSUF").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSUF_vIBSUF").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSUF_pDif").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSUF_vDif").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSUF_vDevTrib").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSUF_pRedAliq").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSUF_pAliqEfet").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSMun_pIBSMun").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSMun_vIBSMun").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSMun_pDif").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSMun_vDif").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSMun_vDevTrib").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSMun_pRedAliq").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSMun_pAliqEfet").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBS_pCBS").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBS_vCBS").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBS_pDif").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBS_vDif").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBS_vDevTrib").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBS_pRedAliq").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBS_pAliqEfet").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSCredPres_cCredPres").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSCredPres_pCredPres").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("IBSCredPres_vCredPres").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBSCredPres_cCredPres").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBSCredPres_pCredPres").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("CBSCredPres_vCredPres").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_CSTRe").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_cClassTribReg").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_pAliqEfetRegIBSUF").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_vTribRegIBSUF").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_pAliqEfetRegIBSMun").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_vTribRegIBSMun").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_pAliqEfetRegCBS").Value & "")
+                    cmd.Parameters.AddWithValue("?", oRow.Cells("TribRegular_vTribRegCBS").Value & "")
                     Try
-                        cmd = New OleDb.OleDbCommand(MySql, Conexao)
+                        cmd.CommandText = MySql
                         cmd.ExecuteNonQuery()
                     Catch ex As Exception
                         MsgBox("Erro Inserindo Itens da Nota: " & Err.Description)
