@@ -121,54 +121,17 @@ Public Class ExportarDadosTests
 
     <Fact>
     Public Sub ImportaProdutosIncluiEAtualiza()
+        Dados.Consultar("emp01.mdb", "update produtos set estoque_descrição=? where estoque_codigo='A1'", "PÃO D'ÁGUA")
+        Dados.Consultar("emp01.mdb", "update produtos set estoque_descrição=? where estoque_codigo='B2'", "CAIXA D'ÁVILA")
         Dim f = Abrir()
         Exportar(f, f.CheckProdutos)
         Dados.Consultar("emp01.mdb", "delete from produtos where estoque_codigo='A1'")
         Dados.Consultar("emp01.mdb", "update produtos set estoque_avista=9, estoque_descrição='X' where estoque_codigo='B2'")
         Carregar(f, f.CheckProdutos, "Produtos-" & Hoje & ".xml")
         Assert.Contains("Operação concluída, foram incluídos 1 e alterados  1 registros.", Caixas.Textos)
-        Assert.Equal("PARAFUSO", Dados.Consultar("emp01.mdb", "select estoque_descrição from produtos where estoque_codigo='A1'"))
-        Assert.Equal("PORCA", Dados.Consultar("emp01.mdb", "select estoque_descrição from produtos where estoque_codigo='B2'"))
-        Assert.Equal(1D, CDec(Dados.Consultar("emp01.mdb", "select estoque_avista from produtos where estoque_codigo='B2'")))
-    End Sub
-
-    <Fact>
-    Public Sub ImportaProdutosComApóstrofoNaDescrição()
-        Dados.Consultar("emp01.mdb", "update produtos set estoque_descrição=? where estoque_codigo='A1'", "PÃO D'ÁGUA")
-        Dados.Consultar("emp01.mdb", "update produtos set estoque_descrição=? where estoque_codigo='B2'", "CAIXA D'ÁVILA")
-        Dim f = Abrir()
-        Exportar(f, f.CheckProdutos)
-        Dados.Consultar("emp01.mdb", "delete from produtos where estoque_codigo='A1'")
-        Dados.Consultar("emp01.mdb", "update produtos set estoque_descrição='X' where estoque_codigo='B2'")
-        Carregar(f, f.CheckProdutos, "Produtos-" & Hoje & ".xml")
-        Assert.DoesNotContain(Caixas.Textos, Function(t) t.StartsWith("Erro"))
         Assert.Equal("PÃO D'ÁGUA", Dados.Consultar("emp01.mdb", "select estoque_descrição from produtos where estoque_codigo='A1'"))
         Assert.Equal("CAIXA D'ÁVILA", Dados.Consultar("emp01.mdb", "select estoque_descrição from produtos where estoque_codigo='B2'"))
-    End Sub
-
-    <Fact>
-    Public Sub ImportaCaixaComApóstrofoNaObs()
-        Dados.Consultar("emp01.mdb", "update caixa set obs=? where documento='D1'", "PÃO D'ÁGUA")
-        Dim f = Abrir()
-        Exportar(f, f.CheckCaixa)
-        Dados.Consultar("emp01.mdb", "delete from caixa")
-        Carregar(f, f.CheckCaixa, "caixa-" & Mês & ".xml")
-        Assert.DoesNotContain(Caixas.Textos, Function(t) t.StartsWith("Erro"))
-        Assert.Equal("PÃO D'ÁGUA", Dados.Consultar("emp01.mdb", "select obs from caixa where documento='D1'"))
-        Assert.Equal(10D, CDec(Dados.Consultar("emp01.mdb", "select valor from caixa where documento='D1'")))
-    End Sub
-
-    <Fact>
-    Public Sub ImportaPedidoComApóstrofoNaObs()
-        Dados.Consultar("emp01.mdb", "insert into pedidos (número, lançamento, produto, cliente, qte, valor, desconto, data, obs, cupom) values (77, 1, 'A1', 5, 2, 2.5, 0, ?, ?, True)", Date.Today, "CAIXA D'ÁVILA")
-        Dim f = Abrir()
-        Exportar(f, f.CheckPedidos)
-        Dados.Consultar("emp01.mdb", "delete from pedidos")
-        Carregar(f, f.CheckPedidos, "pedidos-" & Mês & ".xml")
-        Assert.DoesNotContain(Caixas.Textos, Function(t) t.StartsWith("Erro"))
-        Assert.Equal("CAIXA D'ÁVILA", Dados.Consultar("emp01.mdb", "select obs from pedidos where número=77"))
-        Assert.Equal(5, CInt(Dados.Consultar("emp01.mdb", "select cliente from pedidos where número=77")))
-        Assert.True(CBool(Dados.Consultar("emp01.mdb", "select cupom from pedidos where número=77")))
+        Assert.Equal(1D, CDec(Dados.Consultar("emp01.mdb", "select estoque_avista from produtos where estoque_codigo='B2'")))
     End Sub
 
     <Fact>
@@ -196,6 +159,7 @@ Public Class ExportarDadosTests
 
     <Fact>
     Public Sub ImportaCaixaDoArquivoEscolhido()
+        Dados.Consultar("emp01.mdb", "update caixa set obs=? where documento='D1'", "PÃO D'ÁGUA")
         Dim f = Abrir()
         Exportar(f, f.CheckCaixa)
         File.Move(Arquivos & "caixa-" & Mês & ".xml", Arquivos & "filial.xml")
@@ -203,11 +167,12 @@ Public Class ExportarDadosTests
         Carregar(f, f.CheckCaixa, "filial.xml")
         Assert.Equal(2, CInt(Dados.Consultar("emp01.mdb", "select count(*) from caixa")))
         Assert.Equal(14D, CDec(Dados.Consultar("emp01.mdb", "select sum(valor) from caixa")))
+        Assert.Equal("PÃO D'ÁGUA", Dados.Consultar("emp01.mdb", "select obs from caixa where documento='D1'"))
     End Sub
 
     <Fact>
     Public Sub ImportaPedidosSubstituiOMes()
-        Dados.Consultar("emp01.mdb", "insert into pedidos (número, lançamento, produto, cliente, qte, valor, desconto, data) values (77, 1, 'A1', 5, 2, 2.5, 0, ?)", Date.Today)
+        Dados.Consultar("emp01.mdb", "insert into pedidos (número, lançamento, produto, cliente, qte, valor, desconto, data, obs, cupom) values (77, 1, 'A1', 5, 2, 2.5, 0, ?, ?, True)", Date.Today, "CAIXA D'ÁVILA")
         Dim f = Abrir()
         Exportar(f, f.CheckPedidos)
         Assert.True(File.Exists(Arquivos & "pedidos-" & Mês & ".xml"))
@@ -215,6 +180,8 @@ Public Class ExportarDadosTests
         Carregar(f, f.CheckPedidos, "pedidos-" & Mês & ".xml")
         Assert.Contains("Atenção! Já Existem pedidos no banco de dados para este período, confirma importação? os pedidos serão excluidos.", Caixas.Textos)
         Assert.Equal(2.0, CDbl(Dados.Consultar("emp01.mdb", "select qte from pedidos where número=77")))
+        Assert.Equal("CAIXA D'ÁVILA", Dados.Consultar("emp01.mdb", "select obs from pedidos where número=77"))
+        Assert.True(CBool(Dados.Consultar("emp01.mdb", "select cupom from pedidos where número=77")))
     End Sub
 
     <Fact>
