@@ -57,92 +57,236 @@ Partial Public Class Recebimentos
         If Conexao.State = ConnectionState.Closed Then
             Conexao.Open()
         End If
-        MySql = "select * from Recebimento where NumeroTitulo = ? and IdCliente = " & Trim(txtCodigo.Text) & " "
+        MySql = "select * from Recebimento where NumeroTitulo = ? and IdCliente = ? "
         cmd = New OleDbCommand(MySql, Conexao)
         cmd.Parameters.AddWithValue("@NumeroTitulo", Trim(txtNumDoc.Text))
+        cmd.Parameters.AddWithValue("@IdCliente", CLng(Trim(txtCodigo.Text)))
         MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
         If MyDR.Read = True Then
             If Fu_le_Meuini("Recebimentos", "PermiteAlterar", 3).Trim.ToUpper = "N" Then
                 MsgBox("Operação não permitida", MsgBoxStyle.Critical)
                 Exit Sub
             End If
+            cmd = New OleDbCommand("", Conexao)
             If TipoBcoDados = "SQL" Then
                 If CheckPagamento.Checked And CheckValidadeDesconto.Checked Then
-                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = '" & ConverteDataSQL(DateEmissão.Value) & "', Valor = '" & Replace(Trim(txtValor.Text), ",", ".") & "', " & _
-                           "Vencimento = '" & ConverteDataSQL(DateVencimento.Value) & "', Pagamento = '" & ConverteDataSQL(DatePagamento.Value) & "', Desconto= '" & Trim(txtDesconto.Text) & "', " & _
-                           "ValidadeDesconto = '" & ConverteDataSQL(DateValidadeDesc.Value) & "', Acrescimo = '" & Replace(Trim(txtAcrescimo.Text), ",", ".") & "', OBS = '" & Trim(txtOBS.Text) & "', Numbanco = '" & txtNumBanco.Text & "', Banco = '" & TrimBanco & "', " & _
-                           "Agencia = '" & TrimAgencia & "', Contabil = '" & TrimConta & "', Conta = '" & TrimConta & "', CCusto = '" & CarregaCCusto & "', Vendedor = " & Trim(CarregaVendedor) & ", " & _
-                           "CodRepres = " & Trim(CarregaRepresentante) & ", ComissVend = '" & Trim(txtVendedorComiss.Text) & "', ComissRepres = '" & Trim(txtRepresComiss.Text) & "',NotaFiscal='" & Trim(txtnotafiscal.Text) & "',Parcela='" & Trim(txtparcela.Text) & "',bordero='" & TxtBordero.Text & "' where IdCliente = " & Trim(txtCodigo.Text) & " and NumeroTitulo = '" & (Trim(txtNumDoc.Text)) & "'"
+                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = '" & ConverteDataSQL(DateEmissão.Value) & "', Valor = ?, " & _
+                           "Vencimento = '" & ConverteDataSQL(DateVencimento.Value) & "', Pagamento = '" & ConverteDataSQL(DatePagamento.Value) & "', Desconto= ?, " & _
+                           "ValidadeDesconto = '" & ConverteDataSQL(DateValidadeDesc.Value) & "', Acrescimo = ?, OBS = ?, Numbanco = ?, Banco = ?, " & _
+                           "Agencia = ?, Contabil = ?, Conta = ?, CCusto = ?, Vendedor = " & Val(CarregaVendedor) & ", " & _
+                           "CodRepres = " & Val(CarregaRepresentante) & ", ComissVend = ?, ComissRepres = ?,NotaFiscal=?,Parcela=?,bordero=? where IdCliente = ? and NumeroTitulo = ?"
+                    cmd.Parameters.AddWithValue("@Valor", Replace(Trim(txtValor.Text), ",", "."))
+                    cmd.Parameters.AddWithValue("@Desconto", Trim(txtDesconto.Text))
+                    cmd.Parameters.AddWithValue("@Acrescimo", Replace(Trim(txtAcrescimo.Text), ",", "."))
+                    cmd.Parameters.AddWithValue("@Obs", Trim(txtOBS.Text))
+                    cmd.Parameters.AddWithValue("@NumBanco", txtNumBanco.Text)
+                    cmd.Parameters.AddWithValue("@Banco", TrimBanco)
+                    cmd.Parameters.AddWithValue("@Agencia", TrimAgencia)
+                    cmd.Parameters.AddWithValue("@Contabil", TrimConta)
+                    cmd.Parameters.AddWithValue("@Conta", TrimConta)
+                    cmd.Parameters.AddWithValue("@CCusto", CarregaCCusto)
+                    cmd.Parameters.AddWithValue("@ComissVend", Trim(txtVendedorComiss.Text))
+                    cmd.Parameters.AddWithValue("@ComissRepres", Trim(txtRepresComiss.Text))
+                    cmd.Parameters.AddWithValue("@NotaFiscal", Trim(txtnotafiscal.Text))
+                    cmd.Parameters.AddWithValue("@Parcela", Trim(txtparcela.Text))
+                    cmd.Parameters.AddWithValue("@Bordero", TxtBordero.Text)
+                    cmd.Parameters.AddWithValue("@IdCliente", CLng(Trim(txtCodigo.Text)))
+                    cmd.Parameters.AddWithValue("@NumeroTitulo", Trim(txtNumDoc.Text))
                 ElseIf CheckValidadeDesconto.Checked And Not CheckPagamento.Checked Then
-                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = '" & ConverteDataSQL(DateEmissão.Value) & "', Valor = '" & Replace(txtValor.Text, ",", ".") & "', "
-                    Sql = Sql + " Vencimento = '" & ConverteDataSQL(DateVencimento.Value) & "', Desconto= '" & Replace(Trim(txtDesconto.Text), ",", ".") & "', ValidadeDesconto = '" & ConverteDataSQL(DateValidadeDesc.Value) & "', "
-                    Sql = Sql + " Acrescimo = '" & Replace(Trim(txtAcrescimo.Text), ",", ".") & "', OBS = '" & Trim(txtOBS.Text) & "', Numbanco = '" & txtNumBanco.Text & "', Banco = '" & TrimBanco & "', "
-                    Sql = Sql + " Agencia = '" & TrimAgencia & "', Contabil = '" & TrimConta & "', Conta = '" & TrimConta & "', CCusto = '" & CarregaCCusto & "', Vendedor = " & Val(CarregaVendedor) & ", "
-                    Sql = Sql + " CodRepres = " & Val(CarregaRepresentante) & ", ComissVend = '" & Trim(txtVendedorComiss.Text) & "', ComissRepres = '" & Trim(txtRepresComiss.Text) & "', "
-                    Sql = Sql + " NotaFiscal='" & Trim(txtnotafiscal.Text) & "',Parcela='" & Trim(txtparcela.Text) & "',bordero='" & TxtBordero.Text & " ' "
-                    Sql = Sql + " where IdCliente = " & Trim(txtCodigo.Text) & " And NumeroTitulo = '" & Trim(txtNumDoc.Text) & "'"
+                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = '" & ConverteDataSQL(DateEmissão.Value) & "', Valor = ?, "
+                    Sql = Sql + " Vencimento = '" & ConverteDataSQL(DateVencimento.Value) & "', Desconto= ?, ValidadeDesconto = '" & ConverteDataSQL(DateValidadeDesc.Value) & "', "
+                    Sql = Sql + " Acrescimo = ?, OBS = ?, Numbanco = ?, Banco = ?, "
+                    Sql = Sql + " Agencia = ?, Contabil = ?, Conta = ?, CCusto = ?, Vendedor = " & Val(CarregaVendedor) & ", "
+                    Sql = Sql + " CodRepres = " & Val(CarregaRepresentante) & ", ComissVend = ?, ComissRepres = ?, "
+                    Sql = Sql + " NotaFiscal=?,Parcela=?,bordero=? "
+                    Sql = Sql + " where IdCliente = ? And NumeroTitulo = ?"
+                    cmd.Parameters.AddWithValue("@Valor", Replace(txtValor.Text, ",", "."))
+                    cmd.Parameters.AddWithValue("@Desconto", Replace(Trim(txtDesconto.Text), ",", "."))
+                    cmd.Parameters.AddWithValue("@Acrescimo", Replace(Trim(txtAcrescimo.Text), ",", "."))
+                    cmd.Parameters.AddWithValue("@Obs", Trim(txtOBS.Text))
+                    cmd.Parameters.AddWithValue("@NumBanco", txtNumBanco.Text)
+                    cmd.Parameters.AddWithValue("@Banco", TrimBanco)
+                    cmd.Parameters.AddWithValue("@Agencia", TrimAgencia)
+                    cmd.Parameters.AddWithValue("@Contabil", TrimConta)
+                    cmd.Parameters.AddWithValue("@Conta", TrimConta)
+                    cmd.Parameters.AddWithValue("@CCusto", CarregaCCusto)
+                    cmd.Parameters.AddWithValue("@ComissVend", Trim(txtVendedorComiss.Text))
+                    cmd.Parameters.AddWithValue("@ComissRepres", Trim(txtRepresComiss.Text))
+                    cmd.Parameters.AddWithValue("@NotaFiscal", Trim(txtnotafiscal.Text))
+                    cmd.Parameters.AddWithValue("@Parcela", Trim(txtparcela.Text))
+                    cmd.Parameters.AddWithValue("@Bordero", TxtBordero.Text & " ")
+                    cmd.Parameters.AddWithValue("@IdCliente", CLng(Trim(txtCodigo.Text)))
+                    cmd.Parameters.AddWithValue("@NumeroTitulo", Trim(txtNumDoc.Text))
                 ElseIf CheckPagamento.Checked And Not CheckValidadeDesconto.Checked Then
-                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = '" & ConverteDataSQL(DateEmissão.Value) & "', Valor = '" & Replace(Trim(txtValor.Text), ",", ".") & "', "
+                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = '" & ConverteDataSQL(DateEmissão.Value) & "', Valor = ?, "
                     Sql = Sql + "Vencimento = '" & ConverteDataSQL(DateVencimento.Value) & "', Pagamento = '" & ConverteDataSQL(DatePagamento.Value) & "', "
-                    Sql = Sql + "Desconto= '" & Trim(txtDesconto.Text) & "', Acrescimo = '" & Trim(txtAcrescimo.Text) & "', OBS = '" & Trim(txtOBS.Text) & "',"
-                    Sql = Sql + " numbanco = '" & txtNumBanco.Text & "', Banco = '" & TrimBanco & "', Agencia = '" & TrimAgencia & "', Contabil = '" & TrimConta & "', "
-                    Sql = Sql + "Conta = '" & TrimConta & "', CCusto = '" & CarregaCCusto & "', Vendedor = " & Val(CarregaVendedor) & ", CodRepres = " & Val(CarregaRepresentante) & ","
-                    Sql = Sql + " ComissVend = '" & Trim(txtVendedorComiss.Text) & "', ComissRepres = '" & Trim(txtRepresComiss.Text) & "',NotaFiscal='" & Trim(txtnotafiscal.Text) & "',"
-                    Sql = Sql + "Parcela='" & Trim(txtparcela.Text) & "',bordero='" & TxtBordero.Text & " ',codbarras='" & txtCodBarras.Text.Trim & "' "
-                    Sql = Sql + " where IdCliente = " & Trim(txtCodigo.Text) & " And NumeroTitulo = '" & Trim(txtNumDoc.Text) & "'"
+                    Sql = Sql + "Desconto= ?, Acrescimo = ?, OBS = ?,"
+                    Sql = Sql + " numbanco = ?, Banco = ?, Agencia = ?, Contabil = ?, "
+                    Sql = Sql + "Conta = ?, CCusto = ?, Vendedor = " & Val(CarregaVendedor) & ", CodRepres = " & Val(CarregaRepresentante) & ","
+                    Sql = Sql + " ComissVend = ?, ComissRepres = ?,NotaFiscal=?,"
+                    Sql = Sql + "Parcela=?,bordero=?,codbarras=? "
+                    Sql = Sql + " where IdCliente = ? And NumeroTitulo = ?"
+                    cmd.Parameters.AddWithValue("@Valor", Replace(Trim(txtValor.Text), ",", "."))
+                    cmd.Parameters.AddWithValue("@Desconto", Trim(txtDesconto.Text))
+                    cmd.Parameters.AddWithValue("@Acrescimo", Trim(txtAcrescimo.Text))
+                    cmd.Parameters.AddWithValue("@Obs", Trim(txtOBS.Text))
+                    cmd.Parameters.AddWithValue("@NumBanco", txtNumBanco.Text)
+                    cmd.Parameters.AddWithValue("@Banco", TrimBanco)
+                    cmd.Parameters.AddWithValue("@Agencia", TrimAgencia)
+                    cmd.Parameters.AddWithValue("@Contabil", TrimConta)
+                    cmd.Parameters.AddWithValue("@Conta", TrimConta)
+                    cmd.Parameters.AddWithValue("@CCusto", CarregaCCusto)
+                    cmd.Parameters.AddWithValue("@ComissVend", Trim(txtVendedorComiss.Text))
+                    cmd.Parameters.AddWithValue("@ComissRepres", Trim(txtRepresComiss.Text))
+                    cmd.Parameters.AddWithValue("@NotaFiscal", Trim(txtnotafiscal.Text))
+                    cmd.Parameters.AddWithValue("@Parcela", Trim(txtparcela.Text))
+                    cmd.Parameters.AddWithValue("@Bordero", TxtBordero.Text & " ")
+                    cmd.Parameters.AddWithValue("@CodBarras", txtCodBarras.Text.Trim)
+                    cmd.Parameters.AddWithValue("@IdCliente", CLng(Trim(txtCodigo.Text)))
+                    cmd.Parameters.AddWithValue("@NumeroTitulo", Trim(txtNumDoc.Text))
                 ElseIf Not CheckValidadeDesconto.Checked And Not CheckPagamento.Checked Then
                     Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = '" & ConverteDataSQL(DateEmissão.Value) & "',"
-                    Sql = Sql + "Valor = '" & Replace(Trim(txtValor.Text), ",", ".") & "', Vencimento = '" & Format(DateVencimento.Value, "dd-MM-yyyy") & "',"
-                    Sql = Sql + "Desconto = '" & Trim(txtDesconto.Text) & "', Acrescimo = '" & Trim(txtAcrescimo.Text) & "', OBS = '" & Trim(txtOBS.Text) & "',"
-                    Sql = Sql + "numbanco = '" & txtNumBanco.Text & "', Banco = '" & TrimBanco & "', Agencia = '" & TrimAgencia & "', Contabil = '" & TrimConta & "',"
-                    Sql = Sql + "Conta = '" & TrimConta & "', CCusto = '" & CarregaCCusto & "', Vendedor = " & Val(CarregaVendedor) & ", "
-                    Sql = Sql + "CodRepres = " & Val(CarregaRepresentante) & ", ComissVend = '" & Trim(txtVendedorComiss.Text) & "', "
-                    Sql = Sql + " ComissRepres = '" & Trim(txtRepresComiss.Text) & "',NotaFiscal='" & Trim(txtnotafiscal.Text) & "',"
-                    Sql = Sql + " Parcela='" & Trim(txtparcela.Text) & "', Pagamento = null,bordero='" & TxtBordero.Text & " ',codbarras='" & txtCodBarras.Text.Trim & "' "
-                    Sql = Sql + " where IdCliente = " & Trim(txtCodigo.Text) & " And NumeroTitulo = '" & txtNumDoc.Text & "'"
+                    Sql = Sql + "Valor = ?, Vencimento = '" & Format(DateVencimento.Value, "dd-MM-yyyy") & "',"
+                    Sql = Sql + "Desconto = ?, Acrescimo = ?, OBS = ?,"
+                    Sql = Sql + "numbanco = ?, Banco = ?, Agencia = ?, Contabil = ?,"
+                    Sql = Sql + "Conta = ?, CCusto = ?, Vendedor = " & Val(CarregaVendedor) & ", "
+                    Sql = Sql + "CodRepres = " & Val(CarregaRepresentante) & ", ComissVend = ?, "
+                    Sql = Sql + " ComissRepres = ?,NotaFiscal=?,"
+                    Sql = Sql + " Parcela=?, Pagamento = null,bordero=?,codbarras=? "
+                    Sql = Sql + " where IdCliente = ? And NumeroTitulo = ?"
+                    cmd.Parameters.AddWithValue("@Valor", Replace(Trim(txtValor.Text), ",", "."))
+                    cmd.Parameters.AddWithValue("@Desconto", Trim(txtDesconto.Text))
+                    cmd.Parameters.AddWithValue("@Acrescimo", Trim(txtAcrescimo.Text))
+                    cmd.Parameters.AddWithValue("@Obs", Trim(txtOBS.Text))
+                    cmd.Parameters.AddWithValue("@NumBanco", txtNumBanco.Text)
+                    cmd.Parameters.AddWithValue("@Banco", TrimBanco)
+                    cmd.Parameters.AddWithValue("@Agencia", TrimAgencia)
+                    cmd.Parameters.AddWithValue("@Contabil", TrimConta)
+                    cmd.Parameters.AddWithValue("@Conta", TrimConta)
+                    cmd.Parameters.AddWithValue("@CCusto", CarregaCCusto)
+                    cmd.Parameters.AddWithValue("@ComissVend", Trim(txtVendedorComiss.Text))
+                    cmd.Parameters.AddWithValue("@ComissRepres", Trim(txtRepresComiss.Text))
+                    cmd.Parameters.AddWithValue("@NotaFiscal", Trim(txtnotafiscal.Text))
+                    cmd.Parameters.AddWithValue("@Parcela", Trim(txtparcela.Text))
+                    cmd.Parameters.AddWithValue("@Bordero", TxtBordero.Text & " ")
+                    cmd.Parameters.AddWithValue("@CodBarras", txtCodBarras.Text.Trim)
+                    cmd.Parameters.AddWithValue("@IdCliente", CLng(Trim(txtCodigo.Text)))
+                    cmd.Parameters.AddWithValue("@NumeroTitulo", txtNumDoc.Text)
                 End If
             Else
                 If CheckPagamento.Checked And CheckValidadeDesconto.Checked Then
-                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = #" & Format(DateEmissão.Value, "MM-dd-yyyy") & "#, Valor = '" & Trim(txtValor.Text) & "',"
+                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = #" & Format(DateEmissão.Value, "MM-dd-yyyy") & "#, Valor = ?,"
                     Sql = Sql + "  Vencimento = #" & Format(DateVencimento.Value, "MM-dd-yyyy") & "#, Pagamento = #" & Format(DatePagamento.Value, "MM-dd-yyyy") & "#,"
-                    Sql = Sql + "  Desconto= '" & Trim(txtDesconto.Text) & "', ValidadeDesconto = #" & Format(DateValidadeDesc.Value, "MM-dd-yyyy") & "#,"
-                    Sql = Sql + "  Acrescimo = '" & Trim(txtAcrescimo.Text) & "', OBS = '" & Trim(txtOBS.Text) & "', Numbanco = '" & txtNumBanco.Text & "',"
-                    Sql = Sql + "  Banco = '" & TrimBanco & "', Agencia = '" & TrimAgencia & "', Contabil = '" & TrimConta & "', Conta = '" & TrimConta & "', "
-                    Sql = Sql + "  CCusto = '" & CarregaCCusto & "', Vendedor = " & Val(CarregaVendedor) & ", CodRepres = " & Val(CarregaRepresentante) & ","
-                    Sql = Sql + "  ComissVend = '" & Trim(txtVendedorComiss.Text) & "', ComissRepres = '" & Trim(txtRepresComiss.Text) & "',NotaFiscal='" & Trim(txtnotafiscal.Text) & "',"
-                    Sql = Sql + " Parcela='" & Trim(txtparcela.Text) & "',bordero='" & TxtBordero.Text & "',codbarras='" & txtCodBarras.Text.Trim & "'   where IdCliente = " & Trim(txtCodigo.Text) & " "
-                    Sql = Sql + " and NumeroTitulo = '" & Trim(txtNumDoc.Text) & "'"
+                    Sql = Sql + "  Desconto= ?, ValidadeDesconto = #" & Format(DateValidadeDesc.Value, "MM-dd-yyyy") & "#,"
+                    Sql = Sql + "  Acrescimo = ?, OBS = ?, Numbanco = ?,"
+                    Sql = Sql + "  Banco = ?, Agencia = ?, Contabil = ?, Conta = ?, "
+                    Sql = Sql + "  CCusto = ?, Vendedor = " & Val(CarregaVendedor) & ", CodRepres = " & Val(CarregaRepresentante) & ","
+                    Sql = Sql + "  ComissVend = ?, ComissRepres = ?,NotaFiscal=?,"
+                    Sql = Sql + " Parcela=?,bordero=?,codbarras=?   where IdCliente = ? "
+                    Sql = Sql + " and NumeroTitulo = ?"
+                    cmd.Parameters.AddWithValue("@Valor", Trim(txtValor.Text))
+                    cmd.Parameters.AddWithValue("@Desconto", Trim(txtDesconto.Text))
+                    cmd.Parameters.AddWithValue("@Acrescimo", Trim(txtAcrescimo.Text))
+                    cmd.Parameters.AddWithValue("@Obs", Trim(txtOBS.Text))
+                    cmd.Parameters.AddWithValue("@NumBanco", txtNumBanco.Text)
+                    cmd.Parameters.AddWithValue("@Banco", TrimBanco)
+                    cmd.Parameters.AddWithValue("@Agencia", TrimAgencia)
+                    cmd.Parameters.AddWithValue("@Contabil", TrimConta)
+                    cmd.Parameters.AddWithValue("@Conta", TrimConta)
+                    cmd.Parameters.AddWithValue("@CCusto", CarregaCCusto)
+                    cmd.Parameters.AddWithValue("@ComissVend", Trim(txtVendedorComiss.Text))
+                    cmd.Parameters.AddWithValue("@ComissRepres", Trim(txtRepresComiss.Text))
+                    cmd.Parameters.AddWithValue("@NotaFiscal", Trim(txtnotafiscal.Text))
+                    cmd.Parameters.AddWithValue("@Parcela", Trim(txtparcela.Text))
+                    cmd.Parameters.AddWithValue("@Bordero", TxtBordero.Text)
+                    cmd.Parameters.AddWithValue("@CodBarras", txtCodBarras.Text.Trim)
+                    cmd.Parameters.AddWithValue("@IdCliente", CLng(Trim(txtCodigo.Text)))
+                    cmd.Parameters.AddWithValue("@NumeroTitulo", Trim(txtNumDoc.Text))
                 ElseIf CheckValidadeDesconto.Checked And Not CheckPagamento.Checked Then
-                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = #" & Format(DateEmissão.Value, "MM-dd-yyyy") & "#, Valor = '" & Trim(txtValor.Text) & "',"
-                    Sql = Sql + " Vencimento = #" & Format(DateVencimento.Value, "MM-dd-yyyy") & "#, Desconto= '" & Trim(txtDesconto.Text) & "', ValidadeDesconto = #" & Format(DateValidadeDesc.Value, "MM-dd-yyyy") & "#,"
-                    Sql = Sql + " Acrescimo = '" & Trim(txtAcrescimo.Text) & "', OBS = '" & Trim(txtOBS.Text) & "', Numbanco = '" & txtNumBanco.Text & "', Banco = '" & TrimBanco & "', "
-                    Sql = Sql + " Agencia = '" & TrimAgencia & "', Contabil = '" & TrimConta & "', Conta = '" & TrimConta & "', CCusto = '" & CarregaCCusto & "', "
-                    Sql = Sql + " Vendedor = " & Val(CarregaVendedor) & ", CodRepres = " & Val(CarregaRepresentante) & ", ComissVend = '" & Trim(txtVendedorComiss.Text) & "', "
-                    Sql = Sql + " ComissRepres = '" & Trim(txtRepresComiss.Text) & "',NotaFiscal='" & Trim(txtnotafiscal.Text) & "',Parcela='" & Trim(txtparcela.Text) & "',"
-                    Sql = Sql + " bordero='" & TxtBordero.Text & "',codbarras='" & txtCodBarras.Text.Trim & "'  where IdCliente = " & Trim(txtCodigo.Text) & " and NumeroTitulo = '" & Trim(txtNumDoc.Text) & "'"
+                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = #" & Format(DateEmissão.Value, "MM-dd-yyyy") & "#, Valor = ?,"
+                    Sql = Sql + " Vencimento = #" & Format(DateVencimento.Value, "MM-dd-yyyy") & "#, Desconto= ?, ValidadeDesconto = #" & Format(DateValidadeDesc.Value, "MM-dd-yyyy") & "#,"
+                    Sql = Sql + " Acrescimo = ?, OBS = ?, Numbanco = ?, Banco = ?, "
+                    Sql = Sql + " Agencia = ?, Contabil = ?, Conta = ?, CCusto = ?, "
+                    Sql = Sql + " Vendedor = " & Val(CarregaVendedor) & ", CodRepres = " & Val(CarregaRepresentante) & ", ComissVend = ?, "
+                    Sql = Sql + " ComissRepres = ?,NotaFiscal=?,Parcela=?,"
+                    Sql = Sql + " bordero=?,codbarras=?  where IdCliente = ? and NumeroTitulo = ?"
+                    cmd.Parameters.AddWithValue("@Valor", Trim(txtValor.Text))
+                    cmd.Parameters.AddWithValue("@Desconto", Trim(txtDesconto.Text))
+                    cmd.Parameters.AddWithValue("@Acrescimo", Trim(txtAcrescimo.Text))
+                    cmd.Parameters.AddWithValue("@Obs", Trim(txtOBS.Text))
+                    cmd.Parameters.AddWithValue("@NumBanco", txtNumBanco.Text)
+                    cmd.Parameters.AddWithValue("@Banco", TrimBanco)
+                    cmd.Parameters.AddWithValue("@Agencia", TrimAgencia)
+                    cmd.Parameters.AddWithValue("@Contabil", TrimConta)
+                    cmd.Parameters.AddWithValue("@Conta", TrimConta)
+                    cmd.Parameters.AddWithValue("@CCusto", CarregaCCusto)
+                    cmd.Parameters.AddWithValue("@ComissVend", Trim(txtVendedorComiss.Text))
+                    cmd.Parameters.AddWithValue("@ComissRepres", Trim(txtRepresComiss.Text))
+                    cmd.Parameters.AddWithValue("@NotaFiscal", Trim(txtnotafiscal.Text))
+                    cmd.Parameters.AddWithValue("@Parcela", Trim(txtparcela.Text))
+                    cmd.Parameters.AddWithValue("@Bordero", TxtBordero.Text)
+                    cmd.Parameters.AddWithValue("@CodBarras", txtCodBarras.Text.Trim)
+                    cmd.Parameters.AddWithValue("@IdCliente", CLng(Trim(txtCodigo.Text)))
+                    cmd.Parameters.AddWithValue("@NumeroTitulo", Trim(txtNumDoc.Text))
                 ElseIf CheckPagamento.Checked And Not CheckValidadeDesconto.Checked Then
-                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = #" & Format(DateEmissão.Value, "MM-dd-yyyy") & "#, Valor = '" & Trim(txtValor.Text) & "',"
+                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = #" & Format(DateEmissão.Value, "MM-dd-yyyy") & "#, Valor = ?,"
                     Sql = Sql + " Vencimento = #" & Format(DateVencimento.Value, "MM-dd-yyyy") & "#, Pagamento = #" & Format(DatePagamento.Value, "MM-dd-yyyy") & "#, "
-                    Sql = Sql + " Desconto= '" & Trim(txtDesconto.Text) & "', Acrescimo = '" & Trim(txtAcrescimo.Text) & "', OBS = '" & Trim(txtOBS.Text) & "',"
-                    Sql = Sql + " numbanco = '" & txtNumBanco.Text & "', Banco = '" & TrimBanco & "', Agencia = '" & TrimAgencia & "', "
-                    Sql = Sql + " Conta = '" & TrimConta & "', CCusto = '" & CarregaCCusto & "', Vendedor = " & Val(CarregaVendedor) & ", CodRepres = " & Val(CarregaRepresentante) & ","
-                    Sql = Sql + " ComissVend = '" & Trim(txtVendedorComiss.Text) & "', ComissRepres = '" & Trim(txtRepresComiss.Text) & "',NotaFiscal='" & Trim(txtnotafiscal.Text) & "',"
-                    Sql = Sql + " Parcela='" & Trim(txtparcela.Text) & "',bordero='" & TxtBordero.Text & " ',contabil='" & TrimConta & "',codbarras='" & txtCodBarras.Text.Trim & "' "
-                    Sql = Sql + " where IdCliente = " & Trim(txtCodigo.Text) & " And NumeroTitulo = '" & Trim(txtNumDoc.Text) & "'"
+                    Sql = Sql + " Desconto= ?, Acrescimo = ?, OBS = ?,"
+                    Sql = Sql + " numbanco = ?, Banco = ?, Agencia = ?, "
+                    Sql = Sql + " Conta = ?, CCusto = ?, Vendedor = " & Val(CarregaVendedor) & ", CodRepres = " & Val(CarregaRepresentante) & ","
+                    Sql = Sql + " ComissVend = ?, ComissRepres = ?,NotaFiscal=?,"
+                    Sql = Sql + " Parcela=?,bordero=?,contabil=?,codbarras=? "
+                    Sql = Sql + " where IdCliente = ? And NumeroTitulo = ?"
+                    cmd.Parameters.AddWithValue("@Valor", Trim(txtValor.Text))
+                    cmd.Parameters.AddWithValue("@Desconto", Trim(txtDesconto.Text))
+                    cmd.Parameters.AddWithValue("@Acrescimo", Trim(txtAcrescimo.Text))
+                    cmd.Parameters.AddWithValue("@Obs", Trim(txtOBS.Text))
+                    cmd.Parameters.AddWithValue("@NumBanco", txtNumBanco.Text)
+                    cmd.Parameters.AddWithValue("@Banco", TrimBanco)
+                    cmd.Parameters.AddWithValue("@Agencia", TrimAgencia)
+                    cmd.Parameters.AddWithValue("@Conta", TrimConta)
+                    cmd.Parameters.AddWithValue("@CCusto", CarregaCCusto)
+                    cmd.Parameters.AddWithValue("@ComissVend", Trim(txtVendedorComiss.Text))
+                    cmd.Parameters.AddWithValue("@ComissRepres", Trim(txtRepresComiss.Text))
+                    cmd.Parameters.AddWithValue("@NotaFiscal", Trim(txtnotafiscal.Text))
+                    cmd.Parameters.AddWithValue("@Parcela", Trim(txtparcela.Text))
+                    cmd.Parameters.AddWithValue("@Bordero", TxtBordero.Text & " ")
+                    cmd.Parameters.AddWithValue("@Contabil", TrimConta)
+                    cmd.Parameters.AddWithValue("@CodBarras", txtCodBarras.Text.Trim)
+                    cmd.Parameters.AddWithValue("@IdCliente", CLng(Trim(txtCodigo.Text)))
+                    cmd.Parameters.AddWithValue("@NumeroTitulo", Trim(txtNumDoc.Text))
                 ElseIf Not CheckValidadeDesconto.Checked And Not CheckPagamento.Checked Then
-                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = #" & Format(DateEmissão.Value, "MM-dd-yyyy") & "#, Valor = '" & Trim(txtValor.Text) & "',"
-                    Sql = Sql + "  Vencimento = #" & Format(DateVencimento.Value, "MM-dd-yyyy") & "#, Desconto = '" & Trim(txtDesconto.Text) & "',"
-                    Sql = Sql + "  Acrescimo = '" & Trim(txtAcrescimo.Text) & "', OBS = '" & Trim(txtOBS.Text) & "', numbanco = '" & txtNumBanco.Text & "', "
-                    Sql = Sql + " Banco = '" & TrimBanco & "', Agencia = '" & TrimAgencia & "', Contabil = '" & TrimConta & "', Conta = '" & TrimConta & "', "
-                    Sql = Sql + " CCusto = '" & CarregaCCusto & "', Vendedor = " & Val(CarregaVendedor) & ", CodRepres = " & Val(CarregaRepresentante) & ", "
-                    Sql = Sql + " ComissVend = '" & Trim(txtVendedorComiss.Text) & "', ComissRepres = '" & Trim(txtRepresComiss.Text) & "',NotaFiscal='" & Trim(txtnotafiscal.Text) & "',"
-                    Sql = Sql + " Parcela='" & Trim(txtparcela.Text) & "', Pagamento = null,bordero='" & TxtBordero.Text & " ',codbarras='" & txtCodBarras.Text.Trim & "' "
-                    Sql = Sql + " where IdCliente = " & Trim(txtCodigo.Text) & " "
-                    Sql = Sql + " And NumeroTitulo = '" & txtNumDoc.Text & "'"
+                    Sql = "update Recebimento set Tipo = " & Trim(TipoDoc) & ", Emissao = #" & Format(DateEmissão.Value, "MM-dd-yyyy") & "#, Valor = ?,"
+                    Sql = Sql + "  Vencimento = #" & Format(DateVencimento.Value, "MM-dd-yyyy") & "#, Desconto = ?,"
+                    Sql = Sql + "  Acrescimo = ?, OBS = ?, numbanco = ?, "
+                    Sql = Sql + " Banco = ?, Agencia = ?, Contabil = ?, Conta = ?, "
+                    Sql = Sql + " CCusto = ?, Vendedor = " & Val(CarregaVendedor) & ", CodRepres = " & Val(CarregaRepresentante) & ", "
+                    Sql = Sql + " ComissVend = ?, ComissRepres = ?,NotaFiscal=?,"
+                    Sql = Sql + " Parcela=?, Pagamento = null,bordero=?,codbarras=? "
+                    Sql = Sql + " where IdCliente = ? "
+                    Sql = Sql + " And NumeroTitulo = ?"
+                    cmd.Parameters.AddWithValue("@Valor", Trim(txtValor.Text))
+                    cmd.Parameters.AddWithValue("@Desconto", Trim(txtDesconto.Text))
+                    cmd.Parameters.AddWithValue("@Acrescimo", Trim(txtAcrescimo.Text))
+                    cmd.Parameters.AddWithValue("@Obs", Trim(txtOBS.Text))
+                    cmd.Parameters.AddWithValue("@NumBanco", txtNumBanco.Text)
+                    cmd.Parameters.AddWithValue("@Banco", TrimBanco)
+                    cmd.Parameters.AddWithValue("@Agencia", TrimAgencia)
+                    cmd.Parameters.AddWithValue("@Contabil", TrimConta)
+                    cmd.Parameters.AddWithValue("@Conta", TrimConta)
+                    cmd.Parameters.AddWithValue("@CCusto", CarregaCCusto)
+                    cmd.Parameters.AddWithValue("@ComissVend", Trim(txtVendedorComiss.Text))
+                    cmd.Parameters.AddWithValue("@ComissRepres", Trim(txtRepresComiss.Text))
+                    cmd.Parameters.AddWithValue("@NotaFiscal", Trim(txtnotafiscal.Text))
+                    cmd.Parameters.AddWithValue("@Parcela", Trim(txtparcela.Text))
+                    cmd.Parameters.AddWithValue("@Bordero", TxtBordero.Text & " ")
+                    cmd.Parameters.AddWithValue("@CodBarras", txtCodBarras.Text.Trim)
+                    cmd.Parameters.AddWithValue("@IdCliente", CLng(Trim(txtCodigo.Text)))
+                    cmd.Parameters.AddWithValue("@NumeroTitulo", txtNumDoc.Text)
                 End If
             End If
             Try
-                cmd = New OleDbCommand(Sql, Conexao)
+                cmd.CommandText = Sql
                 cmd.ExecuteNonQuery()
                 MeuLog.log(String.Format("{0}", Now & " - Recebimentos - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Alterando Recebimento. " & txtNumDoc.Text & " - " & Val(txtCodigo.Text) & " - " & Sql), App_Path() & "LOGWALLEG.dat")
                 MsgBox("Registro Atualizado Com Sucesso.", MsgBoxStyle.Information, "Garmevio")
@@ -157,6 +301,7 @@ Partial Public Class Recebimentos
                 txtNumDoc.Text = Mid(txtNumDoc.Text, 1, 9) & "-" & EliminaPontoseBarras(Today) & GetRandom(0, 99)
             End If
 
+            cmd = New OleDbCommand("", Conexao)
             If TipoBcoDados = "SQL" Then
                 Sql = "INSERT INTO Recebimento(NumeroTitulo, IdCliente, Tipo, Emissao, Valor, Vencimento, "
                 If CheckPagamento.Checked Then
@@ -167,19 +312,35 @@ Partial Public Class Recebimentos
                     Sql = Sql & "ValidadeDesconto,"
                 End If
                 Sql = Sql + "Acrescimo, OBS, NumOrigem, Banco, Agencia, Conta, Contabil, CCusto, Vendedor , CodRepres, ComissVend, ComissRepres,NotaFiscal,Parcela,boleto,codbarras)"
-                Sql = Sql + " values ('" & Trim(txtNumDoc.Text) & "'," & Trim(txtCodigo.Text) & "," & Val(TipoDoc) & ", "
-                Sql = Sql + " '" & ConverteDataSQL(DateEmissão.Value) & "','" & txtValor.Text.Replace(",", ".") & "','" & ConverteDataSQL(DateVencimento.Value) & "',"
+                Sql = Sql + " values (?,?," & Val(TipoDoc) & ", "
+                Sql = Sql + " '" & ConverteDataSQL(DateEmissão.Value) & "',?,'" & ConverteDataSQL(DateVencimento.Value) & "',"
                 If CheckPagamento.Checked Then
                     Sql = Sql & "'" & ConverteDataSQL(DatePagamento.Value) & "', "
                 End If
-                Sql = Sql & "'" & Trim(txtDesconto.Text) & "',"
+                Sql = Sql & "?,"
                 If CheckValidadeDesconto.Checked Then
                     Sql = Sql & "'" & ConverteDataSQL(DateValidadeDesc.Value) & "',"
                 End If
-                Sql = Sql & "'" & Val(txtAcrescimo.Text) & "','" & Trim(txtOBS.Text) & "', "
-                Sql = Sql + " '" & TrimNumOrigem & " ','" & TrimBanco & "','" & TrimAgencia & "','" & TrimConta & "','" & TrimConta & "', "
-                Sql = Sql & " '" & CarregaCCusto & "'," & Val(CarregaVendedor) & "," & Val(CarregaRepresentante) & ",'" & txtVendedorComiss.Text & "','"
-                Sql = Sql & txtRepresComiss.Text & "','" & Trim(txtnotafiscal.Text) & "','" & Trim(txtparcela.Text) & "','0','" & txtCodBarras.Text.Trim & "')"
+                Sql = Sql & "'" & Val(txtAcrescimo.Text) & "',?, "
+                Sql = Sql + " ?,?,?,?,?, "
+                Sql = Sql & " ?," & Val(CarregaVendedor) & "," & Val(CarregaRepresentante) & ",?,"
+                Sql = Sql & "?,?,?,'0',?)"
+                cmd.Parameters.AddWithValue("@NumeroTitulo", Trim(txtNumDoc.Text))
+                cmd.Parameters.AddWithValue("@IdCliente", CLng(Trim(txtCodigo.Text)))
+                cmd.Parameters.AddWithValue("@Valor", txtValor.Text.Replace(",", "."))
+                cmd.Parameters.AddWithValue("@Desconto", Trim(txtDesconto.Text))
+                cmd.Parameters.AddWithValue("@Obs", Trim(txtOBS.Text))
+                cmd.Parameters.AddWithValue("@NumOrigem", TrimNumOrigem & " ")
+                cmd.Parameters.AddWithValue("@Banco", TrimBanco)
+                cmd.Parameters.AddWithValue("@Agencia", TrimAgencia)
+                cmd.Parameters.AddWithValue("@Conta", TrimConta)
+                cmd.Parameters.AddWithValue("@Contabil", TrimConta)
+                cmd.Parameters.AddWithValue("@CCusto", CarregaCCusto)
+                cmd.Parameters.AddWithValue("@ComissVend", txtVendedorComiss.Text)
+                cmd.Parameters.AddWithValue("@ComissRepres", txtRepresComiss.Text)
+                cmd.Parameters.AddWithValue("@NotaFiscal", Trim(txtnotafiscal.Text))
+                cmd.Parameters.AddWithValue("@Parcela", Trim(txtparcela.Text))
+                cmd.Parameters.AddWithValue("@CodBarras", txtCodBarras.Text.Trim)
             Else
                 Sql = "INSERT INTO Recebimento(NumeroTitulo, IdCliente, Tipo, Emissao, Valor, Vencimento, "
                 If CheckPagamento.Checked Then
@@ -190,23 +351,39 @@ Partial Public Class Recebimentos
                     Sql = Sql & "ValidadeDesconto,"
                 End If
                 Sql = Sql + "Acrescimo, OBS, NumOrigem, Banco, Agencia, Conta, Contabil, CCusto, Vendedor , CodRepres, ComissVend, ComissRepres,NotaFiscal,Parcela,boleto,codbarras)"
-                Sql = Sql + " values ('" & Trim(txtNumDoc.Text) & "'," & Trim(txtCodigo.Text) & "," & Val(TipoDoc) & ", "
-                Sql = Sql + " #" & Format(DateEmissão.Value, "MM-dd-yyyy") & "#,'" & Trim(txtValor.Text) & "',#" & Format(DateVencimento.Value, "MM-dd-yyyy") & "#,"
+                Sql = Sql + " values (?,?," & Val(TipoDoc) & ", "
+                Sql = Sql + " #" & Format(DateEmissão.Value, "MM-dd-yyyy") & "#,?,#" & Format(DateVencimento.Value, "MM-dd-yyyy") & "#,"
                 If CheckPagamento.Checked Then
                     Sql = Sql & "#" & Format(DatePagamento.Value, "MM-dd-yyyy") & "#, "
                 End If
-                Sql = Sql & "'" & Trim(txtDesconto.Text) & "',"
+                Sql = Sql & "?,"
                 If CheckValidadeDesconto.Checked Then
                     Sql = Sql & "#" & Format(DateValidadeDesc.Value, "MM-dd-yyyy") & "#,"
                 End If
-                Sql = Sql & "'" & Val(txtAcrescimo.Text) & "','" & Trim(txtOBS.Text) & "', "
-                Sql = Sql + " '" & TrimNumOrigem & " ','" & TrimBanco & "','" & TrimAgencia & "','" & TrimConta & "','" & TrimConta & "', "
-                Sql = Sql & " '" & CarregaCCusto & "'," & Val(CarregaVendedor) & "," & Val(CarregaRepresentante) & ",'" & txtVendedorComiss.Text & "','"
-                Sql = Sql & txtRepresComiss.Text & "','" & Trim(txtnotafiscal.Text) & "','" & Trim(txtparcela.Text) & "','0','" & txtCodBarras.Text.Trim & "')"
+                Sql = Sql & "'" & Val(txtAcrescimo.Text) & "',?, "
+                Sql = Sql + " ?,?,?,?,?, "
+                Sql = Sql & " ?," & Val(CarregaVendedor) & "," & Val(CarregaRepresentante) & ",?,"
+                Sql = Sql & "?,?,?,'0',?)"
+                cmd.Parameters.AddWithValue("@NumeroTitulo", Trim(txtNumDoc.Text))
+                cmd.Parameters.AddWithValue("@IdCliente", CLng(Trim(txtCodigo.Text)))
+                cmd.Parameters.AddWithValue("@Valor", Trim(txtValor.Text))
+                cmd.Parameters.AddWithValue("@Desconto", Trim(txtDesconto.Text))
+                cmd.Parameters.AddWithValue("@Obs", Trim(txtOBS.Text))
+                cmd.Parameters.AddWithValue("@NumOrigem", TrimNumOrigem & " ")
+                cmd.Parameters.AddWithValue("@Banco", TrimBanco)
+                cmd.Parameters.AddWithValue("@Agencia", TrimAgencia)
+                cmd.Parameters.AddWithValue("@Conta", TrimConta)
+                cmd.Parameters.AddWithValue("@Contabil", TrimConta)
+                cmd.Parameters.AddWithValue("@CCusto", CarregaCCusto)
+                cmd.Parameters.AddWithValue("@ComissVend", txtVendedorComiss.Text)
+                cmd.Parameters.AddWithValue("@ComissRepres", txtRepresComiss.Text)
+                cmd.Parameters.AddWithValue("@NotaFiscal", Trim(txtnotafiscal.Text))
+                cmd.Parameters.AddWithValue("@Parcela", Trim(txtparcela.Text))
+                cmd.Parameters.AddWithValue("@CodBarras", txtCodBarras.Text.Trim)
             End If
 
             Try
-                cmd = New OleDbCommand(Sql, Conexao)
+                cmd.CommandText = Sql
                 cmd.ExecuteNonQuery()
 
                 MeuLog.log(String.Format("{0}", Now & " - Recebimentos - " & Trim(NomeDoUsuário) & Space(Math.Max(0, 20 - Len(Trim(NomeDoUsuário)))) & " - Salvando Recebimento. " & txtNumDoc.Text & " - " & Val(txtCodigo.Text) & " - " & Sql), App_Path() & "LOGWALLEG.dat")
