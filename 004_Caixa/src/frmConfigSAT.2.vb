@@ -237,10 +237,12 @@ Partial Public Class frmConfigSAT
         '-----------------------------------------------------------------------------------------------
         PIPES = Split(Marshal.PtrToStringAnsi(ss), "|")
         rtxtRetornoOutros.Text = Marshal.PtrToStringAnsi(ss)
-        ' The INI and SenhaSAT take the new code without any check of the reply in PIPES. Reading
+        ' The INI and SenhaSAT take the new code only when the device accepts it (18000). Reading
         ' it back keeps later calls on the value actually stored.
-        WritePrivateProfileString("SAT", "SenhaSAT", txtConfirmaSenha.Text, ArquivoIni)
-        SenhaSAT = Fu_le_Meuini("SAT", "SenhaSAT", 100)
+        If PIPES.Length > 1 AndAlso PIPES(1) = "18000" Then
+            WritePrivateProfileString("SAT", "SenhaSAT", txtConfirmaSenha.Text, ArquivoIni)
+            SenhaSAT = Fu_le_Meuini("SAT", "SenhaSAT", 100)
+        End If
 
         txtSenhaAtual.Text = ""
         txtNovaSenha.Text = ""
