@@ -503,6 +503,23 @@ Public Class CaixaTests
         Assert.Equal("PDF", impressora)
     End Sub
 
+    ''' <summary>The device refuses the new activation code (its stand-in answers that no SAT responds): the current one stays.</summary>
+    <Fact>
+    Public Sub TrocaDoCódigoRecusadaMantémOCódigoAtual()
+        Ini("SAT", "SenhaSAT", "12345678")
+        Abrir()
+        Dim c As New frmConfigSAT
+        c.Show()
+        c.tabcontrolConfigSAT.SelectedTab = c.TabPage2
+        c.txtSenhaAtual.Text = "12345678"
+        c.txtNovaSenha.Text = "87654321"
+        c.txtConfirmaSenha.Text = "87654321"
+        c.cmdAlterarSenha.PerformClick()
+        Assert.Contains("Dispositivo SAT não encontrado", c.rtxtRetornoOutros.Text)
+        Assert.Equal("12345678", CaixaModulo.Fu_le_Meuini("SAT", "SenhaSAT", 100))
+        Assert.Equal("12345678", ModuloSAT.SenhaSAT)
+    End Sub
+
     <Fact>
     Public Sub CancelarCupomEmitidoNoEquipamentoSAT()
         Dados.Consultar("SAT.mdb", "insert into PedidosSAT (Pedido, contador, Data, Hora, Flag, Motivo, Chave, nCFe, Valor, CPF) values (7, 1, ?, '10:00', '0', 'Emitido com sucesso', '35261211111111111111590000000000010000000017', 1, '20', '')", Today)
