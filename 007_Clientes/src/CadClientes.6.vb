@@ -215,10 +215,12 @@ Partial Public Class CadClientes
     Private Sub comboEmpresas_SelectedIndexChanged_1(sender As Object, e As EventArgs) Handles comboEmpresas.SelectedIndexChanged
 
         ' The company is found by its trade name, so trade names must be unique for the switch to
-        ' pick the right company.
+        ' pick the right company. One that matches none (a blank trade name) keeps the current company.
         Empresas = Oempresas.ConsultarEmpresaPorFantasia(comboEmpresas.Text.Trim)
         If Empresas Is Nothing Then
             MsgBox("erro ao ler empresas(fantasia)", MsgBoxStyle.Critical)
+            Empresas = Oempresas.ConsultarEmpresaPorCódigo(CódigoDaEmpresa)
+            Exit Sub
         End If
 
         CódigoDaEmpresa = Empresas.Código
