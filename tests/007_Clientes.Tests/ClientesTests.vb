@@ -357,9 +357,13 @@ Public Class ClientesTests
         IO.File.Copy(Dados.Pasta & "emp01.mdb", Dados.Pasta & "emp02.mdb")
         Dados.Consultar("emp02.mdb", "delete from clientes where codigocliente=20")
         Dados.Consultar("empresa.mdb", "insert into empresa (código, Empresa, fantasia, BancoDeDados) values ('2', 'FILIAL LTDA', 'FILIAL', ?)", Dados.Pasta & "emp02.mdb")
+        Dados.Consultar("empresa.mdb", "insert into empresa (código, Empresa, BancoDeDados) values ('3', 'SEM FANTASIA LTDA', ?)", Dados.Pasta & "emp01.mdb")
         Tela()
         C(Of ComboBox)("comboEmpresas").Text = "FILIAL"
         Assert.Equal("1 Clientes ", C(Of TabControl)("TabControl1").TabPages(0).Text)
+        ' A company with no trade name matches none: the message, and FILIAL stays open.
+        C(Of ComboBox)("comboEmpresas").SelectedIndex = 2
+        Assert.Contains("erro ao ler empresas(fantasia)", Caixas.Textos)
         C(Of TextBox)("txtCodigoCliente").Text = "20"
         Tecla(C(Of TextBox)("txtCodigoCliente"), Chr(13))
         Assert.Equal("", C(Of TextBox)("txtNome").Text)
