@@ -20,8 +20,9 @@ Public Class CadEstados
 
         GravaSitTributaria = ""
         Dim valores() As String
-        ' A blank margin is saved as 0 rather than as empty text.
+        ' A blank margin or FCP is saved as 0 rather than as empty text.
         If txtMargem.Text.Trim = "" Then txtMargem.Text = 0
+        If TxtFCP.Text.Trim = "" Then TxtFCP.Text = 0
 
         ' The combo text becomes a one-letter flag. Any other text, such as the empty text
         ' LimpaTela leaves, is stored as a single space.
@@ -64,11 +65,11 @@ Public Class CadEstados
             ' Only the SQL backend turns decimal commas into dots, so "17,50" is sent as "17.50".
             ' Other backends get the text as typed.
             If TipoBcoDados = "SQL" Then
-                Sql = "INSERT INTO Estados(Sigla, Estado, Icms, SitTributária, AliqInterna,IEST,margem,protocolo) values (?,?,?,?,?,?,?,?)"
-                valores = New String() {UCase(Trim(txtSigla.Text)), Trim(txtDescEstado.Text), txtICMS.Text.Replace(",", "."), GravaSitTributaria, txtAliqInter.Text.Replace(",", "."), TextIEST.Text.Trim, txtMargem.Text.Replace(",", "."), TxtProtocolo.Text.Trim}
+                Sql = "INSERT INTO Estados(Sigla, Estado, Icms, SitTributária, AliqInterna,IEST,margem,protocolo,FCP,transporte) values (?,?,?,?,?,?,?,?,?,?)"
+                valores = New String() {UCase(Trim(txtSigla.Text)), Trim(txtDescEstado.Text), txtICMS.Text.Replace(",", "."), GravaSitTributaria, txtAliqInter.Text.Replace(",", "."), TextIEST.Text.Trim, txtMargem.Text.Replace(",", "."), TxtProtocolo.Text.Trim, TxtFCP.Text.Replace(",", "."), CodTransp}
             Else
-                Sql = "INSERT INTO Estados(Sigla, Estado, Icms, SitTributária, AliqInterna,IEST,margem,protocolo) values (?,?,?,?,?,?,?,?)"
-                valores = New String() {UCase(Trim(txtSigla.Text)), Trim(txtDescEstado.Text), Trim(txtICMS.Text), GravaSitTributaria, Trim(txtAliqInter.Text), TextIEST.Text.Trim, txtMargem.Text.Trim, TxtProtocolo.Text.Trim}
+                Sql = "INSERT INTO Estados(Sigla, Estado, Icms, SitTributária, AliqInterna,IEST,margem,protocolo,FCP,transporte) values (?,?,?,?,?,?,?,?,?,?)"
+                valores = New String() {UCase(Trim(txtSigla.Text)), Trim(txtDescEstado.Text), Trim(txtICMS.Text), GravaSitTributaria, Trim(txtAliqInter.Text), TextIEST.Text.Trim, txtMargem.Text.Trim, TxtProtocolo.Text.Trim, TxtFCP.Text, CodTransp}
             End If
 
 
