@@ -76,10 +76,12 @@ Public Class EstadosTest
                                         c.txtICMS.Text = "18,00"
                                         c.txtAliqInter.Text = "18,00"
                                         c.cbSitTributaria.Text = "Sim"
+                                        c.TxtFCP.Text = "2"
+                                        c.ComboTransporte.SelectedValue = 4
                                         c.btSalvar.PerformClick()
                                     End Sub)
         Assert.Contains("Registro Salvo Com Sucesso.", Caixas.Textos)
-        Assert.Equal(18.0, CDbl(Valor("select ICMS from Estados where Sigla='SP' and SitTributária='S' and margem=0")))
+        Assert.Equal(18.0, CDbl(Valor("select ICMS from Estados where Sigla='SP' and SitTributária='S' and margem=0 and FCP=2 and Transporte=4")))
         Assert.Equal("SP", lista.DataEstados.Rows(1).Cells("Sigla").Value)
         lista.Close()
     End Sub
