@@ -1787,12 +1787,13 @@ Public Class exportar
         mysql = " select max(codigocliente) as código  from clientes "
         cmd = New OleDbCommand(mysql, ConexaoDestino)
         Try
-            mydr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+            mydr = cmd.ExecuteReader()
             If mydr.HasRows Then
                 If mydr.Read Then
                     códigoInicial = mydr("código") + 1
                 End If
             End If
+            mydr.Close()
         Catch ex As Exception
             MsgBox("Erro " & Err.Description, MsgBoxStyle.Critical)
         End Try
@@ -1800,13 +1801,14 @@ Public Class exportar
         mysql = " select max(codigocliente) as código  from clientes "
         cmd = New OleDbCommand(mysql, ConexaoOrigem)
         Try
-            mydr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+            mydr = cmd.ExecuteReader()
             If mydr.HasRows Then
                 If mydr.Read Then
                     códigoFinal = mydr("código")
 
                 End If
             End If
+            mydr.Close()
         Catch ex As Exception
             MsgBox("Erro " & Err.Description, MsgBoxStyle.Critical)
         End Try
@@ -2000,12 +2002,13 @@ Public Class exportar
         mysql = " select max(estoque_codigo) as código  from produtos "
         cmd = New OleDbCommand(mysql, ConexaoDestino)
         Try
-            mydr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+            mydr = cmd.ExecuteReader()
             If mydr.HasRows Then
                 If mydr.Read Then
                     códigoInicial = mydr("código") + 1
                 End If
             End If
+            mydr.Close()
         Catch ex As Exception
             MsgBox("Erro " & Err.Description, MsgBoxStyle.Critical)
         End Try
@@ -2013,13 +2016,14 @@ Public Class exportar
         mysql = " select max(estoque_codigo) as código  from produtos "
         cmd = New OleDbCommand(mysql, ConexaoOrigem)
         Try
-            mydr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+            mydr = cmd.ExecuteReader()
             If mydr.HasRows Then
                 If mydr.Read Then
                     códigoFinal = mydr("código")
 
                 End If
             End If
+            mydr.Close()
         Catch ex As Exception
             MsgBox("Erro " & Err.Description, MsgBoxStyle.Critical)
         End Try
@@ -2166,12 +2170,13 @@ Public Class exportar
         mysql = " select max(número) as código  from pedidos "
         cmd = New OleDbCommand(mysql, ConexaoDestino)
         Try
-            mydr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+            mydr = cmd.ExecuteReader()
             If mydr.HasRows Then
                 If mydr.Read Then
                     códigoInicial = mydr("código") + 1
                 End If
             End If
+            mydr.Close()
         Catch ex As Exception
             MsgBox("Erro " & Err.Description, MsgBoxStyle.Critical)
         End Try
@@ -2179,13 +2184,14 @@ Public Class exportar
         mysql = " select max(número) as código  from pedidos "
         cmd = New OleDbCommand(mysql, ConexaoOrigem)
         Try
-            mydr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+            mydr = cmd.ExecuteReader()
             If mydr.HasRows Then
                 If mydr.Read Then
                     códigoFinal = mydr("código")
 
                 End If
             End If
+            mydr.Close()
         Catch ex As Exception
             MsgBox("Erro " & Err.Description, MsgBoxStyle.Critical)
         End Try
@@ -2359,12 +2365,13 @@ Public Class exportar
         mysql = " select max(número) as código  from orçamentos "
         cmd = New OleDbCommand(mysql, ConexaoDestino)
         Try
-            mydr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+            mydr = cmd.ExecuteReader()
             If mydr.HasRows Then
                 If mydr.Read Then
                     códigoInicial = mydr("código") + 1
                 End If
             End If
+            mydr.Close()
         Catch ex As Exception
             MsgBox("Erro " & Err.Description, MsgBoxStyle.Critical)
         End Try
@@ -2372,13 +2379,14 @@ Public Class exportar
         mysql = " select max(número) as código  from orçamentos "
         cmd = New OleDbCommand(mysql, ConexaoOrigem)
         Try
-            mydr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+            mydr = cmd.ExecuteReader()
             If mydr.HasRows Then
                 If mydr.Read Then
                     códigoFinal = mydr("código")
 
                 End If
             End If
+            mydr.Close()
         Catch ex As Exception
             MsgBox("Erro " & Err.Description, MsgBoxStyle.Critical)
         End Try
