@@ -292,10 +292,10 @@ Public Class Natureza
         ' selected row's código.
         cmd.Parameters.Add(New OleDb.OleDbParameter("[Natureza]", DataGridView1.CurrentRow.Cells(0).Value))
 
-        Conexao.Open()
-        cmd.ExecuteNonQuery()
-        MsgBox("Registro Excluido Com Sucesso.", MsgBoxStyle.Information, "Garmevio")
         Try
+            Conexao.Open()
+            cmd.ExecuteNonQuery()
+            MsgBox("Registro Excluido Com Sucesso.", MsgBoxStyle.Information, "Garmevio")
         Catch ex As Exception
             MsgBox("Erro ao Excluir Registro da Tabela Centro de Custo: " & ex.Message.ToString, MsgBoxStyle.Critical, "Garmevio")
         Finally
