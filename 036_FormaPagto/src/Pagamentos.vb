@@ -367,10 +367,10 @@ Public Class Pagamentos
         cmdDeleta.CommandType = CommandType.Text
         ' OleDb binds ? placeholders by position and ignores the parameter name.
         cmdDeleta.Parameters.Add(New OleDbParameter("[FormaPagto]", DataGridView1.CurrentRow.Cells(0).Value))
-        Conexao.Open()
-        cmdDeleta.ExecuteNonQuery()
-        MsgBox("Registro Excluido Com Sucesso.", MsgBoxStyle.Information, "Garmevio")
         Try
+            Conexao.Open()
+            cmdDeleta.ExecuteNonQuery()
+            MsgBox("Registro Excluido Com Sucesso.", MsgBoxStyle.Information, "Garmevio")
         Catch ex As Exception
             MsgBox("Erro ao Excluir Registro da Tabela Moedas: " & ex.Message.ToString, MsgBoxStyle.Critical, "Garmevio")
         Finally
