@@ -98,6 +98,17 @@ Public Class NaturezaTests
         Assert.Equal(0, Linhas(lista))
     End Sub
 
+    ' A related record refuses the delete: the error is shown and the nature stays.
+    <Fact>
+    Public Sub ExclusãoRecusadaAvisaEMantémANatureza()
+        Dados.Consultar("emp01.mdb", "create trigger relacionada before delete on Natureza begin select raise(abort, 'registro relacionado'); end")
+        Dim lista = Abrir()
+        lista.btExcluir.PerformClick()
+        Assert.Contains(Caixas.Textos, Function(t) t.StartsWith("Erro ao Excluir Registro"))
+        Assert.DoesNotContain("Registro Excluido Com Sucesso.", Caixas.Textos)
+        Assert.Equal(1, Linhas(lista))
+    End Sub
+
     ' Mono's preview draws only for an installed printer: the test prints the previewed document's first page itself.
     <Fact>
     Public Sub ImprimeComONomeDaEmpresa()
