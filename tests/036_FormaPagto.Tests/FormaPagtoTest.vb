@@ -99,6 +99,18 @@ Public Class FormaPagtoTest
         f.Close()
     End Sub
 
+    ' A related record refuses the delete: the error is shown and the form stays.
+    <Fact>
+    Public Sub ExclusãoRecusadaAvisaEMantémAForma()
+        Dim f = Abrir()
+        Valor("create trigger relacionada before delete on FormaPagto begin select raise(abort, 'registro relacionado'); end")
+        f.btExcluir.PerformClick()
+        Assert.Contains(Caixas.Textos, Function(t) t.StartsWith("Erro ao Excluir Registro"))
+        Assert.DoesNotContain("Registro Excluido Com Sucesso.", Caixas.Textos)
+        Assert.Equal({"DINHEIRO"}, Descrições(f))
+        f.Close()
+    End Sub
+
     <Fact>
     Public Sub ImprimeALista()
         Dim f = Abrir()
