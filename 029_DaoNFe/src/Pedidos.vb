@@ -1,8 +1,8 @@
 Imports ModelNFe
 Imports Sistema.Db
 ''' <summary>
-''' Maps rows of the pedidos table to ModelNFe.Pedidos. Each query result is reduced to its first
-''' row.
+''' Maps rows of the pedidos table to ModelNFe.Pedidos: the order lookup gives its first row, the
+''' items lookup a list of all its rows.
 ''' </summary>
 Public Class Pedidos
     Dim BancoDeDados As Object
@@ -34,9 +34,13 @@ End Sub
             Sql = " select * from pedidos where número=" & NúmeroDoPedido(NumPedido) & " and produto <> '00000' order by lançamento "
         End If
 
-        ' DalToModel reads only Rows(0), so this yields a single item: the one with the lowest
-        ' lançamento under the ORDER BY.
-        Dim Pedido As ModelNFe.Pedidos = DalToModel(BancoDeDados.Consultar(Sql))
+        ' One item per row, in lançamento order.
+        Dim tabela As DataTable = BancoDeDados.Consultar(Sql)
+        If tabela Is Nothing Then Return Nothing
+        Dim Pedido As New List(Of ModelNFe.Pedidos)
+        For linha As Integer = 0 To tabela.Rows.Count - 1
+            Pedido.Add(DalToModel(tabela, linha))
+        Next
         Return Pedido
     End Function
 
@@ -50,14 +54,15 @@ End Sub
     End Function
 
     ''' <summary>
-    ''' Maps the first row of the table. A Nothing table or an empty table returns Nothing.
+    ''' Maps the given row of the table, the first by default. A Nothing table or an empty table
+    ''' returns Nothing.
     ''' </summary>
-    Private Function DalToModel(ByRef tabela As DataTable) As ModelNFe.Pedidos
+    Private Function DalToModel(ByRef tabela As DataTable, Optional ByVal linha As Integer = 0) As ModelNFe.Pedidos
         Dim ped As New ModelNFe.Pedidos
         ' This check must stay ahead of any access to tabela.Rows.
         If tabela Is Nothing OrElse tabela.Rows.Count = 0 Then Return Nothing
-        With tabela.Rows(0)
-            Dim dal = tabela.Rows(0)
+        With tabela.Rows(linha)
+            Dim dal = tabela.Rows(linha)
             ped.número = dal("número")
             ped.lançamento = dal("lançamento")
             ped.produto = dal("produto")
