@@ -108,4 +108,15 @@ Public Class NotaTests
         Assert.True(produto.estoque_ativo)
         Assert.Null(New DaoNFe.Produtos(Path.Combine(Dados.Pasta, "emp01.mdb")).ConsultarProdutoPorCódigo("P9"))
     End Sub
+
+    <Fact>
+    Public Sub ConsultarPedidoItens_le_cada_item_do_pedido()
+        CriarNota()
+        For Each linha As Object() In {New Object() {0, "00000", 30}, New Object() {1, "P1", 10}, New Object() {2, "P2", 20}}
+            Inserir("pedidos", "número, lançamento, produto, cliente, vendedor, qte, valor, desconto, operação, status, obs, cupom", 5, linha(0), linha(1), 1, 1, 1, linha(2), 0, 1, "", "", False)
+        Next
+        Dim itens As List(Of ModelNFe.Pedidos) = New BllNFe.Pedidos(Path.Combine(Dados.Pasta, "emp01.mdb")).ConsultarPedidoItens("5")
+        Assert.Equal({"P1", "P2"}, itens.Select(Function(i) i.produto))
+        Assert.Equal({10D, 20D}, itens.Select(Function(i) i.valor))
+    End Sub
 End Class
