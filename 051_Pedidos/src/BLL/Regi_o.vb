@@ -16,7 +16,8 @@ Public Class Região
 
 
     ''' <summary>
-    ''' Both lookups take a Double, forwarded unchanged; results come back as Object.
+    ''' The code lookup takes a Double and the description lookup text, both forwarded unchanged;
+    ''' results come back as Object.
     ''' </summary>
     Public Function ConsultarRegiãoPorCódigo(ByVal CódigoDaRegião As Double)
 
