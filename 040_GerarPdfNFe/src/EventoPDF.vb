@@ -20,8 +20,8 @@ Public Class EventoPDF
     Public Sub gerarPDF(ByVal visualizarPdf As Boolean, ByVal imprimirPdf As Boolean, ByVal nomeImpressora As String)
         ' Only status 135 goes on to build the PDF. Any other status shows its code and reason and
         ' produces no file.
-        If retEvento Is Nothing Or retEvento.status <> "135" Then
-            MsgBox(retEvento.status & " : " & retEvento.motivo)
+        If retEvento Is Nothing OrElse retEvento.status <> "135" Then
+            MsgBox(retEvento?.status & " : " & retEvento?.motivo)
         Else
             report = New Report(New PdfFormatter)
 
