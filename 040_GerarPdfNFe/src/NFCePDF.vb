@@ -298,8 +298,8 @@ Public Class NFCePDF
 
     Private Sub emissao(e As PrintPageEventArgs)
         Linha += 13
-        ' cNF is left-padded with zeros to 8 digits. For example, 1234 becomes 00001234.
-        e.Graphics.DrawString("Número " & (Fatura.ideNfe.cNF).PadLeft(8, "0") & " - Série 001", FonteNormal, Brushes.Black, 145, Linha, Centralizado)
+        ' nNF is left-padded with zeros to 8 digits and serie to 3. For example, 1234 becomes 00001234.
+        e.Graphics.DrawString("Número " & (Fatura.ideNfe.nNF).PadLeft(8, "0") & " - Série " & (Fatura.ideNfe.serie).PadLeft(3, "0"), FonteNormal, Brushes.Black, 145, Linha, Centralizado)
         Linha += 13
         ' CDate parses dhEmi and ToString formats it using the current culture.
         e.Graphics.DrawString("Emissão " & CDate(Fatura.ideNfe.dhEmi).ToString & " - Via Consumidor", FonteNormal, Brushes.Black, 145, Linha, Centralizado)
