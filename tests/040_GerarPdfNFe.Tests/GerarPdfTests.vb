@@ -160,6 +160,11 @@ Public Class GerarPdfTests
         Call New GerarPdfNFe.GerarPDF().gerarPDFEvento(SalvarEvento("573", "Rejeicao: Duplicidade de Evento"), False, False, "")
         Assert.Equal("573 : Rejeicao: Duplicidade de Evento", Caixas.Textos.Single())
         Assert.Empty(Directory.GetFiles(Dados.Pasta & "evento", "*.pdf"))
+        ' An event object built with no return event: a box, no PDF.
+        Caixas.Textos.Clear()
+        Call New GerarPdfNFe.EventoPDF(New GerarPdfNFe.Evento, Nothing).gerarPDF(False, False, "")
+        Assert.Single(Caixas.Textos)
+        Assert.Empty(Directory.GetFiles(Dados.Pasta & "evento", "*.pdf"))
     End Sub
 
     <Fact>
@@ -184,5 +189,21 @@ Public Class GerarPdfTests
         Assert.NotNull(pagina)
         Dim leitor As New ZXing.BarcodeReader With {.Options = New ZXing.Common.DecodingOptions With {.TryHarder = True}}
         Assert.Equal(url, leitor.Decode(pagina).Text)
+        ' The number and series printed are the note's nNF and serie: its random code cNF changes nothing.
+        Dim arquivo As String = Dados.Pasta & "xml/" & Chave & "-nfe.xml"
+        Dim original As String = File.ReadAllText(arquivo), primeira As Byte() = Pixels(pagina)
+        For Each troca In {("<cNF>00000123<", "<cNF>87654321<", True), ("<nNF>123<", "<nNF>124<", False), ("<serie>1<", "<serie>2<", False)}
+            File.WriteAllText(arquivo, original.Replace(troca.Item1, troca.Item2))
+            pagina = Nothing
+            Call New GerarPdfNFe.GerarPDF().gerarPDFNFC(Chave, True, False)
+            Assert.Equal(troca.Item3, Pixels(pagina).SequenceEqual(primeira))
+        Next
     End Sub
+
+    Private Shared Function Pixels(imagem As Bitmap) As Byte()
+        Using fluxo As New MemoryStream
+            imagem.Save(fluxo, Imaging.ImageFormat.Bmp)
+            Return fluxo.ToArray()
+        End Using
+    End Function
 End Class
