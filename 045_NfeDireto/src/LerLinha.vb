@@ -52,9 +52,9 @@ Public Class LerLinha
                             ' The line right after the header is skipped without being tested.
                             wslinha = objIn.ReadLine()
 
+                            ws_erro = 0
                             Do
 
-                                ws_erro = 0
                                 wslinha = objIn.ReadLine()
 
                                 If InStr(wslinha, "XMotivo") Then
@@ -79,12 +79,10 @@ Public Class LerLinha
                                 End If
 
                                 ' DigVal ends the note section, and the read stops here with
-                                ' ws_erro cleared.
+                                ' ws_erro as CStat left it.
                                 If InStr(wslinha, "DigVal") Then
 
                                     objIn.Close()
-
-                                    ws_erro = 0
 
                                     Exit Sub
                                 End If
