@@ -294,8 +294,8 @@ Public Class LerLog
                                         ' The line right after the section header is skipped
                                         ' without being tested.
                                         sl = sr.ReadLine()
+                                        ws_erro = 0
                                         Do
-                                            ws_erro = 0
                                             sl = sr.ReadLine()
 
                                             ' qdo for final de arquivo sai da rotina
