@@ -324,6 +324,20 @@ Public Class NfeDiretoTest
         Assert.Equal("ERRO: Falha na comunicacao", NfeDireto.ModuloNfeDireto.Xmotivo)
     End Sub
 
+    ''' <summary>A note denied in the send's reply (status 302, more lines after it up to DigVal) stays an error in both readers.</summary>
+    <Fact>
+    Public Sub LêANotaNegadaNaRespostaDoEnvio()
+        Dim resposta As String = Dados.Pasta & "resposta.txt"
+        File.WriteAllText(resposta, String.Join(vbCrLf, "OK: Lote processado", "[RETORNO]", "NRec=351000000000001", "CStat=104", "XMotivo=Lote processado",
+            "[NFE101]", "Versao=4.00", "CStat=302", "XMotivo=Uso Denegado", "ChNFe=" & Chave, "DigVal=abc") & vbCrLf)
+        NfeDireto.ModuloNfeDireto.ws_nota = "00000101"
+        NfeDireto.LerLinha.LerLinhalog(resposta)
+        Assert.Equal("1", NfeDireto.ModuloNfeDireto.ws_erro)
+        NfeDireto.ModuloNfeDireto.ws_função = "Enviar"
+        NfeDireto.LerLog.log("", resposta)
+        Assert.Equal("1", NfeDireto.ModuloNfeDireto.ws_erro)
+    End Sub
+
     <Fact>
     Public Sub LimpaAChaveDaFatura()
         Dim f = Abrir()
