@@ -17,11 +17,11 @@ Partial Public Class NotaFiscal
             ConexaoItens = New OleDbConnection(ConnectionString)
             If ConexaoItens.State = ConnectionState.Closed Then ConexaoItens.Open()
             For Each Linha As DataGridViewRow In DataGridView1.Rows
-                ' A case-sensitive "MP" anywhere in the description skips this row's own stock
-                ' update and movement. Its raw-material components below are still processed. A
-                ' description cell holding Nothing throws here, outside any Try, and ends the
-                ' loop.
-                If DataGridView1.Rows(Linha.index).Cells("descrição").Value.ToString.Contains("MP") = True Then ' tem matéria prima e não efetua atualização do estoque
+                ' A description marked "(MP)" (case-sensitive) skips this row's own stock
+                ' update and movement, as EstornarEstoque reads the same mark. Its raw-material
+                ' components below are still processed. A description cell holding Nothing throws
+                ' here, outside any Try, and ends the loop.
+                If DataGridView1.Rows(Linha.index).Cells("descrição").Value.ToString.Contains("(MP)") = True Then ' tem matéria prima e não efetua atualização do estoque
                 Else 'não tem matéria prima  e efetua atualização do estoque
 
                     ' atualiza estoque
@@ -56,7 +56,7 @@ Partial Public Class NotaFiscal
                     End Try
                 End If
 
-                If Not DataGridView1.Rows(Linha.index).Cells("descrição").Value.ToString.Contains("MP") = True Then ' tem matéria prima e não efetua Movimento
+                If Not DataGridView1.Rows(Linha.index).Cells("descrição").Value.ToString.Contains("(MP)") = True Then ' tem matéria prima e não efetua Movimento
 
                     Try
                         ' Fourteen columns with five "?" markers: CodPro, Clifor, NumDoc, qte and
