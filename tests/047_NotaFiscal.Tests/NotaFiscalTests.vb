@@ -106,7 +106,7 @@ Public Class NotaFiscalTests
     End Sub
 
     ' Order 100 turned into invoice 00000001: items with ICMS/IPI, fatura, itensnota, receivable, order status, stock
-    ' and the ACBr INI of the note.
+    ' (also of an item whose description holds "MP" in a word, with no raw-material mark) and the ACBr INI of the note.
     <Fact>
     Public Sub FaturarPedido()
         Pedido()
@@ -120,12 +120,14 @@ Public Class NotaFiscalTests
         Assert.Equal("200,00", C(Of TextBox)(f, "ValorProdutos").Text)
         Assert.Equal("36,00", C(Of TextBox)(f, "ValorIcms").Text)
         Assert.Equal("220,00", C(Of TextBox)(f, "TotalDaNota").Text)
+        grade.Rows(0).Cells(2).Value = "LAMPADA LED"
         Partes.Chamar(f, "Gravar_Click", Nothing, EventArgs.Empty)
         Caixas.Esperar()
         Assert.Equal(220D, CDec(Dados.Consultar("emp01.mdb", "select totalnota from fatura where número='00000001'")))
         Assert.Equal(2L, CLng(Dados.Consultar("emp01.mdb", "select count(*) from itensnota where númerodanota='00000001' and tipo='1'")))
         Assert.Equal("00000001", Dados.Consultar("emp01.mdb", "select numnota from pedidos where número=100 and lançamento=1"))
         Assert.Equal(2L, CLng(Dados.Consultar("emp01.mdb", "select count(*) from movimento where numdoc='00000001'")))
+        Assert.Equal(2D, CDec(Dados.Consultar("emp01.mdb", "select saídas from produtos where estoque_codigo='P1'")))
         Assert.Equal(220D, CDec(Dados.Consultar("emp01.mdb", "select sum(valor) from recebimento where notafiscal='00000001'")))
         Assert.True(File.Exists(Path.Combine(Dados.Pasta, "NFE", "00000001.txt")))
         f.Dispose()
