@@ -228,10 +228,15 @@ Partial Public Class ProcuraNotas
         Call MeuLog.log("NFE.ImprimirDanfePdf(" & NomeArquivo & ")", PathEntNfe)
         System.Threading.Thread.Sleep(2000)
 
-        ' There is no timeout: this loop blocks the UI thread until the service creates the
-        ' response file at PathSaiNfe.
+        ' This loop blocks the UI thread until the service creates the response file at
+        ' PathSaiNfe, asking every 30 seconds whether to keep waiting.
+        Dim espera As Integer = 0
         Do While Dir(PathSaiNfe, vbNormal) = ""
             System.Threading.Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Exit Sub
+            End If
         Loop
 
         ' The fixed pauses here and below add at least 11 seconds per call (2000 + 3000 + 6000
@@ -326,8 +331,14 @@ Partial Public Class ProcuraNotas
         End If
 
         System.Threading.Thread.Sleep(2000)
+        Dim espera As Integer = 0
         Do While Dir(PathSaiNfe, vbNormal) = ""
             System.Threading.Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Me.Cursor = Cursors.Default
+                Exit Sub
+            End If
         Loop
 
         System.Threading.Thread.Sleep(1000)
