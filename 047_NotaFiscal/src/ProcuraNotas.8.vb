@@ -43,10 +43,16 @@ Partial Public Class ProcuraNotas
             MeuLog.log("NFE.ImprimirDanfePdf(" + PathResposta + "\" + ws_chave + "-nfe.xml)", PathEntNfe)
         End If
 
-        ' This polls once a second on the UI thread until the response file exists. There is no
-        ' time limit on the wait.
+        ' This polls once a second on the UI thread until the response file exists, asking every
+        ' 30 seconds whether to keep waiting.
+        Dim espera As Integer = 0
         While (Dir(PathSaiNfe, FileAttribute.Normal) = "")
             System.Threading.Thread.Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Me.Cursor = Cursors.Default
+                Exit Sub
+            End If
         End While
 
         ' This gives the writer one more second before the response is read.
