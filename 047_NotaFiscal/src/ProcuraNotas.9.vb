@@ -318,8 +318,14 @@ Partial Public Class ProcuraNotas
         Else
             MeuLog.log("NFE.ImprimirDanfePdf(" & PathResposta & "\" & ws_chave & "-nfe.xml)", PathEntNfe)
         End If
+        Dim espera As Integer = 0
         While (Dir$(PathSaiNfe) = "")
             Sleep(1000)
+            espera += 1
+            If espera Mod 30 = 0 AndAlso MsgBox("O serviço ainda não respondeu. Continuar aguardando?", vbYesNo + vbQuestion) = MsgBoxResult.No Then
+                Cursor = System.Windows.Forms.Cursors.Default
+                Exit Sub
+            End If
         End While
         ' Reading starts one second after the reply file is first seen, not immediately.
         Sleep(1000)
