@@ -250,12 +250,12 @@ Public Class EventoPDF
 
             page.AddLT_MM(9, 40, New RepLineMM(LinhaPreta, 0, 8))
             page.AddLT_MM(10, 41, New RepString(FonteMenor, "MODELO"))
-            ' The model and series are fixed text and are not read from the key.
+            ' The model is fixed text; the series is the 3 characters from position 23 of the access key.
             page.AddLT_MM(10, 45, New RepString(FonteMédia, "55"))
 
             page.AddLT_MM(29, 40, New RepLineMM(LinhaPreta, 0, 8))
             page.AddLT_MM(30, 41, New RepString(FonteMenor, "SÉRIE"))
-            page.AddLT_MM(30, 45, New RepString(FonteMédia, "001"))
+            page.AddLT_MM(30, 45, New RepString(FonteMédia, Mid(evento.chNFe, 23, 3)))
 
             page.AddLT_MM(44, 40, New RepLineMM(LinhaPreta, 0, 8))
             page.AddLT_MM(45, 41, New RepString(FonteMenor, "NÚMERO"))
