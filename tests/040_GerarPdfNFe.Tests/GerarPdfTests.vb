@@ -128,14 +128,14 @@ Public Class GerarPdfTests
     End Sub
 
     ''' <summary>An event XML as 066 saves it: the signed evento, then retEvento with the given status.</summary>
-    Private Shared Function SalvarEvento(cStat As String, xMotivo As String) As String
-        Dim nome As String = "110110" & Chave & "-procEventoNFe"
-        Dim evento = <procEventoNFe versao="1.00"><evento versao="1.00"><infEvento Id=<%= "ID110110" & Chave & "01" %>>
-                         <cOrgao>35</cOrgao><tpAmb>2</tpAmb><CNPJ>12345678000195</CNPJ><chNFe><%= Chave %></chNFe><dhEvento>2024-03-06T09:00:00-03:00</dhEvento>
+    Private Shared Function SalvarEvento(cStat As String, xMotivo As String, Optional chave As String = Chave) As String
+        Dim nome As String = "110110" & chave & "-procEventoNFe"
+        Dim evento = <procEventoNFe versao="1.00"><evento versao="1.00"><infEvento Id=<%= "ID110110" & chave & "01" %>>
+                         <cOrgao>35</cOrgao><tpAmb>2</tpAmb><CNPJ>12345678000195</CNPJ><chNFe><%= chave %></chNFe><dhEvento>2024-03-06T09:00:00-03:00</dhEvento>
                          <tpEvento>110110</tpEvento><nSeqEvento>1</nSeqEvento><verEvento>1.00</verEvento>
                          <detEvento versao="1.00"><descEvento>Carta de Correcao</descEvento><xCorrecao>PESO BRUTO CORRETO 3,000 KG</xCorrecao></detEvento></infEvento></evento>
                          <retEvento versao="1.00"><infEvento><tpAmb>2</tpAmb><cOrgao>35</cOrgao><cStat><%= cStat %></cStat><xMotivo><%= xMotivo %></xMotivo>
-                             <chNFe><%= Chave %></chNFe><tpEvento>110110</tpEvento><nSeqEvento>1</nSeqEvento><dhRegEvento>2024-03-06T09:00:05-03:00</dhRegEvento>
+                             <chNFe><%= chave %></chNFe><tpEvento>110110</tpEvento><nSeqEvento>1</nSeqEvento><dhRegEvento>2024-03-06T09:00:05-03:00</dhRegEvento>
                              <nProt>135240000054321</nProt></infEvento></retEvento></procEventoNFe>
         evento.Save(Dados.Pasta & "evento/" & nome & ".xml")
         Return nome
@@ -152,6 +152,10 @@ Public Class GerarPdfTests
             Assert.Contains("(" & texto, pdf)
         Next
         Assert.Equal(Dados.Pasta & "evento/" & Chave & "-procEventoNFe.pdf", Dados.Abertos().Single())
+        ' The series printed is the key's own (002 here), not a fixed 001.
+        Dim chaveSerie2 As String = Chave.Substring(0, 22) & "002" & Chave.Substring(25)
+        Call New GerarPdfNFe.GerarPDF().gerarPDFEvento(SalvarEvento("135", "Evento registrado e vinculado a NF-e", chaveSerie2), False, False, "")
+        Assert.Contains("(002)", Paginas(Dados.Pasta & "evento/" & chaveSerie2 & "-procEventoNFe.pdf").Single())
     End Sub
 
     <Fact>
