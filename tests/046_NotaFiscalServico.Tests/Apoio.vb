@@ -24,6 +24,9 @@ Public Class Certificado
         Dim bruto As Byte() = b.Sign(Chave)
         Meu = New MX.X509Certificate(bruto) With {.RSA = Chave}
         MX.X509StoreManager.CurrentUser.Open("MY", True).Import(Meu)
+        ' Trust files are named by subject: one left by a run stopped before Dispose (run.sh runs a crashed runner again)
+        ' would be kept in place of this one, and Verify would fail.
+        MX.X509StoreManager.NewCurrentUser.TrustedRoot.Remove(Meu)
         MX.X509StoreManager.NewCurrentUser.TrustedRoot.Import(Meu)
         Cert = New X509Certificate2(bruto)
     End Sub
