@@ -297,7 +297,7 @@ Friend Class CodigosUtilitarios
                 MySql = "update " & AbaTabelaPedido & " set desconto = '0', valor ='" & TOTAL_RT & "', Total = '" & TOTAL_RT * QteTotalRT & "'  where produto ='" & Replace(ProdutoRT, "'", "''") & "' and lançamento =" & Contador
             End If
             If DESCONTO_RATEIO > TotalDescontoRT Then
-                ws_valorAux = FormatNumber((TOTAL_RT * QteTotalRT) + (DESCONTO_RATEIO - TotalDescontoRT), 2)
+                ws_valorAux = FormatNumber((TOTAL_RT * QteTotalRT) - (DESCONTO_RATEIO - TotalDescontoRT), 2)
                 MySql = "update " & AbaTabelaPedido & " set desconto = '0', valor ='" & FormatNumber((ws_valorAux / QteTotalRT), 2) & "', Total = '" & ws_valorAux & "'  where produto ='" & Replace(ProdutoRT, "'", "''") & "' and lançamento =" & Contador
             End If
             ' When both sums match, neither branch runs and MySql still holds the last update from
