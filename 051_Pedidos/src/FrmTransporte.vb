@@ -113,13 +113,15 @@ Public Class FrmTransporte
         ' An empty TextBox also fails this check and shows the message.
         If File.Exists(TxtNomeArquivo.Text) Then
 
+            Try
             Using Arquivo As New StreamReader(TxtNomeArquivo.Text)
             Dim LinhaAtual As String = Arquivo.ReadLine
 
             ' VB treats Nothing as equal to "", so reading stops at the first blank line as well
             ' as at the end of the file.
             Do Until LinhaAtual = Nothing
-                ' Each line needs at least three ";" fields; e.g. "A;B;C;D" shows A, B and C.
+                ' Each line needs at least three ";" fields; e.g. "A;B;C;D" shows A, B and C. A shorter
+                ' line shows the fields it has, then the error, and ends the reading.
                 strArrayLinha = Split(LinhaAtual, ";")
                 MsgBox(strArrayLinha(0))
                 MsgBox(strArrayLinha(1))
@@ -129,6 +131,9 @@ Public Class FrmTransporte
             Loop
             Arquivo.Close()
             End Using
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
+            End Try
 
         Else
             MsgBox("Arquivo não existe.", MsgBoxStyle.Critical)
