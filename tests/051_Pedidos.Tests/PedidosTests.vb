@@ -821,4 +821,18 @@ Public Class PedidosTests
         Assert.Contains("Atenção! Já existe retira para este número de pedido, confirma substituição?", Caixas.Textos)
         Assert.Equal(2, CInt(Q("select count(*) from retirada where pedido = '50'")))
     End Sub
+
+    ''' <summary>A global discount whose per-line shares round short of it: the last line takes the rest, so the order ends at the discounted value.</summary>
+    <Fact>
+    Public Sub DescontoGlobalRateadoFechaNoValorComDesconto()
+        For i As Integer = 1 To 3
+            Item("P" & i, i, 1, 10)
+        Next
+        Tela()
+        ModuloPedidos.DESCONTO_RATEIO = 10
+        CodigosUtilitarios.RateioDescontoGlobal()
+        Assert.Equal(20D, CDec(W("select sum(Total) from Pedido1")))
+        Assert.Equal(6.66D, CDec(W("select valor from Pedido1 where lançamento = 3")))
+    End Sub
+
 End Class
