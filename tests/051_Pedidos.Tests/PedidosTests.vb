@@ -835,4 +835,16 @@ Public Class PedidosTests
         Assert.Equal(6.66D, CDec(W("select valor from Pedido1 where lançamento = 3")))
     End Sub
 
+    ''' <summary>A transport file with a line of fewer than three fields: its error is shown and the form stays open.</summary>
+    <Fact>
+    Public Sub ArquivoDeTransporteComLinhaCurtaMostraOErro()
+        Dim arquivo As String = Dados.Pasta & "transporte.txt"
+        File.WriteAllText(arquivo, "A;B;C" & vbCrLf & "D;E" & vbCrLf)
+        Dim t = Partes.Formulário(Of FrmTransporte)()
+        t.Show()
+        t.TxtNomeArquivo.Text = arquivo
+        Partes.Chamar(t, "Button2_Click")
+        t.Close()
+        Assert.Equal({"A", "B", "C", "D", "E", "Index was outside the bounds of the array."}, Caixas.Textos)
+    End Sub
 End Class
