@@ -4,8 +4,11 @@ Public Class cPrintManagement_SAT
     Sub DefaultPrintReport()
         
         DefaultImpressoraPedidos = Fu_le_Meuini("Pedido", "ImpressoraPadrao", 50)
-        ' An empty saved name exits before the printer list is filled.
-        If DefaultImpressoraPedidos = "" Then Exit Sub
+        ' An empty saved name fills the printer list and exits, leaving the combo's text as it is.
+        If DefaultImpressoraPedidos = "" Then
+            ObtemListaDeImpressoras()
+            Exit Sub
+        End If
         ConfiguraçãoINI.ComboImpressoraPedidos.Text = DefaultImpressoraPedidos
 
         ObtemListaDeImpressoras()
