@@ -5,9 +5,10 @@ Public Class FenraNo
 
 
 
+    ''' <summary>The imports whose range of orders (PedidoInicial to PedidoFinal) holds NumPedido.</summary>
     Public Function ConsultarPedido(ByVal NumPedido As String)
-        mysql = "select * from pedidos where número= ? order by lançamento "
-        Return Consultar(mysql, NumPedido)
+        mysql = "select * from fenraNo where PedidoInicial <= ? and PedidoFinal >= ?"
+        Return Consultar(mysql, NumPedido, NumPedido)
     End Function
 
     Public Function ConsultarNomePedido(ByVal Nome As String)
