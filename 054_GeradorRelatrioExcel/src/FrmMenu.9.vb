@@ -12,9 +12,9 @@ Partial Public Class FrmMenu
         Dim command As OleDbCommand = connection.CreateCommand()
 
         ' OLE DB binds "?" markers by position, so the order of the two parameters below must
-        ' match this text. The parameter names are not used for binding. The inner join lists an
-        ' order once for each telefones row of its client and leaves out clients with no such row.
-        command.CommandText = "Select cliente, Nome,data,número,valor,telefone from pedidos,telefones where data  >=? and data <=? and lançamento = 0 and cliente = telefones.codcli  order by cliente "
+        ' match this text. The parameter names are not used for binding. The join takes the client's
+        ' first telefones row, so each order counts once; clients with no such row are left out.
+        command.CommandText = "Select cliente, Nome,data,número,valor,telefone from pedidos,telefones where data  >=? and data <=? and lançamento = 0 and cliente = telefones.codcli and telefones.codigo = (select min(t.codigo) from telefones t where t.codcli = pedidos.cliente) order by cliente "
         command.Parameters.AddWithValue("@DataInicial", DataInicial.Value.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture))
         command.Parameters.AddWithValue("@DataFinal", DataFinal.Value.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture))
         Try
