@@ -126,7 +126,11 @@ Public Class GeradorRelatorioTests
     <Fact>
     Public Sub PedidosDoPeríodoComTelefone()
         Dim f = Abrir("PERSIANAS DO SUL LTDA")
-        ÉPdf(Gerar(f, "04", f.Button1, "Relatorio-*.pdf"))
+        ' A client with two phones has its order listed and totalled once.
+        Dados.Consultar("emp01.mdb", "insert into Telefones (CodCli, Codigo, Telefone) values (10, 2, '1155556666')")
+        Dim texto = TextoPdf(Gerar(f, "04", f.Button1, "Relatorio-*.pdf"))
+        Assert.Single(Text.RegularExpressions.Regex.Matches(texto, "ALFA LTDA"))
+        Assert.DoesNotContain("200,00", texto)
         f.Close()
     End Sub
 
