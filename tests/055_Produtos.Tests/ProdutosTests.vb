@@ -60,6 +60,17 @@ Public Class ProdutosTests
         Assert.Contains("FERRAGENS", CType(Campo(f, "txtLinha"), ComboBox).Items.Cast(Of Object).Select(Function(i) i.ToString))
         Assert.Contains("MASTER", f.Text)
         f.Dispose()
+
+        ' No company code in the registry: the catalogue opens company 1.
+        Try
+            SaveSetting("Garmevio", "Empresa", "CódigoDaEmpresa", "")
+            f = Catalogo()
+            Assert.Contains("Empresa  não localizada, configurando empresa padrão(1).", Caixas.Textos)
+            Assert.Equal("1 Produtos ", Campo(f, "textbox1").Text)
+            f.Dispose()
+        Finally
+            SaveSetting("Garmevio", "Empresa", "CódigoDaEmpresa", "1")
+        End Try
     End Sub
 
     Private Shared Sub Produto(código As String, descrição As String, Optional referência As String = "")
