@@ -179,8 +179,10 @@ Partial Public Class CatalogoProdutos
                     MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
                     If MyDR.Read Then
                         txtCodigo.Text = MyDR.Item("estoque_codigo")
+                        ' Closed before the lookup, which takes MyDR over; CloseConnection closes its connection.
+                        MyDR.Close()
                         Sql = "select * from produtos where estoque_codigo ='" & txtCodigo.Text & "'"
-                        LocalizaProduto(CStr(MyDR.Item("estoque_codigo")), Sql)
+                        LocalizaProduto(txtCodigo.Text, Sql)
                     End If
                 Catch ex As Exception
                     MsgBox(Err.Description)
@@ -204,10 +206,12 @@ Partial Public Class CatalogoProdutos
                         ' current product.
                         If Not IsDBNull(MyDR.Item("codigo")) Then
                             txtCodigo.Text = MyDR.Item("codigo")
+                            MyDR.Close()
                             Sql = "select * from produtos where estoque_codigo ='" & txtCodigo.Text & "'"
-                            LocalizaProduto(CStr(MyDR.Item("codigo")), Sql)
+                            LocalizaProduto(txtCodigo.Text, Sql)
                         End If
                     End If
+                    MyDR.Close()
                 Catch ex As Exception
                     MsgBox(Err.Description)
                 End Try
@@ -230,10 +234,12 @@ Partial Public Class CatalogoProdutos
                         ' stays unchanged.
                         If Not IsDBNull(MyDR.Item("codigo")) Then
                             txtCodigo.Text = MyDR.Item("codigo")
+                            MyDR.Close()
                             Sql = "select * from produtos where estoque_codigo ='" & txtCodigo.Text & "'"
-                            LocalizaProduto(CStr(MyDR.Item("codigo")), Sql)
+                            LocalizaProduto(txtCodigo.Text, Sql)
                         End If
                     End If
+                    MyDR.Close()
                 Catch ex As Exception
                     MsgBox(Err.Description)
                 End Try
@@ -251,10 +257,12 @@ Partial Public Class CatalogoProdutos
                     If MyDR.Read Then
                         If Not IsDBNull(MyDR.Item("codigo")) Then
                             txtCodigo.Text = MyDR.Item("codigo")
+                            MyDR.Close()
                             Sql = "select * from produtos where estoque_codigo ='" & txtCodigo.Text & "'"
-                            LocalizaProduto(CStr(MyDR.Item("codigo")), Sql)
+                            LocalizaProduto(txtCodigo.Text, Sql)
                         End If
                     End If
+                    MyDR.Close()
                 Catch ex As Exception
                     MsgBox(Err.Description)
                 End Try
