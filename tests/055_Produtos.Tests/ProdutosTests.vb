@@ -132,12 +132,19 @@ Public Class ProdutosTests
         Produto("00001", "A")
         Produto("00002", "B")
         Dim f = Catalogo()
+        ' Each move, also past either end, releases the connection it opened: no more files stay open than before.
+        Dim abertos = Function() Directory.GetFileSystemEntries("/proc/self/fd").Length
         Botão(f, "UltimoRegistro")
         Assert.Equal("B", Trim(Campo(f, "txtDescricao").Text))
+        Dim antes = abertos()
         Botão(f, "PrimeiroRegistro")
         Assert.Equal("A", Trim(Campo(f, "txtDescricao").Text))
+        Botão(f, "RegistroAnterior")
         Botão(f, "ProximoRegistro")
         Assert.Equal("B", Trim(Campo(f, "txtDescricao").Text))
+        Botão(f, "ProximoRegistro")
+        Botão(f, "UltimoRegistro")
+        Assert.InRange(abertos(), 0, antes)
         f.Dispose()
     End Sub
 
