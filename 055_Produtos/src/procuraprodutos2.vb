@@ -33,7 +33,8 @@ Public Class procuraprodutos2
                 ws_opção = ws_opção + "  order by estoque_local "
             End If
         End If
-        ' The connection is opened by hand here. Fill leaves an already open connection open.
+        ' The connection is opened by hand here. Fill leaves an already open connection open, so it
+        ' is closed after the Fill.
         Conexao = New OleDb.OleDbConnection(ConnectionString)
         If Conexao.State = ConnectionState.Closed Then
             Conexao.Open()
@@ -46,6 +47,7 @@ Public Class procuraprodutos2
         ds = New DataSet
         ''===preenche a tabela 
         da.Fill(ds, "produtos")
+        Conexao.Close()
         ''==joga para o grid
         DataGridViewProcuraProduto.DataSource = ds.Tables("produtos")
         ''carrega o grid controle
@@ -113,6 +115,7 @@ Public Class procuraprodutos2
         ''=== monta  adptador
         da = New OleDb.OleDbDataAdapter(MySql, Conexao)
         da.Fill(dt)
+        Conexao.Close()
         Dim filtro As String
         ' The filter names the alias Descrição, not the table field. With an empty text box it
         ' keeps every row with a non-null description.
