@@ -316,10 +316,14 @@ Public Class ProdutosTests
         Assert.Equal("SERROTE", Trim(Campo(f, "txtDescricao").Text))
         p.Dispose()
 
-        ' the price list: typing filters it, a double click loads the product
+        ' the price list: typing filters it, Pesquisar searches again, leaving no connection open; a double click loads the product
+        Dim abertos = Directory.GetFileSystemEntries("/proc/self/fd").Length
         Botão(f, "Procurar2")
         Dim p2 = Tela("procuraprodutos2")
         Campo(p2, "txtProcurarPor").Text = "MART"
+        CType(Campo(p2, "Button1"), Button).PerformClick()
+        CType(Campo(p2, "Button1"), Button).PerformClick()
+        Assert.InRange(Directory.GetFileSystemEntries("/proc/self/fd").Length, 0, abertos)
         Dim grade2 = CType(Campo(p2, "DataGridViewProcuraProduto"), DataGridView)
         Assert.Equal("00001", grade2.Rows.Cast(Of DataGridViewRow).Single(Function(r) Not r.IsNewRow).Cells(0).Value)
         grade2.Rows(0).Selected = True
