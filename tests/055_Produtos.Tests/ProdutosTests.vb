@@ -60,6 +60,17 @@ Public Class ProdutosTests
         Assert.Contains("FERRAGENS", CType(Campo(f, "txtLinha"), ComboBox).Items.Cast(Of Object).Select(Function(i) i.ToString))
         Assert.Contains("MASTER", f.Text)
         f.Dispose()
+
+        ' No company code in the registry: the catalogue opens company 1.
+        Try
+            SaveSetting("Garmevio", "Empresa", "CódigoDaEmpresa", "")
+            f = Catalogo()
+            Assert.Contains("Empresa  não localizada, configurando empresa padrão(1).", Caixas.Textos)
+            Assert.Equal("1 Produtos ", Campo(f, "textbox1").Text)
+            f.Dispose()
+        Finally
+            SaveSetting("Garmevio", "Empresa", "CódigoDaEmpresa", "1")
+        End Try
     End Sub
 
     Private Shared Sub Produto(código As String, descrição As String, Optional referência As String = "")
@@ -121,12 +132,19 @@ Public Class ProdutosTests
         Produto("00001", "A")
         Produto("00002", "B")
         Dim f = Catalogo()
+        ' Each move, also past either end, releases the connection it opened: no more files stay open than before.
+        Dim abertos = Function() Directory.GetFileSystemEntries("/proc/self/fd").Length
         Botão(f, "UltimoRegistro")
         Assert.Equal("B", Trim(Campo(f, "txtDescricao").Text))
+        Dim antes = abertos()
         Botão(f, "PrimeiroRegistro")
         Assert.Equal("A", Trim(Campo(f, "txtDescricao").Text))
+        Botão(f, "RegistroAnterior")
         Botão(f, "ProximoRegistro")
         Assert.Equal("B", Trim(Campo(f, "txtDescricao").Text))
+        Botão(f, "ProximoRegistro")
+        Botão(f, "UltimoRegistro")
+        Assert.InRange(abertos(), 0, antes)
         f.Dispose()
     End Sub
 
@@ -298,10 +316,14 @@ Public Class ProdutosTests
         Assert.Equal("SERROTE", Trim(Campo(f, "txtDescricao").Text))
         p.Dispose()
 
-        ' the price list: typing filters it, a double click loads the product
+        ' the price list: typing filters it, Pesquisar searches again, leaving no connection open; a double click loads the product
+        Dim abertos = Directory.GetFileSystemEntries("/proc/self/fd").Length
         Botão(f, "Procurar2")
         Dim p2 = Tela("procuraprodutos2")
         Campo(p2, "txtProcurarPor").Text = "MART"
+        CType(Campo(p2, "Button1"), Button).PerformClick()
+        CType(Campo(p2, "Button1"), Button).PerformClick()
+        Assert.InRange(Directory.GetFileSystemEntries("/proc/self/fd").Length, 0, abertos)
         Dim grade2 = CType(Campo(p2, "DataGridViewProcuraProduto"), DataGridView)
         Assert.Equal("00001", grade2.Rows.Cast(Of DataGridViewRow).Single(Function(r) Not r.IsNewRow).Cells(0).Value)
         grade2.Rows(0).Selected = True
