@@ -224,7 +224,7 @@ Partial Public Class ConfiguraçãoINI
         EscreveIni("Boleto-brasil", "PercMulta", Trim(txtBrasilPercMulta.Text))
         EscreveIni("Boleto-brasil", "PercJurosMora", Trim(txtBrasilPercJuros.Text))
 
-        EscreveIni("Boleto-brasil", "NossoNumero", Trim(TxtBradescoNossoNúmero.Text))
+        EscreveIni("Boleto-brasil", "NossoNumero", Trim(TxtBrasilNossoNúmero.Text))
 
         'Boleto-Inter
         EscreveIni("Boleto-Inter", "banco", Trim(txtbancointer.Text))
@@ -242,7 +242,7 @@ Partial Public Class ConfiguraçãoINI
         EscreveIni("Boleto-Inter", "instrucao7", Trim(txtInstr7Inter.Text))
         EscreveIni("Boleto-Inter", "PercMulta", Trim(txtInterPercMulta.Text))
         EscreveIni("Boleto-Inter", "PercJurosMora", Trim(txtInterPercJuros.Text))
-        EscreveIni("Boleto-Inter", "NossoNumero", Trim(TxtBradescoNossoNúmero.Text))
+        EscreveIni("Boleto-Inter", "NossoNumero", Trim(TxtInterNossoNúmero.Text))
 
         '*********** Conta Contábil ********************
         EscreveIni("recebimentos", "ContaContabil", Trim(ComboContaContabil.Text))
