@@ -332,7 +332,7 @@ Partial Public Class ConfiguraçãoINI
         'carrega  dados do TEXTO email REENVOI FIM
 
         'carrega  dados do TEXTO email ATRASO
-        txtMsgEmailReenvio.Text = ""
+        txtMsgEmailVencido.Text = ""
         ' Same steps again for the late-payment template file.
         arquivo = App_Path() & "\mensagemAtrasoBoleto.txt" ' caminho do arquivo texto que transporta a msg de email
         If Not System.IO.File.Exists(arquivo) Then 'se arquivo não existir  então...
@@ -344,10 +344,10 @@ Partial Public Class ConfiguraçãoINI
             Dim leitura As New System.IO.StreamReader(arquivo)
             Texto = leitura.ReadLine
             If Texto IsNot Nothing Then
-                txtMsgEmailReenvio.Text += Texto & vbCrLf
+                txtMsgEmailVencido.Text += Texto & vbCrLf
                 Do Until leitura.EndOfStream
                     Texto = leitura.ReadLine
-                    txtMsgEmailReenvio.Text += Texto & vbCrLf
+                    txtMsgEmailVencido.Text += Texto & vbCrLf
 
                 Loop
             End If
