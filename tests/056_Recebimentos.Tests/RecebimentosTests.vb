@@ -551,6 +551,8 @@ Public Class RecebimentosTests
     <Fact>
     Public Sub ConfiguraçõesLidasEGravadasComSenha()
         Ini("[recebimentos]", "email=cobranca@x.com", "smtp=localhost", "ExibirSaldo=S", "[Boleto-Itau]", "conta=12345")
+        File.WriteAllText(Dados.Pasta & "mensagemReenvioboleto.txt", "Reenvio do boleto.")
+        File.WriteAllText(Dados.Pasta & "mensagemAtrasoBoleto.txt", "Boleto em atraso.")
         Dim f = Tela()
         Dim lidas As String = ""
         Caixas.AoAbrir = Sub(j)
@@ -559,14 +561,14 @@ Public Class RecebimentosTests
                                  CType(j, R.frmsenha).Button1.PerformClick()
                              ElseIf TypeOf j Is R.ConfiguraçãoINI Then
                                  Dim c = CType(j, R.ConfiguraçãoINI)
-                                 lidas = c.txtsmtp.Text & "|" & c.txtcontaItau.Text & "|" & c.checkExibirSaldo.Checked
+                                 lidas = c.txtsmtp.Text & "|" & c.txtcontaItau.Text & "|" & c.checkExibirSaldo.Checked & "|" & c.txtMsgEmailReenvio.Text.Trim() & "|" & c.txtMsgEmailVencido.Text.Trim()
                                  c.txtsmtp.Text = "smtp.local"
                                  c.txtMsgEmail.Text = "Segue o boleto."
                                  c.Button1.PerformClick()
                              End If
                          End Sub
         f.Configuração.PerformClick()
-        Assert.Equal("localhost|12345|True", lidas)
+        Assert.Equal("localhost|12345|True|Reenvio do boleto.|Boleto em atraso.", lidas)
         Dim gravado = File.ReadAllText(Dados.Pasta & "estoque.ini")
         Assert.Contains("smtp=smtp.local", gravado)
         Assert.Contains("conta=12345", gravado)
@@ -594,6 +596,24 @@ Public Class RecebimentosTests
         Dim gravado = File.ReadAllText(Dados.Pasta & "estoque.ini")
         Assert.Matches("(?i)\[Boleto-brasil\][^\[]*PercMulta=2\b", gravado)
         Assert.Matches("(?i)\[Boleto-Inter\][^\[]*PercJurosMora=0,5\b", gravado)
+    End Sub
+
+    <Fact>
+    Public Sub NossoNúmeroDeCadaBancoGravadoNaSuaSeção()
+        Ini("[Boleto-Bradesco]", "NossoNumero=100", "[Boleto-brasil]", "NossoNumero=200", "[Boleto-Inter]", "NossoNumero=300")
+        Dim f = Tela()
+        Caixas.AoAbrir = Sub(j)
+                             If TypeOf j Is R.frmsenha Then
+                                 CType(j, R.frmsenha).TxtSenha.Text = "SenhaNova"
+                                 CType(j, R.frmsenha).Button1.PerformClick()
+                             ElseIf TypeOf j Is R.ConfiguraçãoINI Then
+                                 CType(j, R.ConfiguraçãoINI).Button1.PerformClick()
+                             End If
+                         End Sub
+        f.Configuração.PerformClick()
+        Dim gravado = File.ReadAllText(Dados.Pasta & "estoque.ini")
+        Assert.Matches("(?i)\[Boleto-brasil\][^\[]*NossoNumero=200\b", gravado)
+        Assert.Matches("(?i)\[Boleto-Inter\][^\[]*NossoNumero=300\b", gravado)
     End Sub
 
     <Fact>
