@@ -423,9 +423,9 @@ Public Class ExplorarAgendamentos
 
             ' Busca o código do documento em operação.
             Try
-                Conexao = New OleDbConnection(ConnectionString)
+                Conexao2 = New OleDbConnection(ConnectionString)
                 MySql = "select * from Documentos where Descrição = ?"
-                cmd = New OleDbCommand(MySql, Conexao)
+                cmd = New OleDbCommand(MySql, Conexao2)
                 cmd.Parameters.AddWithValue("?", Trim(row.Cells(9).Value))
                 cmd.Connection.Open()
                 MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
@@ -444,9 +444,9 @@ Public Class ExplorarAgendamentos
             End Try
 
             Try
-                Conexao = New OleDbConnection(ConnectionString)
+                Conexao2 = New OleDbConnection(ConnectionString)
                 MySql = "select * from contacontabil where Descrição = ?"
-                cmd = New OleDbCommand(MySql, Conexao)
+                cmd = New OleDbCommand(MySql, Conexao2)
                 cmd.Parameters.AddWithValue("?", Trim(row.Cells(11).Value))
                 cmd.Connection.Open()
                 MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
