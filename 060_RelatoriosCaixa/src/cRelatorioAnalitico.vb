@@ -210,11 +210,7 @@ Public Class cRelatorioAnalitico
                 ListadePedidos = Opedidos.ConsultarPedidoItens(PedidoAtual)
 
                 'VERIFICA EXISTENCIA DOS DADOS DO PEDIDO E SE O NÚMERO DO PEDIDO NÃO ESTÁ 
-                If ListadePedidos Is Nothing Then
-                    If myDr1("documento").trim <> "" Then
-                        Continue Do
-                    End If
-                Else
+                If Not ListadePedidos Is Nothing Then
 
                     Vendedor = OVendedor.ConsultarvendedorPorCódigo(ListadePedidos.Item(0).vendedor)
                     If Vendedor Is Nothing Then
@@ -298,24 +294,24 @@ Public Class cRelatorioAnalitico
                     ' column of the period line.
                     vTotalGeral += vTotalOpedido
                     vSaldoGeral += vQteTotaOpedido
-                    PedidoAtual = myDr1("documento")
-                    ' Card-machine totals match the exact obs text of the payment row; any other
-                    ' spelling is not counted.
-                    Select Case myDr1("obs")
-                        Case "CARTÃO CIELO"
-                            vTotalCartaoCielo += myDr1("valor")
-                        Case "CARTÃO STONE"
-                            vTotalCartaoStone += myDr1("valor")
-                    End Select
-
-                    vTotalOpedido += myDr1("valor")
-                    mlinha = mlinha + 3
-
-                    page.AddLT_MM(21, mlinha, New RepString(font2004_8, "Pedido: " & myDr1("Pedidos") & " - " & FormatDateTime(myDr1("Data"), DateFormat.ShortDate) & Space(5) & myDr1("recebimento") & " - " & myDr1("obs")))
-
-                    TamCol = 10 - Len(FormatNumber(FormatNumber(myDr1("valor"), 2), -1))
-                    page.AddLT_MM(160, mlinha, New RepString(font2004_8, Space(TamCol) & FormatNumber(myDr1("valor"), 2)))
                 End If
+                PedidoAtual = myDr1("documento")
+                ' Card-machine totals match the exact obs text of the payment row; any other
+                ' spelling is not counted.
+                Select Case myDr1("obs")
+                    Case "CARTÃO CIELO"
+                        vTotalCartaoCielo += myDr1("valor")
+                    Case "CARTÃO STONE"
+                        vTotalCartaoStone += myDr1("valor")
+                End Select
+
+                vTotalOpedido += myDr1("valor")
+                mlinha = mlinha + 3
+
+                page.AddLT_MM(21, mlinha, New RepString(font2004_8, "Pedido: " & myDr1("Pedidos") & " - " & FormatDateTime(myDr1("Data"), DateFormat.ShortDate) & Space(5) & myDr1("recebimento") & " - " & myDr1("obs")))
+
+                TamCol = 10 - Len(FormatNumber(FormatNumber(myDr1("valor"), 2), -1))
+                page.AddLT_MM(160, mlinha, New RepString(font2004_8, Space(TamCol) & FormatNumber(myDr1("valor"), 2)))
 
             Else
 
