@@ -109,6 +109,18 @@ Public Class RelatoriosCaixaTests
         Assert.Contains("(CARTÃO CIELO)", texto)
     End Sub
 
+    ''' <summary>A payment of order 100, which has no rows in pedidos, comes before those of 101 and 102.</summary>
+    <Fact>
+    Public Sub AnaliticoSegueDepoisDePedidoSemItens()
+        Dim f = Abrir()
+        Dados.Consultar("emp01.mdb", "insert into caixa (data, DC, recebimento, documento, pedidos, valor, obs) values (?, 'C', 'Dinheiro', '100', '100', 7, ' ')", Dia)
+        Dim texto = Analitico(f)
+        Assert.Contains("(Pedido: 100 - 10/03/2026     Dinheiro -  )", texto)
+        Assert.Contains("(Pedido: 101 - 10/03/2026     Dinheiro -  )", texto)
+        Assert.Contains("(Pedido: 102 - 10/03/2026     Cartão - CARTÃO CIELO)", texto)
+        Assert.Contains("(CANETA AZUL)", texto)
+    End Sub
+
     <Fact>
     Public Sub AnaliticoDoVendedor()
         Dim f = Abrir()
