@@ -392,9 +392,8 @@ Public Class Bordero
 
             ModuloBordero.contador = 0
 
-            ' Each selected row is stamped with the batch number as it is added. A missing
-            ' receivable, client or address returns at once. Rows updated earlier in this loop
-            ' keep their stamp, and no file is written.
+            ' Each selected row is stamped with the batch number as it is added. A row with a
+            ' missing receivable, client or address is reported and left out of the batch.
             For Each dr2 As DataGridViewRow In dgvPagamentos.Rows
                 If dr2.Selected = True Then
                     ' Grid columns are read by position: 0 is the title number, 1 the client code,
@@ -405,17 +404,17 @@ Public Class Bordero
                     listaRecebimento = OListarecebimento.ConsultarTítuloPorNúmero(codc, codt)
                     If listaRecebimento Is Nothing Then
                         MsgBox("Registro Não Encontrado em Recebimento.", 16)
-                        Return
+                        Continue For
                     End If
                     Cliente = OCliente.ConsultarClientePorCódigo(codc)
                     If Cliente Is Nothing Then
                         MsgBox("Cliente Não Localizado.", 16)
-                        Return
+                        Continue For
                     End If
                     Endereços = OEndereços.ConsultarEndereçoPorCódigo(codc, "1")
                     If Endereços Is Nothing Then
                         MsgBox("Endereço Não Localizado.", 16)
-                        Return
+                        Continue For
                     End If
                     Dim b1 As New BoletoNet.Boleto
                     b1.LocalPagamento = ""
