@@ -144,6 +144,24 @@ Public Class BorderoTests
         f.Close()
     End Sub
 
+    ''' <summary>One selected title's client has no first address: that title is left out, the others go in the file.</summary>
+    <Fact>
+    Public Sub RemessaDeixaDeForaTituloSemEndereco()
+        Dim f = Abrir("237")
+        Dados.Consultar("emp01.mdb", "insert into clientes (CodigoCliente, RazaoSocial, CgcCpf) values (2, 'GAMA LTDA', '98.765.432/0001-10')")
+        Dados.Consultar("emp01.mdb", "insert into recebimento (numerotitulo, idcliente, tipo, emissao, vencimento, valor, numbanco, obs) values ('NF200-1', 2, 1, ?, ?, 80, '123456791', '')", Dia, Dia.AddDays(30))
+        f.btnPesquisar.PerformClick()
+        f.dgvPagamentos.SelectAll()
+        f.btnGerarRemessa.PerformClick()
+        Assert.Contains("Endereço Não Localizado.", Caixas.Textos)
+        Dim linhas = File.ReadAllLines(Path.Combine(Pasta, "CB" & Format(Today, "ddMM") & "01.REM"))
+        Assert.Equal(4, linhas.Length)
+        Assert.DoesNotContain(linhas, Function(l) l.Contains("NF200-1"))
+        Assert.Equal("2", Dados.Consultar("emp01.mdb", "select count(*) from recebimento where bordero='42'").ToString())
+        Assert.Equal("42", Dados.Consultar("emp01.mdb", "select UltimaRemessa from contacorrente where conta='12345'"))
+        f.Close()
+    End Sub
+
     ''' <summary>The account's new remittance number can't be saved: the job says so instead of reporting the file made.</summary>
     <Fact>
     Public Sub RemessaCujoNúmeroNãoSeGravaNaContaNãoDáSucesso()
