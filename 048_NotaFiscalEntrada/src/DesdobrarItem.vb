@@ -537,14 +537,16 @@ Public Class DesdobrarItem
                         cmd.ExecuteNonQuery()
                     Catch ex As Exception
                         MsgBox("Erro Durante inclusão de Itens, Atualizando. " & Err.Description, MsgBoxStyle.Critical)
-
+                        Exit Sub
                     End Try
                 Else
                     MsgBox("Produto Não Localizado na Tabela Produtos: " & Trim(MyDRItens.Item("coditem")), MsgBoxStyle.Critical)
+                    Exit Sub
                 End If
 
             Catch ex As Exception
                 MsgBox("Erro durante verificação do produto na inclusão de itens em WitensIn. " & Err.Description)
+                Exit Sub
             End Try
 
         End While
