@@ -337,6 +337,35 @@ Public Class NotaFiscalEntradaTests
         Assert.Equal(0, CInt(V("select count(*) from witens_in")))
     End Sub
 
+    ''' <summary>The second split item can't go into the invoice's items (the table refuses it, or it is no product): the
+    ''' split rows stay for another try and no success is shown.</summary>
+    <Theory>
+    <InlineData("2", "Erro Durante inclusão de Itens, Atualizando.")>
+    <InlineData("9", "Produto Não Localizado na Tabela Produtos: 00009")>
+    Public Sub DesdobrarQueNaoIncluiGuardaOsItensDesdobrados(código As String, erro As String)
+        Produto("00002", "PORCA")
+        E("update itens_in set referência=' ', sittributaria2='000', cfop='1102', classificação='7318', pericm=18, baseicms=20, valicms=3.6")
+        E("create trigger recusa before insert on itens_in when new.coditem='00002' begin select raise(abort, 'recusado'); end")
+        Dim f = Buscar()
+        f.DataGridView1.Rows(0).Selected = True
+        Caixas.AoAbrir = Sub(x)
+                             If TypeOf x IsNot N.DesdobrarItem Then Return
+                             Dim d = DirectCast(x, N.DesdobrarItem)
+                             For Each p In {"1:4", código & ":6"}
+                                 d.CodPro2.Text = p.Split(":"c)(0)
+                                 Enter(d.CodPro2)
+                                 d.Qtde2.Text = p.Split(":"c)(1)
+                                 d.Button5.PerformClick()
+                             Next
+                             d.Button1.PerformClick()
+                             If d.Visible Then d.Close()
+                         End Sub
+        f.Desdobrar.PerformClick()
+        Assert.Contains(Caixas.Textos, Function(t) t.StartsWith(erro))
+        Assert.DoesNotContain("Operação Concluída.", Caixas.Textos)
+        Assert.Equal(2, CInt(V("select count(*) from witens_in")))
+    End Sub
+
     <Fact>
     Public Sub GerarPedidoDeDevoluçãoAoFornecedor()
         E("update fornecedores set forn_endereço='RUA A', forn_num='1', forn_complemento='', forn_bairro='B', forn_cidade='C', forn_cep='1', forn_estado='SP', forn_inscr='', forn_email='', forn_datacadastro='01/01/2024'")
