@@ -37,11 +37,15 @@ Public Class Natureza
         CadastrodeNatureza.txtentrsaida.Text = ""
         CadastrodeNatureza.txticmssobreipi.Text = ""
         CadastrodeNatureza.txtcodigo.Text = ""
+        CadastrodeNatureza.txtcalcularipi.Text = ""
+        CadastrodeNatureza.txtcalcularicms.Text = ""
+        CadastrodeNatureza.txtbasecalculoicms.Text = ""
+        CadastrodeNatureza.txtbasecalculoipi.Text = ""
+        CadastrodeNatureza.txtmensagem.Text = ""
 
         ' ShowDialog is modal, so the grid reloads only after the dialog closes and then picks up
         ' any saved row.
         CadastrodeNatureza.ShowDialog()
-        CadastrodeNatureza.txtcalcularicms.Text = ""
 
         CarregaGrid()
     End Sub
