@@ -87,6 +87,14 @@ Public Class NaturezaTests
         Assert.Equal({"Campo Obrigatório Não Preenchido.", "Registro Atualizado Com Sucesso."}, Caixas.Textos)
         Assert.Equal(10.5, CDbl(Dados.Consultar("emp01.mdb", "select BaseCálculoIpi from Natureza where Código='5102' and Descrição='VENDA DE MERCADORIA' and BaseCálculoIcms=100 and Mensagem='DOCUMENTO EMITIDO POR ME'")))
         Assert.Equal("VENDA DE MERCADORIA", lista.DataGridView1.Rows(0).Cells(1).Value)
+        ' Add after an edit opens the dialog with none of the edited row's values.
+        Dim campos As String() = Nothing
+        NoCadastro(Sub(f)
+                       campos = {f.txtcalcularipi.Text, f.txtcalcularicms.Text, f.txtbasecalculoicms.Text, f.txtbasecalculoipi.Text, f.txtmensagem.Text}
+                       f.Close()
+                   End Sub)
+        lista.btIncluir.PerformClick()
+        Assert.Equal({"", "", "", "", ""}, campos)
     End Sub
 
     <Fact>
