@@ -194,7 +194,7 @@ Partial Public Class Compras
                             Exit Sub
                         End If
 
-                        If DataGridCompra.Rows(row.Index).Cells("produto").Value Then
+                        If Trim(DataGridCompra.Rows(row.Index).Cells("produto").Value.ToString()) <> "" Then
                             If Not IsDBNull(DataGridCompra.Rows(row.Index).Cells("Qtderecebida").Value) Then  ' Verifica se ja foi registrado o recebimento da mercadoria
                                 If DataGridCompra.Rows(row.Index).Cells("Qtderecebida").Value = 0 Then ' Se não foi, apaga e exclui. Senão avisa ao usuario
 
