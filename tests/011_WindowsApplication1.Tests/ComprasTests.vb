@@ -105,6 +105,8 @@ Public Class ComprasTests
     Public Sub ExcluiItemEPedido()
         Dim f = AbrirPedido()
         Valor("update compras2 set QtdeRecebida=1 where codproduto='00002'")
+        ' A code that is no number is deleted too.
+        Valor("update compras2 set codproduto='TB-1' where codproduto='00001'")
         Enter(f, "txtNumero_KeyPress", f.txtNumero)
         For Each linha In {1, 0}
             f.DataGridCompra.ClearSelection()
