@@ -392,7 +392,7 @@ Sair:
         ' signed file is missing.
         If System.IO.File.Exists(App_Path() & "\NFE\" & arquivo) = True Then
             FileCopy(App_Path() & "\NFE\" & arquivo, App_Path() & "\NFE\NFCe\xml\autorizadas\" & arquivo)
-            FileCopy(App_Path() & "\NFE\" & arquivo, Fu_le_Meuini("NotaFiscal", "PathAcBrNfeMonitor", 200).Trim & "\respostasdanfe\Autorizadas\" & arquivo)
+            FileCopy(App_Path() & "\NFE\" & arquivo, PathAcBrNfeMonitor & "\respostasdanfe\Autorizadas\" & arquivo)
         End If
 
     End Sub
@@ -403,7 +403,7 @@ Sair:
         Me.Refresh()
         Contador = 0
         LimparLog.log(PathSaiNfe)
-        MeuLog.log("NFE.ImprimirDanfe" & "(" & Fu_le_Meuini("NotaFiscal", "PathAcBrNfeMonitor", 200).Trim & "\RespostasDanfe\Autorizadas\" & chave & "-nfe.xml", PathEntNfe)
+        MeuLog.log("NFE.ImprimirDanfe" & "(" & PathAcBrNfeMonitor & "\RespostasDanfe\Autorizadas\" & chave & "-nfe.xml", PathEntNfe)
 
         ' Aguardar o arquivo ser criado.
         While Dir(PathSaiNfe) = ""
