@@ -639,6 +639,8 @@ Public Class CaixaTests
     Public Sub NFCeAutorizadaEImpressaPeloMonitor()
         Using ambiente As New ValvoDorTests.Ambiente()
             Monitor()
+            ' The monitor's folder set under [caixa] alone.
+            Ini("NotaFiscal", "PathAcBrNfeMonitor", "")
             Ini("Caixa", "NFCe", "S")
             Ini("NotaFiscal", "Homologacao", "S")
             Ini("NotaFiscal", "SerialCert", ambiente.Certificado.SerialNumber)
