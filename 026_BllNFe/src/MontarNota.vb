@@ -292,6 +292,7 @@ Public Class MontarNota
 
         If oEndereco Is Nothing Then
             MsgBox("Atenção, Endereço do cliente não localizado", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Endereço Destinatário")
+            Exit Sub
         End If
 
         oFone = CType(fone.ConsultarTelefonePorCódigo(cliente.CodigoCliente), ModelNFe.Telefone)
