@@ -63,7 +63,7 @@ Public Class Util
         LON_Ret = Len(STR_Ret)
         ' The default is the empty LIN_Arq, so a missing section or key yields an empty
         ' string.
-        retorno = GetPrivateProfileString(VL_Sec, VL_Key, LIN_Arq, STR_Ret, LON_Ret, "")
+        retorno = GetPrivateProfileString(VL_Sec, VL_Key, LIN_Arq, STR_Ret, LON_Ret, AppDomain.CurrentDomain.BaseDirectory & "estoque.ini")
         Fu_le_Meuini = Left(STR_Ret, retorno)
 
         Exit Function
