@@ -323,7 +323,7 @@ Public Class MontarNota
         nfeNota.dest.CEP = RetornaNúmero(Trim(oEndereco.CEP))
         nfeNota.dest.cPais = "1058"
         nfeNota.dest.xPais = "BRASIL"
-        nfeNota.dest.fone = RetornaNúmero(oFone.Fone)
+        If Not oFone Is Nothing Then nfeNota.dest.fone = RetornaNúmero(oFone.Fone)
         ' Only documents longer than 11 digits send Rg_inscr as the IE. Shorter documents are sent
         ' as ISENTO.
         If Len(Trim(cliente.CgcCpf)) > 11 Then
