@@ -76,6 +76,18 @@ Public Class NotaTests
     End Sub
 
     <Fact>
+    Public Sub CriaXmlNfe_cliente_sem_telefone_ou_sem_endereco()
+        CriarNota()
+        Dados.Consultar(Emp01, "delete from Telefones")
+        Dim texto As String = Xml(New BllNFe.MontarNota(BllNFe.Util.App_Path()).CriaXmlNfe("00000123"))
+        Assert.Contains("<xLgr>AVENIDA BRASIL</xLgr>", texto)
+        Assert.DoesNotContain("<fone>1155556666</fone>", texto)
+        Dados.Consultar(Emp01, "delete from Enderecos")
+        Assert.Equal(44, Len(New BllNFe.MontarNota(BllNFe.Util.App_Path()).CriaXmlNfe("00000123")))
+        Assert.Equal({"Atenção, Endereço do cliente não localizado"}, Caixas.Textos)
+    End Sub
+
+    <Fact>
     Public Sub CriaXmlNfe_peso_bruto_de_mil_quilos_ou_mais()
         CriarNota(pesoBruto:=1234.5)
         Assert.Contains("<pesoB>1234.500</pesoB>", Xml(New BllNFe.MontarNota(BllNFe.Util.App_Path()).CriaXmlNfe("00000123")))
@@ -112,11 +124,15 @@ Public Class NotaTests
     <Fact>
     Public Sub ConsultarPedidoItens_le_cada_item_do_pedido()
         CriarNota()
-        For Each linha As Object() In {New Object() {0, "00000", 30}, New Object() {1, "P1", 10}, New Object() {2, "P2", 20}}
-            Inserir("pedidos", "número, lançamento, produto, cliente, vendedor, qte, valor, desconto, operação, status, obs, cupom", 5, linha(0), linha(1), 1, 1, 1, linha(2), 0, 1, "", "", False)
+        For Each linha As Object() In {New Object() {0, "00000", 30, ""}, New Object() {1, "P1", 10, ""}, New Object() {2, "P2", 20, "*"}}
+            Inserir("pedidos", "número, lançamento, produto, cliente, vendedor, qte, valor, desconto, operação, status, obs, cupom", 5, linha(0), linha(1), 1, 1, 1, linha(2), 0, 1, linha(3), "", False)
         Next
         Dim itens As List(Of ModelNFe.Pedidos) = New BllNFe.Pedidos(Path.Combine(Dados.Pasta, "emp01.mdb")).ConsultarPedidoItens("5")
         Assert.Equal({"P1", "P2"}, itens.Select(Function(i) i.produto))
         Assert.Equal({10D, 20D}, itens.Select(Function(i) i.valor))
+        ' Partial invoicing (estoque.ini) gives only the items marked to invoice.
+        File.AppendAllText(Path.Combine(Dados.Pasta, "estoque.ini"), "[Pedido]" & vbCrLf & "FaturarParcial=S" & vbCrLf)
+        itens = New BllNFe.Pedidos(Path.Combine(Dados.Pasta, "emp01.mdb")).ConsultarPedidoItens("5")
+        Assert.Equal({"P2"}, itens.Select(Function(i) i.produto))
     End Sub
 End Class
