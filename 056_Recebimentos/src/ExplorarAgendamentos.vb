@@ -332,8 +332,8 @@ Public Class ExplorarAgendamentos
         End If
 
         ' Both sides are two-digit zero-padded text, so the text comparison follows numeric order,
-        ' e.g. "09" < "10". A month earlier than the current one is rejected.
-        If Mid(ComboMês.Text, 1, 2) < Format(Month(Today), "00") Then
+        ' e.g. "09" < "10". A month earlier than the current one of this year is rejected.
+        If ComboAno.Text = CStr(Year(Today)) And Mid(ComboMês.Text, 1, 2) < Format(Month(Today), "00") Then
             MsgBox("Atenção! O Mês selecionado é inválido para agendamentos.", MsgBoxStyle.Critical)
             Exit Sub
         End If
