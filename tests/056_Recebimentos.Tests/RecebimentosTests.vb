@@ -342,13 +342,13 @@ Public Class RecebimentosTests
     Public Sub AgendamentosProcessadosNoMês()
         Agendamento("AL1", 1, "500", "12")
         Dim a = Agendamentos()
-        a.ComboMês.SelectedIndex = Today.Month - 1
+        a.ComboMês.SelectedIndex = 0
         a.ComboAno.SelectedItem = Today.Year + 1
         a.Button1.PerformClick()
         Assert.Contains("Operação Concluída, Foram Processados 1 Lançamentos.", Caixas.Textos)
-        Dim número = "AL1-" & Today.ToString("MM") & (Today.Year + 1)
+        Dim número = "AL1-01" & (Today.Year + 1)
         Assert.Equal(500D, CDec(Dados.Consultar("emp01.mdb", "select valor from recebimento where numerotitulo=? and idcliente=10", número)))
-        Assert.Equal(New Date(Today.Year + 1, Today.Month, 15), CDate(Dados.Consultar("emp01.mdb", "select vencimento from recebimento where numerotitulo=?", número)))
+        Assert.Equal(New Date(Today.Year + 1, 1, 15), CDate(Dados.Consultar("emp01.mdb", "select vencimento from recebimento where numerotitulo=?", número)))
         Assert.Equal("4", CStr(Dados.Consultar("emp01.mdb", "select ccusto from recebimento where numerotitulo=?", número)))
     End Sub
 
