@@ -1492,6 +1492,7 @@ Public Class FichaFinanceira
             cmd.Parameters.AddWithValue("?", row.Cells(0).Value)
             cmd.CommandTimeout = 0
             MyDrCliente = cmd.ExecuteReader
+            sEmail = ""
 
             Try
                 If MyDrCliente.Read = False Then
