@@ -713,6 +713,28 @@ Public Class RecebimentosTests
     End Sub
 
     <Fact>
+    Public Sub BoletoDaFichaDeClienteSemEmailNãoVaiAoClienteAnterior()
+        Dados.Consultar("emp01.mdb", "update clientes set emailnfe='financeiro@alfa.com'")
+        Dados.Consultar("emp01.mdb", "insert into clientes (codigocliente, razaosocial) values (20, 'BETA SA')")
+        Dados.Consultar("emp01.mdb", "insert into recebimento (numerotitulo, idcliente, tipo, emissao, valor, vencimento) values ('B1', 20, '1', '01/03/2024', 50, '20/04/2024')")
+        Dim ficha = AbrirFicha("Em Aberto")
+        Ini("[Boleto-padrao]", "boleto=BOLETO-BRADESCO", "[recebimentos]", "smtp=127.0.0.1", "porta=2526", "email=cobranca@x.com", "SSL=N")
+        File.WriteAllText(Dados.Pasta & "nfe/boletos/A1.pdf", "%PDF-1.4")
+        File.WriteAllText(Dados.Pasta & "nfe/boletos/B1.pdf", "%PDF-1.4")
+        Dim smtp = ServidorSmtp()
+        Try
+            ficha.DataFicha.ClearSelection()
+            ficha.DataFicha.Rows.Cast(Of DataGridViewRow).Single(Function(l) CStr(l.Cells(2).Value).Trim = "B1").Selected = True
+            ficha.DataFicha.Rows(0).Selected = True
+            ficha.EnviarBoletoPorEmailToolStripMenuItem.PerformClick()
+            Assert.Contains("A1.pdf", File.ReadAllText(Directory.GetFiles(Dados.Pasta & "mensagens").Single()))
+            Assert.Equal(0, CInt(Dados.Consultar("emp01.mdb", "select count(*) from recebimento where numerotitulo='B1' and boleto=1")))
+        Finally
+            smtp.Kill()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub BoletoDaFichaVistoEImpresso()
         Dim ficha = AbrirFicha("Em Aberto")
         File.WriteAllText(Dados.Pasta & "nfe/boletos/A1.pdf", "%PDF-1.4")
