@@ -263,10 +263,10 @@ Partial Public Class Recebimentos
                 cmd.Parameters.AddWithValue("?", Agencia & " ")
                 cmd.Parameters.AddWithValue("?", Conta & " ")
                 cmd.Parameters.AddWithValue("?", NumeroBoleto)
-                ' The WHERE uses the method's own numdoc and codcliente arguments, not fields
-                ' of Recebimento(i).
-                cmd.Parameters.AddWithValue("?", Trim(numdoc))
-                cmd.Parameters.AddWithValue("?", CInt(codcliente))
+                ' The WHERE takes the title of this pass, which differs from numdoc when the
+                ' lookup ran by order origin number.
+                cmd.Parameters.AddWithValue("?", Trim(Recebimento(i).NumeroTitulo))
+                cmd.Parameters.AddWithValue("?", Recebimento(i).IdCliente)
                 cmd.ExecuteNonQuery()
             Catch ex As Exception
                 MsgBox("Erro Durante Atualização do Documento." & Err.Description)
