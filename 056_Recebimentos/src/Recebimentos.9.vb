@@ -70,8 +70,6 @@ Partial Public Class Recebimentos
         Dim writerStream = PdfWriter.GetInstance(document, memoryStream)
         Dim stringReader As New StringReader(LerHtml(_boletoPathHTML))
         Dim worker As New HTMLWorker(document)
-        ' Needs a current HTTP request, because HttpContext.Current is Nothing outside one.
-        Dim Response = System.Web.HttpContext.Current.Response
 
         document.Open()
         worker.Parse(stringReader)
@@ -79,16 +77,7 @@ Partial Public Class Recebimentos
         ' out.
         document.Close()
 
-        Response.Clear()
-        Response.AddHeader("content-disposition", "attachment; filename=boleto.pdf")
-        Response.ContentType = "application/pdf"
-        Response.Buffer = True
-        Response.OutputStream.Write(memoryStream.GetBuffer, 0, CInt(memoryStream.Length))
-        Response.OutputStream.Flush()
-
-        ' Response.End raises ThreadAbortException to stop the request, so nothing after this call
-        ' runs.
-        Response.End()
+        File.WriteAllBytes(App_Path() & "\nfe\boletos\boleto.pdf", memoryStream.ToArray())
     End Sub
 
 

@@ -349,20 +349,11 @@ L0:
 
         Dim worker As HTMLWorker = New HTMLWorker(doc)
 
-        Dim tmsg As System.Web.HttpResponse = HttpContext.Current.Response
-
         doc.Open()
         worker.Parse(reader)
 
         doc.Close()
-        tmsg.Clear()
-        tmsg.AddHeader("content-disposition", "attachment; filename=boleto.pdf")
-        tmsg.ContentType = "application/pdf"
-        tmsg.Buffer = True
-        tmsg.OutputStream.Write(ms.GetBuffer(), 0, CInt(ms.Length))
-        tmsg.OutputStream.Flush()
-
-        tmsg.End()
+        File.WriteAllBytes(App_Path() & "\nfe\boletos\boleto.pdf", ms.ToArray())
     End Sub
 
     Public Function LerHtml(ByVal _boletoPathHTML As String) As String
