@@ -839,6 +839,7 @@ Public Class FichaFinanceira
             ' update after the file write is skipped for it.
             If Trim(Recebimento(0).NumBanco) = "" Then
                 ws_linha = ws_linha & "NossoNumero=" & vbNewLine
+                GerarBoletoPDF = False
             Else
                 ws_linha = ws_linha & "NossoNumero=" & Recebimento(0).NumBanco & vbNewLine
                 GerarBoletoPDF = True
