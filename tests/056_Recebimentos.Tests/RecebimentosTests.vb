@@ -673,6 +673,22 @@ Public Class RecebimentosTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub BoletosInterDaFichaDepoisDeUmJáNumerado()
+        Dim ficha = AbrirFicha("Em Aberto")
+        Dados.Consultar("emp01.mdb", "update recebimento set numbanco='123' where numerotitulo='A1'")
+        Dim pasta = Monitor("[Boleto-padrao]", "boleto=BOLETO-INTER")
+        Try
+            ficha.DataFicha.ClearSelection()
+            ficha.DataFicha.Rows(1).Selected = True
+            ficha.DataFicha.Rows(0).Selected = True ' the last selected goes first
+            ficha.GerarBoletoToolStripMenuItem.PerformClick()
+            Assert.Equal("077", Convert.ToString(Dados.Consultar("emp01.mdb", "select banco from recebimento where numerotitulo='A2'")))
+        Finally
+            EncerrarMonitor(pasta)
+        End Try
+    End Sub
+
     ' The SMTP stand-in on a local port, keeping what it receives in bin/mensagens.
     Private Shared Function ServidorSmtp() As Process
         If Directory.Exists(Dados.Pasta & "mensagens") Then Directory.Delete(Dados.Pasta & "mensagens", True)
