@@ -693,6 +693,22 @@ Public Class RecebimentosTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub BoletosInterDaFichaDepoisDeUmJáNumerado()
+        Dim ficha = AbrirFicha("Em Aberto")
+        Dados.Consultar("emp01.mdb", "update recebimento set numbanco='123' where numerotitulo='A1'")
+        Dim pasta = Monitor("[Boleto-padrao]", "boleto=BOLETO-INTER")
+        Try
+            ficha.DataFicha.ClearSelection()
+            ficha.DataFicha.Rows(1).Selected = True
+            ficha.DataFicha.Rows(0).Selected = True ' the last selected goes first
+            ficha.GerarBoletoToolStripMenuItem.PerformClick()
+            Assert.Equal("077", Convert.ToString(Dados.Consultar("emp01.mdb", "select banco from recebimento where numerotitulo='A2'")))
+        Finally
+            EncerrarMonitor(pasta)
+        End Try
+    End Sub
+
     ' The SMTP stand-in on a local port, keeping what it receives in bin/mensagens.
     Private Shared Function ServidorSmtp() As Process
         If Directory.Exists(Dados.Pasta & "mensagens") Then Directory.Delete(Dados.Pasta & "mensagens", True)
@@ -727,6 +743,28 @@ Public Class RecebimentosTests
             Assert.Contains("A1.pdf", mensagem)
             Assert.Equal("1|Enviado " & Today.ToShortDateString, CStr(Dados.Consultar("emp01.mdb", "select boleto & '|' & agencia from recebimento where numerotitulo='A1'")))
             Assert.True(File.Exists(Dados.Pasta & "nfe/boletos/enviados/A1.pdf"))
+        Finally
+            smtp.Kill()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BoletoDaFichaDeClienteSemEmailNãoVaiAoClienteAnterior()
+        Dados.Consultar("emp01.mdb", "update clientes set emailnfe='financeiro@alfa.com'")
+        Dados.Consultar("emp01.mdb", "insert into clientes (codigocliente, razaosocial) values (20, 'BETA SA')")
+        Dados.Consultar("emp01.mdb", "insert into recebimento (numerotitulo, idcliente, tipo, emissao, valor, vencimento) values ('B1', 20, '1', '01/03/2024', 50, '20/04/2024')")
+        Dim ficha = AbrirFicha("Em Aberto")
+        Ini("[Boleto-padrao]", "boleto=BOLETO-BRADESCO", "[recebimentos]", "smtp=127.0.0.1", "porta=2526", "email=cobranca@x.com", "SSL=N")
+        File.WriteAllText(Dados.Pasta & "nfe/boletos/A1.pdf", "%PDF-1.4")
+        File.WriteAllText(Dados.Pasta & "nfe/boletos/B1.pdf", "%PDF-1.4")
+        Dim smtp = ServidorSmtp()
+        Try
+            ficha.DataFicha.ClearSelection()
+            ficha.DataFicha.Rows.Cast(Of DataGridViewRow).Single(Function(l) CStr(l.Cells(2).Value).Trim = "B1").Selected = True
+            ficha.DataFicha.Rows(0).Selected = True
+            ficha.EnviarBoletoPorEmailToolStripMenuItem.PerformClick()
+            Assert.Contains("A1.pdf", File.ReadAllText(Directory.GetFiles(Dados.Pasta & "mensagens").Single()))
+            Assert.Equal(0, CInt(Dados.Consultar("emp01.mdb", "select count(*) from recebimento where numerotitulo='B1' and boleto=1")))
         Finally
             smtp.Kill()
         End Try
