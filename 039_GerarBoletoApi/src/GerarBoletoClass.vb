@@ -963,9 +963,7 @@ Public Class GerarBoletoClass
     End Sub
 
     ''' <summary>
-    ''' Converts the HTML file with HTMLWorker and sends the PDF as a download named boleto.pdf. It
-    ''' needs HttpContext.Current, so it works only inside a web request, and response.End ends that
-    ''' request.
+    ''' Converts the HTML file with HTMLWorker and writes the PDF to nfe\boletos\boleto.pdf.
     ''' </summary>
     Private Sub CriarPDF(_boletoPathHTML As String)
         '' esta função irá criar um arquivo pdf a partir de um arquivo html
@@ -977,17 +975,10 @@ Public Class GerarBoletoClass
         pdfWriter = iTextSharp.text.pdf.PdfWriter.GetInstance(doc, memStream)
         Dim stringReader As StringReader = New StringReader(LerHtml(_boletoPathHTML))
         Dim htmlReader As iTextSharp.text.html.simpleparser.HTMLWorker = New iTextSharp.text.html.simpleparser.HTMLWorker(doc)
-        Dim response As System.Web.HttpResponse = System.Web.HttpContext.Current.Response
         doc.Open()
         htmlReader.Parse(stringReader)
         doc.Close()
-        response.Clear()
-        response.AddHeader("content-disposition", "attachment; filename=boleto.pdf")
-        response.ContentType = "application/pdf"
-        response.Buffer = True
-        response.OutputStream.Write(memStream.GetBuffer(), 0, memStream.GetBuffer().Length)
-        response.OutputStream.Flush()
-        response.End()
+        File.WriteAllBytes(App_Path() & "\nfe\boletos\boleto.pdf", memStream.ToArray())
     End Sub
 
     ''' <summary>
