@@ -292,6 +292,7 @@ Public Class MontarNota
 
         If oEndereco Is Nothing Then
             MsgBox("Atenção, Endereço do cliente não localizado", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Endereço Destinatário")
+            Exit Sub
         End If
 
         oFone = CType(fone.ConsultarTelefonePorCódigo(cliente.CodigoCliente), ModelNFe.Telefone)
@@ -322,7 +323,7 @@ Public Class MontarNota
         nfeNota.dest.CEP = RetornaNúmero(Trim(oEndereco.CEP))
         nfeNota.dest.cPais = "1058"
         nfeNota.dest.xPais = "BRASIL"
-        nfeNota.dest.fone = RetornaNúmero(oFone.Fone)
+        If Not oFone Is Nothing Then nfeNota.dest.fone = RetornaNúmero(oFone.Fone)
         ' Only documents longer than 11 digits send Rg_inscr as the IE. Shorter documents are sent
         ' as ISENTO.
         If Len(Trim(cliente.CgcCpf)) > 11 Then

@@ -332,8 +332,8 @@ Public Class ExplorarAgendamentos
         End If
 
         ' Both sides are two-digit zero-padded text, so the text comparison follows numeric order,
-        ' e.g. "09" < "10". A month earlier than the current one is rejected.
-        If Mid(ComboMês.Text, 1, 2) < Format(Month(Today), "00") Then
+        ' e.g. "09" < "10". A month earlier than the current one of this year is rejected.
+        If ComboAno.Text = CStr(Year(Today)) And Mid(ComboMês.Text, 1, 2) < Format(Month(Today), "00") Then
             MsgBox("Atenção! O Mês selecionado é inválido para agendamentos.", MsgBoxStyle.Critical)
             Exit Sub
         End If
@@ -423,9 +423,9 @@ Public Class ExplorarAgendamentos
 
             ' Busca o código do documento em operação.
             Try
-                Conexao = New OleDbConnection(ConnectionString)
+                Conexao2 = New OleDbConnection(ConnectionString)
                 MySql = "select * from Documentos where Descrição = ?"
-                cmd = New OleDbCommand(MySql, Conexao)
+                cmd = New OleDbCommand(MySql, Conexao2)
                 cmd.Parameters.AddWithValue("?", Trim(row.Cells(9).Value))
                 cmd.Connection.Open()
                 MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
@@ -444,9 +444,9 @@ Public Class ExplorarAgendamentos
             End Try
 
             Try
-                Conexao = New OleDbConnection(ConnectionString)
+                Conexao2 = New OleDbConnection(ConnectionString)
                 MySql = "select * from contacontabil where Descrição = ?"
-                cmd = New OleDbCommand(MySql, Conexao)
+                cmd = New OleDbCommand(MySql, Conexao2)
                 cmd.Parameters.AddWithValue("?", Trim(row.Cells(11).Value))
                 cmd.Connection.Open()
                 MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)

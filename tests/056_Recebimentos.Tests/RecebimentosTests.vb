@@ -342,13 +342,13 @@ Public Class RecebimentosTests
     Public Sub AgendamentosProcessadosNoMês()
         Agendamento("AL1", 1, "500", "12")
         Dim a = Agendamentos()
-        a.ComboMês.SelectedIndex = Today.Month - 1
+        a.ComboMês.SelectedIndex = 0
         a.ComboAno.SelectedItem = Today.Year + 1
         a.Button1.PerformClick()
         Assert.Contains("Operação Concluída, Foram Processados 1 Lançamentos.", Caixas.Textos)
-        Dim número = "AL1-" & Today.ToString("MM") & (Today.Year + 1)
+        Dim número = "AL1-01" & (Today.Year + 1)
         Assert.Equal(500D, CDec(Dados.Consultar("emp01.mdb", "select valor from recebimento where numerotitulo=? and idcliente=10", número)))
-        Assert.Equal(New Date(Today.Year + 1, Today.Month, 15), CDate(Dados.Consultar("emp01.mdb", "select vencimento from recebimento where numerotitulo=?", número)))
+        Assert.Equal(New Date(Today.Year + 1, 1, 15), CDate(Dados.Consultar("emp01.mdb", "select vencimento from recebimento where numerotitulo=?", número)))
         Assert.Equal("4", CStr(Dados.Consultar("emp01.mdb", "select ccusto from recebimento where numerotitulo=?", número)))
     End Sub
 
@@ -551,6 +551,8 @@ Public Class RecebimentosTests
     <Fact>
     Public Sub ConfiguraçõesLidasEGravadasComSenha()
         Ini("[recebimentos]", "email=cobranca@x.com", "smtp=localhost", "ExibirSaldo=S", "[Boleto-Itau]", "conta=12345")
+        File.WriteAllText(Dados.Pasta & "mensagemReenvioboleto.txt", "Reenvio do boleto.")
+        File.WriteAllText(Dados.Pasta & "mensagemAtrasoBoleto.txt", "Boleto em atraso.")
         Dim f = Tela()
         Dim lidas As String = ""
         Caixas.AoAbrir = Sub(j)
@@ -559,14 +561,14 @@ Public Class RecebimentosTests
                                  CType(j, R.frmsenha).Button1.PerformClick()
                              ElseIf TypeOf j Is R.ConfiguraçãoINI Then
                                  Dim c = CType(j, R.ConfiguraçãoINI)
-                                 lidas = c.txtsmtp.Text & "|" & c.txtcontaItau.Text & "|" & c.checkExibirSaldo.Checked
+                                 lidas = c.txtsmtp.Text & "|" & c.txtcontaItau.Text & "|" & c.checkExibirSaldo.Checked & "|" & c.txtMsgEmailReenvio.Text.Trim() & "|" & c.txtMsgEmailVencido.Text.Trim()
                                  c.txtsmtp.Text = "smtp.local"
                                  c.txtMsgEmail.Text = "Segue o boleto."
                                  c.Button1.PerformClick()
                              End If
                          End Sub
         f.Configuração.PerformClick()
-        Assert.Equal("localhost|12345|True", lidas)
+        Assert.Equal("localhost|12345|True|Reenvio do boleto.|Boleto em atraso.", lidas)
         Dim gravado = File.ReadAllText(Dados.Pasta & "estoque.ini")
         Assert.Contains("smtp=smtp.local", gravado)
         Assert.Contains("conta=12345", gravado)
@@ -594,6 +596,24 @@ Public Class RecebimentosTests
         Dim gravado = File.ReadAllText(Dados.Pasta & "estoque.ini")
         Assert.Matches("(?i)\[Boleto-brasil\][^\[]*PercMulta=2\b", gravado)
         Assert.Matches("(?i)\[Boleto-Inter\][^\[]*PercJurosMora=0,5\b", gravado)
+    End Sub
+
+    <Fact>
+    Public Sub NossoNúmeroDeCadaBancoGravadoNaSuaSeção()
+        Ini("[Boleto-Bradesco]", "NossoNumero=100", "[Boleto-brasil]", "NossoNumero=200", "[Boleto-Inter]", "NossoNumero=300")
+        Dim f = Tela()
+        Caixas.AoAbrir = Sub(j)
+                             If TypeOf j Is R.frmsenha Then
+                                 CType(j, R.frmsenha).TxtSenha.Text = "SenhaNova"
+                                 CType(j, R.frmsenha).Button1.PerformClick()
+                             ElseIf TypeOf j Is R.ConfiguraçãoINI Then
+                                 CType(j, R.ConfiguraçãoINI).Button1.PerformClick()
+                             End If
+                         End Sub
+        f.Configuração.PerformClick()
+        Dim gravado = File.ReadAllText(Dados.Pasta & "estoque.ini")
+        Assert.Matches("(?i)\[Boleto-brasil\][^\[]*NossoNumero=200\b", gravado)
+        Assert.Matches("(?i)\[Boleto-Inter\][^\[]*NossoNumero=300\b", gravado)
     End Sub
 
     <Fact>
@@ -673,6 +693,22 @@ Public Class RecebimentosTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub BoletosInterDaFichaDepoisDeUmJáNumerado()
+        Dim ficha = AbrirFicha("Em Aberto")
+        Dados.Consultar("emp01.mdb", "update recebimento set numbanco='123' where numerotitulo='A1'")
+        Dim pasta = Monitor("[Boleto-padrao]", "boleto=BOLETO-INTER")
+        Try
+            ficha.DataFicha.ClearSelection()
+            ficha.DataFicha.Rows(1).Selected = True
+            ficha.DataFicha.Rows(0).Selected = True ' the last selected goes first
+            ficha.GerarBoletoToolStripMenuItem.PerformClick()
+            Assert.Equal("077", Convert.ToString(Dados.Consultar("emp01.mdb", "select banco from recebimento where numerotitulo='A2'")))
+        Finally
+            EncerrarMonitor(pasta)
+        End Try
+    End Sub
+
     ' The SMTP stand-in on a local port, keeping what it receives in bin/mensagens.
     Private Shared Function ServidorSmtp() As Process
         If Directory.Exists(Dados.Pasta & "mensagens") Then Directory.Delete(Dados.Pasta & "mensagens", True)
@@ -707,6 +743,28 @@ Public Class RecebimentosTests
             Assert.Contains("A1.pdf", mensagem)
             Assert.Equal("1|Enviado " & Today.ToShortDateString, CStr(Dados.Consultar("emp01.mdb", "select boleto & '|' & agencia from recebimento where numerotitulo='A1'")))
             Assert.True(File.Exists(Dados.Pasta & "nfe/boletos/enviados/A1.pdf"))
+        Finally
+            smtp.Kill()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BoletoDaFichaDeClienteSemEmailNãoVaiAoClienteAnterior()
+        Dados.Consultar("emp01.mdb", "update clientes set emailnfe='financeiro@alfa.com'")
+        Dados.Consultar("emp01.mdb", "insert into clientes (codigocliente, razaosocial) values (20, 'BETA SA')")
+        Dados.Consultar("emp01.mdb", "insert into recebimento (numerotitulo, idcliente, tipo, emissao, valor, vencimento) values ('B1', 20, '1', '01/03/2024', 50, '20/04/2024')")
+        Dim ficha = AbrirFicha("Em Aberto")
+        Ini("[Boleto-padrao]", "boleto=BOLETO-BRADESCO", "[recebimentos]", "smtp=127.0.0.1", "porta=2526", "email=cobranca@x.com", "SSL=N")
+        File.WriteAllText(Dados.Pasta & "nfe/boletos/A1.pdf", "%PDF-1.4")
+        File.WriteAllText(Dados.Pasta & "nfe/boletos/B1.pdf", "%PDF-1.4")
+        Dim smtp = ServidorSmtp()
+        Try
+            ficha.DataFicha.ClearSelection()
+            ficha.DataFicha.Rows.Cast(Of DataGridViewRow).Single(Function(l) CStr(l.Cells(2).Value).Trim = "B1").Selected = True
+            ficha.DataFicha.Rows(0).Selected = True
+            ficha.EnviarBoletoPorEmailToolStripMenuItem.PerformClick()
+            Assert.Contains("A1.pdf", File.ReadAllText(Directory.GetFiles(Dados.Pasta & "mensagens").Single()))
+            Assert.Equal(0, CInt(Dados.Consultar("emp01.mdb", "select count(*) from recebimento where numerotitulo='B1' and boleto=1")))
         Finally
             smtp.Kill()
         End Try
