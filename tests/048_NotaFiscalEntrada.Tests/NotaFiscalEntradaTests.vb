@@ -313,24 +313,30 @@ Public Class NotaFiscalEntradaTests
         Assert.Equal(1, f.DataGridView1.Rows.Count)
     End Sub
 
-    <Fact>
-    Public Sub DesdobrarItemEmDoisProdutos()
-        Produto("00002", "PORCA")
-        E("update itens_in set referência=' ', sittributaria2='000', cfop='1102', classificação='7318', pericm=18, baseicms=20, valicms=3.6")
-        Dim f = Buscar()
+    ''' <summary>Splits the selected item into the code:quantity pairs in the split dialog and confirms.</summary>
+    Private Shared Sub Desdobrar(f As N.NotaFiscalEntrada, ParamArray pares As String())
         f.DataGridView1.Rows(0).Selected = True
         Caixas.AoAbrir = Sub(x)
                              If TypeOf x IsNot N.DesdobrarItem Then Return
                              Dim d = DirectCast(x, N.DesdobrarItem)
-                             For Each p In {"1:4", "2:6"}
+                             For Each p In pares
                                  d.CodPro2.Text = p.Split(":"c)(0)
                                  Enter(d.CodPro2)
                                  d.Qtde2.Text = p.Split(":"c)(1)
                                  d.Button5.PerformClick()
                              Next
                              d.Button1.PerformClick()
+                             If d.Visible Then d.Close()
                          End Sub
         f.Desdobrar.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub DesdobrarItemEmDoisProdutos()
+        Produto("00002", "PORCA")
+        E("update itens_in set referência=' ', sittributaria2='000', cfop='1102', classificação='7318', pericm=18, baseicms=20, valicms=3.6")
+        Dim f = Buscar()
+        Desdobrar(f, "1:4", "2:6")
         Assert.Equal(4.0, CDbl(V("select qte from itens_in where nfiscal='100' and coditem='00001'")))
         Assert.Equal(6.0, CDbl(V("select qte from itens_in where nfiscal='100' and coditem='00002'")))
         Assert.Equal(2.16, CDbl(V("select valicms from itens_in where nfiscal='100' and coditem='00002'")))
@@ -347,20 +353,7 @@ Public Class NotaFiscalEntradaTests
         E("update itens_in set referência=' ', sittributaria2='000', cfop='1102', classificação='7318', pericm=18, baseicms=20, valicms=3.6")
         E("create trigger recusa before insert on itens_in when new.coditem='00002' begin select raise(abort, 'recusado'); end")
         Dim f = Buscar()
-        f.DataGridView1.Rows(0).Selected = True
-        Caixas.AoAbrir = Sub(x)
-                             If TypeOf x IsNot N.DesdobrarItem Then Return
-                             Dim d = DirectCast(x, N.DesdobrarItem)
-                             For Each p In {"1:4", código & ":6"}
-                                 d.CodPro2.Text = p.Split(":"c)(0)
-                                 Enter(d.CodPro2)
-                                 d.Qtde2.Text = p.Split(":"c)(1)
-                                 d.Button5.PerformClick()
-                             Next
-                             d.Button1.PerformClick()
-                             If d.Visible Then d.Close()
-                         End Sub
-        f.Desdobrar.PerformClick()
+        Desdobrar(f, "1:4", código & ":6")
         Assert.Contains(Caixas.Textos, Function(t) t.StartsWith(erro))
         Assert.DoesNotContain("Operação Concluída.", Caixas.Textos)
         Assert.Equal(2, CInt(V("select count(*) from witens_in")))
@@ -697,20 +690,7 @@ Public Class NotaFiscalEntradaTests
         Produto("00002", "PORCA")
         E("update itens_in set referência=' ', sittributaria2='000', cfop='1102', classificação='7318', pericm=18, baseicms=20, valicms=3.6")
         Dim f = Buscar()
-        f.DataGridView1.Rows(0).Selected = True
-        Caixas.AoAbrir = Sub(x)
-                             If TypeOf x IsNot N.DesdobrarItem Then Return
-                             Dim d = DirectCast(x, N.DesdobrarItem)
-                             For Each p In {"1:4", "2:6"}
-                                 d.CodPro2.Text = p.Split(":"c)(0)
-                                 Enter(d.CodPro2)
-                                 d.Qtde2.Text = p.Split(":"c)(1)
-                                 d.Button5.PerformClick()
-                             Next
-                             d.Button1.PerformClick()
-                             If d.Visible Then d.Close()
-                         End Sub
-        f.Desdobrar.PerformClick()
+        Desdobrar(f, "1:4", "2:6")
         Assert.Equal(6.0, CDbl(V("select qte from itens_in where nfiscal='100' and coditem='00002'")))
         Assert.DoesNotContain(Caixas.Textos, Function(t) t.StartsWith("Erro"))
     End Sub
