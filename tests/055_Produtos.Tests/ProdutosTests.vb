@@ -73,6 +73,11 @@ Public Class ProdutosTests
         End Try
     End Sub
 
+    ' The files this process holds open (a connection left open keeps its database file open).
+    Private Shared Function ArquivosAbertos() As Integer
+        Return Directory.GetFileSystemEntries("/proc/self/fd").Length
+    End Function
+
     Private Shared Sub Produto(código As String, descrição As String, Optional referência As String = "")
         Dados.Consultar("emp01.mdb", "insert into produtos (estoque_codigo, estoque_descrição, estoque_referência, cfop, SubstTributária, estoque_anterior, entradas, saídas, estoque_ativo) values (?, ?, ?, '5102', '1', 0, 0, 0, '1')", código, descrição, referência)
     End Sub
@@ -133,10 +138,9 @@ Public Class ProdutosTests
         Produto("00002", "B")
         Dim f = Catalogo()
         ' Each move, also past either end, releases the connection it opened: no more files stay open than before.
-        Dim abertos = Function() Directory.GetFileSystemEntries("/proc/self/fd").Length
         Botão(f, "UltimoRegistro")
         Assert.Equal("B", Trim(Campo(f, "txtDescricao").Text))
-        Dim antes = abertos()
+        Dim antes = ArquivosAbertos()
         Botão(f, "PrimeiroRegistro")
         Assert.Equal("A", Trim(Campo(f, "txtDescricao").Text))
         Botão(f, "RegistroAnterior")
@@ -144,7 +148,7 @@ Public Class ProdutosTests
         Assert.Equal("B", Trim(Campo(f, "txtDescricao").Text))
         Botão(f, "ProximoRegistro")
         Botão(f, "UltimoRegistro")
-        Assert.InRange(abertos(), 0, antes)
+        Assert.InRange(ArquivosAbertos(), 0, antes)
         f.Dispose()
     End Sub
 
@@ -317,13 +321,13 @@ Public Class ProdutosTests
         p.Dispose()
 
         ' the price list: typing filters it, Pesquisar searches again, leaving no connection open; a double click loads the product
-        Dim abertos = Directory.GetFileSystemEntries("/proc/self/fd").Length
+        Dim abertos = ArquivosAbertos()
         Botão(f, "Procurar2")
         Dim p2 = Tela("procuraprodutos2")
         Campo(p2, "txtProcurarPor").Text = "MART"
         CType(Campo(p2, "Button1"), Button).PerformClick()
         CType(Campo(p2, "Button1"), Button).PerformClick()
-        Assert.InRange(Directory.GetFileSystemEntries("/proc/self/fd").Length, 0, abertos)
+        Assert.InRange(ArquivosAbertos(), 0, abertos)
         Dim grade2 = CType(Campo(p2, "DataGridViewProcuraProduto"), DataGridView)
         Assert.Equal("00001", grade2.Rows.Cast(Of DataGridViewRow).Single(Function(r) Not r.IsNewRow).Cells(0).Value)
         grade2.Rows(0).Selected = True

@@ -578,7 +578,8 @@ Public Class RecebimentosTests
 
     <Fact>
     Public Sub MultaEJurosDoBoletoLidosEGravadosNasSuasChaves()
-        Ini("[Boleto-brasil]", "PercMulta=2", "PercJurosMora=1", "[Boleto-Inter]", "PercMulta=3", "PercJurosMora=0,5")
+        Ini("[Boleto-brasil]", "PercMulta=2", "PercJurosMora=1", "NossoNumero=200", "[Boleto-Inter]", "PercMulta=3", "PercJurosMora=0,5", "NossoNumero=300",
+            "[Boleto-Bradesco]", "NossoNumero=100")
         Dim f = Tela()
         Dim lidas As String = ""
         Caixas.AoAbrir = Sub(j)
@@ -596,22 +597,7 @@ Public Class RecebimentosTests
         Dim gravado = File.ReadAllText(Dados.Pasta & "estoque.ini")
         Assert.Matches("(?i)\[Boleto-brasil\][^\[]*PercMulta=2\b", gravado)
         Assert.Matches("(?i)\[Boleto-Inter\][^\[]*PercJurosMora=0,5\b", gravado)
-    End Sub
-
-    <Fact>
-    Public Sub NossoNúmeroDeCadaBancoGravadoNaSuaSeção()
-        Ini("[Boleto-Bradesco]", "NossoNumero=100", "[Boleto-brasil]", "NossoNumero=200", "[Boleto-Inter]", "NossoNumero=300")
-        Dim f = Tela()
-        Caixas.AoAbrir = Sub(j)
-                             If TypeOf j Is R.frmsenha Then
-                                 CType(j, R.frmsenha).TxtSenha.Text = "SenhaNova"
-                                 CType(j, R.frmsenha).Button1.PerformClick()
-                             ElseIf TypeOf j Is R.ConfiguraçãoINI Then
-                                 CType(j, R.ConfiguraçãoINI).Button1.PerformClick()
-                             End If
-                         End Sub
-        f.Configuração.PerformClick()
-        Dim gravado = File.ReadAllText(Dados.Pasta & "estoque.ini")
+        ' Each bank's sequence number stays in its own section.
         Assert.Matches("(?i)\[Boleto-brasil\][^\[]*NossoNumero=200\b", gravado)
         Assert.Matches("(?i)\[Boleto-Inter\][^\[]*NossoNumero=300\b", gravado)
     End Sub
