@@ -222,13 +222,13 @@ Partial Public Class CadFornecedores
             Case Is = "À Vencer"
                 If TipoBcoDados = "SQL" Then
                     Sql = "select NumeroTitulo as [Número Titulo], Documentos.Descrição as [Documento], Emissao as [Emissão], " & _
-                    " Format(Valor, '###,##0.00') as [Valor], Vencimento, Pagamento, Format(Desconto, '###,##0.00') as [Desconto], " & _
-                    "Format(Acrescimo, '###,##0.00') as [Acrescimo], Banco, Agencia, Conta, CCusto as [Custo], " & _
-                    " OBS from Pagamento, Documentos where Val(Documentos.Documento) = Pagamento.Tipo and IdFornecedor = " & CodigoSql & " and Vencimento >= #" & DateTime.Now & "# order by Vencimento Desc"
+                    " convert(char,Valor,103) as [Valor], Vencimento, Pagamento, convert(char,Desconto,103) as [Desconto], " & _
+                    "convert(char,Acrescimo,103) as [Acrescimo], Banco, Agencia, Conta, CCusto as [Custo], " & _
+                    " OBS from Pagamento, Documentos where convert(int,Documentos.Documento) = Pagamento.Tipo and IdFornecedor = " & CodigoSql & " and Vencimento >= '" & ConverteDataSQL(DateTime.Now) & "' order by Vencimento Desc"
                     VerificarDataGridviewFinanceiro()
                     ' The total must use the same date cut as the grid query above, or the label
                     ' and the listed rows stop matching.
-                    TotalizarFinanceiro("select sum(valor) as [Total] from Pagamento where IdFornecedor=" & CodigoSql & " and Vencimento >= #" & DateTime.Now & "#")
+                    TotalizarFinanceiro("select sum(valor) as [Total] from Pagamento where IdFornecedor=" & CodigoSql & " and Vencimento >= '" & ConverteDataSQL(DateTime.Now) & "'")
                 Else
                     Sql = "select NumeroTitulo as [Número Titulo], Documentos.Descrição as [Documento], Emissao as [Emissão], " & _
                     " Format(Valor, '###,##0.00') as [Valor], Vencimento, Pagamento, Format(Desconto, '###,##0.00') as [Desconto], " & _
