@@ -807,7 +807,7 @@ Public Sub Calculo_Sedex(ByVal Número As Double)
                 ValorDoFrete = MydrTransporte("FreteMínimo")
             Else
                 MsgBox("Cidade não Localizada na tabela(Rodomax).", MsgBoxStyle.Critical)
-
+                Exit Sub
             End If
         Catch ex As Exception
             MsgBox("Erro Verificando Tabela Rodomax. " & Err.Description, MsgBoxStyle.OkOnly)
