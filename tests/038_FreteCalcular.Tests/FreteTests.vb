@@ -49,6 +49,11 @@ Public Class FreteTests
         Assert.Equal(1, frete.Municípios.Volumes)
         Assert.Equal(10D, frete.Municípios.Peso)
         Assert.Contains("calculo Frete TNT, ICMS : ", IO.File.ReadAllText(Dados.Pasta & "LOGwalleg.dat"))
+        ' A city the Rodomax table lacks: its message, and Rodomax priced at the packaging alone.
+        Dados.Consultar("Transporte.mdb", "delete from Rodomax")
+        frete.CalcularFretePedido("1", 5, "Pedido")
+        Assert.Equal({"Cidade não Localizada na tabela(Rodomax)."}, Caixas.Textos)
+        Assert.Equal(2D, frete.Municípios.VFreteRodomax)
     End Sub
 
     <Fact>
