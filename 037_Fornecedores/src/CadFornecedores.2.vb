@@ -242,11 +242,11 @@ Partial Public Class CadFornecedores
             Case Is = "Vencidos"
                 If TipoBcoDados = "SQL" Then
                     Sql = "select NumeroTitulo as [Número Titulo], Documentos.Descrição as [Documento], Emissao as [Emissão], " & _
-                    " Format(Valor, '###,##0.00') as [Valor], Vencimento, Pagamento, Format(Desconto, '###,##0.00') as [Desconto], " & _
-                    "Format(Acrescimo, '###,##0.00') as [Acrescimo], Banco, Agencia, Conta, CCusto as [Custo], " & _
-                    " OBS from Pagamento, Documentos where Val(Documentos.Documento) = Pagamento.Tipo and IdFornecedor = " & CodigoSql & " and Vencimento < #" & DateTime.Now & "# order by Vencimento desc"
+                    " convert(char,Valor,103) as [Valor], Vencimento, Pagamento, convert(char,Desconto,103) as [Desconto], " & _
+                    "convert(char,Acrescimo,103) as [Acrescimo], Banco, Agencia, Conta, CCusto as [Custo], " & _
+                    " OBS from Pagamento, Documentos where convert(int,Documentos.Documento) = Pagamento.Tipo and IdFornecedor = " & CodigoSql & " and Vencimento < '" & ConverteDataSQL(DateTime.Now) & "' order by Vencimento desc"
                     VerificarDataGridviewFinanceiro()
-                    TotalizarFinanceiro("select sum(valor) as [Total] from Pagamento where IdFornecedor=" & CodigoSql & " and Vencimento < #" & DateTime.Now & "#")
+                    TotalizarFinanceiro("select sum(valor) as [Total] from Pagamento where IdFornecedor=" & CodigoSql & " and Vencimento < '" & ConverteDataSQL(DateTime.Now) & "'")
                 Else
 
                     Sql = "select NumeroTitulo as [Número Titulo], Documentos.Descrição as [Documento], Emissao as [Emissão], " & _
@@ -260,11 +260,11 @@ Partial Public Class CadFornecedores
             Case Is = "Pagos"
                 If TipoBcoDados = "SQL" Then
                     Sql = "select NumeroTitulo as [Número Titulo], Documentos.Descrição as [Documento], Emissao as [Emissão], " & _
-                    " Format(Valor, '###,##0.00') as [Valor], Vencimento, Pagamento, Format(Desconto, '###,##0.00') as [Desconto], " & _
-                    "Format(Acrescimo, '###,##0.00') as [Acrescimo], Banco, Agencia, Conta, CCusto as [Custo], " & _
-                    " OBS from Pagamento, Documentos where Val(Documentos.Documento) = Pagamento.Tipo and IdFornecedor = " & CodigoSql & " and not isnull(Pagamento) order by Vencimento desc"
+                    " convert(char,Valor,103) as [Valor], Vencimento, Pagamento, convert(char,Desconto,103) as [Desconto], " & _
+                    "convert(char,Acrescimo,103) as [Acrescimo], Banco, Agencia, Conta, CCusto as [Custo], " & _
+                    " OBS from Pagamento, Documentos where convert(int,Documentos.Documento) = Pagamento.Tipo and IdFornecedor = " & CodigoSql & " and Pagamento is not null order by Vencimento desc"
                     VerificarDataGridviewFinanceiro()
-                    TotalizarFinanceiro("select sum(valor) as [Total] from Pagamento where IdFornecedor=" & CodigoSql & " and not isnull(Pagamento)")
+                    TotalizarFinanceiro("select sum(valor) as [Total] from Pagamento where IdFornecedor=" & CodigoSql & " and Pagamento is not null")
                 Else
                     Sql = "select NumeroTitulo as [Número Titulo], Documentos.Descrição as [Documento], Emissao as [Emissão], " & _
                     " Format(Valor, '###,##0.00') as [Valor], Vencimento, Pagamento, Format(Desconto, '###,##0.00') as [Desconto], " & _
