@@ -134,13 +134,15 @@ Public Class NFCePDF
 
 
     ''' <summary>
-    ''' The sections are drawn in this fixed order on a single page, and HasMorePages is never set.
-    ''' A receipt taller than one page is cut off, not continued.
+    ''' The sections are drawn in this fixed order. When the items fill a page, itens sets
+    ''' HasMorePages and the page ends there; the next page starts again at the header and goes on
+    ''' from the next item, so the totals, the access key and the QR code come on the last page.
     ''' </summary>
     Private Sub Corpo_PrintPage(sender As Object, e As Printing.PrintPageEventArgs)
         cabecalhoEmitente(e)
         mensagemFixa(e)
         itens(e)
+        If e.HasMorePages Then Exit Sub
         totais(e)
         tributos(e)
         consumidor(e)
@@ -202,7 +204,7 @@ Public Class NFCePDF
         e.Graphics.DrawString("#|COD|DESC|QTD|UN| VL UN R$|(VLTR R$)*| VL ITEM R$", FonteCupomGrande, Brushes.Black, 145, Linha, Centralizado)
         Linha += 6
         e.Graphics.DrawString(LinhaContinua, FonteCupomNegrito, Brushes.Black, 5, Linha, CresceDireita)
-        For Each item As Model.ItensNota In ListaItensNota
+        For Each item As Model.ItensNota In ListaItensNota.Skip(qtdItens)
             qtdItens += 1
 
             Linha += 13
@@ -217,7 +219,10 @@ Public Class NFCePDF
             ' The fixed runs of spaces roughly line up quantity, unit price and total under the
             ' header. Centring them on x=145 keeps the line inside the paper width.
             e.Graphics.DrawString(FormatNumber(CStr(CDbl(item.Qtde))).ToString & "   " & item.Un & "     X        " & FormatNumber(CStr(item.Unitário)).ToString & "                " & FormatNumber(CStr(item.Total)).ToString, FonteNormal, Brushes.Black, 145, Linha, Centralizado)
-
+            ' The page ends where a further item and the totals, key and QR code below it (some 530
+            ' units) would not fit; qtdItens keeps the count, so the next page goes on from there.
+            e.HasMorePages = qtdItens < ListaItensNota.Count AndAlso Linha > e.MarginBounds.Bottom - 530
+            If e.HasMorePages Then Exit For
         Next
         Linha += 10
         e.Graphics.DrawString(LinhaContinua, FonteCupomNegrito, Brushes.Black, 5, Linha, CresceDireita)
