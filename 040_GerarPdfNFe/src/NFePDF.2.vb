@@ -86,8 +86,8 @@ Partial Public Class NFePDF
             page.AddLT_MM(90, 44, New RepString(FonteMédia, "0 - Entrada"))
             page.AddLT_MM(90, 48, New RepString(FonteMédia, "1 - Saída"))
             FonteMédia.bBold = True
-            ' finNFe is printed inside the small box drawn below.
-            page.AddLT_MM(113.8, 46, New RepString(FonteMédia, Fatura.ideNfe.finNFe))
+            ' tpNF (0 entry, 1 exit) is printed inside the small box drawn below.
+            page.AddLT_MM(113.8, 46, New RepString(FonteMédia, Fatura.ideNfe.tpNF))
             FonteMédia.bBold = False
 
 
@@ -113,7 +113,7 @@ Partial Public Class NFePDF
             page.AddLT_MM(90, 51, New RepString(FonteGrande, "N°: " & Trim(Format(Integer.Parse(Fatura.ideNfe.nNF), "00000000")) & ""))
             FonteMédia.bBold = True
 
-            page.AddLT_MM(102, 55, New RepString(FonteMédiaPequena, "SÉRIE: 001" & ""))
+            page.AddLT_MM(102, 55, New RepString(FonteMédiaPequena, "SÉRIE: " & Fatura.ideNfe.serie.PadLeft(3, "0")))
             page.AddLT_MM(129, 29, New RepString(FonteMenor, "CONTROLE DO FISCO"))
             ' This reads from App_Path()\imgDanfe, so the copy made above only appears here when
             ' caminho points to that folder.

@@ -78,7 +78,7 @@ Partial Public Class NFePDF
             page.AddLT_MM(90, 24, New RepString(FonteMédia, "0 - Entrada"))
             page.AddLT_MM(90, 28, New RepString(FonteMédia, "1 - Saída"))
             FonteMédia.bBold = True
-            page.AddLT_MM(113.8, 26, New RepString(FonteMédia, Fatura.ideNfe.finNFe))
+            page.AddLT_MM(113.8, 26, New RepString(FonteMédia, Fatura.ideNfe.tpNF))
             FonteMédia.bBold = False
             page.AddLT_MM(110, 24, New RepLineMM(LinhaPreta, 9, 0))
             page.AddLT_MM(110, 30, New RepLineMM(LinhaPreta, 9, 0))
@@ -92,7 +92,7 @@ Partial Public Class NFePDF
             ' Example: 123 prints as 00000123.
             page.AddLT_MM(90, 32, New RepString(FonteGrande, "N°: " & Trim(Format(Integer.Parse(Fatura.ideNfe.nNF), "00000000")) & ""))
             FonteMédia.bBold = True
-            page.AddLT_MM(102, 36, New RepString(FonteMédiaPequena, "SÉRIE: 001"))
+            page.AddLT_MM(102, 36, New RepString(FonteMédiaPequena, "SÉRIE: " & Fatura.ideNfe.serie.PadLeft(3, "0")))
             ' TotaldePaginas must already hold the result of contaPaginasDanfe, or the page count
             ' is wrong.
             page.AddLT_MM(98, 38, New RepString(FonteMédia, "Página " & numerador & " de " & Trim(TotaldePaginas) & ""))
