@@ -78,9 +78,16 @@ Public Class GerarPdfTests
     Public Sub Danfe_continua_os_itens_na_pagina_seguinte()
         Preparar()
         SalvarNota(54)
+        ' An entry note of series 2: each page's header shows its direction (tpNF, not finNFe) and series.
+        Dim arquivo As String = Dados.Pasta & "xml/" & Chave & "-nfe.xml"
+        File.WriteAllText(arquivo, File.ReadAllText(arquivo).Replace("<tpNF>1<", "<tpNF>0<").Replace("<serie>1<", "<serie>2<"))
         Call New GerarPdfNFe.GerarPDF().gerarPDF(Chave, False, False, "")
         Dim pdf As List(Of String) = Paginas(Dados.Pasta & "nfe/pdf/" & Chave & ".pdf")
         Assert.Equal(2, pdf.Count)
+        For Each pagina As String In pdf
+            Assert.Matches("\(1 - Saída\)Tj[^(]*\(0\)Tj", pagina)
+            Assert.Contains("(SÉRIE: 002)", pagina)
+        Next
         Assert.Contains("(ITEM 53)", pdf(0))
         Assert.DoesNotContain("(ITEM 54)", pdf(0))
         Assert.Contains("(ITEM 54)", pdf(1))
@@ -176,32 +183,36 @@ Public Class GerarPdfTests
         Preparar()
         Dim url As String = "https://www.homologacao.nfce.fazenda.sp.gov.br/qrcode?p=" & Chave & "|2|2|1|ABCDEF"
         SalvarNota(2, url)
-        Dim pagina As Bitmap = Nothing
+        Dim paginas As List(Of Bitmap) = Nothing
         Caixas.AoAbrir = Sub(f As Form)
-                             ' The preview's document printed again to a preview controller gives the page as an image.
+                             ' The preview's document printed again to a preview controller gives the pages as images.
                              Try
                                  Dim documento As PrintDocument = DirectCast(f, PrintPreviewDialog).Document
                                  Dim controlador As New PreviewPrintController
                                  documento.PrintController = controlador
                                  documento.Print()
-                                 pagina = New Bitmap(controlador.GetPreviewPageInfo().Single().Image)
+                                 paginas = controlador.GetPreviewPageInfo().Select(Function(p) New Bitmap(p.Image)).ToList()
                              Finally
                                  f.Close()
                              End Try
                          End Sub
         Call New GerarPdfNFe.GerarPDF().gerarPDFNFC(Chave, True, False)
-        Assert.NotNull(pagina)
         Dim leitor As New ZXing.BarcodeReader With {.Options = New ZXing.Common.DecodingOptions With {.TryHarder = True}}
-        Assert.Equal(url, leitor.Decode(pagina).Text)
+        Assert.Equal(url, leitor.Decode(paginas.Single()).Text)
         ' The number and series printed are the note's nNF and serie: its random code cNF changes nothing.
         Dim arquivo As String = Dados.Pasta & "xml/" & Chave & "-nfe.xml"
-        Dim original As String = File.ReadAllText(arquivo), primeira As Byte() = Pixels(pagina)
+        Dim original As String = File.ReadAllText(arquivo), primeira As Byte() = Pixels(paginas.Single())
         For Each troca In {("<cNF>00000123<", "<cNF>87654321<", True), ("<nNF>123<", "<nNF>124<", False), ("<serie>1<", "<serie>2<", False)}
             File.WriteAllText(arquivo, original.Replace(troca.Item1, troca.Item2))
-            pagina = Nothing
+            paginas = Nothing
             Call New GerarPdfNFe.GerarPDF().gerarPDFNFC(Chave, True, False)
-            Assert.Equal(troca.Item3, Pixels(pagina).SequenceEqual(primeira))
+            Assert.Equal(troca.Item3, Pixels(paginas.Single()).SequenceEqual(primeira))
         Next
+        ' A sale of 40 items goes on over further pages, the last one ending with the QR code.
+        SalvarNota(40, url)
+        Call New GerarPdfNFe.GerarPDF().gerarPDFNFC(Chave, True, False)
+        Assert.True(paginas.Count > 1)
+        Assert.Equal(url, leitor.Decode(paginas.Last()).Text)
     End Sub
 
     Private Shared Function Pixels(imagem As Bitmap) As Byte()
