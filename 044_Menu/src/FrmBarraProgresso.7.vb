@@ -63,12 +63,12 @@ Partial Public Class FrmBarraProgresso
         Else
             MySql += Registro("pacote") & "',"
         End If
-        MySql += Registro("estoque_linha") & "," & Registro("estoque_setor") & ",'"
+        MySql += IIf(IsDBNull(Registro("estoque_linha")), 0, Registro("estoque_linha")) & "," & IIf(IsDBNull(Registro("estoque_setor")), 0, Registro("estoque_setor")) & ",'"
         MySql += TextoSql(Registro("estoque_figura")) & "','" & TextoSql(Registro("estoque_memo")) & " " & " " & "','" & IIf(IsDBNull(Registro("estoque_icms")), 0, Registro("estoque_icms"))
         MySql += "',#" & Today.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & IIf(IsDBNull(Registro("estoque_margem")), 0, Registro("estoque_margem"))
         MySql += "','" & IIf(IsDBNull(Registro("estoque_margem2")), 0, Registro("estoque_margem2")) & "','"
         MySql += IIf(IsDBNull(Registro("estoque_margem3")), 0, Registro("estoque_margem3")) & "'," & IIf(IsDBNull(Registro("estoque_marca")), 0, Registro("estoque_marca")) & ","
-        MySql += IIf(Registro("estoque_ativo") = True, 1, 0)
+        MySql &= IIf(Registro("estoque_ativo") = True, 1, 0)
         MySql += "," & IIf(IsDBNull(Registro("moeda")), 1, Registro("moeda")) & "," & IIf(IsDBNull(Registro("estoque_local")), 1, Registro("estoque_local")) & ","
         MySql += IIf(IsDBNull(Registro("tipoproduto")), 1, Registro("tipoproduto")) & ",'" & Registro("sittributária") & " ' ,'0',0,1,0,"
         MySql += "0,"
