@@ -32,6 +32,8 @@ Partial Public Class NfeDireto
         If ListaItensNota Is Nothing Then
             MsgBox("Itens da Nota Não Encontrados, Estoque Não Atualizado, Verificar.", MsgBoxStyle.Critical)
             MeuLog.log(String.Format(Now & " - NF Saida Cancelar  - Itens da Nota Não Encontrados. " + Trim(Fatura.Número)), App_Path() + "LOGWALLEG.dat")
+            transaction1.Rollback()
+            transaction2.Rollback()
             ws_erro = 1
             Exit Sub
         Else
