@@ -124,15 +124,14 @@ Public Class TarefasTests
         Dim f = NovoMenu("999")
         Dados.Consultar("empresa.mdb", "update empresa set TipoBcoDados='SQL', NomeDoBanco='origem', Servidor='servidor', Usuario='sa', Senha=''")
         File.Copy(Dados.Pasta & "emp01.mdb", Dados.Pasta & "origem.mdb", True)
-        Dados.Consultar("origem.mdb", "insert into produtos (estoque_codigo, estoque_descrição) values ('P1', 'Caneca {Azul}')")
-        File.Delete(Dados.Pasta & "LOGBackup.dat")
+        Dados.Consultar("origem.mdb", "insert into produtos (estoque_codigo, estoque_descrição, estoque_linha, estoque_setor, estoque_marca) values ('P1', 'Caneca {Azul}', NULL, NULL, NULL)")
         Modulo.TipoBcoDados = "SQL"
         Modulo.PastaSistema = Dados.Pasta
         Modulo.NomeDoBancoDados = "emp01.mdb"
         f.ComboEmpresas.Items.Add("DEMONSTRAÇÃO")
         f.ComboEmpresas.SelectedIndex = 0
         f.BackupToolStripMenuItem.PerformClick()
-        Assert.Contains("Caneca {Azul}", File.ReadAllText(Dados.Pasta & "LOGBackup.dat"))
+        Assert.Equal("Caneca {Azul}", Dados.Consultar("emp01.mdb", "select estoque_descrição from produtos where estoque_codigo='P1'"))
         Assert.Equal(CStr(Today), Modulo.Fu_le_Meuini("Sistema", "DataOffLine", 12))
     End Sub
 
