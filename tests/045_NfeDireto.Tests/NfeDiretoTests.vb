@@ -260,6 +260,13 @@ Public Class NfeDiretoTest
         Assert.Equal("C", Dados.Consultar("emp01.mdb", "select flag from ItensNota"))
         Assert.Equal("", Dados.Consultar("emp01.mdb", "select numnota from pedidos"))
         If abriu Then Assert.Equal("C", Dados.Consultar("emp01.mdb", "select flag from fatura where número='00000101'"))
+        ' Without items the stock step stops with its message and leaves the database free for the next one.
+        Dados.Consultar("emp01.mdb", "delete from ItensNota")
+        f.CancelarEstoqueNfe("00000101")
+        Assert.Contains("Itens da Nota Não Encontrados, Estoque Não Atualizado, Verificar.", Caixas.Textos)
+        Dados.Consultar("emp01.mdb", "insert into ItensNota (númerodanota, código, lançamento, Qtde, Unitário, Total) values ('00000101', 'P1', 1, 4, 5, 20)")
+        f.CancelarEstoqueNfe("00000101")
+        Assert.Equal(2.0, CDbl(Dados.Consultar("emp01.mdb", "select saídas from produtos where estoque_codigo='P1'")))
     End Sub
 
     <Fact>
