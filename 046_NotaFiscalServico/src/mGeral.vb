@@ -52,7 +52,7 @@ Module mGeral
         ' Strips the file name and keeps its folder, so "C:\Dados\emp01.mdb" becomes "C:\Dados\".
         ' The Jet path for the main database depends on PastaLocal, so this must run before
         ' IniciaEmp01.
-        PastaLocal = Replace(Empresa.BancoDeDados, "emp01.mdb", "")
+        PastaLocal = Replace(Empresa.BancoDeDados, "emp01.mdb", "", , , CompareMethod.Text)
         ConnectionStringNFSe = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & PastaLocal & "\NFSe.mdb"
         ConexaoNFSe = New OleDbConnection(ConnectionStringNFSe)
     End Sub
