@@ -69,6 +69,8 @@ Public Class NotaFiscalServicoTests
 
     <Fact>
     Public Sub ListaAsNotasPeloFiltro()
+        ' The company's database path as Windows users write it, the file name in capitals.
+        Dados.Consultar("empresa.mdb", "update empresa set BancoDeDados=? where código='1'", Dados.Pasta.Replace("/", "\") & "EMP01.MDB")
         Nota(1, "Gerada")
         Nota(2, "Transmitida")
         Nota(3, "Gerada", Date.Today.AddDays(-10))
