@@ -535,7 +535,9 @@ Public Class GerenciarXML
         ws_NOTFIS = ws_NOTFIS & Mid(EliminaPontoseBarras(Empresas.Ibge), 1, 10)
         ws_NOTFIS = ws_NOTFIS & Space(67)
 
-        For Each linha As DataGridViewRow In DataGridView1.Rows
+        ' A copy of the rows, as in verificar: moving the current cell onto the new row adds a row.
+        For Each linha As DataGridViewRow In DataGridView1.Rows.Cast(Of DataGridViewRow).ToList()
+            If linha.IsNewRow OrElse IsDBNull(DataGridView1.Rows(linha.index).Cells("número").Value) Then Exit For
             If DataGridView1.Rows(linha.index).Selected Then
                 ' A selected row must have a chave here, because it is trimmed without a null
                 ' check.
@@ -549,10 +551,9 @@ Public Class GerenciarXML
                         DataGridView1.Rows(linha.index).Cells("XML").Value = "XML não autorizado"
                         DataGridView1.Rows(linha.index).DefaultCellStyle.BackColor = Color.Red
                     Else
-                        ' File.Copy does not overwrite, so the XML must not be in the monthly
-                        ' folder yet. This means the copy made by verificar on load must not be
-                        ' there.
-                        File.Copy(PathResposta & "\" & NomeXML & "-nfe.xml", PathColocarXML & "\" & NomeXML & "-nfe.xml")
+                        ' The copy overwrites the one verificar already put in the monthly folder
+                        ' on load.
+                        File.Copy(PathResposta & "\" & NomeXML & "-nfe.xml", PathColocarXML & "\" & NomeXML & "-nfe.xml", True)
                         DataGridView1.Rows(linha.index).Cells("XML").Value = "OK"
 
 
