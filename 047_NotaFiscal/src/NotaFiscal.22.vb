@@ -100,6 +100,8 @@ Partial Public Class NotaFiscal
     Private Sub Verificarvalores()
         If Trim(ItemQteTrib.Text) = "" Then ItemQteTrib.Text = 0
         If Trim(ItemVrTrib.Text) = "" Then ItemVrTrib.Text = 0
+        If Trim(ItemQteComl.Text) = "" Then ItemQteComl.Text = 0
+        If Trim(ItemVrComl.Text) = "" Then ItemVrComl.Text = 0
         If Trim(TxtBaseIcms.Text) = "" Then TxtBaseIcms.Text = 0
         If Trim(TxtIcms.Text) = "" Then TxtIcms.Text = 0
         If Trim(TxtValorIcms.Text) = "" Then TxtValorIcms.Text = 0
