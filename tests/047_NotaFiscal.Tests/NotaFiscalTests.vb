@@ -811,6 +811,11 @@ Public Class NotaFiscalTests
         Partes.Chamar(f, "BtnAtualizar_Click", Nothing, EventArgs.Empty)
         Assert.Equal("150,00", CStr(grade.Rows(0).Cells(6).Value))
         Assert.Equal("250,00", C(Of TextBox)(f, "ValorProdutos").Text)
+        ' Recalcular with the commercial value and quantity left blank takes them as 0.
+        C(Of TextBox)(f, "ItemVrComl").Text = ""
+        C(Of TextBox)(f, "ItemQteComl").Text = ""
+        Partes.Chamar(f, "btnRecalcularItem_Click_1")
+        Assert.Equal("0,00", C(Of TextBox)(f, "ItemVrComlTotal").Text)
     End Sub
 
     ' E-mail (Button7) by SMTP: the authorised XML goes to the customer's address through the SMTP stand-in.
@@ -994,6 +999,11 @@ Public Class NotaFiscalTests
         Assert.True(File.Exists(pasta & Chave & "-nfe.xml"))
         Assert.True(File.Exists(Dados.Pasta & "NFE/Xml/ListaFatura-" & mês.ToString("MM-yyyy") & ".pdf"))
         Assert.Equal("NF-e", File.ReadAllText(Dados.Pasta & "compactarpasta.ex.iniciado").Trim)
+        ' NOTFIS of the invoice, whose XML the check above already put in the monthly folder.
+        Dim x = Partes.Formulário(Of GerenciarXML)()
+        Partes.Controle(Of DataGridView)(x, "DataGridView1").Rows(0).Selected = True
+        Partes.Chamar(x, "Button5_Click")
+        Assert.Contains("Operação concluída.", Caixas.Textos)
     End Sub
 
     ' GNRE (ACBr) of a sale to RS: GNRE.GerarGuia of the guide's INI, its PDF filed under the payment date and the receipt
