@@ -118,9 +118,17 @@ Partial Public Class ProcuraNotas
                         eventoCancelamento.tipoAmbiente = 1
                     End If
                     Dim resultado As ValvoDor.BuscaNota.RecepcaoEvento.RetRecepcaoEvento
-                    ' The event is sent before anything is written locally. The reply is then
-                    ' recorded and copied to fatura whatever status it carries.
-                    resultado = eventoRepositorio.enviarEvento(eventoCancelamento)
+                    ' The event is sent before anything is written locally. enviarEvento returns
+                    ' only an event the authority registered (cStat 135 or 155) and throws on any
+                    ' other answer, so a refused or failed send is shown and neither ocorrencias nor
+                    ' fatura is written.
+                    Try
+                        resultado = eventoRepositorio.enviarEvento(eventoCancelamento)
+                    Catch ex As Exception
+                        MsgBox("Erro ao enviar cancelamento. " & Err.Description)
+                        Me.Cursor = Cursors.Default
+                        Exit Sub
+                    End Try
                     MsgBox(resultado.motivo)
                     ' Each write opens its own connection inside its own Try, with no transaction
                     ' between them. A failed write shows a message and the later writes still run.
