@@ -143,6 +143,21 @@ Partial Public Class NotaFiscalTests
         End If
     End Sub
 
+    ' The monitor stopped, so no answer comes: DANFE PDF (Button6), e-mail through it (Button7, email=ACBR) and Imprimir
+    ' DANFE (Button8) each ask after 30 seconds whether to keep waiting, and No leaves the job.
+    <Fact>
+    Public Sub MonitorSemRespostaPerguntaSeAguarda()
+        Dim g = ComMonitor()
+        IO.File.AppendAllText(Dados.Pasta & "estoque.ini", "email=ACBR" & vbCrLf)
+        Dados.PararMonitores()
+        For Each botão In {"Button6_Click", "Button7_Click", "Button8_Click"}
+            Caixas.Textos.Clear()
+            Caixas.Respostas.Enqueue(DialogResult.No)
+            Partes.Chamar(g, botão, Nothing, EventArgs.Empty)
+            Assert.Equal({"O serviço ainda não respondeu. Continuar aguardando?"}, Caixas.Textos)
+        Next
+    End Sub
+
     ' The first payment condition (Button31, condições still empty): Gravar saves it.
     <Fact>
     Public Sub PrimeiraCondicao()

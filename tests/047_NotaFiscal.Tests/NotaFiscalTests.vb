@@ -526,6 +526,11 @@ Public Class NotaFiscalTests
             C(Of TextBox)(g, "Justificativas").Text = "ALTERAR O ENDERECO DE ENTREGA PARA RUA DOIS"
             Partes.Chamar(g, "Button9_Click", Nothing, EventArgs.Empty)
             Assert.True(File.Exists(Dados.Pasta & "NFE/XML/Correção/110110" & chave & "01-procEventoNFe.xml"), String.Join(" | ", Caixas.Textos))
+            ' A reason over the event's 255 characters is refused: the refusal is shown and the note stays authorised.
+            C(Of TextBox)(g, "Justificativas").Text = "ERRO NO PESO DOS VOLUMES " & New String("X"c, 240)
+            Partes.Chamar(g, "BtnCancelar_Click", Nothing, EventArgs.Empty)
+            Assert.Contains(Caixas.Textos, Function(t) t.StartsWith("Erro ao enviar cancelamento."))
+            Assert.NotEqual("C", Dados.Consultar("emp01.mdb", "select flag from fatura where número='00000001'"))
             C(Of TextBox)(g, "Justificativas").Text = "ERRO NO PESO DOS VOLUMES"
             Partes.Chamar(g, "BtnCancelar_Click", Nothing, EventArgs.Empty)
             Assert.True(File.Exists(Dados.Pasta & "NFE/XML/Canceladas/110111" & chave & "-procEventoNFe.xml"), String.Join(" | ", Caixas.Textos))
