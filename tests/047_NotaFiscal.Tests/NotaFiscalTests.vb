@@ -526,6 +526,11 @@ Public Class NotaFiscalTests
             C(Of TextBox)(g, "Justificativas").Text = "ALTERAR O ENDERECO DE ENTREGA PARA RUA DOIS"
             Partes.Chamar(g, "Button9_Click", Nothing, EventArgs.Empty)
             Assert.True(File.Exists(Dados.Pasta & "NFE/XML/Correção/110110" & chave & "01-procEventoNFe.xml"), String.Join(" | ", Caixas.Textos))
+            ' A reason over the event's 255 characters is refused: the refusal is shown and the note stays authorised.
+            C(Of TextBox)(g, "Justificativas").Text = "ERRO NO PESO DOS VOLUMES " & New String("X"c, 240)
+            Partes.Chamar(g, "BtnCancelar_Click", Nothing, EventArgs.Empty)
+            Assert.Contains(Caixas.Textos, Function(t) t.StartsWith("Erro ao enviar cancelamento."))
+            Assert.NotEqual("C", Dados.Consultar("emp01.mdb", "select flag from fatura where número='00000001'"))
             C(Of TextBox)(g, "Justificativas").Text = "ERRO NO PESO DOS VOLUMES"
             Partes.Chamar(g, "BtnCancelar_Click", Nothing, EventArgs.Empty)
             Assert.True(File.Exists(Dados.Pasta & "NFE/XML/Canceladas/110111" & chave & "-procEventoNFe.xml"), String.Join(" | ", Caixas.Textos))
@@ -811,6 +816,11 @@ Public Class NotaFiscalTests
         Partes.Chamar(f, "BtnAtualizar_Click", Nothing, EventArgs.Empty)
         Assert.Equal("150,00", CStr(grade.Rows(0).Cells(6).Value))
         Assert.Equal("250,00", C(Of TextBox)(f, "ValorProdutos").Text)
+        ' Recalcular with the commercial value and quantity left blank takes them as 0.
+        C(Of TextBox)(f, "ItemVrComl").Text = ""
+        C(Of TextBox)(f, "ItemQteComl").Text = ""
+        Partes.Chamar(f, "btnRecalcularItem_Click_1")
+        Assert.Equal("0,00", C(Of TextBox)(f, "ItemVrComlTotal").Text)
     End Sub
 
     ' E-mail (Button7) by SMTP: the authorised XML goes to the customer's address through the SMTP stand-in.
@@ -994,6 +1004,11 @@ Public Class NotaFiscalTests
         Assert.True(File.Exists(pasta & Chave & "-nfe.xml"))
         Assert.True(File.Exists(Dados.Pasta & "NFE/Xml/ListaFatura-" & mês.ToString("MM-yyyy") & ".pdf"))
         Assert.Equal("NF-e", File.ReadAllText(Dados.Pasta & "compactarpasta.ex.iniciado").Trim)
+        ' NOTFIS of the invoice, whose XML the check above already put in the monthly folder.
+        Dim x = Partes.Formulário(Of GerenciarXML)()
+        Partes.Controle(Of DataGridView)(x, "DataGridView1").Rows(0).Selected = True
+        Partes.Chamar(x, "Button5_Click")
+        Assert.Contains("Operação concluída.", Caixas.Textos)
     End Sub
 
     ' GNRE (ACBr) of a sale to RS: GNRE.GerarGuia of the guide's INI, its PDF filed under the payment date and the receipt
